@@ -208,6 +208,7 @@ Partial Public Class GlobalFunctions
             Try
                 numcols = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 numrows = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                Dim usedRng As Excel.Range = Globals.ThisAddIn.Application.ActiveSheet.UsedRange
 
                 Globals.ThisAddIn.Application.ActiveSheet.cells().select()
                 Globals.ThisAddIn.Application.ActiveSheet.unprotect()
@@ -223,14 +224,14 @@ Partial Public Class GlobalFunctions
                         End If
                     Next
 
-                    ' Scans from the sheet origin: rows 2 to numrows + 2 and columns 1 to
-                    ' numcols + 1.
-                    For row As Integer = 0 To numrows
+                    ' Indexes count from the top-left cell of UsedRange, as in the protect method,
+                    ' so every used cell is checked.
+                    For row As Integer = 0 To numrows - 1
 
-                        For column As Integer = 0 To numcols
+                        For column As Integer = 0 To numcols - 1
 
-                            If Globals.ThisAddIn.Application.Cells(row + 2, column + 1).formula.contains("=") Then
-                                Globals.ThisAddIn.Application.Cells(row + 2, column + 1).select()
+                            If usedRng.Cells(row + 1, column + 1).formula.contains("=") Then
+                                usedRng.Cells(row + 1, column + 1).select()
                                 Globals.ThisAddIn.Application.Selection.Locked = False
                                 temp = 1
                             End If
@@ -246,7 +247,8 @@ Partial Public Class GlobalFunctions
                     MessageBox.Show("The selected sheet is already protected, unprotect the sheet and perform this operation", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
             Catch ex As Exception
-
+                GlobalVariable1.EndPrb()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             GlobalVariable1.EndPrb()
         End Sub
