@@ -320,7 +320,6 @@ Partial Public Class GlobalFunctions
         Try
             Globals.ThisAddIn.Application.ActiveCell.EntireRow.Copy()
             Globals.ThisAddIn.Application.ActiveCell.Offset(1).EntireRow.Insert()
-            Globals.ThisAddIn.Application.ActiveCell.Offset(1).EntireRow.PasteSpecial(Excel.XlPasteType.xlPasteAll, Excel.XlPasteSpecialOperation.xlPasteSpecialOperationNone)
 
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
@@ -337,7 +336,6 @@ Partial Public Class GlobalFunctions
 
             Globals.ThisAddIn.Application.ActiveCell.EntireColumn.Copy()
             Globals.ThisAddIn.Application.ActiveCell.EntireColumn.Offset(0, 1).Insert()
-            Globals.ThisAddIn.Application.ActiveCell.EntireColumn.Offset(0, 1).PasteSpecial(Excel.XlPasteType.xlPasteAll, Excel.XlPasteSpecialOperation.xlPasteSpecialOperationNone)
 
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
