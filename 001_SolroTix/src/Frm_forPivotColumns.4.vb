@@ -79,7 +79,7 @@ Partial Public Class Frm_forPivotColumns
                 HeaderString = Nothing
                 HeaderString = cb_TransposeColumn.CheckedItems(icount).ToString
                 HeaderString = "Total Sum of " & HeaderString
-                Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas,
+                Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas,
                 SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                 c = Globals.ThisAddIn.Application.Selection.Address()
                 c = REMOVEALPHA(c)
@@ -170,12 +170,11 @@ Partial Public Class Frm_forPivotColumns
                     Dim HeaderString As String
                     HeaderString = Nothing
                     HeaderString = cb_TransposeColumn.CheckedItems(i).ToString
-                    ' With xlPart, "Sum of X" would also match "Total Sum of X" or any header that
-                    ' merely contains it. The total columns are already deleted above, so this
-                    ' search lands on the item's own header. Every Find here needs a match,
-                    ' because Find returns Nothing otherwise and the Select call then throws.
+                    ' The whole cell must match, so "Sum of X" finds the item's own header, not
+                    ' "Sum of Net X" or "Total Sum of X". Every Find here needs a match, because
+                    ' Find returns Nothing otherwise and the Select call then throws.
                     HeaderString = "Sum of " & HeaderString
-                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas,
+                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas,
                     SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                     Dim Start As String
@@ -200,7 +199,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim HeaderString As String
                     HeaderString = cb_TransposeColumn.CheckedItems(countS).ToString
                     HeaderString = "Sum of " & HeaderString
-                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas,
+                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas,
                                SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim add As String
                     add = Nothing
@@ -212,7 +211,7 @@ Partial Public Class Frm_forPivotColumns
                     Globals.ThisAddIn.Application.Range("A1").Select()
                     ' The insert above pushed this header one column right, so it is found again,
                     ' and the sparkline source starts at its new column.
-                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas,
+                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas,
                         SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                     Dim TransposeFieldHead As String
