@@ -102,9 +102,9 @@ Partial Public Class Frm_forPivotColumns
 
                 Try
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    ' The search is limited to row 1 so that it only hits the header labels just
-                    ' written, never data cells.
-                    Globals.ThisAddIn.Application.Selection.Find(What:="Count" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    ' The search is limited to row 1 and to the whole cell, so that it only hits
+                    ' the header labels just written, never data cells or headers holding them.
+                    Globals.ThisAddIn.Application.Selection.Find(What:="Count" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel2 As String = Nothing
                     sel2 = Globals.ThisAddIn.Application.Selection.Address
                     sel2 = GlobalVariable1.REMOVEALPHA(sel2)
@@ -115,7 +115,7 @@ Partial Public Class Frm_forPivotColumns
                     ' further on. Reordering the inserts would break these offsets.
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=COUNTIF(RC[7]:RC[" & (7 + CalculatedCount) & "],"">0"")"
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="Sum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="Sum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                     Dim sel3 As String = Nothing
                     sel3 = Globals.ThisAddIn.Application.Selection.Address
@@ -123,7 +123,7 @@ Partial Public Class Frm_forPivotColumns
                     Globals.ThisAddIn.Application.Range(sel3 & "" & "2").Select()
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=SUM(RC[6]:RC[" & (6 + CalculatedCount) & "])"
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="Average" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="Average" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                     Dim sel4 As String = Nothing
                     sel4 = Globals.ThisAddIn.Application.Selection.Address
@@ -131,21 +131,21 @@ Partial Public Class Frm_forPivotColumns
                     Globals.ThisAddIn.Application.Range(sel4 & "" & "2").Select()
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=AVERAGE(RC[5]:RC[" & (5 + CalculatedCount) & "])"
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="Minimum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="Minimum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel5 As String = Nothing
                     sel5 = Globals.ThisAddIn.Application.Selection.Address
                     sel5 = GlobalVariable1.REMOVEALPHA(sel5)
                     Globals.ThisAddIn.Application.Range(sel5 & "" & "2").Select()
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=MIN(RC[4]:RC[" & (4 + CalculatedCount) & "])"
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="Maximum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="Maximum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel6 As String = Nothing
                     sel6 = Globals.ThisAddIn.Application.Selection.Address
                     sel6 = GlobalVariable1.REMOVEALPHA(sel6)
                     Globals.ThisAddIn.Application.Range(sel6 & "" & "2").Select()
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=MAX(RC[3]:RC[" & (3 + CalculatedCount) & "])"
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="MVF" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="MVF" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel7 As String = Nothing
                     sel7 = Globals.ThisAddIn.Application.Selection.Address
                     sel7 = GlobalVariable1.REMOVEALPHA(sel7)
