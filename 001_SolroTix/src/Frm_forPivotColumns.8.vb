@@ -84,7 +84,8 @@ Partial Public Class Frm_forPivotColumns
         Globals.ThisAddIn.Application.Range("A1").Select()
         Globals.ThisAddIn.Application.Sheets(strOriginalExcelSheetName).Select()
         ' The source sheet is deleted before the rename because the copy cannot take its name
-        ' while it exists. Excel may ask to confirm the delete.
+        ' while it exists. The caller, btn_ok, has turned alerts off, so Excel does not ask to
+        ' confirm the delete.
         Globals.ThisAddIn.Application.ActiveWindow.SelectedSheets.Delete()
         Globals.ThisAddIn.Application.Sheets(strOriginalExcelDupSheetName).Select()
         Globals.ThisAddIn.Application.Sheets(strOriginalExcelDupSheetName).Name = strOriginalExcelSheetName
