@@ -453,10 +453,11 @@ Public Class Frm_OneClickFunctions
                 Try
                     ds.Tables.Add(dTable.Copy())
                     ' Single quotes are doubled so the text cannot end the filter string early.
-                    ' For example, O'Neil becomes Panel like '%O''Neil%'. Empty text gives '%%',
+                    ' For example, O'Neil becomes Panel like '%O''Neil%'. The characters [ ] * %
+                    ' are put in brackets so that they match as typed. Empty text gives '%%',
                     ' which keeps every non-null row. Each box replaces the whole RowFilter, so
                     ' only the box edited last applies.
-                    ds.Tables(0).DefaultView.RowFilter = "Panel like '%" & Txt_PanelName.Text.Replace("'", "''") & "%'"
+                    ds.Tables(0).DefaultView.RowFilter = "Panel like '%" & System.Text.RegularExpressions.Regex.Replace(Txt_PanelName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'"
                     DGVResults1.DataSource = ds.Tables(0).DefaultView
                 Catch ex As Exception
                 End Try
@@ -506,7 +507,7 @@ Public Class Frm_OneClickFunctions
             Try
                 ds.Tables.Add(dTable.Copy())
                 ' Same filtering rule as the panel box, applied to the Menu column.
-                ds.Tables(0).DefaultView.RowFilter = "Menu like '%" & Txt_MenuName.Text.Replace("'", "''") & "%'"
+                ds.Tables(0).DefaultView.RowFilter = "Menu like '%" & System.Text.RegularExpressions.Regex.Replace(Txt_MenuName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'"
                 DGVResults1.DataSource = ds.Tables(0).DefaultView
             Catch ex As Exception
             End Try
@@ -554,7 +555,7 @@ Public Class Frm_OneClickFunctions
             Try
                 ds.Tables.Add(dTable.Copy())
                 ' Same filtering rule as the panel box, applied to the Function column.
-                ds.Tables(0).DefaultView.RowFilter = "Function like '%" & Txt_FunctionName.Text.Replace("'", "''") & "%'"
+                ds.Tables(0).DefaultView.RowFilter = "Function like '%" & System.Text.RegularExpressions.Regex.Replace(Txt_FunctionName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'"
                 DGVResults1.DataSource = ds.Tables(0).DefaultView
             Catch ex As Exception
             End Try

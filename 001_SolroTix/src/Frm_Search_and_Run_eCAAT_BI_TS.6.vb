@@ -114,7 +114,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 dat.Fill(dtTCAAT)
                 Try
                     ds.Tables.Add(dtTCAAT.Copy)
-                    ds.Tables(0).DefaultView.RowFilter = "Function like '%" + Txt_FunctionName.Text.Replace("'", "''") + "%'"
+                    ds.Tables(0).DefaultView.RowFilter = "Function like '%" + EscapeFilterValue(Txt_FunctionName.Text) + "%'"
                     DGVResults1.DataSource = ds.Tables(0).DefaultView
                 Catch ex As Exception
 
