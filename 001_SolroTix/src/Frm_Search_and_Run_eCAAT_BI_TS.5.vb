@@ -252,6 +252,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                     con.Close()
                 Catch ex As Exception
                     Console.WriteLine(ex.Message)
+                Finally
+                    con.Dispose()
                 End Try
 
             Else
@@ -397,6 +399,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 con.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                con.Dispose()
             End Try
 
         ElseIf TCAATPro_SearchBtn = "True" Then
@@ -446,6 +450,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 con.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                con.Dispose()
             End Try
 
         Else

@@ -142,6 +142,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 con.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                con.Dispose()
             End Try
         Else
 
