@@ -13,7 +13,11 @@ Public Class Investigate3Tests
 
     ''' <summary>Presses the button (again, up to 3 times, while it shows nothing: see Investigate1Tests) and answers its forms.</summary>
     Private Shared Function Run(rows As Object()(), button As String, ParamArray answers As Action(Of Form)()) As AddIn
-        Dim a As New AddIn(rows)
+        Return Run(New AddIn(rows), button, answers)
+    End Function
+
+    ''' <summary>As above, on an add-in whose workbook the test has set up.</summary>
+    Private Shared Function Run(a As AddIn, button As String, ParamArray answers As Action(Of Form)()) As AddIn
         Dim pending As New Queue(Of Action(Of Form))(answers)
         Dim answered = False
         Dim errors As New List(Of String)
@@ -441,6 +445,27 @@ Public Class Investigate3Tests
         Assert.Equal("Party|Sparklines|||Count|Sum|Average|Minimum|Maximum|MVF|2|3|4", Row(ws, 1, 13))
         Assert.Equal("Acme||||2|140|70|40|100|1.5|100||40", Row(ws, 2, 13))
         Assert.Equal("Bolt||||1|70|70|70|70|0||70|", Row(ws, 3, 13))
+    End Sub
+
+    ''' <summary>Run again when the sheets of earlier runs hold PivotColumns and every seconds suffix: the result sheet
+    ''' takes the next free suffix, and is built in full.</summary>
+    <Fact>
+    Public Sub Mnu_forPivotColumns_AgainWhenEachSecondsSuffixIsTaken_BuildsTheResultUnderTheNextFreeName()
+        Dim a As New AddIn(TwoAcme)
+        Dim wb = a.Excel.ActiveWorkbook
+        For Each n In {"PivotColumns"}.Concat(Enumerable.Range(0, 60).Select(Function(s) "PivotColumns_" & s))
+            wb.Worksheets.Add(After:=wb.Worksheets(wb.Worksheets.Count)).Name = n
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        Run(a, "Mnu_forPivotColumns",
+            Sub(f)
+                Pick(AddIn.Ctl(Of ComboBox)(f, "cb_BaseColumn"), "Party")
+                Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PivotColum"), "Qty")
+                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cb_TransposeColumn"), "Amount")
+                Click(f, "btn_ok")
+            End Sub)
+        Dim ws = wb.Worksheets("PivotColumns_60")
+        Assert.Equal("Acme||||2|140|70|40|100|1.5|100||40", Row(ws, 2, 13))
     End Sub
 
     <Fact>
