@@ -185,6 +185,30 @@ Public Class UtilitiesTests
         End Try
     End Sub
 
+    ''' <summary>eLambda's function list, Run with no function chosen: its message, and the wait window the click
+    ''' opened is closed again.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ELambdaRunWithNoFunctionChosen_GivesItsMessageAndClosesTheWaitWindow()
+        Dim a = Book()
+        Dim waitShown As Boolean = True
+        Dim messages = a.RunFromSearch("eLambda", Sub(f)
+                                                      Select Case f.Name
+                                                          Case "Frm_SampleFunction"
+                                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), "Sheet1")
+                                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                          Case "Frm_eLambda_FunctionsList"
+                                                              AddIn.Ctl(Of DataGridView)(f, "DGVResults1").ClearSelection()
+                                                              AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick()
+                                                              waitShown = GetType(WINCER_PF.processThread).GetField("waitForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing) IsNot Nothing
+                                                              f.Close()
+                                                          Case Else
+                                                              f.Close()
+                                                      End Select
+                                                  End Sub)
+        Assert.Contains("Please select a function to Run", messages)
+        Assert.False(waitShown)
+    End Sub
+
     ''' <summary>A job run from the ribbon is logged in the add-in's database; Search and Run reads the log back as its
     ''' list of frequently used functions, with the number of runs.</summary>
     <Fact>
