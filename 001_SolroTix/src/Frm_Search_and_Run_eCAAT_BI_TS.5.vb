@@ -118,6 +118,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
         Dim mytooltip = New ToolTip()
         Dim msg As String = ""
         mytooltip.SetToolTip(Panel1, msg)
+        mytooltip.Dispose()
 
     End Sub
 
