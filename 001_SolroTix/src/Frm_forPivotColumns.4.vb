@@ -278,7 +278,11 @@ Partial Public Class Frm_forPivotColumns
                     ResultShtName1 = ResultShtName & "_Chart"
                     Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName1
                 Catch ex As Exception
-                    ResultShtName1 = ResultShtName & "_Chart" & Now.Second
+                    Dim chartSuffix As Integer = Now.Second
+                    Do While SheetExists(ResultShtName & "_Chart" & chartSuffix)
+                        chartSuffix += 1
+                    Loop
+                    ResultShtName1 = ResultShtName & "_Chart" & chartSuffix
                     Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName1
                 End Try
                 Globals.ThisAddIn.Application.Worksheets(ResultShtName1).Activate()
