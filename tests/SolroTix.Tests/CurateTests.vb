@@ -1282,4 +1282,14 @@ Public Class CurateTests
                                         End Sub)
         Assert.Equal({"PartyName", "a b"}, {CStr(a.Sheet.Cells(1, 1).Value), CStr(a.Sheet.Cells(2, 1).Value)})
     End Sub
+
+    ''' <summary>The job Search and Run starts, on a selection: a formula cell is left a formula.</summary>
+    <Fact>
+    Public Sub SearchAndRun_TrailingSpaces_KeepsFormulas()
+        Dim a As New AddIn({"Name"}, {"a "}, {"=A2&"" """})
+        a.Sheet.Range("A2:A3").Select()
+        SolroTix.GlobalFunctions.Mnu_RemoveTrailigSpaces_Click()
+        Assert.Equal("a", CStr(a.Sheet.Cells(2, 1).Value))
+        Assert.True(CBool(a.Sheet.Cells(3, 1).HasFormula))
+    End Sub
 End Class
