@@ -1292,4 +1292,13 @@ Public Class CurateTests
         Assert.Equal("a", CStr(a.Sheet.Cells(2, 1).Value))
         Assert.True(CBool(a.Sheet.Cells(3, 1).HasFormula))
     End Sub
+
+    ''' <summary>The job Search and Run starts, on one selected row in row 1 (the header): the row below is left as it is.</summary>
+    <Fact>
+    Public Sub SearchAndRun_LeadingSpaces_HeaderRowSelected_LeavesTheRowBelow()
+        Dim a As New AddIn({" Name", " Code"}, {"  a", "  b"})
+        a.Sheet.Range("A1:B1").Select()
+        SolroTix.GlobalFunctions.Mnu_RemoveLeadingSpaces_Click()
+        Assert.Equal({"  a", "  b"}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(2, 2).Value)})
+    End Sub
 End Class
