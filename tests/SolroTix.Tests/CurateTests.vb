@@ -1301,4 +1301,20 @@ Public Class CurateTests
         SolroTix.GlobalFunctions.Mnu_RemoveLeadingSpaces_Click()
         Assert.Equal({"  a", "  b"}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(2, 2).Value)})
     End Sub
+
+    ''' <summary>From Search and Run: the optimised workbook holds the sheets in their order, under their names.</summary>
+    <Fact>
+    Public Sub SearchAndRun_OptimiseWorkbook_KeepsSheetOrderAndNames()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim notes = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        notes.Name = "Notes"
+        notes.Cells(1, 1).Value = "memo"
+        wb.Worksheets("Sheet1").Activate()
+        Dim messages = a.RunFromSearch("Optimise Workbook", Sub(f) f.Close())
+        Assert.Contains("Successfully Optimised the workbook.", messages)
+        Dim opt = a.Excel.ActiveWorkbook
+        Assert.Equal({"Sheet1", "Notes"}, Enumerable.Range(1, CInt(opt.Worksheets.Count)).Select(Function(i) CStr(opt.Worksheets(i).Name)).ToArray())
+        Assert.Equal("memo", CStr(opt.Worksheets("Notes").Cells(1, 1).Value))
+    End Sub
 End Class
