@@ -16,6 +16,7 @@ Partial Public Class GlobalFunctions
                 For j = 1 To C
                     If i = 1 And c2 = 1 Then
                         i = i + 1
+                        If i > R Then Exit For
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Try
                                 If Left(Globals.ThisAddIn.Application.Selection.Cells(i, j).Value, 1) = "-" Then
