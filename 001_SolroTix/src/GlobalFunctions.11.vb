@@ -81,7 +81,7 @@ Partial Public Class GlobalFunctions
             ' 1048576 is Excel's sheet row count, meaning whole columns are selected. Only used
             ' rows are processed.
             If icount = 1048576 Then
-                icount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                icount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             ' Whether the header row is skipped depends on the active cell being in row 1.
             irow = Globals.ThisAddIn.Application.ActiveCell.Row

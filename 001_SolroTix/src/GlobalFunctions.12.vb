@@ -9,7 +9,7 @@ Partial Public Class GlobalFunctions
             Dim i As Integer, j As Integer, AI_BORDER As Long
             AI_BORDER = Globals.ThisAddIn.Application.ActiveCell.Column
             If R = 1048576 Then
-                R = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                R = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             Dim c2 As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
             For i = 1 To R

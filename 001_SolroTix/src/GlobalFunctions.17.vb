@@ -35,10 +35,10 @@ Partial Public Class GlobalFunctions
             Dim RCount As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim CCount As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
             ' 1048576 is the number of rows in an Excel worksheet, so a whole-column selection is
-            ' cut down to the used range's row count. For example, selecting column A with 250
-            ' used rows loops over 250 rows instead of 1048576.
+            ' cut down to the used range's last row. For example, selecting column A with 250
+            ' used rows from row 1 loops over 250 rows instead of 1048576.
             If RCount = 1048576 Then
-                RCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                RCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             ActRow = Globals.ThisAddIn.Application.ActiveCell.Row
             For i As Integer = 1 To RCount
@@ -90,10 +90,10 @@ Partial Public Class GlobalFunctions
             Dim ActRow As Integer
             Dim RCount As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim CCount As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
-            ' A full-column selection is capped to the used range's row count, as in the
+            ' A full-column selection is capped to the used range's last row, as in the
             ' leading-space command.
             If RCount = 1048576 Then
-                RCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                RCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             ActRow = Globals.ThisAddIn.Application.ActiveCell.Row
             For i As Integer = 1 To RCount
