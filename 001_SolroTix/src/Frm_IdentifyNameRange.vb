@@ -41,10 +41,11 @@ Public Class Frm_IdentifyNameRange
 
         Dim namarr As New ArrayList
 
-        ' Excel's Names collection is 1-based, so the loop runs from 1 to Count.
-        For i = 1 To Globals.ThisAddIn.Application.ActiveSheet.Names.Count
+        ' Excel's Names collection is 1-based, so the loop runs from 1 to Count. The workbook's
+        ' Names hold workbook-level names as well as sheet-scoped ones.
+        For i = 1 To Globals.ThisAddIn.Application.ActiveWorkbook.Names.Count
 
-            namarr.Add(Globals.ThisAddIn.Application.ActiveSheet.Names.Item(i).Name)
+            namarr.Add(Globals.ThisAddIn.Application.ActiveWorkbook.Names.Item(i).Name)
 
 
         Next
