@@ -61,7 +61,7 @@ Public Class Frm_ByRows
                     Dim Find_str As String = Nothing
                     ' Doubling single quotes keeps the term inside the SQL literal, e.g. o'neil
                     ' becomes o''neil.
-                    Find_str = LCase(arr_find(x).ToString).Replace("'", "''")
+                    Find_str = LCase(arr_find(x).ToString).Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
 
                     STwo = STwo & "("
 
