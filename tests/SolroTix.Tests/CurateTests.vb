@@ -1317,4 +1317,25 @@ Public Class CurateTests
         Assert.Equal({"Sheet1", "Notes"}, Enumerable.Range(1, CInt(opt.Worksheets.Count)).Select(Function(i) CStr(opt.Worksheets(i).Name)).ToArray())
         Assert.Equal("memo", CStr(opt.Worksheets("Notes").Cells(1, 1).Value))
     End Sub
+
+    ''' <summary>The job Search and Run starts for Leading 'X' Characters, on the active cell's column: a number in the
+    ''' column is trimmed as text, and the rows after it are done too.</summary>
+    <Fact>
+    Public Sub SearchAndRun_LeadingXCharacters_GoesPastANumber()
+        Dim a As New AddIn({"Name", "Code"}, {"Ab1", "XY1"}, {"Cd2", 12345}, {"Ef3", "ZZ9"})
+        a.Sheet.Range("B1").Select()
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(z) z.Visible AndAlso z.Tag Is Nothing).ToList()
+                                       f.Tag = "answered"
+                                       Dim yes = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                       If TypeOf f Is SolroTix.FrmInputBoxForConvertCells Then AddIn.Ctl(Of TextBox)(f, "TextBox1").Text = "2" : yes = AddIn.Ctl(Of Button)(f, "Button1")
+                                       If yes IsNot Nothing Then f.BeginInvoke(New MethodInvoker(AddressOf yes.PerformClick)) Else f.Close()
+                                   Next
+                               End Sub
+        timer.Start()
+        SolroTix.GlobalFunctions.Mnu_RemoveLeadingCharacters_Click()
+        timer.Stop()
+        Assert.Equal({"1", "345", "9"}, Col(a, 2).Take(3))
+    End Sub
 End Class
