@@ -195,7 +195,7 @@ Public Class Frm_ChangeSignOfValues
                     Dim intWidthCounter As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
                     Dim lngColumn As Long = Globals.ThisAddIn.Application.ActiveCell.Column
                     If intHgtCounter = 1048576 Then
-                        intHgtCounter = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                        intHgtCounter = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                     End If
                     Dim lngRow As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
                     Dim CellHgt As Integer, CellWdt As Integer

@@ -333,9 +333,9 @@ Public Class Frm_ExtractNumericCharacter
             jTtl = Globals.ThisAddIn.Application.Selection.Columns.Count
             Dim iTartcell As Long = Globals.ThisAddIn.Application.ActiveCell.Column
             ' 1048576 is the number of rows in a whole Excel column. A full-column selection is
-            ' cut to the used-range row count.
+            ' cut to the used range's last row.
             If iTtl = 1048576 Then
-                iTtl = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                iTtl = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             iRow = Globals.ThisAddIn.Application.ActiveCell.Row
             For iLoopCtr = 1 To iTtl
@@ -382,7 +382,7 @@ Public Class Frm_ExtractNumericCharacter
             jTtl = Globals.ThisAddIn.Application.Selection.Columns.Count
             Dim iTartcell As Long = Globals.ThisAddIn.Application.ActiveCell.Column
             If iTtl = 1048576 Then
-                iTtl = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                iTtl = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             iRow = Globals.ThisAddIn.Application.ActiveCell.Row
             For iLoopCtr = 1 To iTtl

@@ -79,9 +79,9 @@ Public Class Frm_LowerCase
                             Dim columnCount As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
                             Dim colIndex As Long = Globals.ThisAddIn.Application.ActiveCell.Column
                             ' A whole-column selection reports all 1048576 sheet rows; the used
-                            ' range row count stops the loop walking empty rows to the bottom of
+                            ' range's last row stops the loop walking empty rows to the bottom of
                             ' the sheet.
-                            If rowCount = 1048576 Then rowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count()
+                            If rowCount = 1048576 Then rowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count() - 1
 
                             Dim rowindex As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
                             For i As Integer = 1 To rowCount

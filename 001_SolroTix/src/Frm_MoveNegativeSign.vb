@@ -164,9 +164,9 @@ Public Class Frm_MoveNegativeSign
             Dim thiscell As Long = Globals.ThisAddIn.Application.ActiveCell.Column
 
             ' 1048576 is the row count of a worksheet, meaning whole columns were selected. The
-            ' loop is capped at the used range's row count instead.
+            ' loop is capped at the used range's last row instead.
             If k = 1048576 Then
-                k = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                k = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             activerow = Globals.ThisAddIn.Application.ActiveCell.Row

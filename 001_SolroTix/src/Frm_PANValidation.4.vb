@@ -166,7 +166,7 @@ Partial Public Class Frm_PANValidation
             ' 1048576 is the sheet's full row count, so a whole-column selection is limited to the
             ' used range.
             If row = 1048576 Then
-                row = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                row = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             Dim ActCellRow As Integer = Globals.ThisAddIn.Application.ActiveCell.Row

@@ -336,9 +336,9 @@ Public Class Frm_RemoveLeadingSpaces
             plastrow = Globals.ThisAddIn.Application.Selection.Rows.Count()
             plastcol = Globals.ThisAddIn.Application.Selection.Columns.Count()
             ' 1048576 is the sheet's row count, so a whole-column selection is cut down to the
-            ' used range's row count.
+            ' used range's last row.
             If plastrow = 1048576 Then
-                plastrow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count()
+                plastrow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count() - 1
             End If
             Dim rowcounter, firstrowcounter As Integer
             firstrowcounter = Globals.ThisAddIn.Application.ActiveCell.Row

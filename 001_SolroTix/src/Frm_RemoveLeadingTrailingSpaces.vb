@@ -232,7 +232,7 @@ Public Class Frm_RemoveLeadingTrailingSpaces
             ' A whole-column selection reports 1048576 rows, the sheet maximum, so the count is
             ' cut to the used range to avoid visiting every empty row.
             If row = 1048576 Then
-                row = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                row = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             cellcheck = Globals.ThisAddIn.Application.ActiveCell.Row
             Dim cellvalue As String

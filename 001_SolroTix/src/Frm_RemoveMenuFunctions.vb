@@ -314,9 +314,9 @@ Public Class Frm_RemoveMenuFunctions
             x = Globals.ThisAddIn.Application.ActiveCell.Column
 
             ' 1048576 is the number of rows in a worksheet. This catches a whole-column selection
-            ' and limits the walk to the used row count instead of every row.
+            ' and limits the walk to the used range's last row instead of every row.
             If lastRow = 1048576 Then
-                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             Dim y As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
@@ -371,7 +371,7 @@ Public Class Frm_RemoveMenuFunctions
             x = Globals.ThisAddIn.Application.ActiveCell.Column
 
             If lastRow = 1048576 Then
-                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             Dim y As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
@@ -425,7 +425,7 @@ Public Class Frm_RemoveMenuFunctions
             x = Globals.ThisAddIn.Application.ActiveCell.Column
 
             If lastRow = 1048576 Then
-                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             Dim y As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
@@ -475,7 +475,7 @@ Public Class Frm_RemoveMenuFunctions
             x = Globals.ThisAddIn.Application.ActiveCell.Column
 
             If lastRow = 1048576 Then
-                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             Dim y As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
@@ -563,7 +563,7 @@ Public Class Frm_RemoveMenuFunctions
             x = Globals.ThisAddIn.Application.ActiveCell.Column
 
             If lastRow = 1048576 Then
-                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             Dim y As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
@@ -609,7 +609,7 @@ Public Class Frm_RemoveMenuFunctions
             Dim FirstRow As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim lastCol As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
             If FirstRow = 1048576 Then
-                FirstRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                FirstRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             Dim y As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
             For r = 1 To FirstRow
@@ -664,7 +664,7 @@ Public Class Frm_RemoveMenuFunctions
             Dim lastRow As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim lastCol As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
             If lastRow = 1048576 Then
-                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             Dim r As Integer
             Dim c As Integer
@@ -731,7 +731,7 @@ Public Class Frm_RemoveMenuFunctions
             Dim lastRow As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim lastCol As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
             If lastRow = 1048576 Then
-                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             Dim y As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
 

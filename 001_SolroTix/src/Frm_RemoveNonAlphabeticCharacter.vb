@@ -231,9 +231,9 @@ Public Class Frm_RemoveNonAlphabeticCharacter
             Dim r, c As Integer
             Dim ColNum As Long = Globals.ThisAddIn.Application.ActiveCell.Column
             ' A selection of 1048576 rows is a whole-column selection on the current Excel grid,
-            ' so it is cut down to the used range's row count, which is far smaller.
+            ' so it is cut down to the used range's last row, which is far smaller.
             If rowC = 1048576 Then
-                rowC = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                rowC = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             row = Globals.ThisAddIn.Application.ActiveCell.Row
             For r = 1 To rowC Step 1

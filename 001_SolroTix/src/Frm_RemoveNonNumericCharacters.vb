@@ -256,9 +256,9 @@ Public Class Frm_RemoveNonNumericCharacters
             Dim icol As Integer
             Dim cell As Long = Globals.ThisAddIn.Application.ActiveCell.Column
             ' A whole-column selection counts 1,048,576 rows, the full sheet height. It is cut to
-            ' the used range's row count so the empty rows below the data are not walked.
+            ' the used range's last row so the empty rows below the data are not walked.
             If iRowCount = 1048576 Then
-                iRowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                iRowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
 

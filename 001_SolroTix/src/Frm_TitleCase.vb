@@ -68,7 +68,7 @@ Public Class Frm_TitleCase
                             ' limit, so the count is cut to the used range to avoid walking every
                             ' empty row.
                             If rowcount = 1048576 Then
-                                rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                                rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                             End If
                             k = Globals.ThisAddIn.Application.ActiveCell.Row
                             For rowloop As Integer = 1 To rowcount

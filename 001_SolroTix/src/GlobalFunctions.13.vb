@@ -12,9 +12,9 @@ Partial Public Class GlobalFunctions
             Dim r, c As Integer
             Dim nrca As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim ncca As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
-            ' 1048576 is the full sheet height, meaning whole columns are selected, so the row
-            ' count drops to the used range's rows.
-            If nrca = 1048576 Then nrca = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+            ' 1048576 is the full sheet height, meaning whole columns are selected, so the last
+            ' row drops to the used range's last row.
+            If nrca = 1048576 Then nrca = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             ' The active cell's row, not the selection's top row, decides whether the header is
             ' skipped.
             NR = Globals.ThisAddIn.Application.ActiveCell.Row

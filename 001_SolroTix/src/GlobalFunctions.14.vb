@@ -21,7 +21,7 @@ Partial Public Class GlobalFunctions
             ' 1048576 is the worksheet's row count, so a whole-column selection is cut to the used
             ' range and the loop does not visit every row.
             If vIntRowCount = 1048576 Then
-                vIntRowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                vIntRowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             ' The active cell's row (not the top of the selection) and the selected row count
             ' decide whether the header is skipped.

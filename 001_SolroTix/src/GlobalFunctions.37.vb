@@ -9,8 +9,8 @@ Partial Public Class GlobalFunctions
             Dim ToRw As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim ToCol As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
             ' A whole-column selection spans all 1048576 worksheet rows, so the loop stops at the
-            ' used range's row count instead.
-            If ToRw = 1048576 Then ToRw = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+            ' used range's last row instead.
+            If ToRw = 1048576 Then ToRw = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             FrRw = Globals.ThisAddIn.Application.ActiveCell.Row
             For i = 1 To ToRw Step 1
                 For j = 1 To ToCol Step 1

@@ -37,9 +37,9 @@ Partial Public Class GlobalFunctions
             RowCnt = Globals.ThisAddIn.Application.Selection.Rows.Count
             colcnt = Globals.ThisAddIn.Application.Selection.Columns.Count
             ' 1048576 is the worksheet row limit, so a whole-column selection is cut down to the
-            ' used range's row count.
+            ' used range's last row.
             If RowCnt = 1048576 Then
-                RowCnt = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                RowCnt = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             StartInsertRow = Globals.ThisAddIn.Application.ActiveCell.Row

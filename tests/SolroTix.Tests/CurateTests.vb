@@ -1338,4 +1338,20 @@ Public Class CurateTests
         timer.Stop()
         Assert.Equal({"1", "345", "9"}, Col(a, 2).Take(3))
     End Sub
+
+    ''' <summary>The ribbon's Remove Leading Spaces form, Selected Range with column A selected whole, on a sheet whose data starts in
+    ''' row 3: the last rows are cleaned too.</summary>
+    <Fact>
+    Public Sub Mnu_RemoveLeadingSpaces_WholeColumnBelowEmptyRows_CleansTheLastRows()
+        Dim a As New AddIn({Nothing}, {Nothing}, {"Name"}, {"  a"}, {"  b"}, {"  c"})
+        Press(a, "Mnu_RemoveLeadingSpaces", Sub(f)
+                                                a.Sheet.Range("A:A").Select()
+                                                AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedRange").Checked = True
+                                                AddIn.Ctl(Of TextBox)(f, "Txt_StartingRange").Text = "A1"
+                                                AddIn.Ctl(Of TextBox)(f, "Txt_EndingRange").Text = "A1048576"
+                                                AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                If Not f.IsDisposed Then f.Close()
+                                            End Sub)
+        Assert.Equal({"a", "b", "c"}, Enumerable.Range(4, 3).Select(Function(r) CStr(a.Sheet.Cells(r, 1).Value)).ToArray())
+    End Sub
 End Class
