@@ -214,8 +214,8 @@ Partial Public Class GlobalFunctions
                 ' loop, and the Catch below skips the rest.
                 For Each wsl In Globals.ThisAddIn.Application.Worksheets
                     ' A sheet holding only formatting has no values for CountA, so it counts as
-                    ' blank and is deleted.
-                    If Globals.ThisAddIn.Application.WorksheetFunction.CountA(wsl.UsedRange) = 0 Then
+                    ' blank and is deleted. A sheet holding a chart, picture or other shape is kept.
+                    If Globals.ThisAddIn.Application.WorksheetFunction.CountA(wsl.UsedRange) = 0 AndAlso wsl.Shapes.Count = 0 Then
                         wsl.Delete
                     End If
                 Next

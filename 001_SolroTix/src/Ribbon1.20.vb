@@ -193,9 +193,10 @@ Partial Public Class Ribbon1
                 ' error ends the loop inside the Try, and the remaining sheets are left as they
                 ' are.
                 For Each WS In Globals.ThisAddIn.Application.Worksheets
-                    ' CountA over UsedRange is 0 only when the sheet has no non-empty cell. WS is
-                    ' late-bound, so UsedRange and Delete are resolved at run time.
-                    If Globals.ThisAddIn.Application.WorksheetFunction.CountA(WS.UsedRange) = 0 Then
+                    ' CountA over UsedRange is 0 only when the sheet has no non-empty cell; a sheet
+                    ' holding a chart, picture or other shape is kept. WS is late-bound, so
+                    ' UsedRange, Shapes and Delete are resolved at run time.
+                    If Globals.ThisAddIn.Application.WorksheetFunction.CountA(WS.UsedRange) = 0 AndAlso WS.Shapes.Count = 0 Then
                         WS.Delete
                     End If
                 Next

@@ -849,4 +849,17 @@ Public Class UtilitiesTests
         Assert.NotNull(SolroTix.GlobalVariable1.UndoFileLocation)
         Assert.True(IO.File.Exists(IO.Path.GetFullPath(SolroTix.GlobalVariable1.UndoFileLocation)))
     End Sub
+
+    ''' <summary>All Blank Sheets from Search and Run deletes the empty sheet and keeps the sheet that holds only a chart.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_AllBlankSheetsKeepsASheetHoldingOnlyAChart()
+        Dim a = Book()
+        Dim withChart = a.Excel.ActiveWorkbook.Worksheets.Add()
+        withChart.Name = "Chart"
+        withChart.Shapes.AddChart()
+        a.Excel.ActiveWorkbook.Worksheets.Add().Name = "Empty"
+        WithMessageAnswer("Yes", Sub() a.RunFromSearch("All Blank Sheets", Sub(f) f.Close()))
+        Dim names = a.Excel.ActiveWorkbook.Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name)).OrderBy(Function(n) n).ToArray()
+        Assert.Equal({"Chart", "Sheet1"}, names)
+    End Sub
 End Class
