@@ -286,7 +286,9 @@ Partial Public Class GlobalFunctions
                 End If
             End If
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         eCAAT_UpdateMostUsedFunctions("PDF Format")
     End Sub

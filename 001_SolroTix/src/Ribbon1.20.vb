@@ -260,7 +260,7 @@ Partial Public Class Ribbon1
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
         'To update the list of most used function by the user'
