@@ -49,9 +49,9 @@ Partial Public Class GlobalFunctions
             Dim st_colnum As Integer
             Dim selected_col_num As Long = Globals.ThisAddIn.Application.ActiveCell.Column
             ' 1048576 is the row count of a whole-column selection. In that case the used range's
-            ' row count is taken, counted from the selection's first row.
+            ' last row is taken, counted from the selection's first row.
             If rowcount = 1048576 Then
-                rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             st_rownum = Globals.ThisAddIn.Application.ActiveCell.Row
             For crowcount = 1 To rowcount
@@ -64,11 +64,12 @@ Partial Public Class GlobalFunctions
                     If crowcount = 1 And st_rownum = 1 Then
 
                         crowcount += 1
+                        If crowcount > rowcount Then Exit For
                         With Globals.ThisAddIn.Application.Selection.Cells(crowcount, ccolcount)
                             Try
-                                ' An empty cell gives Nothing, Split then throws, and the message
-                                ' below ends the run at that cell.
+                                ' An empty cell gives Nothing and is skipped.
                                 Dim value1_2 As String = Globals.ThisAddIn.Application.Selection.Cells(crowcount, ccolcount).value
+                                If value1_2 Is Nothing Then Continue For
                                 Dim t_value_array() As String = value1_2.Split(".")
                                 If t_value_array.Length >= 2 Then
                                     Try
@@ -99,6 +100,7 @@ Partial Public Class GlobalFunctions
                         With Globals.ThisAddIn.Application.Selection.Cells(crowcount, ccolcount)
                             Try
                                 Dim value1_2e As String = Globals.ThisAddIn.Application.Selection.Cells(crowcount, ccolcount).value
+                                If value1_2e Is Nothing Then Continue For
                                 Dim t_valuee_array() As String = value1_2e.Split(".")
                                 If t_valuee_array.Length >= 2 Then
                                     Dim size1() As String = t_valuee_array(1).Split(",")
