@@ -176,8 +176,8 @@ Nextvtr:
                         Dim strstr As String = Nothing
                         ' The term is lowercased to match lower() on the column. Single quotes are
                         ' doubled so the term stays inside its SQL string literal, e.g. O'Neil
-                        ' becomes o''neil.
-                        strstr = LCase(strFullstr(intLoopCnt).ToString).Replace("'", "''")
+                        ' becomes o''neil, and [ % _ are put in brackets so they match as themselves.
+                        strstr = LCase(strFullstr(intLoopCnt).ToString).Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
 
                         WhereValCondToAdd &= "("
 

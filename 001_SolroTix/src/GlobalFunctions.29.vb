@@ -101,9 +101,10 @@ Partial Public Class GlobalFunctions
                             For cntr = 0 To newary.Count - 1
                                 Dim NewFltr As String = Nothing
                                 ' Single quotes are doubled so the term stays inside its SQL
-                                ' literal. The term and each field are lowercased, so the match
+                                ' literal, and [ % _ are put in brackets so they match as
+                                ' themselves. The term and each field are lowercased, so the match
                                 ' ignores case.
-                                NewFltr = LCase(newary(cntr).ToString).Replace("'", "''")
+                                NewFltr = LCase(newary(cntr).ToString).Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
                                 cri = cri & "("
                                 For cntr1 = 0 To gCFOrderFields.Count - 1
                                     cri = cri & "lcase([" & gCFOrderFields(cntr1) & "]) like '%" & NewFltr & "%' or "
