@@ -468,10 +468,9 @@ Partial Public Class GlobalFunctions
         Try
             Dim i
             Dim Mylist As New ArrayList
-            ' Worksheet.Names holds only names scoped to this sheet, so workbook-level names are
-            ' not counted here.
-            For i = 1 To Globals.ThisAddIn.Application.ActiveSheet.Names.Count
-                Mylist.Add(Globals.ThisAddIn.Application.ActiveSheet.Names.Item(i).Name)
+            ' Workbook.Names holds both workbook-level and sheet-scoped names.
+            For i = 1 To Globals.ThisAddIn.Application.ActiveWorkbook.Names.Count
+                Mylist.Add(Globals.ThisAddIn.Application.ActiveWorkbook.Names.Item(i).Name)
             Next
 
             ' If reading the names throws, the exception is swallowed and the dialog below still
