@@ -231,10 +231,10 @@ Partial Public Class Frm_AutoRun
                 countCmd = New OleDbCommand(countQry, reRunCon)
                 countCmd.CommandType = CommandType.Text
                 Try
-                Dim countRdr As OleDbDataReader = countCmd.ExecuteReader()
-                While countRdr.Read()
-                End While
-                countRdr.Close()
+                    Dim countRdr As OleDbDataReader = countCmd.ExecuteReader()
+                    While countRdr.Read()
+                    End While
+                    countRdr.Close()
                 Finally
                     reRunCon.Close()
                 End Try
@@ -265,31 +265,31 @@ Partial Public Class Frm_AutoRun
                 End If
                 str_Con.Open()
                 Try
-                Dim Valuecollection As String = Nothing
-                ' Brackets let field names with spaces work. gRePeriodType keeps the bracketed
-                ' form from here on, including in the gCFDate test below.
-                gRePeriodType = "[" & gRePeriodType & "]"
-                Valuecollection = "SELECT distinct " & gRePeriodType & " from " & "[" & tabname & "]" & " order by " & gRePeriodType & " ASC"
-                Dim oleDbCmd As OleDbCommand
-                oleDbCmd = New OleDbCommand(Valuecollection, str_Con)
-                oleDbCmd.CommandType = CommandType.Text
-                Dim rdr As OleDbDataReader = oleDbCmd.ExecuteReader()
-                iop.CBOKeyField.Items.Add("None")
-                While rdr.Read()
-                    If gCFDate.Contains(gRePeriodType) Then
-                        Dim Valueofstring As String = rdr(0).ToString
-                        ' A blank key value is kept as an empty entry so it can still be chosen.
-                        If Valueofstring = Nothing Or Valueofstring = "" Then
-                            Call iop.CBOKeyField.Items.Add("")
+                    Dim Valuecollection As String = Nothing
+                    ' Brackets let field names with spaces work. gRePeriodType keeps the bracketed
+                    ' form from here on, including in the gCFDate test below.
+                    gRePeriodType = "[" & gRePeriodType & "]"
+                    Valuecollection = "SELECT distinct " & gRePeriodType & " from " & "[" & tabname & "]" & " order by " & gRePeriodType & " ASC"
+                    Dim oleDbCmd As OleDbCommand
+                    oleDbCmd = New OleDbCommand(Valuecollection, str_Con)
+                    oleDbCmd.CommandType = CommandType.Text
+                    Dim rdr As OleDbDataReader = oleDbCmd.ExecuteReader()
+                    iop.CBOKeyField.Items.Add("None")
+                    While rdr.Read()
+                        If gCFDate.Contains(gRePeriodType) Then
+                            Dim Valueofstring As String = rdr(0).ToString
+                            ' A blank key value is kept as an empty entry so it can still be chosen.
+                            If Valueofstring = Nothing Or Valueofstring = "" Then
+                                Call iop.CBOKeyField.Items.Add("")
+                            Else
+                                ' The short-date string is listed, without the time portion.
+                                Dim aser As DateTime = rdr(0)
+                                iop.CBOKeyField.Items.Add(FormatDateTime(aser, DateFormat.ShortDate))
+                            End If
                         Else
-                            ' The short-date string is listed, without the time portion.
-                            Dim aser As DateTime = rdr(0)
-                            iop.CBOKeyField.Items.Add(FormatDateTime(aser, DateFormat.ShortDate))
+                            iop.CBOKeyField.Items.Add(rdr(0).ToString)
                         End If
-                    Else
-                        iop.CBOKeyField.Items.Add(rdr(0).ToString)
-                    End If
-                End While
+                    End While
                 Finally
                     str_Con.Close()
                 End Try

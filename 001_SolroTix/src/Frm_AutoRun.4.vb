@@ -248,11 +248,11 @@ Partial Public Class Frm_AutoRun
                 Dim command As OleDbCommand = New OleDbCommand(ssqltable, sCon)
                 command.CommandType = CommandType.Text
                 Try
-                Dim DR1 As OleDbDataReader = command.ExecuteReader
+                    Dim DR1 As OleDbDataReader = command.ExecuteReader
 
-                While DR1.Read
-                End While
-                DR1.Close()
+                    While DR1.Read
+                    End While
+                    DR1.Close()
 
                 Finally
                     sCon.Close()
@@ -286,37 +286,37 @@ Partial Public Class Frm_AutoRun
 
                 AgingCon.Open()
                 Try
-                Dim sqltable As String = Nothing
-                ' The brackets let column names with spaces work in SQL. gRePeriodType keeps the
-                ' bracketed form from here on, so the gCFDate check below tests the bracketed
-                ' name.
-                gRePeriodType = "[" & gRePeriodType & "]"
-                sqltable = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
-                Dim AgingCom As OleDbCommand = New OleDbCommand(sqltable, AgingCon)
-                AgingCom.CommandType = CommandType.Text
-                Dim AgingRead As OleDbDataReader = AgingCom.ExecuteReader
-                ' "None" is always the first entry, ahead of the distinct key values.
-                FrmAnaKeyFldStratRes.CBOKeyField.Items.Add("None")
-                While AgingRead.Read
+                    Dim sqltable As String = Nothing
+                    ' The brackets let column names with spaces work in SQL. gRePeriodType keeps the
+                    ' bracketed form from here on, so the gCFDate check below tests the bracketed
+                    ' name.
+                    gRePeriodType = "[" & gRePeriodType & "]"
+                    sqltable = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
+                    Dim AgingCom As OleDbCommand = New OleDbCommand(sqltable, AgingCon)
+                    AgingCom.CommandType = CommandType.Text
+                    Dim AgingRead As OleDbDataReader = AgingCom.ExecuteReader
+                    ' "None" is always the first entry, ahead of the distinct key values.
+                    FrmAnaKeyFldStratRes.CBOKeyField.Items.Add("None")
+                    While AgingRead.Read
 
-                    If gCFDate.Contains(gRePeriodType) Then
-                        Dim DateStr As String
-                        Dim DateTimeNow As DateTime
-                        DateStr = AgingRead(0).ToString
-                        ' A blank date cell still adds an entry, so the list keeps one item per
-                        ' distinct value.
-                        If DateStr = Nothing Or DateStr = "" Then
-                            FrmAnaKeyFldStratRes.CBOKeyField.Items.Add("")
+                        If gCFDate.Contains(gRePeriodType) Then
+                            Dim DateStr As String
+                            Dim DateTimeNow As DateTime
+                            DateStr = AgingRead(0).ToString
+                            ' A blank date cell still adds an entry, so the list keeps one item per
+                            ' distinct value.
+                            If DateStr = Nothing Or DateStr = "" Then
+                                FrmAnaKeyFldStratRes.CBOKeyField.Items.Add("")
+                            Else
+                                DateTimeNow = AgingRead(0)
+                                ' The short-date string is listed, without the time part.
+                                FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(FormatDateTime(DateTimeNow, DateFormat.ShortDate))
+                            End If
+
                         Else
-                            DateTimeNow = AgingRead(0)
-                            ' The short-date string is listed, without the time part.
-                            FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(FormatDateTime(DateTimeNow, DateFormat.ShortDate))
+                            FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(AgingRead(0).ToString)
                         End If
-
-                    Else
-                        FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(AgingRead(0).ToString)
-                    End If
-                End While
+                    End While
                 Finally
                     AgingCon.Close()
                 End Try

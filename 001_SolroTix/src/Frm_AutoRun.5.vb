@@ -285,11 +285,11 @@ Partial Public Class Frm_AutoRun
                     cmd9.CommandType = CommandType.Text
                     Dim dwrr As OleDbDataReader
                     Try
-                    dwrr = cmd9.ExecuteReader
-                    While dwrr.Read()
+                        dwrr = cmd9.ExecuteReader
+                        While dwrr.Read()
 
-                    End While
-                    dwrr.Close()
+                        End While
+                        dwrr.Close()
                     Finally
                         cnPwd.Close()
                     End Try
@@ -323,33 +323,33 @@ Partial Public Class Frm_AutoRun
                     End If
                     conn.Open()
                     Try
-                    Dim query As String = Nothing
-                    ' gRePeriodType now keeps its bracketed form for the rest of the run, so the
-                    ' gCFDate.Contains check below matches bracketed column names.
-                    gRePeriodType = "[" & gRePeriodType & "]"
-                    query = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
-                    Dim command As OleDbCommand = New OleDbCommand(query, conn)
-                    command.CommandType = CommandType.Text
-                    Dim dr As OleDbDataReader
+                        Dim query As String = Nothing
+                        ' gRePeriodType now keeps its bracketed form for the rest of the run, so the
+                        ' gCFDate.Contains check below matches bracketed column names.
+                        gRePeriodType = "[" & gRePeriodType & "]"
+                        query = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
+                        Dim command As OleDbCommand = New OleDbCommand(query, conn)
+                        command.CommandType = CommandType.Text
+                        Dim dr As OleDbDataReader
 
-                    dr = command.ExecuteReader
-                    ' "None" is always the first choice, ahead of the distinct values.
-                    KF.CBOKeyField.Items.Add("None")
-                    While dr.Read()
-                        ' For date columns, empty values become "" and others are shown as short
-                        ' dates. Values from other columns go in unchanged.
-                        If gCFDate.Contains(gRePeriodType) Then
-                            Dim sNS As String = dr(0).ToString
-                            If sNS = Nothing Or sNS = "" Then
-                                KF.CBOKeyField.Items.Add("")
+                        dr = command.ExecuteReader
+                        ' "None" is always the first choice, ahead of the distinct values.
+                        KF.CBOKeyField.Items.Add("None")
+                        While dr.Read()
+                            ' For date columns, empty values become "" and others are shown as short
+                            ' dates. Values from other columns go in unchanged.
+                            If gCFDate.Contains(gRePeriodType) Then
+                                Dim sNS As String = dr(0).ToString
+                                If sNS = Nothing Or sNS = "" Then
+                                    KF.CBOKeyField.Items.Add("")
+                                Else
+                                    Dim simple As Date = dr(0)
+                                    KF.CBOKeyField.Items.Add(FormatDateTime(simple, DateFormat.ShortDate))
+                                End If
                             Else
-                                Dim simple As Date = dr(0)
-                                KF.CBOKeyField.Items.Add(FormatDateTime(simple, DateFormat.ShortDate))
+                                KF.CBOKeyField.Items.Add(dr(0).ToString)
                             End If
-                        Else
-                            KF.CBOKeyField.Items.Add(dr(0).ToString)
-                        End If
-                    End While
+                        End While
                     Finally
                         conn.Close()
                     End Try

@@ -249,11 +249,11 @@ Partial Public Class Frm_AutoRun
                         Dim cmd As New OleDb.OleDbCommand(SqlQuery, CustConStr)
                         cmd.CommandType = CommandType.Text
                         Try
-                        Dim odrCust As OleDbDataReader = cmd.ExecuteReader
-                        While odrCust.Read
+                            Dim odrCust As OleDbDataReader = cmd.ExecuteReader
+                            While odrCust.Read
 
-                        End While
-                        odrCust.Close()
+                            End While
+                            odrCust.Close()
                         Finally
                             CustConStr.Close()
                         End Try
@@ -288,42 +288,42 @@ Partial Public Class Frm_AutoRun
 
                         CustConStr.Open()
                         Try
-                        Dim sqlstr4 As String = Nothing
-                        ' gRePeriodType is rewritten in place to its bracketed form with "]"
-                        ' removed. Later code, including the gCFDate lookup below, sees "[Field]"
-                        ' rather than the bare name.
-                        gRePeriodType = "[" & Replace(gRePeriodType, "]", "") & "]"
-                        sqlstr4 = "SELECT distinct " & gRePeriodType & " from [" & Replace(tabname, "]", "") & "] order by " & gRePeriodType & " ASC"
-                        Dim dcmd4 As New OleDb.OleDbCommand(sqlstr4, CustConStr)
-                        dcmd4.CommandType = CommandType.Text
-                        Dim drCust4 As OleDbDataReader = dcmd4.ExecuteReader
-                        '£ Modified on 10-Aug-2016 for Date Formatting.
-                        KA.CBOKeyField.Items.Add("None")
-                        '£ End of Modification on 10-Aug-2016 for Date Formatting.
-                        While drCust4.Read
+                            Dim sqlstr4 As String = Nothing
+                            ' gRePeriodType is rewritten in place to its bracketed form with "]"
+                            ' removed. Later code, including the gCFDate lookup below, sees "[Field]"
+                            ' rather than the bare name.
+                            gRePeriodType = "[" & Replace(gRePeriodType, "]", "") & "]"
+                            sqlstr4 = "SELECT distinct " & gRePeriodType & " from [" & Replace(tabname, "]", "") & "] order by " & gRePeriodType & " ASC"
+                            Dim dcmd4 As New OleDb.OleDbCommand(sqlstr4, CustConStr)
+                            dcmd4.CommandType = CommandType.Text
+                            Dim drCust4 As OleDbDataReader = dcmd4.ExecuteReader
                             '£ Modified on 10-Aug-2016 for Date Formatting.
-                            If gCFDate.Contains(gRePeriodType) = True Then
-                                Dim str As String = drCust4.Item(0).ToString
-                                ' Blank values become empty entries because CDate would throw on
-                                ' an empty string.
-                                If str = Nothing Or str = "" Then
-                                    KA.CBOKeyField.Items.Add("")
-                                Else
-                                    Dim newdate As Date = CDate(drCust4.Item(0))
-                                    ' The short-date string of the current culture is listed,
-                                    ' without the time part.
-                                    KA.CBOKeyField.Items.Add(FormatDateTime(newdate, DateFormat.ShortDate))
-                                End If
-
-                            Else
-                                Dim str As String = drCust4.Item(0).ToString
-                                KA.CBOKeyField.Items.Add(str)
-                            End If
+                            KA.CBOKeyField.Items.Add("None")
                             '£ End of Modification on 10-Aug-2016 for Date Formatting.
-                        End While
+                            While drCust4.Read
+                                '£ Modified on 10-Aug-2016 for Date Formatting.
+                                If gCFDate.Contains(gRePeriodType) = True Then
+                                    Dim str As String = drCust4.Item(0).ToString
+                                    ' Blank values become empty entries because CDate would throw on
+                                    ' an empty string.
+                                    If str = Nothing Or str = "" Then
+                                        KA.CBOKeyField.Items.Add("")
+                                    Else
+                                        Dim newdate As Date = CDate(drCust4.Item(0))
+                                        ' The short-date string of the current culture is listed,
+                                        ' without the time part.
+                                        KA.CBOKeyField.Items.Add(FormatDateTime(newdate, DateFormat.ShortDate))
+                                    End If
+
+                                Else
+                                    Dim str As String = drCust4.Item(0).ToString
+                                    KA.CBOKeyField.Items.Add(str)
+                                End If
+                                '£ End of Modification on 10-Aug-2016 for Date Formatting.
+                            End While
 
 
-                        '£ Close Connection
+                            '£ Close Connection
                         Finally
                             CustConStr.Close()
                         End Try

@@ -302,10 +302,10 @@ Partial Public Class Frm_AutoRun
                         Dim selectCommand As New OleDb.OleDbCommand(sqlquery, oleConn)
                         selectCommand.CommandType = CommandType.Text
                         Try
-                        Dim getdata As OleDb.OleDbDataReader = selectCommand.ExecuteReader
-                        While getdata.Read
-                        End While
-                        getdata.Close()
+                            Dim getdata As OleDb.OleDbDataReader = selectCommand.ExecuteReader
+                            While getdata.Read
+                            End While
+                            getdata.Close()
                         Finally
                             oleConn.Close()
                         End Try
@@ -346,34 +346,34 @@ Partial Public Class Frm_AutoRun
 
                         oleConn.Open()
                         Try
-                        Dim sqlquery As String = Nothing
+                            Dim sqlquery As String = Nothing
 
-                        ' The global is rewritten into bracketed form, so "Vendor" becomes
-                        ' "[Vendor]". The gCFDate check below uses that bracketed name.
-                        gRePeriodType = "[" & gRePeriodType.Replace("]", "") & "]"
-                        sqlquery = "SELECT distinct " & gRePeriodType & " from [" & tabname.Replace("]", "") & "]" & " order by " & gRePeriodType & " ASC"
-                        Dim selectCommand As New OleDb.OleDbCommand(sqlquery, oleConn)
-                        selectCommand.CommandType = CommandType.Text
-                        Dim getdata As OleDb.OleDbDataReader = selectCommand.ExecuteReader
+                            ' The global is rewritten into bracketed form, so "Vendor" becomes
+                            ' "[Vendor]". The gCFDate check below uses that bracketed name.
+                            gRePeriodType = "[" & gRePeriodType.Replace("]", "") & "]"
+                            sqlquery = "SELECT distinct " & gRePeriodType & " from [" & tabname.Replace("]", "") & "]" & " order by " & gRePeriodType & " ASC"
+                            Dim selectCommand As New OleDb.OleDbCommand(sqlquery, oleConn)
+                            selectCommand.CommandType = CommandType.Text
+                            Dim getdata As OleDb.OleDbDataReader = selectCommand.ExecuteReader
 
-                        ' "None" is always the first choice, ahead of the distinct values.
-                        objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add("None")
+                            ' "None" is always the first choice, ahead of the distinct values.
+                            objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add("None")
 
-                        While getdata.Read
-                            If gCFDate.Contains(gRePeriodType) Then
-                                Dim dateConvert As String = getdata(0).ToString
-                                ' Empty dates appear as blank entries. Other values are formatted
-                                ' as short dates in the current culture.
-                                If dateConvert = Nothing Or dateConvert = "" Then
-                                    objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add("")
+                            While getdata.Read
+                                If gCFDate.Contains(gRePeriodType) Then
+                                    Dim dateConvert As String = getdata(0).ToString
+                                    ' Empty dates appear as blank entries. Other values are formatted
+                                    ' as short dates in the current culture.
+                                    If dateConvert = Nothing Or dateConvert = "" Then
+                                        objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add("")
+                                    Else
+                                        Dim RESULT01 = CDate(getdata(0))
+                                        objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(FormatDateTime(RESULT01, DateFormat.ShortDate))
+                                    End If
                                 Else
-                                    Dim RESULT01 = CDate(getdata(0))
-                                    objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(FormatDateTime(RESULT01, DateFormat.ShortDate))
+                                    objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(getdata(0).ToString)
                                 End If
-                            Else
-                                objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(getdata(0).ToString)
-                            End If
-                        End While
+                            End While
                         Finally
                             oleConn.Close()
                         End Try

@@ -281,33 +281,33 @@ Partial Public Class Frm_eCAAT_NewRerun
                 End If
                 xlconn.Open()
                 Try
-                Dim Strsql As String = Nothing
-                ' The field name is bracketed so names with spaces work in SQL. gRePeriodType
-                ' keeps the bracketed form from here on, so the gCFDate check below compares the
-                ' bracketed name.
-                gRePeriodType = "[" & gRePeriodType & "]"
-                Strsql = "SELECT distinct " & gRePeriodType & " from " & "[" & tabname & "]" & " order by " & gRePeriodType & " ASC"
-                Dim Com As New OleDbCommand(Strsql, xlconn)
-                Com.CommandType = CommandType.Text
-                Dim dr As OleDb.OleDbDataReader = Com.ExecuteReader
-                ' "None" is always the first key-field choice, ahead of the distinct values.
-                FrmF.CBOKeyField.Items.Add("None")
-                While dr.Read
-                    ' Date fields are shown in short-date form, and blank dates are added as an
-                    ' empty entry.
-                    If gCFDate.Contains(gRePeriodType) Then
-                        Dim ddate = dr.Item(0).ToString
-                        If ddate = Nothing Or ddate = "" Then
-                            FrmF.CBOKeyField.Items.Add("")
+                    Dim Strsql As String = Nothing
+                    ' The field name is bracketed so names with spaces work in SQL. gRePeriodType
+                    ' keeps the bracketed form from here on, so the gCFDate check below compares the
+                    ' bracketed name.
+                    gRePeriodType = "[" & gRePeriodType & "]"
+                    Strsql = "SELECT distinct " & gRePeriodType & " from " & "[" & tabname & "]" & " order by " & gRePeriodType & " ASC"
+                    Dim Com As New OleDbCommand(Strsql, xlconn)
+                    Com.CommandType = CommandType.Text
+                    Dim dr As OleDb.OleDbDataReader = Com.ExecuteReader
+                    ' "None" is always the first key-field choice, ahead of the distinct values.
+                    FrmF.CBOKeyField.Items.Add("None")
+                    While dr.Read
+                        ' Date fields are shown in short-date form, and blank dates are added as an
+                        ' empty entry.
+                        If gCFDate.Contains(gRePeriodType) Then
+                            Dim ddate = dr.Item(0).ToString
+                            If ddate = Nothing Or ddate = "" Then
+                                FrmF.CBOKeyField.Items.Add("")
+                            Else
+                                Dim tdate As Date = CDate(dr.Item(0))
+                                FrmF.CBOKeyField.Items.Add(FormatDateTime(tdate, DateFormat.ShortDate))
+                            End If
                         Else
-                            Dim tdate As Date = CDate(dr.Item(0))
-                            FrmF.CBOKeyField.Items.Add(FormatDateTime(tdate, DateFormat.ShortDate))
+                            FrmF.CBOKeyField.Items.Add(dr.Item(0).ToString)
                         End If
-                    Else
-                        FrmF.CBOKeyField.Items.Add(dr.Item(0).ToString)
-                    End If
-                End While
-                dr.Close()
+                    End While
+                    dr.Close()
                 Finally
                     xlconn.Close()
                 End Try

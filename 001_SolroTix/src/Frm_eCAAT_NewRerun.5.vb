@@ -307,40 +307,40 @@ Partial Public Class Frm_eCAAT_NewRerun
                     End If
                     cn.Open()
                     Try
-                    Dim Quy As String = Nothing
-                    ' This rewrites the global itself, so anything reading gRePeriodType later in
-                    ' this run sees the bracketed name.
-                    gRePeriodType = "[" + gRePeriodType + "]"
-                    Quy = "SELECT distinct " & gRePeriodType & " from [" + GlobalVariable1.tabname + "] order by " & gRePeriodType & " ASC"
+                        Dim Quy As String = Nothing
+                        ' This rewrites the global itself, so anything reading gRePeriodType later in
+                        ' this run sees the bracketed name.
+                        gRePeriodType = "[" + gRePeriodType + "]"
+                        Quy = "SELECT distinct " & gRePeriodType & " from [" + GlobalVariable1.tabname + "] order by " & gRePeriodType & " ASC"
 
-                    Dim cmd As New OleDb.OleDbCommand(Quy, cn)
-                    cmd.CommandType = CommandType.Text
-                    Dim dr As OleDb.OleDbDataReader
+                        Dim cmd As New OleDb.OleDbCommand(Quy, cn)
+                        cmd.CommandType = CommandType.Text
+                        Dim dr As OleDb.OleDbDataReader
 
-                    dr = cmd.ExecuteReader()
+                        dr = cmd.ExecuteReader()
 
-                    ' "None" is always item 0, ahead of the distinct values.
-                    StratisficationResult.CBOKeyField.Items.Add("None")
+                        ' "None" is always item 0, ahead of the distinct values.
+                        StratisficationResult.CBOKeyField.Items.Add("None")
 
-                    While (dr.Read() = True)
-                        ' gRePeriodType was bracketed two lines up, so this match only succeeds
-                        ' when gCFDate holds the column name in its bracketed form, e.g.
-                        ' "[InvDate]".
-                        If GlobalVariable1.gCFDate.Contains(gRePeriodType) Then
-                            Dim tempVal2 As String = dr.Item(0).ToString
-                            If tempVal2 = Nothing Or tempVal2 = "" Then
-                                StratisficationResult.CBOKeyField.Items.Add("")
+                        While (dr.Read() = True)
+                            ' gRePeriodType was bracketed two lines up, so this match only succeeds
+                            ' when gCFDate holds the column name in its bracketed form, e.g.
+                            ' "[InvDate]".
+                            If GlobalVariable1.gCFDate.Contains(gRePeriodType) Then
+                                Dim tempVal2 As String = dr.Item(0).ToString
+                                If tempVal2 = Nothing Or tempVal2 = "" Then
+                                    StratisficationResult.CBOKeyField.Items.Add("")
+                                Else
+                                    ' The short date string is listed, so values differing only in
+                                    ' time show the same date.
+                                    Dim d2 As Date = CType(dr.Item(0), DateTime)
+                                    StratisficationResult.CBOKeyField.Items.Add(FormatDateTime(d2, DateFormat.ShortDate))
+
+                                End If
                             Else
-                                ' The short date string is listed, so values differing only in
-                                ' time show the same date.
-                                Dim d2 As Date = CType(dr.Item(0), DateTime)
-                                StratisficationResult.CBOKeyField.Items.Add(FormatDateTime(d2, DateFormat.ShortDate))
-
+                                StratisficationResult.CBOKeyField.Items.Add(dr.Item(0).ToString)
                             End If
-                        Else
-                            StratisficationResult.CBOKeyField.Items.Add(dr.Item(0).ToString)
-                        End If
-                    End While
+                        End While
                     Finally
                         cn.Close()
                     End Try

@@ -303,12 +303,12 @@ Partial Public Class Frm_eCAAT_NewRerun
                 Dim cmd As OleDbCommand = New OleDbCommand(sqlReReRun, cnReReRunfile)
                 cmd.CommandType = CommandType.Text
                 Try
-                Dim dr As OleDbDataReader = cmd.ExecuteReader()
-                'Loop on recordset
-                While dr.Read()
+                    Dim dr As OleDbDataReader = cmd.ExecuteReader()
+                    'Loop on recordset
+                    While dr.Read()
 
-                End While
-                dr.Close()
+                    End While
+                    dr.Close()
                 Finally
                     cnReReRunfile.Close()
                 End Try
@@ -351,47 +351,47 @@ Partial Public Class Frm_eCAAT_NewRerun
                     End If
                     cn2.Open()
                     Try
-                    Qry2 = Nothing
+                        Qry2 = Nothing
 
 
-                    ' The column name is bracketed so names with spaces work in the query. The
-                    ' bracketed form is also what the gCFDate lookup below compares.
-                    gRePeriodType = "[" & gRePeriodType & "]"
-                    Qry2 = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
+                        ' The column name is bracketed so names with spaces work in the query. The
+                        ' bracketed form is also what the gCFDate lookup below compares.
+                        gRePeriodType = "[" & gRePeriodType & "]"
+                        Qry2 = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
 
 
-                    'Execute query
-                    Dim cmd_2 As OleDbCommand = New OleDbCommand(Qry2, cn2)
-                    cmd_2.CommandType = CommandType.Text
-                    Dim dr_2 As OleDbDataReader = cmd_2.ExecuteReader()
-                    'Loop on recordset
+                        'Execute query
+                        Dim cmd_2 As OleDbCommand = New OleDbCommand(Qry2, cn2)
+                        cmd_2.CommandType = CommandType.Text
+                        Dim dr_2 As OleDbDataReader = cmd_2.ExecuteReader()
+                        'Loop on recordset
 
-                    fFrmSKeyfieldResult.CBOKeyField.Items.Add("None")
+                        fFrmSKeyfieldResult.CBOKeyField.Items.Add("None")
 
-                    While dr_2.Read()
+                        While dr_2.Read()
 
-                        If gCFDate.Contains(gRePeriodType) Then
-                            Dim StrDate As String = dr_2.Item(0).ToString
-                            ' Empty date values still add an entry, so the list keeps one item per
-                            ' distinct value.
-                            If StrDate = Nothing Or StrDate = "" Then
-                                fFrmSKeyfieldResult.CBOKeyField.Items.Add("")
+                            If gCFDate.Contains(gRePeriodType) Then
+                                Dim StrDate As String = dr_2.Item(0).ToString
+                                ' Empty date values still add an entry, so the list keeps one item per
+                                ' distinct value.
+                                If StrDate = Nothing Or StrDate = "" Then
+                                    fFrmSKeyfieldResult.CBOKeyField.Items.Add("")
+
+                                Else
+
+                                    ' Date values are listed in short date form rather than the
+                                    ' provider's full date and time.
+                                    Dim dtDate As Date = dr_2.Item(0)
+                                    Dim strShortDate As String = FormatDateTime(dtDate, DateFormat.ShortDate)
+                                    fFrmSKeyfieldResult.CBOKeyField.Items.Add(strShortDate)
+
+                                End If
 
                             Else
-
-                                ' Date values are listed in short date form rather than the
-                                ' provider's full date and time.
-                                Dim dtDate As Date = dr_2.Item(0)
-                                Dim strShortDate As String = FormatDateTime(dtDate, DateFormat.ShortDate)
-                                fFrmSKeyfieldResult.CBOKeyField.Items.Add(strShortDate)
+                                fFrmSKeyfieldResult.CBOKeyField.Items.Add(dr_2.Item(0).ToString)
 
                             End If
-
-                        Else
-                            fFrmSKeyfieldResult.CBOKeyField.Items.Add(dr_2.Item(0).ToString)
-
-                        End If
-                    End While
+                        End While
 
                     Finally
                         cn2.Close()
@@ -790,11 +790,11 @@ Partial Public Class Frm_eCAAT_NewRerun
                         Dim cmd As New OleDb.OleDbCommand(SqlQuery, CustConStr)
                         cmd.CommandType = CommandType.Text
                         Try
-                        Dim odrCust As OleDbDataReader = cmd.ExecuteReader
-                        While odrCust.Read
+                            Dim odrCust As OleDbDataReader = cmd.ExecuteReader
+                            While odrCust.Read
 
-                        End While
-                        odrCust.Close()
+                            End While
+                            odrCust.Close()
                         Finally
                             CustConStr.Close()
                         End Try
@@ -823,28 +823,28 @@ Partial Public Class Frm_eCAAT_NewRerun
 
                         CustConStr.Open()
                         Try
-                        Dim sqlstr4 As String = Nothing
-                        gRePeriodType = "[" & Replace(gRePeriodType, "]", "") & "]"
-                        sqlstr4 = "SELECT distinct " & gRePeriodType & " from [" & Replace(tabname, "]", "") & "] order by " & gRePeriodType & " ASC"
-                        Dim dcmd4 As New OleDb.OleDbCommand(sqlstr4, CustConStr)
-                        dcmd4.CommandType = CommandType.Text
-                        Dim drCust4 As OleDbDataReader = dcmd4.ExecuteReader
-                        KA.CBOKeyField.Items.Add("None")
-                        While drCust4.Read
-                            If gCFDate.Contains(gRePeriodType) = True Then
-                                Dim str As String = drCust4.Item(0).ToString
-                                If str = Nothing Or str = "" Then
-                                    KA.CBOKeyField.Items.Add("")
-                                Else
-                                    Dim newdate As Date = CDate(drCust4.Item(0))
-                                    KA.CBOKeyField.Items.Add(FormatDateTime(newdate, DateFormat.ShortDate))
-                                End If
+                            Dim sqlstr4 As String = Nothing
+                            gRePeriodType = "[" & Replace(gRePeriodType, "]", "") & "]"
+                            sqlstr4 = "SELECT distinct " & gRePeriodType & " from [" & Replace(tabname, "]", "") & "] order by " & gRePeriodType & " ASC"
+                            Dim dcmd4 As New OleDb.OleDbCommand(sqlstr4, CustConStr)
+                            dcmd4.CommandType = CommandType.Text
+                            Dim drCust4 As OleDbDataReader = dcmd4.ExecuteReader
+                            KA.CBOKeyField.Items.Add("None")
+                            While drCust4.Read
+                                If gCFDate.Contains(gRePeriodType) = True Then
+                                    Dim str As String = drCust4.Item(0).ToString
+                                    If str = Nothing Or str = "" Then
+                                        KA.CBOKeyField.Items.Add("")
+                                    Else
+                                        Dim newdate As Date = CDate(drCust4.Item(0))
+                                        KA.CBOKeyField.Items.Add(FormatDateTime(newdate, DateFormat.ShortDate))
+                                    End If
 
-                            Else
-                                Dim str As String = drCust4.Item(0).ToString
-                                KA.CBOKeyField.Items.Add(str)
-                            End If
-                        End While
+                                Else
+                                    Dim str As String = drCust4.Item(0).ToString
+                                    KA.CBOKeyField.Items.Add(str)
+                                End If
+                            End While
 
                         Finally
                             CustConStr.Close()

@@ -312,39 +312,39 @@ Partial Public Class Frm_eCAAT_NewRerun
 
                 conn.Open()
                 Try
-                Dim sql As String = Nothing
-                ' The brackets are written back into the global gRePeriodType, so everything after
-                ' this line, including the gCFDate check below, sees the bracketed name. gCFDate
-                ' must therefore hold bracketed names for date formatting to apply.
-                gRePeriodType = "[" & gRePeriodType & "]"
-                sql = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
-                Dim command As OleDbCommand
-                command = New OleDbCommand(sql, conn)
-                command.CommandType = CommandType.Text
-                Dim reader As OleDbDataReader = command.ExecuteReader()
-                ' "None" is always the first entry, ahead of the distinct values sorted ascending.
-                frm1.CBOKeyField.Items.Add("None")
-                While reader.Read
+                    Dim sql As String = Nothing
+                    ' The brackets are written back into the global gRePeriodType, so everything after
+                    ' this line, including the gCFDate check below, sees the bracketed name. gCFDate
+                    ' must therefore hold bracketed names for date formatting to apply.
+                    gRePeriodType = "[" & gRePeriodType & "]"
+                    sql = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
+                    Dim command As OleDbCommand
+                    command = New OleDbCommand(sql, conn)
+                    command.CommandType = CommandType.Text
+                    Dim reader As OleDbDataReader = command.ExecuteReader()
+                    ' "None" is always the first entry, ahead of the distinct values sorted ascending.
+                    frm1.CBOKeyField.Items.Add("None")
+                    While reader.Read
 
-                    If gCFDate.Contains(gRePeriodType) = True Then
-                        Dim x As String = reader(0).ToString()
-                        ' Blank date cells are kept as an empty entry so that the list still shows
-                        ' every distinct value.
-                        If x = Nothing Or x = "" Then
-                            frm1.CBOKeyField.Items.Add("")
+                        If gCFDate.Contains(gRePeriodType) = True Then
+                            Dim x As String = reader(0).ToString()
+                            ' Blank date cells are kept as an empty entry so that the list still shows
+                            ' every distinct value.
+                            If x = Nothing Or x = "" Then
+                                frm1.CBOKeyField.Items.Add("")
 
+                            Else
+                                Dim result As Date = CDate(reader(0))
+
+                                ' FormatDateTime returns a string, and the list shows that short
+                                ' date string, so only the date part survives.
+                                frm1.CBOKeyField.Items.Add(FormatDateTime(result, DateFormat.ShortDate))
+                            End If
                         Else
-                            Dim result As Date = CDate(reader(0))
-
-                            ' FormatDateTime returns a string, and the list shows that short
-                            ' date string, so only the date part survives.
-                            frm1.CBOKeyField.Items.Add(FormatDateTime(result, DateFormat.ShortDate))
+                            frm1.CBOKeyField.Items.Add(reader(0).ToString())
                         End If
-                    Else
-                        frm1.CBOKeyField.Items.Add(reader(0).ToString())
-                    End If
 
-                End While
+                    End While
                 Finally
                     conn.Close()
                 End Try

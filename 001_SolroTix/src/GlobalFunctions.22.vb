@@ -598,19 +598,19 @@ Partial Public Class GlobalFunctions
             ' This method has no Catch, so an exception here propagates; the Finally block below
             ' still restores the settings.
             Try
-            Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.ScreenUpdating = False
+                Globals.ThisAddIn.Application.DisplayAlerts = False
+                Globals.ThisAddIn.Application.ScreenUpdating = False
 
-            ' Selecting every cell makes Selection span the whole active sheet, so the next two
-            ' lines unhide all rows and columns.
-            Globals.ThisAddIn.Application.Cells.Select
-            Globals.ThisAddIn.Application.Selection.EntireRow.Hidden = False
-            Globals.ThisAddIn.Application.Selection.EntireColumn.Hidden = False
-            Globals.ThisAddIn.Application.Range("A1").select
+                ' Selecting every cell makes Selection span the whole active sheet, so the next two
+                ' lines unhide all rows and columns.
+                Globals.ThisAddIn.Application.Cells.Select
+                Globals.ThisAddIn.Application.Selection.EntireRow.Hidden = False
+                Globals.ThisAddIn.Application.Selection.EntireColumn.Hidden = False
+                Globals.ThisAddIn.Application.Range("A1").select
             Finally
-            EndProgressBar()
-            Globals.ThisAddIn.Application.DisplayAlerts = True
-            Globals.ThisAddIn.Application.ScreenUpdating = True
+                EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             End Try
 
         ElseIf result = DialogResult.No Then

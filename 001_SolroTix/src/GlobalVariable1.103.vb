@@ -126,61 +126,61 @@ Partial Public Class GlobalVariable1
             ConStr.Open()
             Try
 
-            Dim O As DateTime = DateTime.Now.Date
-            Qry = Nothing
-            ' OLE DB placeholders are positional, so the AddWithValue calls must stay in the order
-            ' name, type, heading, path. The date goes in as an MM/dd/yyyy literal, the Boolean
-            ' flags are concatenated as True or False, and Test_Type is fixed at 1.
-            Qry = "Insert Into [TCT_Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values (?,?,?,'" & O.ToString("MM/dd/yyyy") & "'," & FileInfo & "," & Enterpriseinfo & "," & IndexSheet & ",1,?," & ResultWorkbookOpenStatus & ")"
-            Using InsCMD As New OleDbCommand(Qry)
-                Using InsDap As New OleDbDataAdapter
-                    With InsCMD
-                        .Connection = ConStr
-                        .Parameters.AddWithValue("@TemplateName", If(TemplateName, ""))
-                        .Parameters.AddWithValue("@TemplateType", If(TemplateType, ""))
-                        .Parameters.AddWithValue("@TemplateHeading", If(Template_Heading, ""))
-                        .Parameters.AddWithValue("@ResultWorkBookPath", If(ResultWorkBookPath, ""))
-                        .ExecuteNonQuery()
-                    End With
-                End Using
-            End Using
-
-
-            Qry = Nothing
-            ' Takes the highest Temp_ID among rows dated today as the ID of the row just inserted.
-            ' If no row matches, Temp_ID keeps its previous value.
-            Qry = "Select max(Temp_ID) from [TCT_Template_Creation] where  [Performed_Date] = cdate('" & O.ToString("MM/dd/yyyy") & "') "
-
-            Dim UniqueReader As OleDbDataReader
-            Using UniqueCMD As New OleDbCommand(Qry)
-                With UniqueCMD
-                    .Connection = ConStr
-                    UniqueReader = .ExecuteReader()
-                    While UniqueReader.Read()
-                        Temp_ID = UniqueReader.Item(0)
-                    End While
-                    UniqueReader.Close()
-                End With
-            End Using
-            ' The first ten columns of each row fill the ten placeholders from Function_Name to
-            ' EndDate in order; Task_Date comes from Now() and TCT_Temp_ID is embedded. Every row
-            ' needs at least ten columns, and every value is stored as text.
-            For Each row As DataRow In TCT_Insert_Template_Datatable.Rows
+                Dim O As DateTime = DateTime.Now.Date
                 Qry = Nothing
-                Qry = "Insert into [TCAAT_MultiThread] ([Function_Name],[CompanyName],[Query_SOAP_Req],[Cond],[CheckOptions],[MonthWise],[IncrVal],[VchType],[Task_Date],[StartDate],[EndDate],[TCT_Temp_ID],[CompanyNumber]) Values (?,?,?,?,?,?,?,?,Now(),?,?," & Temp_ID & ",?)"
+                ' OLE DB placeholders are positional, so the AddWithValue calls must stay in the order
+                ' name, type, heading, path. The date goes in as an MM/dd/yyyy literal, the Boolean
+                ' flags are concatenated as True or False, and Test_Type is fixed at 1.
+                Qry = "Insert Into [TCT_Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values (?,?,?,'" & O.ToString("MM/dd/yyyy") & "'," & FileInfo & "," & Enterpriseinfo & "," & IndexSheet & ",1,?," & ResultWorkbookOpenStatus & ")"
                 Using InsCMD As New OleDbCommand(Qry)
                     Using InsDap As New OleDbDataAdapter
                         With InsCMD
                             .Connection = ConStr
-                            For ColIndex As Integer = 0 To 9
-                                .Parameters.AddWithValue("@Col" & ColIndex, row(ColIndex).ToString)
-                            Next
-                            .Parameters.AddWithValue("@CompanyNumber", If(TCAAT_CompanyNumber, ""))
+                            .Parameters.AddWithValue("@TemplateName", If(TemplateName, ""))
+                            .Parameters.AddWithValue("@TemplateType", If(TemplateType, ""))
+                            .Parameters.AddWithValue("@TemplateHeading", If(Template_Heading, ""))
+                            .Parameters.AddWithValue("@ResultWorkBookPath", If(ResultWorkBookPath, ""))
                             .ExecuteNonQuery()
                         End With
                     End Using
                 End Using
-            Next
+
+
+                Qry = Nothing
+                ' Takes the highest Temp_ID among rows dated today as the ID of the row just inserted.
+                ' If no row matches, Temp_ID keeps its previous value.
+                Qry = "Select max(Temp_ID) from [TCT_Template_Creation] where  [Performed_Date] = cdate('" & O.ToString("MM/dd/yyyy") & "') "
+
+                Dim UniqueReader As OleDbDataReader
+                Using UniqueCMD As New OleDbCommand(Qry)
+                    With UniqueCMD
+                        .Connection = ConStr
+                        UniqueReader = .ExecuteReader()
+                        While UniqueReader.Read()
+                            Temp_ID = UniqueReader.Item(0)
+                        End While
+                        UniqueReader.Close()
+                    End With
+                End Using
+                ' The first ten columns of each row fill the ten placeholders from Function_Name to
+                ' EndDate in order; Task_Date comes from Now() and TCT_Temp_ID is embedded. Every row
+                ' needs at least ten columns, and every value is stored as text.
+                For Each row As DataRow In TCT_Insert_Template_Datatable.Rows
+                    Qry = Nothing
+                    Qry = "Insert into [TCAAT_MultiThread] ([Function_Name],[CompanyName],[Query_SOAP_Req],[Cond],[CheckOptions],[MonthWise],[IncrVal],[VchType],[Task_Date],[StartDate],[EndDate],[TCT_Temp_ID],[CompanyNumber]) Values (?,?,?,?,?,?,?,?,Now(),?,?," & Temp_ID & ",?)"
+                    Using InsCMD As New OleDbCommand(Qry)
+                        Using InsDap As New OleDbDataAdapter
+                            With InsCMD
+                                .Connection = ConStr
+                                For ColIndex As Integer = 0 To 9
+                                    .Parameters.AddWithValue("@Col" & ColIndex, row(ColIndex).ToString)
+                                Next
+                                .Parameters.AddWithValue("@CompanyNumber", If(TCAAT_CompanyNumber, ""))
+                                .ExecuteNonQuery()
+                            End With
+                        End Using
+                    End Using
+                Next
             Finally
                 ConStr.Close()
             End Try
