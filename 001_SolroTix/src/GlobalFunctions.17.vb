@@ -51,7 +51,7 @@ Partial Public Class GlobalFunctions
                             ' String to Nothing with = also matches "", so both empty cells and
                             ' empty strings are skipped and never written back.
                             Dim strval As String = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
-                            If strval = Nothing Then
+                            If strval = Nothing OrElse CBool(.HasFormula) Then
                             Else
                                 strval = strval.TrimStart(" ")
                                 ' TrimStart with no arguments removes tabs and other white space
@@ -63,7 +63,7 @@ Partial Public Class GlobalFunctions
                     Else
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Dim strval As String = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
-                            If strval = Nothing Then
+                            If strval = Nothing OrElse CBool(.HasFormula) Then
                             Else
                                 strval = strval.TrimStart(" ")
                                 strval = strval.TrimStart()
@@ -103,7 +103,7 @@ Partial Public Class GlobalFunctions
                         If i > RCount Then Exit For
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Dim strval As String = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
-                            If strval = Nothing Then
+                            If strval = Nothing OrElse CBool(.HasFormula) Then
                             Else
                                 strval = strval.TrimStart(" ")
                                 strval = strval.TrimEnd(" ")
@@ -116,7 +116,7 @@ Partial Public Class GlobalFunctions
                     Else
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Dim strval As String = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
-                            If strval = Nothing Then
+                            If strval = Nothing OrElse CBool(.HasFormula) Then
                             Else
                                 strval = strval.TrimStart(" ")
                                 strval = strval.TrimEnd(" ")
