@@ -207,7 +207,7 @@ Partial Public Class GlobalFunctions
 
                     ' Terms are tested one at a time. A cell that contains any single term is
                     ' highlighted, so this search matches per cell rather than per row.
-                    newary = filtervalue.Split(" "c)
+                    newary = filtervalue.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
 
                     colcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                     rowcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
@@ -286,10 +286,10 @@ Partial Public Class GlobalFunctions
             ' The search below still runs when CheckVal is 1 and the dialog is skipped, using
             ' whatever Occurrence_FindVal holds at that point.
             Dim row As Long
-            ' The search runs down the column of the active cell, from row 1 to the used row
-            ' count.
+            ' The search runs down the column of the active cell, from row 1 to the used
+            ' range's last row.
             Dim col As Long = Globals.ThisAddIn.Application.ActiveCell.Column
-            Dim rowcount As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            Dim rowcount As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
             Dim OccurrenceNum As Integer
             Dim FindVal As String
