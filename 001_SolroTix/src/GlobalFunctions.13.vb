@@ -15,12 +15,12 @@ Partial Public Class GlobalFunctions
             ' 1048576 is the full sheet height, meaning whole columns are selected, so the last
             ' row drops to the used range's last row.
             If nrca = 1048576 Then nrca = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
-            ' The active cell's row, not the selection's top row, decides whether the header is
-            ' skipped.
+            ' The active cell's row (not the selection's top row) and the selected row count
+            ' decide whether the header is skipped.
             NR = Globals.ThisAddIn.Application.ActiveCell.Row
             For r = 1 To nrca
                 For c = 1 To ncca
-                    If r = 1 And NR = 1 Then
+                    If r = 1 And NR = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1 Then
                         ' Raising r also advances the outer loop, so row 1 is never written and
                         ' row 2 is not visited twice.
                         r = r + 1
