@@ -166,7 +166,7 @@ Partial Public Class GlobalFunctions
 
     End Sub
     ''' <summary>
-    ''' Both branches remove a trailing Tag column. Only the untagged branch resets TagResultValue.
+    ''' Both branches remove a trailing Tag column and reset TagResultValue.
     ''' </summary>
     Public Shared Sub Mnu_ClearTag_Click_New()
         UndoFileLocation = Nothing
@@ -181,6 +181,7 @@ Partial Public Class GlobalFunctions
             If Globals.ThisAddIn.Application.ActiveSheet.cells(1, RowCountIter).value = "Tag" Then
                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, RowCountIter).EntireColumn.delete
             End If
+            TagResultValue = 0
         Else
             Dim RowIter As Integer
             Dim ColIter As Short = 2
