@@ -287,7 +287,7 @@ Partial Public Class Frm_AutoRun
                 Dim row(1) As String
 
                 'Assigns Value to Cells in the Row
-                row(0) = reader.Item(0)
+                row(0) = Convert.ToString(reader.Item(0))
                 ' The count is stored as a string, so sorting this column compares text: "10"
                 ' sorts before "9".
                 row(1) = reader.Item(1)

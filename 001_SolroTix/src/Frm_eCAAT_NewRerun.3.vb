@@ -96,7 +96,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
             Dim arr() As String
             While Dr_S.Read()
-                arr = New String() {Dr_S(0), Dr_S(1)}
+                arr = New String() {Convert.ToString(Dr_S(0)), Convert.ToString(Dr_S(1))}
                 DGV_UsageStatistics.Rows.Add(arr)
             End While
             Dr_S.Close()
