@@ -52,7 +52,7 @@ Public Class Frm_IdentifyNameRange
 
         ' With no names, the user is told so and the form closes.
         If namarr.Count = 0 Then
-            MessageBox.Show("No Named ranges are present in the active sheet", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            MessageBox.Show("No Named ranges are present in the active workbook", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
         Else
             For i = 0 To namarr.Count - 1

@@ -168,7 +168,7 @@ AA:         OccuranceValue = Nothing
                 ListOfNames.Add(Globals.ThisAddIn.Application.ActiveWorkbook.Names.Item(iCount).Name)
             Next
             If ListOfNames.Count = 0 Then
-                MessageBox.Show("No Named ranges are present in the active sheet", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("No Named ranges are present in the active workbook", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
         Catch ex As Exception

@@ -476,7 +476,7 @@ Partial Public Class GlobalFunctions
             ' If reading the names throws, the exception is swallowed and the dialog below still
             ' opens. Only an empty list stops the command.
             If Mylist.Count = 0 Then
-                MessageBox.Show("No Named ranges are present in the active sheet", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("No Named ranges are present in the active workbook", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
