@@ -201,7 +201,7 @@ Public Class Frm_ChangeSignOfValues
                     Dim CellHgt As Integer, CellWdt As Integer
                     For CellHgt = 1 To intHgtCounter
                         For CellWdt = 1 To intWidthCounter
-                            If CellHgt = 1 And lngRow = 1 Then
+                            If CellHgt = 1 And lngRow = 1 And intHgtCounter > 1 Then
                                 CellHgt = CellHgt + 1
                                 Dim Cl As Object = Globals.ThisAddIn.Application.Selection.Cells(CellHgt, CellWdt)
                                 Try

@@ -172,9 +172,10 @@ Public Class Frm_MoveNegativeSign
             activerow = Globals.ThisAddIn.Application.ActiveCell.Row
             For r = 1 To k
                 For c = 1 To j
-                    ' Cells(r, c) is relative to the selection. When the selection starts on row
-                    ' 1, the first row is the header, so r moves to 2 to skip it.
-                    If r = 1 And activerow = 1 Then
+                    ' Cells(r, c) is relative to the selection. When a selection of more than one
+                    ' row starts on row 1, the first row is the header, so r moves to 2 to skip it.
+                    ' A selection of row 1 alone is changed as it is.
+                    If r = 1 And activerow = 1 And k > 1 Then
                         r = r + 1
                         Dim n = Globals.ThisAddIn.Application.Selection.Cells(r, c)
                         Try

@@ -346,9 +346,10 @@ Public Class Frm_RemoveLeadingSpaces
                 For columnCounter = 1 To plastcol
                     Dim cellrangevalue, cellValueResult As Object
                     Dim roundoffrangevalue As String
-                    ' When the selection starts in row 1, that row is treated as the header and
-                    ' skipped. Rows 2 to plastrow are then processed.
-                    If rowcounter = 1 And firstrowcounter = 1 Then
+                    ' When a selection of more than one row starts in row 1, that row is treated
+                    ' as the header and skipped. Rows 2 to plastrow are then processed. A selection
+                    ' of row 1 alone is cleaned as it is.
+                    If rowcounter = 1 And firstrowcounter = 1 And plastrow > 1 Then
                         rowcounter = rowcounter + 1
                         cellrangevalue = Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter)
                         cellValueResult = Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter)

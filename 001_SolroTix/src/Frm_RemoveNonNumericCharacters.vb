@@ -268,10 +268,11 @@ Public Class Frm_RemoveNonNumericCharacters
             If Retain_Sp_Char = "Retain" Then
                 For parto As Integer = 1 To iRowCount
                     For parti As Integer = 1 To iColCount
-                        ' When the selection starts on row 1, that row is taken as the header and
-                        ' skipped. Bumping the loop variable here moves the current row to 2, so
-                        ' the outer loop goes on from row 3.
-                        If parto = 1 And irow = 1 Then
+                        ' When a selection of more than one row starts on row 1, that row is taken
+                        ' as the header and skipped. Bumping the loop variable here moves the
+                        ' current row to 2, so the outer loop goes on from row 3. A selection of
+                        ' row 1 alone is cleaned as it is.
+                        If parto = 1 And irow = 1 And iRowCount > 1 Then
                             parto = parto + 1
                         End If
                         With Globals.ThisAddIn.Application.Selection.Cells(parto, parti)
@@ -292,7 +293,7 @@ Public Class Frm_RemoveNonNumericCharacters
             ElseIf Retain_Sp_Char = "Remove" Then
                 For parto As Integer = 1 To iRowCount
                     For parti As Integer = 1 To iColCount
-                        If parto = 1 And irow = 1 Then
+                        If parto = 1 And irow = 1 And iRowCount > 1 Then
                             parto = parto + 1
                         End If
                         With Globals.ThisAddIn.Application.Selection.Cells(parto, parti)
