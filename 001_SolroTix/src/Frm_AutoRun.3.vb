@@ -22,6 +22,7 @@ Partial Public Class Frm_AutoRun
             Dim kj As Single = e.RowIndex
             Dim colIndex As Single = e.ColumnIndex
             If kj = -1 Then
+                Call EndProgressBar()
                 Exit Sub
             End If
             ' Settings are read by fixed column position (1 to 21), so reordering the saved-task
@@ -47,10 +48,10 @@ Partial Public Class Frm_AutoRun
             End Try
 
             ' An empty condition counts as equal to Nothing, so it gets no prefix. For example,
-            ' "Amount > 100" becomes " Where Amount > 100". A condition that already contains
+            ' "Amount > 100" becomes " Where Amount > 100". A condition that already begins with
             ' "where" in any case is left as stored.
             If gReActualcond <> Nothing Then
-                If Not LCase(gReActualcond).Contains("where") Then
+                If Not LCase(gReActualcond).Trim().StartsWith("where ") Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If
@@ -229,11 +230,14 @@ Partial Public Class Frm_AutoRun
                 Dim countCmd As OleDbCommand
                 countCmd = New OleDbCommand(countQry, reRunCon)
                 countCmd.CommandType = CommandType.Text
-                Dim countRdr As OleDbDataReader = countCmd.ExecuteReader()
-                While countRdr.Read()
-                End While
-                countRdr.Close()
-                reRunCon.Close()
+                Try
+                    Dim countRdr As OleDbDataReader = countCmd.ExecuteReader()
+                    While countRdr.Read()
+                    End While
+                    countRdr.Close()
+                Finally
+                    reRunCon.Close()
+                End Try
             Catch ex As Exception
                 Call EndProgressBar()
                 MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -260,34 +264,35 @@ Partial Public Class Frm_AutoRun
                     str_Con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
                 str_Con.Open()
-                Dim Valuecollection As String = Nothing
-                ' Brackets let field names with spaces work. gRePeriodType keeps the bracketed
-                ' form from here on, including in the gCFDate test below.
-                gRePeriodType = "[" & gRePeriodType & "]"
-                Valuecollection = "SELECT distinct " & gRePeriodType & " from " & "[" & tabname & "]" & " order by " & gRePeriodType & " ASC"
-                Dim oleDbCmd As OleDbCommand
-                oleDbCmd = New OleDbCommand(Valuecollection, str_Con)
-                oleDbCmd.CommandType = CommandType.Text
-                Dim rdr As OleDbDataReader = oleDbCmd.ExecuteReader()
-                iop.CBOKeyField.Items.Add("None")
-                While rdr.Read()
-                    If gCFDate.Contains(gRePeriodType) Then
-                        Dim Valueofstring As String = rdr(0).ToString
-                        ' A blank key value is kept as an empty entry so it can still be chosen.
-                        If Valueofstring = Nothing Or Valueofstring = "" Then
-                            Call iop.CBOKeyField.Items.Add("")
+                Try
+                    Dim Valuecollection As String = Nothing
+                    ' Brackets let field names with spaces work. gRePeriodType keeps the bracketed
+                    ' form from here on, including in the gCFDate test below.
+                    gRePeriodType = "[" & gRePeriodType & "]"
+                    Valuecollection = "SELECT distinct " & gRePeriodType & " from " & "[" & tabname & "]" & " order by " & gRePeriodType & " ASC"
+                    Dim oleDbCmd As OleDbCommand
+                    oleDbCmd = New OleDbCommand(Valuecollection, str_Con)
+                    oleDbCmd.CommandType = CommandType.Text
+                    Dim rdr As OleDbDataReader = oleDbCmd.ExecuteReader()
+                    iop.CBOKeyField.Items.Add("None")
+                    While rdr.Read()
+                        If gCFDate.Contains(gRePeriodType) Then
+                            Dim Valueofstring As String = rdr(0).ToString
+                            ' A blank key value is kept as an empty entry so it can still be chosen.
+                            If Valueofstring = Nothing Or Valueofstring = "" Then
+                                Call iop.CBOKeyField.Items.Add("")
+                            Else
+                                ' The short-date string is listed, without the time portion.
+                                Dim aser As DateTime = rdr(0)
+                                iop.CBOKeyField.Items.Add(FormatDateTime(aser, DateFormat.ShortDate))
+                            End If
                         Else
-                            ' Converting the short-date string back to DateTime drops the time
-                            ' portion before the value is listed.
-                            Dim aser As DateTime = rdr(0)
-                            aser = FormatDateTime(aser, DateFormat.ShortDate)
-                            iop.CBOKeyField.Items.Add(aser)
+                            iop.CBOKeyField.Items.Add(rdr(0).ToString)
                         End If
-                    Else
-                        iop.CBOKeyField.Items.Add(rdr(0).ToString)
-                    End If
-                End While
-                str_Con.Close()
+                    End While
+                Finally
+                    str_Con.Close()
+                End Try
                 iop.LoadStrataResults()
                 iop.DataGridView1.DoubleBuffered(True)
                 iop.ShowDialog()
@@ -297,8 +302,8 @@ Partial Public Class Frm_AutoRun
                 Exit Sub
 
             ElseIf GFName = "Pareto Analysis" Then
-                ' Each named branch shows its result modally and returns. These returns skip the
-                ' reset of gReReRunStatus and s at the end of the method.
+                ' Each named branch shows its result modally and returns. The Finally resets
+                ' gReReRunStatus and s on these returns too.
                 Call CallParetoAnalysis()
                 Exit Sub
             ElseIf GFName = "Pareto Analysis Two" Then
@@ -432,9 +437,10 @@ Partial Public Class Frm_AutoRun
             ' Any failure not handled above ends the rerun with the generic message.
             Call EndProgressBar()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
 
 End Class

@@ -29,6 +29,7 @@ Partial Public Class Frm_AutoRun
             col = e.ColumnIndex
             ' A header click gives a row index of -1, so there is no task to load.
             If row = -1 Then
+                EndProgressBar()
                 Exit Sub
             End If
             GFName = Dgv_Sch_AutoRun.Rows(row).Cells(1).Value.ToString
@@ -52,10 +53,10 @@ Partial Public Class Frm_AutoRun
             End Try
             ' Comparing with Nothing in VB also treats an empty string as Nothing, so a blank
             ' condition stays blank. A condition saved without the keyword gets one, e.g. "Amount
-            ' > 5" becomes " Where Amount > 5". Any "where" anywhere in the text, even inside a
-            ' field name, stops the prefix.
+            ' > 5" becomes " Where Amount > 5". A condition that already begins with "where"
+            ' keeps its text.
             If Not gReActualcond = Nothing Then
-                If VB.LCase(gReActualcond).Contains("where") = False Then
+                If VB.LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond & ""
                 End If
             End If
@@ -246,13 +247,16 @@ Partial Public Class Frm_AutoRun
                 ssqltable = "Select count(*) from [" & gReRunTaskFileName & "$]"
                 Dim command As OleDbCommand = New OleDbCommand(ssqltable, sCon)
                 command.CommandType = CommandType.Text
-                Dim DR1 As OleDbDataReader = command.ExecuteReader
+                Try
+                    Dim DR1 As OleDbDataReader = command.ExecuteReader
 
-                While DR1.Read
-                End While
-                DR1.Close()
+                    While DR1.Read
+                    End While
+                    DR1.Close()
 
-                sCon.Close()
+                Finally
+                    sCon.Close()
+                End Try
             Catch ex As Exception
                 EndProgressBar()
                 MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -281,40 +285,41 @@ Partial Public Class Frm_AutoRun
                 End If
 
                 AgingCon.Open()
-                Dim sqltable As String = Nothing
-                ' The brackets let column names with spaces work in SQL. gRePeriodType keeps the
-                ' bracketed form from here on, so the gCFDate check below tests the bracketed
-                ' name.
-                gRePeriodType = "[" & gRePeriodType & "]"
-                sqltable = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
-                Dim AgingCom As OleDbCommand = New OleDbCommand(sqltable, AgingCon)
-                AgingCom.CommandType = CommandType.Text
-                Dim AgingRead As OleDbDataReader = AgingCom.ExecuteReader
-                ' "None" is always the first entry, ahead of the distinct key values.
-                FrmAnaKeyFldStratRes.CBOKeyField.Items.Add("None")
-                While AgingRead.Read
+                Try
+                    Dim sqltable As String = Nothing
+                    ' The brackets let column names with spaces work in SQL. gRePeriodType keeps the
+                    ' bracketed form from here on, so the gCFDate check below tests the bracketed
+                    ' name.
+                    gRePeriodType = "[" & gRePeriodType & "]"
+                    sqltable = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
+                    Dim AgingCom As OleDbCommand = New OleDbCommand(sqltable, AgingCon)
+                    AgingCom.CommandType = CommandType.Text
+                    Dim AgingRead As OleDbDataReader = AgingCom.ExecuteReader
+                    ' "None" is always the first entry, ahead of the distinct key values.
+                    FrmAnaKeyFldStratRes.CBOKeyField.Items.Add("None")
+                    While AgingRead.Read
 
-                    If gCFDate.Contains(gRePeriodType) Then
-                        Dim DateStr As String
-                        Dim DateTimeNow As DateTime
-                        DateStr = AgingRead(0).ToString
-                        ' A blank date cell still adds an entry, so the list keeps one item per
-                        ' distinct value.
-                        If DateStr = Nothing Or DateStr = "" Then
-                            FrmAnaKeyFldStratRes.CBOKeyField.Items.Add("")
+                        If gCFDate.Contains(gRePeriodType) Then
+                            Dim DateStr As String
+                            Dim DateTimeNow As DateTime
+                            DateStr = AgingRead(0).ToString
+                            ' A blank date cell still adds an entry, so the list keeps one item per
+                            ' distinct value.
+                            If DateStr = Nothing Or DateStr = "" Then
+                                FrmAnaKeyFldStratRes.CBOKeyField.Items.Add("")
+                            Else
+                                DateTimeNow = AgingRead(0)
+                                ' The short-date string is listed, without the time part.
+                                FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(FormatDateTime(DateTimeNow, DateFormat.ShortDate))
+                            End If
+
                         Else
-                            DateTimeNow = AgingRead(0)
-                            ' Formatting to a short date and assigning the result back to a
-                            ' DateTime drops the time part.
-                            DateTimeNow = FormatDateTime(DateTimeNow, DateFormat.ShortDate)
-                            FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(DateTimeNow)
+                            FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(AgingRead(0).ToString)
                         End If
-
-                    Else
-                        FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(AgingRead(0).ToString)
-                    End If
-                End While
-                AgingCon.Close()
+                    End While
+                Finally
+                    AgingCon.Close()
+                End Try
                 FrmAnaKeyFldStratRes.LoadStrataResults()
                 FrmAnaKeyFldStratRes.DataGridView1.DoubleBuffered(True)
                 FrmAnaKeyFldStratRes.ShowDialog()
@@ -461,11 +466,12 @@ Partial Public Class Frm_AutoRun
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            ' Also runs after the catch path, so a failed rerun still resets the rerun flag and the
+            ' file path.
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-        ' Also runs after the catch path, so a failed rerun still resets the rerun flag and the
-        ' file path.
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
 
     ''' <summary>

@@ -70,10 +70,10 @@ Partial Public Class Frm_AutoRun
                 End Try
 
                 ' Comparing with Nothing treats it as "", so an empty condition gets no prefix.
-                ' Contains is case-sensitive, hence LCase. Any "where" anywhere in the text, even
-                ' inside a field name, stops " Where " being added.
+                ' StartsWith is case-sensitive, hence LCase. A text that already begins with
+                ' "where" gets no second " Where ".
                 If gReActualcond <> Nothing Then
-                    If LCase(gReActualcond).Contains("where") = False Then
+                    If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                         gReActualcond = " Where " & gReActualcond
                     End If
                 End If
@@ -284,12 +284,15 @@ Partial Public Class Frm_AutoRun
                     Dim cmd9 As OleDbCommand = New OleDbCommand(query1, cnPwd)
                     cmd9.CommandType = CommandType.Text
                     Dim dwrr As OleDbDataReader
-                    dwrr = cmd9.ExecuteReader
-                    While dwrr.Read()
+                    Try
+                        dwrr = cmd9.ExecuteReader
+                        While dwrr.Read()
 
-                    End While
-                    dwrr.Close()
-                    cnPwd.Close()
+                        End While
+                        dwrr.Close()
+                    Finally
+                        cnPwd.Close()
+                    End Try
                 Catch ex As Exception
                     EndProgressBar()
                     MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -319,35 +322,37 @@ Partial Public Class Frm_AutoRun
                         conn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
                     End If
                     conn.Open()
-                    Dim query As String = Nothing
-                    ' gRePeriodType now keeps its bracketed form for the rest of the run, so the
-                    ' gCFDate.Contains check below matches bracketed column names.
-                    gRePeriodType = "[" & gRePeriodType & "]"
-                    query = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
-                    Dim command As OleDbCommand = New OleDbCommand(query, conn)
-                    command.CommandType = CommandType.Text
-                    Dim dr As OleDbDataReader
+                    Try
+                        Dim query As String = Nothing
+                        ' gRePeriodType now keeps its bracketed form for the rest of the run, so the
+                        ' gCFDate.Contains check below matches bracketed column names.
+                        gRePeriodType = "[" & gRePeriodType & "]"
+                        query = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
+                        Dim command As OleDbCommand = New OleDbCommand(query, conn)
+                        command.CommandType = CommandType.Text
+                        Dim dr As OleDbDataReader
 
-                    dr = command.ExecuteReader
-                    ' "None" is always the first choice, ahead of the distinct values.
-                    KF.CBOKeyField.Items.Add("None")
-                    While dr.Read()
-                        ' For date columns, empty values become "" and others are shown as short
-                        ' dates. Values from other columns go in unchanged.
-                        If gCFDate.Contains(gRePeriodType) Then
-                            Dim sNS As String = dr(0).ToString
-                            If sNS = Nothing Or sNS = "" Then
-                                KF.CBOKeyField.Items.Add("")
+                        dr = command.ExecuteReader
+                        ' "None" is always the first choice, ahead of the distinct values.
+                        KF.CBOKeyField.Items.Add("None")
+                        While dr.Read()
+                            ' For date columns, empty values become "" and others are shown as short
+                            ' dates. Values from other columns go in unchanged.
+                            If gCFDate.Contains(gRePeriodType) Then
+                                Dim sNS As String = dr(0).ToString
+                                If sNS = Nothing Or sNS = "" Then
+                                    KF.CBOKeyField.Items.Add("")
+                                Else
+                                    Dim simple As Date = dr(0)
+                                    KF.CBOKeyField.Items.Add(FormatDateTime(simple, DateFormat.ShortDate))
+                                End If
                             Else
-                                Dim simple As Date = dr(0)
-                                simple = FormatDateTime(simple, DateFormat.ShortDate)
-                                KF.CBOKeyField.Items.Add(simple)
+                                KF.CBOKeyField.Items.Add(dr(0).ToString)
                             End If
-                        Else
-                            KF.CBOKeyField.Items.Add(dr(0).ToString)
-                        End If
-                    End While
-                    conn.Close()
+                        End While
+                    Finally
+                        conn.Close()
+                    End Try
                     ' Strata results are loaded only after the key-field list is filled.
                     Call KF.LoadStrataResults()
                     KF.DataGridView1.DoubleBuffered(True)
@@ -407,7 +412,7 @@ Partial Public Class Frm_AutoRun
                         .ShowDialog()
 
                     End With
-
+                    Exit Sub
                 End If
                 If GFName = "Cluster" Then
                     Dim CAna As New Frm_ClusterResult
@@ -548,8 +553,8 @@ Partial Public Class Frm_AutoRun
                             Exit Sub
                         End If
                     Else
-                        ' On a failed bind the rerun status and s are reset here, because Exit Sub
-                        ' skips the reset at the end.
+                        ' On a failed bind the rerun status and s are reset here, and again by the
+                        ' Finally.
                         MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         EndProgressBar()
                         gReReRunStatus = False
@@ -567,11 +572,12 @@ Partial Public Class Frm_AutoRun
             Catch ex As Exception
                 EndProgressBar()
                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Finally
+                ' This runs after both success and the caught error, so the rerun state never survives
+                ' this call.
+                gReReRunStatus = False
+                s = CurrentFilePath
             End Try
-            ' This runs after both success and the caught error, so the rerun state never survives
-            ' this call.
-            gReReRunStatus = False
-            s = CurrentFilePath
         End If
     End Sub
 

@@ -56,11 +56,11 @@ Partial Public Class Frm_AutoRun
                     End Try
 
                     ' VB treats a Nothing string as empty, so an empty condition stays empty.
-                    ' Otherwise " Where " is added unless the substring "where" appears anywhere
-                    ' in the text, in any case. LCase is needed because String.Contains ignores
+                    ' Otherwise " Where " is added unless the text already begins with "where",
+                    ' in any case. LCase is needed because String.StartsWith ignores
                     ' Option Compare Text. Example: "Amount > 100" becomes " Where Amount > 100".
                     If gReActualcond <> Nothing Then
-                        If Not LCase(gReActualcond).Contains("where") Then
+                        If Not LCase(gReActualcond).Trim().StartsWith("where ") Then
                             gReActualcond = " Where " & gReActualcond
                         End If
                     End If
@@ -248,12 +248,15 @@ Partial Public Class Frm_AutoRun
                         SqlQuery = "Select count(*) from [" & Replace(gReRunTaskFileName, "]", "") & "$]"
                         Dim cmd As New OleDb.OleDbCommand(SqlQuery, CustConStr)
                         cmd.CommandType = CommandType.Text
-                        Dim odrCust As OleDbDataReader = cmd.ExecuteReader
-                        While odrCust.Read
+                        Try
+                            Dim odrCust As OleDbDataReader = cmd.ExecuteReader
+                            While odrCust.Read
 
-                        End While
-                        odrCust.Close()
-                        CustConStr.Close()
+                            End While
+                            odrCust.Close()
+                        Finally
+                            CustConStr.Close()
+                        End Try
 
                     Catch ex As Exception
                         EndProgressBar()
@@ -284,45 +287,46 @@ Partial Public Class Frm_AutoRun
                         End If
 
                         CustConStr.Open()
-                        Dim sqlstr4 As String = Nothing
-                        ' gRePeriodType is rewritten in place to its bracketed form with "]"
-                        ' removed. Later code, including the gCFDate lookup below, sees "[Field]"
-                        ' rather than the bare name.
-                        gRePeriodType = "[" & Replace(gRePeriodType, "]", "") & "]"
-                        sqlstr4 = "SELECT distinct " & gRePeriodType & " from [" & Replace(tabname, "]", "") & "] order by " & gRePeriodType & " ASC"
-                        Dim dcmd4 As New OleDb.OleDbCommand(sqlstr4, CustConStr)
-                        dcmd4.CommandType = CommandType.Text
-                        Dim drCust4 As OleDbDataReader = dcmd4.ExecuteReader
-                        '£ Modified on 10-Aug-2016 for Date Formatting.
-                        KA.CBOKeyField.Items.Add("None")
-                        '£ End of Modification on 10-Aug-2016 for Date Formatting.
-                        While drCust4.Read
+                        Try
+                            Dim sqlstr4 As String = Nothing
+                            ' gRePeriodType is rewritten in place to its bracketed form with "]"
+                            ' removed. Later code, including the gCFDate lookup below, sees "[Field]"
+                            ' rather than the bare name.
+                            gRePeriodType = "[" & Replace(gRePeriodType, "]", "") & "]"
+                            sqlstr4 = "SELECT distinct " & gRePeriodType & " from [" & Replace(tabname, "]", "") & "] order by " & gRePeriodType & " ASC"
+                            Dim dcmd4 As New OleDb.OleDbCommand(sqlstr4, CustConStr)
+                            dcmd4.CommandType = CommandType.Text
+                            Dim drCust4 As OleDbDataReader = dcmd4.ExecuteReader
                             '£ Modified on 10-Aug-2016 for Date Formatting.
-                            If gCFDate.Contains(gRePeriodType) = True Then
-                                Dim str As String = drCust4.Item(0).ToString
-                                ' Blank values become empty entries because CDate would throw on
-                                ' an empty string.
-                                If str = Nothing Or str = "" Then
-                                    KA.CBOKeyField.Items.Add("")
-                                Else
-                                    Dim newdate As Date = CDate(drCust4.Item(0))
-                                    ' Round-tripping through a short-date string drops the time
-                                    ' part, using the current culture. The item is added as a
-                                    ' Date, not as text.
-                                    newdate = CDate(FormatDateTime(newdate, DateFormat.ShortDate))
-                                    KA.CBOKeyField.Items.Add(newdate)
-                                End If
-
-                            Else
-                                Dim str As String = drCust4.Item(0).ToString
-                                KA.CBOKeyField.Items.Add(str)
-                            End If
+                            KA.CBOKeyField.Items.Add("None")
                             '£ End of Modification on 10-Aug-2016 for Date Formatting.
-                        End While
+                            While drCust4.Read
+                                '£ Modified on 10-Aug-2016 for Date Formatting.
+                                If gCFDate.Contains(gRePeriodType) = True Then
+                                    Dim str As String = drCust4.Item(0).ToString
+                                    ' Blank values become empty entries because CDate would throw on
+                                    ' an empty string.
+                                    If str = Nothing Or str = "" Then
+                                        KA.CBOKeyField.Items.Add("")
+                                    Else
+                                        Dim newdate As Date = CDate(drCust4.Item(0))
+                                        ' The short-date string of the current culture is listed,
+                                        ' without the time part.
+                                        KA.CBOKeyField.Items.Add(FormatDateTime(newdate, DateFormat.ShortDate))
+                                    End If
+
+                                Else
+                                    Dim str As String = drCust4.Item(0).ToString
+                                    KA.CBOKeyField.Items.Add(str)
+                                End If
+                                '£ End of Modification on 10-Aug-2016 for Date Formatting.
+                            End While
 
 
-                        '£ Close Connection
-                        CustConStr.Close()
+                            '£ Close Connection
+                        Finally
+                            CustConStr.Close()
+                        End Try
                         ' Results are loaded before the modal dialog opens, with double buffering
                         ' on the grid.
                         KA.LoadStrataResults()

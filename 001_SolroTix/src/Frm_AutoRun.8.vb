@@ -26,7 +26,7 @@ Partial Public Class Frm_AutoRun
             End Try
 
 
-            Dim fileLines As String() = XmlStr.Split(vbNewLine)
+            Dim fileLines As String() = XmlStr.Split(New String() {vbCrLf, vbLf, vbCr}, StringSplitOptions.None)
             Dim fileLinesList As List(Of String) = New List(Of String)(fileLines)
 
             ' Walking backwards keeps RemoveAt from shifting the lines that are still to be
@@ -108,8 +108,8 @@ Partial Public Class Frm_AutoRun
                     ' In VB an empty string equals Nothing, so an empty condition gets no prefix.
                     If gReActualcond <> Nothing Then
                         ' For example, "Amount > 100" becomes " Where Amount > 100". A condition
-                        ' containing "where" anywhere, in any case, is left as it is.
-                        If Not LCase(gReActualcond).Contains("where") Then
+                        ' beginning with "where", in any case, is left as it is.
+                        If Not LCase(gReActualcond).Trim().StartsWith("where ") Then
                             gReActualcond = " Where " & gReActualcond
                         End If
                     End If
@@ -301,11 +301,14 @@ Partial Public Class Frm_AutoRun
                         sqlquery = "Select count(*) from [" & gReRunTaskFileName.Replace("]", "") & "$]"
                         Dim selectCommand As New OleDb.OleDbCommand(sqlquery, oleConn)
                         selectCommand.CommandType = CommandType.Text
-                        Dim getdata As OleDb.OleDbDataReader = selectCommand.ExecuteReader
-                        While getdata.Read
-                        End While
-                        getdata.Close()
-                        oleConn.Close()
+                        Try
+                            Dim getdata As OleDb.OleDbDataReader = selectCommand.ExecuteReader
+                            While getdata.Read
+                            End While
+                            getdata.Close()
+                        Finally
+                            oleConn.Close()
+                        End Try
                     Catch ex As Exception
                         EndProgressBar()
                         MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -342,36 +345,38 @@ Partial Public Class Frm_AutoRun
 
 
                         oleConn.Open()
-                        Dim sqlquery As String = Nothing
+                        Try
+                            Dim sqlquery As String = Nothing
 
-                        ' The global is rewritten into bracketed form, so "Vendor" becomes
-                        ' "[Vendor]". The gCFDate check below uses that bracketed name.
-                        gRePeriodType = "[" & gRePeriodType.Replace("]", "") & "]"
-                        sqlquery = "SELECT distinct " & gRePeriodType & " from [" & tabname.Replace("]", "") & "]" & " order by " & gRePeriodType & " ASC"
-                        Dim selectCommand As New OleDb.OleDbCommand(sqlquery, oleConn)
-                        selectCommand.CommandType = CommandType.Text
-                        Dim getdata As OleDb.OleDbDataReader = selectCommand.ExecuteReader
+                            ' The global is rewritten into bracketed form, so "Vendor" becomes
+                            ' "[Vendor]". The gCFDate check below uses that bracketed name.
+                            gRePeriodType = "[" & gRePeriodType.Replace("]", "") & "]"
+                            sqlquery = "SELECT distinct " & gRePeriodType & " from [" & tabname.Replace("]", "") & "]" & " order by " & gRePeriodType & " ASC"
+                            Dim selectCommand As New OleDb.OleDbCommand(sqlquery, oleConn)
+                            selectCommand.CommandType = CommandType.Text
+                            Dim getdata As OleDb.OleDbDataReader = selectCommand.ExecuteReader
 
-                        ' "None" is always the first choice, ahead of the distinct values.
-                        objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add("None")
+                            ' "None" is always the first choice, ahead of the distinct values.
+                            objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add("None")
 
-                        While getdata.Read
-                            If gCFDate.Contains(gRePeriodType) Then
-                                Dim dateConvert As String = getdata(0).ToString
-                                ' Empty dates appear as blank entries. Other values are formatted
-                                ' as short dates in the current culture.
-                                If dateConvert = Nothing Or dateConvert = "" Then
-                                    objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add("")
+                            While getdata.Read
+                                If gCFDate.Contains(gRePeriodType) Then
+                                    Dim dateConvert As String = getdata(0).ToString
+                                    ' Empty dates appear as blank entries. Other values are formatted
+                                    ' as short dates in the current culture.
+                                    If dateConvert = Nothing Or dateConvert = "" Then
+                                        objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add("")
+                                    Else
+                                        Dim RESULT01 = CDate(getdata(0))
+                                        objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(FormatDateTime(RESULT01, DateFormat.ShortDate))
+                                    End If
                                 Else
-                                    Dim RESULT01 = CDate(getdata(0))
-                                    RESULT01 = FormatDateTime(RESULT01, DateFormat.ShortDate)
-                                    objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(RESULT01)
+                                    objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(getdata(0).ToString)
                                 End If
-                            Else
-                                objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(getdata(0).ToString)
-                            End If
-                        End While
-                        oleConn.Close()
+                            End While
+                        Finally
+                            oleConn.Close()
+                        End Try
 
                         objFrmAnaKeyFieldStratisficationResult.LoadStrataResults()
                         objFrmAnaKeyFieldStratisficationResult.DataGridView1.DoubleBuffered(True)
@@ -563,11 +568,10 @@ Partial Public Class Frm_AutoRun
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            ' This reset runs on every way out of the Try, each Exit Sub included.
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-
-        ' This reset runs only when the Try finishes normally or through the outer Catch. Every
-        ' Exit Sub inside the Try skips it.
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
 End Class

@@ -40,10 +40,10 @@ Public Class Frm_ByMultipleValue
 
                 intMatch = 0
 
-                strFullstr = strFindstr.Split(" ")
+                strFullstr = strFindstr.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
 
-                LstCol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                LstRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                LstCol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
+                LstRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 ' Row 1 is never scanned.
                 For RwCnt = 2 To LstRow
 
@@ -176,8 +176,8 @@ Nextvtr:
                         Dim strstr As String = Nothing
                         ' The term is lowercased to match lower() on the column. Single quotes are
                         ' doubled so the term stays inside its SQL string literal, e.g. O'Neil
-                        ' becomes o''neil.
-                        strstr = LCase(strFullstr(intLoopCnt).ToString).Replace("'", "''")
+                        ' becomes o''neil, and [ % _ are put in brackets so they match as themselves.
+                        strstr = LCase(strFullstr(intLoopCnt).ToString).Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
 
                         WhereValCondToAdd &= "("
 

@@ -195,13 +195,13 @@ Public Class Frm_ChangeSignOfValues
                     Dim intWidthCounter As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
                     Dim lngColumn As Long = Globals.ThisAddIn.Application.ActiveCell.Column
                     If intHgtCounter = 1048576 Then
-                        intHgtCounter = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                        intHgtCounter = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                     End If
                     Dim lngRow As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
                     Dim CellHgt As Integer, CellWdt As Integer
                     For CellHgt = 1 To intHgtCounter
                         For CellWdt = 1 To intWidthCounter
-                            If CellHgt = 1 And lngRow = 1 Then
+                            If CellHgt = 1 And lngRow = 1 And intHgtCounter > 1 Then
                                 CellHgt = CellHgt + 1
                                 Dim Cl As Object = Globals.ThisAddIn.Application.Selection.Cells(CellHgt, CellWdt)
                                 Try

@@ -164,17 +164,18 @@ Public Class Frm_MoveNegativeSign
             Dim thiscell As Long = Globals.ThisAddIn.Application.ActiveCell.Column
 
             ' 1048576 is the row count of a worksheet, meaning whole columns were selected. The
-            ' loop is capped at the used range's row count instead.
+            ' loop is capped at the used range's last row instead.
             If k = 1048576 Then
-                k = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                k = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             activerow = Globals.ThisAddIn.Application.ActiveCell.Row
             For r = 1 To k
                 For c = 1 To j
-                    ' Cells(r, c) is relative to the selection. When the selection starts on row
-                    ' 1, the first row is the header, so r moves to 2 to skip it.
-                    If r = 1 And activerow = 1 Then
+                    ' Cells(r, c) is relative to the selection. When a selection of more than one
+                    ' row starts on row 1, the first row is the header, so r moves to 2 to skip it.
+                    ' A selection of row 1 alone is changed as it is.
+                    If r = 1 And activerow = 1 And k > 1 Then
                         r = r + 1
                         Dim n = Globals.ThisAddIn.Application.Selection.Cells(r, c)
                         Try

@@ -336,9 +336,9 @@ Public Class Frm_RemoveLeadingSpaces
             plastrow = Globals.ThisAddIn.Application.Selection.Rows.Count()
             plastcol = Globals.ThisAddIn.Application.Selection.Columns.Count()
             ' 1048576 is the sheet's row count, so a whole-column selection is cut down to the
-            ' used range's row count.
+            ' used range's last row.
             If plastrow = 1048576 Then
-                plastrow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count()
+                plastrow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count() - 1
             End If
             Dim rowcounter, firstrowcounter As Integer
             firstrowcounter = Globals.ThisAddIn.Application.ActiveCell.Row
@@ -346,9 +346,10 @@ Public Class Frm_RemoveLeadingSpaces
                 For columnCounter = 1 To plastcol
                     Dim cellrangevalue, cellValueResult As Object
                     Dim roundoffrangevalue As String
-                    ' When the selection starts in row 1, that row is treated as the header and
-                    ' skipped. Rows 2 to plastrow are then processed.
-                    If rowcounter = 1 And firstrowcounter = 1 Then
+                    ' When a selection of more than one row starts in row 1, that row is treated
+                    ' as the header and skipped. Rows 2 to plastrow are then processed. A selection
+                    ' of row 1 alone is cleaned as it is.
+                    If rowcounter = 1 And firstrowcounter = 1 And plastrow > 1 Then
                         rowcounter = rowcounter + 1
                         cellrangevalue = Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter)
                         cellValueResult = Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter)

@@ -112,9 +112,8 @@ Public Class Frm_RerunTasks
 
     ''' <summary>
     ''' Rebuilds the task's global parameters from the double-clicked row, checks that its workbook
-    ''' and sheet can be opened, then opens the result for that function name. An Exit Sub inside
-    ''' the Try skips the closing reset, so only the generic path and the catch set s back to
-    ''' CurrentFilePath.
+    ''' and sheet can be opened, then opens the result for that function name. The Finally sets s
+    ''' back to CurrentFilePath on every exit.
     ''' </summary>
     Private Sub DGVResults_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVResults.CellDoubleClick
         STartProgressBar()
@@ -148,11 +147,11 @@ Public Class Frm_RerunTasks
             Catch ex_71 As Exception
             End Try
 
-            ' The condition is stored without its keyword. " Where " is added unless "where"
-            ' already appears anywhere in the text, in any case. For example, [Amt] > 100 becomes
+            ' The condition is stored without its keyword. " Where " is added unless the text
+            ' already begins with "where", in any case. For example, [Amt] > 100 becomes
             ' " Where [Amt] > 100".
             If gReActualcond <> Nothing Then
-                If LCase(gReActualcond).Contains("where") = False Then
+                If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If
@@ -337,11 +336,9 @@ Public Class Frm_RerunTasks
                             frm.CBOKeyField.Items.Add("")
                         Else
                             Dim dateFromString As DateTime = drr13(0)
-                            ' FormatDateTime returns a string, and assigning it back to a DateTime
-                            ' parses it again. The time of day is dropped, and the combo gets a
-                            ' date-only DateTime.
-                            dateFromString = FormatDateTime(dateFromString, DateFormat.ShortDate)
-                            frm.CBOKeyField.Items.Add(dateFromString)
+                            ' FormatDateTime returns a string, which the combo lists: the date
+                            ' without its time of day.
+                            frm.CBOKeyField.Items.Add(FormatDateTime(dateFromString, DateFormat.ShortDate))
                         End If
                     Else
                         frm.CBOKeyField.Items.Add(drr13(0).ToString())
@@ -513,10 +510,10 @@ Public Class Frm_RerunTasks
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        Finally
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
     ''' <summary>
     ''' Builds group-by select items from a comma list; empty entries are skipped. For example,
@@ -618,9 +615,9 @@ Public Class Frm_RerunTasks
             Catch ex_71 As Exception
             End Try
 
-            ' Same rule as for double-click: " Where " is added unless "where" already appears.
+            ' Same rule as for double-click: " Where " is added unless the text begins with "where".
             If gReActualcond <> Nothing Then
-                If LCase(gReActualcond).Contains("where") = False Then
+                If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If
@@ -776,9 +773,8 @@ Public Class Frm_RerunTasks
                             frm.CBOKeyField.Items.Add("")
                         Else
                             Dim dateFromString As DateTime = drr13(0)
-                            ' Going back through a string drops the time of day.
-                            dateFromString = FormatDateTime(dateFromString, DateFormat.ShortDate)
-                            frm.CBOKeyField.Items.Add(dateFromString)
+                            ' The short-date string is listed, without the time of day.
+                            frm.CBOKeyField.Items.Add(FormatDateTime(dateFromString, DateFormat.ShortDate))
                         End If
                     Else
                         frm.CBOKeyField.Items.Add(drr13(0).ToString())
@@ -942,10 +938,10 @@ Public Class Frm_RerunTasks
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        Finally
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
 
 End Class

@@ -118,6 +118,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
         Dim mytooltip = New ToolTip()
         Dim msg As String = ""
         mytooltip.SetToolTip(Panel1, msg)
+        mytooltip.Dispose()
 
     End Sub
 
@@ -252,6 +253,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                     con.Close()
                 Catch ex As Exception
                     Console.WriteLine(ex.Message)
+                Finally
+                    con.Dispose()
                 End Try
 
             Else
@@ -397,6 +400,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 con.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                con.Dispose()
             End Try
 
         ElseIf TCAATPro_SearchBtn = "True" Then
@@ -446,6 +451,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 con.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                con.Dispose()
             End Try
 
         Else

@@ -39,7 +39,8 @@ Partial Public Class Frm_eCAAT_NewRerun
             ' These indexes follow the column order of the SELECT in LoadResultsInformation, where
             ' 4 to 17 and 19 to 21 are the re-run parameters and 18 is File Path. Reordering that
             ' query changes which columns are hidden. If the load left the grid with no columns,
-            ' the first line here throws and the catch skips the date format too.
+            ' the first line here throws; the catch skips the date format too, shows a message
+            ' and hides the rerun button.
             Dgv_AutoRun.Columns(4).Visible = False
             Dgv_AutoRun.Columns(5).Visible = False
             Dgv_AutoRun.Columns(6).Visible = False
@@ -63,7 +64,8 @@ Partial Public Class Frm_eCAAT_NewRerun
             Dgv_AutoRun.Columns(3).DefaultCellStyle.Format = "dd'-'MMMM'-'yyyy"
 
         Catch ex As Exception
-
+            Btn_Rerun.Visible = False
+            System.Windows.Forms.MessageBox.Show("Unable to load the rerun results: " & ex.Message)
         End Try
 
 
@@ -116,9 +118,8 @@ Partial Public Class Frm_eCAAT_NewRerun
     End Sub
 
     ''' <summary>
-    ''' Fills the unbound grid row by row. Values are copied into a String array, so a NULL field
-    ''' cannot be converted. The catch then ends the loop, and the rows added so far stay in the
-    ''' grid.
+    ''' Fills the unbound grid row by row. Values are copied into an Object array, so a NULL field
+    ''' stays DBNull and shows as an empty cell.
     ''' </summary>
     Sub LoadResultsInformation_WithOutError()
         Dim Grid_Qry As String
@@ -160,7 +161,7 @@ Partial Public Class Frm_eCAAT_NewRerun
         Dim Qry As String
         ' Holds 22 entries, indexes 0 to 21, one per selected field. The array is reused for every
         ' row.
-        Dim QryArr(21) As String
+        Dim QryArr(21) As Object
         Dim Cmd As OleDbCommand = New OleDbCommand
         Dim Dr As OleDbDataReader
 
@@ -205,6 +206,8 @@ Partial Public Class Frm_eCAAT_NewRerun
         Catch Ex As Exception
             Console.WriteLine(Ex.Message)
         Finally
+            If Dr IsNot Nothing Then Dr.Close()
+            Cn4.Close()
         End Try
     End Sub
 
@@ -420,7 +423,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
         Dim Cn4 As OleDbConnection
         Dim Qry As String
-        Dim QryArr(21) As String
+        Dim QryArr(21) As Object
         Dim Cmd As OleDbCommand = New OleDbCommand
         Dim Dr As OleDbDataReader
 
@@ -464,6 +467,8 @@ Partial Public Class Frm_eCAAT_NewRerun
         Catch Ex As Exception
             Console.WriteLine(Ex.Message)
         Finally
+            If Dr IsNot Nothing Then Dr.Close()
+            Cn4.Close()
         End Try
 
     End Sub

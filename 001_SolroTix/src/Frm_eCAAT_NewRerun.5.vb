@@ -17,6 +17,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             Dim tmprecol As Single = e.ColumnIndex
             ' RowIndex is -1 for the header row, which holds no task.
             If tmprerow = -1 Then
+                EndProgressBar()
                 Return
             Else
                 ' Cell positions are the grid's column contract: 1 task name, 4 and 5 fields, 6 to
@@ -44,11 +45,11 @@ Partial Public Class Frm_eCAAT_NewRerun
 
 
                 ' In VB a String compared with Nothing counts as empty, so both a null and an
-                ' empty condition skip this block. Any occurrence of "where", in any case, counts
-                ' as already prefixed; otherwise "Amount > 100" becomes " Where Amount > 100",
+                ' empty condition skip this block. A condition beginning with "where", in any case,
+                ' counts as already prefixed; otherwise "Amount > 100" becomes " Where Amount > 100",
                 ' ready to follow a FROM clause.
                 If gReActualcond <> Nothing Then
-                    If LCase(gReActualcond).Contains("where") = False Then
+                    If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                         gReActualcond = " Where " + gReActualcond
                     End If
                 End If
@@ -237,6 +238,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
                 'Check the Excel File and Existance of Sheet At Reading Time
 
+                Dim Con As System.Data.OleDb.OleDbConnection = Nothing
                 Try
                     ' This block only probes the workbook: opening the connection fails when the
                     ' file is missing and the count query fails when the sheet is absent, giving
@@ -244,7 +246,6 @@ Partial Public Class Frm_eCAAT_NewRerun
                     Dim Cmd As System.Data.OleDb.OleDbCommand = Nothing
                     Dim Da As System.Data.OleDb.OleDbDataAdapter = Nothing
                     Dim dst As New DataSet
-                    Dim Con As System.Data.OleDb.OleDbConnection
                     ' HDR=YES makes the first sheet row the column names, so the field names
                     ' stored in the task must match that header text.
                     Con = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + gReRunTaskFilePath + ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -272,6 +273,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     Con.Close()
 
                 Catch exm As Exception
+                    If Con IsNot Nothing Then Con.Close()
 
                     EndProgressBar()
                     MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -304,42 +306,44 @@ Partial Public Class Frm_eCAAT_NewRerun
                         cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + GlobalVariable1.s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
                     End If
                     cn.Open()
-                    Dim Quy As String = Nothing
-                    ' This rewrites the global itself, so anything reading gRePeriodType later in
-                    ' this run sees the bracketed name.
-                    gRePeriodType = "[" + gRePeriodType + "]"
-                    Quy = "SELECT distinct " & gRePeriodType & " from [" + GlobalVariable1.tabname + "] order by " & gRePeriodType & " ASC"
+                    Try
+                        Dim Quy As String = Nothing
+                        ' This rewrites the global itself, so anything reading gRePeriodType later in
+                        ' this run sees the bracketed name.
+                        gRePeriodType = "[" + gRePeriodType + "]"
+                        Quy = "SELECT distinct " & gRePeriodType & " from [" + GlobalVariable1.tabname + "] order by " & gRePeriodType & " ASC"
 
-                    Dim cmd As New OleDb.OleDbCommand(Quy, cn)
-                    cmd.CommandType = CommandType.Text
-                    Dim dr As OleDb.OleDbDataReader
+                        Dim cmd As New OleDb.OleDbCommand(Quy, cn)
+                        cmd.CommandType = CommandType.Text
+                        Dim dr As OleDb.OleDbDataReader
 
-                    dr = cmd.ExecuteReader()
+                        dr = cmd.ExecuteReader()
 
-                    ' "None" is always item 0, ahead of the distinct values.
-                    StratisficationResult.CBOKeyField.Items.Add("None")
+                        ' "None" is always item 0, ahead of the distinct values.
+                        StratisficationResult.CBOKeyField.Items.Add("None")
 
-                    While (dr.Read() = True)
-                        ' gRePeriodType was bracketed two lines up, so this match only succeeds
-                        ' when gCFDate holds the column name in its bracketed form, e.g.
-                        ' "[InvDate]".
-                        If GlobalVariable1.gCFDate.Contains(gRePeriodType) Then
-                            Dim tempVal2 As String = dr.Item(0).ToString
-                            If tempVal2 = Nothing Or tempVal2 = "" Then
-                                StratisficationResult.CBOKeyField.Items.Add("")
+                        While (dr.Read() = True)
+                            ' gRePeriodType was bracketed two lines up, so this match only succeeds
+                            ' when gCFDate holds the column name in its bracketed form, e.g.
+                            ' "[InvDate]".
+                            If GlobalVariable1.gCFDate.Contains(gRePeriodType) Then
+                                Dim tempVal2 As String = dr.Item(0).ToString
+                                If tempVal2 = Nothing Or tempVal2 = "" Then
+                                    StratisficationResult.CBOKeyField.Items.Add("")
+                                Else
+                                    ' The short date string is listed, so values differing only in
+                                    ' time show the same date.
+                                    Dim d2 As Date = CType(dr.Item(0), DateTime)
+                                    StratisficationResult.CBOKeyField.Items.Add(FormatDateTime(d2, DateFormat.ShortDate))
+
+                                End If
                             Else
-                                ' Round-tripping through the short date string drops the time
-                                ' part, so values differing only in time show the same date.
-                                Dim d2 As Date = CType(dr.Item(0), DateTime)
-                                d2 = FormatDateTime(d2, DateFormat.ShortDate)
-                                StratisficationResult.CBOKeyField.Items.Add(d2)
-
+                                StratisficationResult.CBOKeyField.Items.Add(dr.Item(0).ToString)
                             End If
-                        Else
-                            StratisficationResult.CBOKeyField.Items.Add(dr.Item(0).ToString)
-                        End If
-                    End While
-                    cn.Close()
+                        End While
+                    Finally
+                        cn.Close()
+                    End Try
                     StratisficationResult.LoadStrataResults()
                     StratisficationResult.DataGridView1.DoubleBuffered(True)
                     StratisficationResult.ShowDialog()
@@ -493,9 +497,10 @@ Partial Public Class Frm_eCAAT_NewRerun
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            GlobalVariable1.gReReRunStatus = False
+            GlobalVariable1.s = CurrentFilePath
         End Try
-        GlobalVariable1.gReReRunStatus = False
-        GlobalVariable1.s = CurrentFilePath
     End Sub
 
     ''' <summary>

@@ -104,9 +104,9 @@ Partial Public Class Frm_eCAAT_NewRerun
 
             ' Conditions are stored without the keyword, so one is added. For example, "Amount >
             ' 100" becomes " Where Amount > 100". LCase makes the check case-insensitive, and a
-            ' condition holding "where" anywhere, even inside a field name, is left unchanged.
+            ' condition that already begins with "where" is left unchanged.
             If gReActualcond <> Nothing Then
-                If LCase(gReActualcond).Contains("where") = False Then
+                If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If
@@ -302,13 +302,16 @@ Partial Public Class Frm_eCAAT_NewRerun
                 sqlReReRun = "Select count(*) from [" & gReRunTaskFileName & "$" & "]"
                 Dim cmd As OleDbCommand = New OleDbCommand(sqlReReRun, cnReReRunfile)
                 cmd.CommandType = CommandType.Text
-                Dim dr As OleDbDataReader = cmd.ExecuteReader()
-                'Loop on recordset
-                While dr.Read()
+                Try
+                    Dim dr As OleDbDataReader = cmd.ExecuteReader()
+                    'Loop on recordset
+                    While dr.Read()
 
-                End While
-                dr.Close()
-                cnReReRunfile.Close()
+                    End While
+                    dr.Close()
+                Finally
+                    cnReReRunfile.Close()
+                End Try
 
             Catch ex As Exception
                 EndProgressBar()
@@ -347,49 +350,52 @@ Partial Public Class Frm_eCAAT_NewRerun
 
                     End If
                     cn2.Open()
-                    Qry2 = Nothing
+                    Try
+                        Qry2 = Nothing
 
 
-                    ' The column name is bracketed so names with spaces work in the query. The
-                    ' bracketed form is also what the gCFDate lookup below compares.
-                    gRePeriodType = "[" & gRePeriodType & "]"
-                    Qry2 = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
+                        ' The column name is bracketed so names with spaces work in the query. The
+                        ' bracketed form is also what the gCFDate lookup below compares.
+                        gRePeriodType = "[" & gRePeriodType & "]"
+                        Qry2 = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
 
 
-                    'Execute query
-                    Dim cmd_2 As OleDbCommand = New OleDbCommand(Qry2, cn2)
-                    cmd_2.CommandType = CommandType.Text
-                    Dim dr_2 As OleDbDataReader = cmd_2.ExecuteReader()
-                    'Loop on recordset
+                        'Execute query
+                        Dim cmd_2 As OleDbCommand = New OleDbCommand(Qry2, cn2)
+                        cmd_2.CommandType = CommandType.Text
+                        Dim dr_2 As OleDbDataReader = cmd_2.ExecuteReader()
+                        'Loop on recordset
 
-                    fFrmSKeyfieldResult.CBOKeyField.Items.Add("None")
+                        fFrmSKeyfieldResult.CBOKeyField.Items.Add("None")
 
-                    While dr_2.Read()
+                        While dr_2.Read()
 
-                        If gCFDate.Contains(gRePeriodType) Then
-                            Dim StrDate As String = dr_2.Item(0).ToString
-                            ' Empty date values still add an entry, so the list keeps one item per
-                            ' distinct value.
-                            If StrDate = Nothing Or StrDate = "" Then
-                                fFrmSKeyfieldResult.CBOKeyField.Items.Add("")
+                            If gCFDate.Contains(gRePeriodType) Then
+                                Dim StrDate As String = dr_2.Item(0).ToString
+                                ' Empty date values still add an entry, so the list keeps one item per
+                                ' distinct value.
+                                If StrDate = Nothing Or StrDate = "" Then
+                                    fFrmSKeyfieldResult.CBOKeyField.Items.Add("")
+
+                                Else
+
+                                    ' Date values are listed in short date form rather than the
+                                    ' provider's full date and time.
+                                    Dim dtDate As Date = dr_2.Item(0)
+                                    Dim strShortDate As String = FormatDateTime(dtDate, DateFormat.ShortDate)
+                                    fFrmSKeyfieldResult.CBOKeyField.Items.Add(strShortDate)
+
+                                End If
 
                             Else
-
-                                ' Date values are listed in short date form rather than the
-                                ' provider's full date and time.
-                                Dim dtDate As Date = dr_2.Item(0)
-                                dtDate = FormatDateTime(dtDate, DateFormat.ShortDate)
-                                fFrmSKeyfieldResult.CBOKeyField.Items.Add(dtDate)
+                                fFrmSKeyfieldResult.CBOKeyField.Items.Add(dr_2.Item(0).ToString)
 
                             End If
+                        End While
 
-                        Else
-                            fFrmSKeyfieldResult.CBOKeyField.Items.Add(dr_2.Item(0).ToString)
-
-                        End If
-                    End While
-
-                    cn2.Close()
+                    Finally
+                        cn2.Close()
+                    End Try
                     fFrmSKeyfieldResult.LoadStrataResults()
                     fFrmSKeyfieldResult.DataGridView1.DoubleBuffered(True)
                     fFrmSKeyfieldResult.ShowDialog()
@@ -450,6 +456,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
                         Frm_Cluster_result.ShowDialog()
                     End With
+                    Exit Sub
 
                 Case "Cluster"
                     Dim Frm_Cluster_result As New Frm_ClusterResult
@@ -566,11 +573,12 @@ Partial Public Class Frm_eCAAT_NewRerun
             EndProgressBar()
 
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            ' Clears the rerun flag and restores the shared file path, including after the general
+            ' error.
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-        ' Clears the rerun flag and restores the shared file path, including after the general
-        ' error.
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
     Private Sub Dgv_Sch_AutoRun_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Dgv_Sch_AutoRun.CellContentClick
         ' The current cell must be a check-box cell, since any other cell type makes this cast
@@ -620,7 +628,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     End Try
 
                     If gReActualcond <> Nothing Then
-                        If Not LCase(gReActualcond).Contains("where") Then
+                        If Not LCase(gReActualcond).Trim().StartsWith("where ") Then
                             gReActualcond = " Where " & gReActualcond
                         End If
                     End If
@@ -781,12 +789,15 @@ Partial Public Class Frm_eCAAT_NewRerun
                         SqlQuery = "Select count(*) from [" & Replace(gReRunTaskFileName, "]", "") & "$]"
                         Dim cmd As New OleDb.OleDbCommand(SqlQuery, CustConStr)
                         cmd.CommandType = CommandType.Text
-                        Dim odrCust As OleDbDataReader = cmd.ExecuteReader
-                        While odrCust.Read
+                        Try
+                            Dim odrCust As OleDbDataReader = cmd.ExecuteReader
+                            While odrCust.Read
 
-                        End While
-                        odrCust.Close()
-                        CustConStr.Close()
+                            End While
+                            odrCust.Close()
+                        Finally
+                            CustConStr.Close()
+                        End Try
 
                     Catch ex As Exception
                         EndProgressBar()
@@ -811,31 +822,33 @@ Partial Public Class Frm_eCAAT_NewRerun
                         End If
 
                         CustConStr.Open()
-                        Dim sqlstr4 As String = Nothing
-                        gRePeriodType = "[" & Replace(gRePeriodType, "]", "") & "]"
-                        sqlstr4 = "SELECT distinct " & gRePeriodType & " from [" & Replace(tabname, "]", "") & "] order by " & gRePeriodType & " ASC"
-                        Dim dcmd4 As New OleDb.OleDbCommand(sqlstr4, CustConStr)
-                        dcmd4.CommandType = CommandType.Text
-                        Dim drCust4 As OleDbDataReader = dcmd4.ExecuteReader
-                        KA.CBOKeyField.Items.Add("None")
-                        While drCust4.Read
-                            If gCFDate.Contains(gRePeriodType) = True Then
-                                Dim str As String = drCust4.Item(0).ToString
-                                If str = Nothing Or str = "" Then
-                                    KA.CBOKeyField.Items.Add("")
+                        Try
+                            Dim sqlstr4 As String = Nothing
+                            gRePeriodType = "[" & Replace(gRePeriodType, "]", "") & "]"
+                            sqlstr4 = "SELECT distinct " & gRePeriodType & " from [" & Replace(tabname, "]", "") & "] order by " & gRePeriodType & " ASC"
+                            Dim dcmd4 As New OleDb.OleDbCommand(sqlstr4, CustConStr)
+                            dcmd4.CommandType = CommandType.Text
+                            Dim drCust4 As OleDbDataReader = dcmd4.ExecuteReader
+                            KA.CBOKeyField.Items.Add("None")
+                            While drCust4.Read
+                                If gCFDate.Contains(gRePeriodType) = True Then
+                                    Dim str As String = drCust4.Item(0).ToString
+                                    If str = Nothing Or str = "" Then
+                                        KA.CBOKeyField.Items.Add("")
+                                    Else
+                                        Dim newdate As Date = CDate(drCust4.Item(0))
+                                        KA.CBOKeyField.Items.Add(FormatDateTime(newdate, DateFormat.ShortDate))
+                                    End If
+
                                 Else
-                                    Dim newdate As Date = CDate(drCust4.Item(0))
-                                    newdate = CDate(FormatDateTime(newdate, DateFormat.ShortDate))
-                                    KA.CBOKeyField.Items.Add(newdate)
+                                    Dim str As String = drCust4.Item(0).ToString
+                                    KA.CBOKeyField.Items.Add(str)
                                 End If
+                            End While
 
-                            Else
-                                Dim str As String = drCust4.Item(0).ToString
-                                KA.CBOKeyField.Items.Add(str)
-                            End If
-                        End While
-
-                        CustConStr.Close()
+                        Finally
+                            CustConStr.Close()
+                        End Try
                         KA.LoadStrataResults()
 
                         ExtensionMethods.ExtensionMethods.DoubleBuffered(KA.DataGridView1, True)

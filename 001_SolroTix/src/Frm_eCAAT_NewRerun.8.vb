@@ -24,7 +24,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 End If
             Catch ex As Exception
             End Try
-            Dim lines() As String = XmlStr.Split(Environment.NewLine)
+            Dim lines() As String = XmlStr.Split(New String() {vbCrLf, vbLf, vbCr}, StringSplitOptions.None)
             Dim list As List(Of String) = New List(Of String)(lines)
             ' The loop walks backwards so that RemoveAt does not shift lines that have not been
             ' checked yet.
@@ -89,11 +89,11 @@ Partial Public Class Frm_eCAAT_NewRerun
             Catch ex As Exception
 
             End Try
-            ' A stored condition without the word "where" gets the keyword added in front, so
-            ' "[Amount] > 100" becomes " Where [Amount] > 100". LCase is needed because
-            ' String.Contains compares ordinally, whatever Option Compare says.
+            ' A stored condition that does not begin with "where" gets the keyword added in front,
+            ' so "[Amount] > 100" becomes " Where [Amount] > 100". LCase is needed because
+            ' String.StartsWith compares by culture and case, whatever Option Compare says.
             If gReActualcond <> Nothing Then
-                If LCase(gReActualcond).Contains("where") = False Then
+                If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If
@@ -273,12 +273,15 @@ Partial Public Class Frm_eCAAT_NewRerun
                 Dim cmd1 As OleDbCommand = New OleDbCommand(sheetname, oleConn)
                 cmd1.CommandType = CommandType.Text
 
-                Dim dr As OleDbDataReader = cmd1.ExecuteReader()
-                While dr.Read()
-                End While
+                Try
+                    Dim dr As OleDbDataReader = cmd1.ExecuteReader()
+                    While dr.Read()
+                    End While
 
-                dr.Close()
-                oleConn.Close()
+                    dr.Close()
+                Finally
+                    oleConn.Close()
+                End Try
             Catch ex As Exception
                 EndProgressBar()
                 MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -290,9 +293,8 @@ Partial Public Class Frm_eCAAT_NewRerun
             tabname = gReRunTaskFileName & "$"
             LoadGlobalVariables_ReRunTask()
 
-            ' Each named branch below opens its own result form and leaves with Exit Sub. That
-            ' skips the reset of gReReRunStatus and s at the end of this method, so only the
-            ' generic FrmNavigate path and the error path restore them.
+            ' Each named branch below opens its own result form and leaves with Exit Sub; the
+            ' Finally restores gReReRunStatus and s.
             If GFName = "SKeyfield" Then
                 Dim frm1 As New FrmAnaKeyFieldStratisficationResult
                 frm1.LabelIndex.Text = gRePeriodType
@@ -309,41 +311,43 @@ Partial Public Class Frm_eCAAT_NewRerun
                 End If
 
                 conn.Open()
-                Dim sql As String = Nothing
-                ' The brackets are written back into the global gRePeriodType, so everything after
-                ' this line, including the gCFDate check below, sees the bracketed name. gCFDate
-                ' must therefore hold bracketed names for date formatting to apply.
-                gRePeriodType = "[" & gRePeriodType & "]"
-                sql = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
-                Dim command As OleDbCommand
-                command = New OleDbCommand(sql, conn)
-                command.CommandType = CommandType.Text
-                Dim reader As OleDbDataReader = command.ExecuteReader()
-                ' "None" is always the first entry, ahead of the distinct values sorted ascending.
-                frm1.CBOKeyField.Items.Add("None")
-                While reader.Read
+                Try
+                    Dim sql As String = Nothing
+                    ' The brackets are written back into the global gRePeriodType, so everything after
+                    ' this line, including the gCFDate check below, sees the bracketed name. gCFDate
+                    ' must therefore hold bracketed names for date formatting to apply.
+                    gRePeriodType = "[" & gRePeriodType & "]"
+                    sql = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
+                    Dim command As OleDbCommand
+                    command = New OleDbCommand(sql, conn)
+                    command.CommandType = CommandType.Text
+                    Dim reader As OleDbDataReader = command.ExecuteReader()
+                    ' "None" is always the first entry, ahead of the distinct values sorted ascending.
+                    frm1.CBOKeyField.Items.Add("None")
+                    While reader.Read
 
-                    If gCFDate.Contains(gRePeriodType) = True Then
-                        Dim x As String = reader(0).ToString()
-                        ' Blank date cells are kept as an empty entry so that the list still shows
-                        ' every distinct value.
-                        If x = Nothing Or x = "" Then
-                            frm1.CBOKeyField.Items.Add("")
+                        If gCFDate.Contains(gRePeriodType) = True Then
+                            Dim x As String = reader(0).ToString()
+                            ' Blank date cells are kept as an empty entry so that the list still shows
+                            ' every distinct value.
+                            If x = Nothing Or x = "" Then
+                                frm1.CBOKeyField.Items.Add("")
 
+                            Else
+                                Dim result As Date = CDate(reader(0))
+
+                                ' FormatDateTime returns a string, and the list shows that short
+                                ' date string, so only the date part survives.
+                                frm1.CBOKeyField.Items.Add(FormatDateTime(result, DateFormat.ShortDate))
+                            End If
                         Else
-                            Dim result As Date = CDate(reader(0))
-
-                            ' FormatDateTime returns a string, which is converted back to Date
-                            ' here, so only the date part survives.
-                            result = FormatDateTime(result, DateFormat.ShortDate)
-                            frm1.CBOKeyField.Items.Add(result)
+                            frm1.CBOKeyField.Items.Add(reader(0).ToString())
                         End If
-                    Else
-                        frm1.CBOKeyField.Items.Add(reader(0).ToString())
-                    End If
 
-                End While
-                conn.Close()
+                    End While
+                Finally
+                    conn.Close()
+                End Try
 
                 frm1.LoadStrataResults()
                 frm1.DataGridView1.DoubleBuffered(True)
@@ -494,11 +498,12 @@ Partial Public Class Frm_eCAAT_NewRerun
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            ' Runs on every exit, including each Exit Sub and the Catch, so the rerun flag and the
+            ' external file path are always restored.
+            gReReRunStatus = False
+            s = CurrentFilePath     'To retain external file path connection through globle variable
         End Try
-        ' This is also reached after the Catch, so the rerun flag and the external file path are
-        ' restored when a step throws.
-        gReReRunStatus = False
-        s = CurrentFilePath     'To retain external file path connection through globle variable
     End Sub
 
     ''' <summary>

@@ -21,9 +21,14 @@ Partial Public Class Frm_forPivotColumns
             ResultShtName = "PivotColumns"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ' If "PivotColumns" is taken, the name gets the current second (0-59) as a suffix. If
-            ' that name is taken too, the exception leaves this method.
-            ResultShtName = "PivotColumns" & "_" & Now.Second
+            ' If "PivotColumns" is taken, the name gets the current second as a suffix. While that
+            ' name is taken too, the suffix is raised by one.
+            Dim nameSuffix As Integer = Now.Second
+            ResultShtName = "PivotColumns" & "_" & nameSuffix
+            Do While SheetExists(ResultShtName)
+                nameSuffix += 1
+                ResultShtName = "PivotColumns" & "_" & nameSuffix
+            Loop
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
 
@@ -74,7 +79,7 @@ Partial Public Class Frm_forPivotColumns
                 HeaderString = Nothing
                 HeaderString = cb_TransposeColumn.CheckedItems(icount).ToString
                 HeaderString = "Total Sum of " & HeaderString
-                Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas,
+                Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas,
                 SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                 c = Globals.ThisAddIn.Application.Selection.Address()
                 c = REMOVEALPHA(c)
@@ -165,12 +170,11 @@ Partial Public Class Frm_forPivotColumns
                     Dim HeaderString As String
                     HeaderString = Nothing
                     HeaderString = cb_TransposeColumn.CheckedItems(i).ToString
-                    ' With xlPart, "Sum of X" would also match "Total Sum of X" or any header that
-                    ' merely contains it. The total columns are already deleted above, so this
-                    ' search lands on the item's own header. Every Find here needs a match,
-                    ' because Find returns Nothing otherwise and the Select call then throws.
+                    ' The whole cell must match, so "Sum of X" finds the item's own header, not
+                    ' "Sum of Net X" or "Total Sum of X". Every Find here needs a match, because
+                    ' Find returns Nothing otherwise and the Select call then throws.
                     HeaderString = "Sum of " & HeaderString
-                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas,
+                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas,
                     SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                     Dim Start As String
@@ -195,7 +199,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim HeaderString As String
                     HeaderString = cb_TransposeColumn.CheckedItems(countS).ToString
                     HeaderString = "Sum of " & HeaderString
-                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas,
+                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas,
                                SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim add As String
                     add = Nothing
@@ -207,7 +211,7 @@ Partial Public Class Frm_forPivotColumns
                     Globals.ThisAddIn.Application.Range("A1").Select()
                     ' The insert above pushed this header one column right, so it is found again,
                     ' and the sparkline source starts at its new column.
-                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas,
+                    Globals.ThisAddIn.Application.Cells.Find(What:="" & HeaderString & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas,
                         SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                     Dim TransposeFieldHead As String
@@ -218,6 +222,11 @@ Partial Public Class Frm_forPivotColumns
                     Dim endPoint As String
                     endPoint = Nothing
                     endPoint = Ary_Header(countS)
+                    ' Entry countS was captured before the countS earlier inserts, so it is moved
+                    ' right by that many columns. The last entry already matches the final layout.
+                    If countS < cb_TransposeColumn.CheckedItems.Count - 1 Then
+                        endPoint = Split(Globals.ThisAddIn.Application.ActiveSheet.Range(endPoint & "1").Offset(0, countS).Address, "$", -1, CompareMethod.Text)(1)
+                    End If
                     If rb_Lines.Checked = True Then
                         ' Rows 1 and 2 are left out. Row 2 takes the "_Sparklines" label below and
                         ' becomes the header row once row 1 is deleted after the loop.
@@ -269,7 +278,11 @@ Partial Public Class Frm_forPivotColumns
                     ResultShtName1 = ResultShtName & "_Chart"
                     Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName1
                 Catch ex As Exception
-                    ResultShtName1 = ResultShtName & "_Chart" & Now.Second
+                    Dim chartSuffix As Integer = Now.Second
+                    Do While SheetExists(ResultShtName & "_Chart" & chartSuffix)
+                        chartSuffix += 1
+                    Loop
+                    ResultShtName1 = ResultShtName & "_Chart" & chartSuffix
                     Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName1
                 End Try
                 Globals.ThisAddIn.Application.Worksheets(ResultShtName1).Activate()
@@ -358,9 +371,12 @@ Partial Public Class Frm_forPivotColumns
         Globals.ThisAddIn.Application.ActiveSheet.Tab.ColorIndex = 33
         Globals.ThisAddIn.Application.Cells.Select()
         Globals.ThisAddIn.Application.Cells.EntireColumn.AutoFit()
-        ' In the single-item case, column B holds the sparklines, whose cells contain no text, so
-        ' the AutoFit above would narrow it. The width is therefore set again.
-        Globals.ThisAddIn.Application.Columns("B:B").ColumnWidth = 13
+        ' With sparklines, column B holds the (first item's) sparklines, whose cells contain no
+        ' text, so the AutoFit above would narrow it. The width is therefore set again. With a
+        ' chart, B holds data and keeps its AutoFit width.
+        If rb_SparkLine.Checked = True Then
+            Globals.ThisAddIn.Application.Columns("B:B").ColumnWidth = 13
+        End If
 
         Globals.ThisAddIn.Application.Range("A1").Select()
     End Sub

@@ -36,11 +36,11 @@ Partial Public Class Frm_forPivotColumns
                 Dim temp1 As String = Nothing
                 temp1 = Ary_TotColumns(i).ToString
 
-                ' This searches the whole sheet for the header text as a partial, case-insensitive
+                ' This searches the whole sheet for the header text as a whole-cell, case-insensitive
                 ' match and takes the first hit after the active cell. If nothing matches, Find
                 ' returns Nothing and Select throws. The outer Catch then ends the whole run
                 ' silently, with no columns removed and no save.
-                Globals.ThisAddIn.Application.Cells.Find(What:=temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                Globals.ThisAddIn.Application.Cells.Find(What:=temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                 Dim sel1 As String = Nothing
                 sel1 = Globals.ThisAddIn.Application.Selection.Address
@@ -102,9 +102,9 @@ Partial Public Class Frm_forPivotColumns
 
                 Try
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    ' The search is limited to row 1 so that it only hits the header labels just
-                    ' written, never data cells.
-                    Globals.ThisAddIn.Application.Selection.Find(What:="Count" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    ' The search is limited to row 1 and to the whole cell, so that it only hits
+                    ' the header labels just written, never data cells or headers holding them.
+                    Globals.ThisAddIn.Application.Selection.Find(What:="Count" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel2 As String = Nothing
                     sel2 = Globals.ThisAddIn.Application.Selection.Address
                     sel2 = GlobalVariable1.REMOVEALPHA(sel2)
@@ -115,7 +115,7 @@ Partial Public Class Frm_forPivotColumns
                     ' further on. Reordering the inserts would break these offsets.
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=COUNTIF(RC[7]:RC[" & (7 + CalculatedCount) & "],"">0"")"
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="Sum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="Sum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                     Dim sel3 As String = Nothing
                     sel3 = Globals.ThisAddIn.Application.Selection.Address
@@ -123,7 +123,7 @@ Partial Public Class Frm_forPivotColumns
                     Globals.ThisAddIn.Application.Range(sel3 & "" & "2").Select()
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=SUM(RC[6]:RC[" & (6 + CalculatedCount) & "])"
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="Average" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="Average" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                     Dim sel4 As String = Nothing
                     sel4 = Globals.ThisAddIn.Application.Selection.Address
@@ -131,21 +131,21 @@ Partial Public Class Frm_forPivotColumns
                     Globals.ThisAddIn.Application.Range(sel4 & "" & "2").Select()
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=AVERAGE(RC[5]:RC[" & (5 + CalculatedCount) & "])"
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="Minimum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="Minimum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel5 As String = Nothing
                     sel5 = Globals.ThisAddIn.Application.Selection.Address
                     sel5 = GlobalVariable1.REMOVEALPHA(sel5)
                     Globals.ThisAddIn.Application.Range(sel5 & "" & "2").Select()
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=MIN(RC[4]:RC[" & (4 + CalculatedCount) & "])"
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="Maximum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="Maximum" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel6 As String = Nothing
                     sel6 = Globals.ThisAddIn.Application.Selection.Address
                     sel6 = GlobalVariable1.REMOVEALPHA(sel6)
                     Globals.ThisAddIn.Application.Range(sel6 & "" & "2").Select()
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=MAX(RC[3]:RC[" & (3 + CalculatedCount) & "])"
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="MVF" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="MVF" & (i + 1) & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel7 As String = Nothing
                     sel7 = Globals.ThisAddIn.Application.Selection.Address
                     sel7 = GlobalVariable1.REMOVEALPHA(sel7)
@@ -229,9 +229,9 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_Count(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    ' This is a partial match starting after the active cell. If the label is
+                    ' This is a whole-cell match starting after the active cell. If the label is
                     ' missing, Select throws and the outer Catch skips all remaining removals.
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
@@ -254,7 +254,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_Sum(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
@@ -273,7 +273,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_Average(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
@@ -293,7 +293,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_Minimum(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
@@ -312,7 +312,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_Maximum(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
@@ -331,7 +331,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_MVF(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)

@@ -9,13 +9,14 @@ Partial Public Class GlobalFunctions
             Dim i As Integer, j As Integer, AI_BORDER As Long
             AI_BORDER = Globals.ThisAddIn.Application.ActiveCell.Column
             If R = 1048576 Then
-                R = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                R = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             Dim c2 As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
             For i = 1 To R
                 For j = 1 To C
                     If i = 1 And c2 = 1 Then
                         i = i + 1
+                        If i > R Then Exit For
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Try
                                 If Left(Globals.ThisAddIn.Application.Selection.Cells(i, j).Value, 1) = "-" Then
@@ -24,6 +25,7 @@ Partial Public Class GlobalFunctions
                                     Globals.ThisAddIn.Application.Selection.Cells(i, j).Value = -1 * Left(Globals.ThisAddIn.Application.Selection.Cells(i, j).Value, Len(Globals.ThisAddIn.Application.Selection.Cells(i, j).Value) - 1)
                                 End If
                             Catch ex As Exception
+                                GlobalVariable1.EndPrb()
                                 MessageBox.Show("Selected cells are not number format", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                                 Exit Sub
                             End Try
@@ -37,6 +39,7 @@ Partial Public Class GlobalFunctions
                                     Globals.ThisAddIn.Application.Selection.Cells(i, j).Value = -1 * Left(Globals.ThisAddIn.Application.Selection.Cells(i, j).Value, Len(Globals.ThisAddIn.Application.Selection.Cells(i, j).Value) - 1)
                                 End If
                             Catch ex As Exception
+                                GlobalVariable1.EndPrb()
                                 MessageBox.Show("Selected cells are not number format", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                                 Exit Sub
                             End Try

@@ -21,18 +21,19 @@ Partial Public Class GlobalFunctions
             ' 1048576 is the worksheet's row count, so a whole-column selection is cut to the used
             ' range and the loop does not visit every row.
             If vIntRowCount = 1048576 Then
-                vIntRowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                vIntRowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
-            ' Only the active cell's row decides whether the header is skipped, not the top of the
-            ' selection.
+            ' The active cell's row (not the top of the selection) and the selected row count
+            ' decide whether the header is skipped.
             IntNewColor = Globals.ThisAddIn.Application.ActiveCell.Row
 
             For Temp1 = 1 To vIntRowCount
                 For TempCols = 1 To vIntColCount
 
-                    ' Bumping the counter to 2 skips row 1. Later columns then see 2 and take the
-                    ' other branch, so row 2 is still written once per column.
-                    If Temp1 = 1 And IntNewColor = 1 Then
+                    ' With more than one row selected, bumping the counter to 2 skips row 1. Later
+                    ' columns then see 2 and take the other branch, so row 2 is still written once
+                    ' per column.
+                    If Temp1 = 1 And IntNewColor = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1 Then
                         Temp1 = Temp1 + 1
                         Globals.ThisAddIn.Application.Selection.Cells(Temp1, TempCols).value = "P"
                         Globals.ThisAddIn.Application.Selection.Cells(Temp1, TempCols).font.Name = "Wingdings 2"
@@ -57,8 +58,9 @@ Partial Public Class GlobalFunctions
             GlobalVariable1.EndPrb()
 
         Catch ex As Exception
-            ' The progress bar is closed on failure too, and the error is not shown.
+            ' The progress bar is closed on failure too, and the error is shown.
             GlobalVariable1.EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

@@ -35,22 +35,23 @@ Partial Public Class GlobalFunctions
             Dim RCount As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim CCount As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
             ' 1048576 is the number of rows in an Excel worksheet, so a whole-column selection is
-            ' cut down to the used range's row count. For example, selecting column A with 250
-            ' used rows loops over 250 rows instead of 1048576.
+            ' cut down to the used range's last row. For example, selecting column A with 250
+            ' used rows from row 1 loops over 250 rows instead of 1048576.
             If RCount = 1048576 Then
-                RCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                RCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             ActRow = Globals.ThisAddIn.Application.ActiveCell.Row
             For i As Integer = 1 To RCount
                 For j As Integer = 1 To CCount
                     If i = 1 And ActRow = 1 Then
                         i = i + 1
+                        If i > RCount Then Exit For
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             ' The cell value is converted to String by late binding. Comparing a
                             ' String to Nothing with = also matches "", so both empty cells and
                             ' empty strings are skipped and never written back.
                             Dim strval As String = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
-                            If strval = Nothing Then
+                            If strval = Nothing OrElse CBool(.HasFormula) Then
                             Else
                                 strval = strval.TrimStart(" ")
                                 ' TrimStart with no arguments removes tabs and other white space
@@ -62,7 +63,7 @@ Partial Public Class GlobalFunctions
                     Else
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Dim strval As String = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
-                            If strval = Nothing Then
+                            If strval = Nothing OrElse CBool(.HasFormula) Then
                             Else
                                 strval = strval.TrimStart(" ")
                                 strval = strval.TrimStart()
@@ -75,8 +76,9 @@ Partial Public Class GlobalFunctions
             EndPrb()
         Catch ex As Exception
             ' The progress bar is closed here too, so a failing cell does not leave it open. The
-            ' error itself is discarded.
+            ' error is then shown to the user.
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
@@ -88,19 +90,20 @@ Partial Public Class GlobalFunctions
             Dim ActRow As Integer
             Dim RCount As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim CCount As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
-            ' A full-column selection is capped to the used range's row count, as in the
+            ' A full-column selection is capped to the used range's last row, as in the
             ' leading-space command.
             If RCount = 1048576 Then
-                RCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                RCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             ActRow = Globals.ThisAddIn.Application.ActiveCell.Row
             For i As Integer = 1 To RCount
                 For j As Integer = 1 To CCount
                     If i = 1 And ActRow = 1 Then
                         i = i + 1
+                        If i > RCount Then Exit For
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Dim strval As String = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
-                            If strval = Nothing Then
+                            If strval = Nothing OrElse CBool(.HasFormula) Then
                             Else
                                 strval = strval.TrimStart(" ")
                                 strval = strval.TrimEnd(" ")
@@ -113,7 +116,7 @@ Partial Public Class GlobalFunctions
                     Else
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Dim strval As String = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
-                            If strval = Nothing Then
+                            If strval = Nothing OrElse CBool(.HasFormula) Then
                             Else
                                 strval = strval.TrimStart(" ")
                                 strval = strval.TrimEnd(" ")
@@ -127,6 +130,7 @@ Partial Public Class GlobalFunctions
             EndPrb()
         Catch ex As Exception
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
@@ -193,6 +197,7 @@ Top:
                     ' Each creation form is disposed before the jump back, so repeated passes do
                     ' not keep old forms alive.
                     FrmOrganisation.Dispose()
+                    FrmOrg.Dispose()
                     GoTo Top
                 Else
                     Exit Sub

@@ -22,10 +22,11 @@ Partial Public Class GlobalFunctions
 
                 Dim objGlobalFindReplaceForm As New Frm_SearchByValuesAndColums
                 objGlobalFindReplaceForm.ShowDialog()
+                objGlobalFindReplaceForm.Dispose()
             End If
             eCAAT_UpdateMostUsedFunctions("By Column(s)/Value(s)")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -47,7 +48,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("All Values")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -100,9 +101,10 @@ Partial Public Class GlobalFunctions
                             For cntr = 0 To newary.Count - 1
                                 Dim NewFltr As String = Nothing
                                 ' Single quotes are doubled so the term stays inside its SQL
-                                ' literal. The term and each field are lowercased, so the match
+                                ' literal, and [ % _ are put in brackets so they match as
+                                ' themselves. The term and each field are lowercased, so the match
                                 ' ignores case.
-                                NewFltr = LCase(newary(cntr).ToString).Replace("'", "''")
+                                NewFltr = LCase(newary(cntr).ToString).Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
                                 cri = cri & "("
                                 For cntr1 = 0 To gCFOrderFields.Count - 1
                                     cri = cri & "lcase([" & gCFOrderFields(cntr1) & "]) like '%" & NewFltr & "%' or "
@@ -163,6 +165,7 @@ Partial Public Class GlobalFunctions
 
                         Catch ex As Exception
                             MsgBox(ex.ToString)
+                            Exit Sub
                         End Try
                     Catch ex As Exception
 
@@ -170,6 +173,8 @@ Partial Public Class GlobalFunctions
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
         ' Outside the Try, but every early Exit Sub above skips it. Usage is recorded only when no
         ' exit is taken.
@@ -202,10 +207,10 @@ Partial Public Class GlobalFunctions
 
                     ' Terms are tested one at a time. A cell that contains any single term is
                     ' highlighted, so this search matches per cell rather than per row.
-                    newary = filtervalue.Split(" "c)
+                    newary = filtervalue.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
 
-                    colcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                    rowcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                    colcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
+                    rowcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
                     ' Starts at row 2, so row 1 is treated as a header and never highlighted.
                     For cntr = 2 To rowcount
@@ -261,6 +266,8 @@ Partial Public Class GlobalFunctions
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
         eCAAT_UpdateMostUsedFunctions("By Values")
     End Sub
@@ -279,10 +286,10 @@ Partial Public Class GlobalFunctions
             ' The search below still runs when CheckVal is 1 and the dialog is skipped, using
             ' whatever Occurrence_FindVal holds at that point.
             Dim row As Long
-            ' The search runs down the column of the active cell, from row 1 to the used row
-            ' count.
+            ' The search runs down the column of the active cell, from row 1 to the used
+            ' range's last row.
             Dim col As Long = Globals.ThisAddIn.Application.ActiveCell.Column
-            Dim rowcount As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            Dim rowcount As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
             Dim OccurrenceNum As Integer
             Dim FindVal As String
@@ -319,7 +326,7 @@ Partial Public Class GlobalFunctions
                             End If
                         Next
                         If OccurrenceNum = 0 Then
-                            MessageBox.Show(Occurrence_PositionNum & "th Occurence of " & FindVal & " is not available in the Specified Column", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            MessageBox.Show(OccurrenceNumbr & "th Occurence of " & FindVal & " is not available in the Specified Column", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         ElseIf OccurrenceNumbr > OccurrenceNum Then
                             MessageBox.Show(" Given Value " & FindVal & " is available in Only :- " & OccurrenceNum & " Places. " & vbNewLine & " So You Cannot to find is " & OccurrenceNumbr & "th Occurrence", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)

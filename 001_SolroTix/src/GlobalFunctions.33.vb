@@ -9,7 +9,7 @@ Public Partial Class GlobalFunctions
 
     ''' <summary>
     ''' Saves an undo copy of the active workbook, then sorts the selection in the order the user
-    ''' picks. Every error is swallowed, so the user gets no message on failure.
+    ''' picks. An error in making the undo copy is swallowed; a failed sort is shown to the user.
     ''' </summary>
     Public Shared Sub Mnu_SortBySelection_Click_New()
         'Ver 3.0.1 New Function
@@ -20,9 +20,9 @@ Public Partial Class GlobalFunctions
             oSfile = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             ' The workbook name is split at its last dot, so
             ' "Audit.xlsx" gives "Audit_undo.xlsx" in the UndoFiles folder. A name with no dot,
-            ' such as an unsaved workbook, has no i(1). The catch below then leaves
-            ' UndoFileLocation as Nothing and no copy is made.
+            ' such as an unsaved workbook, gets the extension xlsx, so its copy is made too.
             Dim i As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString, "\.(?=[^.]*$)")
+            If i.Length = 1 Then i = {i(0), "xlsx"}
 
             i(0) = i(0) + "_undo"
             ' Any earlier undo copy for this workbook is removed first so SaveCopyAs writes a
@@ -32,12 +32,13 @@ Public Partial Class GlobalFunctions
 
             Dim name As String = i(0)
 
-            ' The path is stored before SaveCopyAs runs, so if the save fails the variable still
-            ' holds this path although no new copy was written.
+            ' The path is stored before SaveCopyAs runs, and the catch clears it again if the
+            ' save fails.
             UndoFileLocation = oSfile + "\" + name + "." + i(1) + ""
             Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(UndoFileLocation)
 
         Catch ex As Exception
+            UndoFileLocation = Nothing
         End Try
         ' This block is separate from the undo block, so the sort still runs when the copy could
         ' not be made.
@@ -67,10 +68,11 @@ Public Partial Class GlobalFunctions
             Else
                 Exit Sub
             End If
-            ' This is reached only after Apply succeeds, so a failed sort is swallowed by the
+            ' This is reached only after Apply succeeds, so a failed sort is reported by the
             ' catch and not counted.
             eCAAT_UpdateMostUsedFunctions("Sort - By Selection")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -9,14 +9,14 @@ Partial Public Class GlobalFunctions
             Dim ToRw As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim ToCol As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
             ' A whole-column selection spans all 1048576 worksheet rows, so the loop stops at the
-            ' used range's row count instead.
-            If ToRw = 1048576 Then ToRw = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+            ' used range's last row instead.
+            If ToRw = 1048576 Then ToRw = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             FrRw = Globals.ThisAddIn.Application.ActiveCell.Row
             For i = 1 To ToRw Step 1
                 For j = 1 To ToCol Step 1
-                    ' When the active cell is in sheet row 1, the first selected row is treated as
-                    ' a header: i jumps to 2 and row 1 stays blank.
-                    If i = 1 And FrRw = 1 Then
+                    ' When the active cell is in sheet row 1 and more than one row is selected, the
+                    ' first selected row is treated as a header: i jumps to 2 and row 1 stays blank.
+                    If i = 1 And FrRw = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1 Then
                         i = i + 1
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Globals.ThisAddIn.Application.Selection.Cells(i, j).value = "P"

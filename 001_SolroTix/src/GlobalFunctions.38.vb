@@ -37,18 +37,18 @@ Partial Public Class GlobalFunctions
             RowCnt = Globals.ThisAddIn.Application.Selection.Rows.Count
             colcnt = Globals.ThisAddIn.Application.Selection.Columns.Count
             ' 1048576 is the worksheet row limit, so a whole-column selection is cut down to the
-            ' used range's row count.
+            ' used range's last row.
             If RowCnt = 1048576 Then
-                RowCnt = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                RowCnt = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             StartInsertRow = Globals.ThisAddIn.Application.ActiveCell.Row
             For cnt = 1 To RowCnt
                 For cnt2 = 1 To colcnt
-                    ' When the active cell is on row 1, cnt is bumped to 2 inside the loop, so row
-                    ' 1 is never marked. Row 2 is then finished at cnt 2 and the loop goes on from
-                    ' row 3.
-                    If cnt = 1 And StartInsertRow = 1 Then
+                    ' When the active cell is on row 1 and more than one row is selected, cnt is
+                    ' bumped to 2 inside the loop, so row 1 is never marked. Row 2 is then finished
+                    ' at cnt 2 and the loop goes on from row 3.
+                    If cnt = 1 And StartInsertRow = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1 Then
                         cnt = cnt + 1
                         With Globals.ThisAddIn.Application.Selection.Cells(cnt, cnt2)
                             Globals.ThisAddIn.Application.Selection.Cells(cnt, cnt2).value = "O"
@@ -112,6 +112,7 @@ Partial Public Class GlobalFunctions
 
             GlobalVariable1.eCAAT_UpdateMostUsedFunctions("Copy Tag")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

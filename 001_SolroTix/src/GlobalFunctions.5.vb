@@ -26,7 +26,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Trend Analysis")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -53,7 +53,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Time Series")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -320,13 +320,13 @@ Partial Public Class GlobalFunctions
         Try
             Globals.ThisAddIn.Application.ActiveCell.EntireRow.Copy()
             Globals.ThisAddIn.Application.ActiveCell.Offset(1).EntireRow.Insert()
-            Globals.ThisAddIn.Application.ActiveCell.Offset(1).EntireRow.PasteSpecial(Excel.XlPasteType.xlPasteAll, Excel.XlPasteSpecialOperation.xlPasteSpecialOperationNone)
 
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -336,14 +336,14 @@ Partial Public Class GlobalFunctions
 
             Globals.ThisAddIn.Application.ActiveCell.EntireColumn.Copy()
             Globals.ThisAddIn.Application.ActiveCell.EntireColumn.Offset(0, 1).Insert()
-            Globals.ThisAddIn.Application.ActiveCell.EntireColumn.Offset(0, 1).PasteSpecial(Excel.XlPasteType.xlPasteAll, Excel.XlPasteSpecialOperation.xlPasteSpecialOperationNone)
 
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Globals.ThisAddIn.Application.DisplayAlerts = True
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

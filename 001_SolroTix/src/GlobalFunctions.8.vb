@@ -57,9 +57,9 @@ Partial Public Class GlobalFunctions
                 rowCount = Globals.ThisAddIn.Application.Selection.Rows.Count
                 columnCount = Globals.ThisAddIn.Application.Selection.Columns.Count
                 ' 1048576 is the full row count of a worksheet, meaning a whole column was
-                ' selected. The loop is then limited to the used range's row count.
+                ' selected. The loop is then limited to the used range's last row.
                 If rowCount = 1048576 Then
-                    rowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    rowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                 End If
 
                 ' The active cell's row, not the selection's first row, decides whether row 1 is
@@ -68,9 +68,9 @@ Partial Public Class GlobalFunctions
                 For j = 1 To rowCount
                     For i = 1 To columnCount
                         ' On the first pass with row 1 in play, j moves to 2 and stays there for
-                        ' the remaining columns. Row 1 is never converted, and the next outer pass
-                        ' continues from row 3.
-                        If (j = 1 And r_Cell = 1) Then
+                        ' the remaining columns. Row 1 is not converted unless it is the only selected
+                        ' row, and the next outer pass continues from row 3.
+                        If (j = 1 And r_Cell = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1) Then
                             j = j + 1
                             With Globals.ThisAddIn.Application.Selection.Cells(j, i)
 
@@ -128,14 +128,14 @@ Partial Public Class GlobalFunctions
                 columnCount = Globals.ThisAddIn.Application.Selection.Columns.Count
                 ' Same whole-column limit as the upper-case command.
                 If rowCount = 1048576 Then
-                    rowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    rowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                 End If
 
                 r_Cell = Globals.ThisAddIn.Application.ActiveCell.Row
                 For j = 1 To rowCount
                     For i = 1 To columnCount
                         ' Same header-row skip as the upper-case command.
-                        If (j = 1 And r_Cell = 1) Then
+                        If (j = 1 And r_Cell = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1) Then
                             j = j + 1
                             With Globals.ThisAddIn.Application.Selection.Cells(j, i)
 

@@ -102,8 +102,8 @@ Partial Public Class Ribbon1
             ' dot fails on FileNamePart(1), and no undo copy is made.
             Dim FileNamePart As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
             ' Hour, minute and second are not zero-padded. Book1.xlsx saved at 14:05:09 becomes
-            ' Book1_undo<date text>_14_5_9.xlsx.
-            FileNamePart(0) = FileNamePart(0) & "_undo" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+            ' Book1_undo<yyyyMMdd>_14_5_9.xlsx.
+            FileNamePart(0) = FileNamePart(0) & "_undo" & Now.ToString("yyyyMMdd") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
             ' File.Delete does not throw when the file is absent, so this clears only a
             ' same-second copy before SaveCopyAs writes the undo file. A missing UndoFiles folder
             ' throws instead, and the catch below then skips the undo copy.
@@ -172,7 +172,7 @@ Partial Public Class Ribbon1
             UndoDirectoryPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim FileNamePart As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
-            FileNamePart(0) = FileNamePart(0) & "_undo" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+            FileNamePart(0) = FileNamePart(0) & "_undo" & Now.ToString("yyyyMMdd") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
             System.IO.File.Delete(UndoDirectoryPath & "\" & FileNamePart(0) & "." & FileNamePart(1))
             UndoFileLocation = UndoDirectoryPath & "\" & FileNamePart(0) & "." & FileNamePart(1) & ""
             DirectCast(Globals.ThisAddIn.Application.ActiveWorkbook, Excel.Workbook).SaveCopyAs(UndoFileLocation)
@@ -193,9 +193,10 @@ Partial Public Class Ribbon1
                 ' error ends the loop inside the Try, and the remaining sheets are left as they
                 ' are.
                 For Each WS In Globals.ThisAddIn.Application.Worksheets
-                    ' CountA over UsedRange is 0 only when the sheet has no non-empty cell. WS is
-                    ' late-bound, so UsedRange and Delete are resolved at run time.
-                    If Globals.ThisAddIn.Application.WorksheetFunction.CountA(WS.UsedRange) = 0 Then
+                    ' CountA over UsedRange is 0 only when the sheet has no non-empty cell; a sheet
+                    ' holding a chart, picture or other shape is kept. WS is late-bound, so
+                    ' UsedRange, Shapes and Delete are resolved at run time.
+                    If Globals.ThisAddIn.Application.WorksheetFunction.CountA(WS.UsedRange) = 0 AndAlso WS.Shapes.Count = 0 Then
                         WS.Delete
                     End If
                 Next
@@ -259,7 +260,7 @@ Partial Public Class Ribbon1
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
         'To update the list of most used function by the user'

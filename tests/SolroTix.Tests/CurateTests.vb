@@ -732,6 +732,41 @@ Public Class CurateTests
         Assert.NotEqual(white, CDbl(a.Sheet.Cells(5, 4).Interior.Color))
     End Sub
 
+    ''' <summary>A table under two empty rows: the rows at its end are coloured too.</summary>
+    <Fact>
+    Public Sub Mnu_HighlightAlternateRows_TableBelowEmptyRowsColoursItsLastRows()
+        Dim a As New AddIn({Nothing}, {Nothing}, {"Name", "Amount"}, {"Acme", 1}, {"Beta", 2}, {"Gamma", 3}, {"Delta", 4}, {"Echo", 5})
+        Press(a, "Mnu_HighlightAlternateRows", Sub(f)
+                                                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                               End Sub)
+        Dim white = CDbl(a.Sheet.Cells(4, 1).Interior.Color)
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(7, 2).Interior.Color))
+        Assert.Equal(white, CDbl(a.Sheet.Cells(8, 2).Interior.Color))
+    End Sub
+
+    ''' <summary>The same job as Search and Run starts it (GlobalFunctions.Mnu_EC_HLAlternateRows), answered Yes and OK.</summary>
+    <Fact>
+    Public Sub Mnu_EC_HLAlternateRows_TableBelowEmptyRowsColoursItsLastRows()
+        Dim a As New AddIn({Nothing}, {Nothing}, {"Name", "Amount"}, {"Acme", 1}, {"Beta", 2}, {"Gamma", 3}, {"Delta", 4}, {"Echo", 5})
+        Dim seen As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToList()
+                                       Dim b = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = "Yes" OrElse x.Text = "OK")
+                                       If b IsNot Nothing AndAlso seen.Add(f) Then f.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            SolroTix.GlobalFunctions.Mnu_EC_HLAlternateRows()
+        Finally
+            timer.Stop()
+        End Try
+        Dim white = CDbl(a.Sheet.Cells(4, 1).Interior.Color)
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(7, 2).Interior.Color))
+        Assert.Equal(white, CDbl(a.Sheet.Cells(8, 2).Interior.Color))
+    End Sub
+
     <Fact>
     Public Sub Mnu_HighlightErrors_ColoursErrorCells()
         Dim a As New AddIn({"Name", "Amount"}, {"Acme", 1}, {"Beta", 2}, {"Gamma", 3})
@@ -1181,5 +1216,142 @@ Public Class CurateTests
                              End Sub)
         Assert.Equal({"Undo Operations is not possible in this function"}, a.Messages)
         Assert.Equal({"X 1", "A b", "Cd"}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(2, 3).Value)})
+    End Sub
+
+    ''' <summary>Runs the Search and Run entry with the range selected, answering Yes to its Yes/No box; returns column c, rows 1 to n.</summary>
+    Private Shared Function RunOnSelection(a As AddIn, name As String, selection As String, c As Integer, n As Integer) As String()
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < 8000
+            Application.DoEvents() : Threading.Thread.Sleep(50)
+        End While
+        a.Press("Mnu_SearchAndRun")
+        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        a.Sheet.Range(selection).Select()
+        Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
+        g.ClearSelection()
+        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = name).Selected = True
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+                                       Dim yes = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                       If yes IsNot Nothing Then f.BeginInvoke(New MethodInvoker(AddressOf yes.PerformClick)) Else f.Close()
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            AddIn.Ctl(Of Button)(s, "Btn_Run").PerformClick()
+        Finally
+            timer.Stop()
+            s.Close()
+        End Try
+        Return Enumerable.Range(1, n).Select(Function(r) CStr(a.Sheet.Cells(r, c).Value)).ToArray()
+    End Function
+
+    ''' <summary>Only cells of row 1 selected: row 1 is cleaned, not row 2 below the selection.</summary>
+    <Fact>
+    Public Sub SearchAndRun_AllSpaces_Row1Selected_CleansRow1NotRow2()
+        Dim a As New AddIn({"Party Name", "Amt X"}, {"a b", "c d"})
+        Assert.Equal({"PartyName", "a b"}, RunOnSelection(a, "All Spaces", "A1:B1", 1, 2))
+    End Sub
+
+    ''' <summary>A whole column: row 1 stays as the header, the rows below are cleaned.</summary>
+    <Fact>
+    Public Sub SearchAndRun_AllSpaces_WholeColumn_KeepsTheHeader()
+        Dim a As New AddIn({"Party Name"}, {"a b"}, {"c d"})
+        Assert.Equal({"Party Name", "ab", "cd"}, RunOnSelection(a, "All Spaces", "A:A", 1, 3))
+    End Sub
+
+    ''' <summary>A whole column of data that starts below two empty rows: the last rows are cleaned too.</summary>
+    <Fact>
+    Public Sub SearchAndRun_NonAlphaNumeric_WholeColumnBelowEmptyRows_CleansTheLastRows()
+        Dim a As New AddIn({Nothing}, {Nothing}, {"Party#Name"}, {"a#b"}, {"c#d"})
+        Assert.Equal({Nothing, Nothing, "PartyName", "ab", "cd"}, RunOnSelection(a, "Non-AlphaNumeric Characters", "A:A", 1, 5))
+    End Sub
+
+    ''' <summary>The ribbon's form, Selected Range with only cells of row 1 selected: row 1 is cleaned, not row 2.</summary>
+    <Fact>
+    Public Sub Mnu_RemoveAllSpaces_SelectedRangeInRow1_CleansRow1NotRow2()
+        Dim a As New AddIn({"Party Name", "Amt X"}, {"a b", "c d"})
+        Press(a, "Mnu_RemoveAllSpaces", Sub(f)
+                                            a.Sheet.Range("A1:B1").Select()
+                                            AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedRange").Checked = True
+                                            AddIn.Ctl(Of TextBox)(f, "Txt_StartingRange").Text = "A1"
+                                            AddIn.Ctl(Of TextBox)(f, "Txt_EndingRange").Text = "B1"
+                                            AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                            If Not f.IsDisposed Then f.Close()
+                                        End Sub)
+        Assert.Equal({"PartyName", "a b"}, {CStr(a.Sheet.Cells(1, 1).Value), CStr(a.Sheet.Cells(2, 1).Value)})
+    End Sub
+
+    ''' <summary>The job Search and Run starts, on a selection: a formula cell is left a formula.</summary>
+    <Fact>
+    Public Sub SearchAndRun_TrailingSpaces_KeepsFormulas()
+        Dim a As New AddIn({"Name"}, {"a "}, {"=A2&"" """})
+        a.Sheet.Range("A2:A3").Select()
+        SolroTix.GlobalFunctions.Mnu_RemoveTrailigSpaces_Click()
+        Assert.Equal("a", CStr(a.Sheet.Cells(2, 1).Value))
+        Assert.True(CBool(a.Sheet.Cells(3, 1).HasFormula))
+    End Sub
+
+    ''' <summary>The job Search and Run starts, on one selected row in row 1 (the header): the row below is left as it is.</summary>
+    <Fact>
+    Public Sub SearchAndRun_LeadingSpaces_HeaderRowSelected_LeavesTheRowBelow()
+        Dim a As New AddIn({" Name", " Code"}, {"  a", "  b"})
+        a.Sheet.Range("A1:B1").Select()
+        SolroTix.GlobalFunctions.Mnu_RemoveLeadingSpaces_Click()
+        Assert.Equal({"  a", "  b"}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(2, 2).Value)})
+    End Sub
+
+    ''' <summary>From Search and Run: the optimised workbook holds the sheets in their order, under their names.</summary>
+    <Fact>
+    Public Sub SearchAndRun_OptimiseWorkbook_KeepsSheetOrderAndNames()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim notes = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        notes.Name = "Notes"
+        notes.Cells(1, 1).Value = "memo"
+        wb.Worksheets("Sheet1").Activate()
+        Dim messages = a.RunFromSearch("Optimise Workbook", Sub(f) f.Close())
+        Assert.Contains("Successfully Optimised the workbook.", messages)
+        Dim opt = a.Excel.ActiveWorkbook
+        Assert.Equal({"Sheet1", "Notes"}, Enumerable.Range(1, CInt(opt.Worksheets.Count)).Select(Function(i) CStr(opt.Worksheets(i).Name)).ToArray())
+        Assert.Equal("memo", CStr(opt.Worksheets("Notes").Cells(1, 1).Value))
+    End Sub
+
+    ''' <summary>The job Search and Run starts for Leading 'X' Characters, on the active cell's column: a number in the
+    ''' column is trimmed as text, and the rows after it are done too.</summary>
+    <Fact>
+    Public Sub SearchAndRun_LeadingXCharacters_GoesPastANumber()
+        Dim a As New AddIn({"Name", "Code"}, {"Ab1", "XY1"}, {"Cd2", 12345}, {"Ef3", "ZZ9"})
+        a.Sheet.Range("B1").Select()
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(z) z.Visible AndAlso z.Tag Is Nothing).ToList()
+                                       f.Tag = "answered"
+                                       Dim yes = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                       If TypeOf f Is SolroTix.FrmInputBoxForConvertCells Then AddIn.Ctl(Of TextBox)(f, "TextBox1").Text = "2" : yes = AddIn.Ctl(Of Button)(f, "Button1")
+                                       If yes IsNot Nothing Then f.BeginInvoke(New MethodInvoker(AddressOf yes.PerformClick)) Else f.Close()
+                                   Next
+                               End Sub
+        timer.Start()
+        SolroTix.GlobalFunctions.Mnu_RemoveLeadingCharacters_Click()
+        timer.Stop()
+        Assert.Equal({"1", "345", "9"}, Col(a, 2).Take(3))
+    End Sub
+
+    ''' <summary>The ribbon's Remove Leading Spaces form, Selected Range with column A selected whole, on a sheet whose data starts in
+    ''' row 3: the last rows are cleaned too.</summary>
+    <Fact>
+    Public Sub Mnu_RemoveLeadingSpaces_WholeColumnBelowEmptyRows_CleansTheLastRows()
+        Dim a As New AddIn({Nothing}, {Nothing}, {"Name"}, {"  a"}, {"  b"}, {"  c"})
+        Press(a, "Mnu_RemoveLeadingSpaces", Sub(f)
+                                                a.Sheet.Range("A:A").Select()
+                                                AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedRange").Checked = True
+                                                AddIn.Ctl(Of TextBox)(f, "Txt_StartingRange").Text = "A1"
+                                                AddIn.Ctl(Of TextBox)(f, "Txt_EndingRange").Text = "A1048576"
+                                                AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                If Not f.IsDisposed Then f.Close()
+                                            End Sub)
+        Assert.Equal({"a", "b", "c"}, Enumerable.Range(4, 3).Select(Function(r) CStr(a.Sheet.Cells(r, 1).Value)).ToArray())
     End Sub
 End Class

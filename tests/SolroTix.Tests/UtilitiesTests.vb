@@ -185,6 +185,30 @@ Public Class UtilitiesTests
         End Try
     End Sub
 
+    ''' <summary>eLambda's function list, Run with no function chosen: its message, and the wait window the click
+    ''' opened is closed again.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ELambdaRunWithNoFunctionChosen_GivesItsMessageAndClosesTheWaitWindow()
+        Dim a = Book()
+        Dim waitShown As Boolean = True
+        Dim messages = a.RunFromSearch("eLambda", Sub(f)
+                                                      Select Case f.Name
+                                                          Case "Frm_SampleFunction"
+                                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), "Sheet1")
+                                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                          Case "Frm_eLambda_FunctionsList"
+                                                              AddIn.Ctl(Of DataGridView)(f, "DGVResults1").ClearSelection()
+                                                              AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick()
+                                                              waitShown = GetType(WINCER_PF.processThread).GetField("waitForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing) IsNot Nothing
+                                                              f.Close()
+                                                          Case Else
+                                                              f.Close()
+                                                      End Select
+                                                  End Sub)
+        Assert.Contains("Please select a function to Run", messages)
+        Assert.False(waitShown)
+    End Sub
+
     ''' <summary>A job run from the ribbon is logged in the add-in's database; Search and Run reads the log back as its
     ''' list of frequently used functions, with the number of runs.</summary>
     <Fact>
@@ -246,6 +270,17 @@ Public Class UtilitiesTests
     <InlineData("Analysis", "Stratify Numeric", "FrmStatifyNumeric")>
     Public Sub Mnu_SearchAndRun_EntryOfANameAnotherMenuHasStartsTheToolOfItsMenu(menu As String, name As String, tool As String)
         Assert.Equal(tool, ToolOfEntry(menu, name))
+    End Sub
+
+    ''' <summary>A sampling entry refused for a missing type turns its sampling flag off again: the entries run after it
+    ''' do not run as samples.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_SamplingEntriesRefusedForAMissingType_LeaveSamplingOff()
+        Dim a As New AddIn({"Amount", "Qty"}, {100, 1}, {250, 2})
+        Assert.Equal({"No Character Field Available."}, a.RunFromSearch("TotCount", Sub(f) f.Close()))
+        Assert.False(SolroTix.GlobalVariable1.Sampling_Status)
+        Assert.Equal({"No Date Field Available."}, a.RunFromSearch("Date", Sub(f) f.Close(), "Profile"))
+        Assert.False(SolroTix.GlobalVariable1.IsitForSampling)
     End Sub
 
     ''' <summary>In the recently used list the last column is the function's name, not the favourites' tick box: a click
@@ -781,5 +816,50 @@ Public Class UtilitiesTests
                                        f.Close()
                                    End Sub)
         Assert.Equal({"1", "2:The 'Classify' function:", "251"}, shown)
+    End Sub
+
+    ''' <summary>Duplicate Row(s) from Search and Run: the active row's copy goes in below it, with no error shown.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_DuplicateRowsCopiesTheActiveRowBelowItWithNoError()
+        Dim a = Book()
+        Dim messages = a.RunFromSearch("Duplicate Row(s)", Sub(f) f.Close())
+        Assert.Empty(messages)
+        Dim col = Enumerable.Range(1, 6).Select(Function(r) CStr(a.Sheet.Cells(r, 1).Value)).ToArray()
+        Assert.Null(col(5)) ' one row more
+        Assert.Equal({"Party", "Acme", "Bolt", "Cask"}, col.Take(5).Distinct().ToArray())
+    End Sub
+
+    ''' <summary>Non-Alphabetic Characters from Search and Run on the one cell A1 (a header) leaves the cell below it,
+    ''' which was not selected, as it was.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_NonAlphabeticOnTheSingleCellA1LeavesTheCellBelowAsItIs()
+        Dim a As New AddIn({"Party", "Code"}, {"Acme1", "AB-12"}, {"Bolt2", "CD-34"})
+        a.Sheet.Range("A1").Select()
+        WithMessageAnswer("Yes", Sub() a.RunFromSearch("Non-Alphabetic Characters", Sub(f) f.Close()))
+        Assert.Equal("Acme1", CStr(a.Sheet.Cells(2, 1).Value))
+    End Sub
+
+    ''' <summary>Harmonise Sheet (s) from Search and Run saves its undo copy where it says it does.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_HarmoniseSheetSavesItsUndoCopy()
+        Dim a = Book()
+        ' The undo folder, where the Excel stand-in's SaveCopyAs writes (it takes the backslashes as separators).
+        IO.Directory.CreateDirectory(IO.Path.GetFullPath("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"))
+        a.RunFromSearch("Harmonise Sheet (s)", Sub(f) f.Close())
+        Assert.NotNull(SolroTix.GlobalVariable1.UndoFileLocation)
+        Assert.True(IO.File.Exists(IO.Path.GetFullPath(SolroTix.GlobalVariable1.UndoFileLocation)))
+    End Sub
+
+    ''' <summary>All Blank Sheets from Search and Run deletes the empty sheet and keeps the sheet that holds only a chart.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_AllBlankSheetsKeepsASheetHoldingOnlyAChart()
+        Dim a = Book()
+        Dim withChart = a.Excel.ActiveWorkbook.Worksheets.Add()
+        withChart.Name = "Chart"
+        withChart.Shapes.AddChart()
+        a.Excel.ActiveWorkbook.Worksheets.Add().Name = "Empty"
+        WithMessageAnswer("Yes", Sub() a.RunFromSearch("All Blank Sheets", Sub(f) f.Close()))
+        Dim names = a.Excel.ActiveWorkbook.Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name)).OrderBy(Function(n) n).ToArray()
+        Assert.Equal({"Chart", "Sheet1"}, names)
     End Sub
 End Class
