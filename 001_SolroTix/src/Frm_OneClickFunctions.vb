@@ -457,7 +457,7 @@ Public Class Frm_OneClickFunctions
                     ' are put in brackets so that they match as typed. Empty text gives '%%',
                     ' which keeps every non-null row. Each box replaces the whole RowFilter, so
                     ' only the box edited last applies.
-                    ds.Tables(0).DefaultView.RowFilter = "Panel like '%" & System.Text.RegularExpressions.Regex.Replace(Txt_PanelName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'"
+                    ds.Tables(0).DefaultView.RowFilter = "Panel like '%" & Frm_Search_and_Run_eCAAT_BI_TS.EscapeFilterValue(Txt_PanelName.Text) & "%'"
                     DGVResults1.DataSource = ds.Tables(0).DefaultView
                 Catch ex As Exception
                 End Try
@@ -507,7 +507,7 @@ Public Class Frm_OneClickFunctions
             Try
                 ds.Tables.Add(dTable.Copy())
                 ' Same filtering rule as the panel box, applied to the Menu column.
-                ds.Tables(0).DefaultView.RowFilter = "Menu like '%" & System.Text.RegularExpressions.Regex.Replace(Txt_MenuName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'"
+                ds.Tables(0).DefaultView.RowFilter = "Menu like '%" & Frm_Search_and_Run_eCAAT_BI_TS.EscapeFilterValue(Txt_MenuName.Text) & "%'"
                 DGVResults1.DataSource = ds.Tables(0).DefaultView
             Catch ex As Exception
             End Try
@@ -555,7 +555,7 @@ Public Class Frm_OneClickFunctions
             Try
                 ds.Tables.Add(dTable.Copy())
                 ' Same filtering rule as the panel box, applied to the Function column.
-                ds.Tables(0).DefaultView.RowFilter = "Function like '%" & System.Text.RegularExpressions.Regex.Replace(Txt_FunctionName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'"
+                ds.Tables(0).DefaultView.RowFilter = "Function like '%" & Frm_Search_and_Run_eCAAT_BI_TS.EscapeFilterValue(Txt_FunctionName.Text) & "%'"
                 DGVResults1.DataSource = ds.Tables(0).DefaultView
             Catch ex As Exception
             End Try

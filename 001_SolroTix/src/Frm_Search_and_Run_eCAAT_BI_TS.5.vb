@@ -52,7 +52,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
     ''' and "O'Brien" becomes "O''Brien". An empty string returns empty, so the pattern '%%' then
     ''' matches every row whose column has a value.
     ''' </summary>
-    Private Function EscapeFilterValue(ByVal value As String) As String
+    Friend Shared Function EscapeFilterValue(ByVal value As String) As String
         Dim sb As New System.Text.StringBuilder()
         For Each ch As Char In value
             Select Case ch

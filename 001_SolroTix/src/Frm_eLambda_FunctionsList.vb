@@ -680,7 +680,7 @@ Public Class Frm_eLambda_FunctionsList
                     ' match as typed, as Search and Run does: 50% becomes '%50[%]%'. An empty box
                     ' gives '%%', which lists every row with a Panel value. Matching is
                     ' case-insensitive by the DataTable default.
-                    ds.Tables(0).DefaultView.RowFilter = "Panel like '" + "%" + System.Text.RegularExpressions.Regex.Replace(Txt_PanelName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") + "%" + "'"
+                    ds.Tables(0).DefaultView.RowFilter = "Panel like '" + "%" + Frm_Search_and_Run_eCAAT_BI_TS.EscapeFilterValue(Txt_PanelName.Text) + "%" + "'"
                     DGVResults1.DataSource = ds.Tables(0).DefaultView
                 Catch ex As Exception
                     ds.Tables(0).DefaultView.RowFilter = ""
@@ -742,7 +742,7 @@ Public Class Frm_eLambda_FunctionsList
 
             Try
                 ds.Tables.Add(dataset1.Copy)
-                ds.Tables(0).DefaultView.RowFilter = "Menu like '" + "%" + System.Text.RegularExpressions.Regex.Replace(Txt_MenuName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") + "%" + "'"
+                ds.Tables(0).DefaultView.RowFilter = "Menu like '" + "%" + Frm_Search_and_Run_eCAAT_BI_TS.EscapeFilterValue(Txt_MenuName.Text) + "%" + "'"
                 DGVResults1.DataSource = ds.Tables(0).DefaultView
             Catch ex As Exception
                 ds.Tables(0).DefaultView.RowFilter = ""
@@ -800,7 +800,7 @@ Public Class Frm_eLambda_FunctionsList
 
             Try
                 ds.Tables.Add(dataset1.Copy)
-                ds.Tables(0).DefaultView.RowFilter = "Function like '" + "%" + System.Text.RegularExpressions.Regex.Replace(Txt_FunctionName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") + "%" + "'"
+                ds.Tables(0).DefaultView.RowFilter = "Function like '" + "%" + Frm_Search_and_Run_eCAAT_BI_TS.EscapeFilterValue(Txt_FunctionName.Text) + "%" + "'"
                 DGVResults1.DataSource = ds.Tables(0).DefaultView
             Catch ex As Exception
                 ds.Tables(0).DefaultView.RowFilter = ""

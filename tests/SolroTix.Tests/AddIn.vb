@@ -77,14 +77,16 @@ Public Class AddIn
 
     ''' <summary>Runs the function of that name (in that menu, when one is given) from Search and Run (once the add-in's start-up work has rebuilt the
     ''' function list): each form the job opens (not the wait window) is given to the answer once, on its own turn, so
-    ''' that the forms its clicks open are answered too; message boxes are read into the list and closed.</summary>
-    Public Function RunFromSearch(name As String, answer As Action(Of Form), Optional menu As String = Nothing) As List(Of String)
+    ''' that the forms its clicks open are answered too; message boxes are read into the list and closed. A selection given is
+    ''' made once the window is open.</summary>
+    Public Function RunFromSearch(name As String, answer As Action(Of Form), Optional menu As String = Nothing, Optional selection As String = Nothing) As List(Of String)
         Dim sw = Diagnostics.Stopwatch.StartNew()
         While sw.ElapsedMilliseconds < 8000
             Application.DoEvents() : Threading.Thread.Sleep(50)
         End While
         Press("Mnu_SearchAndRun")
         Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        If selection IsNot Nothing Then Sheet.Range(selection).Select()
         Dim g = Ctl(Of DataGridView)(s, "DGVResults1")
         g.ClearSelection()
         g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = name AndAlso (menu Is Nothing OrElse CStr(r.Cells("Menu").Value) = menu)).Selected = True
@@ -127,5 +129,26 @@ Public Class AddIn
         For i = 0 To list.Items.Count - 1
             If items.Contains(list.Items(i).ToString()) Then list.SetItemChecked(i, True)
         Next
+    End Sub
+
+    ''' <summary>Runs the job while a faster timer answers its message boxes with the button of that text.</summary>
+    Public Shared Sub WithMessageAnswer(answer As String, job As Action)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                    If f.Visible AndAlso f.GetType().Name = "MessageBoxForm" Then
+                        For Each b In f.Controls.OfType(Of Button)()
+                            If b.Text.Replace("&", "") = answer Then b.PerformClick() : Exit For
+                        Next
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            job()
+        Finally
+            timer.Stop()
+        End Try
     End Sub
 End Class

@@ -1220,30 +1220,7 @@ Public Class CurateTests
 
     ''' <summary>Runs the Search and Run entry with the range selected, answering Yes to its Yes/No box; returns column c, rows 1 to n.</summary>
     Private Shared Function RunOnSelection(a As AddIn, name As String, selection As String, c As Integer, n As Integer) As String()
-        Dim sw = Diagnostics.Stopwatch.StartNew()
-        While sw.ElapsedMilliseconds < 8000
-            Application.DoEvents() : Threading.Thread.Sleep(50)
-        End While
-        a.Press("Mnu_SearchAndRun")
-        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
-        a.Sheet.Range(selection).Select()
-        Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
-        g.ClearSelection()
-        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = name).Selected = True
-        Dim timer As New Timer With {.Interval = 200}
-        AddHandler timer.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
-                                       Dim yes = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                                       If yes IsNot Nothing Then f.BeginInvoke(New MethodInvoker(AddressOf yes.PerformClick)) Else f.Close()
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            AddIn.Ctl(Of Button)(s, "Btn_Run").PerformClick()
-        Finally
-            timer.Stop()
-            s.Close()
-        End Try
+        AddIn.WithMessageAnswer("Yes", Sub() a.RunFromSearch(name, Sub(f) f.Close(), selection:=selection))
         Return Enumerable.Range(1, n).Select(Function(r) CStr(a.Sheet.Cells(r, c).Value)).ToArray()
     End Function
 

@@ -64,27 +64,6 @@ Public Class UtilitiesTests
         Assert.Equal(4.0, CDbl(ws.Cells(3, 5).Value))
     End Sub
 
-    ''' <summary>Runs the job while a faster timer answers its message boxes with the button of that text.</summary>
-    Private Shared Sub WithMessageAnswer(answer As String, job As Action)
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick,
-            Sub()
-                For Each f In Application.OpenForms.Cast(Of Form)().ToList()
-                    If f.Visible AndAlso f.GetType().Name = "MessageBoxForm" Then
-                        For Each b In f.Controls.OfType(Of Button)()
-                            If b.Text.Replace("&", "") = answer Then b.PerformClick() : Exit For
-                        Next
-                    End If
-                Next
-            End Sub
-        timer.Start()
-        Try
-            job()
-        Finally
-            timer.Stop()
-        End Try
-    End Sub
-
     <Fact>
     Public Sub Mnu_Workbooks_ListsOpenWorkbooksWithTheirSheetsAndActivatesAChosenSheet()
         Dim a = Book()
@@ -146,7 +125,7 @@ Public Class UtilitiesTests
     <Fact>
     Public Sub Mnu_OpenSampleData_OpensTheTestDataWorkbook()
         Dim a = Book()
-        WithMessageAnswer("Yes", Sub() a.Press("Mnu_OpenSampleData"))
+        AddIn.WithMessageAnswer("Yes", Sub() a.Press("Mnu_OpenSampleData"))
         Out.WriteLine(CStr(a.Excel.ActiveWorkbook.Name) & " " & a.Excel.Workbooks.Count)
         Assert.Equal("eCAAT_Test_Data1.xlsx", CStr(a.Excel.ActiveWorkbook.Name))
     End Sub
@@ -154,7 +133,7 @@ Public Class UtilitiesTests
     <Fact>
     Public Sub Mnu_EC_TestData_OpensTheSecondTestDataWorkbook()
         Dim a = Book()
-        WithMessageAnswer("Yes", Sub() a.Press("Mnu_EC_TestData"))
+        AddIn.WithMessageAnswer("Yes", Sub() a.Press("Mnu_EC_TestData"))
         Assert.Equal("eCAAT_Test_Data2.xlsx", CStr(a.Excel.ActiveWorkbook.Name))
     End Sub
 
@@ -545,7 +524,7 @@ Public Class UtilitiesTests
             Dim row = g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Function").Value) = "Empty/ Blank Row(s) And Column(s)")
             g.ClearSelection()
             row.Selected = True
-            WithMessageAnswer("Yes", Sub() AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick())
+            AddIn.WithMessageAnswer("Yes", Sub() AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick())
         Finally
             f.Close()
         End Try
@@ -567,7 +546,7 @@ Public Class UtilitiesTests
             Dim row = g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Function").Value) = "Non-Alphabetic Characters")
             g.ClearSelection()
             row.Selected = True
-            WithMessageAnswer("Yes", Sub() AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick())
+            AddIn.WithMessageAnswer("Yes", Sub() AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick())
         Finally
             f.Close()
         End Try
@@ -584,7 +563,7 @@ Public Class UtilitiesTests
         a.Excel.ActiveWorkbook.Save()
         Settle()
         ' The window is answered with nothing, so that the test, not Press, finds it open or closed.
-        WithMessageAnswer("No", Sub() a.Press("Mnu_OneClick", Sub(f) f.Refresh()))
+        AddIn.WithMessageAnswer("No", Sub() a.Press("Mnu_OneClick", Sub(f) f.Refresh()))
         Settle(1000)
         Assert.Empty(Application.OpenForms.OfType(Of SolroTix.Frm_OneClickFunctions)().Where(Function(f) Not f.IsDisposed))
         Assert.Equal("Q1-Sales", CStr(a.Sheet.Name))
@@ -835,7 +814,7 @@ Public Class UtilitiesTests
     Public Sub Mnu_SearchAndRun_NonAlphabeticOnTheSingleCellA1LeavesTheCellBelowAsItIs()
         Dim a As New AddIn({"Party", "Code"}, {"Acme1", "AB-12"}, {"Bolt2", "CD-34"})
         a.Sheet.Range("A1").Select()
-        WithMessageAnswer("Yes", Sub() a.RunFromSearch("Non-Alphabetic Characters", Sub(f) f.Close()))
+        AddIn.WithMessageAnswer("Yes", Sub() a.RunFromSearch("Non-Alphabetic Characters", Sub(f) f.Close()))
         Assert.Equal("Acme1", CStr(a.Sheet.Cells(2, 1).Value))
     End Sub
 
@@ -858,7 +837,7 @@ Public Class UtilitiesTests
         withChart.Name = "Chart"
         withChart.Shapes.AddChart()
         a.Excel.ActiveWorkbook.Worksheets.Add().Name = "Empty"
-        WithMessageAnswer("Yes", Sub() a.RunFromSearch("All Blank Sheets", Sub(f) f.Close()))
+        AddIn.WithMessageAnswer("Yes", Sub() a.RunFromSearch("All Blank Sheets", Sub(f) f.Close()))
         Dim names = a.Excel.ActiveWorkbook.Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name)).OrderBy(Function(n) n).ToArray()
         Assert.Equal({"Chart", "Sheet1"}, names)
     End Sub
