@@ -17,7 +17,7 @@ Partial Public Class GlobalVariable1
             Dim ds As DataSet = New DataSet()
 
             ' Other column types add no tables. dt then has no PrimaryCol column, the error below
-            ' is swallowed, and cDs keeps its previous value.
+            ' is passed on to the caller, and cDs keeps its previous value.
             If currenttype = "System.DateTime" Then
 
                 Dim recordByDate = From row In result
@@ -78,8 +78,10 @@ Partial Public Class GlobalVariable1
                 End Try
 
             Catch ex As Exception
+                Throw
             End Try
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 
