@@ -70,10 +70,10 @@ Partial Public Class GlobalVariable1
                 If datatypeGrpColExcel = "System.DateTime" Then
                     ' The Key fields make each group one distinct pair of primary and grouping
                     ' values. Groups come out in order of first occurrence, so the sort above
-                    ' fixes their order. Field(Of Date, Double or Integer) throws on a DBNull
-                    ' cell, so one null in either column ends the routine and cDs is not replaced.
+                    ' fixes their order. A blank cell reads as Nothing, so rows with a blank
+                    ' primary or grouping value form their own group.
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date)(PrimColExcel), Key .GroupValue = row.Field(Of Date)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date?)(PrimColExcel), Key .GroupValue = row.Field(Of Date?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         ' CopyToDataTable throws on an empty source, but every group has at least
                         ' one row.
@@ -87,7 +87,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date?)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -97,7 +97,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date)(PrimColExcel), Key .GroupValue = row.Field(Of Double)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date?)(PrimColExcel), Key .GroupValue = row.Field(Of Double?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -109,7 +109,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date)(PrimColExcel), Key .GroupValue = row.Field(Of Integer)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date?)(PrimColExcel), Key .GroupValue = row.Field(Of Object)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -122,7 +122,7 @@ Partial Public Class GlobalVariable1
                 If datatypeGrpColExcel = "System.DateTime" Then
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Date)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Date?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -145,7 +145,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Double)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Double?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -156,7 +156,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Integer)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Object)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -170,7 +170,7 @@ Partial Public Class GlobalVariable1
                 If datatypeGrpColExcel = "System.DateTime" Then
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double)(PrimColExcel), Key .GroupValue = row.Field(Of Date)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double?)(PrimColExcel), Key .GroupValue = row.Field(Of Date?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -181,7 +181,7 @@ Partial Public Class GlobalVariable1
                 ElseIf datatypeGrpColExcel = "System.String" Then
                     dsSplit = New DataSet
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double?)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -192,7 +192,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double)(PrimColExcel), Key .GroupValue = row.Field(Of Double)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double?)(PrimColExcel), Key .GroupValue = row.Field(Of Double?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -206,7 +206,7 @@ Partial Public Class GlobalVariable1
                     ' The key names differ from the other branches. Grouping compares only the key
                     ' values, so the result is the same.
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryVal = row.Field(Of Double)(PrimColExcel), Key .GroupVal = row.Field(Of Integer)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryVal = row.Field(Of Double?)(PrimColExcel), Key .GroupVal = row.Field(Of Object)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -220,7 +220,7 @@ Partial Public Class GlobalVariable1
                 If datatypeGrpColExcel = "System.DateTime" Then
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Integer)(PrimColExcel), Key .GroupValue = row.Field(Of Date)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Object)(PrimColExcel), Key .GroupValue = row.Field(Of Date?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -231,7 +231,7 @@ Partial Public Class GlobalVariable1
                 ElseIf datatypeGrpColExcel = "System.String" Then
                     dsSplit = New DataSet
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Integer)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Object)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -241,7 +241,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Integer)(PrimColExcel), Key .GroupValue = row.Field(Of Double)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Object)(PrimColExcel), Key .GroupValue = row.Field(Of Double?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -251,7 +251,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Integer)(PrimColExcel), Key .GroupValue = row.Field(Of Integer)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Object)(PrimColExcel), Key .GroupValue = row.Field(Of Object)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
