@@ -103,11 +103,12 @@ Partial Public Class GlobalVariable1
         con1.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
 
         con1.Open()
+        Try
         Dim sql As String = Nothing
 
         sql = Nothing
         sql = "Insert Into [Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status],[TrendLine_Status]) " &
-              "values (?,'By Menu','Analyse','" & PerformedDate.ToString("MM/dd/yyyy") & "',0,0,0,1,?,1,1)"
+              "values (?,'By Menu','Analyse','" & PerformedDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "',0,0,0,1,?,1,1)"
         Using cmd As New OleDb.OleDbCommand(sql)
             Using da As New OleDb.OleDbDataAdapter()
                 cmd.Connection = con1
@@ -117,9 +118,9 @@ Partial Public Class GlobalVariable1
             End Using
         End Using
 
-        Dim reader As OleDb.OleDbDataReader
+        Dim reader As OleDb.OleDbDataReader = Nothing
         sql = Nothing
-        sql = "Select max(Temp_ID) from [Template_Creation] where [Template_Name] = ? and [Template_Type] = 'By Menu' and [Template_Heading] = 'Analyse' and [Performed_Date] = cdate('" & PerformedDate.ToString("MM/dd/yyyy") & "') and [Test_Type] = '1' "
+        sql = "Select max(Temp_ID) from [Template_Creation] where [Template_Name] = ? and [Template_Type] = 'By Menu' and [Template_Heading] = 'Analyse' and [Performed_Date] = cdate('" & PerformedDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "') and [Test_Type] = '1' "
         Dim sqlcmd2 As OleDb.OleDbCommand = New OleDb.OleDbCommand(sql)
         Try
             sqlcmd2.Connection = con1
@@ -134,6 +135,7 @@ Partial Public Class GlobalVariable1
             End While
             reader.Close()
         Finally
+            If reader IsNot Nothing Then reader.Close()
             If (sqlcmd2 IsNot Nothing) Then
                 sqlcmd2.Dispose()
             End If
@@ -275,7 +277,9 @@ Partial Public Class GlobalVariable1
                 End Using
             End Using
         Next
-        con1.Close()
+        Finally
+            con1.Close()
+        End Try
     End Sub
 
     Public Shared Sub Empty_Gridview_on_page_Load()
