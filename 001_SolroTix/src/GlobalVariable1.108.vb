@@ -31,6 +31,7 @@ Partial Public Class GlobalVariable1
         Dim InvQRY As String
 
 
+        Try
         cnn.Open()
 
         InvQRY = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
@@ -59,7 +60,10 @@ Partial Public Class GlobalVariable1
         Loop
         Reader.Close()
         Dbsqsumurr.Cancel()
-        cnn.Close()
+        Finally
+            If Reader IsNot Nothing Then Reader.Close()
+            cnn.Close()
+        End Try
 
         '3/6/2015
 
@@ -123,9 +127,9 @@ Partial Public Class GlobalVariable1
         SecFldNam = SecFldNam.TrimEnd("]")
         SecFldNam = SecFldNam.TrimStart("'")
         If gReGroupBy = Nothing Then
-            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(" & gReFirstFld & ")*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100)/" & TotalSum & ")) AS [PercOfSum_" & SecFldNam & "]  FROM  ( " & Union_Cmnd
+            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(*)*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100)/" & IIf(TotalSum = 0, "Null", TotalSum) & ")) AS [PercOfSum_" & SecFldNam & "]  FROM  ( " & Union_Cmnd
         Else
-            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(" & gReFirstFld & ")*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100.00000)/" & TotalSum & ")) AS [PercOfSum_" & SecFldNam & "] ," & gReGroupByQry & " FROM  ( " & Union_Cmnd
+            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(*)*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100.00000)/" & IIf(TotalSum = 0, "Null", TotalSum) & ")) AS [PercOfSum_" & SecFldNam & "] ," & gReGroupByQry & " FROM  ( " & Union_Cmnd
         End If
         DrilFileName = tabname
         GFName = "StrataAnalysis"
