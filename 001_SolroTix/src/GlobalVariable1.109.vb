@@ -42,6 +42,7 @@ Partial Public Class GlobalVariable1
             conn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         conn.Open()
+        Try
         Dim q As String
         q = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
         cmd = New OleDbCommand(q, conn)
@@ -58,7 +59,9 @@ Partial Public Class GlobalVariable1
         End While
         dreader.Close()
         cmd.Cancel()
+        Finally
         conn.Close()
+        End Try
         Dim totalanalysisbasefld As Double
         Try
             totalanalysisbasefld = resultqry
@@ -113,18 +116,18 @@ Partial Public Class GlobalVariable1
         cntfld = cntfld.TrimStart("'")
         If LCase(gReintFld) = "details" Then
             If gReGroupBy = Nothing Then
-                PeriodAnalysis = " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(0) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(0) & " Union All "
+                PeriodAnalysis = " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(0) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Union All "
                 For i = 1 To list.Count - 1
-                    PeriodAnalysis = PeriodAnalysis & " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(i) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(i) & " and DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & list(i - 1) & " Union All "
+                    PeriodAnalysis = PeriodAnalysis & " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(i) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(i) & " and DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & list(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Union All "
                 Next
-                PeriodAnalysis = PeriodAnalysis & "Select *, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " "
+                PeriodAnalysis = PeriodAnalysis & "Select *, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
 
             Else
-                PeriodAnalysis = " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(0) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(0) & " Union All "
+                PeriodAnalysis = " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(0) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Union All "
                 For i = 1 To list.Count - 1
-                    PeriodAnalysis = PeriodAnalysis & " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(i) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(i) & " and DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & list(i - 1) & " Union All "
+                    PeriodAnalysis = PeriodAnalysis & " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(i) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(i) & " and DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & list(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Union All "
                 Next
-                PeriodAnalysis = PeriodAnalysis & "Select *, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " "
+                PeriodAnalysis = PeriodAnalysis & "Select *, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
 
             End If
 
