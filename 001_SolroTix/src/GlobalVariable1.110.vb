@@ -31,6 +31,7 @@ Partial Public Class GlobalVariable1
 
         End If
         con.Open()
+        Try
 
         'find total count and total sum
         fner = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM " & "[" & tabname & "] " & gReActualcond & " "
@@ -54,7 +55,9 @@ Partial Public Class GlobalVariable1
         End While
         dr.Close()
         cmd.Cancel()
-        con.Close()
+        Finally
+            con.Close()
+        End Try
 
         'where condition for values outside all strata
 
@@ -124,9 +127,9 @@ Partial Public Class GlobalVariable1
         field1 = field1.TrimEnd("]"c)
         field1 = field1.TrimStart("'"c)
         If gReGroupBy = Nothing Then
-            stcase = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & field & "],  (((COUNT(" & gReFirstFld & ")*100)/" & alltotal & ")) AS [PercOfCount_" & field & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & field1 & "],  ((((SUM(" & gReSecFld & "))*100)/" & grandtotal & ")) AS [PercOfSum_" & field1 & "]  FROM  ( " & tablename
+            stcase = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & field & "],  (((COUNT(" & gReFirstFld & ")*100)/" & alltotal & ")) AS [PercOfCount_" & field & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & field1 & "],  " & If(grandtotal = 0, "Null", "((((SUM(" & gReSecFld & "))*100)/" & grandtotal & "))") & " AS [PercOfSum_" & field1 & "]  FROM  ( " & tablename
         Else
-            stcase = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & field & "],  (((COUNT(" & gReFirstFld & ")*100)/" & alltotal & ")) AS [PercOfCount_" & field & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & field1 & "],  ((((SUM(" & gReSecFld & "))*100.00000)/" & grandtotal & ")) AS [PercOfSum_" & field1 & "] ," & gReGroupByQry & " FROM  ( " & tablename
+            stcase = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & field & "],  (((COUNT(" & gReFirstFld & ")*100)/" & alltotal & ")) AS [PercOfCount_" & field & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & field1 & "],  " & If(grandtotal = 0, "Null", "((((SUM(" & gReSecFld & "))*100.00000)/" & grandtotal & "))") & " AS [PercOfSum_" & field1 & "] ," & gReGroupByQry & " FROM  ( " & tablename
         End If
         DrilFileName = tabname
         GFName = "StrataAnalysis"
@@ -143,6 +146,7 @@ Partial Public Class GlobalVariable1
 
         For lin = tabc To 1 Step -1
             line = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, lin).Value
+            If line Is Nothing Then line = ""
             If (line.Contains("Count") Or line.Contains("Cnt")) Then
                 Globals.ThisAddIn.Application.ActiveSheet.Columns(lin).Select
                 With Globals.ThisAddIn.Application.Selection
