@@ -50,9 +50,11 @@ Partial Public Class GlobalVariable1
                 End If
             Next
 
-            ' If the sheet has no AutoFilter this call throws. That leaves the Try, so the AutoFit
-            ' below does not run.
-            Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.ShowAllData()
+            ' ShowAllData throws when the sheet has no AutoFilter or nothing is filtered, so it is
+            ' only called when a filter is active. The AutoFit below then always runs.
+            If Globals.ThisAddIn.Application.ActiveSheet.AutoFilter IsNot Nothing AndAlso Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.FilterMode Then
+                Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.ShowAllData()
+            End If
             Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit
 
         Catch ex As Exception
