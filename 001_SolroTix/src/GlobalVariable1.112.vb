@@ -86,12 +86,25 @@ Partial Public Class GlobalVariable1
                 System.Windows.Forms.MessageBox.Show("Tally is not opened. Please Open Tally and select Company.", "E2Tally-Soft", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
                 ' This path returns without restoring ScreenUpdating, unlike the
                 ' connection-failure path above.
+                Try
+                    AdoCon_Tally_Opened.Close()
+                Catch
+                End Try
                 Exit Sub
             End Try
 
             Try
                 HttpReplace()
             Catch ex As Exception
+            End Try
+
+            Try
+                AdoRs_Tally_Opened.Close()
+            Catch
+            End Try
+            Try
+                AdoCon_Tally_Opened.Close()
+            Catch
             End Try
 
         Catch ex As Exception
@@ -184,8 +197,8 @@ Partial Public Class GlobalVariable1
             Dim workbook_name As String = List_of_excel_Name(i).ToString
             ' Suppresses Excel's save prompts so the loop runs without user input.
             Globals.ThisAddIn.Application.DisplayAlerts = False
-            If workbook_name.Contains("xls") Then
-                Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+            If workbook_name.Contains("xls") AndAlso Not Globals.ThisAddIn.Application.Workbooks(workbook_name).ReadOnly Then
+                Globals.ThisAddIn.Application.Workbooks(workbook_name).Save()
             End If
             Try
                 Globals.ThisAddIn.Application.Workbooks(workbook_name).Close()
