@@ -102,7 +102,7 @@ Partial Public Class GlobalVariable1
             sumQuery = ""
             TotalClassifyUniqueCount = ""
             LstFldValues = New ArrayList
-            Dim reccnt As Int64
+            Dim reccnt As Decimal
             strsumfields = ""
             strmainfld = ""
             ''Fetching main table's assigned sum fields
@@ -140,22 +140,23 @@ Partial Public Class GlobalVariable1
                 Dim cmdselect As New OleDbCommand(sumQuery, dbcon)
                 Dim reader As OleDbDataReader
                 reader = cmdselect.ExecuteReader()
-                ' A select made only of aggregates returns exactly one row, and Read moves onto
-                ' it.
-                Dim strout As String = reader.Read().ToString()
-                Dim fldCount As Integer = reader.FieldCount
-                ' The columns come back in the order of lst, so LstFldValues(n) is the total of
-                ' lst(n). Every loop below relies on this pairing by index.
-                For i As Integer = 1 To fldCount
-                    ' Assigning the text to an Int64 rounds it to a whole number, so a total of
-                    ' 600.4 is stored as 600 and used as the percentage divisor. A Null total
-                    ' (empty table, or a field with only empty values) comes back as empty text
-                    ' and the conversion throws. The outer Catch then skips all aggregate columns,
-                    ' and TotalClassifyUniqueCount stays empty.
-                    reccnt = reader(i - 1).ToString()
-                    LstFldValues.Add(reccnt)
-                Next
-                reader.Close()
+                Try
+                    ' A select made only of aggregates returns exactly one row, and Read moves onto
+                    ' it.
+                    Dim strout As String = reader.Read().ToString()
+                    Dim fldCount As Integer = reader.FieldCount
+                    ' The columns come back in the order of lst, so LstFldValues(n) is the total of
+                    ' lst(n). Every loop below relies on this pairing by index.
+                    For i As Integer = 1 To fldCount
+                        ' The total keeps its fraction, so a total of 600.4 is used as the
+                        ' percentage divisor as it is. A Null total (empty table, or a field with
+                        ' only empty values) counts as 0, so its PercentageOf is left empty below.
+                        reccnt = If(IsDBNull(reader(i - 1)), 0D, CDec(reader(i - 1)))
+                        LstFldValues.Add(reccnt.ToString(System.Globalization.CultureInfo.InvariantCulture))
+                    Next
+                Finally
+                    reader.Close()
+                End Try
                 ' Sum and statistic columns are built only when OnlyCharacter is No. With Yes or
                 ' any other value, TotalClassifyUniqueCount stays empty.
                 If OnlyCharacter = "No" Then
@@ -952,7 +953,7 @@ Partial Public Class GlobalVariable1
             End If
 
         Catch ex As Exception
-
+            If dbcon IsNot Nothing Then dbcon.Close()
         End Try
         ' These are set even when building failed and CLASSIFYSTR is Nothing, because the outer
         ' Catch swallows the error and execution continues here.
