@@ -14,6 +14,7 @@ Partial Public Class GlobalVariable1
         End If
 
         con.Open()
+        Try
 
         Dim total As String
         total = " SELECT Count(isnull(" & gReFirstFld & ")) FROM [" & tabname & "] " & gReActualcond & " "
@@ -39,7 +40,9 @@ Partial Public Class GlobalVariable1
         rdrtotal.Close()
         cmdSumTotal.Cancel()
 
-        con.Close()
+        Finally
+            con.Close()
+        End Try
 
         'Out of Range Exp
         Dim SNo As Integer
@@ -138,16 +141,16 @@ Partial Public Class GlobalVariable1
         s2 = s2.TrimStart("'")
         If gReGroupBy = Nothing Then
             If (ageTotalSum = 0) Or (ageTotalSum = "0.0") Then
-                Aging_function = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & s1 & "]," & "  (((COUNT(" & gReFirstFld & ")*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  '' AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
+                Aging_function = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & s1 & "]," & "  (((COUNT(*)*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  '' AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
 
             Else
-                Aging_function = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & s1 & "]," & "  (((COUNT(" & gReFirstFld & ")*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  ((((SUM(" & gReSecFld & "))*" & 100 & ")/" & ageTotalSum & ")) AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
+                Aging_function = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & s1 & "]," & "  (((COUNT(*)*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  ((((SUM(" & gReSecFld & "))*" & 100 & ")/" & ageTotalSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
             End If
         Else
             If (ageTotalSum = 0) Or (ageTotalSum = "0.0") Then
-                Aging_function = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & s1 & "],  (((COUNT(" & gReFirstFld & ")*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  '' AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
+                Aging_function = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & s1 & "],  (((COUNT(*)*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  '' AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
             Else
-                Aging_function = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & s1 & "],  (((COUNT(" & gReFirstFld & ")*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  ((((SUM(" & gReSecFld & "))*100.00000)/" & ageTotalSum & ")) AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
+                Aging_function = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & s1 & "],  (((COUNT(*)*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  ((((SUM(" & gReSecFld & "))*100.00000)/" & ageTotalSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
             End If
         End If
         DrilFileName = tabname
