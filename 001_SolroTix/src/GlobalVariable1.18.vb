@@ -265,7 +265,7 @@ Partial Public Class GlobalVariable1
                         End If
 
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                     If Not loopcount < gLowerBound.Count Then
@@ -383,7 +383,7 @@ Partial Public Class GlobalVariable1
                         End If
 
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                     If Not loopcount < gLowerBound.Count Then
