@@ -277,7 +277,7 @@ Partial Public Class GlobalVariable1
 
 
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                     'Loop Till The Upper Bound Is Executed
@@ -400,7 +400,7 @@ Partial Public Class GlobalVariable1
 
 
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                     'Loop Till The Upper Bound Is Executed
