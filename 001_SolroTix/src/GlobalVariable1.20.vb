@@ -75,6 +75,7 @@ Partial Public Class GlobalVariable1
         Try
             arlString = LoadValuesToArrayList()
         Catch ex As Exception
+            Throw
 
         End Try
 
@@ -94,6 +95,7 @@ Partial Public Class GlobalVariable1
                 conditionstr = conditionstr.TrimEnd("R")
                 conditionstr = conditionstr.TrimEnd("O")
             Catch ex As Exception
+                Throw New InvalidOperationException("No values found between strata bounds " & fv1 & " and " & sv1 & ".", ex)
 
             End Try
 
