@@ -132,7 +132,7 @@ Partial Public Class GlobalVariable1
                             gReQryQuickSummarise = "Select * From (Select " & gReFirstFld & ",Count(IsNull(" & gReFirstFld & ")) As [Cnt_" & gReFirstFld1 & "] " & DisplayFlds1 & " FROM [" & tabname & "] group by " & DisplayGrpFlds1 & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
 
                         Else
-                            gReQryQuickSummarise = "Select * From (Select " & gReFirstFld & ",Count(IsNull(" & gReFirstFld & ")) As [Cnt_" & gReFirstFld1 & "] " & DisplayFlds1 & " ," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & DisplayGrpFlds1 & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
+                            gReQryQuickSummarise = "Select * From (Select " & gReFirstFld & ",Count(IsNull(" & gReFirstFld & ")) As [Cnt_" & gReFirstFld1 & "] " & DisplayFlds1 & " ," & ClassifyDiff & " FROM [" & tabname & "] group by " & DisplayGrpFlds1 & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
                         End If
                     ElseIf Align_Format = "No" Then
                         If ClassifyDiff = Nothing Then
@@ -165,7 +165,7 @@ Partial Public Class GlobalVariable1
                         If ClassifyDiff = Nothing Then
                             gReQryQuickSummarise = "Select * From (Select " & gReFirstFld & "," & gReSecFld & " " & DisplayFlds1 & " FROM [" & tabname & "] group by " & DisplayGrpFlds1 & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
                         Else
-                            gReQryQuickSummarise = "Select * From (Select " & gReFirstFld & "," & gReSecFld & DisplayFlds1 & " ," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & DisplayGrpFlds1 & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
+                            gReQryQuickSummarise = "Select * From (Select " & gReFirstFld & "," & gReSecFld & DisplayFlds1 & " ," & ClassifyDiff & " FROM [" & tabname & "] group by " & DisplayGrpFlds1 & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
                         End If
                     ElseIf Align_Format = "No" Then
                         If ClassifyDiff = Nothing Then
@@ -264,6 +264,7 @@ Partial Public Class GlobalVariable1
         Dim gReqrCount1 As String
         Dim gReqrCount11 As String
         Dim secqry As String
+        Dim compcond As String = ""
         ' An empty comparison condition leaves the query unwrapped.
         If Classify_CompareCond = Nothing Then
             gReqrCount11 = "" : secqry = ""
@@ -274,12 +275,12 @@ Partial Public Class GlobalVariable1
             If ClassifyDiff = Nothing Then
                 secqry = ") As temp1 "
                 ' gReActualcond already carries its own WHERE when it is set, so the condition is
-                ' prefixed with WHERE or AND to match. The prefixed text is stored back into the
-                ' global.
+                ' prefixed with WHERE or AND to match. The prefixed text is kept in a local and
+                ' follows gReActualcond in the inner query.
                 If gReActualcond = Nothing Then
-                    Classify_CompareCond = "WHERE " & Classify_CompareCond
+                    compcond = "WHERE " & Classify_CompareCond
                 Else
-                    Classify_CompareCond = "AND " & Classify_CompareCond
+                    compcond = "AND " & Classify_CompareCond
                 End If
             Else
                 ' With ClassifyDiff set, the condition filters the outer query over temp1.
@@ -289,13 +290,13 @@ Partial Public Class GlobalVariable1
         ' The ElseIf is the exact complement, so one branch always assigns gReqrCount1.
         If Not gReSecFld = Nothing Then
             If ClassifyDiff = Nothing Then
-                gReqrCount1 = gReqrCount11 & " Select " & gReSecFld & "," & gReFirstFld & " " & DisplayFlds1 & " FROM [" & tabname & "] " & gReActualcond & " group by " & DisplayGrpFlds1 & " " & gReSecFld & secqry & ""
+                gReqrCount1 = gReqrCount11 & " Select " & gReSecFld & "," & gReFirstFld & " " & DisplayFlds1 & " FROM [" & tabname & "] " & gReActualcond & " " & compcond & " group by " & DisplayGrpFlds1 & " " & gReSecFld & secqry & ""
             Else
                 gReqrCount1 = gReqrCount11 & " Select " & gReSecFld & "," & gReFirstFld & " " & DisplayFlds1 & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & DisplayGrpFlds1 & " " & gReSecFld & secqry & ""
             End If
         ElseIf gReSecFld = Nothing Then
             If ClassifyDiff = Nothing Then
-                gReqrCount1 = gReqrCount11 & " Select " & gReFirstFld & " " & DisplayFlds1 & " FROM [" & tabname & "] " & gReActualcond & secqry & ""
+                gReqrCount1 = gReqrCount11 & " Select " & gReFirstFld & " " & DisplayFlds1 & " FROM [" & tabname & "] " & gReActualcond & " " & compcond & secqry & ""
             Else
                 gReqrCount1 = gReqrCount11 & " Select " & gReFirstFld & " " & DisplayFlds1 & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & secqry & ""
             End If
@@ -342,8 +343,8 @@ Partial Public Class GlobalVariable1
         If rsGetCumulativeTotalData.BOF And rsGetCumulativeTotalData.EOF Then
             MessageBox.Show("No Records met the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            ' Any exception in this block is caught with no message, so a failure partway leaves
-            ' whatever was already written to the sheet.
+            ' Any exception in this block is caught and its message shown, and a failure partway
+            ' leaves whatever was already written to the sheet.
             Try
                 dt = New Data.DataTable
                 dt = RecordSetToDataTable(rsGetCumulativeTotalData)
@@ -424,6 +425,7 @@ Partial Public Class GlobalVariable1
                 Globals.ThisAddIn.Application.ActiveSheet.Tab.ColorIndex = 33
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
 
