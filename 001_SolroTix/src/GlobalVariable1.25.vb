@@ -71,6 +71,7 @@ Partial Public Class GlobalVariable1
                             cn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         End If
                         cn.Open()
+                        Try
                         cDs.Tables(0).Columns.Add("2ndMax_" & gReSecFld & "", GetType(Decimal))
                         cDs.Tables(0).Columns.Add("Relative Variance", GetType(Decimal))
                         cDs.Tables(0).Columns.Add("Relative Size Factor", GetType(Decimal))
@@ -187,6 +188,9 @@ Partial Public Class GlobalVariable1
 
                             End Try
                         Next
+                        Finally
+                            cn.Close()
+                        End Try
                     Else
 
                         Dim cmd2 As OleDbCommand = Nothing
@@ -199,6 +203,7 @@ Partial Public Class GlobalVariable1
                         End If
 
                         cn.Open()
+                        Try
                         ' SetOrdinal places the new columns at 3 to 5 whatever the query returned
                         ' after them, so the ordinal indexes below hit these columns.
                         cDs.Tables(0).Columns.Add("2ndMax_" & gReSecFld & "", GetType(Decimal)).SetOrdinal(3)
@@ -292,6 +297,9 @@ Partial Public Class GlobalVariable1
 
                             End Try
                         Next
+                        Finally
+                            cn.Close()
+                        End Try
 
                     End If
 
@@ -323,6 +331,7 @@ Partial Public Class GlobalVariable1
                         End If
 
                         cn.Open()
+                        Try
                         ' Same layout as the High branch, and it relies on the same three-column
                         ' query result.
                         cDs.Tables(0).Columns.Add("2ndMin_" & gReSecFld & "", GetType(Decimal))
@@ -420,6 +429,9 @@ Partial Public Class GlobalVariable1
 
                             End Try
                         Next
+                        Finally
+                            cn.Close()
+                        End Try
                     Else
 
                         Dim cmd2 As OleDbCommand = Nothing
@@ -432,6 +444,7 @@ Partial Public Class GlobalVariable1
                         End If
 
                         cn.Open()
+                        Try
                         ' SetOrdinal keeps the new columns at 3 to 5 for the ordinal writes below.
                         cDs.Tables(0).Columns.Add("2ndMIN_" & gReSecFld & "", GetType(Decimal)).SetOrdinal(3)
                         cDs.Tables(0).Columns.Add("Relative Variance", GetType(Decimal)).SetOrdinal(4)
@@ -520,6 +533,9 @@ Partial Public Class GlobalVariable1
 
                             End Try
                         Next
+                        Finally
+                            cn.Close()
+                        End Try
 
                     End If
 
