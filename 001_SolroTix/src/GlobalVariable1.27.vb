@@ -21,7 +21,7 @@ Partial Public Class GlobalVariable1
     ''' <summary>
     ''' Runs the whole Pareto flow on cDs.Tables(0): appends running-total columns, splits the rows
     ''' into dt (up to the threshold) and dt1 (the rest), then logs the run, shows a result window
-    ''' or exports to Excel. Every exception is caught, so a failure ends the run without any
+    ''' or exports to Excel. Every exception is caught and reported in an error
     ''' message.
     ''' </summary>
     Public Shared Sub CallParetoAnalysis()
@@ -46,7 +46,7 @@ Partial Public Class GlobalVariable1
             StartPrB()
 
             ' gReIncrVal must hold two parts separated by "-", such as "80-20". Without a "-",
-            ' index 1 throws and the outer Catch ends the run with nothing shown.
+            ' index 1 throws and the outer Catch ends the run with an error message.
             aryPercentage = gReIncrVal.Split(CChar("-"))
 
             aryPercentage(0) = aryPercentage(0).Trim
@@ -220,6 +220,7 @@ Partial Public Class GlobalVariable1
                     End If
                 Next
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
 
             ' dt and dt1 get the same columns in the same order as cDs.Tables(0). The row copy
@@ -379,7 +380,7 @@ Partial Public Class GlobalVariable1
                 Dim dr As DataRow
                 Dim sum As Decimal = 0
                 Dim ChkCnt As Integer = 0
-                ' Columns summed: flag 1 uses 2, or 3 when grouped. Flag 2 uses 3 in both cases.
+                ' Columns summed: flag 1 uses 2, or 3 when grouped. Flag 2 uses 3, or 4 when grouped.
                 ' Flag 3 uses 4, or 5 when grouped.
                 If Pareto_ChkFlag = 1 Then
                     For i = 0 To cDs.Tables(0).Rows.Count - 1
@@ -397,7 +398,7 @@ Partial Public Class GlobalVariable1
                                 dr = dt.NewRow
                                 ' Each value is converted to the column type of dt. A value that
                                 ' cannot convert, such as text in a Decimal column, throws, and
-                                ' the Catch below stops the split with partial tables.
+                                ' the Catch below ends the run with an error message.
                                 For j = 0 To cDs.Tables(0).Columns.Count - 1
                                     dr.Item(j) = cDs.Tables(0).Rows(i).Item(j)
                                 Next
@@ -454,7 +455,7 @@ Partial Public Class GlobalVariable1
                                 dt1.Rows.Add(dr)
                             End If
                         Else
-                            sum = sum + CDec(cDs.Tables(0).Rows(i).Item(3))
+                            sum = sum + CDec(cDs.Tables(0).Rows(i).Item(4))
                             If sum >= CDbl(aryPercentage(0)) Then
                                 ChkCnt = ChkCnt + 1
                             End If
@@ -520,7 +521,9 @@ Partial Public Class GlobalVariable1
                     Next
                 End If
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
             EndProgressBar()
 
@@ -748,7 +751,7 @@ Partial Public Class GlobalVariable1
 
                             End If
                         Catch ex As Exception
-
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
                         ' These lines run even when the copy or save failed, because the Try above
                         ' catches every error.
@@ -756,13 +759,14 @@ Partial Public Class GlobalVariable1
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                     End If
+                    objResultForm.Dispose()
 
                 End If
 
             End If
         Catch ex As Exception
-
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
