@@ -2,6 +2,7 @@ Option Compare Text
 
 Imports SolroTix.GlobalVariable1
 Imports System.Data.OleDb
+Imports System.Globalization
 
 Partial Public Class GlobalVariable1
 
@@ -47,6 +48,7 @@ Partial Public Class GlobalVariable1
 
             Catch ex As Exception
                 conn.Close()
+                Return Nothing
             End Try
 
             If gReFirstFld <> "None" And gReSecFld = "None" Then
@@ -83,13 +85,13 @@ Partial Public Class GlobalVariable1
                 Pareto_ChkFlag = 2
                 If gReGroupBy = Nothing Then
                     qry_decimal = "select [" & gReSecFld & "]," & _
-                       " counts.Cnt as [Count_" & gReSecFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] from " & _
+                       " counts.Cnt as [Count_" & gReSecFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] from " & _
                        "(select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,  [" & gReSecFld & "] from [" & tabname & "] " & gReActualcond & "  group by [" & gReSecFld & "]) " & _
                        "counts order by counts.Sum1 desc"
                 Else
 
                     qry_decimal = "select [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " ," & _
-                 " counts.Cnt as [Count_" & gReSecFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] from " & _
+                 " counts.Cnt as [Count_" & gReSecFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] from " & _
                  "(select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,  [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & "  from [" & tabname & "] " & gReActualcond & "  group by [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " ) " & _
                  "counts order by counts.Sum1 desc"
                 End If
@@ -99,33 +101,33 @@ Partial Public Class GlobalVariable1
                     If gRePeriodType = "Details" Then
                         If gCFDate.Contains(gReFirstFld) Then
                             qry_decimal = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "],[" & gReSecFld & "]," & _
-                   " counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " from " & _
+                   " counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " from " & _
                    "(select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] " & SelectFlds2Display & " from [" & tabname & "] " & gReActualcond & "   group by [" & gReSecFld & "] ,[" & gReFirstFld & "] " & SelectFlds2GroupBy & ") " & _
                    "counts order by counts.Sum1 desc"
                         Else
                             qry_decimal = "select [" & gReFirstFld & "],[" & gReSecFld & "]," & _
-                         " counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " from " & _
+                         " counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " from " & _
                         "(select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] " & SelectFlds2Display & " from [" & tabname & "] " & gReActualcond & "   group by [" & gReSecFld & "] ,[" & gReFirstFld & "] " & SelectFlds2GroupBy & ") " & _
                         "counts order by counts.Sum1 desc"
                         End If
 
 
                     ElseIf gRePeriodType = "Summary" Then
-                        qry_decimal = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) *100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "] " & SelectFlds2Display & "  FROM [" & tabname & "]  group by [" & gReFirstFld & "] " & SelectFlds2GroupBy & " order by  Sum([" & gReSecFld & "]) Desc"
+                        qry_decimal = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) *100.00000/" & Convert.ToString(Pareto_FldSum, CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "] " & SelectFlds2Display & "  FROM [" & tabname & "] " & gReActualcond & "  group by [" & gReFirstFld & "] " & SelectFlds2GroupBy & " order by  Sum([" & gReSecFld & "]) Desc"
 
                     End If
                 Else
                     If gRePeriodType = "Details" Then
                         If gCFDate.Contains(gReFirstFld) Then
                             qry_decimal = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "],[" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & "," & _
-                             " counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " from " & _
+                             " counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " from " & _
                              "(select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "]," & _
                              gReGroupBy.TrimEnd(",") & " " & SelectFlds2Display & " from [" & tabname & "] " & gReActualcond & "   group by [" & gReSecFld & "] ,[" & gReFirstFld & "]," & _
                              gReGroupBy.TrimEnd(",") & SelectFlds2GroupBy & ") " & _
                              "counts order by counts.Sum1 desc"
                         Else
                             qry_decimal = "select [" & gReFirstFld & "],[" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & "," & _
-                  " counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " from " & _
+                  " counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " from " & _
                   "(select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "]," & _
                   gReGroupBy.TrimEnd(",") & " " & SelectFlds2Display & " from [" & tabname & "] " & gReActualcond & "   group by [" & gReSecFld & "] ,[" & gReFirstFld & "]," & _
                   gReGroupBy.TrimEnd(",") & SelectFlds2GroupBy & ") " & _
@@ -134,7 +136,7 @@ Partial Public Class GlobalVariable1
 
                     ElseIf gRePeriodType = "Summary" Then
 
-                        qry_decimal = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & ", COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) *100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "] " & SelectFlds2Display & "  FROM [" & tabname & "]  group by [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & " order by  Sum([" & gReSecFld & "]) Desc"
+                        qry_decimal = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & ", COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) *100.00000/" & Convert.ToString(Pareto_FldSum, CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "] " & SelectFlds2Display & "  FROM [" & tabname & "] " & gReActualcond & "  group by [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & " order by  Sum([" & gReSecFld & "]) Desc"
 
                     End If
 
