@@ -33,7 +33,7 @@ Partial Public Class GlobalVariable1
             StartPrB()
 
             ' The rule must contain a dash, as in "80-20". Without one, index 1 does not exist,
-            ' and the outer handler ends the run with no message.
+            ' and the outer handler ends the run with a message.
             gParaValues = gReIncrVal.Split("-"c)
             gParaValues(0) = gParaValues(0).Trim
             gParaValues(1) = gParaValues(1).Trim
@@ -42,7 +42,7 @@ Partial Public Class GlobalVariable1
             If Pareto_ChkFlag = 1 Then
                 ' This value is only shown in the result label. With a count of 250 and rule
                 ' "80-20" it is 250 * 80 / 100 = 200. A first part that is not a number throws
-                ' here and ends the run silently. Any flag other than 1 to 3 leaves it at zero.
+                ' here and ends the run with a message. Any flag other than 1 to 3 leaves it at zero.
                 gParaPercent = Pareto_FldCount * CDbl(gParaValues(0)) / 100
             ElseIf Pareto_ChkFlag = 2 Then
                 gParaPercent = Pareto_FldSum * CDbl(gParaValues(0)) / 100
@@ -59,8 +59,8 @@ Partial Public Class GlobalVariable1
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(System.Decimal))
 
             Try
-                ' Any failure in this loop, such as a null cell in a summed column, stops it
-                ' silently. Later rows then keep empty cumulative cells, and the split below still
+                ' Any failure in this loop, such as a null cell in a summed column, stops it with
+                ' a warning. Later rows then keep empty cumulative cells, and the split below still
                 ' runs.
                 For CumulativeLoopLevel As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1
                     If Pareto_ChkFlag = 1 Then
@@ -126,7 +126,7 @@ Partial Public Class GlobalVariable1
                     End If
                 Next
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
 
 
@@ -244,8 +244,7 @@ Partial Public Class GlobalVariable1
                     For ParetoloopLevel As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1
                         If gReGroupBy = Nothing Then
                             ' A null or non-numeric cell makes CDec throw. The handler below then
-                            ' ends the split, leaving only the rows already placed in the two
-                            ' tables.
+                            ' passes it on, and the run ends with a message.
                             total_Pareto = total_Pareto + CDec(cDs.Tables(0).Rows(ParetoloopLevel).Item(2))
                             ' The first table takes every row up to and including the one whose
                             ' running percentage first reaches the first part of the rule. On that
@@ -429,7 +428,7 @@ Partial Public Class GlobalVariable1
                     Next
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
 
             EndProgressBar()
@@ -608,12 +607,12 @@ Partial Public Class GlobalVariable1
 
                             End If
                         Catch ex As Exception
-
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
 
-                        ' This runs even when saving failed, because the handler above swallows
-                        ' the error, so Excel always gets alerts and screen updating back on this
-                        ' path.
+                        ' This runs even when saving failed, because the handler above reports
+                        ' the error and carries on, so Excel always gets alerts and screen
+                        ' updating back on this path.
                         EndProgressBar()
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -624,7 +623,8 @@ Partial Public Class GlobalVariable1
             End If
 
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
