@@ -46,7 +46,8 @@ Partial Public Class GlobalVariable1
                 myCommand.Cancel()
                 MyConnection.Close()
             Catch ex As Exception
-                MyConnection.Close()
+                If MyConnection IsNot Nothing Then MyConnection.Close()
+                Throw
             End Try
             If gReFirstFld <> "None" And gReSecFld = "None" Then
                 Pareto_ChkFlag = 1
@@ -81,7 +82,7 @@ Partial Public Class GlobalVariable1
                             ParetoAnalysisStr = "select [" & gReFirstFld & "],[" & gReSecFld & "], counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,Sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] from [" & tabname & "] " & gReActualcond & "   group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]) counts order by counts.Sum1 desc"
                         End If
                     ElseIf gRePeriodType = "Summary" Then
-                        ParetoAnalysisStr = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) *100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "]  FROM [" & tabname & "]  group by [" & gReMinVal & "], [" & gReFirstFld & "] order by  Sum([" & gReSecFld & "]) Desc"
+                        ParetoAnalysisStr = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) *100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "]  FROM [" & tabname & "] " & gReActualcond & "  group by [" & gReMinVal & "], [" & gReFirstFld & "] order by  Sum([" & gReFirstFld & "] * [" & gReSecFld & "]) Desc"
                     End If
                 Else
                     If gRePeriodType = "Details" Then
@@ -91,7 +92,7 @@ Partial Public Class GlobalVariable1
                             ParetoAnalysisStr = "select [" & gReFirstFld & "],[" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ", counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,Sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " from [" & tabname & "] " & gReActualcond & "   group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & ") counts order by counts.Sum1 desc"
                         End If
                     ElseIf gRePeriodType = "Summary" Then
-                        ParetoAnalysisStr = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & ", COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) *100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "]  FROM [" & tabname & "]  group by [" & gReMinVal & "], [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & " order by  Sum([" & gReSecFld & "]) Desc"
+                        ParetoAnalysisStr = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & ", COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) *100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "]  FROM [" & tabname & "] " & gReActualcond & "  group by [" & gReMinVal & "], [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & " order by  Sum([" & gReFirstFld & "] * [" & gReSecFld & "]) Desc"
                     End If
                 End If
             End If
