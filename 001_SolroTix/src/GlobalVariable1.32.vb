@@ -41,7 +41,9 @@ Partial Public Class GlobalVariable1
             dc_Command.Cancel()
             objConn.Close()
         Catch Ex As Exception
-            objConn.Close()
+            If objConn IsNot Nothing Then objConn.Close()
+            MessageBox.Show(Ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Throw
         End Try
 
         If gReFirstFld <> "None" And gReSecFld = "None" Then
@@ -80,17 +82,17 @@ Partial Public Class GlobalVariable1
                         sql = "select [" + gReFirstFld + "],[" + gReSecFld + "], counts.Cnt as [Count_" & gReFirstFld & "],counts.Sum1 as [Sum_" + gReSecFld + "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" + gReSecFld + "] " + SelectFlds2GroupBy + " from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" + gReSecFld + "] " & SelectFlds2Display & " from [" & tabname & "] " & gReActualcond & "   group by [" + gReSecFld + "] ,[" & gReFirstFld & "] " & SelectFlds2GroupBy & ") counts order by counts.Sum1 desc"
                     End If
                 ElseIf gRePeriodType = "Summary" Then
-                    sql = "select  [" + gReFirstFld + "] as [" + gReFirstFld + "], COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "],  IIF(sum([" + gReSecFld + "]) is null,0,sum([" + gReSecFld + "])) as [Sum_" + gReSecFld + "], IIF(sum([" + gReSecFld + "]) is null,0,sum([" + gReSecFld + "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" + gReSecFld + "] " + SelectFlds2Display + "  FROM [" & tabname & "]  group by [" + gReFirstFld + "] " + SelectFlds2GroupBy + " order by  Sum([" + gReSecFld + "]) Desc"
+                    sql = "select  [" + gReFirstFld + "] as [" + gReFirstFld + "], COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "],  IIF(sum([" + gReSecFld + "]) is null,0,sum([" + gReSecFld + "])) as [Sum_" + gReSecFld + "], IIF(sum([" + gReSecFld + "]) is null,0,sum([" + gReSecFld + "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" + gReSecFld + "] " + SelectFlds2Display + "  FROM [" & tabname & "] " & gReActualcond & "  group by [" + gReFirstFld + "] " + SelectFlds2GroupBy + " order by  Sum([" + gReSecFld + "]) Desc"
                 End If
             Else
                 If gRePeriodType = "Details" Then
                     If gCFDate.Contains(gReFirstFld) = True Then
-                        sql = "select FORMAT([" + gReFirstFld + "],'dd/MM/yyyy') as [" + gReFirstFld + "],[" + gReSecFld + "]," + (gReGroupBy.TrimEnd(","c)) + ", counts.Cnt as [Count_" + gReFirstFld + "],counts.Sum1 as [Sum_" + gReSecFld + "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" + gReSecFld + "] " + SelectFlds2GroupBy + " from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" + gReSecFld + "]," + (gReGroupBy.TrimEnd(","c)) + " from [" & tabname & "] " & gReActualcond & "   group by [" + gReSecFld + "] ,[" & gReFirstFld & "]," + (gReGroupBy.TrimEnd(","c)) + " " + SelectFlds2GroupBy + ") counts order by counts.Sum1 desc"
+                        sql = "select FORMAT([" + gReFirstFld + "],'dd/MM/yyyy') as [" + gReFirstFld + "],[" + gReSecFld + "]," + (gReGroupBy.TrimEnd(","c)) + ", counts.Cnt as [Count_" + gReFirstFld + "],counts.Sum1 as [Sum_" + gReSecFld + "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" + gReSecFld + "] " + SelectFlds2GroupBy + " from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" + gReSecFld + "]," + (gReGroupBy.TrimEnd(","c)) + " " & SelectFlds2Display & " from [" & tabname & "] " & gReActualcond & "   group by [" + gReSecFld + "] ,[" & gReFirstFld & "]," + (gReGroupBy.TrimEnd(","c)) + " " + SelectFlds2GroupBy + ") counts order by counts.Sum1 desc"
                     Else
                         sql = "select [" + gReFirstFld + "],[" + gReSecFld + "]," + (gReGroupBy.TrimEnd(","c)) + ", counts.Cnt as [Count_" + gReFirstFld + "],counts.Sum1 as [Sum_" + gReSecFld + "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" + gReSecFld + "] " + SelectFlds2GroupBy + " from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" + gReSecFld + "]," + (gReGroupBy.TrimEnd(","c)) + " " & SelectFlds2Display & " from [" & tabname & "] " & gReActualcond & "   group by [" + gReSecFld + "] ,[" & gReFirstFld & "]," + (gReGroupBy.TrimEnd(","c)) + " " + SelectFlds2GroupBy + ") counts order by counts.Sum1 desc"
                     End If
                 ElseIf gRePeriodType = "Summary" Then
-                    sql = "select  [" + gReFirstFld + "] as [" + gReFirstFld + "]," & (gReGroupBy.TrimEnd(","c)) + ", COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "],  IIF(sum([" + gReSecFld + "]) is null,0,sum([" + gReSecFld + "])) as [Sum_" + gReSecFld + "], IIF(sum([" + gReSecFld + "]) is null,0,sum([" + gReSecFld + "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" + gReSecFld + "] " + SelectFlds2Display + "  FROM [" & tabname & "]  group by [" + gReFirstFld + "]," & (gReGroupBy.TrimEnd(","c)) + " " + SelectFlds2GroupBy + " order by  Sum([" + gReSecFld + "]) Desc"
+                    sql = "select  [" + gReFirstFld + "] as [" + gReFirstFld + "]," & (gReGroupBy.TrimEnd(","c)) + ", COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "],  IIF(sum([" + gReSecFld + "]) is null,0,sum([" + gReSecFld + "])) as [Sum_" + gReSecFld + "], IIF(sum([" + gReSecFld + "]) is null,0,sum([" + gReSecFld + "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" + gReSecFld + "] " + SelectFlds2Display + "  FROM [" & tabname & "] " & gReActualcond & "  group by [" + gReFirstFld + "]," & (gReGroupBy.TrimEnd(","c)) + " " + SelectFlds2GroupBy + " order by  Sum([" + gReSecFld + "]) Desc"
                 End If
 
             End If
