@@ -66,8 +66,8 @@ Partial Public Class GlobalVariable1
             cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
-            ' Any exception in the running-total loop is discarded. That stops the loop at the
-            ' failing row, leaves the later rows with empty totals, and the split still runs.
+            ' Any exception in the running-total loop ends it with a message. The later rows keep
+            ' empty totals, and the split still runs, as it sums the source column itself.
             Try
                 ' Each row's total is its own value plus the previous row's total, and row 0 is
                 ' seeded with its own value. For example, values 5, 3, 2 give totals 5, 8, 10. The
@@ -142,6 +142,7 @@ Partial Public Class GlobalVariable1
                     End If
                 Next
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             ' These are the A, B and C bands. Each gets the same column names as the source table,
@@ -234,8 +235,8 @@ Partial Public Class GlobalVariable1
 
                         dtABCC.Columns(2).DataType = GetType(Decimal)
                         dtABCC.Columns(3).DataType = GetType(Decimal)
-                        dtABCC.Columns(4).DataType = GetType(Integer)
-                        dtABCC.Columns(5).DataType = GetType(Decimal)
+                        dtABCC.Columns(4).DataType = GetType(Decimal)
+                        dtABCC.Columns(5).DataType = GetType(Integer)
                         dtABCC.Columns(6).DataType = GetType(Decimal)
                     End If
                 ElseIf Pareto_ChkFlag = 3 Then
@@ -318,8 +319,8 @@ Partial Public Class GlobalVariable1
                             dtABCB.Columns(7).DataType = GetType(Decimal)
 
                             Try
-                                dtABCC.Columns(2).DataType = GetType(Decimal)
-                                dtABCC.Columns(3).DataType = GetType(Integer)
+                                dtABCC.Columns(2).DataType = GetType(Integer)
+                                dtABCC.Columns(3).DataType = GetType(Decimal)
                             Catch ex As Exception
                             End Try
                             dtABCC.Columns(4).DataType = GetType(Decimal)
@@ -614,9 +615,12 @@ Partial Public Class GlobalVariable1
                     Next
                 End If
             Catch ex As Exception
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
-            ' Failures in the typing or split above were discarded, so the band tables may be only
-            ' partly filled at this point.
+            ' A failure in the typing or split above ends the run before this point, so the band
+            ' tables are not shown partly filled.
             EndProgressBar()
 
             ' In template mode only the function name is logged, and the computed bands are
@@ -800,6 +804,7 @@ Partial Public Class GlobalVariable1
                                 NewWorkBook.Activate()
                             End If
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
                         EndProgressBar()
 
@@ -808,10 +813,13 @@ Partial Public Class GlobalVariable1
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                     End If
+                    frmResult.Dispose()
                 End If
             End If
         Catch ex As Exception
             ' Any error that reaches this handler is not reported to the user.
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             EndPrb()
 
         End Try
