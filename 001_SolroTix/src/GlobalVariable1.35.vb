@@ -73,8 +73,7 @@ Partial Public Class GlobalVariable1
             ' running value. Target index is a base index plus Sel_Count, where the base is 3 for
             ' flag 1 and rises by one per flag step and by one for a group-by. The source columns
             ' sit two before the base and never shift with Sel_Count. A failing row, such as one
-            ' with DBNull, stops the loop there. Later rows keep DBNull in both new columns, and
-            ' the classification below still runs.
+            ' with DBNull, stops the loop there with a message; the classification below still runs.
             Try
                 Dim Sel_Count As Integer = SelectedFldsCount.Count
                 For m As Integer = 0 To cDs.Tables(0).Rows.Count - 1
@@ -197,7 +196,7 @@ Partial Public Class GlobalVariable1
 
                 Next
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             ' dt1 to dt4 receive the four classes in order of rising cumulative share and share
@@ -241,8 +240,8 @@ Partial Public Class GlobalVariable1
                 ' With no selected fields the layout is known per mode, so fixed indices replace
                 ' the name-based types. A DataColumn's DataType can only change while its table
                 ' holds no rows, so this must stay before any row is added. An index missing here
-                ' throws to the Catch at the end of the classification, and all four tables then
-                ' stay empty.
+                ' throws to the Catch at the end of the classification, which ends the run with a
+                ' message.
                 If SelectedFldsCount.Count = 0 Then
                     If Pareto_ChkFlag = 1 Then
                         If gReGroupBy = Nothing Then
@@ -276,8 +275,8 @@ Partial Public Class GlobalVariable1
                             dt3.Columns(4).DataType = GetType(Integer)
                             dt3.Columns(5).DataType = GetType(Decimal)
                             dt4.Columns(2).DataType = GetType(Decimal)
-                            dt4.Columns(3).DataType = GetType(Integer)
-                            dt4.Columns(4).DataType = GetType(Decimal)
+                            dt4.Columns(3).DataType = GetType(Decimal)
+                            dt4.Columns(4).DataType = GetType(Integer)
                             dt4.Columns(5).DataType = GetType(Decimal)
                         End If
                     ElseIf Pareto_ChkFlag = 2 Then
@@ -319,13 +318,13 @@ Partial Public Class GlobalVariable1
                             dt2.Columns(6).DataType = GetType(Decimal)
                             dt3.Columns(2).DataType = GetType(Decimal)
                             dt3.Columns(3).DataType = GetType(Decimal)
-                            dt3.Columns(4).DataType = GetType(Integer)
-                            dt3.Columns(5).DataType = GetType(Decimal)
+                            dt3.Columns(4).DataType = GetType(Decimal)
+                            dt3.Columns(5).DataType = GetType(Integer)
                             dt3.Columns(6).DataType = GetType(Decimal)
                             dt4.Columns(2).DataType = GetType(Decimal)
                             dt4.Columns(3).DataType = GetType(Decimal)
-                            dt4.Columns(4).DataType = GetType(Integer)
-                            dt4.Columns(5).DataType = GetType(Decimal)
+                            dt4.Columns(4).DataType = GetType(Decimal)
+                            dt4.Columns(5).DataType = GetType(Integer)
                             dt4.Columns(6).DataType = GetType(Decimal)
                         End If
                     ElseIf Pareto_ChkFlag = 3 Then
@@ -416,8 +415,8 @@ Partial Public Class GlobalVariable1
                                 dt2.Columns(6).DataType = GetType(Decimal)
                                 dt2.Columns(7).DataType = GetType(Decimal)
                                 Try
-                                    dt3.Columns(2).DataType = GetType(Decimal)
-                                    dt3.Columns(3).DataType = GetType(Integer)
+                                    dt3.Columns(2).DataType = GetType(Integer)
+                                    dt3.Columns(3).DataType = GetType(Decimal)
                                 Catch ex As Exception
                                 End Try
                                 dt3.Columns(4).DataType = GetType(Decimal)
@@ -425,8 +424,8 @@ Partial Public Class GlobalVariable1
                                 dt3.Columns(6).DataType = GetType(Decimal)
                                 dt3.Columns(7).DataType = GetType(Decimal)
                                 Try
-                                    dt4.Columns(2).DataType = GetType(Decimal)
-                                    dt4.Columns(3).DataType = GetType(Integer)
+                                    dt4.Columns(2).DataType = GetType(Integer)
+                                    dt4.Columns(3).DataType = GetType(Decimal)
                                 Catch ex As Exception
                                 End Try
                                 dt4.Columns(4).DataType = GetType(Decimal)
@@ -449,8 +448,8 @@ Partial Public Class GlobalVariable1
                 Dim Rule3_Count As Integer = 0
                 ' The share column read here is fixed per mode. Flag 1 reads column 2, flag 2
                 ' column 3 and flag 3 column 4, each one higher with a group-by. It does not shift
-                ' with Sel_Count. A DBNull cell makes CDec throw, which ends the classification
-                ' and keeps only the rows placed so far.
+                ' with Sel_Count. A DBNull cell makes CDec throw, which ends the run with a
+                ' message.
                 If Pareto_ChkFlag = 1 Then
                     For r As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1
                         If gReGroupBy = Nothing Then
@@ -695,7 +694,9 @@ Partial Public Class GlobalVariable1
                 End If
 
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
 
@@ -912,20 +913,25 @@ Partial Public Class GlobalVariable1
                                 NewWorkBook.Activate()
                             End If
                         Catch ex As Exception
-
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
                         EndProgressBar()
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Frm_classify.Dispose()
                         Exit Sub
                     End If
+                    Frm_classify.Dispose()
                 End If
 
             End If
         Catch ex As Exception
-            ' Any other failure ends here. Only the progress bar is closed, and no message is
-            ' shown.
+            ' Any other failure ends here. The progress bar is closed, the alert and screen
+            ' settings are restored, and the error message is shown.
             EndPrb()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
