@@ -113,7 +113,7 @@ Partial Public Class GlobalVariable1
                        "COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], " &
                        " IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "], " &
                        "IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "] " & SelectFlds2Display & " " &
-                       " FROM [" & tabname & "] " & _
+                       " FROM [" & tabname & "] " & gReActualcond & " " & _
                                 " group by [" & gReMinVal & "], [" & gReFirstFld & "] " & SelectFlds2GroupBy & " order by " & _
                                 " Sum([" & gReSecFld & "]) Desc"
                 End If
@@ -142,7 +142,7 @@ Partial Public Class GlobalVariable1
                        "COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], " &
                        " IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "], " &
                        "IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "] " & SelectFlds2Display & " " &
-                       " FROM [" & tabname & "] " & _
+                       " FROM [" & tabname & "] " & gReActualcond & " " & _
                                 " group by [" & gReMinVal & "], [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & " order by " & _
                                 " Sum([" & gReSecFld & "]) Desc"
                 End If
