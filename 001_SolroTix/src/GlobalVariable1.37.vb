@@ -75,7 +75,7 @@ Partial Public Class GlobalVariable1
                 ' follow the row order in which cDs arrives; nothing here sorts it. Flag 1 sums
                 ' columns 1 and 2, flag 2 sums columns 2 and 3, and flag 3 sums columns 3 and 4,
                 ' each shifted one place right when gReGroupBy is set. Any exception stops the
-                ' loop without a message, and later rows keep DBNull in the two new columns.
+                ' loop with a message; later rows keep DBNull in the two new columns.
                 For C = 0 To cDs.Tables(0).Rows.Count - 1
                     If Pareto_ChkFlag = 1 Then
                         If gReGroupBy = Nothing Then
@@ -138,7 +138,7 @@ Partial Public Class GlobalVariable1
                     End If
                 Next
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             Dim DsAry_T1 As New System.Data.DataTable
@@ -188,8 +188,8 @@ Partial Public Class GlobalVariable1
                         DsAry_T3.Columns(4).DataType = GetType(Integer)
                         DsAry_T3.Columns(5).DataType = GetType(Decimal)
                         DsAry_T4.Columns(2).DataType = GetType(Decimal)
-                        DsAry_T4.Columns(3).DataType = GetType(Integer)
-                        DsAry_T4.Columns(4).DataType = GetType(Decimal)
+                        DsAry_T4.Columns(3).DataType = GetType(Decimal)
+                        DsAry_T4.Columns(4).DataType = GetType(Integer)
                         DsAry_T4.Columns(5).DataType = GetType(Decimal)
                     End If
                 ElseIf Pareto_ChkFlag = 2 Then
@@ -231,13 +231,13 @@ Partial Public Class GlobalVariable1
                         DsAry_T2.Columns(6).DataType = GetType(Decimal)
                         DsAry_T3.Columns(2).DataType = GetType(Decimal)
                         DsAry_T3.Columns(3).DataType = GetType(Decimal)
-                        DsAry_T3.Columns(4).DataType = GetType(Integer)
-                        DsAry_T3.Columns(5).DataType = GetType(Decimal)
+                        DsAry_T3.Columns(4).DataType = GetType(Decimal)
+                        DsAry_T3.Columns(5).DataType = GetType(Integer)
                         DsAry_T3.Columns(6).DataType = GetType(Decimal)
                         DsAry_T4.Columns(2).DataType = GetType(Decimal)
                         DsAry_T4.Columns(3).DataType = GetType(Decimal)
-                        DsAry_T4.Columns(4).DataType = GetType(Integer)
-                        DsAry_T4.Columns(5).DataType = GetType(Decimal)
+                        DsAry_T4.Columns(4).DataType = GetType(Decimal)
+                        DsAry_T4.Columns(5).DataType = GetType(Integer)
                         DsAry_T4.Columns(6).DataType = GetType(Decimal)
                     End If
                 ElseIf Pareto_ChkFlag = 3 Then
@@ -376,9 +376,8 @@ Partial Public Class GlobalVariable1
 
                         If gReGroupBy = Nothing Then
 
-                            ' CDec throws on a null share. The catch below then ends banding with
-                            ' only the rows assigned so far, and the run still goes on to display
-                            ' or export.
+                            ' CDec throws on a null share. The catch below then reports the error
+                            ' and ends the run before anything is displayed or exported.
                             TotalVal = TotalVal + CDec(cDs.Tables(0).Rows(T)(2))
                             ' The cut-offs are cumulative. Band 1 ends at HVAL(0), band 2 at
                             ' HVAL(0)+HVAL(1), and band 3 at the sum of the first three parts.
@@ -728,7 +727,9 @@ Partial Public Class GlobalVariable1
                 End If
 
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
             EndProgressBar()
@@ -824,7 +825,7 @@ Partial Public Class GlobalVariable1
 
                         FrmData.ExportToExcel()
 
-                        ' Any failure while copying, saving or deleting is ignored, and the
+                        ' Any failure while copying, saving or deleting is reported, and the
                         ' remaining steps in this block are skipped.
                         Try
                             ' For any other WB_Status, the exported sheets stay in the active
@@ -927,7 +928,7 @@ Partial Public Class GlobalVariable1
                             End If
 
                         Catch ex As Exception
-
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
 
                         EndProgressBar()
