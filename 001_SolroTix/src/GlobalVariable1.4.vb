@@ -25,9 +25,11 @@ Partial Public Class GlobalVariable1
             con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=" & """Excel 12.0;HDR=YES;""")
         End If
         con.Open()
+        Dim dr As OleDbDataReader = Nothing
+        Try
         Dim Cond1 = " SELECT (Count(isnull(" & GlobalVariable1.gReFirstFld & "))) FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & " "
         Dim cmd As New OleDbCommand(Cond1, con)
-        Dim dr As OleDbDataReader = cmd.ExecuteReader
+        dr = cmd.ExecuteReader
         While dr.Read
             FCount = (dr.Item(0))
         End While
@@ -46,7 +48,10 @@ Partial Public Class GlobalVariable1
         End While
         dr.Close()
         cmd19.Cancel()
-        con.Close()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            con.Close()
+        End Try
 
         Dim a As Integer
         Dim x2 As Integer = 1
