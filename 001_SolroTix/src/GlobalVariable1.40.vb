@@ -115,6 +115,7 @@ Partial Public Class GlobalVariable1
 
 
             Catch ex As Exception
+                Throw
             End Try
 
             Dim RuleTable1 As New DataTable
@@ -344,7 +345,7 @@ Partial Public Class GlobalVariable1
                 End If
 
             Catch ex As Exception
-
+                Throw
             End Try
             EndProgressBar()
             Dim DisplayFrm As New Frm_PatternAnalysisResult
@@ -377,6 +378,7 @@ Partial Public Class GlobalVariable1
 
         Catch ex As Exception
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
