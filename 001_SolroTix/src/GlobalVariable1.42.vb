@@ -45,6 +45,7 @@ Partial Public Class GlobalVariable1
                 MyConnection = New OleDbConnection
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
+                Try
                 MyConnection.Open()
                 SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
                 MyCmd = New OleDbCommand(SQLCount, MyConnection)
@@ -55,7 +56,9 @@ Partial Public Class GlobalVariable1
                 End While
                 MyReader.Close()
                 MyCmd.Cancel()
-                MyConnection.Close()
+                Finally
+                    MyConnection.Close()
+                End Try
                 SQLQuery = "SELECT Top " & Count1 & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups FROM  [" & tabname & "] " & gReActualcond & " GROUP BY [" & gReFirstFld & "] HAVING (" & gReMaxVal & ") order by  [" & gReSecFld & "] Asc"
 
             ElseIf gRePeriodType = "Default_Exact_Str" Then
@@ -92,6 +95,7 @@ Partial Public Class GlobalVariable1
                 MyConnection = New OleDbConnection
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
+                Try
                 MyConnection.Open()
                 SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
                 MyCmd = New OleDbCommand(SQLCount, MyConnection)
@@ -102,7 +106,9 @@ Partial Public Class GlobalVariable1
                 End While
                 MyReader.Close()
                 MyCmd.Cancel()
-                MyConnection.Close()
+                Finally
+                    MyConnection.Close()
+                End Try
                 SQLQuery = "SELECT Top " & Count1 & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups  FROM  [" & tabname & "] " & gReActualcond & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal
 
             ElseIf gRePeriodType = "User_Appr_Str" Then
@@ -140,6 +146,7 @@ Partial Public Class GlobalVariable1
                 MyConnection = New OleDbConnection
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
+                Try
                 MyConnection.Open()
                 SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
                 MyCmd = New OleDbCommand(SQLCount, MyConnection)
@@ -150,7 +157,9 @@ Partial Public Class GlobalVariable1
                 End While
                 MyReader.Close()
                 MyCmd.Cancel()
-                MyConnection.Close()
+                Finally
+                    MyConnection.Close()
+                End Try
                 SQLQuery = "SELECT Top " & Count1 & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups  FROM  [" & tabname & "] " & gReActualcond & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal
 
             ElseIf gRePeriodType = "User_Exact_Str" Then
@@ -188,6 +197,7 @@ Partial Public Class GlobalVariable1
                 MyConnection = New OleDbConnection
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
+                Try
                 MyConnection.Open()
                 SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
                 MyCmd = New OleDbCommand(SQLCount, MyConnection)
@@ -198,7 +208,9 @@ Partial Public Class GlobalVariable1
                 End While
                 MyReader.Close()
                 MyCmd.Cancel()
-                MyConnection.Close()
+                Finally
+                    MyConnection.Close()
+                End Try
                 SQLQuery = "SELECT Top " & Count1 & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups  FROM  [" & tabname & "] " & gReActualcond & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal
 
             ElseIf gRePeriodType = "Default_Appr_Cellwise" Then
