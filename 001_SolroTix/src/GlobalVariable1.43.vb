@@ -93,23 +93,26 @@ Partial Public Class GlobalVariable1
             Dim cmd As System.Data.OleDb.OleDbCommand
             Dim reader As OleDbDataReader
             connection.ConnectionString = connString
-            connection.Open()
-            SQLQuery = " SELECT COUNT(*) FROM [" & tabname & "] "
-            cmd = New OleDbCommand(SQLQuery, connection)
-            reader = cmd.ExecuteReader()
-            While reader.Read()
-                TotRecordCnt = CInt(reader(0))
-            End While
-            reader.Close()
-            cmd.Cancel()
-            connection.Close()
+            Try
+                connection.Open()
+                SQLQuery = " SELECT COUNT(*) FROM [" & tabname & "] "
+                cmd = New OleDbCommand(SQLQuery, connection)
+                reader = cmd.ExecuteReader()
+                While reader.Read()
+                    TotRecordCnt = CInt(reader(0))
+                End While
+                reader.Close()
+                cmd.Cancel()
+            Finally
+                connection.Close()
+            End Try
             If gReGroupBy = Nothing Then
                 UIDQuery = "SELECT Top " & TotRecordCnt & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups  FROM  [" & tabname & "] " & gReActualcond & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal
             Else
-                UIDQuery = "SELECT Top " & TotRecordCnt & " " & gReMaxVal & "," & gReSecFld & ", Count(isnull(" & gReMaxVal & ")) AS NumberOfDups ," & gReGroupBy & " FROM  [" & tabname & "] " & gReActualcond & " GROUP BY " & gReGroupBy & ",[" & gReMaxVal & "], [" & gReSecFld & "] HAVING (Count(isnull(" & gReMaxVal & "))>1) AND (Count (isnull(" & gReSecFld & "))>1) order by  " & gReMaxVal & gReMinVal
+                UIDQuery = "SELECT Top " & TotRecordCnt & " " & gReMaxVal & "," & gReSecFld & ", Count(isnull(" & gReMaxVal & ")) AS NumberOfDups ," & gReGroupBy & " FROM  [" & tabname & "] " & gReActualcond & " GROUP BY " & gReGroupBy & ",[" & gReMaxVal & "], [" & gReSecFld & "] HAVING (Count(isnull(" & gReMaxVal & "))>1) AND (Count (isnull(" & gReSecFld & "))>1) order by  " & gReMaxVal & " " & gReMinVal
             End If
         End If
-        Return UIDQuery.ToString()
+        Return If(UIDQuery, String.Empty)
     End Function
 
     Public Shared Function IdentifyUniquesNew() As String
@@ -158,7 +161,7 @@ Partial Public Class GlobalVariable1
             UIDQuery = "SELECT " & SQLString1 & " FROM [" & tabname & "] " & " " & gReActualcond & " group by " & SQLString2
         End If
 
-        Return UIDQuery.ToString()
+        Return If(UIDQuery, String.Empty)
     End Function
     '''''''<SUMMARY>
     '''''''Identify Duplicates
