@@ -170,21 +170,26 @@ Partial Public Class GlobalVariable1
         Con.Open()
         Dim Cmd As OleDbCommand
         Dim Rd As OleDbDataReader
-        Dim TotalR As Integer = 0
-        Dim TotalPvtR As Integer = 0
+        Dim TotalR As Long = 0
+        Dim TotalPvtR As Long = 0
         Dim Str As String
         Str = " SELECT min(" + gReFirstFld + "),max(" + gReFirstFld + ") FROM [" + tabname + "] " + gReActualcond + " "
-        Cmd = New OleDbCommand(Str, Con)
-        Rd = Cmd.ExecuteReader
-        While Rd.Read
-            If Rd.Item(0) Is DBNull.Value And Rd.Item(1) Is DBNull.Value Then
-            Else
-                TotalR = Rd.Item(0)
-                TotalPvtR = Rd.Item(1)
-            End If
-        End While
-        Rd.Close()
-        Cmd.Cancel()
+        Try
+            Cmd = New OleDbCommand(Str, Con)
+            Rd = Cmd.ExecuteReader
+            While Rd.Read
+                If Rd.Item(0) Is DBNull.Value And Rd.Item(1) Is DBNull.Value Then
+                Else
+                    TotalR = CLng(Fix(CDbl(Rd.Item(0))))
+                    TotalPvtR = CLng(Fix(CDbl(Rd.Item(1))))
+                End If
+            End While
+            Rd.Close()
+            Cmd.Cancel()
+        Catch ex As Exception
+            Con.Close()
+            Throw
+        End Try
         Try
             Dim Cmmd As New OleDbCommand
             Dim QQRy As String
@@ -254,6 +259,7 @@ Partial Public Class GlobalVariable1
                 strr = "SELECT Pk_LT.[Gap_From],Pk_UT.[ToVal] as [Gap_To],(Pk_UT.[ToVal] - Pk_LT.[Gap_From] +1)/ " & TotalNoofRecords & " as [Range] from Pk_LT, PK_UT where PK_LT.[autocolumn] = PK_UT.[autocolumn]"
             End Using
         Catch ex As Exception
+            Throw
         End Try
         Return strr
     End Function
@@ -293,6 +299,7 @@ Partial Public Class GlobalVariable1
         Catch ex As Exception
             com.Cancel()
             Con.Close()
+            Throw
         End Try
         Dim Con2 As OleDbConnection
         Con2 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
@@ -356,21 +363,26 @@ Partial Public Class GlobalVariable1
         Dim StrDG As String
         Dim GTotalnoofRecords As Integer = Nothing
         StrDG = " SELECT  min(" + gReFirstFld + "), max(" + gReFirstFld + ") FROM [" + tabname + "] " + gReActualcond + " "
-        Cmd = New OleDbCommand(StrDG, Con)
-        Rd = Cmd.ExecuteReader
-        While Rd.Read
-            If Rd.Item(0) Is DBNull.Value And Rd.Item(0) Is DBNull.Value Then
-                GTotalR = DBNull.Value.ToString
-                GTotalPvtR = DBNull.Value.ToString
-            Else
-                GTotalR = Rd.Item(0)
-                GTotalPvtR = Rd.Item(1)
-                TotalR = Rd.Item(0)
-                TotalPvtR = Rd.Item(1)
-            End If
-        End While
-        Rd.Close()
-        Cmd.Cancel()
+        Try
+            Cmd = New OleDbCommand(StrDG, Con)
+            Rd = Cmd.ExecuteReader
+            While Rd.Read
+                If Rd.Item(0) Is DBNull.Value And Rd.Item(0) Is DBNull.Value Then
+                    GTotalR = DBNull.Value.ToString
+                    GTotalPvtR = DBNull.Value.ToString
+                Else
+                    GTotalR = Rd.Item(0)
+                    GTotalPvtR = Rd.Item(1)
+                    TotalR = Rd.Item(0)
+                    TotalPvtR = Rd.Item(1)
+                End If
+            End While
+            Rd.Close()
+            Cmd.Cancel()
+        Catch ex As Exception
+            Con.Close()
+            Throw
+        End Try
         Try
 
             Dim Cmmd As New OleDbCommand
@@ -443,7 +455,7 @@ Partial Public Class GlobalVariable1
 
             End Using
         Catch ex As Exception
-
+            Throw
         End Try
     End Function
 #End Region
