@@ -55,8 +55,8 @@ Partial Public Class GlobalVariable1
                 aConnection2.Open()
                 Dim DTGrpCmd As OleDb.OleDbCommand
                 Dim DTGrpReader As OleDb.OleDbDataReader
-                Dim Mnv As Integer = 0
-                Dim Mxv As Integer = 0
+                Dim Mnv As Long = 0
+                Dim Mxv As Long = 0
                 Dim DTGrpMVSQL As String
                 Dim DTGrpHasValueParam As Boolean = False
 
@@ -82,8 +82,8 @@ Partial Public Class GlobalVariable1
                 Do While DTGrpReader.Read
                     If DTGrpReader.Item(0) Is System.DBNull.Value And DTGrpReader.Item(1) Is System.DBNull.Value Then
                     Else
-                        Mnv = DTGrpReader.Item(0)
-                        Mxv = DTGrpReader.Item(1)
+                        Mnv = CLng(Fix(CDbl(DTGrpReader.Item(0))))
+                        Mxv = CLng(Fix(CDbl(DTGrpReader.Item(1))))
                     End If
                 Loop
                 DTGrpReader.Close()
@@ -267,8 +267,8 @@ Partial Public Class GlobalVariable1
             aConnection.Open()
             Dim reader As OleDb.OleDbDataReader
             Dim cmd As OleDb.OleDbCommand
-            Dim Mnv As Integer = 0
-            Dim Mxv As Integer = 0
+            Dim Mnv As Long = 0
+            Dim Mxv As Long = 0
             Dim sqlText As String
             sqlText = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] "
             cmd = New OleDb.OleDbCommand(sqlText, aConnection)
@@ -276,8 +276,8 @@ Partial Public Class GlobalVariable1
             Do While reader.Read
                 If reader.Item(0) Is System.DBNull.Value And reader.Item(1) Is System.DBNull.Value Then
                 Else
-                    Mnv = reader.Item(0)
-                    Mxv = reader.Item(1)
+                    Mnv = CLng(Fix(CDbl(reader.Item(0))))
+                    Mxv = CLng(Fix(CDbl(reader.Item(1))))
                 End If
             Loop
             reader.Close()
