@@ -355,6 +355,13 @@ Partial Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_GapsNumericB_FractionalValuesCountByTheirWholePart()
+        ' 1.6 and 5 stand as 1 and 5: rounded, the lower bound 2 left 1 out of the run and lost the gap.
+        Dim a As New AddIn({"Party", "Amount"}, {"A", 1.6}, {"B", 5})
+        Assert.Equal({"Gap_From|Gap_To|Range", "2|4|3"}, ResultGrid(a, "Mnu_GapsNumericB", Sub(f) Return))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_GapsDateB_ListsTheMissingDaysBetweenEarliestAndLatest()
         Dim a As New AddIn({"Party", "Posted"}, {"A", #2024-01-01#}, {"B", #2024-01-02#}, {"C", #2024-01-05#}, {"D", #2024-01-06#}, {"E", #2024-01-10#})
         Dim g = ResultGrid(a, "Mnu_GapsDateB", Sub(f) Return)
