@@ -14,8 +14,8 @@ Partial Public Class GlobalVariable1
         Dim strsql As String
 
         strsql = Nothing
+        Dim Con As New OleDbConnection
         Try
-            Dim Con As New OleDbConnection
             If gREeCAATDemo = True Then
                 Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData" & "\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
 
@@ -92,7 +92,8 @@ Partial Public Class GlobalVariable1
             End If
 
         Catch ex As Exception
-
+            Con.Close()
+            Throw
         End Try
         DrilFileName = tabname
         Return strsql
@@ -104,8 +105,8 @@ Partial Public Class GlobalVariable1
         Dim strsql As String
 
         strsql = Nothing
+        Dim Con As New OleDbConnection
         Try
-            Dim Con As New OleDbConnection
             If gREeCAATDemo = True Then
                 Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData" & "\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
 
@@ -176,7 +177,8 @@ Partial Public Class GlobalVariable1
             End If
 
         Catch ex As Exception
-
+            Con.Close()
+            Throw
         End Try
         DrilFileName = tabname
         Return strsql
@@ -341,6 +343,7 @@ Partial Public Class GlobalVariable1
 
 
     Public Shared Sub SaveTallyLocation(ByVal Tallypath As String, ByVal Datapath As String)
+        Dim con As New OleDbConnection
         Try
 
 
@@ -349,7 +352,6 @@ Partial Public Class GlobalVariable1
             strdatafileloc = Nothing
             strtallyfileloc = Tallypath
             strdatafileloc = Datapath
-            Dim con As New OleDbConnection
             Dim cmd As New OleDbCommand
             con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & pfFolderPath & "\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
             con.Open()
@@ -365,7 +367,8 @@ Partial Public Class GlobalVariable1
             cmd.ExecuteNonQuery()
             con.Close()
         Catch ex As Exception
-
+            con.Close()
+            Throw
         End Try
     End Sub
 
