@@ -45,7 +45,7 @@ Partial Public Class Server_Connection
                 sqlcmd.Parameters.AddWithValue("@Template_Name", If(Templatename, ""))
                 ' This date string must match the one in the lookup below character for character,
                 ' or the new row will not be found.
-                sqlcmd.Parameters.AddWithValue("@Performed_Date", PDate.ToString("MM/dd/yyyy"))
+                sqlcmd.Parameters.AddWithValue("@Performed_Date", PDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture))
                 sqlcmd.Parameters.AddWithValue("@Result_WorkBook_Path", If(Workbookpath, ""))
                 sqlcmd.ExecuteNonQuery()
             End Using
@@ -61,7 +61,7 @@ Partial Public Class Server_Connection
         Try
             sqlcmd1.Connection = sqlconn
             sqlcmd1.Parameters.AddWithValue("@Template_Name", If(Templatename, ""))
-            sqlcmd1.Parameters.AddWithValue("@Performed_Date", PDate.ToString("MM/dd/yyyy"))
+            sqlcmd1.Parameters.AddWithValue("@Performed_Date", PDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture))
             sqlreader = sqlcmd1.ExecuteReader()
             ' max() always returns exactly one row, so Temp_ID is assigned once.
             While sqlreader.Read
@@ -171,7 +171,7 @@ Partial Public Class Server_Connection
                 sqlcmd.Connection = sqlconn
                 sqlcmd.Parameters.AddWithValue("@Template_Name", If(Templatename, ""))
                 ' This must match the date string used in the lookup below.
-                sqlcmd.Parameters.AddWithValue("@Performed_Date", PDate.ToString("MM/dd/yyyy"))
+                sqlcmd.Parameters.AddWithValue("@Performed_Date", PDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture))
                 sqlcmd.Parameters.AddWithValue("@Result_WorkBook_Path", If(Workbookpath, ""))
                 sqlcmd.ExecuteNonQuery()
             End Using
@@ -184,7 +184,7 @@ Partial Public Class Server_Connection
         Try
             sqlcmd1.Connection = sqlconn
             sqlcmd1.Parameters.AddWithValue("@Template_Name", If(Templatename, ""))
-            sqlcmd1.Parameters.AddWithValue("@Performed_Date", PDate.ToString("MM/dd/yyyy"))
+            sqlcmd1.Parameters.AddWithValue("@Performed_Date", PDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture))
             sqlreader = sqlcmd1.ExecuteReader()
             While sqlreader.Read
                 GlobalVariable1.Temp_ID = CInt(sqlreader(0))
