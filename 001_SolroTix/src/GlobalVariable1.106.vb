@@ -13,8 +13,8 @@ Partial Public Class GlobalVariable1
     ''' <summary>
     ''' Sorts TrendDatatableGrpBy, splits it into one table per pair of primary and grouping values,
     ''' transposes each pair with TransposewithGrpBy, merges the results and stores them in cDs.
-    ''' Every exception is swallowed, so the caller never sees an error. A failure before the final
-    ''' step leaves cDs with its previous value.
+    ''' An exception is passed on to the caller. A failure before the final step leaves cDs with its
+    ''' previous value.
     ''' </summary>
     Shared Sub AddSelectedColumnFromExcelWithGrpBy(TrendDatatableGrpBy As DataTable, PrimaryColGrpBy As String, TransposeColGrpBy As String, GrpColGrpBy As String, sortType1GrpBy As String, sortType2GrpBy As String)
 
@@ -33,7 +33,7 @@ Partial Public Class GlobalVariable1
             ' sortType1GrpBy applies to both the primary and grouping columns, and sortType2GrpBy
             ' only to the transposition column. Each must be ASC, DESC or empty, e.g. "Region ASC
             ' , Year ASC , Month DESC". A column name not in the table throws here, and the outer
-            ' catch ends the routine.
+            ' catch passes it on.
             TrendView1.Sort = TrendDatatableGrpBy.Columns(PrimColExcel).ColumnName + " " + sortType1GrpBy + " , " + TrendDatatableGrpBy.Columns(GrpColExcel).ColumnName + " " + sortType1GrpBy + " , " + TrendDatatableGrpBy.Columns(TransposeCol).ColumnName + " " + sortType2GrpBy
 
             ' ToTable(False, ...) keeps duplicate rows and only these three columns, in this order
@@ -286,11 +286,11 @@ Partial Public Class GlobalVariable1
                 End Try
 
             Catch ex1 As Exception
-
+                Throw
             End Try
 
         Catch exMain As Exception
-
+            Throw
         End Try
 
     End Sub
