@@ -297,8 +297,8 @@ Partial Public Class GlobalVariable1
 
     Public Shared Function DB_Summary() As String
         Dim DB_Summary_Qry As String = Nothing
+        Dim ConnExcel As New OleDbConnection
         Try
-            Dim ConnExcel As New OleDbConnection
             If gREeCAATDemo = True Then
                 ConnExcel = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
@@ -393,17 +393,16 @@ Partial Public Class GlobalVariable1
             End If
 
         Catch ex As Exception
-
+            ConnExcel.Close()
+            Throw
         End Try
-        ' The query is Nothing if any step above failed, while DrilFileName is still set to
-        ' tabname.
         DrilFileName = tabname
         Return DB_Summary_Qry
     End Function
     Public Shared Function InOut_Flow() As String
         Dim DB_InOut_Qry As String = Nothing
+        Dim ConnExcel As New OleDbConnection
         Try
-            Dim ConnExcel As New OleDbConnection
             If gREeCAATDemo = True Then
                 ConnExcel = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
@@ -473,7 +472,8 @@ Partial Public Class GlobalVariable1
             End If
 
         Catch ex As Exception
-
+            ConnExcel.Close()
+            Throw
         End Try
         DrilFileName = tabname
         Return DB_InOut_Qry
