@@ -21,7 +21,7 @@ Partial Public Class GlobalVariable1
             If currenttype = "System.DateTime" Then
 
                 Dim recordByDate = From row In result
-                                   Group row By dateGroup = CDate(row.Item(PrimaryCol)) Into Group
+                                   Group row By dateGroup = row.Field(Of Date?)(PrimaryCol) Into Group
 
                 For Each dateGroup In recordByDate
                     Dim dtDateWise As DataTable = New DataTable
@@ -31,7 +31,7 @@ Partial Public Class GlobalVariable1
             ElseIf currenttype = "System.String" Then
 
                 Dim recordByDate = From row In result
-                                   Group row By dateGroup = CStr(row.Item(PrimaryCol)) Into Group
+                                   Group row By dateGroup = row.Field(Of String)(PrimaryCol) Into Group
                 For Each dateGroup In recordByDate
                     Dim dtDateWise As DataTable = New DataTable
                     dtDateWise = dateGroup.Group.CopyToDataTable
@@ -40,7 +40,7 @@ Partial Public Class GlobalVariable1
             ElseIf currenttype = "System.Double" Then
 
                 Dim recordByDate = From row In result
-                                   Group row By dateGroup = CDbl(row.Item(PrimaryCol)) Into Group
+                                   Group row By dateGroup = row.Field(Of Double?)(PrimaryCol) Into Group
                 For Each dateGroup In recordByDate
                     Dim dtDateWise As DataTable = New DataTable
                     dtDateWise = dateGroup.Group.CopyToDataTable
@@ -50,7 +50,7 @@ Partial Public Class GlobalVariable1
             ElseIf currenttype.Contains("Int") Then
 
                 Dim recordByDate = From row In result
-                                   Group row By dateGroup = CInt(row.Item(PrimaryCol)) Into Group
+                                   Group row By dateGroup = row.Field(Of Object)(PrimaryCol) Into Group
                 For Each dateGroup In recordByDate
                     Dim dtDateWise As DataTable = New DataTable
                     dtDateWise = dateGroup.Group.CopyToDataTable
