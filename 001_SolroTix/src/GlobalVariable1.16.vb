@@ -21,6 +21,7 @@ Partial Public Class GlobalVariable1
             con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         con.Open()
+        Try
         Dim sumQry As String = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
         Dim cmd As New OleDbCommand(sumQry, con)
         cmd.CommandType = CommandType.Text
@@ -34,7 +35,9 @@ Partial Public Class GlobalVariable1
         End While
         reader.Close()
         cmd.Cancel()
-        con.Close()
+        Finally
+            con.Close()
+        End Try
 
         Dim periodText As String
         Dim periodArr As String()
@@ -55,7 +58,7 @@ Partial Public Class GlobalVariable1
         periodText = gRePeriodType
         periodArr = periodText.Split(","c)
         periodList = New List(Of String)(periodArr)
-        periodList.Remove("")
+        periodList.RemoveAll(Function(p) p = "")
         lastIdx = periodList.Count - 1
 
         Try
@@ -123,7 +126,7 @@ Partial Public Class GlobalVariable1
                     If totalAmt = 0 Or totalAmt = CDbl("0") Then
                         query = query & "SELECT 'Period " & CStr(idx + 1) & " >= " & periodList(idx) & " and < " & periodList(idx + 1) & "' as Age_Period,  [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],'' as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(idx) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(idx + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a  Union All "
                     Else
-                        query = query & "SELECT 'Period " & CStr(idx + 1) & " >= " & periodList(idx) & " and < " & periodList(idx + 1) & "' as Age_Period,  [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & CStr(totalAmt) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(idx) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(idx + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a  Union All "
+                        query = query & "SELECT 'Period " & CStr(idx + 1) & " >= " & periodList(idx) & " and < " & periodList(idx + 1) & "' as Age_Period,  [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & totalAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(idx) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(idx + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a  Union All "
                     End If
                 Next
             Else
@@ -131,7 +134,7 @@ Partial Public Class GlobalVariable1
                     If totalAmt = 0 Or totalAmt = CDbl("0") Then
                         query = query & "SELECT 'Period " & CStr(idx + 1) & " >= " & periodList(idx) & " and < " & periodList(idx + 1) & "' as Age_Period, " & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],'' as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(idx) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(idx + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a  Union All "
                     Else
-                        query = query & "SELECT 'Period " & CStr(idx + 1) & " >= " & periodList(idx) & " and < " & periodList(idx + 1) & "' as Age_Period, " & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & CStr(totalAmt) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(idx) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(idx + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a  Union All "
+                        query = query & "SELECT 'Period " & CStr(idx + 1) & " >= " & periodList(idx) & " and < " & periodList(idx + 1) & "' as Age_Period, " & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & totalAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(idx) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(idx + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a  Union All "
                     End If
                 Next
             End If
@@ -140,13 +143,13 @@ Partial Public Class GlobalVariable1
                 If totalAmt = 0 Or totalAmt = CDbl("0") Then
                     query = query & "SELECT 'Blanks' as Age_Period, [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],'' as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a  Union All "
                 Else
-                    query = query & "SELECT 'Blanks' as Age_Period, [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & CStr(totalAmt) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a  Union All "
+                    query = query & "SELECT 'Blanks' as Age_Period, [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & totalAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a  Union All "
                 End If
             Else
                 If totalAmt = 0 Or totalAmt = CDbl("0") Then
                     query = query & "SELECT 'Blanks' as Age_Period," & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],'' as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a  Union All "
                 Else
-                    query = query & "SELECT 'Blanks' as Age_Period," & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & CStr(totalAmt) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a  Union All "
+                    query = query & "SELECT 'Blanks' as Age_Period," & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & totalAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a  Union All "
                 End If
             End If
 
@@ -154,13 +157,13 @@ Partial Public Class GlobalVariable1
                 If totalAmt = 0 Or totalAmt = CDbl("0") Then
                     query = query & "SELECT 'Lower Bound < " & periodList(0) & "' as Age_Period, [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],'' as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a  Union All "
                 Else
-                    query = query & "SELECT 'Lower Bound < " & periodList(0) & "' as Age_Period, [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & CStr(totalAmt) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a  Union All "
+                    query = query & "SELECT 'Lower Bound < " & periodList(0) & "' as Age_Period, [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & totalAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a  Union All "
                 End If
             Else
                 If totalAmt = 0 Or totalAmt = CDbl("0") Then
                     query = query & "SELECT 'Lower Bound < " & periodList(0) & "' as Age_Period," & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],'' as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a  Union All "
                 Else
-                    query = query & "SELECT 'Lower Bound < " & periodList(0) & "' as Age_Period," & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & CStr(totalAmt) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a  Union All "
+                    query = query & "SELECT 'Lower Bound < " & periodList(0) & "' as Age_Period," & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & totalAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & periodList(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a  Union All "
                 End If
             End If
 
@@ -168,13 +171,13 @@ Partial Public Class GlobalVariable1
                 If totalAmt = 0 Or totalAmt = CDbl("0") Then
                     query = query & "SELECT 'Upper Bound >= " & periodList(periodList.Count - 1) & "' as Age_Period,  [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],'' as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(periodList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a "
                 Else
-                    query = query & "SELECT 'Upper Bound >= " & periodList(periodList.Count - 1) & "' as Age_Period,  [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & CStr(totalAmt) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(periodList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a "
+                    query = query & "SELECT 'Upper Bound >= " & periodList(periodList.Count - 1) & "' as Age_Period,  [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & totalAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(periodList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " ) as a "
                 End If
             Else
                 If totalAmt = 0 Or totalAmt = CDbl("0") Then
                     query = query & "SELECT 'Upper Bound >= " & periodList(periodList.Count - 1) & "' as Age_Period, " & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],'' as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(periodList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a "
                 Else
-                    query = query & "SELECT 'Upper Bound >= " & periodList(periodList.Count - 1) & "' as Age_Period, " & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & CStr(totalAmt) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(periodList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a "
+                    query = query & "SELECT 'Upper Bound >= " & periodList(periodList.Count - 1) & "' as Age_Period, " & groupCols & ", [Cnt_" & fieldName & "],[Sum_" & fieldName & "],[PercentageOf" & fieldName & "]  FROM  (select " & gReGroupByQry & ",COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & fieldName & "],(sum(" & gReSecFld & ")) as [Sum_" & fieldName & "],((sum(" & gReSecFld & "))/" & totalAmt.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & fieldName & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & periodList(periodList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " Group By " & gReGroupBy & " ) as a "
                 End If
             End If
         End If
