@@ -59,7 +59,7 @@ Partial Public Class GlobalVariable1
         perdval1 = gRePeriodType
         Dim words As String() = perdval1.Split(New [Char]() {","c})
         Dim MyList As List(Of String) = New List(Of String)(words)
-        MyList.Remove("")
+        MyList.RemoveAll(Function(p) p = "")
         Dim lastPeriodIndex As Integer
         lastPeriodIndex = MyList.Count - 1
         Try

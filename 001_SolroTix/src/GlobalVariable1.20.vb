@@ -190,7 +190,7 @@ Partial Public Class GlobalVariable1
         strPeriodArr = gRePeriodType
         strPeriod = strPeriodArr.Split(",")
         strPeriodIncrFrom = New List(Of String)(strPeriod)
-        strPeriodIncrFrom.Remove("")
+        strPeriodIncrFrom.RemoveAll(Function(p) p = "")
         For i As Integer = 0 To strPeriodIncrFrom.Count - 2
             passvalue = passvalue & "" + "" + "SELECT " _
                                        + "'Period " + CStr(i + 1) + " >=" + strPeriodIncrFrom.Item(i) + " To <=" + strPeriodIncrFrom.Item(i + 1) + "' As Period, " _
