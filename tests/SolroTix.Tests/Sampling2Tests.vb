@@ -267,6 +267,36 @@ Public Class Sampling2Tests
         Assert.Equal({"Period 1 >= 0 and < 7|2|1900|34.5454545454545", "Period 2 >= 7 and < 14|7|3500|63.6363636363636", "Blanks|0||", "Lower Bound < 0|0||", "Upper Bound >= 14|1|100|1.81818181818182"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>Aging under a locale whose decimal separator is a comma (de-DE), with a total that has a fraction: the
+    ''' total goes into the SQL as the divisor of the percentages.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_AgingSummary_WithAFractionalTotalUnderACommaLocale_GivesThePercentages()
+        Dim book As New List(Of Object()) From {New Object() {"Party", "Amount", "Posted"}}
+        For i = 1 To 10
+            book.Add(New Object() {"P" & i, i * 100 + 0.25, New Date(2024, 1, i)})
+        Next
+        Dim a = Settled(New AddIn(book.ToArray()))
+        Dim got As List(Of String()) = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Sampling_AgingSummary", Then_(
+                    Sub(f)
+                        AddIn.Ctl(Of ComboBox)(f, "cboDateField").SelectedItem = "Posted"
+                        AddIn.Ctl(Of ComboBox)(f, "cboAmountField").SelectedItem = "Amount"
+                        AddIn.Ctl(Of DateTimePicker)(f, "dtpAgingDate").Value = New Date(2024, 1, 15)
+                        AddIn.Ctl(Of TextBox)(f, "txtIntervals").Text = "0,7,14"
+                        Click(f, "buttonOk")
+                    End Sub, "FrmNavigate",
+                    Sub(f) got = Rows(f)))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Of the 5502.5 total: 1900.5, 3501.75 and 100.25 (the cells as de-DE writes them).
+        Assert.Equal({"Period 1 >= 0 and < 7|2|1900,5|34,5388459791004", "Period 2 >= 7 and < 14|7|3501,75|63,6392548841436", "Blanks|0||", "Lower Bound < 0|0||", "Upper Bound >= 14|1|100,25|1,82189913675602"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
     ''' <summary>MIS sampling counts and sums the ticked number column per month of the date column.</summary>
     <Fact>
     Public Sub Mnu_Sampling_MIS_CountsAndSumsAmountsPerMonth()
