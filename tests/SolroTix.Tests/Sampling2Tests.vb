@@ -297,6 +297,27 @@ Public Class Sampling2Tests
         Assert.Equal({"Period 1 >= 0 and < 7|2|1900,5|34,5388459791004", "Period 2 >= 7 and < 14|7|3501,75|63,6392548841436", "Blanks|0||", "Lower Bound < 0|0||", "Upper Bound >= 14|1|100,25|1,82189913675602"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>Aging of two date fields: a row with a blank date falls into Blanks, and its share of the rows counts
+    ''' it as the count column does.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Aging_TwoFld_ABlankDateGivesTheBlanksRangeItsShareOfTheRows()
+        Dim a = Settled(New AddIn({"Party", "Ordered", "Paid", "Amount"}, {"Acme", #2024-01-01#, #2024-01-11#, 100},
+                                  {"Bolt", #2024-01-01#, #2024-02-15#, 50}, {"Acme", #2024-01-01#, #2024-01-21#, 25},
+                                  {"Bolt", #2024-01-01#, #2024-03-01#, 10}, {"Nova", #2024-01-01#, Nothing, 40}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_Aging_TwoFld", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "30"
+                    AddIn.Ctl(Of TextBox)(f, "txtMaxValue").Text = "89"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Nova has no Paid date: 1 of the 5 rows.
+        Assert.Contains("Blanks|1|20|40|17.7777777777778", got.Select(Function(r) String.Join("|", r)))
+    End Sub
+
     ''' <summary>MIS sampling counts and sums the ticked number column per month of the date column.</summary>
     <Fact>
     Public Sub Mnu_Sampling_MIS_CountsAndSumsAmountsPerMonth()
