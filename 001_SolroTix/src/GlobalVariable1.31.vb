@@ -74,8 +74,8 @@ Partial Public Class GlobalVariable1
             Dim dt2 As System.Data.DataTable
 
 
-            ' Any error on a row ends this loop and is dropped silently. Rows from that point keep
-            ' empty cumulative cells, and the classing below still runs.
+            ' Any error on a row ends this loop with a message. Rows from that point keep empty
+            ' cumulative cells, and the classing below still runs.
             Try
                 Dim SelCount As Integer = SelectedFldsCount.Count
 
@@ -207,7 +207,7 @@ Partial Public Class GlobalVariable1
 
                 Next
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
             ' The three class tables take the cDs column names in the same order, because rows are
@@ -241,7 +241,7 @@ Partial Public Class GlobalVariable1
                 ' With no selected fields, the name-based types are replaced by position for each
                 ' mode. DataType can only be changed while a column holds no data, which is why
                 ' this runs before any row is copied. An index past the last column throws. The
-                ' shared handler then skips classing, and all three tables stay without rows.
+                ' shared handler then skips classing and ends the run with a message.
                 If SelectedFldsCount.Count = 0 Then
                     If Pareto_ChkFlag = 1 Then
                         If gReGroupBy = Nothing Then
@@ -312,8 +312,8 @@ Partial Public Class GlobalVariable1
 
                             dt2.Columns(2).DataType = GetType(Decimal)
                             dt2.Columns(3).DataType = GetType(Decimal)
-                            dt2.Columns(4).DataType = GetType(Int32)
-                            dt2.Columns(5).DataType = GetType(Decimal)
+                            dt2.Columns(4).DataType = GetType(Decimal)
+                            dt2.Columns(5).DataType = GetType(Int32)
                             dt2.Columns(6).DataType = GetType(Decimal)
                         End If
                     ElseIf Pareto_ChkFlag = 3 Then
@@ -402,8 +402,8 @@ Partial Public Class GlobalVariable1
                                 dt1.Columns(7).DataType = GetType(Decimal)
 
                                 Try
-                                    dt2.Columns(2).DataType = GetType(Decimal)
-                                    dt2.Columns(3).DataType = GetType(Int32)
+                                    dt2.Columns(2).DataType = GetType(Int32)
+                                    dt2.Columns(3).DataType = GetType(Decimal)
                                 Catch ex As Exception
 
                                 End Try
@@ -453,8 +453,7 @@ Partial Public Class GlobalVariable1
                                 For col As Integer = 0 To cDs.Tables(0).Columns.Count - 1
                                     ' Copying by index only works because the class table has the
                                     ' same column order as cDs. A value that cannot convert to the
-                                    ' target column type throws and stops classing for all
-                                    ' remaining rows.
+                                    ' target column type throws and ends the run with a message.
                                     currentRow(col) = cDs.Tables(0).Rows(i)(col)
                                 Next
 
@@ -645,7 +644,9 @@ Partial Public Class GlobalVariable1
                     Next
                 End If
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
 
             EndProgressBar()
@@ -683,7 +684,7 @@ Partial Public Class GlobalVariable1
 
 
                 If TrendLineStatus = False Then
-                    Dim Fm As New Frm_ABCAnalysisResult
+                    Using Fm As New Frm_ABCAnalysisResult
                     ' Example: an A cut-off of "70" with ParetoPercentage 140 reads "ABC Analysis
                     ' - 70% Value : 140".
                     Fm.Lbl_Parato1.Text = "ABC Analysis" & " - " & words(0) & "% Value : " & ParetoPercentage
@@ -835,17 +836,20 @@ Partial Public Class GlobalVariable1
                                 NewWorkBook.Activate()
                             End If
                         Catch ex As Exception
-
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                         EndProgressBar()
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
+                    End Using
                 End If
             End If
         Catch ex As Exception
             ' Any other failure ends the progress bar without showing a message.
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             EndPrb()
         End Try
 
