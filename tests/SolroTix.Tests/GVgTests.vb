@@ -83,4 +83,19 @@ Public Class GVgTests
         Assert.True(cats.Count = 3, String.Join("|", a.Messages))
         Assert.Equal({"Bolt:310", "Acme:100", ""}, cats)
     End Sub
+
+    ''' <summary>Summary field only, grouped by Qty: the C class keeps its share's decimals as A and B do. Per amount
+    ''' and Qty: 250 (54.3 %), 100, 60, 40 (97.8 %), then 10 in C with 2.17 %.</summary>
+    <Fact>
+    Public Sub GroupBy_CClassKeepsTheShareDecimals()
+        Dim cats As New List(Of String)
+        Dim a = Run(cats, 4, Sub(f)
+                                 Pick(f, "Cbo_SummaryField", "Amount")
+                                 Dim g = AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds")
+                                 g.SetItemChecked(g.Items.IndexOf("Qty"), True)
+                                 Click(f, "Btn_OK")
+                             End Sub)
+        Assert.True(cats.Count = 3, String.Join("|", a.Messages))
+        Assert.StartsWith("10:2.17", cats(2))
+    End Sub
 End Class
