@@ -98,4 +98,26 @@ Public Class GVgTests
         Assert.True(cats.Count = 3, String.Join("|", a.Messages))
         Assert.StartsWith("10:2.17", cats(2))
     End Sub
+
+    ''' <summary>Where the decimal separator is a comma, a fractional total still divides the shares (it is written into
+    ''' the query with a point): Bolt 310 of 460.5 is 67.3 %, in A.</summary>
+    <Fact>
+    Public Sub FractionalTotal_UnderACommaCulture_GivesTheShares()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Dim cats As New List(Of String)
+        Try
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Parties(1)(2) = 100.5
+            Dim a = Run(cats, 4, Sub(f)
+                                     Pick(f, "cboAnalysisField", "Party")
+                                     Pick(f, "Cbo_SummaryField", "Amount")
+                                     Click(f, "Btn_OK")
+                                 End Sub)
+            Assert.True(cats.Count = 3, String.Join("|", a.Messages))
+        Finally
+            Parties(1)(2) = 100
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+        Assert.Equal({"Bolt:67.3", "Acme:30.5", "Core:2.2"}, cats.Select(Function(c) c.Split(":"c)(0) & ":" & Math.Round(Decimal.Parse(c.Split(":"c)(1), New Globalization.CultureInfo("de-DE")), 1).ToString(Globalization.CultureInfo.InvariantCulture)))
+    End Sub
 End Class
