@@ -13,8 +13,8 @@ Partial Public Class GlobalVariable1
 
     'to generate query for classify analysis any available template 
     Public Shared Function Classify_Org() As String
+        Dim connection As OleDbConnection = New OleDbConnection()
         Try
-            Dim connection As OleDbConnection = New OleDbConnection()
             If gREeCAATDemo = True Then
                 connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
@@ -361,6 +361,8 @@ Partial Public Class GlobalVariable1
             End If
         Catch ex As Exception
 
+        Finally
+            connection.Close()
         End Try
         DrilFileName = tabname
         GFName = "Classify"
