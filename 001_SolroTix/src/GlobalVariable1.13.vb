@@ -16,8 +16,8 @@ Partial Public Class GlobalVariable1
     ''' </summary>
     Public Shared Function Detailed_Classify() As String
         Dim GRStr As String = Nothing
+        Dim con As New OleDbConnection
         Try
-            Dim con As New OleDbConnection
             ' Demo mode reads a fixed Access database. Otherwise the source is opened as an Excel
             ' 12.0 workbook with HDR=YES, so the first sheet row supplies the column names that
             ' the field lists refer to.
@@ -37,6 +37,7 @@ Partial Public Class GlobalVariable1
             Dim Firstqry As String = ""
             Dim SumFile As String = ""
             Dim SumFileNoAlias As String = ""
+            Dim selread As OleDbDataReader = Nothing
             Try
                 Dim vals As String()
                 ' gReSecFld is a comma-separated list of field names. Each name is wrapped in
@@ -64,7 +65,6 @@ Partial Public Class GlobalVariable1
                     SSR = "Select " & AddSQLQuotes(SumFile) & " from [" & tabname & "]"
                 End If
                 Dim Selcmd As New OleDbCommand(SSR, con)
-                Dim selread As OleDbDataReader
                 selread = Selcmd.ExecuteReader()
                 ' An aggregate query without GROUP BY returns exactly one row, so a single Read is
                 ' enough. Its result is not checked.
@@ -145,7 +145,7 @@ Partial Public Class GlobalVariable1
                     End If
                 End If
             Catch ex As Exception
-
+                If selread IsNot Nothing Then selread.Close()
             End Try
             Dim totalLables As String = Nothing
             ' Any other Display_Condition leaves this query unset. Executing it throws, and the
@@ -377,38 +377,38 @@ Partial Public Class GlobalVariable1
                             If Align_Format = "Yes" Then
                                 If ClassifyDiff = Nothing Then
                                     If Classify_CountPercentage = "CountPercentage" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
                                     ElseIf Classify_CountPercentage = "Count" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
                                     ElseIf Classify_CountPercentage = "Null" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
                                     End If
                                 Else
                                     If Classify_CountPercentage = "CountPercentage" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
                                     ElseIf Classify_CountPercentage = "Count" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
                                     ElseIf Classify_CountPercentage = "Null" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
                                     End If
                                 End If
 
                             ElseIf Align_Format = "No" Then
                                 If ClassifyDiff = Nothing Then
                                     If Classify_CountPercentage = "CountPercentage" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
                                     ElseIf Classify_CountPercentage = "Count" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
                                     ElseIf Classify_CountPercentage = "Null" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
                                     End If
                                 Else
                                     If Classify_CountPercentage = "CountPercentage" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
                                     ElseIf Classify_CountPercentage = "Count" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
                                     ElseIf Classify_CountPercentage = "Null" Then
-                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
+                                        GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
                                     End If
                                 End If
                             End If
@@ -417,15 +417,15 @@ Partial Public Class GlobalVariable1
                             ' columns and then ClassifyDiff follow the field.
                             If Align_Format = "Yes" Then
                                 If ClassifyDiff = Nothing Then
-                                    GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
+                                    GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
                                 Else
-                                    GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
+                                    GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc"
                                 End If
                             ElseIf Align_Format = "No" Then
                                 If ClassifyDiff = Nothing Then
-                                    GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
+                                    GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
                                 Else
-                                    GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
+                                    GRStr = "Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc"
                                 End If
                             End If
                         End If
@@ -605,53 +605,53 @@ Partial Public Class GlobalVariable1
                             If Align_Format = "Yes" Then
                                 If ClassifyDiff = Nothing Then
                                     If Classify_CountPercentage = "CountPercentage" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
                                     ElseIf Classify_CountPercentage = "Count" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
                                     ElseIf Classify_CountPercentage = "Null" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
                                     End If
                                 Else
                                     If Classify_CountPercentage = "CountPercentage" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
                                     ElseIf Classify_CountPercentage = "Count" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
                                     ElseIf Classify_CountPercentage = "Null" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
                                     End If
                                 End If
 
                             ElseIf Align_Format = "No" Then
                                 If ClassifyDiff = Nothing Then
                                     If Classify_CountPercentage = "CountPercentage" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
                                     ElseIf Classify_CountPercentage = "Count" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
                                     ElseIf Classify_CountPercentage = "Null" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
                                     End If
                                 Else
                                     If Classify_CountPercentage = "CountPercentage" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & ",COUNT(isnull(" & gReFirstFld & "))*100.00000/" & strCount & ".00000  as PercentageOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
                                     ElseIf Classify_CountPercentage = "Count" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & ",COUNT(isnull(" & gReFirstFld & ")) as CountOf" & gReFirstFld1 & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
                                     ElseIf Classify_CountPercentage = "Null" Then
-                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
+                                        GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "]  group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
                                     End If
                                 End If
                             End If
                         Else
                             If Align_Format = "Yes" Then
                                 If ClassifyDiff = Nothing Then
-                                    GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
+                                    GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
                                 Else
-                                    GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
+                                    GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Asc) As Table1 " & gReActualcond & ""
                                 End If
                             ElseIf Align_Format = "No" Then
                                 If ClassifyDiff = Nothing Then
-                                    GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
+                                    GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
                                 Else
-                                    GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & "," & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
+                                    GRStr = "Select * From (Select  " & gReFirstFld & " as " & gReFirstFld & "," & Firstqry & If(Firstqry = "", "", ",") & gReGroupByQry & "," & ClassifyDiff & " FROM [" & tabname & "] group by " & gReGroupBy & " " & gReFirstFld & " order by " & gReFirstFld & " Desc) As Table1 " & gReActualcond & ""
                                 End If
                             End If
                         End If
@@ -659,7 +659,7 @@ Partial Public Class GlobalVariable1
                 End If
             End If
         Catch ex As Exception
-
+            con.Close()
         End Try
         ' These are set on every call, even when GRStr is Nothing, because they sit after the Try.
         DrilFileName = tabname
