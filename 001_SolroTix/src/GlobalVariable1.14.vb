@@ -18,8 +18,8 @@ Partial Public Class GlobalVariable1
         Dim QryStr4 As String = Nothing
         Dim strQrVSUM As String = Nothing
 
+        Dim eCAATDB As New OleDb.OleDbConnection
         Try
-            Dim eCAATDB As New OleDb.OleDbConnection
             If gREeCAATDemo = True Then
                 eCAATDB = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
@@ -152,6 +152,8 @@ Partial Public Class GlobalVariable1
                 End If
             End If
         Catch ex As Exception
+        Finally
+            eCAATDB.Close()
         End Try
         DrilFileName = tabname
         GFName = "Compute_Compare"
