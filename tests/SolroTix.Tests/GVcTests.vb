@@ -1,0 +1,55 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>Classify (GlobalVariable1.Classify) run from the ribbon: the totals it divides the sums by.</summary>
+Public Class GVcTests
+
+    ''' <summary>Presses Classify, picks the field to classify and the fields to sum, sets the condition, and returns the
+    ''' result form's grid as "cell|cell|..." lines (header first).</summary>
+    Private Shared Function Classify(a As AddIn, sums As String(), condition As String) As List(Of String)
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Classify",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), sums)
+                    AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = condition
+                    f.BeginInvoke(New Action(Sub()
+                                                 AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                 If f.Visible Then f.Close()
+                                             End Sub))
+                End Sub,
+                Sub(f)
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+                    grid = New List(Of String) From {String.Join("|", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText))}
+                    grid.AddRange(g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                        Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Return grid
+    End Function
+
+    ''' <summary>Amounts with cents: each share is taken of the total 150.6 as it is, not of 151.</summary>
+    <Fact>
+    Public Sub Mnu_Classify_AmountsWithCents_SharesOfTheExactTotal()
+        Dim a As New AddIn(New Object() {"Party", "Amount"}, New Object() {"Acme", 100.4}, New Object() {"Bolt", 50.2})
+        Dim grid = Classify(a, {"Amount"}, "")
+        Assert.StartsWith("ClassifyOn_Party|CountOfParty|SumOfAmount|PercentageOfAmount", grid(0))
+        ' 100.4 * 100 / 150.6 = 66.67 (of 151 it would be 66.49).
+        Assert.StartsWith("Acme|1|100.4|66.66", grid(1))
+        Assert.StartsWith("Bolt|1|50.2|33.33", grid(2))
+    End Sub
+
+    ''' <summary>A summed field with no value in the rows the condition selects: its total is Null, and the other
+    ''' field's sum and share are still given.</summary>
+    <Fact>
+    Public Sub Mnu_Classify_AFieldWithNoValueInTheSelectedRows_KeepsTheOtherFieldsSum()
+        Dim a As New AddIn(New Object() {"Party", "Amount", "Tax"},
+                           New Object() {"Acme", 100, Nothing}, New Object() {"Acme", 60, Nothing},
+                           New Object() {"Bolt", 40, 5})
+        Dim grid = Classify(a, {"Amount", "Tax"}, "Party = 'Acme'")
+        Assert.StartsWith("ClassifyOn_Party|CountOfParty|SumOfAmount|PercentageOfAmount|SumOfTax|PercentageOfTax", grid(0))
+        Assert.StartsWith("Acme|2|160|100|", grid(1))
+        Assert.Equal(2, grid.Count)
+    End Sub
+End Class
