@@ -617,6 +617,7 @@ Partial Public Class GlobalVariable1
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                     End If
+                    ParetoAnalysis.Dispose()
 
                 End If
 
