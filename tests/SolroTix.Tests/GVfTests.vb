@@ -99,4 +99,22 @@ Public Class GVfTests
         Assert.Equal({"50:500", "1:100,2:10"}, cats)
     End Sub
 
+
+    ' A sum field with a fractional total (460.5) under a culture with a decimal comma: the total goes into the
+    ' percentage query as 460.5, so the run gives its tables (250, 100.5, 60 reach 80 %; 40 and 10 remain).
+    <Fact>
+    Public Sub Mnu_ParetoAnalysis_FractionalTotalUnderADecimalComma()
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Dim cats As New List(Of String)
+            Dim a = Run({New Object() {"Party", "Amount"}, New Object() {"Acme", 100.5}, New Object() {"Acme", 40},
+                         New Object() {"Bolt", 250}, New Object() {"Bolt", 60}, New Object() {"Core", 10}},
+                        "Mnu_ParetoAnalysis", Ask("None", "Amount"), ReadSplit(cats))
+            Assert.True(cats.Count = 2, String.Join("|", a.Messages))
+            Assert.Equal({3, 2}, cats.Select(Function(c) c.Count(Function(ch) ch = ":"c)))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+    End Sub
 End Class
