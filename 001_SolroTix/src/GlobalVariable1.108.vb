@@ -127,9 +127,9 @@ Partial Public Class GlobalVariable1
         SecFldNam = SecFldNam.TrimEnd("]")
         SecFldNam = SecFldNam.TrimStart("'")
         If gReGroupBy = Nothing Then
-            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(*)*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100)/" & IIf(TotalSum = 0, "Null", TotalSum) & ")) AS [PercOfSum_" & SecFldNam & "]  FROM  ( " & Union_Cmnd
+            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(*)*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100)/" & IIf(TotalSum = 0, "Null", Convert.ToString(TotalSum, System.Globalization.CultureInfo.InvariantCulture)) & ")) AS [PercOfSum_" & SecFldNam & "]  FROM  ( " & Union_Cmnd
         Else
-            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(*)*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100.00000)/" & IIf(TotalSum = 0, "Null", TotalSum) & ")) AS [PercOfSum_" & SecFldNam & "] ," & gReGroupByQry & " FROM  ( " & Union_Cmnd
+            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(*)*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100.00000)/" & IIf(TotalSum = 0, "Null", Convert.ToString(TotalSum, System.Globalization.CultureInfo.InvariantCulture)) & ")) AS [PercOfSum_" & SecFldNam & "] ," & gReGroupByQry & " FROM  ( " & Union_Cmnd
         End If
         DrilFileName = tabname
         GFName = "StrataAnalysis"

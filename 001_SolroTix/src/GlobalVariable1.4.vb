@@ -132,7 +132,7 @@ SqlCmd
     " COUNT(*) AS [Count_" & fstr1 & "], " & _
       " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
-     " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & Tot & ")) AS [PercentageOfSum_" & sstr & "] " & _
+     " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
 SqlCmd
                 End If
@@ -166,7 +166,7 @@ SqlCmd
                     PreQry = "SELECT t.range1 AS [Range], " & _
       " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
-     " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & Tot & ")) AS [PercentageOfSum_" & sstr & "] " & _
+     " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
 SqlCmd
                 End If
@@ -187,7 +187,7 @@ SqlCmd
                     PreQry = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", COUNT(*) AS [Count_" & fstr1 & "], " & _
       " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
-      " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100.00000)/" & Tot & ")) AS [PercentageOfSum_" & sstr & "] " & _
+      " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100.00000)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
 SqlCmd
                 End If
@@ -220,7 +220,7 @@ SqlCmd
                     PreQry = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", " & _
       "(((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
-      " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100.00000)/" & Tot & ")) AS [PercentageOfSum_" & sstr & "] " & _
+      " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100.00000)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
       " FROM  ( " & _
 SqlCmd
                 End If
