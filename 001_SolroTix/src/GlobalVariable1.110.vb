@@ -127,9 +127,9 @@ Partial Public Class GlobalVariable1
         field1 = field1.TrimEnd("]"c)
         field1 = field1.TrimStart("'"c)
         If gReGroupBy = Nothing Then
-            stcase = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & field & "],  (((COUNT(" & gReFirstFld & ")*100)/" & alltotal & ")) AS [PercOfCount_" & field & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & field1 & "],  " & If(grandtotal = 0, "Null", "((((SUM(" & gReSecFld & "))*100)/" & Convert.ToString(grandtotal, System.Globalization.CultureInfo.InvariantCulture) & "))") & " AS [PercOfSum_" & field1 & "]  FROM  ( " & tablename
+            stcase = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & field & "],  (((COUNT(*)*100)/" & alltotal & ")) AS [PercOfCount_" & field & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & field1 & "],  " & If(grandtotal = 0, "Null", "((((SUM(" & gReSecFld & "))*100)/" & Convert.ToString(grandtotal, System.Globalization.CultureInfo.InvariantCulture) & "))") & " AS [PercOfSum_" & field1 & "]  FROM  ( " & tablename
         Else
-            stcase = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & field & "],  (((COUNT(" & gReFirstFld & ")*100)/" & alltotal & ")) AS [PercOfCount_" & field & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & field1 & "],  " & If(grandtotal = 0, "Null", "((((SUM(" & gReSecFld & "))*100.00000)/" & Convert.ToString(grandtotal, System.Globalization.CultureInfo.InvariantCulture) & "))") & " AS [PercOfSum_" & field1 & "] ," & gReGroupByQry & " FROM  ( " & tablename
+            stcase = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & field & "],  (((COUNT(*)*100)/" & alltotal & ")) AS [PercOfCount_" & field & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & field1 & "],  " & If(grandtotal = 0, "Null", "((((SUM(" & gReSecFld & "))*100.00000)/" & Convert.ToString(grandtotal, System.Globalization.CultureInfo.InvariantCulture) & "))") & " AS [PercOfSum_" & field1 & "] ," & gReGroupByQry & " FROM  ( " & tablename
         End If
         DrilFileName = tabname
         GFName = "StrataAnalysis"

@@ -121,7 +121,7 @@ Partial Public Class GlobalVariable1
 
                     PreQry = "SELECT t.range1 AS [Range], " & _
     " COUNT(*) AS [Count_" & fstr1 & "], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
      " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
      " '' AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
@@ -130,7 +130,7 @@ SqlCmd
 
                     PreQry = "SELECT t.range1 AS [Range], " & _
     " COUNT(*) AS [Count_" & fstr1 & "], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
      " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
@@ -156,7 +156,7 @@ SqlCmd
                 If Tot = 0 Or Tot = "0.0" Then
 
                     PreQry = "SELECT t.range1 AS [Range], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
      " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
      " '' AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
@@ -164,7 +164,7 @@ SqlCmd
                 Else
 
                     PreQry = "SELECT t.range1 AS [Range], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
      " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
@@ -177,7 +177,7 @@ SqlCmd
                 If Tot = 0 Or Tot = "0.0" Then
 
                     PreQry = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", COUNT(*) AS [Count_" & fstr1 & "], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
       " '' AS [PercentageOfSum_" & sstr & "] " & _
       " FROM  ( " & _
@@ -185,7 +185,7 @@ SqlCmd
                 Else
 
                     PreQry = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", COUNT(*) AS [Count_" & fstr1 & "], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
       " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100.00000)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
@@ -210,7 +210,7 @@ SqlCmd
                 If Tot = 0 Or Tot = "0.0" Then
 
                     PreQry = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", " & _
-      "(((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      "(((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
       " '' AS [PercentageOfSum_" & sstr & "] " & _
       " FROM  ( " & _
@@ -218,7 +218,7 @@ SqlCmd
                 Else
 
                     PreQry = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", " & _
-      "(((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      "(((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
       " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100.00000)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
       " FROM  ( " & _
