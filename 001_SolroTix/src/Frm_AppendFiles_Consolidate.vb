@@ -110,7 +110,7 @@ Public Class Frm_AppendFiles_Consolidate
                     Globals.ThisAddIn.Application.ActiveSheet.Columns(c).EntireColumn.Delete()
                 End If
             Next
-            Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.ShowAllData()
+            If Globals.ThisAddIn.Application.ActiveSheet.AutoFilter IsNot Nothing AndAlso Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.FilterMode Then Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.ShowAllData()
             Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Catch ex As Exception
 

@@ -569,9 +569,9 @@ Partial Public Class Frm_HarmoniseWorksheet
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns(i).EntireColumn.Delete()
                             End If
                         Next
-                        ' ShowAllData raises an error when the sheet has no active filter, and the
-                        ' Catch absorbs it.
-                        Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.ShowAllData()
+                        ' ShowAllData throws when the sheet has no AutoFilter or nothing is filtered, so it
+                        ' is only called when a filter is active. The AutoFit below then always runs.
+                        If Globals.ThisAddIn.Application.ActiveSheet.AutoFilter IsNot Nothing AndAlso Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.FilterMode Then Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.ShowAllData()
                         Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
                     Catch ex As Exception
 
