@@ -125,12 +125,12 @@ Partial Public Class Server_Connection
             Pareto_ChkFlag = 2
             If (gReGroupBy = Nothing) Then
                 PA_StrSQL = "select [" & gReSecFld & "], counts.Cnt as [Count_" & gReSecFld & "], counts.Sum1 as [Sum_" & gReSecFld & "]," & _
-                            "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "]" & _
+                            "(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "]" & _
                             " from (select cast(count(*) as float) as cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1, " & _
                             " [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "  group by [" & gReMinVal & "], [" & gReSecFld & "]) counts order by counts.Sum1 desc"
             Else
                 PA_StrSQL = "select [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ", counts.Cnt as [Count_" & gReSecFld & "], counts.Sum1 as [Sum_" & gReSecFld & "]," & _
-                              "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "]" & _
+                              "(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "]" & _
                               " from (select cast(count(*) as float) as cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1, " & _
                               " [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " from [" & Svr_gReTblNo & "] " & gReActualcond & "  group by [" & gReMinVal & "], [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ") counts order by counts.Sum1 desc"
             End If
@@ -142,13 +142,13 @@ Partial Public Class Server_Connection
                     If gCFDate.Contains(gReFirstFld) Then
                         PA_StrSQL = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "],[" & gReSecFld & "], counts.Cnt as [Count_" & gReSecFld & "]," & _
                                    "counts.Sum1 as [Sum_" & gReSecFld & "]," & _
-                                   "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "]" & _
+                                   "(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "]" & _
                                    " from (select cast(count(*) as float) as cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & _
                                    " group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]) counts order by counts.Sum1 desc"
                     Else
                         PA_StrSQL = "select [" & gReFirstFld & "],[" & gReSecFld & "], counts.Cnt as [Count_" & gReSecFld & "]," & _
                                     "counts.Sum1 as [Sum_" & gReSecFld & "]," & _
-                                    "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "]" & _
+                                    "(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "]" & _
                                     " from (select cast(count(*) as float) as cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & _
                                     " group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]) counts order by counts.Sum1 desc"
                     End If
@@ -156,20 +156,20 @@ Partial Public Class Server_Connection
                     PA_StrSQL = "select [" & gReFirstFld & "] as [" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],0)) as [Count_" & gReFirstFld & "]," & _
                           " COUNT(isnull([" & gReFirstFld & "],0))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], " & _
                           " IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "]," & _
-                          " IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "] " & _
-                          " FROM [" & Svr_gReTblNo & "] " & _
+                          " IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "] " & _
+                          " FROM [" & Svr_gReTblNo & "] " & gReActualcond & _
                           " group by [" & gReMinVal & "], [" & gReFirstFld & "] order by  Sum([" & gReSecFld & "]) Desc"
                 Else
                     If gCFDate.Contains(gReFirstFld) Then
                         PA_StrSQL = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "],[" & gReSecFld & "], counts.Cnt as [Count_" & gReSecFld & "]," & _
                                     "counts.Sum1 as [Sum_" & gReSecFld & "]," & _
-                                    "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "]" & _
+                                    "(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "]" & _
                                     " from (select cast(count(*) as float) as cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & _
                                     " group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]) counts order by counts.Sum1 desc"
                     Else
                         PA_StrSQL = "select [" & gReFirstFld & "],[" & gReSecFld & "], counts.Cnt as [Count_" & gReSecFld & "]," & _
                                     "counts.Sum1 as [Sum_" & gReSecFld & "]," & _
-                                    "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "]" & _
+                                    "(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "]" & _
                                     " from (select cast(count(*) as float) as cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & _
                                    " group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]) counts order by counts.Sum1 desc"
                     End If
@@ -180,13 +180,13 @@ Partial Public Class Server_Connection
                     If gCFDate.Contains(gReFirstFld) Then
                         PA_StrSQL = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "],[" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ", counts.Cnt as [Count_" & gReSecFld & "]," & _
                            "counts.Sum1 as [Sum_" & gReSecFld & "]," & _
-                           "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "]" & _
+                           "(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "]" & _
                           " from (select cast(count(*) as float) as cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & _
                           " group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & ") counts order by counts.Sum1 desc"
                     Else
                         PA_StrSQL = "select [" & gReFirstFld & "],[" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ", counts.Cnt as [Count_" & gReSecFld & "]," & _
                            "counts.Sum1 as [Sum_" & gReSecFld & "]," & _
-                           "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "]" & _
+                           "(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "]" & _
                           " from (select cast(count(*) as float) as cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & _
                           " group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & ") counts order by counts.Sum1 desc"
                     End If
@@ -194,20 +194,20 @@ Partial Public Class Server_Connection
                     PA_StrSQL = "select [" & gReFirstFld & "] as [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & ", COUNT(isnull([" & gReFirstFld & "],0)) as [Count_" & gReFirstFld & "]," & _
                              " COUNT(isnull([" & gReFirstFld & "],0))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], " & _
                              " IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "]," & _
-                             " IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "] " & _
-                             " FROM [" & Svr_gReTblNo & "] " & _
+                             " IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "] " & _
+                             " FROM [" & Svr_gReTblNo & "] " & gReActualcond & _
                              " group by [" & gReMinVal & "], [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & " order by  Sum([" & gReSecFld & "]) Desc"
                 Else
                     If gCFDate.Contains(gReFirstFld) Then
                         PA_StrSQL = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "],[" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ", counts.Cnt as [Count_" & gReSecFld & "]," & _
                           "counts.Sum1 as [Sum_" & gReSecFld & "]," & _
-                          "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "]" & _
+                          "(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "]" & _
                          " from (select cast(count(*) as float) as cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & _
                          " group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & ") counts order by counts.Sum1 desc"
                     Else
                         PA_StrSQL = "select [" & gReFirstFld & "],[" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ", counts.Cnt as [Count_" & gReSecFld & "]," & _
                           "counts.Sum1 as [Sum_" & gReSecFld & "]," & _
-                          "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "]" & _
+                          "(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "]" & _
                          " from (select cast(count(*) as float) as cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & _
                          " group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & ") counts order by counts.Sum1 desc"
                     End If
