@@ -335,8 +335,8 @@ Partial Public Class GlobalVariable1
                             DsAry_T2.Columns(6).DataType = GetType(Decimal)
                             DsAry_T2.Columns(7).DataType = GetType(Decimal)
                             Try
-                                DsAry_T3.Columns(2).DataType = GetType(Decimal)
-                                DsAry_T3.Columns(3).DataType = GetType(Integer)
+                                DsAry_T3.Columns(2).DataType = GetType(Integer)
+                                DsAry_T3.Columns(3).DataType = GetType(Decimal)
                             Catch ex As Exception
 
                             End Try
@@ -346,8 +346,8 @@ Partial Public Class GlobalVariable1
                             DsAry_T3.Columns(7).DataType = GetType(Decimal)
 
                             Try
-                                DsAry_T4.Columns(2).DataType = GetType(Decimal)
-                                DsAry_T4.Columns(3).DataType = GetType(Integer)
+                                DsAry_T4.Columns(2).DataType = GetType(Integer)
+                                DsAry_T4.Columns(3).DataType = GetType(Decimal)
                             Catch ex As Exception
 
                             End Try
