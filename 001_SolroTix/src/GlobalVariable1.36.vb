@@ -73,7 +73,7 @@ Partial Public Class GlobalVariable1
                 strquery = "select [" & gReSecFld & "], " &
                     "counts.Cnt as [Count_" & gReSecFld & "], " &
                     "counts.Sum1 as [Sum_" & gReSecFld & "]," &
-                    "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] " &
+                    "(counts.Sum1/" & Pareto_FldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] " &
                     "from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,  [" & gReSecFld & "] " & _
                     "from [" & tabname & "] " & gReActualcond & "  group by [" & gReMinVal & "], [" & gReSecFld & "]) counts " & _
                     "order by counts.Sum1 desc"
@@ -81,7 +81,7 @@ Partial Public Class GlobalVariable1
                 strquery = "select [" & gReSecFld & "], " &
                     "counts.Cnt as [Count_" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ", " &
                     "counts.Sum1 as [Sum_" & gReSecFld & "]," &
-                    "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] " &
+                    "(counts.Sum1/" & Pareto_FldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] " &
                     "from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,  [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " " & _
                     "from [" & tabname & "] " & gReActualcond & "  group by [" & gReMinVal & "], [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ") counts " & _
                     "order by counts.Sum1 desc"
@@ -94,7 +94,7 @@ Partial Public Class GlobalVariable1
                         strquery = "select " & "FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "],[" & gReSecFld & "], " &
                             "counts.Cnt as [Count_" & gReFirstFld & "]," &
                             "counts.Sum1 as [Sum_" & gReSecFld & "]," &
-                            "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " " &
+                            "(counts.Sum1/" & Pareto_FldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " " &
                             "from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] " & SelectFlds2Display & " " & _
                                     "from [" & tabname & "] " & gReActualcond & "   group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "] " & SelectFlds2GroupBy & ") counts " & _
                             "order by counts.Sum1 desc"
@@ -102,7 +102,7 @@ Partial Public Class GlobalVariable1
                         strquery = "select [" & gReFirstFld & "],[" & gReSecFld & "], " &
                           "counts.Cnt as [Count_" & gReFirstFld & "]," &
                           "counts.Sum1 as [Sum_" & gReSecFld & "]," &
-                          "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " " &
+                          "(counts.Sum1/" & Pareto_FldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " " &
                           "from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] " & SelectFlds2Display & " " & _
                                   "from [" & tabname & "] " & gReActualcond & "   group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "] " & SelectFlds2GroupBy & ") counts " & _
                           "order by counts.Sum1 desc"
@@ -112,7 +112,7 @@ Partial Public Class GlobalVariable1
                        "COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], " &
                        "COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], " &
                        " IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "], " &
-                       "IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "] " & SelectFlds2Display & " " &
+                       "IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Pareto_FldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "] " & SelectFlds2Display & " " &
                        " FROM [" & tabname & "] " & gReActualcond & " " & _
                                 " group by [" & gReMinVal & "], [" & gReFirstFld & "] " & SelectFlds2GroupBy & " order by " & _
                                 " Sum([" & gReSecFld & "]) Desc"
@@ -123,7 +123,7 @@ Partial Public Class GlobalVariable1
                         strquery = "select " & "FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "],[" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ", " &
                             "counts.Cnt as [Count_" & gReFirstFld & "]," &
                             "counts.Sum1 as [Sum_" & gReSecFld & "]," &
-                            "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " " &
+                            "(counts.Sum1/" & Pareto_FldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " " &
                             "from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2Display & " " & _
                                     "from [" & tabname & "] " & gReActualcond & "   group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & ") counts " & _
                             "order by counts.Sum1 desc"
@@ -131,7 +131,7 @@ Partial Public Class GlobalVariable1
                         strquery = "select [" & gReFirstFld & "],[" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & ", " &
                             "counts.Cnt as [Count_" & gReFirstFld & "]," &
                             "counts.Sum1 as [Sum_" & gReSecFld & "]," &
-                            "(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " " &
+                            "(counts.Sum1/" & Pareto_FldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] " & SelectFlds2GroupBy & " " &
                             "from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "]," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2Display & " " & _
                                     "from [" & tabname & "] " & gReActualcond & "   group by [" & gReMinVal & "], [" & gReSecFld & "] ,[" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & ") counts " & _
                             "order by counts.Sum1 desc"
@@ -141,7 +141,7 @@ Partial Public Class GlobalVariable1
                        "COUNT(isnull([" & gReFirstFld & "])) as [Count_" & gReFirstFld & "], " &
                        "COUNT(isnull([" & gReFirstFld & "]))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], " &
                        " IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "], " &
-                       "IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "] " & SelectFlds2Display & " " &
+                       "IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Pareto_FldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "] " & SelectFlds2Display & " " &
                        " FROM [" & tabname & "] " & gReActualcond & " " & _
                                 " group by [" & gReMinVal & "], [" & gReFirstFld & "]," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & " order by " & _
                                 " Sum([" & gReSecFld & "]) Desc"
