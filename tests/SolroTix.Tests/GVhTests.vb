@@ -1,0 +1,54 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' ABCD Analysis (Frm_PatternAnalysis: PatternAnalysis builds the query, CallPatternAnalysis splits the result).
+Public Class GVhTests
+    Private Shared ReadOnly Parties As Object()() = {
+        New Object() {"Party", "Amount"},
+        New Object() {"Acme", 100},
+        New Object() {"Acme", 40},
+        New Object() {"Bolt", 250},
+        New Object() {"Bolt", 60},
+        New Object() {"Core", 10}}
+
+    Private Shared Sub Pick(combo As ComboBox, text As String)
+        combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
+    End Sub
+
+    ''' <summary>A summary with a condition sums only the rows that meet it, as its totals do: Acme 140, Bolt 60 and Core
+    ''' 10 of 210, not Bolt's 310 of all rows.</summary>
+    <Fact>
+    Public Sub Mnu_ABCD_Analysis_SummaryWithACondition_SumsOnlyTheRowsThatMeetIt()
+        Dim cats As New List(Of String)
+        Dim a As New AddIn(Parties)
+        Dim pending As New Queue(Of Action(Of Form))
+        pending.Enqueue(Sub(f)
+                            Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld"), "Party")
+                            Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Amount")
+                            AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Amount < 200"
+                            f.BeginInvoke(New Action(Sub()
+                                                         AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                         If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                                     End Sub))
+                        End Sub)
+        pending.Enqueue(Sub(f)
+                            For Each name In {"DataGridView1", "DataGridView2", "DataGridView3", "DataGridView4"}
+                                Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+                                cats.Add(String.Join(",", g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                                    Select(Function(r) r.Cells(0).Value & ":" & r.Cells(3).Value)))
+                            Next
+                            f.Close()
+                        End Sub)
+        ' The wait window (a form with no name, on its own thread) takes no answer; a button that shows nothing at first
+        ' is pressed again, as in Investigate3Tests.
+        Dim dispatch As Action(Of Form) = Sub(f)
+                                              If f.Name = "" Then Return
+                                              If pending.Count > 0 Then pending.Dequeue()(f) Else f.Close()
+                                          End Sub
+        For i = 1 To 3
+            a.Press("Mnu_ABCD_Analysis", Enumerable.Repeat(dispatch, 8).ToArray())
+            If pending.Count < 2 OrElse a.Messages.Count > 0 Then Exit For
+        Next
+        Assert.Equal({"Acme:140", "Bolt:60", "", "Core:10"}, cats)
+    End Sub
+End Class
