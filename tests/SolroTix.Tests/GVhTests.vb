@@ -11,6 +11,14 @@ Public Class GVhTests
         New Object() {"Bolt", 60},
         New Object() {"Core", 10}}
 
+    Private Shared ReadOnly Lines As Object()() = {
+        New Object() {"Party", "Qty", "Amount"},
+        New Object() {"Acme", 1, 100},
+        New Object() {"Acme", 2, 40},
+        New Object() {"Bolt", 1, 250},
+        New Object() {"Bolt", 3, 60},
+        New Object() {"Core", 4, 10}}
+
     Private Shared Sub Pick(combo As ComboBox, text As String)
         combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
     End Sub
@@ -50,5 +58,42 @@ Public Class GVhTests
             If pending.Count < 2 OrElse a.Messages.Count > 0 Then Exit For
         Next
         Assert.Equal({"Acme:140", "Bolt:60", "", "Core:10"}, cats)
+    End Sub
+
+    ''' <summary>Sum of two fields in a summary with a condition: Qty * Amount of the rows under 200 only, per Qty (3: 180,
+    ''' 1: 100, 2: 80, 4: 40 of 400), not Qty 1's 350 with Bolt's 250.</summary>
+    <Fact>
+    Public Sub Mnu_ABCD_Analysis_SumOfTwoFieldsSummaryWithACondition_SumsOnlyTheRowsThatMeetIt()
+        Dim cats As New List(Of String)
+        Dim a As New AddIn(Lines)
+        Dim pending As New Queue(Of Action(Of Form))
+        pending.Enqueue(Sub(f)
+                            AddIn.Ctl(Of RadioButton)(f, "Rb_Sum2Flds").Checked = True
+                            Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld"), "Party")
+                            Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Qty")
+                            Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Amount")
+                            AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Amount < 200"
+                            f.BeginInvoke(New Action(Sub()
+                                                         AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                         If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                                     End Sub))
+                        End Sub)
+        pending.Enqueue(Sub(f)
+                            For Each name In {"DataGridView1", "DataGridView2", "DataGridView3", "DataGridView4"}
+                                Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+                                cats.Add(String.Join(",", g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                                    Select(Function(r) r.Cells(0).Value & ":" & r.Cells(3).Value)))
+                            Next
+                            f.Close()
+                        End Sub)
+        Dim dispatch As Action(Of Form) = Sub(f)
+                                              If f.Name = "" Then Return
+                                              If pending.Count > 0 Then pending.Dequeue()(f) Else f.Close()
+                                          End Sub
+        For i = 1 To 3
+            a.Press("Mnu_ABCD_Analysis", Enumerable.Repeat(dispatch, 8).ToArray())
+            If pending.Count < 2 OrElse a.Messages.Count > 0 Then Exit For
+        Next
+        Assert.Equal({"3:180", "1:100", "2:80", "4:40"}, cats)
     End Sub
 End Class
