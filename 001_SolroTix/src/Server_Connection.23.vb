@@ -49,21 +49,21 @@ Partial Public Class Server_Connection
             End If
         ElseIf (gReFirstFld = "None" And gReSecFld <> "None") Then
             Pareto_ChkFlag = 2
-            aa = "select [" & gReSecFld & "], counts.Cnt as [Count_" + gReSecFld & "], counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" + gReSecFld + "] from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,  [" + gReSecFld + "] from [" & Svr_gReTblNo & "] " & gReActualcond & "  group by [" & gReSecFld & "]) counts order by counts.Sum1 desc"
+            aa = "select [" & gReSecFld & "], counts.Cnt as [Count_" + gReSecFld & "], counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" + gReSecFld + "] from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,  [" + gReSecFld + "] from [" & Svr_gReTblNo & "] " & gReActualcond & "  group by [" & gReSecFld & "]) counts order by counts.Sum1 desc"
 
         Else
             Pareto_ChkFlag = 3
             If gRePeriodType = "Details" Then
                 If gCFDate.Contains(gReFirstFld) Then
-                    aa = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "],[" & gReSecFld & "], counts.Cnt as [Count_" & gReSecFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "   group by [" & gReSecFld & "] ,[" & gReFirstFld & "]) counts order by counts.Sum1 desc"
+                    aa = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "],[" & gReSecFld & "], counts.Cnt as [Count_" & gReSecFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "   group by [" & gReSecFld & "] ,[" & gReFirstFld & "]) counts order by counts.Sum1 desc"
 
                 Else
-                    aa = "select [" & gReFirstFld & "],[" & gReSecFld & "], counts.Cnt as [Count_" & gReSecFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Pareto_FldSum & ")*100 as [Percentage_" & gReSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "   group by [" & gReSecFld & "] ,[" & gReFirstFld & "]) counts order by counts.Sum1 desc"
+                    aa = "select [" & gReFirstFld & "],[" & gReSecFld & "], counts.Cnt as [Count_" & gReSecFld & "],counts.Sum1 as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1,[" & gReFirstFld & "], [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "   group by [" & gReSecFld & "] ,[" & gReFirstFld & "]) counts order by counts.Sum1 desc"
 
                 End If
             ElseIf gRePeriodType = "Summary" Then
 
-                aa = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],1)) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],1))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "],  IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Pareto_FldSum & " as [Percentage_" & gReSecFld & "]  FROM [" & Svr_gReTblNo & "] " & " group by [" & gReFirstFld & "] order by  Sum([" & gReSecFld & "]) Desc"
+                aa = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],1)) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],1))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "],  IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReSecFld & "]) is null,0,sum([" & gReSecFld & "]))*100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "]  FROM [" & Svr_gReTblNo & "] " & " group by [" & gReFirstFld & "] order by  Sum([" & gReSecFld & "]) Desc"
 
 
             End If
