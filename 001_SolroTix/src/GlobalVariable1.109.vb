@@ -73,7 +73,7 @@ Partial Public Class GlobalVariable1
         tempcaseDaysStr = gRePeriodType
         Dim wordList As String() = tempcaseDaysStr.Split(","c)
         Dim list As List(Of String) = New List(Of String)(wordList)
-        list.Remove("")
+        list.RemoveAll(Function(p) p = "")
         Dim i As Integer
         Dim totlstCnt As Integer
         totlstCnt = list.Count

@@ -154,7 +154,7 @@ Partial Public Class Server_Connection
         Dim words() As String = list.Split(New Char() {","c})
         Dim list1 As List(Of String) = New List(Of String)(words)
 
-        list1.Remove("")
+        list1.RemoveAll(Function(p) p = "")
         Dim i As Integer
         Dim intLastIndex As Integer = list1.Count - 1
         Dim strAliasSecField As String
