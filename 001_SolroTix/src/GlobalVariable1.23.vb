@@ -75,33 +75,34 @@ Partial Public Class GlobalVariable1
             End If
 
             oledbConn.Open()
+            Dim grpOp As String = If(OutlierType = "NonOutlier", "<", ">")
             For d1 As Integer = 0 To GetGrpVal.Count - 1
                 If gReMinVal1 = "Details" Then
                     If gReIncrVal = "Times" Then
                         If GetGrpVal.Item(d1) = "Blanks" Then
-                            str2 = "select " & selflds & ",round(" & gReFirstFld & "/" & GetGrpValAvg.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg.Item(d1) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg.Item(d1) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
+                            str2 = "select " & selflds & ",round(" & gReFirstFld & "/" & GetGrpValAvg.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg.Item(d1) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/" & gReMaxVal & grpOp & GetGrpValAvg.Item(d1) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
                         Else
-                            str2 = "select " & selflds & ",round(" & gReFirstFld & "/" & GetGrpValAvg.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg.Item(d1) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg.Item(d1) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal.Item(d1).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
+                            str2 = "select " & selflds & ",round(" & gReFirstFld & "/" & GetGrpValAvg.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg.Item(d1) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/" & gReMaxVal & grpOp & GetGrpValAvg.Item(d1) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal.Item(d1).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
                         End If
                     ElseIf gReIncrVal = "STDEV" Then
                         If GetGrpVal.Item(d1) = "Blanks" Then
-                            str2 = "select " & selflds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp.Item(d1) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp.Item(d1) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & ""
+                            str2 = "select " & selflds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp.Item(d1) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/" & gReMaxVal & grpOp & GetGrpValStdevp.Item(d1) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & ""
                         Else
-                            str2 = "select " & selflds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp.Item(d1) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp.Item(d1) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal.Item(d1).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & ""
+                            str2 = "select " & selflds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp.Item(d1) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/" & gReMaxVal & grpOp & GetGrpValStdevp.Item(d1) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal.Item(d1).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & ""
                         End If
                     End If
                 ElseIf gReMinVal1 = "Summary" Then
                     If gReIncrVal = "Times" Then
                         If GetGrpVal.Item(d1) = "Blanks" Then
-                            str2 = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg.Item(d1) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg.Item(d1) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "    Group by  " & gReFirstFld & " "
+                            str2 = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg.Item(d1) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/" & gReMaxVal & grpOp & GetGrpValAvg.Item(d1) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "    Group by  " & gReFirstFld & " "
                         Else
-                            str2 = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg.Item(d1) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg.Item(d1) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal.Item(d1).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "    Group by  " & gReFirstFld & " "
+                            str2 = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg.Item(d1) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/" & gReMaxVal & grpOp & GetGrpValAvg.Item(d1) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal.Item(d1).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "    Group by  " & gReFirstFld & " "
                         End If
                     ElseIf gReIncrVal = "STDEV" Then
                         If GetGrpVal.Item(d1) = "Blanks" Then
-                            str2 = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp.Item(d1) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp.Item(d1) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "   Group by  " & gReFirstFld & " "
+                            str2 = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp.Item(d1) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/" & gReMaxVal & grpOp & GetGrpValStdevp.Item(d1) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "   Group by  " & gReFirstFld & " "
                         Else
-                            str2 = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp.Item(d1) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp.Item(d1) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal.Item(d1).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  Group by  " & gReFirstFld & " "
+                            str2 = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp.Item(d1) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp.Item(d1) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/" & gReMaxVal & grpOp & GetGrpValStdevp.Item(d1) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal.Item(d1).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  Group by  " & gReFirstFld & " "
                         End If
                     End If
                 End If
@@ -122,8 +123,12 @@ Partial Public Class GlobalVariable1
                     End If
                 Catch ex As Exception
                     EndProgressBar()
+                Finally
+                    If cmd IsNot Nothing Then cmd.Dispose()
+                    If adpt IsNot Nothing Then adpt.Dispose()
                 End Try
             Next
+            oledbConn.Dispose()
             cDs = ds
         End If
         DrilFileName = tabname
