@@ -26,14 +26,14 @@ Partial Public Class GlobalVariable1
                            ",MIN ([" & gReSecFld & "]) as [Min_" & gReSecFld & "]" & _
                            ",(Max([" & gReSecFld & "]) - Min([" & gReSecFld & "])) as [Max_Variance]" & _
                            ",IIF(MIN([" & gReSecFld & "]) <>0,((Max([" & gReSecFld & "]) - Min([" & gReSecFld & "]))/(min([" & gReSecFld & "]))),0) as MVF" & _
-                           ",IIF(MIN([" & gReSecFld & "])<>0,((Max([" & gReSecFld & "]) - Min([" & gReSecFld & "]))/(min([" & gReSecFld & "])))*100,0) as [MVF %] FROM [" & tabname & "] " & " WHERE [" & gReSecFld & "] < (SELECT MAX([" & gReSecFld & "]) FROM [" & tabname & "])" & Replace(gReActualcond, " WHERE ", " AND ", 1, 1) & " GROUP BY [" & gReFirstFld & "] "
+                           ",IIF(MIN([" & gReSecFld & "])<>0,((Max([" & gReSecFld & "]) - Min([" & gReSecFld & "]))/(min([" & gReSecFld & "])))*100,0) as [MVF %] FROM (SELECT * FROM [" & tabname & "] " & gReActualcond & ") AS [T1] " & " WHERE [" & gReSecFld & "] < (SELECT MAX([" & gReSecFld & "]) FROM [" & tabname & "])" & " GROUP BY [" & gReFirstFld & "] "
             Else
                 Qry1 = "SELECT [" & gReFirstFld & "]" & ", " & gReGroupByQry & ", count(isnull([" & gReFirstFld & "])) as [CountOf_" & gReFirstFld & "]" & _
                        ",MAX ([" & gReSecFld & "]) as [Max_" & gReSecFld & "]" & _
                            ",MIN ([" & gReSecFld & "]) as [Min_" & gReSecFld & "]" & _
                            ",(Max([" & gReSecFld & "]) - Min([" & gReSecFld & "])) as [Max_Variance]" & _
                            ",IIF(MIN([" & gReSecFld & "]) <>0,((Max([" & gReSecFld & "]) - Min([" & gReSecFld & "]))/(min([" & gReSecFld & "]))),0) as MVF" & _
-                           ",IIF(MIN([" & gReSecFld & "])<>0,((Max([" & gReSecFld & "]) - Min([" & gReSecFld & "]))/(min([" & gReSecFld & "])))*100,0) as [MVF %] FROM [" & tabname & "] " & " WHERE [" & gReSecFld & "] < (SELECT MAX([" & gReSecFld & "]) FROM [" & tabname & "])" & Replace(gReActualcond, " WHERE ", " AND ", 1, 1) & " GROUP BY [" & gReFirstFld & "], " & gReGroupBy.TrimEnd(",") & " "
+                           ",IIF(MIN([" & gReSecFld & "])<>0,((Max([" & gReSecFld & "]) - Min([" & gReSecFld & "]))/(min([" & gReSecFld & "])))*100,0) as [MVF %] FROM (SELECT * FROM [" & tabname & "] " & gReActualcond & ") AS [T1] " & " WHERE [" & gReSecFld & "] < (SELECT MAX([" & gReSecFld & "]) FROM [" & tabname & "])" & " GROUP BY [" & gReFirstFld & "], " & gReGroupBy.TrimEnd(",") & " "
             End If
         End If
 
