@@ -376,6 +376,7 @@ SkipDelete:
 
                 End With
             Catch ex As Exception
+                EndProgressBar()
                 MessageBox.Show("Cannot perform this operation. Please check your inputs", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End Try

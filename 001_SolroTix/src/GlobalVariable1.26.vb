@@ -26,6 +26,7 @@ Partial Public Class GlobalVariable1
          DrilFileName = tabname
 
       Catch ex As Exception
+         Throw
       End Try
 
       Return Query
@@ -108,7 +109,7 @@ Partial Public Class GlobalVariable1
          Next
          selQry = selQry.TrimStart(",")
 
-         Query = "Select " + selQry & " from  [" & tabname & "] where (" & TestDate & ") " & UCase(Replace(LCase(gReActualcond), "where", " And ", Compare:=vbTextCompare)) & ""
+         Query = "Select " + selQry & " from  [" & tabname & "] where (" & TestDate & ") " & UCase(Replace(LCase(gReActualcond), "where", " And ", 1, 1, Compare:=vbTextCompare)) & ""
 
          DrilFileName = tabname
 
@@ -143,12 +144,12 @@ Partial Public Class GlobalVariable1
                gReSecFld = gReSecFld.TrimEnd("R")
                gReSecFld = gReSecFld.TrimEnd("O")
             End If
-            Query = "Select " + Fld + " from  [" + tabname + "] Where " + gReSecFld + " " & UCase(Replace(LCase(gReActualcond), "Where", " AND ", Compare:=vbTextCompare)) & ""
+            Query = "Select " + Fld + " from  [" + tabname + "] Where " + gReSecFld + " " & UCase(Replace(LCase(gReActualcond), "Where", " AND ", 1, 1, Compare:=vbTextCompare)) & ""
 
          ElseIf gRePeriodType = "Mixed Transaction" Then
             Try
                If gReMinVal1 = "EntireMatch" Then
-                  Query = "Select " + Fld + " from  [" + tabname + "] where " + gReFirstFld + " = " + gReRngFrom + gReRngTo + UCase(Replace(LCase(gReActualcond), "where", " AND ", Compare:=vbTextCompare)) + ""
+                  Query = "Select " + Fld + " from  [" + tabname + "] where " + gReFirstFld + " = " + gReRngFrom + gReRngTo + UCase(Replace(LCase(gReActualcond), "where", " AND ", 1, 1, Compare:=vbTextCompare)) + ""
 
                Else
                   Dim w As String
@@ -222,7 +223,7 @@ Partial Public Class GlobalVariable1
                      w = w.TrimEnd("O")
                   End If
 
-                  Query = "Select " + Fld + " from  [" + tabname + "] where " + w + " " & UCase(Replace(LCase(gReActualcond), "where", " AND ", Compare:=vbTextCompare)) & ""
+                  Query = "Select " + Fld + " from  [" + tabname + "] where " + w + " " & UCase(Replace(LCase(gReActualcond), "where", " AND ", 1, 1, Compare:=vbTextCompare)) & ""
 
                End If
             Catch ex As Exception
