@@ -702,6 +702,23 @@ Public Class Investigate3Tests
                       "Acme|2|100|40|60|1.5|150", "Bolt|1|60|60|0|0|0", "Core|1|10|10|0|0|0"}, grid)
     End Sub
 
+    ' A condition with OR filters the records as a whole: the sheet's highest amount (Bolt 250) stays out.
+    <Fact>
+    Public Sub Mnu_MVF_SecondMVFWithAnOrCondition_StillLeavesOutTheHighestAmount()
+        Dim grid As New List(Of String)
+        Dim a = Run(Parties, "Mnu_MVF",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                        AddIn.Ctl(Of CheckBox)(f, "Chk_1stMVF").Checked = False
+                        AddIn.Ctl(Of CheckBox)(f, "Chk_2ndMVF").Checked = True
+                        AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Party = 'Acme' OR Party = 'Bolt'"
+                        Click(f, "cmdOK")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal({"Party|CountOf_Party|Max_Amount|Min_Amount|Max_Variance|MVF|MVF %",
+                      "Acme|2|100|40|60|1.5|150", "Bolt|1|60|60|0|0|0"}, grid)
+    End Sub
+
     <Fact>
     Public Sub Mnu_MVF_NoResultOptionGivesItsMessage()
         Dim a = Run(Parties, "Mnu_MVF",
