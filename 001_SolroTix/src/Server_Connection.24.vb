@@ -15,6 +15,7 @@ Partial Public Class Server_Connection
             Dim DR1 As SqlDataReader
             Dim conn As New SqlConnection(Svr_ConnectionString)
             conn.Open()
+            Try
             'Add a Column to the DataTable
             cDs.Tables(0).Columns.Add("2ndMax_" & gReSecFld & "", GetType(Decimal))
             cDs.Tables(0).Columns.Add("Relative Variance", GetType(Decimal))
@@ -114,6 +115,9 @@ Partial Public Class Server_Connection
 
                 End Try
             Next
+            Finally
+                conn.Close()
+            End Try
 
         Else
 
