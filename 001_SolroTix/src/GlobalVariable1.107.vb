@@ -104,179 +104,179 @@ Partial Public Class GlobalVariable1
 
         con1.Open()
         Try
-        Dim sql As String = Nothing
+            Dim sql As String = Nothing
 
-        sql = Nothing
-        sql = "Insert Into [Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status],[TrendLine_Status]) " &
-              "values (?,'By Menu','Analyse','" & PerformedDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "',0,0,0,1,?,1,1)"
-        Using cmd As New OleDb.OleDbCommand(sql)
-            Using da As New OleDb.OleDbDataAdapter()
-                cmd.Connection = con1
-                cmd.Parameters.AddWithValue("?", If(OriginalTemplateName, ""))
-                cmd.Parameters.AddWithValue("?", If(Workbookpath, ""))
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-
-        Dim reader As OleDb.OleDbDataReader = Nothing
-        sql = Nothing
-        sql = "Select max(Temp_ID) from [Template_Creation] where [Template_Name] = ? and [Template_Type] = 'By Menu' and [Template_Heading] = 'Analyse' and [Performed_Date] = cdate('" & PerformedDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "') and [Test_Type] = '1' "
-        Dim sqlcmd2 As OleDb.OleDbCommand = New OleDb.OleDbCommand(sql)
-        Try
-            sqlcmd2.Connection = con1
-            sqlcmd2.Parameters.AddWithValue("?", If(OriginalTemplateName, ""))
-
-            reader = sqlcmd2.ExecuteReader()
-
-            While reader.Read
-
-                Temp_ID = reader.Item(0)
-
-            End While
-            reader.Close()
-        Finally
-            If reader IsNot Nothing Then reader.Close()
-            If (sqlcmd2 IsNot Nothing) Then
-                sqlcmd2.Dispose()
-            End If
-        End Try
-
-
-        sql = Nothing
-        sql = "Insert Into [Template_Creation_TrendLine] ([Temp_ID],[Count],[Variance],[PeriodType],[SummaryField],[DrawOption],[ChartWrkSheetOption],[ChartWrkSheetPosition]" &
-                ",[PriMaryFldOrderby],[SecMaryFldOrderby],[Result_TabName],[TrendLine_Count],[TrendLine_Sum],[TrendLine_Average],[TrendLine_Min],[TrendLine_Max],[TrendLine_MVF],[TrendLine_SparklineOption])" &
-              " values ('" & Temp_ID & "'," & Count & "," & Variance & " ,?,?,?,?,?,?,?,?," & TrendLineCount &
-                 "," & TrendLinesum &
-                 "," & TrendLineavg &
-                 "," & TrendLinemin &
-                 "," & TrendLinemax &
-                 "," & TrendLinemvf &
-                   ",?)"
-
-        Using cmd As New OleDb.OleDbCommand(sql)
-            Using da As New OleDb.OleDbDataAdapter()
-                cmd.Connection = con1
-                cmd.Parameters.AddWithValue("?", If(PeriodType, ""))
-                cmd.Parameters.AddWithValue("?", If(SummaryField, ""))
-                cmd.Parameters.AddWithValue("?", If(ChartOption, ""))
-                cmd.Parameters.AddWithValue("?", If(ChartWorkSheetOption, ""))
-                cmd.Parameters.AddWithValue("?", If(ChartWorkSheetPosition, ""))
-                cmd.Parameters.AddWithValue("?", If(Prim_Orderby, ""))
-                cmd.Parameters.AddWithValue("?", If(Sec_OrderbY, ""))
-                cmd.Parameters.AddWithValue("?", If(BG_TrendLine_ResultTabNAme, ""))
-                cmd.Parameters.AddWithValue("?", If(TrendLineSparkLineOption, ""))
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
-        BG_TrendLine_ResultTabNAme = Nothing
-
-        For L = 0 To temp_Insert_Template_Datatable.Rows.Count - 1
             sql = Nothing
-            sql = "INSERT INTO [Template_ReRunMst] " &
-"([Temp_ID],[TemplateName],[FilePath],[TblNo]" &
- "  ,[ReviewNo]" &
-                "  ,[TaskNo]" &
-                ",[chkFunc]" &
-                ",[typofFunc]" &
-                ",[FirstFld]" &
-                ",[SecFld]" &
-                ",[MinVal]" &
-                ",[MaxVal]" &
-                ",[IncrVal]" &
-                ",[PeriodType]" &
-                ",[CondtoDisp]" &
-                ",[Actualcond]" &
-                ",[RngFrom]" &
-                ",[RngTo]" &
-                ",[ResultType]" &
-                ",[TblName]" &
-                ",[ActualTblName]" &
-                ",[ActualFuncName]" &
-                ",[GroupBy]" &
-                ",[TaskDate]" &
-                ",[intFld]" &
-                ",[gTopSummaryChk]" &
-                ",[gRESelFld_ToDis]" &
-                ",[gLowerBound]" &
-                ",[gUpperBound]" &
-                ",[Template_FuncName]" &
-                ",[Template_Type]" &
-                ",[Template_Heading]" &
-                ",[T_ID]" &
-                ",[AID]" &
-                ",[Test_ID])" &
-" VALUES    (" & Temp_ID & ",?,?,?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                 ",?" &
-                  ",?" &
-                    ",?" &
-                    ",?)"
+            sql = "Insert Into [Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status],[TrendLine_Status]) " &
+                  "values (?,'By Menu','Analyse','" & PerformedDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "',0,0,0,1,?,1,1)"
             Using cmd As New OleDb.OleDbCommand(sql)
                 Using da As New OleDb.OleDbDataAdapter()
                     cmd.Connection = con1
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Template Name").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("FilePath").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("TblNo").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("ReviewNo").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("TaskNo").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("chkFunc").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("typofFunc").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("FirstFld").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("SecFld").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("MinVal").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("MaxVal").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("IncrVal").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("PeriodType").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("CondtoDisp").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Actualcond").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("RngFrom").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("RngTo").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("ResultType").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("TblName").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("ActualTblName").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("ActualFuncName").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("GroupBy").ToString)
-                    cmd.Parameters.AddWithValue("?", CStr("" & temp_Insert_Template_Datatable.Rows(L)("TaskDate")))
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("intFld").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("gTopSummaryChk").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("gRESelFld_ToDis").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("gLowerBound").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("gUpperBound").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Template_FuncName").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Template_Type").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Template_Heading").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("T_ID").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("AID").ToString)
-                    cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Test_ID").ToString)
+                    cmd.Parameters.AddWithValue("?", If(OriginalTemplateName, ""))
+                    cmd.Parameters.AddWithValue("?", If(Workbookpath, ""))
                     cmd.ExecuteNonQuery()
                 End Using
             End Using
-        Next
+
+            Dim reader As OleDb.OleDbDataReader = Nothing
+            sql = Nothing
+            sql = "Select max(Temp_ID) from [Template_Creation] where [Template_Name] = ? and [Template_Type] = 'By Menu' and [Template_Heading] = 'Analyse' and [Performed_Date] = cdate('" & PerformedDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "') and [Test_Type] = '1' "
+            Dim sqlcmd2 As OleDb.OleDbCommand = New OleDb.OleDbCommand(sql)
+            Try
+                sqlcmd2.Connection = con1
+                sqlcmd2.Parameters.AddWithValue("?", If(OriginalTemplateName, ""))
+
+                reader = sqlcmd2.ExecuteReader()
+
+                While reader.Read
+
+                    Temp_ID = reader.Item(0)
+
+                End While
+                reader.Close()
+            Finally
+                If reader IsNot Nothing Then reader.Close()
+                If (sqlcmd2 IsNot Nothing) Then
+                    sqlcmd2.Dispose()
+                End If
+            End Try
+
+
+            sql = Nothing
+            sql = "Insert Into [Template_Creation_TrendLine] ([Temp_ID],[Count],[Variance],[PeriodType],[SummaryField],[DrawOption],[ChartWrkSheetOption],[ChartWrkSheetPosition]" &
+                    ",[PriMaryFldOrderby],[SecMaryFldOrderby],[Result_TabName],[TrendLine_Count],[TrendLine_Sum],[TrendLine_Average],[TrendLine_Min],[TrendLine_Max],[TrendLine_MVF],[TrendLine_SparklineOption])" &
+                  " values ('" & Temp_ID & "'," & Count & "," & Variance & " ,?,?,?,?,?,?,?,?," & TrendLineCount &
+                     "," & TrendLinesum &
+                     "," & TrendLineavg &
+                     "," & TrendLinemin &
+                     "," & TrendLinemax &
+                     "," & TrendLinemvf &
+                       ",?)"
+
+            Using cmd As New OleDb.OleDbCommand(sql)
+                Using da As New OleDb.OleDbDataAdapter()
+                    cmd.Connection = con1
+                    cmd.Parameters.AddWithValue("?", If(PeriodType, ""))
+                    cmd.Parameters.AddWithValue("?", If(SummaryField, ""))
+                    cmd.Parameters.AddWithValue("?", If(ChartOption, ""))
+                    cmd.Parameters.AddWithValue("?", If(ChartWorkSheetOption, ""))
+                    cmd.Parameters.AddWithValue("?", If(ChartWorkSheetPosition, ""))
+                    cmd.Parameters.AddWithValue("?", If(Prim_Orderby, ""))
+                    cmd.Parameters.AddWithValue("?", If(Sec_OrderbY, ""))
+                    cmd.Parameters.AddWithValue("?", If(BG_TrendLine_ResultTabNAme, ""))
+                    cmd.Parameters.AddWithValue("?", If(TrendLineSparkLineOption, ""))
+                    cmd.ExecuteNonQuery()
+                End Using
+            End Using
+            BG_TrendLine_ResultTabNAme = Nothing
+
+            For L = 0 To temp_Insert_Template_Datatable.Rows.Count - 1
+                sql = Nothing
+                sql = "INSERT INTO [Template_ReRunMst] " &
+"([Temp_ID],[TemplateName],[FilePath],[TblNo]" &
+ "  ,[ReviewNo]" &
+                    "  ,[TaskNo]" &
+                    ",[chkFunc]" &
+                    ",[typofFunc]" &
+                    ",[FirstFld]" &
+                    ",[SecFld]" &
+                    ",[MinVal]" &
+                    ",[MaxVal]" &
+                    ",[IncrVal]" &
+                    ",[PeriodType]" &
+                    ",[CondtoDisp]" &
+                    ",[Actualcond]" &
+                    ",[RngFrom]" &
+                    ",[RngTo]" &
+                    ",[ResultType]" &
+                    ",[TblName]" &
+                    ",[ActualTblName]" &
+                    ",[ActualFuncName]" &
+                    ",[GroupBy]" &
+                    ",[TaskDate]" &
+                    ",[intFld]" &
+                    ",[gTopSummaryChk]" &
+                    ",[gRESelFld_ToDis]" &
+                    ",[gLowerBound]" &
+                    ",[gUpperBound]" &
+                    ",[Template_FuncName]" &
+                    ",[Template_Type]" &
+                    ",[Template_Heading]" &
+                    ",[T_ID]" &
+                    ",[AID]" &
+                    ",[Test_ID])" &
+" VALUES    (" & Temp_ID & ",?,?,?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                     ",?" &
+                      ",?" &
+                        ",?" &
+                        ",?)"
+                Using cmd As New OleDb.OleDbCommand(sql)
+                    Using da As New OleDb.OleDbDataAdapter()
+                        cmd.Connection = con1
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Template Name").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("FilePath").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("TblNo").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("ReviewNo").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("TaskNo").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("chkFunc").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("typofFunc").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("FirstFld").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("SecFld").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("MinVal").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("MaxVal").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("IncrVal").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("PeriodType").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("CondtoDisp").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Actualcond").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("RngFrom").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("RngTo").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("ResultType").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("TblName").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("ActualTblName").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("ActualFuncName").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("GroupBy").ToString)
+                        cmd.Parameters.AddWithValue("?", CStr("" & temp_Insert_Template_Datatable.Rows(L)("TaskDate")))
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("intFld").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("gTopSummaryChk").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("gRESelFld_ToDis").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("gLowerBound").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("gUpperBound").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Template_FuncName").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Template_Type").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Template_Heading").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("T_ID").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("AID").ToString)
+                        cmd.Parameters.AddWithValue("?", temp_Insert_Template_Datatable.Rows(L)("Test_ID").ToString)
+                        cmd.ExecuteNonQuery()
+                    End Using
+                End Using
+            Next
         Finally
             con1.Close()
         End Try

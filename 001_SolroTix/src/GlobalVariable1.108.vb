@@ -32,34 +32,34 @@ Partial Public Class GlobalVariable1
 
 
         Try
-        cnn.Open()
+            cnn.Open()
 
-        InvQRY = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
+            InvQRY = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
 
-        Dbcmd = New OleDbCommand(InvQRY, cnn)
-        Reader = Dbcmd.ExecuteReader()
-        Do While Reader.Read
-            TotalNoOfRecords = Reader.Item(0)
-        Loop
-        Reader.Close()
-        Dbcmd.Cancel()
-        Dim sqsumurr As String
-        sqsumurr = " SELECT SUM(" & gReSecFld & ")  FROM [" & tabname & "] " & gReActualcond & " "
-        Dim Dbsqsumurr As OleDbCommand
-        Dbsqsumurr = New OleDbCommand(sqsumurr, cnn)
-        Reader = Dbsqsumurr.ExecuteReader()
+            Dbcmd = New OleDbCommand(InvQRY, cnn)
+            Reader = Dbcmd.ExecuteReader()
+            Do While Reader.Read
+                TotalNoOfRecords = Reader.Item(0)
+            Loop
+            Reader.Close()
+            Dbcmd.Cancel()
+            Dim sqsumurr As String
+            sqsumurr = " SELECT SUM(" & gReSecFld & ")  FROM [" & tabname & "] " & gReActualcond & " "
+            Dim Dbsqsumurr As OleDbCommand
+            Dbsqsumurr = New OleDbCommand(sqsumurr, cnn)
+            Reader = Dbsqsumurr.ExecuteReader()
 
 
 
-        Do While Reader.Read
-            If Reader.Item(0) Is DBNull.Value Then
-                TotalSum = 0.0
-            Else
-                TotalSum = Reader.Item(0)
-            End If
-        Loop
-        Reader.Close()
-        Dbsqsumurr.Cancel()
+            Do While Reader.Read
+                If Reader.Item(0) Is DBNull.Value Then
+                    TotalSum = 0.0
+                Else
+                    TotalSum = Reader.Item(0)
+                End If
+            Loop
+            Reader.Close()
+            Dbsqsumurr.Cancel()
         Finally
             If Reader IsNot Nothing Then Reader.Close()
             cnn.Close()

@@ -43,22 +43,22 @@ Partial Public Class GlobalVariable1
         End If
         conn.Open()
         Try
-        Dim q As String
-        q = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
-        cmd = New OleDbCommand(q, conn)
-        cmd.CommandType = CommandType.Text
-        Dim dreader As OleDbDataReader
-        dreader = cmd.ExecuteReader
-        While (dreader.Read())
-            If (dreader(0) Is DBNull.Value) Then
-                resultqry = 0
-            Else
-                'Show the data
-                resultqry = dreader(0).ToString()
-            End If
-        End While
-        dreader.Close()
-        cmd.Cancel()
+            Dim q As String
+            q = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
+            cmd = New OleDbCommand(q, conn)
+            cmd.CommandType = CommandType.Text
+            Dim dreader As OleDbDataReader
+            dreader = cmd.ExecuteReader
+            While (dreader.Read())
+                If (dreader(0) Is DBNull.Value) Then
+                    resultqry = 0
+                Else
+                    'Show the data
+                    resultqry = dreader(0).ToString()
+                End If
+            End While
+            dreader.Close()
+            cmd.Cancel()
         Finally
         conn.Close()
         End Try

@@ -33,28 +33,28 @@ Partial Public Class GlobalVariable1
         con.Open()
         Try
 
-        'find total count and total sum
-        fner = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM " & "[" & tabname & "] " & gReActualcond & " "
-        cmd = New OleDbCommand(fner, con)
-        dr = cmd.ExecuteReader()
-        While (dr.Read() = True)
-            alltotal = dr(0)
-        End While
-        dr.Close()
-        cmd.Cancel()
+            'find total count and total sum
+            fner = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM " & "[" & tabname & "] " & gReActualcond & " "
+            cmd = New OleDbCommand(fner, con)
+            dr = cmd.ExecuteReader()
+            While (dr.Read() = True)
+                alltotal = dr(0)
+            End While
+            dr.Close()
+            cmd.Cancel()
 
-        fner = " SELECT SUM(" & gReSecFld & ") " & " FROM " & "[" & tabname & "] " & gReActualcond & " "
-        cmd = New OleDbCommand(fner, con)
-        dr = cmd.ExecuteReader()
-        While (dr.Read() = True)
-            If dr(0) Is DBNull.Value Then
-                grandtotal = 0.0
-            Else
-                grandtotal = dr(0)
-            End If
-        End While
-        dr.Close()
-        cmd.Cancel()
+            fner = " SELECT SUM(" & gReSecFld & ") " & " FROM " & "[" & tabname & "] " & gReActualcond & " "
+            cmd = New OleDbCommand(fner, con)
+            dr = cmd.ExecuteReader()
+            While (dr.Read() = True)
+                If dr(0) Is DBNull.Value Then
+                    grandtotal = 0.0
+                Else
+                    grandtotal = dr(0)
+                End If
+            End While
+            dr.Close()
+            cmd.Cancel()
         Finally
             con.Close()
         End Try

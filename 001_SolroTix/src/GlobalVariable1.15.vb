@@ -31,19 +31,19 @@ Partial Public Class GlobalVariable1
         con.Open()
         Try
 
-        Dim qsumfname As String = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
-        dc = New OleDbCommand(qsumfname, con)
-        dc.CommandType = CommandType.Text
-        dr_r = dc.ExecuteReader
-        While dr_r.Read
-            If dr_r.Item(0) Is DBNull.Value Then
-                resultqry = 0
-            Else
-                resultqry = dr_r.Item(0).ToString
-            End If
-        End While
-        dr_r.Close()
-        dc.Cancel()
+            Dim qsumfname As String = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
+            dc = New OleDbCommand(qsumfname, con)
+            dc.CommandType = CommandType.Text
+            dr_r = dc.ExecuteReader
+            While dr_r.Read
+                If dr_r.Item(0) Is DBNull.Value Then
+                    resultqry = 0
+                Else
+                    resultqry = dr_r.Item(0).ToString
+                End If
+            End While
+            dr_r.Close()
+            dc.Cancel()
         Finally
             con.Close()
         End Try

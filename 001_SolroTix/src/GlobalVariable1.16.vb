@@ -22,19 +22,19 @@ Partial Public Class GlobalVariable1
         End If
         con.Open()
         Try
-        Dim sumQry As String = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
-        Dim cmd As New OleDbCommand(sumQry, con)
-        cmd.CommandType = CommandType.Text
-        Dim reader As OleDbDataReader = cmd.ExecuteReader()
-        While reader.Read()
-            If reader(0) Is DBNull.Value Then
-                resultqry = 0
-            Else
-                resultqry = reader(0).ToString()
-            End If
-        End While
-        reader.Close()
-        cmd.Cancel()
+            Dim sumQry As String = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
+            Dim cmd As New OleDbCommand(sumQry, con)
+            cmd.CommandType = CommandType.Text
+            Dim reader As OleDbDataReader = cmd.ExecuteReader()
+            While reader.Read()
+                If reader(0) Is DBNull.Value Then
+                    resultqry = 0
+                Else
+                    resultqry = reader(0).ToString()
+                End If
+            End While
+            reader.Close()
+            cmd.Cancel()
         Finally
             con.Close()
         End Try

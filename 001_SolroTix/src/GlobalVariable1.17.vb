@@ -16,29 +16,29 @@ Partial Public Class GlobalVariable1
         con.Open()
         Try
 
-        Dim total As String
-        total = " SELECT Count(isnull(" & gReFirstFld & ")) FROM [" & tabname & "] " & gReActualcond & " "
-        Dim cmdtotal As New Data.OleDb.OleDbCommand(total, con)
-        Dim rdrtotal As Data.OleDb.OleDbDataReader = cmdtotal.ExecuteReader()
-        Do While rdrtotal.Read()
-            ageTotalCnt = rdrtotal.Item(0)
-        Loop
-        rdrtotal.Close()
-        cmdtotal.Cancel()
+            Dim total As String
+            total = " SELECT Count(isnull(" & gReFirstFld & ")) FROM [" & tabname & "] " & gReActualcond & " "
+            Dim cmdtotal As New Data.OleDb.OleDbCommand(total, con)
+            Dim rdrtotal As Data.OleDb.OleDbDataReader = cmdtotal.ExecuteReader()
+            Do While rdrtotal.Read()
+                ageTotalCnt = rdrtotal.Item(0)
+            Loop
+            rdrtotal.Close()
+            cmdtotal.Cancel()
 
-        Dim sumtotal As String
-        sumtotal = " SELECT SUM(" & gReSecFld & ") FROM [" & tabname & "] " & gReActualcond & " "
-        Dim cmdSumTotal As New Data.OleDb.OleDbCommand(sumtotal, con)
-        rdrtotal = cmdSumTotal.ExecuteReader()
-        Do While rdrtotal.Read()
-            If rdrtotal.Item(0) Is System.DBNull.Value Then
-                ageTotalSum = 0
-            Else
-                ageTotalSum = rdrtotal.Item(0)
-            End If
-        Loop
-        rdrtotal.Close()
-        cmdSumTotal.Cancel()
+            Dim sumtotal As String
+            sumtotal = " SELECT SUM(" & gReSecFld & ") FROM [" & tabname & "] " & gReActualcond & " "
+            Dim cmdSumTotal As New Data.OleDb.OleDbCommand(sumtotal, con)
+            rdrtotal = cmdSumTotal.ExecuteReader()
+            Do While rdrtotal.Read()
+                If rdrtotal.Item(0) Is System.DBNull.Value Then
+                    ageTotalSum = 0
+                Else
+                    ageTotalSum = rdrtotal.Item(0)
+                End If
+            Loop
+            rdrtotal.Close()
+            cmdSumTotal.Cancel()
 
         Finally
             con.Close()

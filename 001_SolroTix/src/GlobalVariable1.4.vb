@@ -27,27 +27,27 @@ Partial Public Class GlobalVariable1
         con.Open()
         Dim dr As OleDbDataReader = Nothing
         Try
-        Dim Cond1 = " SELECT (Count(isnull(" & GlobalVariable1.gReFirstFld & "))) FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & " "
-        Dim cmd As New OleDbCommand(Cond1, con)
-        dr = cmd.ExecuteReader
-        While dr.Read
-            FCount = (dr.Item(0))
-        End While
-        dr.Close()
-        cmd.Cancel()
+            Dim Cond1 = " SELECT (Count(isnull(" & GlobalVariable1.gReFirstFld & "))) FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & " "
+            Dim cmd As New OleDbCommand(Cond1, con)
+            dr = cmd.ExecuteReader
+            While dr.Read
+                FCount = (dr.Item(0))
+            End While
+            dr.Close()
+            cmd.Cancel()
 
-        Dim Cond19 = " SELECT SUM(" & GlobalVariable1.gReSecFld & ")  FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & " "
-        Dim cmd19 As New OleDbCommand(Cond19, con)
-        dr = cmd19.ExecuteReader
-        While dr.Read
-            If dr.Item(0) Is DBNull.Value Then
-                Tot = 0
-            Else
-                Tot = (dr.Item(0))
-            End If
-        End While
-        dr.Close()
-        cmd19.Cancel()
+            Dim Cond19 = " SELECT SUM(" & GlobalVariable1.gReSecFld & ")  FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & " "
+            Dim cmd19 As New OleDbCommand(Cond19, con)
+            dr = cmd19.ExecuteReader
+            While dr.Read
+                If dr.Item(0) Is DBNull.Value Then
+                    Tot = 0
+                Else
+                    Tot = (dr.Item(0))
+                End If
+            End While
+            dr.Close()
+            cmd19.Cancel()
         Finally
             If dr IsNot Nothing Then dr.Close()
             con.Close()

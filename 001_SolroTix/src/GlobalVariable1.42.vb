@@ -46,16 +46,16 @@ Partial Public Class GlobalVariable1
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
                 Try
-                MyConnection.Open()
-                SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
-                MyCmd = New OleDbCommand(SQLCount, MyConnection)
-                MyReader = MyCmd.ExecuteReader
+                    MyConnection.Open()
+                    SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
+                    MyCmd = New OleDbCommand(SQLCount, MyConnection)
+                    MyReader = MyCmd.ExecuteReader
 
-                While MyReader.Read()
-                    Count1 = CInt(MyReader.Item(0))
-                End While
-                MyReader.Close()
-                MyCmd.Cancel()
+                    While MyReader.Read()
+                        Count1 = CInt(MyReader.Item(0))
+                    End While
+                    MyReader.Close()
+                    MyCmd.Cancel()
                 Finally
                     MyConnection.Close()
                 End Try
@@ -96,16 +96,16 @@ Partial Public Class GlobalVariable1
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
                 Try
-                MyConnection.Open()
-                SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
-                MyCmd = New OleDbCommand(SQLCount, MyConnection)
-                MyReader = MyCmd.ExecuteReader
+                    MyConnection.Open()
+                    SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
+                    MyCmd = New OleDbCommand(SQLCount, MyConnection)
+                    MyReader = MyCmd.ExecuteReader
 
-                While MyReader.Read()
-                    Count1 = CInt(MyReader.Item(0))
-                End While
-                MyReader.Close()
-                MyCmd.Cancel()
+                    While MyReader.Read()
+                        Count1 = CInt(MyReader.Item(0))
+                    End While
+                    MyReader.Close()
+                    MyCmd.Cancel()
                 Finally
                     MyConnection.Close()
                 End Try
@@ -147,16 +147,16 @@ Partial Public Class GlobalVariable1
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
                 Try
-                MyConnection.Open()
-                SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
-                MyCmd = New OleDbCommand(SQLCount, MyConnection)
-                MyReader = MyCmd.ExecuteReader
+                    MyConnection.Open()
+                    SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
+                    MyCmd = New OleDbCommand(SQLCount, MyConnection)
+                    MyReader = MyCmd.ExecuteReader
 
-                While MyReader.Read()
-                    Count1 = CInt(MyReader.Item(0))
-                End While
-                MyReader.Close()
-                MyCmd.Cancel()
+                    While MyReader.Read()
+                        Count1 = CInt(MyReader.Item(0))
+                    End While
+                    MyReader.Close()
+                    MyCmd.Cancel()
                 Finally
                     MyConnection.Close()
                 End Try
@@ -198,16 +198,16 @@ Partial Public Class GlobalVariable1
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
                 Try
-                MyConnection.Open()
-                SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
-                MyCmd = New OleDbCommand(SQLCount, MyConnection)
-                MyReader = MyCmd.ExecuteReader
+                    MyConnection.Open()
+                    SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
+                    MyCmd = New OleDbCommand(SQLCount, MyConnection)
+                    MyReader = MyCmd.ExecuteReader
 
-                While MyReader.Read()
-                    Count1 = CInt(MyReader.Item(0))
-                End While
-                MyReader.Close()
-                MyCmd.Cancel()
+                    While MyReader.Read()
+                        Count1 = CInt(MyReader.Item(0))
+                    End While
+                    MyReader.Close()
+                    MyCmd.Cancel()
                 Finally
                     MyConnection.Close()
                 End Try

@@ -16,105 +16,105 @@ Partial Public Class Server_Connection
             Dim conn As New SqlConnection(Svr_ConnectionString)
             conn.Open()
             Try
-            'Add a Column to the DataTable
-            cDs.Tables(0).Columns.Add("2ndMax_" & gReSecFld & "", GetType(Decimal))
-            cDs.Tables(0).Columns.Add("Relative Variance", GetType(Decimal))
-            cDs.Tables(0).Columns.Add("Relative Size Factor", GetType(Decimal))
+                'Add a Column to the DataTable
+                cDs.Tables(0).Columns.Add("2ndMax_" & gReSecFld & "", GetType(Decimal))
+                cDs.Tables(0).Columns.Add("Relative Variance", GetType(Decimal))
+                cDs.Tables(0).Columns.Add("Relative Size Factor", GetType(Decimal))
 
-            If gCFStr.Contains(gReFirstFld) Then
+                If gCFStr.Contains(gReFirstFld) Then
 
-                For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
-                    Dim gReSorSt As String = Nothing
-                    If cDs.Tables(0).Rows(i)(0) Is DBNull.Value Then
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
-                    Else
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] =@Key group by [" & gReFirstFld & "]"
+                    For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
+                        Dim gReSorSt As String = Nothing
+                        If cDs.Tables(0).Rows(i)(0) Is DBNull.Value Then
+                            gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
+                        Else
+                            gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] =@Key group by [" & gReFirstFld & "]"
 
-                    End If
+                        End If
 
 
+                        Try
+                            Com1 = New SqlCommand(gReSorSt, conn)
+                            Com1.Parameters.AddWithValue("@Val", cDs.Tables(0).Rows(i)(2))
+                            Com1.Parameters.AddWithValue("@Key", cDs.Tables(0).Rows(i)(0))
+                            DR1 = Com1.ExecuteReader()
+                            While DR1.Read
+                                cDs.Tables(0).Rows(i).Item(3) = DR1.Item(1)
+                            End While
+                            DR1.Close()
+                            Com1.Cancel()
+                        Catch ex As Exception
+
+                        End Try
+
+                    Next
+                ElseIf gCFNum.Contains(gReFirstFld) Then
+
+                    For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
+                        Dim gReSorSt As String = Nothing
+                        If cDs.Tables(0).Rows(i)(0) Is DBNull.Value Then
+                            gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
+                        Else
+                            gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] =@Key group by [" & gReFirstFld & "]"
+
+                        End If
+
+
+                        Try
+                            Com1 = New SqlCommand(gReSorSt, conn)
+                            Com1.Parameters.AddWithValue("@Val", cDs.Tables(0).Rows(i)(2))
+                            Com1.Parameters.AddWithValue("@Key", cDs.Tables(0).Rows(i)(0))
+                            DR1 = Com1.ExecuteReader()
+                            While DR1.Read
+                                cDs.Tables(0).Rows(i).Item(3) = DR1.Item(1)
+                            End While
+                            DR1.Close()
+                            Com1.Cancel()
+                        Catch ex As Exception
+
+                        End Try
+
+                    Next
+                ElseIf gCFDate.Contains(gReFirstFld) Then
+                    For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
+                        Dim gReSorSt As String = Nothing
+                        If cDs.Tables(0).Rows(i)(0) Is DBNull.Value Then
+                            gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
+                        Else
+                            gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] =@Key group by [" & gReFirstFld & "]"
+
+                        End If
+
+
+                        Try
+                            Com1 = New SqlCommand(gReSorSt, conn)
+                            Com1.Parameters.AddWithValue("@Val", cDs.Tables(0).Rows(i)(2))
+                            Com1.Parameters.AddWithValue("@Key", cDs.Tables(0).Rows(i)(0))
+                            DR1 = Com1.ExecuteReader()
+                            While DR1.Read
+                                cDs.Tables(0).Rows(i).Item(3) = DR1.Item(1)
+                            End While
+                            DR1.Close()
+                            Com1.Cancel()
+                        Catch ex As Exception
+
+                        End Try
+
+                    Next
+                End If
+                For X As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
                     Try
-                        Com1 = New SqlCommand(gReSorSt, conn)
-                        Com1.Parameters.AddWithValue("@Val", cDs.Tables(0).Rows(i)(2))
-                        Com1.Parameters.AddWithValue("@Key", cDs.Tables(0).Rows(i)(0))
-                        DR1 = Com1.ExecuteReader()
-                        While DR1.Read
-                            cDs.Tables(0).Rows(i).Item(3) = DR1.Item(1)
-                        End While
-                        DR1.Close()
-                        Com1.Cancel()
+                        If cDs.Tables(0).Rows(X)(3) Is DBNull.Value Then
+                            cDs.Tables(0).Rows(X)(4) = cDs.Tables(0).Rows(X)(2) - 0
+                        Else
+                            cDs.Tables(0).Rows(X)(4) = cDs.Tables(0).Rows(X)(2) - cDs.Tables(0).Rows(X)(3)
+                            cDs.Tables(0).Rows(X)(5) = CDec(cDs.Tables(0).Rows(X)(2) / cDs.Tables(0).Rows(X)(3))
+                        End If
+
                     Catch ex As Exception
 
                     End Try
-
                 Next
-            ElseIf gCFNum.Contains(gReFirstFld) Then
-
-                For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
-                    Dim gReSorSt As String = Nothing
-                    If cDs.Tables(0).Rows(i)(0) Is DBNull.Value Then
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
-                    Else
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] =@Key group by [" & gReFirstFld & "]"
-
-                    End If
-
-
-                    Try
-                        Com1 = New SqlCommand(gReSorSt, conn)
-                        Com1.Parameters.AddWithValue("@Val", cDs.Tables(0).Rows(i)(2))
-                        Com1.Parameters.AddWithValue("@Key", cDs.Tables(0).Rows(i)(0))
-                        DR1 = Com1.ExecuteReader()
-                        While DR1.Read
-                            cDs.Tables(0).Rows(i).Item(3) = DR1.Item(1)
-                        End While
-                        DR1.Close()
-                        Com1.Cancel()
-                    Catch ex As Exception
-
-                    End Try
-
-                Next
-            ElseIf gCFDate.Contains(gReFirstFld) Then
-                For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
-                    Dim gReSorSt As String = Nothing
-                    If cDs.Tables(0).Rows(i)(0) Is DBNull.Value Then
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
-                    Else
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & Svr_gReTblNo & "]" & " where [" & gReSecFld & "]<@Val and [" & gReFirstFld & "] =@Key group by [" & gReFirstFld & "]"
-
-                    End If
-
-
-                    Try
-                        Com1 = New SqlCommand(gReSorSt, conn)
-                        Com1.Parameters.AddWithValue("@Val", cDs.Tables(0).Rows(i)(2))
-                        Com1.Parameters.AddWithValue("@Key", cDs.Tables(0).Rows(i)(0))
-                        DR1 = Com1.ExecuteReader()
-                        While DR1.Read
-                            cDs.Tables(0).Rows(i).Item(3) = DR1.Item(1)
-                        End While
-                        DR1.Close()
-                        Com1.Cancel()
-                    Catch ex As Exception
-
-                    End Try
-
-                Next
-            End If
-            For X As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
-                Try
-                    If cDs.Tables(0).Rows(X)(3) Is DBNull.Value Then
-                        cDs.Tables(0).Rows(X)(4) = cDs.Tables(0).Rows(X)(2) - 0
-                    Else
-                        cDs.Tables(0).Rows(X)(4) = cDs.Tables(0).Rows(X)(2) - cDs.Tables(0).Rows(X)(3)
-                        cDs.Tables(0).Rows(X)(5) = CDec(cDs.Tables(0).Rows(X)(2) / cDs.Tables(0).Rows(X)(3))
-                    End If
-
-                Catch ex As Exception
-
-                End Try
-            Next
             Finally
                 conn.Close()
             End Try
