@@ -512,6 +512,12 @@ Namespace Microsoft.Office.Interop.Excel
                 Return _r
             End Get
         End Property
+        ''' <summary>True while criteria hide rows.</summary>
+        Public ReadOnly Property FilterMode As Boolean
+            Get
+                Return _crit.Count > 0
+            End Get
+        End Property
         Public Sub ShowAllData()
             _crit.Clear()
             Apply()
