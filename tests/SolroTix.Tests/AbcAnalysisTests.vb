@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ' ABC Analysis (Mnu_ABCAnalysis): single field and sum of primary and secondary fields, through the ribbon.
-Public Class GVgTests
+Public Class AbcAnalysisTests
     Private Shared ReadOnly Parties As Object()() = {
         New Object() {"Party", "Qty", "Amount"},
         New Object() {"Acme", 1, 100},

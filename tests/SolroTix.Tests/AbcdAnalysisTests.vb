@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ' ABCD Analysis (Frm_PatternAnalysis: PatternAnalysis builds the query, CallPatternAnalysis splits the result).
-Public Class GVhTests
+Public Class AbcdAnalysisTests
     Private Shared ReadOnly Parties As Object()() = {
         New Object() {"Party", "Amount"},
         New Object() {"Acme", 100},

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ' Pareto Analysis (single field and sum of two fields): faults of its split and of its queries.
-Public Class GVfTests
+Public Class ParetoTests
     ''' <summary>Presses the button (again, up to 3 times, while it shows nothing: see Investigate1Tests) and answers its forms.</summary>
     Private Shared Function Run(rows As Object()(), button As String, ParamArray answers As Action(Of Form)()) As AddIn
         Dim a As New AddIn(rows)

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>Strata and Percentile analysis: faults of their queries, run from the ribbon.</summary>
-Public Class GVbTests
+Public Class StrataPercentileTests
 
     ''' <summary>Clicks the button once the harness's answer has returned, then closes the form if the job left it open.</summary>
     Private Shared Sub Click(f As Form, name As String)

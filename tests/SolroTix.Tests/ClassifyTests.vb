@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>Classify (GlobalVariable1.Classify) run from the ribbon: the totals it divides the sums by.</summary>
-Public Class GVcTests
+Public Class ClassifyTests
 
     ''' <summary>Presses Classify, picks the field to classify and the fields to sum, sets the condition, and returns the
     ''' result form's grid as "cell|cell|..." lines (header first).</summary>
