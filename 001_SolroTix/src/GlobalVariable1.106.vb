@@ -13,8 +13,8 @@ Partial Public Class GlobalVariable1
     ''' <summary>
     ''' Sorts TrendDatatableGrpBy, splits it into one table per pair of primary and grouping values,
     ''' transposes each pair with TransposewithGrpBy, merges the results and stores them in cDs.
-    ''' Every exception is swallowed, so the caller never sees an error. A failure before the final
-    ''' step leaves cDs with its previous value.
+    ''' An exception is passed on to the caller. A failure before the final step leaves cDs with its
+    ''' previous value.
     ''' </summary>
     Shared Sub AddSelectedColumnFromExcelWithGrpBy(TrendDatatableGrpBy As DataTable, PrimaryColGrpBy As String, TransposeColGrpBy As String, GrpColGrpBy As String, sortType1GrpBy As String, sortType2GrpBy As String)
 
@@ -33,7 +33,7 @@ Partial Public Class GlobalVariable1
             ' sortType1GrpBy applies to both the primary and grouping columns, and sortType2GrpBy
             ' only to the transposition column. Each must be ASC, DESC or empty, e.g. "Region ASC
             ' , Year ASC , Month DESC". A column name not in the table throws here, and the outer
-            ' catch ends the routine.
+            ' catch passes it on.
             TrendView1.Sort = TrendDatatableGrpBy.Columns(PrimColExcel).ColumnName + " " + sortType1GrpBy + " , " + TrendDatatableGrpBy.Columns(GrpColExcel).ColumnName + " " + sortType1GrpBy + " , " + TrendDatatableGrpBy.Columns(TransposeCol).ColumnName + " " + sortType2GrpBy
 
             ' ToTable(False, ...) keeps duplicate rows and only these three columns, in this order
@@ -70,10 +70,10 @@ Partial Public Class GlobalVariable1
                 If datatypeGrpColExcel = "System.DateTime" Then
                     ' The Key fields make each group one distinct pair of primary and grouping
                     ' values. Groups come out in order of first occurrence, so the sort above
-                    ' fixes their order. Field(Of Date, Double or Integer) throws on a DBNull
-                    ' cell, so one null in either column ends the routine and cDs is not replaced.
+                    ' fixes their order. A blank cell reads as Nothing, so rows with a blank
+                    ' primary or grouping value form their own group.
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date)(PrimColExcel), Key .GroupValue = row.Field(Of Date)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date?)(PrimColExcel), Key .GroupValue = row.Field(Of Date?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         ' CopyToDataTable throws on an empty source, but every group has at least
                         ' one row.
@@ -87,7 +87,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date?)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -97,7 +97,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date)(PrimColExcel), Key .GroupValue = row.Field(Of Double)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date?)(PrimColExcel), Key .GroupValue = row.Field(Of Double?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -109,7 +109,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date)(PrimColExcel), Key .GroupValue = row.Field(Of Integer)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Date?)(PrimColExcel), Key .GroupValue = row.Field(Of Object)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -122,7 +122,7 @@ Partial Public Class GlobalVariable1
                 If datatypeGrpColExcel = "System.DateTime" Then
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Date)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Date?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -145,7 +145,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Double)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Double?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -156,7 +156,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Integer)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of String)(PrimColExcel), Key .GroupValue = row.Field(Of Object)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -170,7 +170,7 @@ Partial Public Class GlobalVariable1
                 If datatypeGrpColExcel = "System.DateTime" Then
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double)(PrimColExcel), Key .GroupValue = row.Field(Of Date)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double?)(PrimColExcel), Key .GroupValue = row.Field(Of Date?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -181,7 +181,7 @@ Partial Public Class GlobalVariable1
                 ElseIf datatypeGrpColExcel = "System.String" Then
                     dsSplit = New DataSet
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double?)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -192,7 +192,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double)(PrimColExcel), Key .GroupValue = row.Field(Of Double)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Double?)(PrimColExcel), Key .GroupValue = row.Field(Of Double?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -206,7 +206,7 @@ Partial Public Class GlobalVariable1
                     ' The key names differ from the other branches. Grouping compares only the key
                     ' values, so the result is the same.
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryVal = row.Field(Of Double)(PrimColExcel), Key .GroupVal = row.Field(Of Integer)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryVal = row.Field(Of Double?)(PrimColExcel), Key .GroupVal = row.Field(Of Object)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -220,7 +220,7 @@ Partial Public Class GlobalVariable1
                 If datatypeGrpColExcel = "System.DateTime" Then
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Integer)(PrimColExcel), Key .GroupValue = row.Field(Of Date)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Object)(PrimColExcel), Key .GroupValue = row.Field(Of Date?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -231,7 +231,7 @@ Partial Public Class GlobalVariable1
                 ElseIf datatypeGrpColExcel = "System.String" Then
                     dsSplit = New DataSet
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Integer)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Object)(PrimColExcel), Key .GroupValue = row.Field(Of String)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -241,7 +241,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Integer)(PrimColExcel), Key .GroupValue = row.Field(Of Double)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Object)(PrimColExcel), Key .GroupValue = row.Field(Of Double?)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -251,7 +251,7 @@ Partial Public Class GlobalVariable1
                     dsSplit = New DataSet
 
                     For Each dt In (From row In dtSortedGrpBy
-                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Integer)(PrimColExcel), Key .GroupValue = row.Field(Of Integer)(GrpColExcel)} Into Group)
+                                    Group row By dateGroup = New With {Key .PrimaryValue = row.Field(Of Object)(PrimColExcel), Key .GroupValue = row.Field(Of Object)(GrpColExcel)} Into Group)
                         Dim DtTemp = New DataTable
                         DtTemp = dt.Group.CopyToDataTable()
                         dsSplit.Tables.Add(TransposewithGrpBy(DtTemp, PrimColExcel, GrpColExcel))
@@ -286,11 +286,11 @@ Partial Public Class GlobalVariable1
                 End Try
 
             Catch ex1 As Exception
-
+                Throw
             End Try
 
         Catch exMain As Exception
-
+            Throw
         End Try
 
     End Sub

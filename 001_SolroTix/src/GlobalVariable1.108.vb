@@ -31,35 +31,39 @@ Partial Public Class GlobalVariable1
         Dim InvQRY As String
 
 
-        cnn.Open()
+        Try
+            cnn.Open()
 
-        InvQRY = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
+            InvQRY = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
 
-        Dbcmd = New OleDbCommand(InvQRY, cnn)
-        Reader = Dbcmd.ExecuteReader()
-        Do While Reader.Read
-            TotalNoOfRecords = Reader.Item(0)
-        Loop
-        Reader.Close()
-        Dbcmd.Cancel()
-        Dim sqsumurr As String
-        sqsumurr = " SELECT SUM(" & gReSecFld & ")  FROM [" & tabname & "] " & gReActualcond & " "
-        Dim Dbsqsumurr As OleDbCommand
-        Dbsqsumurr = New OleDbCommand(sqsumurr, cnn)
-        Reader = Dbsqsumurr.ExecuteReader()
+            Dbcmd = New OleDbCommand(InvQRY, cnn)
+            Reader = Dbcmd.ExecuteReader()
+            Do While Reader.Read
+                TotalNoOfRecords = Reader.Item(0)
+            Loop
+            Reader.Close()
+            Dbcmd.Cancel()
+            Dim sqsumurr As String
+            sqsumurr = " SELECT SUM(" & gReSecFld & ")  FROM [" & tabname & "] " & gReActualcond & " "
+            Dim Dbsqsumurr As OleDbCommand
+            Dbsqsumurr = New OleDbCommand(sqsumurr, cnn)
+            Reader = Dbsqsumurr.ExecuteReader()
 
 
 
-        Do While Reader.Read
-            If Reader.Item(0) Is DBNull.Value Then
-                TotalSum = 0.0
-            Else
-                TotalSum = Reader.Item(0)
-            End If
-        Loop
-        Reader.Close()
-        Dbsqsumurr.Cancel()
-        cnn.Close()
+            Do While Reader.Read
+                If Reader.Item(0) Is DBNull.Value Then
+                    TotalSum = 0.0
+                Else
+                    TotalSum = Reader.Item(0)
+                End If
+            Loop
+            Reader.Close()
+            Dbsqsumurr.Cancel()
+        Finally
+            If Reader IsNot Nothing Then Reader.Close()
+            cnn.Close()
+        End Try
 
         '3/6/2015
 
@@ -123,9 +127,9 @@ Partial Public Class GlobalVariable1
         SecFldNam = SecFldNam.TrimEnd("]")
         SecFldNam = SecFldNam.TrimStart("'")
         If gReGroupBy = Nothing Then
-            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(" & gReFirstFld & ")*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100)/" & TotalSum & ")) AS [PercOfSum_" & SecFldNam & "]  FROM  ( " & Union_Cmnd
+            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(*)*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100)/" & IIf(TotalSum = 0, "Null", Convert.ToString(TotalSum, System.Globalization.CultureInfo.InvariantCulture)) & ")) AS [PercOfSum_" & SecFldNam & "]  FROM  ( " & Union_Cmnd
         Else
-            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(" & gReFirstFld & ")*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100.00000)/" & TotalSum & ")) AS [PercOfSum_" & SecFldNam & "] ," & gReGroupByQry & " FROM  ( " & Union_Cmnd
+            StrataAnalysis = "SELECT t.range1 AS [Range],  COUNT(*) AS [Cnt_" & FirstFldNam & "],  " & "(((COUNT(*)*100)/" & TotalNoOfRecords & ")) AS [PercOfCount_" & FirstFldNam & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & SecFldNam & "],  " & "((((SUM(" & gReSecFld & "))*100.00000)/" & IIf(TotalSum = 0, "Null", Convert.ToString(TotalSum, System.Globalization.CultureInfo.InvariantCulture)) & ")) AS [PercOfSum_" & SecFldNam & "] ," & gReGroupByQry & " FROM  ( " & Union_Cmnd
         End If
         DrilFileName = tabname
         GFName = "StrataAnalysis"

@@ -42,23 +42,26 @@ Partial Public Class GlobalVariable1
             conn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         conn.Open()
-        Dim q As String
-        q = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
-        cmd = New OleDbCommand(q, conn)
-        cmd.CommandType = CommandType.Text
-        Dim dreader As OleDbDataReader
-        dreader = cmd.ExecuteReader
-        While (dreader.Read())
-            If (dreader(0) Is DBNull.Value) Then
-                resultqry = 0
-            Else
-                'Show the data
-                resultqry = dreader(0).ToString()
-            End If
-        End While
-        dreader.Close()
-        cmd.Cancel()
+        Try
+            Dim q As String
+            q = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
+            cmd = New OleDbCommand(q, conn)
+            cmd.CommandType = CommandType.Text
+            Dim dreader As OleDbDataReader
+            dreader = cmd.ExecuteReader
+            While (dreader.Read())
+                If (dreader(0) Is DBNull.Value) Then
+                    resultqry = 0
+                Else
+                    'Show the data
+                    resultqry = dreader(0).ToString()
+                End If
+            End While
+            dreader.Close()
+            cmd.Cancel()
+        Finally
         conn.Close()
+        End Try
         Dim totalanalysisbasefld As Double
         Try
             totalanalysisbasefld = resultqry
@@ -70,7 +73,7 @@ Partial Public Class GlobalVariable1
         tempcaseDaysStr = gRePeriodType
         Dim wordList As String() = tempcaseDaysStr.Split(","c)
         Dim list As List(Of String) = New List(Of String)(wordList)
-        list.Remove("")
+        list.RemoveAll(Function(p) p = "")
         Dim i As Integer
         Dim totlstCnt As Integer
         totlstCnt = list.Count
@@ -113,18 +116,18 @@ Partial Public Class GlobalVariable1
         cntfld = cntfld.TrimStart("'")
         If LCase(gReintFld) = "details" Then
             If gReGroupBy = Nothing Then
-                PeriodAnalysis = " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(0) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(0) & " Union All "
+                PeriodAnalysis = " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(0) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Union All "
                 For i = 1 To list.Count - 1
-                    PeriodAnalysis = PeriodAnalysis & " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(i) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(i) & " and DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & list(i - 1) & " Union All "
+                    PeriodAnalysis = PeriodAnalysis & " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(i) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(i) & " and DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & list(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Union All "
                 Next
-                PeriodAnalysis = PeriodAnalysis & "Select *, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " "
+                PeriodAnalysis = PeriodAnalysis & "Select *, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
 
             Else
-                PeriodAnalysis = " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(0) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(0) & " Union All "
+                PeriodAnalysis = " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(0) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Union All "
                 For i = 1 To list.Count - 1
-                    PeriodAnalysis = PeriodAnalysis & " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(i) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(i) & " and DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & list(i - 1) & " Union All "
+                    PeriodAnalysis = PeriodAnalysis & " Select * , DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, '" & list(i) & "' as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & list(i) & " and DateDiff('d'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & list(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Union All "
                 Next
-                PeriodAnalysis = PeriodAnalysis & "Select *, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " "
+                PeriodAnalysis = PeriodAnalysis & "Select *, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgedDays, DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) as AgeInt from [" & tabname & "] where DateDiff('d'," & gReFirstFld & ", CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
 
             End If
 
@@ -133,33 +136,33 @@ Partial Public Class GlobalVariable1
                 For i = 0 To list.Count - 2
 
                     PeriodAnalysis = PeriodAnalysis & "SELECT 'Period " & i + 1 & " >= " & list(i) & " and < " & list(i + 1) & "' as Period_Analysis,  [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "]  FROM " &
-                        " (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & totalanalysisbasefld & ")*100 as [PercOf" & cntfld & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & list(i) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & list(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
+                        " (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & Convert.ToString(totalanalysisbasefld, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercOf" & cntfld & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & list(i) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & list(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
                 Next
             Else
                 For i = 0 To list.Count - 2
 
                     PeriodAnalysis = PeriodAnalysis & "SELECT 'Period " & i + 1 & " >= " & list(i) & " and < " & list(i + 1) & "' as Period_Analysis,  [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "] ," & gReGroupBy1 & " FROM " &
-                                               " (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & totalanalysisbasefld & ")*100 as [PercOf" & cntfld & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & list(i) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & list(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a  Union All "
+                                               " (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & Convert.ToString(totalanalysisbasefld, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercOf" & cntfld & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & list(i) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & list(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a  Union All "
 
                 Next
             End If
 
             If gReGroupBy = Nothing Then
-                PeriodAnalysis = PeriodAnalysis & "SELECT 'Blanks' as Period_Analysis, [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & totalanalysisbasefld & ")*100 as [PercOf" & cntfld & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
+                PeriodAnalysis = PeriodAnalysis & "SELECT 'Blanks' as Period_Analysis, [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & Convert.ToString(totalanalysisbasefld, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercOf" & cntfld & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
             Else
-                PeriodAnalysis = PeriodAnalysis & "SELECT 'Blanks' as Period_Analysis, [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "] ," & gReGroupBy1 & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & totalanalysisbasefld & ")*100 as [PercOf" & cntfld & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a  Union All "
+                PeriodAnalysis = PeriodAnalysis & "SELECT 'Blanks' as Period_Analysis, [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "] ," & gReGroupBy1 & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & Convert.ToString(totalanalysisbasefld, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercOf" & cntfld & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a  Union All "
             End If
 
             If gReGroupBy = Nothing Then
-                PeriodAnalysis = PeriodAnalysis & "SELECT 'Lower Bound < " & list(0) & "' as Period_Analysis, [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & totalanalysisbasefld & ")*100 as [PercOf" & cntfld & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & list(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
+                PeriodAnalysis = PeriodAnalysis & "SELECT 'Lower Bound < " & list(0) & "' as Period_Analysis, [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & Convert.ToString(totalanalysisbasefld, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercOf" & cntfld & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & list(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
             Else
-                PeriodAnalysis = PeriodAnalysis & "SELECT 'Lower Bound < " & list(0) & "' as Period_Analysis, [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "] ," & gReGroupBy1 & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & totalanalysisbasefld & ")*100 as [PercOf" & cntfld & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & list(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a  Union All "
+                PeriodAnalysis = PeriodAnalysis & "SELECT 'Lower Bound < " & list(0) & "' as Period_Analysis, [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "] ," & gReGroupBy1 & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & Convert.ToString(totalanalysisbasefld, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercOf" & cntfld & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & list(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a  Union All "
             End If
 
             If gReGroupBy = Nothing Then
-                PeriodAnalysis = PeriodAnalysis & "SELECT 'Upper Bound >= " & list(list.Count - 1) & "' as Period_Analysis,  [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & totalanalysisbasefld & ")*100 as [PercOf" & cntfld & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a "
+                PeriodAnalysis = PeriodAnalysis & "SELECT 'Upper Bound >= " & list(list.Count - 1) & "' as Period_Analysis,  [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & Convert.ToString(totalanalysisbasefld, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercOf" & cntfld & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a "
             Else
-                PeriodAnalysis = PeriodAnalysis & "SELECT 'Upper Bound >= " & list(list.Count - 1) & "' as Period_Analysis,  [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "] ," & gReGroupBy1 & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & totalanalysisbasefld & ")*100 as [PercOf" & cntfld & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a "
+                PeriodAnalysis = PeriodAnalysis & "SELECT 'Upper Bound >= " & list(list.Count - 1) & "' as Period_Analysis,  [Cnt_" & cntfld & "],[Sum_" & cntfld & "],[PercOf" & cntfld & "] ," & gReGroupBy1 & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & cntfld & "],(sum(" & gReSecFld & ")) as [Sum_" & cntfld & "],((sum(" & gReSecFld & "))/" & Convert.ToString(totalanalysisbasefld, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercOf" & cntfld & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & list(list.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a "
             End If
 
         End If

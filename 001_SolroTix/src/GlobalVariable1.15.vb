@@ -29,21 +29,24 @@ Partial Public Class GlobalVariable1
         End If
 
         con.Open()
+        Try
 
-        Dim qsumfname As String = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
-        dc = New OleDbCommand(qsumfname, con)
-        dc.CommandType = CommandType.Text
-        dr_r = dc.ExecuteReader
-        While dr_r.Read
-            If dr_r.Item(0) Is DBNull.Value Then
-                resultqry = 0
-            Else
-                resultqry = dr_r.Item(0).ToString
-            End If
-        End While
-        dr_r.Close()
-        dc.Cancel()
-        con.Close()
+            Dim qsumfname As String = "Select (sum(" & gReSecFld & ")) FROM [" & tabname & "]" & gReActualcond & " "
+            dc = New OleDbCommand(qsumfname, con)
+            dc.CommandType = CommandType.Text
+            dr_r = dc.ExecuteReader
+            While dr_r.Read
+                If dr_r.Item(0) Is DBNull.Value Then
+                    resultqry = 0
+                Else
+                    resultqry = dr_r.Item(0).ToString
+                End If
+            End While
+            dr_r.Close()
+            dc.Cancel()
+        Finally
+            con.Close()
+        End Try
 
         Try
             SumOFResultQry = CDbl(resultqry)
@@ -56,7 +59,7 @@ Partial Public Class GlobalVariable1
         perdval1 = gRePeriodType
         Dim words As String() = perdval1.Split(New [Char]() {","c})
         Dim MyList As List(Of String) = New List(Of String)(words)
-        MyList.Remove("")
+        MyList.RemoveAll(Function(p) p = "")
         Dim lastPeriodIndex As Integer
         lastPeriodIndex = MyList.Count - 1
         Try
@@ -136,7 +139,7 @@ Partial Public Class GlobalVariable1
                     If SumOFResultQry = 0 Or SumOFResultQry = CDbl("0") Then
                         Query = Query & "SELECT 'Period " & i + 1 & " >= " & MyList.Item(i) & " and < " & MyList.Item(i + 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],'' as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(i) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
                     Else
-                        Query = Query & "SELECT 'Period " & i + 1 & " >= " & MyList.Item(i) & " and < " & MyList.Item(i + 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry & ")*100 as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(i) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
+                        Query = Query & "SELECT 'Period " & i + 1 & " >= " & MyList.Item(i) & " and < " & MyList.Item(i + 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(i) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
                     End If
                 Next
             Else
@@ -146,7 +149,7 @@ Partial Public Class GlobalVariable1
                     If SumOFResultQry = 0 Or SumOFResultQry = CDbl("0") Then
                         Query = Query & "SELECT 'Period " & i + 1 & " >= " & MyList.Item(i) & " and < " & MyList.Item(i + 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],'' as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(i) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a  Union All "
                     Else
-                        Query = Query & "SELECT 'Period " & i + 1 & " >= " & MyList.Item(i) & " and < " & MyList.Item(i + 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry & ")*100 as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(i) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a  Union All "
+                        Query = Query & "SELECT 'Period " & i + 1 & " >= " & MyList.Item(i) & " and < " & MyList.Item(i + 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(i) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a  Union All "
                     End If
                 Next
 
@@ -156,13 +159,13 @@ Partial Public Class GlobalVariable1
                 If SumOFResultQry = 0 Or SumOFResultQry = CDbl("0") Then
                     Query = Query & "SELECT 'Blanks' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],'' as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
                 Else
-                    Query = Query & "SELECT 'Blanks' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry & ")*100 as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
+                    Query = Query & "SELECT 'Blanks' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
                 End If
             Else
                 If SumOFResultQry = 0 Or SumOFResultQry = CDbl("0") Then
                     Query = Query & "SELECT 'Blanks' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],'' as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a  Union All "
                 Else
-                    Query = Query & "SELECT 'Blanks' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry & ")*100 as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a  Union All "
+                    Query = Query & "SELECT 'Blanks' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a  Union All "
                 End If
             End If
 
@@ -170,27 +173,27 @@ Partial Public Class GlobalVariable1
                 If SumOFResultQry = 0 Or SumOFResultQry = CDbl("0") Then
                     Query = Query & "SELECT 'Lower Bound < " & MyList.Item(0) & "' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],'' as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
                 Else
-                    Query = Query & "SELECT 'Lower Bound < " & MyList.Item(0) & "' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry & ")*100 as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
+                    Query = Query & "SELECT 'Lower Bound < " & MyList.Item(0) & "' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
                 End If
             Else
                 If SumOFResultQry = 0 Or SumOFResultQry = CDbl("0") Then
                     Query = Query & "SELECT 'Lower Bound < " & MyList.Item(0) & "' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],'' as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a  Union All "
                 Else
-                    Query = Query & "SELECT 'Lower Bound < " & MyList.Item(0) & "' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry & ")*100 as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a  Union All "
+                    Query = Query & "SELECT 'Lower Bound < " & MyList.Item(0) & "' as Age_Period, [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & MyList.Item(0) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a  Union All "
                 End If
             End If
             If gReGroupBy = Nothing Then
                 If SumOFResultQry = 0 Or SumOFResultQry = CDbl("0") Then
                     Query = Query & "SELECT 'Upper Bound >= " & MyList.Item(MyList.Count - 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],'' as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(MyList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a "
                 Else
-                    Query = Query & "SELECT 'Upper Bound >= " & MyList.Item(MyList.Count - 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry & ")*100 as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(MyList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a "
+                    Query = Query & "SELECT 'Upper Bound >= " & MyList.Item(MyList.Count - 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "]  FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & resultname & "]   FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(MyList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a "
                 End If
             Else
 
                 If SumOFResultQry = 0 Or SumOFResultQry = CDbl("0") Then
                     Query = Query & "SELECT 'Upper Bound >= " & MyList.Item(MyList.Count - 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],'' as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(MyList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a "
                 Else
-                    Query = Query & "SELECT 'Upper Bound >= " & MyList.Item(MyList.Count - 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry & ")*100 as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(MyList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a "
+                    Query = Query & "SELECT 'Upper Bound >= " & MyList.Item(MyList.Count - 1) & "' as Age_Period,  [Cnt_" & resultname & "],[Sum_" & resultname & "],[PercentageOf" & resultname & "] ," & gReGroupByQryTootlTip & " FROM  (select COUNT(isnull(" & gReSecFld & ")) as [Cnt_" & resultname & "],(sum(" & gReSecFld & ")) as [Sum_" & resultname & "],((sum(" & gReSecFld & "))/" & SumOFResultQry.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [PercentageOf" & resultname & "] ," & gReGroupByQry & "  FROM [" & tabname & "] WHERE  DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >=" & MyList.Item(MyList.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " Group By " & gReGroupBy & " ) as a "
                 End If
             End If
 

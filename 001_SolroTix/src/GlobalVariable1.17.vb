@@ -14,32 +14,35 @@ Partial Public Class GlobalVariable1
         End If
 
         con.Open()
+        Try
 
-        Dim total As String
-        total = " SELECT Count(isnull(" & gReFirstFld & ")) FROM [" & tabname & "] " & gReActualcond & " "
-        Dim cmdtotal As New Data.OleDb.OleDbCommand(total, con)
-        Dim rdrtotal As Data.OleDb.OleDbDataReader = cmdtotal.ExecuteReader()
-        Do While rdrtotal.Read()
-            ageTotalCnt = rdrtotal.Item(0)
-        Loop
-        rdrtotal.Close()
-        cmdtotal.Cancel()
+            Dim total As String
+            total = " SELECT Count(isnull(" & gReFirstFld & ")) FROM [" & tabname & "] " & gReActualcond & " "
+            Dim cmdtotal As New Data.OleDb.OleDbCommand(total, con)
+            Dim rdrtotal As Data.OleDb.OleDbDataReader = cmdtotal.ExecuteReader()
+            Do While rdrtotal.Read()
+                ageTotalCnt = rdrtotal.Item(0)
+            Loop
+            rdrtotal.Close()
+            cmdtotal.Cancel()
 
-        Dim sumtotal As String
-        sumtotal = " SELECT SUM(" & gReSecFld & ") FROM [" & tabname & "] " & gReActualcond & " "
-        Dim cmdSumTotal As New Data.OleDb.OleDbCommand(sumtotal, con)
-        rdrtotal = cmdSumTotal.ExecuteReader()
-        Do While rdrtotal.Read()
-            If rdrtotal.Item(0) Is System.DBNull.Value Then
-                ageTotalSum = 0
-            Else
-                ageTotalSum = rdrtotal.Item(0)
-            End If
-        Loop
-        rdrtotal.Close()
-        cmdSumTotal.Cancel()
+            Dim sumtotal As String
+            sumtotal = " SELECT SUM(" & gReSecFld & ") FROM [" & tabname & "] " & gReActualcond & " "
+            Dim cmdSumTotal As New Data.OleDb.OleDbCommand(sumtotal, con)
+            rdrtotal = cmdSumTotal.ExecuteReader()
+            Do While rdrtotal.Read()
+                If rdrtotal.Item(0) Is System.DBNull.Value Then
+                    ageTotalSum = 0
+                Else
+                    ageTotalSum = rdrtotal.Item(0)
+                End If
+            Loop
+            rdrtotal.Close()
+            cmdSumTotal.Cancel()
 
-        con.Close()
+        Finally
+            con.Close()
+        End Try
 
         'Out of Range Exp
         Dim SNo As Integer
@@ -138,16 +141,16 @@ Partial Public Class GlobalVariable1
         s2 = s2.TrimStart("'")
         If gReGroupBy = Nothing Then
             If (ageTotalSum = 0) Or (ageTotalSum = "0.0") Then
-                Aging_function = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & s1 & "]," & "  (((COUNT(" & gReFirstFld & ")*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  '' AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
+                Aging_function = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & s1 & "]," & "  (((COUNT(*)*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  '' AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
 
             Else
-                Aging_function = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & s1 & "]," & "  (((COUNT(" & gReFirstFld & ")*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  ((((SUM(" & gReSecFld & "))*" & 100 & ")/" & ageTotalSum & ")) AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
+                Aging_function = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & s1 & "]," & "  (((COUNT(*)*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  ((((SUM(" & gReSecFld & "))*" & 100 & ")/" & ageTotalSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
             End If
         Else
             If (ageTotalSum = 0) Or (ageTotalSum = "0.0") Then
-                Aging_function = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & s1 & "],  (((COUNT(" & gReFirstFld & ")*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  '' AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
+                Aging_function = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & s1 & "],  (((COUNT(*)*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  '' AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
             Else
-                Aging_function = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & s1 & "],  (((COUNT(" & gReFirstFld & ")*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  ((((SUM(" & gReSecFld & "))*100.00000)/" & ageTotalSum & ")) AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
+                Aging_function = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & s1 & "],  (((COUNT(*)*" & 100 & ")/" & ageTotalCnt & ")) AS [PercentageOfCount_" & s1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & s2 & "],  ((((SUM(" & gReSecFld & "))*100.00000)/" & ageTotalSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & s2 & "]  FROM  ( " & sql5
             End If
         End If
         DrilFileName = tabname

@@ -25,28 +25,33 @@ Partial Public Class GlobalVariable1
             con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=" & """Excel 12.0;HDR=YES;""")
         End If
         con.Open()
-        Dim Cond1 = " SELECT (Count(isnull(" & GlobalVariable1.gReFirstFld & "))) FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & " "
-        Dim cmd As New OleDbCommand(Cond1, con)
-        Dim dr As OleDbDataReader = cmd.ExecuteReader
-        While dr.Read
-            FCount = (dr.Item(0))
-        End While
-        dr.Close()
-        cmd.Cancel()
+        Dim dr As OleDbDataReader = Nothing
+        Try
+            Dim Cond1 = " SELECT (Count(isnull(" & GlobalVariable1.gReFirstFld & "))) FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & " "
+            Dim cmd As New OleDbCommand(Cond1, con)
+            dr = cmd.ExecuteReader
+            While dr.Read
+                FCount = (dr.Item(0))
+            End While
+            dr.Close()
+            cmd.Cancel()
 
-        Dim Cond19 = " SELECT SUM(" & GlobalVariable1.gReSecFld & ")  FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & " "
-        Dim cmd19 As New OleDbCommand(Cond19, con)
-        dr = cmd19.ExecuteReader
-        While dr.Read
-            If dr.Item(0) Is DBNull.Value Then
-                Tot = 0
-            Else
-                Tot = (dr.Item(0))
-            End If
-        End While
-        dr.Close()
-        cmd19.Cancel()
-        con.Close()
+            Dim Cond19 = " SELECT SUM(" & GlobalVariable1.gReSecFld & ")  FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & " "
+            Dim cmd19 As New OleDbCommand(Cond19, con)
+            dr = cmd19.ExecuteReader
+            While dr.Read
+                If dr.Item(0) Is DBNull.Value Then
+                    Tot = 0
+                Else
+                    Tot = (dr.Item(0))
+                End If
+            End While
+            dr.Close()
+            cmd19.Cancel()
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            con.Close()
+        End Try
 
         Dim a As Integer
         Dim x2 As Integer = 1
@@ -116,7 +121,7 @@ Partial Public Class GlobalVariable1
 
                     PreQry = "SELECT t.range1 AS [Range], " & _
     " COUNT(*) AS [Count_" & fstr1 & "], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
      " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
      " '' AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
@@ -125,9 +130,9 @@ SqlCmd
 
                     PreQry = "SELECT t.range1 AS [Range], " & _
     " COUNT(*) AS [Count_" & fstr1 & "], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
-     " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & Tot & ")) AS [PercentageOfSum_" & sstr & "] " & _
+     " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
 SqlCmd
                 End If
@@ -151,7 +156,7 @@ SqlCmd
                 If Tot = 0 Or Tot = "0.0" Then
 
                     PreQry = "SELECT t.range1 AS [Range], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
      " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
      " '' AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
@@ -159,9 +164,9 @@ SqlCmd
                 Else
 
                     PreQry = "SELECT t.range1 AS [Range], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
-     " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & Tot & ")) AS [PercentageOfSum_" & sstr & "] " & _
+     " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
 SqlCmd
                 End If
@@ -172,7 +177,7 @@ SqlCmd
                 If Tot = 0 Or Tot = "0.0" Then
 
                     PreQry = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", COUNT(*) AS [Count_" & fstr1 & "], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
       " '' AS [PercentageOfSum_" & sstr & "] " & _
       " FROM  ( " & _
@@ -180,9 +185,9 @@ SqlCmd
                 Else
 
                     PreQry = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", COUNT(*) AS [Count_" & fstr1 & "], " & _
-      " (((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      " (((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
-      " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100.00000)/" & Tot & ")) AS [PercentageOfSum_" & sstr & "] " & _
+      " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100.00000)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
      " FROM  ( " & _
 SqlCmd
                 End If
@@ -205,7 +210,7 @@ SqlCmd
                 If Tot = 0 Or Tot = "0.0" Then
 
                     PreQry = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", " & _
-      "(((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      "(((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
       " '' AS [PercentageOfSum_" & sstr & "] " & _
       " FROM  ( " & _
@@ -213,9 +218,9 @@ SqlCmd
                 Else
 
                     PreQry = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", " & _
-      "(((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
+      "(((COUNT(*)*100)/" & FCount & ")) AS [PercentageOfCount_" & fstr1 & "], " & _
       " (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & sstr & "], " & _
-      " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100.00000)/" & Tot & ")) AS [PercentageOfSum_" & sstr & "] " & _
+      " ((((SUM(" & GlobalVariable1.gReSecFld & "))*100.00000)/" & Convert.ToString(Tot, System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & sstr & "] " & _
       " FROM  ( " & _
 SqlCmd
                 End If

@@ -45,17 +45,20 @@ Partial Public Class GlobalVariable1
                 MyConnection = New OleDbConnection
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
-                MyConnection.Open()
-                SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
-                MyCmd = New OleDbCommand(SQLCount, MyConnection)
-                MyReader = MyCmd.ExecuteReader
+                Try
+                    MyConnection.Open()
+                    SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
+                    MyCmd = New OleDbCommand(SQLCount, MyConnection)
+                    MyReader = MyCmd.ExecuteReader
 
-                While MyReader.Read()
-                    Count1 = CInt(MyReader.Item(0))
-                End While
-                MyReader.Close()
-                MyCmd.Cancel()
-                MyConnection.Close()
+                    While MyReader.Read()
+                        Count1 = CInt(MyReader.Item(0))
+                    End While
+                    MyReader.Close()
+                    MyCmd.Cancel()
+                Finally
+                    MyConnection.Close()
+                End Try
                 SQLQuery = "SELECT Top " & Count1 & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups FROM  [" & tabname & "] " & gReActualcond & " GROUP BY [" & gReFirstFld & "] HAVING (" & gReMaxVal & ") order by  [" & gReSecFld & "] Asc"
 
             ElseIf gRePeriodType = "Default_Exact_Str" Then
@@ -92,17 +95,20 @@ Partial Public Class GlobalVariable1
                 MyConnection = New OleDbConnection
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
-                MyConnection.Open()
-                SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
-                MyCmd = New OleDbCommand(SQLCount, MyConnection)
-                MyReader = MyCmd.ExecuteReader
+                Try
+                    MyConnection.Open()
+                    SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
+                    MyCmd = New OleDbCommand(SQLCount, MyConnection)
+                    MyReader = MyCmd.ExecuteReader
 
-                While MyReader.Read()
-                    Count1 = CInt(MyReader.Item(0))
-                End While
-                MyReader.Close()
-                MyCmd.Cancel()
-                MyConnection.Close()
+                    While MyReader.Read()
+                        Count1 = CInt(MyReader.Item(0))
+                    End While
+                    MyReader.Close()
+                    MyCmd.Cancel()
+                Finally
+                    MyConnection.Close()
+                End Try
                 SQLQuery = "SELECT Top " & Count1 & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups  FROM  [" & tabname & "] " & gReActualcond & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal
 
             ElseIf gRePeriodType = "User_Appr_Str" Then
@@ -140,17 +146,20 @@ Partial Public Class GlobalVariable1
                 MyConnection = New OleDbConnection
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
-                MyConnection.Open()
-                SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
-                MyCmd = New OleDbCommand(SQLCount, MyConnection)
-                MyReader = MyCmd.ExecuteReader
+                Try
+                    MyConnection.Open()
+                    SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
+                    MyCmd = New OleDbCommand(SQLCount, MyConnection)
+                    MyReader = MyCmd.ExecuteReader
 
-                While MyReader.Read()
-                    Count1 = CInt(MyReader.Item(0))
-                End While
-                MyReader.Close()
-                MyCmd.Cancel()
-                MyConnection.Close()
+                    While MyReader.Read()
+                        Count1 = CInt(MyReader.Item(0))
+                    End While
+                    MyReader.Close()
+                    MyCmd.Cancel()
+                Finally
+                    MyConnection.Close()
+                End Try
                 SQLQuery = "SELECT Top " & Count1 & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups  FROM  [" & tabname & "] " & gReActualcond & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal
 
             ElseIf gRePeriodType = "User_Exact_Str" Then
@@ -188,17 +197,20 @@ Partial Public Class GlobalVariable1
                 MyConnection = New OleDbConnection
                 'Change the connectionstring here.
                 MyConnection.ConnectionString = ConStr
-                MyConnection.Open()
-                SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
-                MyCmd = New OleDbCommand(SQLCount, MyConnection)
-                MyReader = MyCmd.ExecuteReader
+                Try
+                    MyConnection.Open()
+                    SQLCount = " SELECT COUNT(*) FROM [" + tabname + "] "
+                    MyCmd = New OleDbCommand(SQLCount, MyConnection)
+                    MyReader = MyCmd.ExecuteReader
 
-                While MyReader.Read()
-                    Count1 = CInt(MyReader.Item(0))
-                End While
-                MyReader.Close()
-                MyCmd.Cancel()
-                MyConnection.Close()
+                    While MyReader.Read()
+                        Count1 = CInt(MyReader.Item(0))
+                    End While
+                    MyReader.Close()
+                    MyCmd.Cancel()
+                Finally
+                    MyConnection.Close()
+                End Try
                 SQLQuery = "SELECT Top " & Count1 & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups  FROM  [" & tabname & "] " & gReActualcond & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal
 
             ElseIf gRePeriodType = "Default_Appr_Cellwise" Then
