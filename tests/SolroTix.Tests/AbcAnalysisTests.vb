@@ -2,8 +2,8 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ' ABC Analysis (Mnu_ABCAnalysis): single field and sum of primary and secondary fields, through the ribbon.
-Public Class AbcAnalysisTests
-    Private Shared ReadOnly Parties As Object()() = {
+Partial Public Class Investigate3Tests
+    Private Shared ReadOnly QtyParties As Object()() = {
         New Object() {"Party", "Qty", "Amount"},
         New Object() {"Acme", 1, 100},
         New Object() {"Acme", 2, 40},
@@ -13,8 +13,8 @@ Public Class AbcAnalysisTests
 
     ''' <summary>Presses the button and answers the form, then reads the three class grids of the result form
     ''' (first and the given column of each row) into cats.</summary>
-    Private Shared Function Run(cats As List(Of String), column As Integer, answer As Action(Of Form)) As AddIn
-        Dim a As New AddIn(Parties)
+    Private Shared Function RunAbc(cats As List(Of String), column As Integer, answer As Action(Of Form)) As AddIn
+        Dim a As New AddIn(QtyParties)
         Dim read As Action(Of Form) = Sub(f)
                                           For Each name In {"DataGridView1", "DataGridView2", "DataGridView3"}
                                               Dim g = AddIn.Ctl(Of DataGridView)(f, name)
@@ -27,28 +27,16 @@ Public Class AbcAnalysisTests
         Return a
     End Function
 
-    Private Shared Sub Pick(f As Form, combo As String, text As String)
-        Dim c = AddIn.Ctl(Of ComboBox)(f, combo)
-        c.SelectedIndex = c.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
-    End Sub
-
-    Private Shared Sub Click(f As Form, name As String)
-        f.BeginInvoke(New Action(Sub()
-                                     AddIn.Ctl(Of Button)(f, name).PerformClick()
-                                     If Not f.IsDisposed AndAlso f.Visible Then f.Close()
-                                 End Sub))
-    End Sub
-
     ''' <summary>Sum of Pri/Sec Fields, Summary: Qty times Amount per Qty value; 1: 100+250+10 = 360 (58.1 % of 620),
     ''' 3: 180 (87.1 %), 2: 80. Rules 60-30-10: A ends at the row that passes 60 %, B at the one that passes 90 %.</summary>
     <Fact>
     Public Sub Sum_ClassesByTheShareOfPrimaryTimesSecondary()
         Dim cats As New List(Of String)
-        Dim a = Run(cats, 3, Sub(f)
-                                 Pick(f, "cboAnalysisField", "Party") ' as a user who looked at Single Field first: it enables Summary
+        Dim a = RunAbc(cats, 3, Sub(f)
+                                 Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Party") ' as a user who looked at Single Field first: it enables Summary
                                  AddIn.Ctl(Of RadioButton)(f, "Rb_Sum2Flds").Checked = True
-                                 Pick(f, "Cbo_SummaryField", "Qty")
-                                 Pick(f, "Cbo_SecondaryField", "Amount")
+                                 Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Qty")
+                                 Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecondaryField"), "Amount")
                                  Click(f, "Btn_OK")
                              End Sub)
         Assert.True(cats.Count = 3, String.Join("|", a.Messages))
@@ -60,9 +48,9 @@ Public Class AbcAnalysisTests
     <Fact>
     Public Sub Sum_WithOnlyTheSecondaryField_SumsIt()
         Dim cats As New List(Of String)
-        Dim a = Run(cats, 2, Sub(f)
+        Dim a = RunAbc(cats, 2, Sub(f)
                                  AddIn.Ctl(Of RadioButton)(f, "Rb_Sum2Flds").Checked = True
-                                 Pick(f, "Cbo_SecondaryField", "Amount")
+                                 Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecondaryField"), "Amount")
                                  Click(f, "Btn_OK")
                              End Sub)
         Assert.True(cats.Count = 3, String.Join("|", a.Messages))
@@ -74,9 +62,9 @@ Public Class AbcAnalysisTests
     <Fact>
     Public Sub Summary_Condition_GroupsOnlyTheRecordsMeetingIt()
         Dim cats As New List(Of String)
-        Dim a = Run(cats, 3, Sub(f)
-                                 Pick(f, "cboAnalysisField", "Party")
-                                 Pick(f, "Cbo_SummaryField", "Amount")
+        Dim a = RunAbc(cats, 3, Sub(f)
+                                 Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Party")
+                                 Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Amount")
                                  AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Amount > 50"
                                  Click(f, "Btn_OK")
                              End Sub)
@@ -89,8 +77,8 @@ Public Class AbcAnalysisTests
     <Fact>
     Public Sub GroupBy_CClassKeepsTheShareDecimals()
         Dim cats As New List(Of String)
-        Dim a = Run(cats, 4, Sub(f)
-                                 Pick(f, "Cbo_SummaryField", "Amount")
+        Dim a = RunAbc(cats, 4, Sub(f)
+                                 Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Amount")
                                  Dim g = AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds")
                                  g.SetItemChecked(g.Items.IndexOf("Qty"), True)
                                  Click(f, "Btn_OK")
@@ -107,15 +95,15 @@ Public Class AbcAnalysisTests
         Dim cats As New List(Of String)
         Try
             Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
-            Parties(1)(2) = 100.5
-            Dim a = Run(cats, 4, Sub(f)
-                                     Pick(f, "cboAnalysisField", "Party")
-                                     Pick(f, "Cbo_SummaryField", "Amount")
+            QtyParties(1)(2) = 100.5
+            Dim a = RunAbc(cats, 4, Sub(f)
+                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Party")
+                                     Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Amount")
                                      Click(f, "Btn_OK")
                                  End Sub)
             Assert.True(cats.Count = 3, String.Join("|", a.Messages))
         Finally
-            Parties(1)(2) = 100
+            QtyParties(1)(2) = 100
             Threading.Thread.CurrentThread.CurrentCulture = culture
         End Try
         Assert.Equal({"Bolt:67.3", "Acme:30.5", "Core:2.2"}, cats.Select(Function(c) c.Split(":"c)(0) & ":" & Math.Round(Decimal.Parse(c.Split(":"c)(1), New Globalization.CultureInfo("de-DE")), 1).ToString(Globalization.CultureInfo.InvariantCulture)))

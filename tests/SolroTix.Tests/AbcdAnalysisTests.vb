@@ -2,26 +2,14 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ' ABCD Analysis (Frm_PatternAnalysis: PatternAnalysis builds the query, CallPatternAnalysis splits the result).
-Public Class AbcdAnalysisTests
-    Private Shared ReadOnly Parties As Object()() = {
-        New Object() {"Party", "Amount"},
-        New Object() {"Acme", 100},
-        New Object() {"Acme", 40},
-        New Object() {"Bolt", 250},
-        New Object() {"Bolt", 60},
-        New Object() {"Core", 10}}
-
-    Private Shared ReadOnly Lines As Object()() = {
+Partial Public Class Investigate3Tests
+    Private Shared ReadOnly QtyLines As Object()() = {
         New Object() {"Party", "Qty", "Amount"},
         New Object() {"Acme", 1, 100},
         New Object() {"Acme", 2, 40},
         New Object() {"Bolt", 1, 250},
         New Object() {"Bolt", 3, 60},
         New Object() {"Core", 4, 10}}
-
-    Private Shared Sub Pick(combo As ComboBox, text As String)
-        combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
-    End Sub
 
     ''' <summary>A summary with a condition sums only the rows that meet it, as its totals do: Acme 140, Bolt 60 and Core
     ''' 10 of 210, not Bolt's 310 of all rows.</summary>
@@ -65,7 +53,7 @@ Public Class AbcdAnalysisTests
     <Fact>
     Public Sub Mnu_ABCD_Analysis_SumOfTwoFieldsSummaryWithACondition_SumsOnlyTheRowsThatMeetIt()
         Dim cats As New List(Of String)
-        Dim a As New AddIn(Lines)
+        Dim a As New AddIn(QtyLines)
         Dim pending As New Queue(Of Action(Of Form))
         pending.Enqueue(Sub(f)
                             AddIn.Ctl(Of RadioButton)(f, "Rb_Sum2Flds").Checked = True

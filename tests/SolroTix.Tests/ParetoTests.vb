@@ -2,36 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ' Pareto Analysis (single field and sum of two fields): faults of its split and of its queries.
-Public Class ParetoTests
-    ''' <summary>Presses the button (again, up to 3 times, while it shows nothing: see Investigate1Tests) and answers its forms.</summary>
-    Private Shared Function Run(rows As Object()(), button As String, ParamArray answers As Action(Of Form)()) As AddIn
-        Dim a As New AddIn(rows)
-        Dim pending As New Queue(Of Action(Of Form))(answers)
-        Dim answered = False
-        Dim errors As New List(Of String)
-        ' The wait window (a form with no name, on its own thread) takes no answer.
-        Dim dispatch As Action(Of Form) = Sub(f)
-                                              If f.Name = "" Then Return
-                                              answered = True
-                                              Try
-                                                  If pending.Count > 0 Then pending.Dequeue()(f) Else f.Close()
-                                              Catch ex As Exception
-                                                  errors.Add(f.Name & ": " & ex.ToString())
-                                                  f.Close()
-                                              End Try
-                                          End Sub
-        For i = 1 To 3
-            a.Press(button, Enumerable.Repeat(dispatch, answers.Length + 6).ToArray())
-            If answered OrElse a.Messages.Count > 0 Then Exit For
-        Next
-        If errors.Count > 0 Then Throw New Xunit.Sdk.XunitException(String.Join(vbLf, errors))
-        Return a
-    End Function
-
-    Private Shared Sub Pick(combo As ComboBox, text As String)
-        combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
-    End Sub
-
+Partial Public Class Investigate3Tests
     ''' <summary>Fills the Pareto form, then clicks OK after the answer returns (so its message boxes are answered too).</summary>
     Private Shared Function Ask(analysis As String, summary As String, Optional secondary As String = Nothing,
                                 Optional group As String = Nothing, Optional condition As String = Nothing) As Action(Of Form)
