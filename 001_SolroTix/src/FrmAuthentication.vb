@@ -700,7 +700,7 @@ Public Class FrmAuthentication
 
         strSQL = Nothing
         strSQL = "Insert Into [Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) " &
-                                      "values ('" & TName & "','By Menu','Analyse','" & dtpDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "',0,0,0,1,?,1)"
+                                      "values ('" & TName & "','By Menu','Analyse','" & dtpDate.ToString("MM/dd/yyyy") & "',0,0,0,1,?,1)"
 
         Using cmd As New OleDbCommand(strSQL)
             Using sda As New OleDbDataAdapter()
@@ -713,7 +713,7 @@ Public Class FrmAuthentication
 
         strSQL = Nothing
         strSQL = "Select max(Temp_ID) from [Template_Creation] " &
-                    "where [Template_Name] = '" & TName & "' and [Template_Type] = 'By Menu' and [Template_Heading] = 'Analyse' and [Performed_Date] = cdate('" & dtpDate.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "') and [Test_Type] = '1' "
+                    "where [Template_Name] = '" & TName & "' and [Template_Type] = 'By Menu' and [Template_Heading] = 'Analyse' and [Performed_Date] = cdate('" & dtpDate.ToString("MM/dd/yyyy") & "') and [Test_Type] = '1' "
         Dim cmdSelect As OleDbCommand = New OleDbCommand(strSQL)
         Using cmdSelect
 

@@ -176,7 +176,7 @@ Partial Public Class Frm_BackDatedTrans
         ' Performed_Date is formatted MM/dd/yyyy, for example 03/07/2024 for 7 March 2024, and the
         ' select at 180 uses the same format so it finds this row again. Only the workbook path is
         ' a parameter, and Nothing is stored as "".
-        StrSql = "Insert Into [Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values ('" & Tempn & "','" & "By Menu" & "','" & "Analyse" & "','" & dt.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "',0,0,0,1,?,1)"
+        StrSql = "Insert Into [Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values ('" & Tempn & "','" & "By Menu" & "','" & "Analyse" & "','" & dt.ToString("MM/dd/yyyy") & "',0,0,0,1,?,1)"
 
         Using cmd = New OleDbCommand(StrSql)
             Using da = New OleDbDataAdapter()
@@ -190,7 +190,7 @@ Partial Public Class Frm_BackDatedTrans
 
         ' The new ID is read back as the highest Temp_ID whose name, type, heading, date and test
         ' type match the row just inserted. If no row matches, Temp_ID keeps its previous value.
-        StrSql = "Select max(Temp_ID) from [Template_Creation] where [Template_Name] = '" & Tempn & "' and [Template_Type] = '" & "By Menu" & "' and [Template_Heading] = '" & "Analyse" & "' and [Performed_Date] = cdate('" & dt.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "') and [Test_Type] = '1' "
+        StrSql = "Select max(Temp_ID) from [Template_Creation] where [Template_Name] = '" & Tempn & "' and [Template_Type] = '" & "By Menu" & "' and [Template_Heading] = '" & "Analyse" & "' and [Performed_Date] = cdate('" & dt.ToString("MM/dd/yyyy") & "') and [Test_Type] = '1' "
 
         Dim cmd9 As OleDbCommand = New OleDbCommand(StrSql)
         Try

@@ -131,7 +131,7 @@ Partial Public Class GlobalVariable1
                 ' OLE DB placeholders are positional, so the AddWithValue calls must stay in the order
                 ' name, type, heading, path. The date goes in as an MM/dd/yyyy literal, the Boolean
                 ' flags are concatenated as True or False, and Test_Type is fixed at 1.
-                Qry = "Insert Into [TCT_Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values (?,?,?,'" & O.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "'," & FileInfo & "," & Enterpriseinfo & "," & IndexSheet & ",1,?," & ResultWorkbookOpenStatus & ")"
+                Qry = "Insert Into [TCT_Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values (?,?,?,'" & O.ToString("MM/dd/yyyy") & "'," & FileInfo & "," & Enterpriseinfo & "," & IndexSheet & ",1,?," & ResultWorkbookOpenStatus & ")"
                 Using InsCMD As New OleDbCommand(Qry)
                     Using InsDap As New OleDbDataAdapter
                         With InsCMD
@@ -149,7 +149,7 @@ Partial Public Class GlobalVariable1
                 Qry = Nothing
                 ' Takes the highest Temp_ID among rows dated today as the ID of the row just inserted.
                 ' If no row matches, Temp_ID keeps its previous value.
-                Qry = "Select max(Temp_ID) from [TCT_Template_Creation] where  [Performed_Date] = cdate('" & O.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "') "
+                Qry = "Select max(Temp_ID) from [TCT_Template_Creation] where  [Performed_Date] = cdate('" & O.ToString("MM/dd/yyyy") & "') "
 
                 Dim UniqueReader As OleDbDataReader
                 Using UniqueCMD As New OleDbCommand(Qry)
@@ -297,8 +297,8 @@ Partial Public Class GlobalVariable1
 
     Public Shared Function DB_Summary() As String
         Dim DB_Summary_Qry As String = Nothing
-        Dim ConnExcel As New OleDbConnection
         Try
+            Dim ConnExcel As New OleDbConnection
             If gREeCAATDemo = True Then
                 ConnExcel = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
@@ -393,16 +393,17 @@ Partial Public Class GlobalVariable1
             End If
 
         Catch ex As Exception
-            ConnExcel.Close()
-            Throw
+
         End Try
+        ' The query is Nothing if any step above failed, while DrilFileName is still set to
+        ' tabname.
         DrilFileName = tabname
         Return DB_Summary_Qry
     End Function
     Public Shared Function InOut_Flow() As String
         Dim DB_InOut_Qry As String = Nothing
-        Dim ConnExcel As New OleDbConnection
         Try
+            Dim ConnExcel As New OleDbConnection
             If gREeCAATDemo = True Then
                 ConnExcel = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
@@ -472,8 +473,7 @@ Partial Public Class GlobalVariable1
             End If
 
         Catch ex As Exception
-            ConnExcel.Close()
-            Throw
+
         End Try
         DrilFileName = tabname
         Return DB_InOut_Qry

@@ -316,7 +316,7 @@ ByVal ResultWorkBookPath As String, ByVal ResultWorkbookOpenStatus As Boolean)
         ' The three Booleans are joined into the SQL text as True or False, which Access SQL
         ' reads as Boolean literals, and Test_Type is always 1. The placeholders take GFName,
         ' TemplateType, Template_Heading and, last, ResultWorkBookPath, in that order.
-        Inscmd = "Insert Into" & " " & "[TCT_Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values " & "(" & "?,?,?," & "'" & d.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "',"
+        Inscmd = "Insert Into" & " " & "[TCT_Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values " & "(" & "?,?,?," & "'" & d.ToString("MM/dd/yyyy") & "',"
         Inscmd = Inscmd & FileInfo & "," & Enterpriseinfo & "," & IndexSheet & ","
         Inscmd = Inscmd & 1 & "," & "?," & ResultWorkbookOpenStatus & ")"
         Using updatecmd As New OleDbCommand(Inscmd)
@@ -335,7 +335,7 @@ ByVal ResultWorkBookPath As String, ByVal ResultWorkbookOpenStatus As Boolean)
         ' Temp_ID is the largest ID stored for today's date. It points at the row just
         ' inserted only while no other insert for the same date happens between these two
         ' statements.
-        Inscmd = "Select max(Temp_ID) from [TCT_Template_Creation] where  [Performed_Date] = cdate('" & d.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "') " & "  "
+        Inscmd = "Select max(Temp_ID) from [TCT_Template_Creation] where  [Performed_Date] = cdate('" & d.ToString("MM/dd/yyyy") & "') " & "  "
         Dim updaCmdc As New OleDbCommand(Inscmd)
         Try
             updaCmdc.Connection = con1
