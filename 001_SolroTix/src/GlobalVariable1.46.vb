@@ -26,8 +26,8 @@ Partial Public Class GlobalVariable1
                 oledbconn9 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             oledbconn9.Open()
-            Dim reader25 As OleDb.OleDbDataReader
-            Dim cmd8 As OleDb.OleDbCommand
+            Dim reader25 As OleDb.OleDbDataReader = Nothing
+            Dim cmd8 As OleDb.OleDbCommand = Nothing
 
             Dim str999 As String
             Try
@@ -44,12 +44,16 @@ Partial Public Class GlobalVariable1
 
                 End While
 
-                reader25.Close()
-                cmd8.Cancel()
-                oledbconn9.Close()
-
             Catch ex As Exception
-
+                Throw
+            Finally
+                If reader25 IsNot Nothing Then
+                    reader25.Close()
+                End If
+                If cmd8 IsNot Nothing Then
+                    cmd8.Cancel()
+                End If
+                oledbconn9.Close()
             End Try
             For g As Integer = 0 To str1.Count - 1
                 Dim strs1 As String = ""
@@ -63,7 +67,7 @@ Partial Public Class GlobalVariable1
                 Dim str11 As String = Nothing
                 DropIfExists("Char_Gaps")
                 'Char_Gaps
-                If str1.Item(g) = Nothing Then
+                If str1.Item(g) Is Nothing Then
 
                     If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
                         str11 = "SELECT * INTO [;database=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & "].[Char_Gaps] FROM [" & tabname & "]  where " & gReGroupBy & " is null "
@@ -83,7 +87,7 @@ Partial Public Class GlobalVariable1
                 Dim cmd10 As OleDb.OleDbCommand
                 Dim reader18 As OleDb.OleDbDataReader = Nothing
                 cmd10 = New OleDb.OleDbCommand(str11, oledbconn10)
-                If str1.Item(g) <> Nothing Then
+                If str1.Item(g) IsNot Nothing Then
                     cmd10.Parameters.AddWithValue("?", str1.Item(g))
                 End If
                 Try
