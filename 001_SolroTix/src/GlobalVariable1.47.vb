@@ -17,7 +17,7 @@ Partial Public Class GlobalVariable1
                 oleco = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             oleco.Open()
-            Dim dbrr As OleDbDataReader
+            Dim dbrr As OleDbDataReader = Nothing
             Dim sqlCo As OleDbCommand
             Try
                 Dim sqlst As String = "Select Distinct " & gReGroupBy & "  FROM [" & tabname & "] " & gReActualcond & " "
@@ -34,7 +34,9 @@ Partial Public Class GlobalVariable1
                 sqlCo.Cancel()
                 oleco.Close()
             Catch ex As Exception
-
+                If dbrr IsNot Nothing Then dbrr.Close()
+                oleco.Close()
+                Throw
             End Try
             For idx As Integer = 0 To filist.Count - 1
                 DropIfExists("PkGap_1")
@@ -55,7 +57,7 @@ Partial Public Class GlobalVariable1
                 Dim sF As String = Nothing
                 Dim lF As String = Nothing
                 Dim grpVal As Object = Nothing
-                If filist(idx) = Nothing Then
+                If filist(idx) Is Nothing Then
                     If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
                         sfi = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] Where " & gReGroupBy & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " "
                     Else
@@ -76,7 +78,12 @@ Partial Public Class GlobalVariable1
                 If grpVal IsNot Nothing Then
                     cmd.Parameters.AddWithValue("@grp", grpVal)
                 End If
-                dbr = cmd.ExecuteReader()
+                Try
+                    dbr = cmd.ExecuteReader()
+                Catch ex As Exception
+                    cn.Close()
+                    Throw
+                End Try
                 While dbr.Read
                     If (dbr(0) Is System.DBNull.Value And dbr(0) Is System.DBNull.Value) Then
                         sF = System.DBNull.Value.ToString
@@ -92,7 +99,7 @@ Partial Public Class GlobalVariable1
                 cmd.Cancel()
                 Try
                     Dim cmd1 As New OleDbCommand
-                    If filist(idx) = Nothing Then
+                    If filist(idx) Is Nothing Then
                         sfi = "select distinct datevalue(" & gReFirstFld & ") as SEQ, datevalue(" & gReFirstFld & ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" & tabname & "] Where " & gReGroupBy & "  is null and " & gReFirstFld & " is not null  and datevalue(" & gReFirstFld & ") between cdate(?) and cdate(?) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " "
                     Else
                         sfi = "select distinct datevalue(" & gReFirstFld & ") as SEQ, datevalue(" & gReFirstFld & ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" & tabname & "] Where " & gReGroupBy & " = ? and " & gReFirstFld & " is not null  and datevalue(" & gReFirstFld & ") between cdate(?) and cdate(?) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " "
@@ -111,6 +118,7 @@ Partial Public Class GlobalVariable1
                     cn.Close()
                 End Try
 
+                Dim fillErr As Exception = Nothing
                 Try
                     Using cn2 As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         cn2.Open()
@@ -173,7 +181,7 @@ Partial Public Class GlobalVariable1
                         Try
                             adapter.Fill(Dtt)
                         Catch ex As Exception
-
+                            fillErr = ex
                         End Try
                         Try
                             Dtt.Columns.Add(gReGroupBy.Replace("[", "").Replace("]", ""), GetType(System.String))
@@ -203,6 +211,7 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
 
                 End Try
+                If fillErr IsNot Nothing Then Throw fillErr
             Next
             Try
 
@@ -358,8 +367,9 @@ Partial Public Class GlobalVariable1
         sfi = "select [" & gReFirstFld & "] FROM [" & tabname & "] " & gReActualcond & ""
         Dim ccmd As New OleDbCommand(sfi, ccn)
         ccmd.CommandType = CommandType.Text
-        Dim cReader As OleDbDataReader = ccmd.ExecuteReader()
+        Dim cReader As OleDbDataReader = Nothing
         Try
+            cReader = ccmd.ExecuteReader()
 
 
             Do While cReader.Read
@@ -372,16 +382,18 @@ Partial Public Class GlobalVariable1
             ccmd.Cancel()
             ccn.Close()
         Catch ex As Exception
-            cReader.Close()
+            If cReader IsNot Nothing Then cReader.Close()
             ccmd.Cancel()
             ccn.Close()
+            Throw
         End Try
         gRePeriodType = Nothing
         Dim GroupNumb = New List(Of Integer)(New Integer() {7, 13, 8, 12, 11, 14})
 
         Dim lstSrt As List(Of Integer) = filist.OrderBy(Function(c) c).ToList()
 
-        Dim filterNumbers As List(Of Integer) = Enumerable.Range(Enumerable.First(lstSrt), CInt(Enumerable.Last(lstSrt) - Enumerable.First(lstSrt) + CDbl(gRePeriodType))).Except(lstSrt).ToList()
+        Dim filterNumbers As New List(Of Integer)
+        If lstSrt.Count > 0 Then filterNumbers = Enumerable.Range(Enumerable.First(lstSrt), CInt(Enumerable.Last(lstSrt) - Enumerable.First(lstSrt) + CDbl(gRePeriodType))).Except(lstSrt).ToList()
 
 
         Dim ds As New DataSet("CustomerOrders")
