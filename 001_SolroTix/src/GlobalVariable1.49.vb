@@ -36,6 +36,7 @@ Partial Public Class GlobalVariable1
 
         Dim sql_str As String = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] " & gReActualcond & " "
 
+        Try
         sqlGC = New OleDbCommand(sql_str, Gapcon)
         Gapreader = sqlGC.ExecuteReader()
 
@@ -56,6 +57,11 @@ Partial Public Class GlobalVariable1
         End While
         Gapreader.Close()
         sqlGC.Cancel()
+        Catch
+            If Gapreader IsNot Nothing Then Gapreader.Close()
+            Gapcon.Close()
+            Throw
+        End Try
 
 
         Try
@@ -158,6 +164,7 @@ Partial Public Class GlobalVariable1
 
             End Using
         Catch ex As Exception
+            Throw
         End Try
 
         Return genial_sql_str
@@ -203,7 +210,7 @@ Partial Public Class GlobalVariable1
         Catch
             '' proceed
             Gapcon.Close()
-
+            Throw
         End Try
 
         '' generating result set in a sub table
@@ -239,6 +246,7 @@ Partial Public Class GlobalVariable1
                 Connect_1.Close()
             End Using
         Catch
+            Throw
         End Try
 
 
