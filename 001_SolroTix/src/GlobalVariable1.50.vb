@@ -34,7 +34,7 @@ Partial Public Class GlobalVariable1
 
                 While dr1.Read()
                     If dr1(0) Is System.DBNull.Value Then
-                        al.Add(Microsoft.VisualBasic.VariantType.Null)
+                        al.Add(System.DBNull.Value)
                     Else
                         al.Add(dr1(0))
                     End If
@@ -45,7 +45,8 @@ Partial Public Class GlobalVariable1
                 con.Close()
 
             Catch ex As Exception
-
+                con.Close()
+                Throw
             End Try
 
             For iii = 0 To al.Count - 1
@@ -63,7 +64,10 @@ Partial Public Class GlobalVariable1
                     Dim dd As String = Nothing
                     Dim groupValue As Object = Nothing
 
-                    If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
+                    If al(iii) Is System.DBNull.Value Then
+                        dd = ("select * into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[DateDifference] from [" & tabname & "] where " & gReGroupBy & " Is Null") & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
+
+                    ElseIf gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
                         dd = ("select * into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[DateDifference] from [" & tabname & "] where  " & gReGroupBy & " = ?") & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                         groupValue = al(iii)
 
@@ -73,13 +77,13 @@ Partial Public Class GlobalVariable1
 
                     End If
                     Dim cmd As OleDbCommand = New OleDbCommand(dd, mem)
-                    cmd.Parameters.AddWithValue("?", groupValue)
+                    If groupValue IsNot Nothing Then cmd.Parameters.AddWithValue("?", groupValue)
                     cmd.ExecuteNonQuery()
                     cmd.Cancel()
                     mem.Close()
                 Catch ex As Exception
                     mem.Close()
-
+                    Throw
                 End Try
                 Try
                     Using tempcon As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
@@ -153,7 +157,7 @@ Partial Public Class GlobalVariable1
                     Try
                         dad.Fill(dt)
                     Catch ex As Exception
-
+                        Throw
                     End Try
                     Try
                         Dim dt2 As DataTable = New DataTable
@@ -343,7 +347,7 @@ Partial Public Class GlobalVariable1
                 Try
                     dad.Fill(dt)
                 Catch ex As Exception
-
+                    Throw
                 End Try
                 Try
                     dt_result = dt
