@@ -29,7 +29,7 @@ Partial Public Class GlobalVariable1
 
                     ElseIf gReIncrVal = "Top" Then
                         For i As Integer = 0 To gUpperBound.Count - 1
-                            ssql = ssql & "SELECT Top " & gReMaxVal & " " & strSelfield & " FROM [" & tabname & "] Where " & gReMinVal & " = '" & gUpperBound(i).ToString.Replace("'", "''") & "' Union All "
+                            ssql = ssql & "SELECT Top " & gReMaxVal & " " & strSelfield & " FROM [" & tabname & "] Where " & gReMinVal & " = '" & gUpperBound(i).ToString.Replace("'", "''") & "' " & Strings.Replace(gReActualcond, "WHERE", "AND") & " Union All "
                         Next
                         ssql = ssql.TrimEnd(" ")
                         ssql = ssql.TrimEnd("l")
@@ -107,7 +107,7 @@ Partial Public Class GlobalVariable1
                     strselectfield = strselectfield.TrimEnd(",")
                     strfinal_selectfields = "[" & tabname & "]." & gReFirstFld & "" 'if Grouping is not Done then final select field is determined here
                     If gReGroupBy = Nothing Then
-                        ssql = "SELECT " & strselectfield & " FROM [" & tabname & "]  " & gReActualcond & " Group by " & strfinal_selectfields & " Order By " & strfinal_selectfields & ""
+                        ssql = "SELECT Top " & gReMaxVal & " " & strselectfield & " FROM [" & tabname & "]  " & gReActualcond & " Group by " & strfinal_selectfields & " Order By " & strfinal_selectfields & If(gReIncrVal = "Bottom", " Desc", " Asc") & ""
 
                     End If
 
@@ -222,7 +222,7 @@ Partial Public Class GlobalVariable1
                         End Try
 
                     End If
-                    Dim con As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                    Using con As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
 
                     con.Open()
 
@@ -266,9 +266,12 @@ Partial Public Class GlobalVariable1
                         Next
 
                     End If
+                    End Using
 
                 Catch ex As Exception
-
+                    TopLast_Datatable.Clear()
+                    TopLast_Datatable.Columns.Clear()
+                    final_query = Nothing
                 End Try
 
             Else
