@@ -95,7 +95,9 @@ Partial Public Class GlobalVariable1
                     End If
                 End If
 
-                Str = " select distinct " + AddSQLQuotes(StrFld) + " from [" + tabname + "] pf, [" + setabname + "] sf where pf." + gReFirstFld + "  = sf." + gReSecFld + ""
+                If Str Is Nothing Then
+                    Str = " select distinct " + AddSQLQuotes(StrFld) + " from [" + tabname + "] pf, [" + setabname + "] sf where pf." + gReFirstFld + "  = sf." + gReSecFld + ""
+                End If
 
 
             Case "Unmatched Records from both Tables"
@@ -203,7 +205,9 @@ Partial Public Class GlobalVariable1
                     End If
                 End If
 
-                Str = " select distinct " + AddSQLQuotes(StrFld) + " from [" + tabname + "] pf, [" + setabname + "] sf where pf." + gReFirstFld + "  = sf." + gReSecFld + ""
+                If Str Is Nothing Then
+                    Str = "Select distinct " + AddSQLQuotes(gReMinVal) + " from [" + tabname + "] pf where " + gReFirstFld + " Not In (select " + gReSecFld + " from [" + setabname + "] sf) UNION Select " + AddSQLQuotes(gReMaxVal) + " from [" + setabname + "] sf where " + gReSecFld + " Not In (select " + gReFirstFld + " from [" + tabname + "] pf)"
+                End If
 
             Case "All Primary Files"
 
@@ -283,7 +287,9 @@ Partial Public Class GlobalVariable1
                     End If
                 End If
 
-                Str = "SELECT DISTINCT " + AddSQLQuotes(gReMinVal) + " FROM [" + tabname + "] pf WHERE NOT EXISTS( SELECT * FROM [" + setabname + "] sf WHERE pf." + gReFirstFld + " = sf." + gReSecFld + " )"
+                If Str Is Nothing Then
+                    Str = "SELECT DISTINCT " + AddSQLQuotes(gReMinVal) + " FROM [" + tabname + "] pf WHERE NOT EXISTS( SELECT * FROM [" + setabname + "] sf WHERE pf." + gReFirstFld + " = sf." + gReSecFld + " )"
+                End If
 
             Case "All Secondary Files"
 
@@ -362,7 +368,9 @@ Partial Public Class GlobalVariable1
                     End If
                 End If
 
-                Str = "SELECT DISTINCT " + AddSQLQuotes(gReMaxVal) + " FROM [" + setabname + "] sf WHERE NOT EXISTS( SELECT * FROM [" + tabname + "] pf WHERE  pf." + gReFirstFld + " = sf." + gReSecFld + " )"
+                If Str Is Nothing Then
+                    Str = "SELECT DISTINCT " + AddSQLQuotes(gReMaxVal) + " FROM [" + setabname + "] sf WHERE NOT EXISTS( SELECT * FROM [" + tabname + "] pf WHERE  pf." + gReFirstFld + " = sf." + gReSecFld + " )"
+                End If
 
             Case "All Records in Primary"
 
@@ -459,7 +467,9 @@ Partial Public Class GlobalVariable1
 
                 End If
 
-                Str = " select distinct " + AddSQLQuotes(StrFld) + " from [" + tabname + "] pf, [" + setabname + "] sf where pf." + gReFirstFld + "  = sf." + gReSecFld + "  Union SELECT DISTINCT " + AddSQLQuotes(gReMinVal) + ", " & gReMaxVal1 & " FROM [" + tabname + "] pf, [" + setabname + "] sf" & "   WHERE NOT EXISTS( SELECT * FROM [" + setabname + "] sf WHERE pf." + gReFirstFld + " = sf." + gReSecFld + ") "
+                If Str Is Nothing Then
+                    Str = " select distinct " + AddSQLQuotes(StrFld) + " from [" + tabname + "] pf, [" + setabname + "] sf where pf." + gReFirstFld + "  = sf." + gReSecFld + "  Union SELECT DISTINCT " + AddSQLQuotes(gReMinVal) + ", " & gReMaxVal1 & " FROM [" + tabname + "] pf, [" + setabname + "] sf" & "   WHERE NOT EXISTS( SELECT * FROM [" + setabname + "] sf WHERE pf." + gReFirstFld + " = sf." + gReSecFld + ") "
+                End If
 
             Case "All Records in Both Files"
 
@@ -469,7 +479,7 @@ Partial Public Class GlobalVariable1
                     Try
                         Dim i1 As Integer
                         For i1 = 0 To ArySample.Count - 1 Step 1
-                            StrPFName = StrPFName & "sf.[" & ArySample(i1).ToString & "] OR pf.[" & ArySample(i1).ToString & "] AND "
+                            StrPFName = StrPFName & "sf.[" & ArySample(i1).ToString & "] = pf.[" & ArySample(i1).ToString & "] AND "
                         Next
 
                         StrPFName = StrPFName.TrimEnd(" ")
@@ -490,7 +500,7 @@ Partial Public Class GlobalVariable1
                     Try
                         Dim i1 As Integer
                         For i1 = 0 To ArySample.Count - 1 Step 1
-                            StrPFName = StrPFName & "sf.[" & ArySample(i1).ToString & "] OR pf.[" & ArySample(i1).ToString & "] OR "
+                            StrPFName = StrPFName & "sf.[" & ArySample(i1).ToString & "] = pf.[" & ArySample(i1).ToString & "] OR "
                         Next
 
                         StrPFName = StrPFName.TrimEnd(" ")
