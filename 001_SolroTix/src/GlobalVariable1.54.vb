@@ -196,6 +196,7 @@ Partial Public Class GlobalVariable1
         End If
 
         strConn.Open()
+        Try
         Dim Ads As New DataSet
 
         Dim readCmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
@@ -233,7 +234,9 @@ Partial Public Class GlobalVariable1
         appnsubsum.Fill(dt)
         readCmd.Cancel()
         Ads.Tables.Add(dt)
-        strConn.Close()
+        Finally
+            strConn.Close()
+        End Try
         Return AppendMyFile
     End Function
 
@@ -255,6 +258,7 @@ Partial Public Class GlobalVariable1
         End If
 
         strConn.Open()
+        Try
 
         Dim readCmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
         Dim dt As DataTable = New DataTable
@@ -278,7 +282,9 @@ Partial Public Class GlobalVariable1
         Next
         ' Copy is taken before the connection closes. Table 0 is always the primary sheet.
         cDs = Ads.Copy
-        strConn.Close()
+        Finally
+            strConn.Close()
+        End Try
         Return AppendMyFile
     End Function
 
@@ -408,6 +414,12 @@ Partial Public Class GlobalVariable1
 
                     MulAryLstShtName.Add(MySheetsName1)
                 Catch ex As Exception
+                    MySheetsName1 = MySheetsName1 & "_" & DateTime.Now.Second
+                    Globals.ThisAddIn.Application.ActiveSheet.Name = MySheetsName1
+                    AryLstWorksheets.Add(MySheetsName1)
+                    AryDelWorksheets.Add(MySheetsName1)
+                    gReMaxVal = MySheetsName1
+                    MulAryLstShtName.Add(MySheetsName1)
                 End Try
                 Append_WS_Name = tabname.Trim("$")
                 NewSheet(rstContent)
