@@ -298,7 +298,7 @@ Partial Public Class GlobalVariable1
             If Rowwise = "Yes" Then
                 ' A new sheet's used range is just A1, so the first block starts on row 2. Each
                 ' later block goes directly under the previous one's last used row.
-                Dim lastRecord As Object = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                Dim lastRecord As Object = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                 Dim NumberOfFields As Integer = recordset.Fields.Count
                 Dim intTotalNumberOfRecord As Integer = recordset.recordcount
 
@@ -317,14 +317,14 @@ Partial Public Class GlobalVariable1
 
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit
             ElseIf Rowwise = "No" Then
-                Dim lastRecord As Object = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
+                Dim lastRecord As Object = Globals.ThisAddIn.Application.ActiveSheet.usedrange.column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count - 1
                 Dim NumberOfFields As Integer = recordset.Fields.Count
                 Dim intTotalNumberOfRecord As Integer = recordset.recordcount
 
                 If GFName = "Collate" Then
                     If Val(Mid(Globals.ThisAddIn.Application.Version, 1, InStr(1, Globals.ThisAddIn.Application.Version, ".", vbTextCompare) - 1)) > 8.0 Then
-                        Globals.ThisAddIn.Application.ActiveSheet.Cells(lastRecord + 1, 2).CopyFromRecordset(recordset)
-                        Globals.ThisAddIn.Application.ActiveSheet.cells(lastRecord + 1, 1).value = Append_WS_Name
+                        Globals.ThisAddIn.Application.ActiveSheet.Cells(2, lastRecord + 1).CopyFromRecordset(recordset)
+                        Globals.ThisAddIn.Application.ActiveSheet.cells(1, lastRecord + 1).value = Append_WS_Name
                     End If
 
                 End If
