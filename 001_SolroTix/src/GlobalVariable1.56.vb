@@ -52,6 +52,7 @@ Partial Public Class GlobalVariable1
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
             End If
         Catch ex As Exception
+            Throw
         End Try
         T_NewSheet = 0
     End Function
