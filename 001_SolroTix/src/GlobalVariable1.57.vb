@@ -529,7 +529,7 @@ Partial Public Class GlobalVariable1
                             If GSTR2_Condition3.Contains(setabname) Then
                                 GSTR2_Condition3 = GSTR2_Condition3.Replace(setabname, "" & SecondaryTable_GSTR & "")
                             End If
-                            If GSTR2_Condition4.Contains(setabname) Then
+                            If GSTR2_Condition4.Contains(tabname) Then
                                 GSTR2_Condition4 = GSTR2_Condition4.Replace(tabname, "" & PrimaryTable_GSTR & "")
                             End If
                             ' Primary branches use PrimaryTable_Flds with PrimaryTable_Flds3.
