@@ -86,9 +86,10 @@ Partial Public Class GlobalVariable1
                     RevStr1 = RevStr1.Replace("Sec_", "Pri_")
                 End If
                 ' The branches repeat, in order, Only In Primary, Only In Secondary, Avl In
-                ' Primary Not In Secondary, Avl In Secondary Not In Primary and Fully Matched. A
-                ' change to any of those cases needs repeating here.
-                qrystr = "SELECT " & gReMinVal1 & " FROM [" & tabname & "] pf WHERE NOT EXISTS(SELECT * FROM [" & setabname & "] sf WHERE " & AItem & ")" & " Union All " & "SELECT " & gReMaxVal1 & " FROM [" & setabname & "] sf WHERE NOT EXISTS( SELECT * FROM [" & tabname & "] pf WHERE " & AItem & ")" & " Union All " & "SELECT " & gReMinVal1 & " FROM [" & tabname & "] AS pf WHERE " & GSTR2_Condition1 & ")" & " Union All " & "SELECT " & RevStr1 & " FROM [" & setabname & "] AS pf WHERE " & GSTR2_Condition2 & ")" & " Union All " & "SELECT " & gReMinVal1 & ", " & gReMaxVal1 & " FROM [" & tabname & "] pf, [" & setabname & "] sf where " & AItem & ""
+                ' Primary Not In Secondary, Avl In Secondary Not In Primary and Fully Matched, the
+                ' last with the primary columns only. A change to any of those cases needs
+                ' repeating here.
+                qrystr = "SELECT " & gReMinVal1 & " FROM [" & tabname & "] pf WHERE NOT EXISTS(SELECT * FROM [" & setabname & "] sf WHERE " & AItem & ")" & " Union All " & "SELECT " & gReMaxVal1 & " FROM [" & setabname & "] sf WHERE NOT EXISTS( SELECT * FROM [" & tabname & "] pf WHERE " & AItem & ")" & " Union All " & "SELECT " & gReMinVal1 & " FROM [" & tabname & "] AS pf WHERE " & GSTR2_Condition1 & ")" & " Union All " & "SELECT " & RevStr1 & " FROM [" & setabname & "] AS pf WHERE " & GSTR2_Condition2 & ")" & " Union All " & "SELECT " & gReMinVal1 & " FROM [" & tabname & "] pf, [" & setabname & "] sf where " & AItem & ""
         End Select
         GFName = "Link Analysis Two"
         Return qrystr
