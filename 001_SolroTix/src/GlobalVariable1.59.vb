@@ -224,7 +224,7 @@ Partial Public Class GlobalVariable1
             End If
             Dim p As Integer = 0
             Dim m As Integer = 0
-            ' Assigning n to j inside the loop makes it jump ahead, so only rows IncreVal,
+            ' Assigning n - 1 to j inside the loop makes it jump ahead, so only rows IncreVal,
             ' 2*IncreVal, 3*IncreVal and so on (1-based) are taken. For example, 10 rows with an
             ' interval of 3 give rows 3, 6 and 9.
             For j = 0 To resulttb1.Rows.Count - 1
@@ -237,7 +237,7 @@ Partial Public Class GlobalVariable1
                     Next
                     m = m + 1
                 End If
-                j = n
+                j = n - 1
                 Continue For
             Next
 
@@ -280,7 +280,8 @@ Partial Public Class GlobalVariable1
             Globals.ThisAddIn.Application.ActiveSheet.Tab.ColorIndex = 33
 
             Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
-        Catch
+        Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
         Return (0)
@@ -309,7 +310,11 @@ Partial Public Class GlobalVariable1
 
         Dim da As New System.Data.OleDb.OleDbDataAdapter(SQLstr, cn)
         Dim ds As New DataSet
-        da.Fill(ds, "MyTable")
+        Try
+            da.Fill(ds, "MyTable")
+        Finally
+            cn.Dispose()
+        End Try
 
         ' resultTable was created with New just above and is never Nothing here, so the Merge
         ' branch always runs and copies the schema and rows of ds.Tables(0).
@@ -337,7 +342,7 @@ Partial Public Class GlobalVariable1
         End If
         Dim p As Integer = 0
         Dim m As Integer = 0
-        ' Same stepping as SystematicSampling: j is reset to n each pass, so rows IncreVal,
+        ' Same stepping as SystematicSampling: j is reset to n - 1 each pass, so rows IncreVal,
         ' 2*IncreVal and so on are copied, e.g. 10 rows at interval 5 give rows 5 and 10.
         For j = 0 To resultTable.Rows.Count - 1
             n = n + IncreVal
@@ -349,7 +354,7 @@ Partial Public Class GlobalVariable1
                 Next
                 m = m + 1
             End If
-            j = n
+            j = n - 1
             Continue For
         Next
 
@@ -440,7 +445,7 @@ Partial Public Class GlobalVariable1
         Catch
             ' On failure the connection is closed and the recordset object is returned as it
             ' stands, which may be unopened or Nothing.
-            If (objConnection.state = 1) Then objConnection.Close()
+            If objConnection IsNot Nothing AndAlso objConnection.state = 1 Then objConnection.Close()
 
             objConnection = Nothing
         End Try
