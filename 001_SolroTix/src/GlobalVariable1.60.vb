@@ -45,6 +45,7 @@ Partial Public Class GlobalVariable1
                     ' its own connection, so closing objConnection below leaves it readable.
                     objRs.Open(strSQL, strConnection, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 Catch ex As Exception
+                    MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
             Catch ex As Exception
                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -120,6 +121,7 @@ Partial Public Class GlobalVariable1
                 Try
                     objRs.Open(strSQL, strConnection, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
                 Catch ex As Exception
+                    MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
             Catch ex As Exception
                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -148,6 +150,7 @@ Partial Public Class GlobalVariable1
 
         Dim objRs As ADODB.Recordset
         Dim objExcel As Object = CreateObject("Excel.Application")
+        Try
         objRs = New ADODB.Recordset
         ' The keyset cursor is needed so RecordCount gives the row count used to size the array.
         objRs.Open("Select * from " & tabname, strConnection, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
@@ -160,8 +163,12 @@ Partial Public Class GlobalVariable1
         Dim Q As Object = (objExcel.WorksheetFunction.Percentile(ary, k))
         objRs.Close()
         objRs = Nothing
+        objExcel.Quit()
         objExcel = Nothing
         Return Q
+        Finally
+            If objExcel IsNot Nothing Then objExcel.Quit()
+        End Try
     End Function
 
     
