@@ -256,7 +256,7 @@ Partial Public Class GlobalVariable1
         ' "16.0" gives "16", and 16 > 8 lets the copy run. For 8 or lower, no data rows are
         ' written.
         If Val(Mid(Globals.ThisAddIn.Application.Version, 1, InStr(1, Globals.ThisAddIn.Application.Version, ".", vbTextCompare) - 1)) > 8 Then
-            Globals.ThisAddIn.Application.ActiveSheet.Cells(2, 1).CopyFromRecordset(rs.DataSource)
+            Globals.ThisAddIn.Application.ActiveSheet.Cells(2, 1).CopyFromRecordset(rs)
         Else
         End If
 
@@ -295,6 +295,10 @@ Partial Public Class GlobalVariable1
 
             result.MoveNext()
         Next
+
+        If inTable.Rows.Count > 0 Then
+            result.MoveFirst()
+        End If
 
         Return result
     End Function
