@@ -354,14 +354,16 @@ Partial Public Class GlobalVariable1
                             " Please create a Copy of the File. " & vbNewLine & _
                             " Click OK to Create a Copy of this file. ", "eCAAT", MessageBoxButtons.OKCancel, MessageBoxIcon.Asterisk) = Windows.Forms.DialogResult.OK Then
                 Dim copyBasePath As String = s
-                ' The extension is cut only when the last dot comes after the last backslash. For
-                ' example, "Book1.xlsm" becomes "Book1_Copy.XLSX", while a name with no extension
-                ' just gets "_Copy.XLSX" added.
-                If copyBasePath.LastIndexOf("."c) > copyBasePath.LastIndexOf("\"c) Then copyBasePath = copyBasePath.Substring(0, copyBasePath.LastIndexOf("."c))
+                Dim copyExtension As String = ".XLSX"
+                ' The extension is cut only when the last dot comes after the last backslash, and
+                ' is kept for the copy because SaveCopyAs keeps the file format. For example,
+                ' "Book1.xlsm" becomes "Book1_Copy.xlsm", while a name with no extension just
+                ' gets "_Copy.XLSX" added.
+                If copyBasePath.LastIndexOf("."c) > copyBasePath.LastIndexOf("\"c) Then copyExtension = copyBasePath.Substring(copyBasePath.LastIndexOf("."c)) : copyBasePath = copyBasePath.Substring(0, copyBasePath.LastIndexOf("."c))
 
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(Filename:=copyBasePath & "_Copy.XLSX")
+                Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(Filename:=copyBasePath & "_Copy" & copyExtension)
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -375,7 +377,14 @@ Partial Public Class GlobalVariable1
 
 
         objConn2 = New Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-        objConn2.Open()
+        Try
+            objConn2.Open()
+        Catch ex As Exception
+            CheckVal = 1
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            GoTo END1
+        End Try
 
 
         Dim rows As String = "select count(*) from [" & tabname & "]"
@@ -397,6 +406,7 @@ Partial Public Class GlobalVariable1
             ' saved file.
             If ex.Message.Contains("Make sure the object exists and that you spell its name and the path name correctly") Then
                 CheckVal = 1
+                objConn2.Close()
                 ' Scheduled runs return without the message and without closing the progress
                 ' display.
                 If Schedule_STatus = True Then Return String.Empty
@@ -427,8 +437,10 @@ Partial Public Class GlobalVariable1
 
         If Not ErrorFiled.Count < 1 Then
             Dim erorr_fields As New Frm_ErrorFields
+            ' The grid is made in virtual mode, where rows cannot be added and values are not kept.
+            erorr_fields.DGV_Errorfld.VirtualMode = False
             For i As Integer = 0 To ErrorFiled.Count - 1
-                erorr_fields.DGV_Errorfld.Rows(i).Cells(0).Value = ErrorFiled(i).ToString
+                erorr_fields.DGV_Errorfld.Rows.Add(ErrorFiled(i).ToString)
             Next
 
             erorr_fields.ShowDialog()
