@@ -43,6 +43,11 @@ Public Class GlobalVariable1
         objWorkBook = objExcel.ActiveWorkbook
         AVSheet = objExcel.ActiveSheet.Name
         AVSIndex = objExcel.ActiveSheet.index
+        If objExcel.ActiveWorkbook.Path = "" Then
+            MessageBox.Show("Save the workbook to proceed", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            CheckVal = 1
+            Return 0
+        End If
         Dim dtb As New DataTable
         'Create a new Excel connection.
 
