@@ -31,7 +31,7 @@ Partial Public Class GlobalVariable1
         Dim vals As String
         Dim oledbconn As OleDb.OleDbConnection
         Dim Comm As OleDb.OleDbCommand
-        Dim READER As OleDb.OleDbDataReader
+        Dim READER As OleDb.OleDbDataReader = Nothing
         If gREeCAATDemo = True Then
             oledbconn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" _
                                & ";Jet OLEDB:Database Password=" & "" & ";")
@@ -40,6 +40,7 @@ Partial Public Class GlobalVariable1
                            & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         oledbconn.Open()
+        Try
 
         Dim sql1 As String = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
         Dim Comm1 As New OleDb.OleDbCommand(sql1, oledbconn)
@@ -63,7 +64,10 @@ Partial Public Class GlobalVariable1
         READER.Close()
         Comm2.Cancel()
 
-        oledbconn.Close()
+        Finally
+            If READER IsNot Nothing AndAlso Not READER.IsClosed Then READER.Close()
+            oledbconn.Close()
+        End Try
 
 
         Dim i As Integer
