@@ -467,6 +467,7 @@ Partial Public Class GlobalVariable1
         End If
 
         ''''==================================AudiT=Log===============================================
+        Dim MyConnection As New OleDb.OleDbConnection
         Try
             ' An Integer compared with Nothing tests for 0, so a table number of 0 counts as unset
             ' and takes gCurrentFileNo.
@@ -483,7 +484,6 @@ Partial Public Class GlobalVariable1
             ' "".
             If gReGroupBy = Nothing Then gReGroupBy = ""
             If gReintFld = Nothing Then gReintFld = ""
-            Dim MyConnection As New OleDb.OleDbConnection
             MyConnection.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
             ' If Open fails, control goes to the outer Catch and neither row is written.
             MyConnection.Open()
@@ -591,9 +591,10 @@ Partial Public Class GlobalVariable1
 
 
             Catch ex As Exception
-
+                MyConnection.Close()
             End Try
         Catch ex As Exception
+            MyConnection.Close()
         End Try
     End Sub
 
