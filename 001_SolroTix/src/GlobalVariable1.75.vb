@@ -199,10 +199,11 @@ Partial Public Class GlobalVariable1
                     c = c + 1
                 Next
                 Dim Reqcol As String
-                Reqcol = Globals.ThisAddIn.Application.ActiveCell.Column
+                Reqcol = Globals.ThisAddIn.Application.ActiveCell.Column - Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + 1
                 Globals.ThisAddIn.Application.ActiveSheet.Range(FilterRange).AutoFilter(Field:=Reqcol, Criteria1:=array, Operator:=Microsoft.Office.Interop.Excel.XlAutoFilterOperator.xlFilterValues)
                 Globals.ThisAddIn.Application.Cells(1, 1).Select()
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
         End Try
