@@ -84,6 +84,10 @@ Partial Public Class GlobalVariable1
 
             EndPrB()
 
+            MsgBox(ex.Message)
+
+            Exit Sub
+
         End Try
 
         EndPrB()
@@ -143,14 +147,20 @@ Partial Public Class GlobalVariable1
 
             Globals.ThisAddIn.Application.DisplayAlerts = False
 
-            ' Unlike the selected-rows path, this calls SaveWorkspace rather than Workbook.Save.
-            Globals.ThisAddIn.Application.SaveWorkspace()
+            ' Like the selected-rows path, this calls Workbook.Save.
+            Globals.ThisAddIn.Application.ActiveWorkbook.Save()
 
             Globals.ThisAddIn.Application.DisplayAlerts = True
 
             LoadGlobalVariables()
 
         Catch ex As Exception
+
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+
+            LoadGlobalVariables()
+
+            MsgBox(ex.Message)
 
         End Try
 
