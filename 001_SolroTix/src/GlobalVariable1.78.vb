@@ -86,6 +86,11 @@ Partial Public Class GlobalVariable1
             LoadGlobalVariables()
 
         Catch ex As Exception
+
+            LoadGlobalVariables()
+
+            MsgBox(ex.Message)
+
         End Try
 
 
