@@ -105,7 +105,9 @@ k:              Next
             Globals.ThisAddIn.Application.DisplayAlerts = True
             GlobalVariable1.LoadGlobalVariables()
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
+            GlobalVariable1.LoadGlobalVariables()
         End Try
 
 
