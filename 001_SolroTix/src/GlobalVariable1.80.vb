@@ -108,7 +108,8 @@ Partial Public Class GlobalVariable1
             LoadGlobalVariables()
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
