@@ -94,7 +94,7 @@ Partial Public Class GlobalVariable1
 
 
         Catch ex As Exception
-
+            MsgBox("Tagging could not be completed: " & ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
