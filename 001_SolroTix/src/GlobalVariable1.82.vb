@@ -163,8 +163,9 @@ p:
     Public Shared Sub LoadStatistics()
         Try
             Dim RegLocation As String = "MicrosoftWave3XL" + "\\" + "JavaVM"
-            Dim regkey As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
-            regkey = regkey.CreateSubKey(RegLocation)
+            Dim parentKey As RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
+            Dim regkey As RegistryKey = parentKey.CreateSubKey(RegLocation)
+            parentKey.Close()
             Dim PrevPath As String = Nothing
             PrevPath = regkey.GetValue("gReNAvgPos", "")
 
@@ -243,8 +244,8 @@ p:
                 regkey.SetValue("gReCStartX", "0")
                 regkey.SetValue("gReCStartY", "0")
                 regkey.SetValue("gReCStartZ", "0")
-                regkey.Close()
             End If
+            regkey.Close()
         Catch ex As Exception
 
         End Try
@@ -320,6 +321,8 @@ p:
 
         Catch ex As Exception
 
+        Finally
+            Conn.Dispose()
         End Try
 
     End Sub
@@ -335,11 +338,14 @@ p:
             oXlBook1 = oXlApp1.Workbooks.Open(SavePath, Type.Missing, True)
             xlWorkSheet1 = oXlBook1.Worksheets(1)
 
-            comment = xlWorkSheet1.Cells(row, col).Comment.Text.ToString()
-            Releaseobject(xlWorkSheet1)
-            oXlBook1.Close()
-            oXlApp1.Quit()
-            Releaseobject(oXlApp1)
+            Try
+                comment = xlWorkSheet1.Cells(row, col).Comment.Text.ToString()
+            Finally
+                Releaseobject(xlWorkSheet1)
+                oXlBook1.Close()
+                oXlApp1.Quit()
+                Releaseobject(oXlApp1)
+            End Try
 
             Return comment.ToString
 
