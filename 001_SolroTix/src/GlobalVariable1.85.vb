@@ -49,8 +49,10 @@ Partial Public Class GlobalVariable1
                 Dim v_sSubKey As String
                 v_sSubKey = "MicrosoftWave3XL\\JavaVM"
                 baseKey1 = Registry.LocalMachine.OpenSubKey("Software", False)
-                ' Generate the SubKey
-                baseKey1 = baseKey1.CreateSubKey(v_sSubKey)
+                ' Open the SubKey
+                Dim softwareKey As RegistryKey = baseKey1
+                baseKey1 = baseKey1.OpenSubKey(v_sSubKey)
+                softwareKey.Close()
                 ' Generate the Key
                 PanelStatus_Arry.Add(baseKey1.GetValue("gReP1"))
                 ' The registry path yields exactly six entries (indexes 0 to 5), whatever the
@@ -60,6 +62,7 @@ Partial Public Class GlobalVariable1
                 PanelStatus_Arry.Add(baseKey1.GetValue("gReP4"))
                 PanelStatus_Arry.Add(baseKey1.GetValue("gReP5"))
                 PanelStatus_Arry.Add(baseKey1.GetValue("gReP6"))
+                baseKey1.Close()
 
             End Try
 
@@ -146,8 +149,10 @@ Partial Public Class GlobalVariable1
                 Dim v_sSubKey As String
                 v_sSubKey = "MicrosoftWave3XL\\JavaVM"
                 baseKey = Registry.LocalMachine.OpenSubKey("Software", False)
-                ' Generate the SubKey
-                baseKey = baseKey.CreateSubKey(v_sSubKey)
+                ' Open the SubKey
+                Dim softwareKey As RegistryKey = baseKey
+                baseKey = baseKey.OpenSubKey(v_sSubKey)
+                softwareKey.Close()
                 ' Generate the Key
                 eCPro_PanelStatus_Arry.Add(baseKey.GetValue("gReP1"))
                 ' A missing registry value is added as Nothing, so the list length stays fixed
@@ -159,6 +164,7 @@ Partial Public Class GlobalVariable1
                 eCPro_PanelStatus_Arry.Add(baseKey.GetValue("gReP6"))
                 eCPro_PanelStatus_Arry.Add(baseKey.GetValue("gReP7"))
                 eCPro_PanelStatus_Arry.Add(baseKey.GetValue("gReP8"))
+                baseKey.Close()
 
 
             End Try
@@ -200,14 +206,17 @@ Partial Public Class GlobalVariable1
                 Dim v_sSubKey As String
                 v_sSubKey = "MicrosoftWave3XL\\JavaVM"
                 baseKey1 = Registry.LocalMachine.OpenSubKey("Software", False)
-                ' Generate the SubKey
-                baseKey1 = baseKey1.CreateSubKey(v_sSubKey)
+                ' Open the SubKey
+                Dim softwareKey As RegistryKey = baseKey1
+                baseKey1 = baseKey1.OpenSubKey(v_sSubKey)
+                softwareKey.Close()
                 ' Generate the Key
                 eCTemp_PanelStatus_Arry.Add(baseKey1.GetValue("gReP1"))
                 eCTemp_PanelStatus_Arry.Add(baseKey1.GetValue("gReP2"))
                 eCTemp_PanelStatus_Arry.Add(baseKey1.GetValue("gReP3"))
                 eCTemp_PanelStatus_Arry.Add(baseKey1.GetValue("gReP4"))
                 eCTemp_PanelStatus_Arry.Add(baseKey1.GetValue("gReP5"))
+                baseKey1.Close()
 
 
             End Try
@@ -248,12 +257,15 @@ Partial Public Class GlobalVariable1
                 Dim v_sSubKey As String
                 v_sSubKey = "MicrosoftWave3XL\\JavaVM"
                 baseKey1 = Registry.LocalMachine.OpenSubKey("Software", False)
-                ' Generate the SubKey
-                baseKey1 = baseKey1.CreateSubKey(v_sSubKey)
+                ' Open the SubKey
+                Dim softwareKey As RegistryKey = baseKey1
+                baseKey1 = baseKey1.OpenSubKey(v_sSubKey)
+                softwareKey.Close()
                 ' Generate the Key
                 eCTempPro_PanelStatus_Arry.Add(baseKey1.GetValue("gReP1"))
                 eCTempPro_PanelStatus_Arry.Add(baseKey1.GetValue("gReP2"))
                 eCTempPro_PanelStatus_Arry.Add(baseKey1.GetValue("gReP3"))
+                baseKey1.Close()
             End Try
         Catch ex As Exception
 
@@ -292,8 +304,10 @@ Partial Public Class GlobalVariable1
                 Dim v_sSubKey As String
                 v_sSubKey = "MicrosoftWave3XL\\JavaVM"
                 baseKey1 = Registry.LocalMachine.OpenSubKey("Software", False)
-                ' Generate the SubKey
-                baseKey1 = baseKey1.CreateSubKey(v_sSubKey)
+                ' Open the SubKey
+                Dim softwareKey As RegistryKey = baseKey1
+                baseKey1 = baseKey1.OpenSubKey(v_sSubKey)
+                softwareKey.Close()
                 ' Generate the Key
                 BI_PanelStatus_Arry.Add(baseKey1.GetValue("gReP1"))
                 BI_PanelStatus_Arry.Add(baseKey1.GetValue("gReP2"))
@@ -301,6 +315,7 @@ Partial Public Class GlobalVariable1
                 BI_PanelStatus_Arry.Add(baseKey1.GetValue("gReP4"))
                 BI_PanelStatus_Arry.Add(baseKey1.GetValue("gReP5"))
                 BI_PanelStatus_Arry.Add(baseKey1.GetValue("gReP6"))
+                baseKey1.Close()
 
 
             End Try
@@ -341,14 +356,17 @@ Partial Public Class GlobalVariable1
                 Dim v_sSubKey As String
                 v_sSubKey = "MicrosoftWave3XL\\JavaVM"
                 baseKey1 = Registry.LocalMachine.OpenSubKey("Software", False)
-                ' Generate the SubKey
-                baseKey1 = baseKey1.CreateSubKey(v_sSubKey)
+                ' Open the SubKey
+                Dim softwareKey As RegistryKey = baseKey1
+                baseKey1 = baseKey1.OpenSubKey(v_sSubKey)
+                softwareKey.Close()
                 ' Generate the Key
                 TS_PanelStatus_Arry.Add(baseKey1.GetValue("gReP1"))
                 TS_PanelStatus_Arry.Add(baseKey1.GetValue("gReP2"))
                 TS_PanelStatus_Arry.Add(baseKey1.GetValue("gReP3"))
                 TS_PanelStatus_Arry.Add(baseKey1.GetValue("gReP4"))
                 TS_PanelStatus_Arry.Add(baseKey1.GetValue("gReP5"))
+                baseKey1.Close()
 
 
             End Try
@@ -388,8 +406,10 @@ Partial Public Class GlobalVariable1
                 Dim v_sSubKey As String
                 v_sSubKey = "MicrosoftWave3XL\\JavaVM"
                 baseKey1 = Registry.LocalMachine.OpenSubKey("Software", False)
-                ' Generate the SubKey
-                baseKey1 = baseKey1.CreateSubKey(v_sSubKey)
+                ' Open the SubKey
+                Dim softwareKey As RegistryKey = baseKey1
+                baseKey1 = baseKey1.OpenSubKey(v_sSubKey)
+                softwareKey.Close()
                 ' Generate the Key
                 SC_PanelStatus_Arry.Add(baseKey1.GetValue("gReP1"))
                 SC_PanelStatus_Arry.Add(baseKey1.GetValue("gReP2"))
@@ -397,6 +417,7 @@ Partial Public Class GlobalVariable1
                 SC_PanelStatus_Arry.Add(baseKey1.GetValue("gReP4"))
                 SC_PanelStatus_Arry.Add(baseKey1.GetValue("gReP5"))
                 SC_PanelStatus_Arry.Add(baseKey1.GetValue("gReP6"))
+                baseKey1.Close()
             End Try
 
         Catch ex As Exception
@@ -435,14 +456,17 @@ Partial Public Class GlobalVariable1
                 Dim v_sSubKey As String
                 v_sSubKey = "MicrosoftWave3XL\\JavaVM"
                 baseKey1 = Registry.LocalMachine.OpenSubKey("Software", False)
-                ' Generate the SubKey
-                baseKey1 = baseKey1.CreateSubKey(v_sSubKey)
+                ' Open the SubKey
+                Dim softwareKey As RegistryKey = baseKey1
+                baseKey1 = baseKey1.OpenSubKey(v_sSubKey)
+                softwareKey.Close()
                 ' Generate the Key
                 SCTemp_PanelStatus_Arry.Add(baseKey1.GetValue("gReP1"))
                 SCTemp_PanelStatus_Arry.Add(baseKey1.GetValue("gReP2"))
                 SCTemp_PanelStatus_Arry.Add(baseKey1.GetValue("gReP3"))
                 SCTemp_PanelStatus_Arry.Add(baseKey1.GetValue("gReP4"))
                 SCTemp_PanelStatus_Arry.Add(baseKey1.GetValue("gReP5"))
+                baseKey1.Close()
 
             End Try
 
