@@ -291,6 +291,7 @@ Partial Public Class GlobalVariable1
 
             iCount = iCount + 1
         Next
+        objADOConnection.Close()
     End Sub
 
     ''' <summary>
@@ -376,7 +377,7 @@ Partial Public Class GlobalVariable1
     ''' </summary>
     Public Shared Sub Delimiters()
 
-        Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add()
+        Dim tempSheet As Object = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add()
         Try
             ' If a sheet with this name already exists, the rename fails and the current minute is
             ' appended instead.
@@ -402,11 +403,8 @@ Partial Public Class GlobalVariable1
         ' This suppresses Excel's delete confirmation. Alerts are turned back on below.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Try
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("eCAAT_Del_753").Delete()
+            tempSheet.Delete()
         Catch ex As Exception
-            ' The minute is read again here, so this finds the sheet only when it matches the name
-            ' given above.
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets("eCAAT_Del_753_" & DateTime.Now().Minute).Delete()
         End Try
 
         Globals.ThisAddIn.Application.DisplayAlerts = True
