@@ -6,11 +6,12 @@ Partial Public Class GlobalVariable1
 #Region "Append File"
     Public Shared Function AppendFiles_For_Templates() As String
         Dim sqlQuery As String
-        sqlQuery = "select " & gReSecFld & " FROM [" & tabname & "]"
+        sqlQuery = "select " & gReSecFld & " FROM [" & tabname & "] " & gReActualcond & ""
         GFName = "Temp_AppendFiles"
         Dim oRs As ADODB.Recordset = GetContentFromDB123Jet(s, sqlQuery)
         If oRs.BOF = True And oRs.EOF = True Then
             MessageBox.Show("No Records met the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            oRs.Close()
             Return sqlQuery
         End If
         Dim Sheet As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
@@ -19,14 +20,17 @@ Partial Public Class GlobalVariable1
         Try
             Globals.ThisAddIn.Application.ActiveSheet.Name = newSheetName
         Catch
-            Globals.ThisAddIn.Application.ActiveSheet.Name = newSheetName & DateTime.Now.Second
+            newSheetName = newSheetName & DateTime.Now.Second
+            Globals.ThisAddIn.Application.ActiveSheet.Name = newSheetName
         End Try
         temp_sheetnames.Add(newSheetName)
         Call NewSheet(oRs)
+        If oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
         For i As Integer = 0 To AppendSecTblList.Count - 1
             sqlQuery = "select " & gReSecFld & " FROM [" & AppendSecTblList.Item(i).ToString & "] " & gReActualcond & ""
             oRs = GetContentFromDB123Jet(s, sqlQuery)
             Call NewSheet1(oRs)
+            If oRs.State = ADODB.ObjectStateEnum.adStateOpen Then oRs.Close()
         Next
         Return sqlQuery
     End Function
@@ -59,7 +63,7 @@ Partial Public Class GlobalVariable1
             ElseIf Pareto_ChkFlag = 3 Then
                 ActualAmt_VariableValue = ((Pareto_FldSum * par(0)) / 100)
             End If
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(System.Int32))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 2, GetType(System.Decimal), GetType(System.Int32)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(System.Decimal))
             For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1
                 If Pareto_ChkFlag = 1 Then
@@ -107,11 +111,11 @@ Partial Public Class GlobalVariable1
                 ElseIf Pareto_ChkFlag = 2 Then
                     DataTable1.Columns(2).DataType = GetType(System.Decimal)
                     DataTable1.Columns(3).DataType = GetType(System.Decimal)
-                    DataTable1.Columns(4).DataType = GetType(System.Int32)
+                    DataTable1.Columns(4).DataType = GetType(System.Decimal)
                     DataTable1.Columns(5).DataType = GetType(System.Decimal)
                     DataTable2.Columns(2).DataType = GetType(System.Decimal)
                     DataTable2.Columns(3).DataType = GetType(System.Decimal)
-                    DataTable2.Columns(4).DataType = GetType(System.Int32)
+                    DataTable2.Columns(4).DataType = GetType(System.Decimal)
                     DataTable2.Columns(5).DataType = GetType(System.Decimal)
                 ElseIf Pareto_ChkFlag = 3 Then
                     DataTable1.Columns(2).DataType = GetType(System.Decimal)
@@ -213,6 +217,7 @@ Partial Public Class GlobalVariable1
                     Next
                 End If
             Catch ex As Exception
+                Throw
             End Try
 
             EndProgressBar()
@@ -241,6 +246,8 @@ Partial Public Class GlobalVariable1
             frm.Dispose()
             frm = Nothing
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 #End Region
