@@ -9,8 +9,7 @@ Partial Public Class GlobalVariable1
 
     ''' <summary>
     ''' Runs the Pareto split on cDs.Tables(0) and exports the two result tables through a result
-    ''' form that is never shown. The outer Catch is empty, so any failure ends the run with no
-    ''' message and no export.
+    ''' form that is never shown. Any failure ends the run with a message and no export.
     ''' </summary>
     Public Shared Sub Two_CallParetoAnalysis_Template_Function()
         Try
@@ -42,8 +41,7 @@ Partial Public Class GlobalVariable1
             'Pareto cumulative total and percentage Calculation.
             Try
                 ' Running totals follow the query's row order. Each row adds its own value to the
-                ' previous row's total. An error stops the loop, leaves the remaining running
-                ' values empty, and is not reported.
+                ' previous row's total. An error stops the run and is reported.
                 For k As Integer = 0 To cDs.Tables(0).Rows.Count - 1
                     If Pareto_ChkFlag = 1 Then
                         If k = 0 Then
@@ -69,7 +67,7 @@ Partial Public Class GlobalVariable1
                     End If
                 Next
             Catch ex As Exception
-
+                Throw
             End Try
             'Frm Pareto Result Function
             Dim dt_1, dt_2 As New DataTable
@@ -194,12 +192,13 @@ Partial Public Class GlobalVariable1
                     Next
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
 
             EndProgressBar()
             'Result Page Desply
             Dim frm_ParetoAnalysisResult As New Temp_Frm_ParatoAnalysisResult
+            Try
             ' Rounding only affects the label text, for example "Pareto - 80% Value : 40000".
             Pareto_Val = Math.Round(Pareto_Val, 2)
 
@@ -223,8 +222,11 @@ Partial Public Class GlobalVariable1
             frm_ParetoAnalysisResult.Hide()
             frm_ParetoAnalysisResult.Dispose()
             frm_ParetoAnalysisResult = Nothing
+            Finally
+                If frm_ParetoAnalysisResult IsNot Nothing Then frm_ParetoAnalysisResult.Dispose()
+            End Try
         Catch ex As Exception
-
+            EndProgressBar() : MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
