@@ -5,8 +5,8 @@ Partial Public Class GlobalVariable1
     ''' <summary>
     ''' Runs the ABC split on the first table of cDs and exports the three groups. It only reads cDs
     ''' after FrmResultsEarlyBinding returns True, and an empty table ends the run with a message.
-    ''' Any other exception drops to the outer handler, which only ends the progress bar, so nothing
-    ''' is exported.
+    ''' Any other exception drops to the outer handler, which ends the progress bar and shows the
+    ''' error, so nothing is exported.
     ''' </summary>
     Public Shared Sub CallABCAnalysis_Template_Function()
         Try
@@ -50,6 +50,7 @@ Partial Public Class GlobalVariable1
             ' Each row's total and percentage columns carry the running sum of the two source
             ' columns just before them. This only holds if rows arrive already ranked.
             ' CumulativeTotal is Int32, so a sum past its range throws.
+            Dim SumRunTotal As Decimal = 0
             For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1
                 If Pareto_ChkFlag = 1 Then
                     If i = 0 Then
@@ -63,10 +64,12 @@ Partial Public Class GlobalVariable1
                     End If
                 ElseIf Pareto_ChkFlag = 2 Then
                     If i = 0 Then
+                        SumRunTotal = CDec(cDs.Tables(0).Rows(i)(2))
                         cDs.Tables(0).Rows(i)(4) = cDs.Tables(0).Rows(i)(2)
                         cDs.Tables(0).Rows(i)(5) = cDs.Tables(0).Rows(i)(3)
                     Else
-                        cDs.Tables(0).Rows(i)(4) = cDs.Tables(0).Rows(i)(2) + cDs.Tables(0).Rows(i - 1)(4)
+                        SumRunTotal = SumRunTotal + CDec(cDs.Tables(0).Rows(i)(2))
+                        cDs.Tables(0).Rows(i)(4) = SumRunTotal
                         cDs.Tables(0).Rows(i)(5) = cDs.Tables(0).Rows(i)(3) + cDs.Tables(0).Rows(i - 1)(5)
                     End If
                 ElseIf Pareto_ChkFlag = 3 Then
@@ -82,8 +85,8 @@ Partial Public Class GlobalVariable1
             dtA1 = New DataTable
             dtA2 = New DataTable
             dtA3 = New DataTable
-            ' Exceptions inside this block are swallowed, so the form is still built from whatever
-            ' rows reached the three tables.
+            ' Exceptions inside this block pass on to the outer handler, so no form is built from a
+            ' partial split.
             Try
                 ' Columns added by name alone are typed String. Their types are changed here while
                 ' the tables are still empty, because ADO.NET refuses a DataType change once a
@@ -265,7 +268,7 @@ Partial Public Class GlobalVariable1
                 End If
 
             Catch ex As Exception
-
+                Throw
             End Try
             EndProgressBar()
 
@@ -312,6 +315,7 @@ Partial Public Class GlobalVariable1
             End With
         Catch ex As Exception
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
