@@ -33,7 +33,7 @@ Partial Public Class GlobalVariable1
             StartPrB()
             ' gReIncrVal holds the three cut-offs as "A-B-C", for example "70-20-10". With fewer
             ' than three parts this throws, and the outer handler ends the progress bar and exits
-            ' without a message.
+            ' with a message.
             Dim Parts() As String = gReIncrVal.Split("-"c) ' Split the string based on hyphen
             Parts(0) = Parts(0).Trim()
             Parts(1) = Parts(1).Trim()
@@ -50,14 +50,14 @@ Partial Public Class GlobalVariable1
             End If
             ' The new columns are appended, so they land at indexes 3 and 4 for flag 1, 4 and 5
             ' for flag 2, and 5 and 6 for flag 3. The loop below writes by those indexes. If the
-            ' DataSet already has these columns, Add throws and the outer handler exits quietly.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            ' DataSet already has these columns, Add throws and the outer handler exits with a message.
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 2, GetType(Decimal), GetType(Integer)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
             Try
                 ' Running totals follow row order, so the rows of cDs must already be in the order
-                ' the groups should be cut. An exception ends the loop without notice, and later
-                ' rows keep no cumulative values.
+                ' the groups should be cut. An exception ends the run with a message, before any
+                ' export.
                 For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1
                     If Pareto_ChkFlag = 1 Then
                         If i = 0 Then
@@ -86,6 +86,7 @@ Partial Public Class GlobalVariable1
                     End If
                 Next
             Catch ex As Exception
+                Throw
             End Try
 
             Dim ABC1Table As New DataTable
@@ -113,15 +114,15 @@ Partial Public Class GlobalVariable1
                 ElseIf Pareto_ChkFlag = 2 Then
                     ABC1Table.Columns(2).DataType = GetType(Decimal)
                     ABC1Table.Columns(3).DataType = GetType(Decimal)
-                    ABC1Table.Columns(4).DataType = GetType(Integer)
+                    ABC1Table.Columns(4).DataType = GetType(Decimal)
                     ABC1Table.Columns(5).DataType = GetType(Decimal)
                     ABC2Table.Columns(2).DataType = GetType(Decimal)
                     ABC2Table.Columns(3).DataType = GetType(Decimal)
-                    ABC2Table.Columns(4).DataType = GetType(Integer)
+                    ABC2Table.Columns(4).DataType = GetType(Decimal)
                     ABC2Table.Columns(5).DataType = GetType(Decimal)
                     ABC3Table.Columns(2).DataType = GetType(Decimal)
                     ABC3Table.Columns(3).DataType = GetType(Decimal)
-                    ABC3Table.Columns(4).DataType = GetType(Integer)
+                    ABC3Table.Columns(4).DataType = GetType(Decimal)
                     ABC3Table.Columns(5).DataType = GetType(Decimal)
                 ElseIf Pareto_ChkFlag = 3 Then
                     ABC1Table.Columns(2).DataType = GetType(Decimal)
@@ -268,11 +269,13 @@ Partial Public Class GlobalVariable1
                     Next
                 End If
             Catch ex As Exception
+                Throw
             End Try
 
             EndProgressBar()
 
             Dim ABC As New Temp_Frm_ABCAnalysisResult()
+            Try
             ' The label shows the derived value, for example "ABC Analysis - 70% Value : 1400".
             ABC.Lbl_Parato1.Text = "ABC Analysis" & " - " & Parts(0) & "% Value : " & ParetoPercentage
             ' Option Compare Text makes this match "None" in any letter case.
@@ -306,8 +309,12 @@ Partial Public Class GlobalVariable1
                 .Hide()
                 .Dispose()
             End With
+            Finally
+                ABC.Dispose()
+            End Try
         Catch ex As Exception
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
     End Sub
