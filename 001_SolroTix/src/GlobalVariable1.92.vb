@@ -71,8 +71,8 @@ Partial Public Class GlobalVariable1
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
 
-            ' Any error in the running sums is swallowed. Cells from the failing row onward stay
-            ' empty and the split below still runs.
+            ' Any error in the running sums ends the routine through the outer Catch, so no
+            ' partial result is exported.
             Try
                 ' Running sums follow the row order as loaded, and nothing here sorts, so the
                 ' table must already arrive in the intended ranking order. The two appended
@@ -106,7 +106,7 @@ Partial Public Class GlobalVariable1
                     End If
                 Next
             Catch ex As Exception
-
+                Throw
             End Try
 
             Dim dt1_desc As DataTable = New DataTable()
@@ -397,6 +397,7 @@ Partial Public Class GlobalVariable1
                 End If
 
             Catch ex As Exception
+                Throw
             End Try
 
             EndProgressBar()
@@ -439,17 +440,23 @@ Partial Public Class GlobalVariable1
             ' in that order, with no sender or event args, and the form is then hidden and
             ' disposed.
             With frm
+                Try
                 .Temp_Frm_ABCDAnalysisResult_Load(Nothing, Nothing)
                 .Btn_Export_Click(Nothing, Nothing)
                 .Hide()
-                .Dispose()
+                Finally
+                    .Dispose()
+                End Try
             End With
 
 
         Catch ex As Exception
-            ' An unhandled failure anywhere above only closes the progress bar. No message reaches
-            ' the user.
+            ' An unhandled failure anywhere above closes the progress bar and shows the error
+            ' message to the user.
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT",
+                           MessageBoxButtons.OK,
+                           MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
