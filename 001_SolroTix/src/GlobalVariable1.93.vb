@@ -51,7 +51,7 @@ Partial Public Class GlobalVariable1
             StartPrB()
             ' gReIncrVal must hold at least four values separated by "-", for example "70-20-5-5".
             ' With fewer parts the indexing throws, and the outer Catch ends the progress bar
-            ' without any message.
+            ' and shows the error.
             Dim numbers() As String = gReIncrVal.Split("-")
             numbers(0) = numbers(0).Trim
             numbers(1) = numbers(1).Trim
@@ -77,8 +77,8 @@ Partial Public Class GlobalVariable1
             Try
                 ' Each row's total is its own value plus the previous row's total, so the row
                 ' order in cDs decides the cumulative figures and the grouping. An error here,
-                ' such as a DBNull value, is swallowed and leaves the remaining rows without
-                ' totals.
+                ' such as a DBNull value, stops the analysis and is reported by the outer
+                ' Catch.
                 For i = 0 To cDs.Tables(0).Rows.Count - 1
                     If Pareto_ChkFlag = 1 Then
                         If i = 0 Then
@@ -107,6 +107,7 @@ Partial Public Class GlobalVariable1
                     End If
                 Next
             Catch ex As Exception
+                Throw
             End Try
             ' There is one table per group (A to D), each copying the source column names, so
             ' every grid shows the same layout.
@@ -349,6 +350,7 @@ Partial Public Class GlobalVariable1
                     Next
                 End If
             Catch ex As Exception
+                Throw
             End Try
 
             EndProgressBar()
@@ -394,9 +396,10 @@ Partial Public Class GlobalVariable1
                 .Dispose()
             End With
         Catch ex As Exception
-            ' Any failure, including a bad split string or a missing form control, only closes the
-            ' progress bar and shows no message.
+            ' Any failure, including a bad split string or a missing form control, closes the
+            ' progress bar and shows the error message.
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
