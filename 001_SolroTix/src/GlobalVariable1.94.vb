@@ -176,7 +176,7 @@ Partial Public Class GlobalVariable1
                 p1cmd.Parameters.AddWithValue("?", If(GFName, ""))
                 p1cmd.Parameters.AddWithValue("?", If(ALgReFirstFld, ""))
                 p1cmd.Parameters.AddWithValue("?", If(ALgReSecFld, ""))
-                p1cmd.Parameters.AddWithValue("?", If(ALgReintFld, ""))
+                p1cmd.Parameters.AddWithValue("?", If(gReintFld, ""))
                 ' ExecuteScalar only runs the insert, and its result is discarded.
                 p1cmd.ExecuteScalar()
                 p1cmd.Cancel()
@@ -284,7 +284,7 @@ Partial Public Class GlobalVariable1
 
     ''' <summary>
     ''' This method writes a template header, reads back its Temp_ID and then writes a detail
-    ''' row that points to it. It has no outer Try, so database errors reach the caller, unlike
+    ''' row that points to it. It has no outer Catch, so database errors reach the caller, unlike
     ''' the other insert methods here.
     ''' </summary>
     Public Shared Sub TCAAT_Multi_Thread_InsertToTable(ByVal TemplateType As String, ByVal Template_Heading As String, ByVal FileInfo As Boolean, ByVal Enterpriseinfo As Boolean, ByVal IndexSheet As Boolean,
@@ -308,6 +308,7 @@ ByVal ResultWorkBookPath As String, ByVal ResultWorkbookOpenStatus As Boolean)
 
         Dim con1 As New OleDbConnection
         con1.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;"
+        Try
         con1.Open()
         ' The insert and the lookup below format the date with the same pattern, so both refer
         ' to the same day.
@@ -379,7 +380,9 @@ ByVal ResultWorkBookPath As String, ByVal ResultWorkbookOpenStatus As Boolean)
             End Using
         End Using
 
-        con1.Close()
+        Finally
+            con1.Close()
+        End Try
     End Sub
 
 #Region "Product CAAT"
@@ -538,12 +541,13 @@ ByVal ResultWorkBookPath As String, ByVal ResultWorkbookOpenStatus As Boolean)
             ' path.
             Dim BaseKey As String = "MicrosoftWave3XL\\" & "JavaVM"
             Dim rSubKey As Microsoft.Win32.RegistryKey
-            rSubKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\" & BaseKey, False)
+            rSubKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & BaseKey, False)
             Dim Val As String = Nothing
             ' A missing key leaves rSubKey as Nothing, and the exception returns Nothing. A
             ' missing value or an empty string also returns Nothing, because "=" treats "" as
             ' Nothing.
             Val = rSubKey.GetValue("ULOC")
+            rSubKey.Close()
 
             If Val = Nothing Then
 
@@ -574,6 +578,7 @@ ByVal ResultWorkBookPath As String, ByVal ResultWorkbookOpenStatus As Boolean)
             ' the catch leaves nothing written and reports no error.
             rSubKeyname = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & BaseKeyname, True)
             rSubKeyname.SetValue("ULOC", Location)
+            rSubKeyname.Close()
 
 
         Catch ex As Exception
