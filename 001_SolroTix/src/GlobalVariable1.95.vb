@@ -43,7 +43,7 @@ Partial Public Class GlobalVariable1
 
             Parameter = gReGroupBy
 
-            Dim strConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using strConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
 
             strConn.Open()
 
@@ -73,6 +73,7 @@ Partial Public Class GlobalVariable1
                 itemlist.Add(ReDR(0).ToString)
             End While
             strConn.Close()
+            End Using
 
             Dim higherfld As String = CompPriFlds(Parameter)
 
@@ -132,7 +133,7 @@ Partial Public Class GlobalVariable1
                         CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook).SaveAs(gTVVar & "" & newname & ".xls", Excel.XlFileFormat.xlWorkbookNormal)
                         list2.Add(gTVVar & "" & newname & ".xls")
                     Catch errExcel As Exception
-
+                        Throw
                     End Try
 
                 End If
@@ -145,9 +146,9 @@ Partial Public Class GlobalVariable1
                     End If
                 ElseIf higherfld = "Number" Then
                     If CStr(itemlist(k)) = "" Then
-                        sqlstr = "Select * from [" & tblName & "] where IsNull(" & Parameter & ") " & gReActualcond & " "
+                        sqlstr = "Select * from [" & tblName & "] where IsNull([" & Parameter & "]) " & gReActualcond & " "
                     Else
-                        sqlstr = "Select * from [" & tblName & "] where " & Parameter & "= " & NumberLiteral(itemlist(k).ToString) & " " & gReActualcond & " "
+                        sqlstr = "Select * from [" & tblName & "] where [" & Parameter & "]= " & NumberLiteral(itemlist(k).ToString) & " " & gReActualcond & " "
                     End If
                 Else
                     Dim tempdate As Object = itemlist(k)
@@ -218,10 +219,17 @@ Partial Public Class GlobalVariable1
 
             Next
 
+            If itemlist.Count > 0 Then
+                IndexSheet_SplitSheet()
+                Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+
+                CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook).Close()
+            End If
+
             Try
                 IndexWorkbook_SplitSheet(gTVVar, list2, WBName)
             Catch errindex As Exception
-
+                MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
