@@ -43,6 +43,7 @@ Public Class MyDataGridView
 
         Dim arialFont As New Font("Arial", 8, FontStyle.Regular, GraphicsUnit.Point)
         Dim sizef As SizeF = e.Graphics.MeasureString(txt.ToString, arialFont)
+        arialFont.Dispose()
 
         ' The header width only grows to fit the widest number and never shrinks back.
         If RowHeadersWidth < CInt(sizef.Width + 30) Then
