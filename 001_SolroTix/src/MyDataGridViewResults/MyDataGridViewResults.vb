@@ -33,9 +33,13 @@ Public Class MyDataGridViewResults
         If AutoFilter = True Then
             Select Case e.Column.CellType.Name
                 Case "DataGridViewTextBoxCell", "DataGridViewComboBoxCell", "DataGridViewLinkCell"
+                    Dim txtCtl As Control = Me.Controls("txtFilter" + e.Column.Name)
                     Me.Controls.RemoveByKey("txtFilter" + e.Column.Name)
+                    If txtCtl IsNot Nothing Then txtCtl.Dispose()
                 Case "DataGridViewCheckBoxCell"
+                    Dim chCtl As Control = Me.Controls("chFilter" + e.Column.Name)
                     Me.Controls.RemoveByKey("chFilter" + e.Column.Name)
+                    If chCtl IsNot Nothing Then chCtl.Dispose()
             End Select
         End If
     End Sub
