@@ -10,8 +10,8 @@ Public Class Profiler
         ' Forcing a collection here, but not at the end, means memoryUsed can be negative if a
         ' collection runs during the action.
         startMemory = GC.GetTotalMemory(True)
-        ' The stopwatch is never reset, so elapsed time accumulates across repeated runs.
-        stopwatch.Start()
+        ' The stopwatch is reset on each run, so elapsed time covers only the current action.
+        stopwatch.Restart()
     End Sub
 
     Public Sub StopProfiling(actionName As String)
