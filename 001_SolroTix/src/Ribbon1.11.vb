@@ -133,6 +133,7 @@ Partial Public Class Ribbon1
             ' usage.
             Call eCAAT_UpdateMostUsedFunctions("Join Files")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ExcelDisplayAndScreenupdationTrueStatus()
