@@ -136,6 +136,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
             Else
                 CheckVal = 0
+                EndProgressBar()
 
                 ' Date-based splits require at least one date field rather than any field.
                 If gCFDate.Count = 0 Then
