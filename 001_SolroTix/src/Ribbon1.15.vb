@@ -178,7 +178,7 @@ Partial Public Class Ribbon1
             ' Usage is only recorded after the dialog closes or on the CheckVal = 1 path.
             Call eCAAT_UpdateMostUsedFunctions("Consolidate")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Display and screen updating are restored even if the block above threw, but not after
         ' any of its Exit Sub paths.
@@ -216,11 +216,11 @@ Partial Public Class Ribbon1
     End Sub
     Private Sub Menu_OpenSampleData_Click(sender As Object, e As RibbonControlEventArgs) Handles Mnu_OpenSampleData.Click
 
-        ' If the sample is already open, its window is activated instead of opening it again. The
-        ' lookup assumes the window caption equals the workbook name.
+        ' If the sample is already open, its first window is activated instead of opening it
+        ' again.
         For Each wb As Workbook In Globals.ThisAddIn.Application.Workbooks
             If wb.Name = "eCAAT_Test_Data1.xlsx" Then
-                Globals.ThisAddIn.Application.Windows("eCAAT_Test_Data1.xlsx").Activate()
+                wb.Windows(1).Activate()
                 Exit Sub
             End If
         Next
