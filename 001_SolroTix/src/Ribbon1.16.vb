@@ -88,6 +88,7 @@ Partial Public Class Ribbon1
                 Exit Sub
             End Try
 
+            Try
             Using myConnection As SqlConnection = New SqlConnection(CRM_Connection_String)
                 myConnection.Open()
 
@@ -113,6 +114,11 @@ Partial Public Class Ribbon1
 
                 myConnection.Close()
             End Using
+            Catch ex As Exception
+                processThread.Close()
+                MessageBox.Show(ex.Message, "SelveTec", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End Try
             processThread.Close()
             'Open Feedback Form
             Dim f1 As New Frm_Customer_Feedback
