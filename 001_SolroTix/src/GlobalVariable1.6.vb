@@ -19,6 +19,7 @@ Partial Public Class GlobalVariable1
         End If
 
         setupConstr.Open()
+        Try
         CSql = "SELECT COUNT(*) FROM [" & tabname & "] " & gReActualcond & ""
         Dim CsetupCmd As New System.Data.OleDb.OleDbCommand(CSql, setupConstr)
         RsTdnodmnds = CsetupCmd.ExecuteReader
@@ -27,6 +28,10 @@ Partial Public Class GlobalVariable1
         End While
         RsTdnodmnds.Close()
         CsetupCmd.Cancel()
+        Catch
+            setupConstr.Close()
+            Throw
+        End Try
 
         Try
             SSelectSql = "SELECT (SUM(" & gReSecFld & ")) FROM [" & tabname & "] " & gReActualcond & " "
@@ -158,7 +163,7 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
                 End Try
                 Try
-                    Sql2N = Sql2N & " select " & gReFirstFld & ", 'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]' Or  " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
+                    Sql2N = Sql2N & " select " & gReFirstFld & ", 'Null' AS Range1 from [" & tabname & "] where (LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]' Or  " & gReFirstFld & " is null) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
                     If Not Sql6N = Nothing Then
                         Sql2N = Sql2N & " select " & gReFirstFld & ", 'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6N & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' Lower Bound
                     End If
@@ -286,7 +291,7 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
                 End Try
                 Try
-                    Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",   'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & gReFirstFld & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
+                    Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",   'Null' AS Range1 from [" & tabname & "] where (LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & gReFirstFld & " is null)  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
                     If Not Sql6NG = Nothing Then
                         Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",  'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6NG & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                     End If
@@ -426,7 +431,7 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
                 End Try
                 Try
-                    Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]' Or  " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
+                    Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'Null' AS Range1 from [" & tabname & "] where (LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]' Or  " & gReFirstFld & " is null) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
                     If Not Sql6 = Nothing Then
                         Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6 & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' Lower Bound
                     End If
@@ -566,7 +571,7 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
                 End Try
                 Try
-                    Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & gReFirstFld & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
+                    Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Null' AS Range1 from [" & tabname & "] where (LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & gReFirstFld & " is null)  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
                     If Not Sql6G = Nothing Then
                         Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6G & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                     End If
