@@ -16,13 +16,19 @@ Partial Public Class GlobalVariable1
         Dim strSQL As String
         Dim strSQL1 As String
         strSQL = "SELECT COUNT(*) FROM [" & tabname & "] " & gReActualcond & ""
+        Dim reader As OleDbDataReader
+        Try
         Dim cmd As OleDbCommand = New OleDbCommand(strSQL, cn)
-        Dim reader As OleDbDataReader = cmd.ExecuteReader()
+        reader = cmd.ExecuteReader()
         While reader.Read()
             tot = reader.Item(0)
         End While
         reader.Close()
         cmd.Cancel()
+        Catch
+            cn.Close()
+            Throw
+        End Try
         '**********Loking Sum Of SecondField Based On Condition*********************
         Try
             strSQL1 = "SELECT (SUM(" & gReSecFld & ")) FROM [" & tabname & "] " & gReActualcond & " "
@@ -139,7 +145,7 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
                 End Try
                 Try
-                    Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'Null' AS Range1 from [" + tabname + "] where LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]' Or  " + gReFirstFld + " is null " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]' Or  " + gReFirstFld + " is null) " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
                     If Union5 <> Nothing Then
                         Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union5 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
                     End If
@@ -261,7 +267,7 @@ Partial Public Class GlobalVariable1
 
                 End Try
                 Try
-                    Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Null' AS Range1 from [" + tabname + "] where LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]'  Or  " + gReFirstFld + " is null  " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]'  Or  " + gReFirstFld + " is null)  " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
                     If Union8 <> Nothing Then
                         Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union8 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
                     End If
@@ -374,7 +380,7 @@ Partial Public Class GlobalVariable1
 
                 End Try
                 Try
-                    Union1 = Union1 + " select " + gReFirstFld + ", 'Null' AS Range1 from [" + tabname + "] where LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]' Or  " + gReFirstFld + " is null " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union1 = Union1 + " select " + gReFirstFld + ", 'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]' Or  " + gReFirstFld + " is null) " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
                     If Union5 <> Nothing Then
                         Union1 = Union1 + " select " + gReFirstFld + ", 'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union5 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
                     End If
@@ -486,7 +492,7 @@ Partial Public Class GlobalVariable1
 
                 End Try
                 Try
-                    Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",   'Null' AS Range1 from [" + tabname + "] where LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]'  Or  " + gReFirstFld + " is null  " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",   'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]'  Or  " + gReFirstFld + " is null)  " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
                     If Union8 <> Nothing Then
                         Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",  'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union8 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
                     End If
