@@ -45,9 +45,9 @@ Partial Public Class GlobalVariable1
             If LCase(CelValue) = LCase("Lower Bound") Then
 
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < " & SqlNumber(gmin) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < " & SqlNumber(gmin) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                 End If
 
             ElseIf CelValue = "Upper Bound" Then
@@ -55,9 +55,9 @@ Partial Public Class GlobalVariable1
                 Dim UpBound As Integer = gUpperBound.Count - 1
 
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > " & SqlNumber(gmax) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > " & SqlNumber(gmax) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                 End If
 
             Else
@@ -283,7 +283,7 @@ Partial Public Class GlobalVariable1
                 End If
             ElseIf CelValue.Contains("Upper Bound") Then
                 Dim DCont
-                DCont = CelValue.Split(">=")
+                DCont = CelValue.Split(New String() {">="}, StringSplitOptions.None)
                 CelValue = DCont(1)
                 Dim UpBound As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
@@ -746,6 +746,7 @@ Partial Public Class GlobalVariable1
                 Con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & Outputfilepath & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             Con.Open()
+            Try
 
             For RowNumber = 2 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
                 For ColNumber = 1 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
@@ -761,9 +762,9 @@ Partial Public Class GlobalVariable1
                     If LCase(CelValue) = LCase("Lower Bound") Then
 
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < " & SqlNumber(gmin) & " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < " & SqlNumber(gmin) & " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -779,9 +780,9 @@ Partial Public Class GlobalVariable1
                         Dim UpBound As Integer = gUpperBound.Count - 1
 
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > " & SqlNumber(gmax) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > " & SqlNumber(gmax) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -822,6 +823,9 @@ Partial Public Class GlobalVariable1
                 End If
 
             Next
+            Finally
+                Con.Close()
+            End Try
 
             Dim newSheet
             newSheet = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Add(After:=Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Item(AVSheet))
@@ -870,6 +874,7 @@ Partial Public Class GlobalVariable1
             End If
 
             Con.Open()
+            Try
 
             For RowNumber = 2 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
                 For ColNumber = 1 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
@@ -955,6 +960,9 @@ Partial Public Class GlobalVariable1
                     End If
                 End If
             Next
+            Finally
+                Con.Close()
+            End Try
 
             Dim newSheet
             newSheet = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Add(After:=Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Item(AVSheet))
@@ -1003,6 +1011,7 @@ Partial Public Class GlobalVariable1
 
 
             Con.Open()
+            Try
 
             For RowNumber = 2 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
                 For ColNumber = 1 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
@@ -1056,6 +1065,9 @@ Partial Public Class GlobalVariable1
                 End If
 
             Next
+            Finally
+                Con.Close()
+            End Try
 
             Dim newSheet
             newSheet = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Add(After:=Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Item(AVSheet))
