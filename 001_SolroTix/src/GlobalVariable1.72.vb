@@ -30,12 +30,13 @@ Partial Public Class GlobalVariable1
             lsArr_NewGroupByFields = gReGroupBy.Split(",")
             For i = 0 To lsArr_NewGroupByFields.Count - 1
                 strText = Nothing
+                varcurrentValueGroupBy = Nothing
                 Dim str_To_Copy_Go_Back_Row = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.columns.count
                 Dim fldtitle = lsArr_NewGroupByFields(i).TrimEnd(" ")
                 For j = 1 To str_To_Copy_Go_Back_Row
                     ' Field names are matched only against row 1, with trailing spaces removed.
                     ' Under Option Compare Text the comparison ignores case.
-                    Dim look_for_the_Column_Num = Globals.ThisAddIn.Application.Cells(1, j).value.ToString 'val finding field name from 1st row on header only...
+                    Dim look_for_the_Column_Num = Convert.ToString(Globals.ThisAddIn.Application.Cells(1, j).value) 'val finding field name from 1st row on header only...
                     look_for_the_Column_Num = look_for_the_Column_Num.TrimEnd(" ")
                     If fldtitle.ToString = look_for_the_Column_Num.ToString Then
                         varcurrentValueGroupBy = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, j).value
@@ -64,7 +65,7 @@ Partial Public Class GlobalVariable1
                         strText = strText & lsArr_NewGroupByFields.GetValue(i).ToString & " = format('" & varcurrentValueGroupBy & "','mm/dd/yyyy'),"
                     End If
                 ElseIf isNumericField(lsArr_NewGroupByFields.GetValue(i).ToString) Then
-                    If varcurrentValueGroupBy = Nothing Then
+                    If varcurrentValueGroupBy Is Nothing Then
                         strText = strText & lsArr_NewGroupByFields.GetValue(i).ToString & " IS NULL"
                     Else
 
@@ -318,6 +319,7 @@ Outt:
         End If
 
         conn.Open()
+        Try
 
         Dim i As Integer
         ' Get the metadata for the table named in tabname
@@ -364,7 +366,9 @@ Outt:
             End If
 
         Next
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
         ' Brackets are dropped before matching and the first matching column wins. If no column
         ' matches, Nothing is returned.
         For j = 0 To tmp_s_colnames.Count - 1
