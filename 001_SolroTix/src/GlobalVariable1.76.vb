@@ -19,9 +19,11 @@ Partial Public Class GlobalVariable1
                 ' "Q1SalesNet". A name with none of these cleans to empty, and two names that
                 ' clean alike collide; either makes the rename throw and the loop stop.
                 Dim SheetNameTest As String = System.Text.RegularExpressions.Regex.Replace(sheetname, "[^A-Za-z0-9_]", "")
-                ' Each sheet is activated in turn, so the last sheet is active when the loop ends
-                ' and the index is added after it.
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(sheetname).Activate()
+                ' Each visible sheet is activated in turn, so the last visible sheet is active when
+                ' the loop ends and the index is added after it.
+                If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(sheetname).Visible = XlSheetVisibility.xlSheetVisible Then
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(sheetname).Activate()
+                End If
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(sheetname).Name = SheetNameTest
                 Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
             Next i
