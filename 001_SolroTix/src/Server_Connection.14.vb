@@ -210,7 +210,7 @@ Partial Public Class Server_Connection
 
                 End Try
                 Try
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]' Or  " & GlobalVariable1.gReFirstFld & " is null " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]' Or  " & GlobalVariable1.gReFirstFld & " is null) " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
 
                     If gColLBQry <> Nothing Then
                         gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
@@ -407,7 +407,7 @@ Partial Public Class Server_Connection
                 End Try
                 Try
 
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & GlobalVariable1.gReFirstFld & " is null  " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & GlobalVariable1.gReFirstFld & " is null)  " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
 
                     If gColLBQry <> Nothing Then
                         gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
@@ -590,7 +590,7 @@ Partial Public Class Server_Connection
 
                 End Try
                 Try
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]' Or  " & GlobalVariable1.gReFirstFld & " is null " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]' Or  " & GlobalVariable1.gReFirstFld & " is null) " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
 
 
                     If gColLBQry <> Nothing Then
@@ -778,7 +778,7 @@ Partial Public Class Server_Connection
 
                 End Try
                 Try
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",   'Null' AS Range1 from [" & Svr_gReTblNo & "] where LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & GlobalVariable1.gReFirstFld & " is null  " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",   'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & GlobalVariable1.gReFirstFld & " is null)  " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
                     If gColLBQry <> Nothing Then
                         gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",  'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
 
