@@ -36,6 +36,7 @@ Partial Public Class GlobalVariable1
             ConnectionCount = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         ConnectionCount.Open()
+        Try
         sCountQry = " SELECT COUNT(isnull(" & gReFirstFld & ")) FROM " & "[" & tabname & "]" & " " & gReActualcond & ""
 
         Dim cmdCount As OleDbCommand
@@ -63,7 +64,9 @@ Partial Public Class GlobalVariable1
         readerCount.Close()
         cmdSum.Cancel()
 
-        ConnectionCount.Close()
+        Finally
+            ConnectionCount.Close()
+        End Try
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
             sStrataQry = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from " & "[" & tabname & "]" & " where isnull(" & gReFirstFld & ") " & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all"
@@ -72,9 +75,9 @@ Partial Public Class GlobalVariable1
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            sStrataQry = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all"
+            sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all"
         Else
-            sStrataQry = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all "
+            sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all "
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
