@@ -92,6 +92,7 @@ Partial Public Class GlobalVariable1
             cmd1 = "Select distinct ([" + gReMinVal + "]) from [" + tabname + "] " & gReActualcond & " "
         End If
 
+        Try
         cmd = New OleDbCommand(cmd1, cn)
 
         dr = cmd.ExecuteReader()
@@ -105,6 +106,7 @@ Partial Public Class GlobalVariable1
                 arRaw.Add(dr(0))
             End If
         End While
+        dr.Close()
         Dim cmd2_str As String = Nothing
         For j As Integer = 0 To gRESelFld_ToDis.Count - 1
             cmd2_str += "[" + gRESelFld_ToDis.Item(j).ToString() + "],"
@@ -211,6 +213,10 @@ Partial Public Class GlobalVariable1
 
             cn.Close()
         Next
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            cn.Close()
+        End Try
 
         cDs.Tables.Clear()
         cDs.Tables.Add(dsFinal)
@@ -280,7 +286,7 @@ Partial Public Class GlobalVariable1
                 insertIndex = insertIndex + 1
             Else
             End If
-            j = k
+            j = k - 1
         Next
         cDs = myDataSet
         Return cDs
@@ -358,6 +364,9 @@ Partial Public Class GlobalVariable1
                     Else
 
                     End If
+                Else
+                    ValidateQry = False
+                    Return ds
                 End If
             End Try
             Try
