@@ -20,6 +20,7 @@ Partial Public Class GlobalVariable1
             conAccess = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         conAccess.Open()
+        Try
         Dim selectCountSQL As String = " SELECT COUNT(isnull(" & GlobalVariable1.gReFirstFld & ")) FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & ""
         Dim cmdAccess = New OleDbCommand(selectCountSQL, conAccess)
         Dim DrAccess As OleDbDataReader
@@ -43,7 +44,9 @@ Partial Public Class GlobalVariable1
         Loop
         DrAccessNew.Close()
         cmdAccess1.Cancel()
+        Finally
         conAccess.Close()
+        End Try
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
             Str1 = "SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Blanks' as range1 from [" & GlobalVariable1.tabname & "] where isnull(" & GlobalVariable1.gReFirstFld & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
@@ -52,9 +55,9 @@ Partial Public Class GlobalVariable1
         End If
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
-            Str1 = "SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
+            Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
         Else
-            Str1 = " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all "
+            Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all "
         End If
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
