@@ -117,6 +117,10 @@ Partial Public Class GlobalVariable1
             Exit Sub
         End Try
 
+        If String.IsNullOrEmpty(outputTallyPath) Then
+            Exit Sub
+        End If
+
         strDirec = outputTallyPath
 
         filename = strDirec & "\tallyhttp.log"
@@ -322,8 +326,13 @@ Partial Public Class GlobalVariable1
         End Try
 
 
+        Try
         cnn = New OleDbConnection(("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;"""))
         cnn.Open()
+        Catch ex3 As Exception
+            CheckVal = 1
+            GoTo Outside
+        End Try
 
         SelectSheetQuery = "select count(*) from [" & tabname & "]"
 
@@ -340,12 +349,14 @@ Partial Public Class GlobalVariable1
                 ' header plus 100 data rows gives 100.
                 gCFTotalRows = Reader(0).ToString
             End While
+            Reader.Close()
         Catch ex2 As Exception
             ' A missing sheet or file is recognised by the provider's message text. Any other
             ' failure only zeroes the count.
             If ex2.Message.Contains("Make sure the object exists and that you spell its name and the path name correctly") Then
                 CheckVal = 1
                 MessageBox.Show("Workbook Name and Filepath is incorrect.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                cnn.Close()
                 Return String.Empty
             Else
                 gCFTotalRows = 0
@@ -363,6 +374,7 @@ Partial Public Class GlobalVariable1
                 ColumnExistCommand.CommandType = CommandType.Text
                 Dim dataReader As OleDbDataReader
                 dataReader = ColumnExistCommand.ExecuteReader()
+                dataReader.Close()
             Catch ex1 As Exception
                 ErrorFields.Add("[" & gCFAllFields(i).ToString() & "]")
                 CheckVal = 1
