@@ -66,7 +66,7 @@ Partial Public Class GlobalVariable1
             ' Both columns go to the end of the table, so their index is the original column
             ' count. Columns.Add throws if cDs.Tables(0) already has a column with either name,
             ' and the outer Catch then ends the run.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
             ' Any exception (a DBNull cell, or a running total beyond Integer range in
@@ -234,7 +234,7 @@ Partial Public Class GlobalVariable1
                     ' The type is chosen by column name, and the first matching branch wins.
                     ' String.Contains is case-sensitive even under Option Compare Text. Names
                     ' matching neither branch get String columns.
-                    If asd.Contains("Percentage_") Or asd.Contains("Sum_") Or asd.Contains("CumulativePercentage") Or asd.Contains("Cumulative Percentage") Then
+                    If asd.Contains("Percentage_") Or asd.Contains("Sum_") Or asd.Contains("CumulativePercentage") Or asd.Contains("Cumulative Percentage") Or (Pareto_ChkFlag <> 1 And asd.Contains("CumulativeTotal")) Then
                         dt.Columns.Add(cDs.Tables(0).Columns(i).ColumnName, GetType(Decimal))
                         dt1.Columns.Add(cDs.Tables(0).Columns(i).ColumnName, GetType(Decimal))
                     ElseIf asd.Contains("Count_") Or asd.Contains("CumulativeTotal") Or asd.Contains("Cumulative Total") Then
@@ -279,26 +279,26 @@ Partial Public Class GlobalVariable1
                             dt.Columns(2).DataType = GetType(Decimal)
                             dt.Columns(3).DataType = GetType(Decimal)
 
-                            dt.Columns(4).DataType = GetType(Integer)
+                            dt.Columns(4).DataType = GetType(Decimal)
                             dt.Columns(5).DataType = GetType(Decimal)
                             dt1.Columns(0).DataType = GetType(Decimal)
                             dt1.Columns(1).DataType = GetType(Decimal)
                             dt1.Columns(2).DataType = GetType(Decimal)
                             dt1.Columns(3).DataType = GetType(Decimal)
 
-                            dt1.Columns(4).DataType = GetType(Integer)
+                            dt1.Columns(4).DataType = GetType(Decimal)
                             dt1.Columns(5).DataType = GetType(Decimal)
                         Else
                             dt.Columns(2).DataType = GetType(Decimal)
                             dt.Columns(3).DataType = GetType(Decimal)
                             dt.Columns(4).DataType = GetType(Decimal)
-                            dt.Columns(5).DataType = GetType(Integer)
+                            dt.Columns(5).DataType = GetType(Decimal)
                             dt.Columns(6).DataType = GetType(Decimal)
 
                             dt1.Columns(2).DataType = GetType(Decimal)
                             dt1.Columns(3).DataType = GetType(Decimal)
                             dt1.Columns(4).DataType = GetType(Decimal)
-                            dt1.Columns(5).DataType = GetType(Integer)
+                            dt1.Columns(5).DataType = GetType(Decimal)
                             dt1.Columns(6).DataType = GetType(Decimal)
                         End If
                     ElseIf Pareto_ChkFlag = 3 Then
