@@ -66,7 +66,7 @@ Partial Public Class GlobalVariable1
             ' Both columns are appended after every loaded column, which the fixed indexes below
             ' rely on. Running this on a table that already has these names throws, and the outer
             ' handler ends the run.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Int32))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Int32), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
             Dim dt As System.Data.DataTable
@@ -223,7 +223,7 @@ Partial Public Class GlobalVariable1
                     ' Contains is an ordinal, case-sensitive test even under Option Compare Text.
                     ' Percentage and sum names are tested first, so a name holding both "Sum_" and
                     ' "Count_" becomes Decimal. Every other column is added as String.
-                    If Col_Str.Contains("Percentage_") Or Col_Str.Contains("Sum_") Or Col_Str.Contains("CumulativePercentage") Or Col_Str.Contains("Cumulative Percentage") Then
+                    If Col_Str.Contains("Percentage_") Or Col_Str.Contains("Sum_") Or Col_Str.Contains("CumulativePercentage") Or Col_Str.Contains("Cumulative Percentage") Or (Pareto_ChkFlag <> 1 And Col_Str.Contains("CumulativeTotal")) Then
                         dt.Columns.Add(cDs.Tables(0).Columns(c).ColumnName, GetType(Decimal))
                         dt1.Columns.Add(cDs.Tables(0).Columns(c).ColumnName, GetType(Decimal))
                         dt2.Columns.Add(cDs.Tables(0).Columns(c).ColumnName, GetType(Decimal))
@@ -281,39 +281,39 @@ Partial Public Class GlobalVariable1
                             dt.Columns(1).DataType = GetType(Decimal)
                             dt.Columns(2).DataType = GetType(Decimal)
                             dt.Columns(3).DataType = GetType(Decimal)
-                            dt.Columns(4).DataType = GetType(Int32)
+                            dt.Columns(4).DataType = GetType(Decimal)
                             dt.Columns(5).DataType = GetType(Decimal)
 
                             dt1.Columns(0).DataType = GetType(Decimal)
                             dt1.Columns(1).DataType = GetType(Decimal)
                             dt1.Columns(2).DataType = GetType(Decimal)
                             dt1.Columns(3).DataType = GetType(Decimal)
-                            dt1.Columns(4).DataType = GetType(Int32)
+                            dt1.Columns(4).DataType = GetType(Decimal)
                             dt1.Columns(5).DataType = GetType(Decimal)
 
                             dt2.Columns(0).DataType = GetType(Decimal)
                             dt2.Columns(1).DataType = GetType(Decimal)
                             dt2.Columns(2).DataType = GetType(Decimal)
                             dt2.Columns(3).DataType = GetType(Decimal)
-                            dt2.Columns(4).DataType = GetType(Int32)
+                            dt2.Columns(4).DataType = GetType(Decimal)
                             dt2.Columns(5).DataType = GetType(Decimal)
                         Else
                             dt.Columns(2).DataType = GetType(Decimal)
                             dt.Columns(3).DataType = GetType(Decimal)
                             dt.Columns(4).DataType = GetType(Decimal)
-                            dt.Columns(5).DataType = GetType(Int32)
+                            dt.Columns(5).DataType = GetType(Decimal)
                             dt.Columns(6).DataType = GetType(Decimal)
 
                             dt1.Columns(2).DataType = GetType(Decimal)
                             dt1.Columns(3).DataType = GetType(Decimal)
                             dt1.Columns(4).DataType = GetType(Decimal)
-                            dt1.Columns(5).DataType = GetType(Int32)
+                            dt1.Columns(5).DataType = GetType(Decimal)
                             dt1.Columns(6).DataType = GetType(Decimal)
 
                             dt2.Columns(2).DataType = GetType(Decimal)
                             dt2.Columns(3).DataType = GetType(Decimal)
                             dt2.Columns(4).DataType = GetType(Decimal)
-                            dt2.Columns(5).DataType = GetType(Int32)
+                            dt2.Columns(5).DataType = GetType(Decimal)
                             dt2.Columns(6).DataType = GetType(Decimal)
                         End If
                     ElseIf Pareto_ChkFlag = 3 Then
