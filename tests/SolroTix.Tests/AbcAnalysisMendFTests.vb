@@ -1,0 +1,35 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' ABC Analysis: the running total of a summed field (mends of GlobalVariable1.90 / .91, swept into GlobalVariable1.31).
+Partial Public Class Investigate3Tests
+
+    ''' <summary>A sum field with fractional amounts (100.4, 50.4, 20.4, 10.4), with or without an analysis field: the
+    ''' CumulativeTotal column of the three classes keeps the decimals (100.4, 150.8, 171.2, 181.6) instead of rounding
+    ''' at every step (100, 150, 170, 180).</summary>
+    <Theory>
+    <InlineData(Nothing)>
+    <InlineData("Party")>
+    Public Sub Mnu_ABCAnalysis_FractionalSumsKeepTheirRunningTotal(analysis As String)
+        Dim totals As New List(Of String)
+        Dim a = Run({New Object() {"Party", "Amount"}, New Object() {"Acme", 100.4}, New Object() {"Bolt", 50.4},
+                     New Object() {"Core", 20.4}, New Object() {"Dove", 10.4}},
+                    "Mnu_ABCAnalysis",
+                    Sub(f)
+                        If analysis IsNot Nothing Then Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), analysis)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Amount")
+                        Click(f, "Btn_OK")
+                    End Sub,
+                    Sub(f)
+                        For Each name In {"DataGridView1", "DataGridView2", "DataGridView3"}
+                            Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+                            Dim col = g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.HeaderText = "CumulativeTotal").Index
+                            totals.AddRange(g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                                Select(Function(r) Convert.ToDecimal(r.Cells(col).Value).ToString(Globalization.CultureInfo.InvariantCulture)))
+                        Next
+                        f.Close()
+                    End Sub)
+        Assert.True(totals.Count = 4, String.Join("|", a.Messages) & " / " & String.Join(",", totals))
+        Assert.Equal({"100.4", "150.8", "171.2", "181.6"}, totals)
+    End Sub
+End Class
