@@ -55,7 +55,7 @@ Partial Public Class GlobalVariable1
             ' branch expects. With flag 1 and no grouping that is three columns, putting the pair
             ' at 3 and 4. Each flag step and a group-by column each shift the pair one place
             ' right.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(System.Int32))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(System.Int32), GetType(System.Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(System.Decimal))
 
             Try
@@ -168,27 +168,27 @@ Partial Public Class GlobalVariable1
                         dt1_pareto.Columns(1).DataType = GetType(System.Decimal)
                         dt1_pareto.Columns(2).DataType = GetType(System.Decimal)
                         dt1_pareto.Columns(3).DataType = GetType(System.Decimal)
-                        dt1_pareto.Columns(4).DataType = GetType(System.Int32)
+                        dt1_pareto.Columns(4).DataType = GetType(System.Decimal)
                         dt1_pareto.Columns(5).DataType = GetType(System.Decimal)
 
                         dt2_pareto.Columns(0).DataType = GetType(System.Decimal)
                         dt2_pareto.Columns(1).DataType = GetType(System.Decimal)
                         dt2_pareto.Columns(2).DataType = GetType(System.Decimal)
                         dt2_pareto.Columns(3).DataType = GetType(System.Decimal)
-                        dt2_pareto.Columns(4).DataType = GetType(System.Int32)
+                        dt2_pareto.Columns(4).DataType = GetType(System.Decimal)
                         dt2_pareto.Columns(5).DataType = GetType(System.Decimal)
 
                     Else
                         dt1_pareto.Columns(2).DataType = GetType(System.Decimal)
                         dt1_pareto.Columns(3).DataType = GetType(System.Decimal)
                         dt1_pareto.Columns(4).DataType = GetType(System.Decimal)
-                        dt1_pareto.Columns(5).DataType = GetType(System.Int32)
+                        dt1_pareto.Columns(5).DataType = GetType(System.Decimal)
                         dt1_pareto.Columns(6).DataType = GetType(System.Decimal)
 
                         dt2_pareto.Columns(2).DataType = GetType(System.Decimal)
                         dt2_pareto.Columns(3).DataType = GetType(System.Decimal)
                         dt2_pareto.Columns(4).DataType = GetType(System.Decimal)
-                        dt2_pareto.Columns(5).DataType = GetType(System.Int32)
+                        dt2_pareto.Columns(5).DataType = GetType(System.Decimal)
                         dt2_pareto.Columns(6).DataType = GetType(System.Decimal)
                     End If
                 ElseIf Pareto_ChkFlag = 3 Then

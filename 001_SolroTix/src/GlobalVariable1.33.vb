@@ -63,7 +63,7 @@ Partial Public Class GlobalVariable1
             ' The two new columns are appended after the existing ones, so the loops below address
             ' them by position. Columns.Add throws if a column of that name already exists, so
             ' cDs.Tables(0) must not already carry these columns when this runs.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
             ' Any exception in the running-total loop ends it with a message. The later rows keep
@@ -203,40 +203,40 @@ Partial Public Class GlobalVariable1
                         dtABC.Columns(1).DataType = GetType(Decimal)
                         dtABC.Columns(2).DataType = GetType(Decimal)
                         dtABC.Columns(3).DataType = GetType(Decimal)
-                        dtABC.Columns(4).DataType = GetType(Integer)
+                        dtABC.Columns(4).DataType = GetType(Decimal)
                         dtABC.Columns(5).DataType = GetType(Decimal)
 
                         dtABCB.Columns(0).DataType = GetType(Decimal)
                         dtABCB.Columns(1).DataType = GetType(Decimal)
                         dtABCB.Columns(2).DataType = GetType(Decimal)
                         dtABCB.Columns(3).DataType = GetType(Decimal)
-                        dtABCB.Columns(4).DataType = GetType(Integer)
+                        dtABCB.Columns(4).DataType = GetType(Decimal)
                         dtABCB.Columns(5).DataType = GetType(Decimal)
 
                         dtABCC.Columns(0).DataType = GetType(Decimal)
                         dtABCC.Columns(1).DataType = GetType(Decimal)
                         dtABCC.Columns(2).DataType = GetType(Decimal)
                         dtABCC.Columns(3).DataType = GetType(Decimal)
-                        dtABCC.Columns(4).DataType = GetType(Integer)
+                        dtABCC.Columns(4).DataType = GetType(Decimal)
                         dtABCC.Columns(5).DataType = GetType(Decimal)
 
                     Else
                         dtABC.Columns(2).DataType = GetType(Decimal)
                         dtABC.Columns(3).DataType = GetType(Decimal)
                         dtABC.Columns(4).DataType = GetType(Decimal)
-                        dtABC.Columns(5).DataType = GetType(Integer)
+                        dtABC.Columns(5).DataType = GetType(Decimal)
                         dtABC.Columns(6).DataType = GetType(Decimal)
 
                         dtABCB.Columns(2).DataType = GetType(Decimal)
                         dtABCB.Columns(3).DataType = GetType(Decimal)
                         dtABCB.Columns(4).DataType = GetType(Decimal)
-                        dtABCB.Columns(5).DataType = GetType(Integer)
+                        dtABCB.Columns(5).DataType = GetType(Decimal)
                         dtABCB.Columns(6).DataType = GetType(Decimal)
 
                         dtABCC.Columns(2).DataType = GetType(Decimal)
                         dtABCC.Columns(3).DataType = GetType(Decimal)
                         dtABCC.Columns(4).DataType = GetType(Decimal)
-                        dtABCC.Columns(5).DataType = GetType(Integer)
+                        dtABCC.Columns(5).DataType = GetType(Decimal)
                         dtABCC.Columns(6).DataType = GetType(Decimal)
                     End If
                 ElseIf Pareto_ChkFlag = 3 Then
