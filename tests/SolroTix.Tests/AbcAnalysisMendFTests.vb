@@ -32,4 +32,32 @@ Partial Public Class Investigate3Tests
         Assert.True(totals.Count = 4, String.Join("|", a.Messages) & " / " & String.Join(",", totals))
         Assert.Equal({"100.4", "150.8", "171.2", "181.6"}, totals)
     End Sub
+
+    ''' <summary>Sum of Pri/Sec Fields (Qty times Price per Qty value: 100.4, 50.4, 20.4, 10.4): the running total
+    ''' keeps the decimals too (GlobalVariable1.33).</summary>
+    <Fact>
+    Public Sub Mnu_ABCAnalysis_TwoFieldsFractionalSumsKeepTheirRunningTotal()
+        Dim totals As New List(Of String)
+        Dim a = Run({New Object() {"Party", "Qty", "Price"}, New Object() {"Acme", 1, 100.4}, New Object() {"Bolt", 2, 25.2},
+                     New Object() {"Core", 3, 6.8}, New Object() {"Dove", 4, 2.6}},
+                    "Mnu_ABCAnalysis",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Party")
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Sum2Flds").Checked = True
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Qty")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecondaryField"), "Price")
+                        Click(f, "Btn_OK")
+                    End Sub,
+                    Sub(f)
+                        For Each name In {"DataGridView1", "DataGridView2", "DataGridView3"}
+                            Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+                            Dim col = g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.HeaderText = "CumulativeTotal").Index
+                            totals.AddRange(g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                                Select(Function(r) Convert.ToDecimal(r.Cells(col).Value).ToString(Globalization.CultureInfo.InvariantCulture)))
+                        Next
+                        f.Close()
+                    End Sub)
+        Assert.True(totals.Count = 4, String.Join("|", a.Messages) & " / " & String.Join(",", totals))
+        Assert.Equal({"100.4", "150.8", "171.2", "181.6"}, totals)
+    End Sub
 End Class

@@ -27,4 +27,25 @@ Partial Public Class Investigate3Tests
         Assert.True(totals.Count = 2, String.Join("|", a.Messages))
         Assert.Equal({"100.4,150.8", "171.2,181.6"}, totals)
     End Sub
+
+    ''' <summary>Sum of two fields (Qty times Price, fractional): the running total keeps the decimals too
+    ''' (GlobalVariable1.29).</summary>
+    <Fact>
+    Public Sub Mnu_ParetoAnalysis_TwoFieldsFractionalSumsKeepTheirRunningTotal()
+        Dim totals As New List(Of String)
+        Dim a = Run({New Object() {"Party", "Qty", "Price"}, New Object() {"Acme", 1, 100.4}, New Object() {"Bolt", 1, 50.4},
+                     New Object() {"Core", 1, 20.4}, New Object() {"Dove", 1, 10.4}},
+                    "Mnu_ParetoAnalysis", Ask("Party", "Qty", secondary:="Price"),
+                    Sub(f)
+                        For Each name In {"DataGridView1", "DataGridView2"}
+                            Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+                            Dim col = g.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.HeaderText = "CumulativeTotal").Index
+                            totals.Add(String.Join(",", g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                                Select(Function(r) Convert.ToDecimal(r.Cells(col).Value).ToString(Globalization.CultureInfo.InvariantCulture))))
+                        Next
+                        f.Close()
+                    End Sub)
+        Assert.True(totals.Count = 2, String.Join("|", a.Messages))
+        Assert.Equal({"100.4,150.8", "171.2,181.6"}, totals)
+    End Sub
 End Class
