@@ -36,7 +36,8 @@ Partial Public Class GlobalVariable1
                 cmd.Cancel()
                 aConnection.Close()
             Catch ex As Exception
-
+                aConnection.Close()
+                Throw
             End Try
 
             For j As Integer = 0 To LGroup.Count - 1
@@ -60,7 +61,8 @@ Partial Public Class GlobalVariable1
                 Dim DTGrpMVSQL As String
                 Dim DTGrpHasValueParam As Boolean = False
 
-                If LGroup.Item(j) = Nothing Then
+                Try
+                If LGroup.Item(j) Is Nothing Then
                     If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
                         DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                     Else
@@ -88,6 +90,10 @@ Partial Public Class GlobalVariable1
                 Loop
                 DTGrpReader.Close()
                 DTGrpCmd.Cancel()
+                Catch ex As Exception
+                    aConnection2.Close()
+                    Throw
+                End Try
 
                 'Delta calculations
 
@@ -95,7 +101,7 @@ Partial Public Class GlobalVariable1
                     Dim cmd1 As New OleDb.OleDbCommand
 
                     Dim selsql As String
-                    If LGroup.Item(j) = Nothing Then
+                    If LGroup.Item(j) Is Nothing Then
                         selsql = "SELECT DISTINCT fix(" & gReFirstFld & ") AS SEQ, fix(" & gReFirstFld & ")+1 AS SEQP INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] " & _
                                     "FROM [" & tabname & "] " & _
                                     "WHERE " & gReGroupBy & " is null " & _
@@ -104,13 +110,16 @@ Partial Public Class GlobalVariable1
                     Else
                         selsql = "SELECT DISTINCT fix(" & gReFirstFld & ") AS SEQ, fix(" & gReFirstFld & ")+1 AS SEQP INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] " & _
                                     "FROM [" & tabname & "] " & _
-                                    "WHERE " & gReGroupBy & " = '" & Replace(CStr(LGroup.Item(j)), "'", "''") & "' " & _
+                                    "WHERE " & gReGroupBy & If(DTGrpHasValueParam, " = ? ", " = '" & Replace(CStr(LGroup.Item(j)), "'", "''") & "' ") & _
                                     " And fix(" & gReFirstFld & ") is not null and fix(" & gReFirstFld & ") between Cdbl(" & Mnv & ") " & " and Cdbl(" & Mxv & ") " & _
                                     UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                     End If
 
 
                     cmd1 = New OleDb.OleDbCommand(selsql, aConnection2)
+                    If DTGrpHasValueParam Then
+                        cmd1.Parameters.AddWithValue("?", LGroup.Item(j))
+                    End If
 
 
                     cmd1.ExecuteNonQuery()
@@ -240,7 +249,7 @@ Partial Public Class GlobalVariable1
                         cn.Close()
                     End Using
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
             Next
@@ -270,6 +279,7 @@ Partial Public Class GlobalVariable1
             Dim Mnv As Long = 0
             Dim Mxv As Long = 0
             Dim sqlText As String
+            Try
             sqlText = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] "
             cmd = New OleDb.OleDbCommand(sqlText, aConnection)
             reader = cmd.ExecuteReader
@@ -282,6 +292,10 @@ Partial Public Class GlobalVariable1
             Loop
             reader.Close()
             cmd.Cancel()
+            Catch ex As Exception
+                aConnection.Close()
+                Throw
+            End Try
 
             Try
                 Dim cmd1 As New OleDb.OleDbCommand
@@ -410,7 +424,7 @@ Partial Public Class GlobalVariable1
 
                 End Using
             Catch ex As Exception
-
+                Throw
             End Try
         End If
 
