@@ -263,12 +263,13 @@ Partial Public Class GlobalVariable1
             conn1 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
          End If
          conn1.Open()
+         Dim reader1 As OleDbDataReader = Nothing
          Try
 
             Dim stExecute1 As String
             stExecute1 = "Select Distinct " + gReGroupBy + "  FROM [" + tabname + "] " + gReActualcond + " "
             Dim cmd1 As New OleDbCommand(stExecute1, conn1)
-            Dim reader1 As OleDbDataReader = cmd1.ExecuteReader()
+            reader1 = cmd1.ExecuteReader()
 
             While reader1.Read
                If reader1(0) Is DBNull.Value Then
@@ -283,7 +284,9 @@ Partial Public Class GlobalVariable1
 
 
          Catch ex As Exception
-
+            If reader1 IsNot Nothing Then reader1.Close()
+            conn1.Close()
+            Throw
          End Try
 
          For index As Integer = 0 To MyArray.Count - 1
@@ -299,7 +302,7 @@ Partial Public Class GlobalVariable1
             Dim recList2 As New ArrayList
 
             Dim stExecute As String
-            If MyArray(index) = Nothing Then
+            If MyArray(index) Is Nothing Then
                If (gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy)) Then
                   stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " is null " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))
                Else
@@ -316,11 +319,12 @@ Partial Public Class GlobalVariable1
             End If
             Dim cmd As New OleDbCommand(stExecute, conn)
             cmd.CommandType = CommandType.Text
-            If MyArray(index) <> Nothing Then
+            If MyArray(index) IsNot Nothing Then
                cmd.Parameters.AddWithValue("?", MyArray(index))
             End If
-            Dim reader As OleDbDataReader = cmd.ExecuteReader()
+            Dim reader As OleDbDataReader = Nothing
             Try
+               reader = cmd.ExecuteReader()
                ' : populate the recList with the numbers from the database
                While reader.Read
 
@@ -336,10 +340,10 @@ Partial Public Class GlobalVariable1
                cmd.Cancel()
                conn.Close()
             Catch ex As Exception
-               reader.Close()
+               If reader IsNot Nothing Then reader.Close()
                cmd.Cancel()
                conn.Close()
-
+               Throw
             End Try
 
             ' populate the default types
@@ -354,9 +358,9 @@ Partial Public Class GlobalVariable1
 
             Dim sorted As List(Of Integer) = WorkingDataValues.OrderBy(Function(c) c).ToList()
 
-            Dim maxPeriod As Integer = (sorted.Last - sorted.First) + gRePeriodType
+            Dim maxPeriod As Integer = (sorted.LastOrDefault - sorted.FirstOrDefault) + gRePeriodType
 
-            Dim MissingRange As List(Of Integer) = Enumerable.Range(sorted.First, maxPeriod).Except(sorted).ToList
+            Dim MissingRange As List(Of Integer) = Enumerable.Range(sorted.FirstOrDefault, maxPeriod).Except(sorted).ToList
 
             For j As Integer = 0 To MissingRange.Count - 1
 
@@ -398,8 +402,9 @@ Partial Public Class GlobalVariable1
 
          Dim cmd As New OleDbCommand(stExecute, conn)
          cmd.CommandType = CommandType.Text
-         Dim reader As OleDbDataReader = cmd.ExecuteReader()
+         Dim reader As OleDbDataReader = Nothing
          Try
+            reader = cmd.ExecuteReader()
             ' : populate the recList with the numbers from the database
             While reader.Read
 
@@ -415,10 +420,10 @@ Partial Public Class GlobalVariable1
             cmd.Cancel()
             conn.Close()
          Catch ex As Exception
-            reader.Close()
+            If reader IsNot Nothing Then reader.Close()
             cmd.Cancel()
             conn.Close()
-
+            Throw
          End Try
 
          ' populate the default types
