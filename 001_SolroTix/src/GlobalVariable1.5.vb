@@ -18,6 +18,7 @@ Partial Public Class GlobalVariable1
             con3 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         con3.Open()
+        Try
         ' IsNull yields True or False, never Null, so this Count covers every row that passes the
         ' condition and is the row total for the count percentages.
         str3 = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
@@ -48,7 +49,9 @@ Partial Public Class GlobalVariable1
         End While
         dr3.Close()
         cmd4.Cancel()
-        con3.Close()
+        Finally
+            con3.Close()
+        End Try
 
 
         Dim stratano As Integer
@@ -71,19 +74,19 @@ Partial Public Class GlobalVariable1
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
             ' The condition is lowercased, its first "where" becomes " and " so it can be appended to
             ' this WHERE, and the result is upper-cased.
-            str2d = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            str2d = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & "  Union all"
         Else
-            str2d = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            str2d = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & str & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & str & " " & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & "  Union all"
         Else
-            str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & str & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & str & " " & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & "  Union all"
         Else
-            str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
 
@@ -92,7 +95,7 @@ Partial Public Class GlobalVariable1
             ' counted in both.
             For i = 0 To gLowerBound.Count - 1
                 stratano = i + 1
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & stratano & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & stratano & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & " union all"
             Next
 
             ' Comparing a String with Nothing is also True for "", so an empty group-by counts as
@@ -101,9 +104,9 @@ Partial Public Class GlobalVariable1
                 ' ")t" closes the "( " that the outer query places after FROM. Characters 8-9 of
                 ' "Strata 3 >=..." give "3 " and Val gives 3, while Blanks, OutOfRange and the two
                 ' bound rows give 0 and sort first.
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & " )t GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
         If LCase(gReFirstFld) <> LCase(gReSecFld) Then
@@ -111,14 +114,14 @@ Partial Public Class GlobalVariable1
 
             For i = 0 To gLowerBound.Count - 1
                 stratano = i + 1
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & stratano & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  union all"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & stratano & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & "  union all"
             Next
 
 
             If gReGroupBy = Nothing Then
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and (", 1, 1)) & If(InStr(gReActualcond, "where") > 0, ")", "") & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
         Dim firstfield, secondfield As String
@@ -142,7 +145,7 @@ Partial Public Class GlobalVariable1
                     ' of 50 rows shows 25.
                     query = "SELECT t.range1 AS [Range], " & " COUNT(*) AS [Count_" & firstfield & "], " & " (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " '' AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
                 Else
-                    query = "SELECT t.range1 AS [Range], " & " COUNT(*) AS [Count_" & firstfield & "], " & " (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " ((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100)/" & total_secondfld & ")) AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
+                    query = "SELECT t.range1 AS [Range], " & " COUNT(*) AS [Count_" & firstfield & "], " & " (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " ((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100)/" & total_secondfld.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
                 End If
             ElseIf Stratify_CountStatus = "True" Then
                 If total_secondfld = 0 Or total_secondfld = "0.0" Then
@@ -154,7 +157,7 @@ Partial Public Class GlobalVariable1
                 If total_secondfld = 0 Or total_secondfld = "0.0" Then
                     query = "SELECT t.range1 AS [Range], " & " (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " '' AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
                 Else
-                    query = "SELECT t.range1 AS [Range], " & " (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " ((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100)/" & total_secondfld & ")) AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
+                    query = "SELECT t.range1 AS [Range], " & " (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " ((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100)/" & total_secondfld.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
                 End If
             End If
         Else
@@ -164,7 +167,7 @@ Partial Public Class GlobalVariable1
                 Else
                     ' The 100.00000 literal here plays the same role as the plain 100 used in the
                     ' ungrouped branches.
-                    query = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & firstfield & "], " & " (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " ((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100.00000)/" & total_secondfld & ")) AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
+                    query = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & firstfield & "], " & " (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " ((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100.00000)/" & total_secondfld.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
                 End If
             ElseIf Stratify_CountStatus = "True" Then
                 If total_secondfld = 0 Or total_secondfld = "0.0" Then
@@ -176,7 +179,7 @@ Partial Public Class GlobalVariable1
                 If total_secondfld = 0 Or total_secondfld = "0.0" Then
                     query = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " '' AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
                 Else
-                    query = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " ((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100.00000)/" & total_secondfld & ")) AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
+                    query = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", (((COUNT(" & gReFirstFld & ")*100)/" & total & ")) AS [PercentageOfCount_" & firstfield & "], " & " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & secondfield & "], " & " ((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100.00000)/" & total_secondfld.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOfSum_" & secondfield & "] " & " FROM " & " ( " & str2d
                 End If
             End If
         End If
