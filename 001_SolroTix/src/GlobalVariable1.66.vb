@@ -140,7 +140,7 @@ Partial Public Class GlobalVariable1
             gCFOrderFields.Clear()
             ' Header order comes from row 1. Blank header cells are skipped, so list positions can
             ' differ from sheet column numbers.
-            For k As Object = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+            For k As Object = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                 If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, k).value IsNot Nothing Then
                     Dim sOR_FieldName As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, k).value
                     ' ACE reports dots in column names as "#", and this keeps the names comparable
@@ -173,7 +173,12 @@ Partial Public Class GlobalVariable1
             End If
         End Try
         cn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
-        cn.Open()
+        Try
+            cn.Open()
+        Catch ex As Exception
+            CheckVal = 1
+            GoTo Finished
+        End Try
         Dim qr As String = "select count(*) from [" + tabname + "]"
         Dim cmd1 As New OleDbCommand(qr, cn)
         cmd1.CommandType = CommandType.Text
@@ -188,6 +193,7 @@ Partial Public Class GlobalVariable1
             ' other error leaves the row count at 0.
             If ex.Message.Contains("Make sure the object exists and that you spell its name and the path name correctly") Then
                 CheckVal = 1
+                cn.Close()
                 If Not Schedule_STatus Then
                     EndProgressBar()
                     MessageBox.Show("This function cannot be performed on a blank/unsaved worksheet. Please open a worksheet with relevant data to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
