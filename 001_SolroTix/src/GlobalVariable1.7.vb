@@ -80,6 +80,7 @@ Partial Public Class GlobalVariable1
         End If
 
         '*For Total Count
+        Try
         Dim countsql As String = "SELECT COUNT(isnull(" & gReFirstFld & ")) FROM [" & tabname & "] " & (gReActualcond) & ""
         Dim countcommand As OleDbCommand = New OleDbCommand(countsql, connection)
         Dim countdataderder As OleDbDataReader = countcommand.ExecuteReader
@@ -91,6 +92,10 @@ Partial Public Class GlobalVariable1
         End While
         countdataderder.Close()
         countcommand.Cancel()
+        Catch
+            connection.Close()
+            Throw
+        End Try
 
         ' Errors are swallowed, so sum stays 0 when the query fails, for example when gReSecFld is
         ' empty. sum keeps its fraction and is pasted as a divisor in the invariant culture.
@@ -129,7 +134,7 @@ Partial Public Class GlobalVariable1
         ' lower bound. Both lists need at least one element.
         If gReSecFld <> vbNullString Then
             '*For Lower Bound Values
-            unifiedstring = "SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "< CDate('" & gLowerBound(i) & "') union all  "
+            unifiedstring = "SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "< CDate('" & gLowerBound(i) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all  "
             '*For Between Values
 
 
@@ -142,15 +147,15 @@ Partial Public Class GlobalVariable1
             Next
 
             '*For Upper Bound Values
-            unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Upper Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "> CDate('" & gUpperBound(gUpperBound.Count - 1) & "') union all  "
+            unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Upper Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "> CDate('" & gUpperBound(gUpperBound.Count - 1) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all  "
 
-            ' The closing ")) t" in this Blanks select ends the "FROM ( " that strsql opens below,
+            ' The closing ") t" in this Blanks select ends the "FROM ( " that strsql opens below,
             ' so this text must stay last and strsql must be prefixed to it. The sort takes
             ' characters 8 and 9 of the label: "Strata 12 >=..." gives 12, while "Lower Bound",
             ' "Upper Bound" and "Blanks" give 0 and sort ahead of the strata.
             If gReGroupBy = vbNullString Then
-                unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks'  as Range1 from [" & tabname & "] where isnull(" & gReFirstFld & ")) t GROUP BY t.Range1  order by val(mid(t.range1,8,2))"
-            Else unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks'  as Range1 from [" & tabname & "] where isnull(" & gReFirstFld & ")) t GROUP BY " & gReGroupBy & " t.Range1  order by val(mid(t.range1,8,2))"
+                unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks'  as Range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & ") t GROUP BY t.Range1  order by val(mid(t.range1,8,2))"
+            Else unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks'  as Range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & ") t GROUP BY " & gReGroupBy & " t.Range1  order by val(mid(t.range1,8,2))"
 
             End If
 
@@ -246,7 +251,7 @@ Partial Public Class GlobalVariable1
 
             ' This branch has no amount column, so only the count and count-percentage columns are
             ' built.
-            unifiedstring = "SELECT " & gReGroupBy & " " & gReFirstFld & ", 'Lower Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "< CDate('" & gLowerBound(i) & "') union all  "
+            unifiedstring = "SELECT " & gReGroupBy & " " & gReFirstFld & ", 'Lower Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "< CDate('" & gLowerBound(i) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all  "
 
             For i = 0 To gLowerBound.Count - 1
 
@@ -254,11 +259,11 @@ Partial Public Class GlobalVariable1
 
 
             Next
-            unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & ",'Upper Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "> CDate('" & gUpperBound(gUpperBound.Count - 1) & "') union all  "
+            unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & ",'Upper Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "> CDate('" & gUpperBound(gUpperBound.Count - 1) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all  "
 
             If gReGroupBy = vbNullString Then
-                unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & ", 'Blanks'  as Range1 from [" & tabname & "] where isnull(" & gReFirstFld & ")) t GROUP BY t.Range1  order by val(mid(t.range1,8,2))"
-            Else unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & ",'Blanks'  as Range1 from [" & tabname & "] where isnull(" & gReFirstFld & ")) t GROUP BY " & gReGroupBy & " t.Range1  order by val(mid(t.range1,8,2))"
+                unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & ", 'Blanks'  as Range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & ") t GROUP BY t.Range1  order by val(mid(t.range1,8,2))"
+            Else unifiedstring = unifiedstring & "SELECT " & gReGroupBy & " " & gReFirstFld & ",'Blanks'  as Range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & ") t GROUP BY " & gReGroupBy & " t.Range1  order by val(mid(t.range1,8,2))"
 
             End If
 
