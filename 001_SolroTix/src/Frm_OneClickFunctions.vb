@@ -944,14 +944,14 @@ Final:
         Catch ex As Exception
             connection.Close()
             ' Any failure while reading the schema is reported as a read-only file. OK saves a
-            ' copy named from the text before the first dot of the file name. For example,
-            ' C:\Work\Q1.Sales.xlsx becomes C:\Work\Q1_Copy.XLSX. Loading then goes on against the
-            ' original path.
+            ' copy named from the text before the first dot of the file name, with the file's own
+            ' extension, as SaveCopyAs keeps the format. For example, C:\Work\Q1.Sales.xlsm becomes
+            ' C:\Work\Q1_Copy.xlsm. Loading then goes on against the original path.
             If (MessageBox.Show("Read Only Excel File ! You can not perform any eCAAT Functionality in this file. " + vbCr + vbLf + " If you want to perform any eCAAT Functions on this file, " + vbCr + vbLf + " Please create a Copy of the File. " + vbCr + vbLf + " Click OK to Create a Copy of this file. ", "eCAAT", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK) Then
                 Dim sourcePath() As String = {System.IO.Path.Combine(System.IO.Path.GetDirectoryName(s), System.IO.Path.GetFileName(s).Split(".")(0))}
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(sourcePath(0) + "_Copy.XLSX")
+                Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(sourcePath(0) + "_Copy" + If(System.IO.Path.GetExtension(s) = "", ".XLSX", System.IO.Path.GetExtension(s)))
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -1016,8 +1016,10 @@ Final:
         connection.Close()
         If Not ErrorCols.Count < 1 Then
             Dim fld_Err As New Frm_ErrorFields
+            ' The grid is made in virtual mode, where rows cannot be added and values are not kept.
+            fld_Err.DGV_Errorfld.VirtualMode = False
             For i As Integer = 0 To ErrorCols.Count - 1
-                fld_Err.DGV_Errorfld.Rows(i).Cells(0).Value = ErrorCols.Item(i).ToString
+                fld_Err.DGV_Errorfld.Rows.Add(ErrorCols.Item(i).ToString)
             Next
             fld_Err.ShowDialog()
         End If
