@@ -254,9 +254,9 @@ Public Class FrmsplitsheetbyGroup
                         End If
                     ElseIf SpFldType = "Number" Then
                         If myArray.Item(sheetCount) = "" Then
-                            x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & Field & " is null " & gReActualcond & " "
+                            x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & "[" & Field & "] is null " & gReActualcond & " "
                         Else
-                            x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & Field & "= " & NumericLiteral(myArray.Item(sheetCount)) & " " & gReActualcond & " "
+                            x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & "[" & Field & "]= " & NumericLiteral(myArray.Item(sheetCount)) & " " & gReActualcond & " "
                         End If
                     Else
                         Dim fillerValue = myArray.Item(sheetCount)
@@ -486,10 +486,10 @@ Public Class FrmsplitsheetbyGroup
                             End If
                         ElseIf SpFldType = "Number" Then
                             If myArray.Item(sheetCount) = "" Then
-                                x = "Select * from [" & strTableName & "] where IsNull(" & field & ") " & gReActualcond & " "
+                                x = "Select * from [" & strTableName & "] where IsNull([" & field & "]) " & gReActualcond & " "
                             Else
 
-                                x = "Select * from [" & strTableName & "] where " & field & "= " & NumericLiteral(myArray.Item(sheetCount)) & " " & gReActualcond & " "
+                                x = "Select * from [" & strTableName & "] where [" & field & "]= " & NumericLiteral(myArray.Item(sheetCount)) & " " & gReActualcond & " "
                             End If
                         Else
                             Dim fillerValue = myArray.Item(sheetCount)
@@ -1175,10 +1175,10 @@ Public Class FrmsplitsheetbyGroup
                                 End If
                             ElseIf SpFldType = "Number" Then
                                 If myArray.Item(sheetCount) = "" Then
-                                    x = "Select * from [" & strTableName & "] where IsNull(" & field & ") " & gReActualcond & " "
+                                    x = "Select * from [" & strTableName & "] where IsNull([" & field & "]) " & gReActualcond & " "
                                 Else
 
-                                    x = "Select * from [" & strTableName & "] where " & field & "= " & NumericLiteral(myArray.Item(sheetCount)) & " " & gReActualcond & " "
+                                    x = "Select * from [" & strTableName & "] where [" & field & "]= " & NumericLiteral(myArray.Item(sheetCount)) & " " & gReActualcond & " "
                                 End If
                             Else
                                 Dim fillerValue = myArray.Item(sheetCount)
