@@ -66,7 +66,7 @@ Partial Public Class GlobalVariable1
             ' Both columns are appended after all query columns, which is why their positions
             ' depend on mode and selected fields. Adding them again to a table that already has
             ' them throws DuplicateNameException, and the outer Catch then ends the run.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
             ' The first row copies its own values and every later row adds the previous row's
@@ -216,7 +216,7 @@ Partial Public Class GlobalVariable1
                     Dim Fld_StrName As String = Nothing
                     Fld_StrName = cDs.Tables(0).Columns(dc).ColumnName
 
-                    If Fld_StrName.Contains("Percentage_") Or Fld_StrName.Contains("Sum_") Or Fld_StrName.Contains("CumulativePercentage") Or Fld_StrName.Contains("Cumulative Percentage") Then
+                    If Fld_StrName.Contains("Percentage_") Or Fld_StrName.Contains("Sum_") Or Fld_StrName.Contains("CumulativePercentage") Or Fld_StrName.Contains("Cumulative Percentage") Or (Pareto_ChkFlag <> 1 And Fld_StrName.Contains("CumulativeTotal")) Then
                         dt1.Columns.Add(cDs.Tables(0).Columns(dc).ColumnName, GetType(Decimal))
                         dt2.Columns.Add(cDs.Tables(0).Columns(dc).ColumnName, GetType(Decimal))
                         dt3.Columns.Add(cDs.Tables(0).Columns(dc).ColumnName, GetType(Decimal))
@@ -285,46 +285,46 @@ Partial Public Class GlobalVariable1
                             dt1.Columns(1).DataType = GetType(Decimal)
                             dt1.Columns(2).DataType = GetType(Decimal)
                             dt1.Columns(3).DataType = GetType(Decimal)
-                            dt1.Columns(4).DataType = GetType(Integer)
+                            dt1.Columns(4).DataType = GetType(Decimal)
                             dt1.Columns(5).DataType = GetType(Decimal)
                             dt2.Columns(0).DataType = GetType(Decimal)
                             dt2.Columns(1).DataType = GetType(Decimal)
                             dt2.Columns(2).DataType = GetType(Decimal)
                             dt2.Columns(3).DataType = GetType(Decimal)
-                            dt2.Columns(4).DataType = GetType(Integer)
+                            dt2.Columns(4).DataType = GetType(Decimal)
                             dt2.Columns(5).DataType = GetType(Decimal)
                             dt3.Columns(0).DataType = GetType(Decimal)
                             dt3.Columns(1).DataType = GetType(Decimal)
                             dt3.Columns(2).DataType = GetType(Decimal)
                             dt3.Columns(3).DataType = GetType(Decimal)
-                            dt3.Columns(4).DataType = GetType(Integer)
+                            dt3.Columns(4).DataType = GetType(Decimal)
                             dt3.Columns(5).DataType = GetType(Decimal)
                             dt4.Columns(0).DataType = GetType(Decimal)
                             dt4.Columns(1).DataType = GetType(Decimal)
                             dt4.Columns(2).DataType = GetType(Decimal)
                             dt4.Columns(3).DataType = GetType(Decimal)
-                            dt4.Columns(4).DataType = GetType(Integer)
+                            dt4.Columns(4).DataType = GetType(Decimal)
                             dt4.Columns(5).DataType = GetType(Decimal)
                         Else
                             dt1.Columns(2).DataType = GetType(Decimal)
                             dt1.Columns(3).DataType = GetType(Decimal)
                             dt1.Columns(4).DataType = GetType(Decimal)
-                            dt1.Columns(5).DataType = GetType(Integer)
+                            dt1.Columns(5).DataType = GetType(Decimal)
                             dt1.Columns(6).DataType = GetType(Decimal)
                             dt2.Columns(2).DataType = GetType(Decimal)
                             dt2.Columns(3).DataType = GetType(Decimal)
                             dt2.Columns(4).DataType = GetType(Decimal)
-                            dt2.Columns(5).DataType = GetType(Integer)
+                            dt2.Columns(5).DataType = GetType(Decimal)
                             dt2.Columns(6).DataType = GetType(Decimal)
                             dt3.Columns(2).DataType = GetType(Decimal)
                             dt3.Columns(3).DataType = GetType(Decimal)
                             dt3.Columns(4).DataType = GetType(Decimal)
-                            dt3.Columns(5).DataType = GetType(Integer)
+                            dt3.Columns(5).DataType = GetType(Decimal)
                             dt3.Columns(6).DataType = GetType(Decimal)
                             dt4.Columns(2).DataType = GetType(Decimal)
                             dt4.Columns(3).DataType = GetType(Decimal)
                             dt4.Columns(4).DataType = GetType(Decimal)
-                            dt4.Columns(5).DataType = GetType(Integer)
+                            dt4.Columns(5).DataType = GetType(Decimal)
                             dt4.Columns(6).DataType = GetType(Decimal)
                         End If
                     ElseIf Pareto_ChkFlag = 3 Then
