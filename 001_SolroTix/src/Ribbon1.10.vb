@@ -232,7 +232,7 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("Classify")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' After the Try, so the flag is reset on both the normal and the failed path.
         Sampling_Status = False
@@ -422,6 +422,7 @@ Partial Public Class Ribbon1
             Sampling_Status = True
             ' No CheckVal branch here: whenever any field exists, the dialog opens.
             If gCFAllFields.Count = 0 Then
+                EndProgressBar()
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Sampling_Status = False
                 Exit Sub
