@@ -107,7 +107,7 @@ Partial Public Class Ribbon1
             If Result1.Equals(DialogResult.Yes) Then
 
                 ActiveCellColumn = Globals.ThisAddIn.Application.ActiveCell.Column
-                TotRows = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                TotRows = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 ' Row 1 is treated as the header and never rewritten.
                 For RowCounter = 2 To TotRows
                     ActiveCellValue = Globals.ThisAddIn.Application.ActiveSheet.Cells(RowCounter, ActiveCellColumn).Value
