@@ -42,6 +42,7 @@ Partial Public Class Ribbon1
             ' A CheckVal of 1 skips the dialog. Any other value is reset to 0 before the dialog
             ' opens.
             If CheckVal = 1 Then
+                EndProgressBar()
             Else
                 CheckVal = 0
                 ' The progress display is closed before the modal dialog opens, so the two are
@@ -133,6 +134,7 @@ Partial Public Class Ribbon1
         Try
             Verify_WhetherFileSavedInOneDrive()
             If File_StoredInOneDrive = "Yes" Or Multiple_InstanceStatus = "Yes" Then
+                Chk_MultipleInstanceStatus = "True"
                 Return
             End If
         Catch ex As Exception
@@ -153,12 +155,14 @@ Partial Public Class Ribbon1
 
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Chk_MultipleInstanceStatus = "True"
                     Exit Sub
                 End If
 
                 ' A sheet with fields but no data rows is also rejected.
                 If gCFTotalRows = 0 Then
                     MessageBox.Show("No Rows available to perform thisfunction.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Chk_MultipleInstanceStatus = "True"
                     Exit Sub
                 End If
 
@@ -261,6 +265,8 @@ Partial Public Class Ribbon1
 
             If gCFAllFields.Count = 0 Then
                 MessageBox.Show("No Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                eCAAT_TS_SelectState = False
+                Chk_MultipleInstanceStatus = "True"
                 Exit Sub
             End If
 
