@@ -316,8 +316,8 @@ Partial Public Class Ribbon1
             Globals.ThisAddIn.Application.Selection.Merge()
             Globals.ThisAddIn.Application.Selection.Value = finalString
 
-            Globals.ThisAddIn.Application.ScreenUpdating = False
-            Globals.ThisAddIn.Application.DisplayAlerts = False
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
 
         End Try
@@ -345,8 +345,8 @@ Partial Public Class Ribbon1
             .MergeCells = True
         End With
 
-        Globals.ThisAddIn.Application.ScreenUpdating = False
-        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Globals.ThisAddIn.Application.DisplayAlerts = True
     End Sub
     Private Sub Mnu_ApplyBorder_Click(sender As Object, e As RibbonControlEventArgs)
 
