@@ -62,34 +62,34 @@ Partial Public Class GlobalVariable1
                 Dim DTGrpHasValueParam As Boolean = False
 
                 Try
-                If LGroup.Item(j) Is Nothing Then
-                    If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
-                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
+                    If LGroup.Item(j) Is Nothing Then
+                        If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
+                            DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
+                        Else
+                            DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
+                        End If
                     Else
-                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
+                        If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
+                            DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " = ? " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
+                            DTGrpHasValueParam = True
+                        Else
+                            DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " ='" & Replace(CStr(LGroup.Item(j)), "'", "''") & "' " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
+                        End If
                     End If
-                Else
-                    If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
-                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " = ? " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
-                        DTGrpHasValueParam = True
-                    Else
-                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " ='" & Replace(CStr(LGroup.Item(j)), "'", "''") & "' " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
+                    DTGrpCmd = New OleDb.OleDbCommand(DTGrpMVSQL, aConnection2)
+                    If DTGrpHasValueParam Then
+                        DTGrpCmd.Parameters.AddWithValue("?", LGroup.Item(j))
                     End If
-                End If
-                DTGrpCmd = New OleDb.OleDbCommand(DTGrpMVSQL, aConnection2)
-                If DTGrpHasValueParam Then
-                    DTGrpCmd.Parameters.AddWithValue("?", LGroup.Item(j))
-                End If
-                DTGrpReader = DTGrpCmd.ExecuteReader
-                Do While DTGrpReader.Read
-                    If DTGrpReader.Item(0) Is System.DBNull.Value And DTGrpReader.Item(1) Is System.DBNull.Value Then
-                    Else
-                        Mnv = CLng(Fix(CDbl(DTGrpReader.Item(0))))
-                        Mxv = CLng(Fix(CDbl(DTGrpReader.Item(1))))
-                    End If
-                Loop
-                DTGrpReader.Close()
-                DTGrpCmd.Cancel()
+                    DTGrpReader = DTGrpCmd.ExecuteReader
+                    Do While DTGrpReader.Read
+                        If DTGrpReader.Item(0) Is System.DBNull.Value And DTGrpReader.Item(1) Is System.DBNull.Value Then
+                        Else
+                            Mnv = CLng(Fix(CDbl(DTGrpReader.Item(0))))
+                            Mxv = CLng(Fix(CDbl(DTGrpReader.Item(1))))
+                        End If
+                    Loop
+                    DTGrpReader.Close()
+                    DTGrpCmd.Cancel()
                 Catch ex As Exception
                     aConnection2.Close()
                     Throw
@@ -280,18 +280,18 @@ Partial Public Class GlobalVariable1
             Dim Mxv As Long = 0
             Dim sqlText As String
             Try
-            sqlText = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] "
-            cmd = New OleDb.OleDbCommand(sqlText, aConnection)
-            reader = cmd.ExecuteReader
-            Do While reader.Read
-                If reader.Item(0) Is System.DBNull.Value And reader.Item(1) Is System.DBNull.Value Then
-                Else
-                    Mnv = CLng(Fix(CDbl(reader.Item(0))))
-                    Mxv = CLng(Fix(CDbl(reader.Item(1))))
-                End If
-            Loop
-            reader.Close()
-            cmd.Cancel()
+                sqlText = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] "
+                cmd = New OleDb.OleDbCommand(sqlText, aConnection)
+                reader = cmd.ExecuteReader
+                Do While reader.Read
+                    If reader.Item(0) Is System.DBNull.Value And reader.Item(1) Is System.DBNull.Value Then
+                    Else
+                        Mnv = CLng(Fix(CDbl(reader.Item(0))))
+                        Mxv = CLng(Fix(CDbl(reader.Item(1))))
+                    End If
+                Loop
+                reader.Close()
+                cmd.Cancel()
             Catch ex As Exception
                 aConnection.Close()
                 Throw

@@ -37,26 +37,26 @@ Partial Public Class GlobalVariable1
         Dim sql_str As String = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] " & gReActualcond & " "
 
         Try
-        sqlGC = New OleDbCommand(sql_str, Gapcon)
-        Gapreader = sqlGC.ExecuteReader()
+            sqlGC = New OleDbCommand(sql_str, Gapcon)
+            Gapreader = sqlGC.ExecuteReader()
 
-        While (Gapreader.Read = True)
-            '' proceed
-            If Gapreader(0) Is System.DBNull.Value And Gapreader(0) Is System.DBNull.Value Then
+            While (Gapreader.Read = True)
                 '' proceed
-                stdate = (System.DBNull.Value.ToString())
-                endt = (System.DBNull.Value.ToString())
-            Else
-                stdate = (Gapreader(0))
-                endt = (Gapreader(1))
+                If Gapreader(0) Is System.DBNull.Value And Gapreader(0) Is System.DBNull.Value Then
+                    '' proceed
+                    stdate = (System.DBNull.Value.ToString())
+                    endt = (System.DBNull.Value.ToString())
+                Else
+                    stdate = (Gapreader(0))
+                    endt = (Gapreader(1))
 
-                STDB = CDate(Gapreader(0))
-                EDB = CDate(Gapreader(1))
+                    STDB = CDate(Gapreader(0))
+                    EDB = CDate(Gapreader(1))
 
-            End If
-        End While
-        Gapreader.Close()
-        sqlGC.Cancel()
+                End If
+            End While
+            Gapreader.Close()
+            sqlGC.Cancel()
         Catch
             If Gapreader IsNot Nothing Then Gapreader.Close()
             Gapcon.Close()

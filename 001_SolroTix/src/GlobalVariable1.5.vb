@@ -19,36 +19,36 @@ Partial Public Class GlobalVariable1
         End If
         con3.Open()
         Try
-        ' IsNull yields True or False, never Null, so this Count covers every row that passes the
-        ' condition and is the row total for the count percentages.
-        str3 = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
-        Dim cmd3 As System.Data.OleDb.OleDbCommand = New OleDb.OleDbCommand(str3, con3)
-        Dim dr3 As OleDbDataReader = cmd3.ExecuteReader
-        While dr3.Read
-            ' A single aggregate row comes back, so the loop assigns once.
-            total = dr3(0)
+            ' IsNull yields True or False, never Null, so this Count covers every row that passes the
+            ' condition and is the row total for the count percentages.
+            str3 = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
+            Dim cmd3 As System.Data.OleDb.OleDbCommand = New OleDb.OleDbCommand(str3, con3)
+            Dim dr3 As OleDbDataReader = cmd3.ExecuteReader
+            While dr3.Read
+                ' A single aggregate row comes back, so the loop assigns once.
+                total = dr3(0)
 
 
-        End While
-        dr3.Close()
-        cmd3.Cancel()
-        ' This is the grand total of the field product; it is the divisor for every stratum's
-        ' percentage of the sum.
-        str2 = " SELECT SUM((" & gReFirstFld & ") * (" & gReSecFld & "))  FROM [" & tabname & "] " & gReActualcond & " "
-        Dim cmd4 As System.Data.OleDb.OleDbCommand = New OleDb.OleDbCommand(str2, con3)
+            End While
+            dr3.Close()
+            cmd3.Cancel()
+            ' This is the grand total of the field product; it is the divisor for every stratum's
+            ' percentage of the sum.
+            str2 = " SELECT SUM((" & gReFirstFld & ") * (" & gReSecFld & "))  FROM [" & tabname & "] " & gReActualcond & " "
+            Dim cmd4 As System.Data.OleDb.OleDbCommand = New OleDb.OleDbCommand(str2, con3)
 
-        dr3 = cmd4.ExecuteReader()
-        While dr3.Read
-            ' With no matching rows or only Null products, the Sum is Null, and a total of 0 makes
-            ' the percentage-of-sum column come out blank.
-            If dr3(0) Is DBNull.Value Then
-                total_secondfld = 0
-            Else
-                total_secondfld = dr3(0)
-            End If
-        End While
-        dr3.Close()
-        cmd4.Cancel()
+            dr3 = cmd4.ExecuteReader()
+            While dr3.Read
+                ' With no matching rows or only Null products, the Sum is Null, and a total of 0 makes
+                ' the percentage-of-sum column come out blank.
+                If dr3(0) Is DBNull.Value Then
+                    total_secondfld = 0
+                Else
+                    total_secondfld = dr3(0)
+                End If
+            End While
+            dr3.Close()
+            cmd4.Cancel()
         Finally
             con3.Close()
         End Try

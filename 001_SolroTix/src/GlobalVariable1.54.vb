@@ -197,43 +197,43 @@ Partial Public Class GlobalVariable1
 
         strConn.Open()
         Try
-        Dim Ads As New DataSet
+            Dim Ads As New DataSet
 
-        Dim readCmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
-        Dim dt As DataTable = New DataTable
-        dt.Rows.Clear()
-        dt.Columns.Clear()
+            Dim readCmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
+            Dim dt As DataTable = New DataTable
+            dt.Rows.Clear()
+            dt.Columns.Clear()
 
-        AppendMyFile = AppendMyFile & " Union All "
+            AppendMyFile = AppendMyFile & " Union All "
 
-        ' gReActualcond is added only after secondary tables, not after the primary one. Each part
-        ' ends in " Union All ", which is removed after the loop.
-        For countloop = 0 To AppendSecTblList.Count - 1
-            outPutName = Nothing
+            ' gReActualcond is added only after secondary tables, not after the primary one. Each part
+            ' ends in " Union All ", which is removed after the loop.
+            For countloop = 0 To AppendSecTblList.Count - 1
+                outPutName = Nothing
 
-            outPutName = AppendSecTblList.Item(countloop).ToString.TrimEnd("$")
-            AppendMyFile = AppendMyFile & "Select '" & outPutName & "' As WorksheetName," & gReSecFld & " FROM [" & AppendSecTblList.Item(countloop).ToString & "] " & gReActualcond & " Union All "
-        Next
-        ' Each TrimEnd strips every trailing copy of its character, so this chain removes the
-        ' final " Union All ". The second TrimEnd("l") finds nothing left to remove. Before that
-        ' suffix there is only "]" or gReActualcond plus spaces, and only spaces are trimmed from
-        ' it.
-        AppendMyFile = AppendMyFile.TrimEnd(" ")
-        AppendMyFile = AppendMyFile.TrimEnd("l")
-        AppendMyFile = AppendMyFile.TrimEnd("l")
-        AppendMyFile = AppendMyFile.TrimEnd("A")
-        AppendMyFile = AppendMyFile.TrimEnd(" ")
-        AppendMyFile = AppendMyFile.TrimEnd("n")
-        AppendMyFile = AppendMyFile.TrimEnd("o")
-        AppendMyFile = AppendMyFile.TrimEnd("i")
-        AppendMyFile = AppendMyFile.TrimEnd("n")
-        AppendMyFile = AppendMyFile.TrimEnd("U")
-        AppendMyFile = AppendMyFile.TrimEnd(" ")
-        readCmd = New OleDb.OleDbCommand(AppendMyFile, strConn)
-        Dim appnsubsum As New OleDb.OleDbDataAdapter(readCmd)
-        appnsubsum.Fill(dt)
-        readCmd.Cancel()
-        Ads.Tables.Add(dt)
+                outPutName = AppendSecTblList.Item(countloop).ToString.TrimEnd("$")
+                AppendMyFile = AppendMyFile & "Select '" & outPutName & "' As WorksheetName," & gReSecFld & " FROM [" & AppendSecTblList.Item(countloop).ToString & "] " & gReActualcond & " Union All "
+            Next
+            ' Each TrimEnd strips every trailing copy of its character, so this chain removes the
+            ' final " Union All ". The second TrimEnd("l") finds nothing left to remove. Before that
+            ' suffix there is only "]" or gReActualcond plus spaces, and only spaces are trimmed from
+            ' it.
+            AppendMyFile = AppendMyFile.TrimEnd(" ")
+            AppendMyFile = AppendMyFile.TrimEnd("l")
+            AppendMyFile = AppendMyFile.TrimEnd("l")
+            AppendMyFile = AppendMyFile.TrimEnd("A")
+            AppendMyFile = AppendMyFile.TrimEnd(" ")
+            AppendMyFile = AppendMyFile.TrimEnd("n")
+            AppendMyFile = AppendMyFile.TrimEnd("o")
+            AppendMyFile = AppendMyFile.TrimEnd("i")
+            AppendMyFile = AppendMyFile.TrimEnd("n")
+            AppendMyFile = AppendMyFile.TrimEnd("U")
+            AppendMyFile = AppendMyFile.TrimEnd(" ")
+            readCmd = New OleDb.OleDbCommand(AppendMyFile, strConn)
+            Dim appnsubsum As New OleDb.OleDbDataAdapter(readCmd)
+            appnsubsum.Fill(dt)
+            readCmd.Cancel()
+            Ads.Tables.Add(dt)
         Finally
             strConn.Close()
         End Try
@@ -260,28 +260,28 @@ Partial Public Class GlobalVariable1
         strConn.Open()
         Try
 
-        Dim readCmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
-        Dim dt As DataTable = New DataTable
-        dt.Rows.Clear()
-        dt.Columns.Clear()
-        readCmd = New OleDb.OleDbCommand(AppendMyFile, strConn)
-        Dim appnsubsum As New OleDb.OleDbDataAdapter(readCmd)
-        appnsubsum.Fill(dt)
-        readCmd.Cancel()
-        Ads.Tables.Add(dt)
-        For countloop = 0 To AppendSecTblList.Count - 1
-            AppendMyFile = "select " & gReSecFld & " FROM [" & AppendSecTblList.Item(countloop).ToString & "] " & gReActualcond & ""
-            Dim SCAdt As New DataTable
-            SCAdt.Rows.Clear()
-            SCAdt.Columns.Clear()
-            readCmd = New OleDbCommand(AppendMyFile, strConn)
-            appnsubsum = New OleDb.OleDbDataAdapter(readCmd)
-            appnsubsum.Fill(SCAdt)
+            Dim readCmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
+            Dim dt As DataTable = New DataTable
+            dt.Rows.Clear()
+            dt.Columns.Clear()
+            readCmd = New OleDb.OleDbCommand(AppendMyFile, strConn)
+            Dim appnsubsum As New OleDb.OleDbDataAdapter(readCmd)
+            appnsubsum.Fill(dt)
             readCmd.Cancel()
-            Ads.Tables.Add(SCAdt)
-        Next
-        ' Copy is taken before the connection closes. Table 0 is always the primary sheet.
-        cDs = Ads.Copy
+            Ads.Tables.Add(dt)
+            For countloop = 0 To AppendSecTblList.Count - 1
+                AppendMyFile = "select " & gReSecFld & " FROM [" & AppendSecTblList.Item(countloop).ToString & "] " & gReActualcond & ""
+                Dim SCAdt As New DataTable
+                SCAdt.Rows.Clear()
+                SCAdt.Columns.Clear()
+                readCmd = New OleDbCommand(AppendMyFile, strConn)
+                appnsubsum = New OleDb.OleDbDataAdapter(readCmd)
+                appnsubsum.Fill(SCAdt)
+                readCmd.Cancel()
+                Ads.Tables.Add(SCAdt)
+            Next
+            ' Copy is taken before the connection closes. Table 0 is always the primary sheet.
+            cDs = Ads.Copy
         Finally
             strConn.Close()
         End Try

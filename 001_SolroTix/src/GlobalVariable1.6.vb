@@ -20,14 +20,14 @@ Partial Public Class GlobalVariable1
 
         setupConstr.Open()
         Try
-        CSql = "SELECT COUNT(*) FROM [" & tabname & "] " & gReActualcond & ""
-        Dim CsetupCmd As New System.Data.OleDb.OleDbCommand(CSql, setupConstr)
-        RsTdnodmnds = CsetupCmd.ExecuteReader
-        While RsTdnodmnds.Read
-            NoofRecords = RsTdnodmnds.Item(0)
-        End While
-        RsTdnodmnds.Close()
-        CsetupCmd.Cancel()
+            CSql = "SELECT COUNT(*) FROM [" & tabname & "] " & gReActualcond & ""
+            Dim CsetupCmd As New System.Data.OleDb.OleDbCommand(CSql, setupConstr)
+            RsTdnodmnds = CsetupCmd.ExecuteReader
+            While RsTdnodmnds.Read
+                NoofRecords = RsTdnodmnds.Item(0)
+            End While
+            RsTdnodmnds.Close()
+            CsetupCmd.Cancel()
         Catch
             setupConstr.Close()
             Throw

@@ -151,21 +151,21 @@ Partial Public Class GlobalVariable1
         Dim objRs As ADODB.Recordset
         Dim objExcel As Object = CreateObject("Excel.Application")
         Try
-        objRs = New ADODB.Recordset
-        ' The keyset cursor is needed so RecordCount gives the row count used to size the array.
-        objRs.Open("Select * from " & tabname, strConnection, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
-        Dim ary(objRs.RecordCount - 1) As Double
-        For i = 0 To objRs.RecordCount - 1
-            ' A null cell makes CDbl throw.
-            ary(i) = CDbl(objRs.Fields(StrFld).Value)
-            objRs.MoveNext()
-        Next
-        Dim Q As Object = (objExcel.WorksheetFunction.Percentile(ary, k))
-        objRs.Close()
-        objRs = Nothing
-        objExcel.Quit()
-        objExcel = Nothing
-        Return Q
+            objRs = New ADODB.Recordset
+            ' The keyset cursor is needed so RecordCount gives the row count used to size the array.
+            objRs.Open("Select * from " & tabname, strConnection, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockReadOnly)
+            Dim ary(objRs.RecordCount - 1) As Double
+            For i = 0 To objRs.RecordCount - 1
+                ' A null cell makes CDbl throw.
+                ary(i) = CDbl(objRs.Fields(StrFld).Value)
+                objRs.MoveNext()
+            Next
+            Dim Q As Object = (objExcel.WorksheetFunction.Percentile(ary, k))
+            objRs.Close()
+            objRs = Nothing
+            objExcel.Quit()
+            objExcel = Nothing
+            Return Q
         Finally
             If objExcel IsNot Nothing Then objExcel.Quit()
         End Try

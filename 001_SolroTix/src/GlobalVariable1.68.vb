@@ -42,27 +42,27 @@ Partial Public Class GlobalVariable1
         oledbconn.Open()
         Try
 
-        Dim sql1 As String = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
-        Dim Comm1 As New OleDb.OleDbCommand(sql1, oledbconn)
-        READER = Comm1.ExecuteReader
-        While (READER.Read())
-            btsum1 = READER(0)
-        End While
-        READER.Close()
-        Comm1.Cancel()
+            Dim sql1 As String = " SELECT (Count(isnull(" & gReFirstFld & "))) FROM [" & tabname & "] " & gReActualcond & " "
+            Dim Comm1 As New OleDb.OleDbCommand(sql1, oledbconn)
+            READER = Comm1.ExecuteReader
+            While (READER.Read())
+                btsum1 = READER(0)
+            End While
+            READER.Close()
+            Comm1.Cancel()
 
-        Dim sql2 As String = " SELECT SUM(" & gReSecFld & ")  FROM [" & tabname & "] " & gReActualcond & " "
-        Dim Comm2 As New OleDb.OleDbCommand(sql2, oledbconn)
-        READER = Comm2.ExecuteReader
-        While (READER.Read())
-            If READER(0) Is Global.System.DBNull.Value Then
-                btsum = 0
-            Else
-                btsum = READER(0)
-            End If
-        End While
-        READER.Close()
-        Comm2.Cancel()
+            Dim sql2 As String = " SELECT SUM(" & gReSecFld & ")  FROM [" & tabname & "] " & gReActualcond & " "
+            Dim Comm2 As New OleDb.OleDbCommand(sql2, oledbconn)
+            READER = Comm2.ExecuteReader
+            While (READER.Read())
+                If READER(0) Is Global.System.DBNull.Value Then
+                    btsum = 0
+                Else
+                    btsum = READER(0)
+                End If
+            End While
+            READER.Close()
+            Comm2.Cancel()
 
         Finally
             If READER IsNot Nothing AndAlso Not READER.IsClosed Then READER.Close()

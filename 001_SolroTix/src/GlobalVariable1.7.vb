@@ -81,17 +81,17 @@ Partial Public Class GlobalVariable1
 
         '*For Total Count
         Try
-        Dim countsql As String = "SELECT COUNT(isnull(" & gReFirstFld & ")) FROM [" & tabname & "] " & (gReActualcond) & ""
-        Dim countcommand As OleDbCommand = New OleDbCommand(countsql, connection)
-        Dim countdataderder As OleDbDataReader = countcommand.ExecuteReader
+            Dim countsql As String = "SELECT COUNT(isnull(" & gReFirstFld & ")) FROM [" & tabname & "] " & (gReActualcond) & ""
+            Dim countcommand As OleDbCommand = New OleDbCommand(countsql, connection)
+            Dim countdataderder As OleDbDataReader = countcommand.ExecuteReader
 
-        ' The count query yields one row, so the last value read is the total.
-        While countdataderder.Read()
-            count = countdataderder.Item(0)
+            ' The count query yields one row, so the last value read is the total.
+            While countdataderder.Read()
+                count = countdataderder.Item(0)
 
-        End While
-        countdataderder.Close()
-        countcommand.Cancel()
+            End While
+            countdataderder.Close()
+            countcommand.Cancel()
         Catch
             connection.Close()
             Throw

@@ -18,13 +18,13 @@ Partial Public Class GlobalVariable1
         strSQL = "SELECT COUNT(*) FROM [" & tabname & "] " & gReActualcond & ""
         Dim reader As OleDbDataReader
         Try
-        Dim cmd As OleDbCommand = New OleDbCommand(strSQL, cn)
-        reader = cmd.ExecuteReader()
-        While reader.Read()
-            tot = reader.Item(0)
-        End While
-        reader.Close()
-        cmd.Cancel()
+            Dim cmd As OleDbCommand = New OleDbCommand(strSQL, cn)
+            reader = cmd.ExecuteReader()
+            While reader.Read()
+                tot = reader.Item(0)
+            End While
+            reader.Close()
+            cmd.Cancel()
         Catch
             cn.Close()
             Throw

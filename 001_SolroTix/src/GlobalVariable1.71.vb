@@ -748,81 +748,81 @@ Partial Public Class GlobalVariable1
             Con.Open()
             Try
 
-            For RowNumber = 2 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
-                For ColNumber = 1 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
-                    If Globals.ThisAddIn.Application.Cells(1, ColNumber).value = "Ext" Then
-                        ExtNumber = Globals.ThisAddIn.Application.Cells(RowNumber, ColNumber).value
-                        Exit For
-                    End If
-                Next
-                If ExtNumber = 0 Then
-
-                Else
-                    CelValue = Globals.ThisAddIn.Application.Cells(RowNumber, 1).value
-                    If LCase(CelValue) = LCase("Lower Bound") Then
-
-                        If gReGroupBy = Nothing Then
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < " & SqlNumber(gmin) & " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < " & SqlNumber(gmin) & " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                For RowNumber = 2 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    For ColNumber = 1 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
+                        If Globals.ThisAddIn.Application.Cells(1, ColNumber).value = "Ext" Then
+                            ExtNumber = Globals.ThisAddIn.Application.Cells(RowNumber, ColNumber).value
+                            Exit For
                         End If
-                        Dim Da As New OleDbDataAdapter(qrySQL, Con)
-                        Dim DS As New DataSet
-                        Da.Fill(DS, "MyTable")
-                        If IsNothing(grid) Then
-                            grid = DS.Tables(0)
-                        Else
-                            grid.Merge(DS.Tables(0))
-                        End If
-
-                    ElseIf CelValue = "Upper Bound" Then
-
-                        Dim UpBound As Integer = gUpperBound.Count - 1
-
-                        If gReGroupBy = Nothing Then
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > " & SqlNumber(gmax) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > " & SqlNumber(gmax) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        End If
-                        Dim Da As New OleDbDataAdapter(qrySQL, Con)
-                        Dim DS As New DataSet
-                        Da.Fill(DS, "MyTable")
-                        If IsNothing(grid) Then
-                            grid = DS.Tables(0)
-                        Else
-                            grid.Merge(DS.Tables(0))
-                        End If
+                    Next
+                    If ExtNumber = 0 Then
 
                     Else
+                        CelValue = Globals.ThisAddIn.Application.Cells(RowNumber, 1).value
+                        If LCase(CelValue) = LCase("Lower Bound") Then
 
-                        CelValue = CelValue.Replace("=", Nothing)
-                        Dim char2 As String() = CelValue.Split(">")
-                        CelValue = char2(1)
+                            If gReGroupBy = Nothing Then
+                                qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < " & SqlNumber(gmin) & " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            Else
+                                qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < " & SqlNumber(gmin) & " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            End If
+                            Dim Da As New OleDbDataAdapter(qrySQL, Con)
+                            Dim DS As New DataSet
+                            Da.Fill(DS, "MyTable")
+                            If IsNothing(grid) Then
+                                grid = DS.Tables(0)
+                            Else
+                                grid.Merge(DS.Tables(0))
+                            End If
 
-                        char2 = CelValue.Split("t")
-                        num1 = char2(0)
-                        CelValue = char2(1)
+                        ElseIf CelValue = "Upper Bound" Then
 
-                        Dim char1 As String() = CelValue.Split("<")
-                        num2 = char1(1)
+                            Dim UpBound As Integer = gUpperBound.Count - 1
 
-                        If gReGroupBy = Nothing Then
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            If gReGroupBy = Nothing Then
+                                qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > " & SqlNumber(gmax) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            Else
+                                qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > " & SqlNumber(gmax) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            End If
+                            Dim Da As New OleDbDataAdapter(qrySQL, Con)
+                            Dim DS As New DataSet
+                            Da.Fill(DS, "MyTable")
+                            If IsNothing(grid) Then
+                                grid = DS.Tables(0)
+                            Else
+                                grid.Merge(DS.Tables(0))
+                            End If
+
                         Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        End If
-                        Dim Da As New OleDbDataAdapter(qrySQL, Con)
-                        Dim DS As New DataSet
-                        Da.Fill(DS, "MyTable")
-                        If IsNothing(grid) Then
-                            grid = DS.Tables(0)
-                        Else
-                            grid.Merge(DS.Tables(0))
+
+                            CelValue = CelValue.Replace("=", Nothing)
+                            Dim char2 As String() = CelValue.Split(">")
+                            CelValue = char2(1)
+
+                            char2 = CelValue.Split("t")
+                            num1 = char2(0)
+                            CelValue = char2(1)
+
+                            Dim char1 As String() = CelValue.Split("<")
+                            num2 = char1(1)
+
+                            If gReGroupBy = Nothing Then
+                                qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            Else
+                                qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            End If
+                            Dim Da As New OleDbDataAdapter(qrySQL, Con)
+                            Dim DS As New DataSet
+                            Da.Fill(DS, "MyTable")
+                            If IsNothing(grid) Then
+                                grid = DS.Tables(0)
+                            Else
+                                grid.Merge(DS.Tables(0))
+                            End If
                         End If
                     End If
-                End If
 
-            Next
+                Next
             Finally
                 Con.Close()
             End Try
@@ -876,90 +876,90 @@ Partial Public Class GlobalVariable1
             Con.Open()
             Try
 
-            For RowNumber = 2 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
-                For ColNumber = 1 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
-                    If Globals.ThisAddIn.Application.Cells(1, ColNumber).value = "Ext" Then
-                        ExtNumber = Globals.ThisAddIn.Application.Cells(RowNumber, ColNumber).value
-                        Exit For
+                For RowNumber = 2 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    For ColNumber = 1 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
+                        If Globals.ThisAddIn.Application.Cells(1, ColNumber).value = "Ext" Then
+                            ExtNumber = Globals.ThisAddIn.Application.Cells(RowNumber, ColNumber).value
+                            Exit For
+                        End If
+                    Next
+                    If ExtNumber = 0 Then
+
+                    Else
+                        CelValue = Globals.ThisAddIn.Application.Cells(RowNumber, 1).value
+                        If CelValue = "Lower Bound" Then
+
+                            If gReGroupBy = Nothing Then
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            Else
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "')" + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            End If
+                            Dim Da As New OleDbDataAdapter(qrySQL, Con)
+                            Dim DS As New DataSet
+                            Da.Fill(DS, "MyTable")
+                            If IsNothing(grid) Then
+                                grid = DS.Tables(0)
+                            Else
+                                grid.Merge(DS.Tables(0))
+                            End If
+                        ElseIf CelValue = "Upper Bound" Then
+
+                            Dim UpBound As Integer = gUpperBound.Count - 1
+                            If gReGroupBy = Nothing Then
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            Else
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            End If
+                            Dim Da As New OleDbDataAdapter(qrySQL, Con)
+                            Dim DS As New DataSet
+                            Da.Fill(DS, "MyTable")
+                            If IsNothing(grid) Then
+                                grid = DS.Tables(0)
+                            Else
+                                grid.Merge(DS.Tables(0))
+                            End If
+                        ElseIf CelValue = "Blanks" Then
+
+                            Dim Blank As Integer = gUpperBound.Count - 1
+                            If gReGroupBy = Nothing Then
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            Else
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            End If
+                            Dim Da As New OleDbDataAdapter(qrySQL, Con)
+                            Dim DS As New DataSet
+                            Da.Fill(DS, "MyTable")
+                            If IsNothing(grid) Then
+                                grid = DS.Tables(0)
+                            Else
+                                grid.Merge(DS.Tables(0))
+                            End If
+                        Else
+                            CelValue = CelValue.Replace("=", Nothing)
+                            Dim char2 As String() = CelValue.Split(">")
+                            CelValue = char2(1)
+                            char2 = CelValue.Split("-")
+                            num1 = char2(0)
+                            CelValue = char2(1)
+                            Dim char1 As String() = CelValue.Split("<")
+                            num2 = char1(1)
+
+                            If gReGroupBy = Nothing Then
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            Else
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "')" + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            End If
+                            Dim Da As New OleDbDataAdapter(qrySQL, Con)
+                            Dim DS As New DataSet
+                            Da.Fill(DS, "MyTable")
+                            If IsNothing(grid) Then
+                                grid = DS.Tables(0)
+                            Else
+                                grid.Merge(DS.Tables(0))
+                            End If
+                        End If
                     End If
                 Next
-                If ExtNumber = 0 Then
-
-                Else
-                    CelValue = Globals.ThisAddIn.Application.Cells(RowNumber, 1).value
-                    If CelValue = "Lower Bound" Then
-
-                        If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "')" + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        End If
-                        Dim Da As New OleDbDataAdapter(qrySQL, Con)
-                        Dim DS As New DataSet
-                        Da.Fill(DS, "MyTable")
-                        If IsNothing(grid) Then
-                            grid = DS.Tables(0)
-                        Else
-                            grid.Merge(DS.Tables(0))
-                        End If
-                    ElseIf CelValue = "Upper Bound" Then
-
-                        Dim UpBound As Integer = gUpperBound.Count - 1
-                        If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        End If
-                        Dim Da As New OleDbDataAdapter(qrySQL, Con)
-                        Dim DS As New DataSet
-                        Da.Fill(DS, "MyTable")
-                        If IsNothing(grid) Then
-                            grid = DS.Tables(0)
-                        Else
-                            grid.Merge(DS.Tables(0))
-                        End If
-                    ElseIf CelValue = "Blanks" Then
-
-                        Dim Blank As Integer = gUpperBound.Count - 1
-                        If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        End If
-                        Dim Da As New OleDbDataAdapter(qrySQL, Con)
-                        Dim DS As New DataSet
-                        Da.Fill(DS, "MyTable")
-                        If IsNothing(grid) Then
-                            grid = DS.Tables(0)
-                        Else
-                            grid.Merge(DS.Tables(0))
-                        End If
-                    Else
-                        CelValue = CelValue.Replace("=", Nothing)
-                        Dim char2 As String() = CelValue.Split(">")
-                        CelValue = char2(1)
-                        char2 = CelValue.Split("-")
-                        num1 = char2(0)
-                        CelValue = char2(1)
-                        Dim char1 As String() = CelValue.Split("<")
-                        num2 = char1(1)
-
-                        If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "')" + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
-                        End If
-                        Dim Da As New OleDbDataAdapter(qrySQL, Con)
-                        Dim DS As New DataSet
-                        Da.Fill(DS, "MyTable")
-                        If IsNothing(grid) Then
-                            grid = DS.Tables(0)
-                        Else
-                            grid.Merge(DS.Tables(0))
-                        End If
-                    End If
-                End If
-            Next
             Finally
                 Con.Close()
             End Try
@@ -1013,58 +1013,58 @@ Partial Public Class GlobalVariable1
             Con.Open()
             Try
 
-            For RowNumber = 2 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
-                For ColNumber = 1 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
-                    If Globals.ThisAddIn.Application.Cells(1, ColNumber).value = "Ext" Then
-                        ExtNumber = Globals.ThisAddIn.Application.Cells(RowNumber, ColNumber).value
-                        Exit For
-                    End If
-                Next
-                If ExtNumber = 0 Then
+                For RowNumber = 2 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    For ColNumber = 1 To Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
+                        If Globals.ThisAddIn.Application.Cells(1, ColNumber).value = "Ext" Then
+                            ExtNumber = Globals.ThisAddIn.Application.Cells(RowNumber, ColNumber).value
+                            Exit For
+                        End If
+                    Next
+                    If ExtNumber = 0 Then
 
-                Else
-                    CelValue = Globals.ThisAddIn.Application.Cells(RowNumber, 1).value
+                    Else
+                        CelValue = Globals.ThisAddIn.Application.Cells(RowNumber, 1).value
 #Disable Warning BC42016 ' Implicit conversion from 'Object' to 'String'.
-                    If CelValue = "Lower Bound" Then
+                        If CelValue = "Lower Bound" Then
 #Enable Warning BC42016 ' Implicit conversion from 'Object' to 'String'.
 
-                        If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " Is Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time())"
-                        Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " IS Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
-                        End If
-                        Dim Da As New OleDbDataAdapter(qrySQL, Con)
+                            If gReGroupBy = Nothing Then
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " Is Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time())"
+                            Else
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " IS Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
+                            End If
+                            Dim Da As New OleDbDataAdapter(qrySQL, Con)
 
-                        Dim DS As New DataSet
-                        Da.Fill(DS, "MyTable")
-                        If IsNothing(grid) Then
-                            grid = DS.Tables(0)
+                            Dim DS As New DataSet
+                            Da.Fill(DS, "MyTable")
+                            If IsNothing(grid) Then
+                                grid = DS.Tables(0)
+                            Else
+                                grid.Merge(DS.Tables(0))
+                            End If
                         Else
-                            grid.Merge(DS.Tables(0))
-                        End If
-                    Else
-                        Dim c0 As String = CelValue.Substring(CelValue.Length - 1)
-                        Dim FC0 = SqlText(LCase(c0))
-                        Dim FCU0 = SqlText(UCase(c0))
-                        If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
-                        Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
-                        End If
+                            Dim c0 As String = CelValue.Substring(CelValue.Length - 1)
+                            Dim FC0 = SqlText(LCase(c0))
+                            Dim FCU0 = SqlText(UCase(c0))
+                            If gReGroupBy = Nothing Then
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
+                            Else
+                                qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
+                            End If
 
-                        Dim Da As New OleDbDataAdapter(qrySQL, Con)
-                        Dim DS As New DataSet
-                        Da.Fill(DS, "MyTable")
-                        If IsNothing(grid) Then
-                            grid = DS.Tables(0)
-                        Else
-                            grid.Merge(DS.Tables(0))
-                        End If
+                            Dim Da As New OleDbDataAdapter(qrySQL, Con)
+                            Dim DS As New DataSet
+                            Da.Fill(DS, "MyTable")
+                            If IsNothing(grid) Then
+                                grid = DS.Tables(0)
+                            Else
+                                grid.Merge(DS.Tables(0))
+                            End If
 
+                        End If
                     End If
-                End If
 
-            Next
+                Next
             Finally
                 Con.Close()
             End Try

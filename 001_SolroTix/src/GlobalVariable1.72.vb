@@ -321,51 +321,51 @@ Outt:
         conn.Open()
         Try
 
-        Dim i As Integer
-        ' Get the metadata for the table named in tabname
-        Dim tbl As DataTable
-        ' The third restriction limits the column schema to the table named in tabname.
-        tbl = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tabname, Nothing})
-        Dim tblColumns As DataTable = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
+            Dim i As Integer
+            ' Get the metadata for the table named in tabname
+            Dim tbl As DataTable
+            ' The third restriction limits the column schema to the table named in tabname.
+            tbl = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tabname, Nothing})
+            Dim tblColumns As DataTable = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
 
-        Dim rowIndex As Integer
+            Dim rowIndex As Integer
 
 
-        For rowIndex = 0 To tblColumns.Rows.Count - 1
-            If tbl.Rows.Count > 0 AndAlso tbl.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
-                Dim strType As Object = tblColumns.Rows(rowIndex)("DATA_TYPE")
-                ' DATA_TYPE holds OLE DB type codes, sorted here into text, Number, Date and
-                ' Currency. The groups are tested in order, so a code listed in two groups takes
-                ' the earlier one.
-                Dim intMatch As Boolean = (strType = 130 OrElse strType = 201 OrElse strType = 129) OrElse strType = 202
-                If intMatch Then
-                    tmp_s_colnames.Add(tblColumns.Rows(rowIndex)("COLUMN_NAME").ToString)
-                    tmp_s_datatypes.Add("text")
-                Else
-                    intMatch = (strType = 3 OrElse strType = 4 OrElse strType = 2 OrElse strType = 14 OrElse strType = 5 OrElse strType = 131 OrElse strType = 16 OrElse strType = 21 OrElse strType = 19 OrElse strType = 18 OrElse strType = 17) OrElse strType = 20
+            For rowIndex = 0 To tblColumns.Rows.Count - 1
+                If tbl.Rows.Count > 0 AndAlso tbl.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+                    Dim strType As Object = tblColumns.Rows(rowIndex)("DATA_TYPE")
+                    ' DATA_TYPE holds OLE DB type codes, sorted here into text, Number, Date and
+                    ' Currency. The groups are tested in order, so a code listed in two groups takes
+                    ' the earlier one.
+                    Dim intMatch As Boolean = (strType = 130 OrElse strType = 201 OrElse strType = 129) OrElse strType = 202
                     If intMatch Then
                         tmp_s_colnames.Add(tblColumns.Rows(rowIndex)("COLUMN_NAME").ToString)
-                        tmp_s_datatypes.Add("Number")
+                        tmp_s_datatypes.Add("text")
                     Else
-                        intMatch = (strType = 7 OrElse strType = 133 OrElse strType = 135) OrElse strType = 131
+                        intMatch = (strType = 3 OrElse strType = 4 OrElse strType = 2 OrElse strType = 14 OrElse strType = 5 OrElse strType = 131 OrElse strType = 16 OrElse strType = 21 OrElse strType = 19 OrElse strType = 18 OrElse strType = 17) OrElse strType = 20
                         If intMatch Then
                             tmp_s_colnames.Add(tblColumns.Rows(rowIndex)("COLUMN_NAME").ToString)
-                            tmp_s_datatypes.Add("Date")
+                            tmp_s_datatypes.Add("Number")
                         Else
-                            intMatch = strType = 6
+                            intMatch = (strType = 7 OrElse strType = 133 OrElse strType = 135) OrElse strType = 131
                             If intMatch Then
                                 tmp_s_colnames.Add(tblColumns.Rows(rowIndex)("COLUMN_NAME").ToString)
-                                tmp_s_datatypes.Add("Currency")
+                                tmp_s_datatypes.Add("Date")
+                            Else
+                                intMatch = strType = 6
+                                If intMatch Then
+                                    tmp_s_colnames.Add(tblColumns.Rows(rowIndex)("COLUMN_NAME").ToString)
+                                    tmp_s_datatypes.Add("Currency")
+                                End If
                             End If
                         End If
                     End If
+
+
+
                 End If
 
-
-
-            End If
-
-        Next
+            Next
         Finally
             conn.Close()
         End Try

@@ -37,32 +37,32 @@ Partial Public Class GlobalVariable1
         End If
         ConnectionCount.Open()
         Try
-        sCountQry = " SELECT COUNT(isnull(" & gReFirstFld & ")) FROM " & "[" & tabname & "]" & " " & gReActualcond & ""
+            sCountQry = " SELECT COUNT(isnull(" & gReFirstFld & ")) FROM " & "[" & tabname & "]" & " " & gReActualcond & ""
 
-        Dim cmdCount As OleDbCommand
-        cmdCount = New OleDbCommand(sCountQry, ConnectionCount)
-        Dim readerCount As OleDbDataReader = cmdCount.ExecuteReader
-        While readerCount.Read()
-            lTotalCnt = CLng(readerCount(0))
-        End While
-        readerCount.Close()
-        cmdCount.Cancel()
+            Dim cmdCount As OleDbCommand
+            cmdCount = New OleDbCommand(sCountQry, ConnectionCount)
+            Dim readerCount As OleDbDataReader = cmdCount.ExecuteReader
+            While readerCount.Read()
+                lTotalCnt = CLng(readerCount(0))
+            End While
+            readerCount.Close()
+            cmdCount.Cancel()
 
-        sSumQry = " SELECT SUM(" & gReSecFld & ")  FROM " & "[" & tabname & "]" & " " & gReActualcond & ""
+            sSumQry = " SELECT SUM(" & gReSecFld & ")  FROM " & "[" & tabname & "]" & " " & gReActualcond & ""
 
-        Dim cmdSum As OleDbCommand
-        cmdSum = New OleDbCommand(sSumQry, ConnectionCount)
-        readerCount = cmdSum.ExecuteReader
-        While readerCount.Read()
-            If (readerCount(0) Is DBNull.Value) Then
-                lTotalSum = 0
-            Else
-                lTotalSum = CDbl(readerCount(0))
-            End If
+            Dim cmdSum As OleDbCommand
+            cmdSum = New OleDbCommand(sSumQry, ConnectionCount)
+            readerCount = cmdSum.ExecuteReader
+            While readerCount.Read()
+                If (readerCount(0) Is DBNull.Value) Then
+                    lTotalSum = 0
+                Else
+                    lTotalSum = CDbl(readerCount(0))
+                End If
 
-        End While
-        readerCount.Close()
-        cmdSum.Cancel()
+            End While
+            readerCount.Close()
+            cmdSum.Cancel()
 
         Finally
             ConnectionCount.Close()

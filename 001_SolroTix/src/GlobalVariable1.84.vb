@@ -93,126 +93,126 @@ Partial Public Class GlobalVariable1
         End If
 
         Try
-        cmd = New OleDbCommand(cmd1, cn)
+            cmd = New OleDbCommand(cmd1, cn)
 
-        dr = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader()
 
-        While (dr.Read())
-            If dr(0) Is DBNull.Value Then
-                ar.Add("''")
-                arRaw.Add(DBNull.Value)
-            Else
-                ar.Add(dr(0).ToString())
-                arRaw.Add(dr(0))
-            End If
-        End While
-        dr.Close()
-        Dim cmd2_str As String = Nothing
-        For j As Integer = 0 To gRESelFld_ToDis.Count - 1
-            cmd2_str += "[" + gRESelFld_ToDis.Item(j).ToString() + "],"
-        Next
-
-        cmd2_str = cmd2_str.TrimEnd(",")
-        If (cmd2_str.Contains(gReFirstFld)) Then
-        Else
-            cmd2_str += "," + gReFirstFld
-        End If
-        For x As Integer = 0 To ar.Count - 1
-            Dim x1 As Integer
-            Dim dsUnique1 As New DataSet()
-
-            Dim cmd2 As String = Nothing
-            Dim paramValue As Object = Nothing
-            If ar.Item(x).ToString.Trim = Nothing Or ar.Item(x).ToString = "''" Then
-                cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "] is null " + Replace(gReActualcond, "Where", "and") + " "
-            Else
-                If (gCFDate.Contains(gReMinVal)) Then
-                    cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where format([" + gReMinVal + "],'dd/mm/yyyy')=Format(?,'dd/mm/yyyy') " + Replace(gReActualcond, "Where", "and") + " "
-                    paramValue = ar.Item(x).ToString()
+            While (dr.Read())
+                If dr(0) Is DBNull.Value Then
+                    ar.Add("''")
+                    arRaw.Add(DBNull.Value)
                 Else
-                    If (gCFStr.Contains(gReMinVal)) Then
-                        cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "]=? " + Replace(gReActualcond, "Where", "and") + " "
-                        paramValue = ar.Item(x).ToString()
-                    Else
-                        cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "]=? " + Replace(gReActualcond, "Where", "and") + " "
-                        paramValue = arRaw.Item(x)
-                    End If
+                    ar.Add(dr(0).ToString())
+                    arRaw.Add(dr(0))
                 End If
-            End If
-
-            Dim selCmd As New OleDbCommand(cmd2, cn)
-            If paramValue IsNot Nothing Then
-                selCmd.Parameters.AddWithValue("?", paramValue)
-            End If
-            da = New OleDbDataAdapter(selCmd)
-            da.Fill(dsUnique1, "MyTable")
-
-            dsUnique1.Tables(0).Columns.Add("RunningTotal", GetType(Decimal))
-            Dim total As Integer = 0
-            Dim i1 As Integer = 0
-            Dim j1 As Integer = 0
-            Dim FrstFld As String
-
-            For i = 0 To dsUnique1.Tables(0).Columns.Count - 1
-                If (dsUnique1.Tables(0).Columns.Item(i).ColumnName = "RunningTotal") Then
-                    j1 = i
-                End If
+            End While
+            dr.Close()
+            Dim cmd2_str As String = Nothing
+            For j As Integer = 0 To gRESelFld_ToDis.Count - 1
+                cmd2_str += "[" + gRESelFld_ToDis.Item(j).ToString() + "],"
             Next
 
-            For i = 0 To dsUnique1.Tables(0).Columns.Count - 1
-                FrstFld = gReFirstFld
-                FrstFld = FrstFld.TrimStart("[")
-                FrstFld = FrstFld.TrimEnd("]")
-                If (FrstFld = dsUnique1.Tables(0).Columns.Item(i).ColumnName) Then
-                    Try
-                        If (dsUnique1.Tables(0).Rows(0).Item(i) Is DBNull.Value) Then
-                            dsUnique1.Tables(0).Rows(0).Item(j1) = 0
+            cmd2_str = cmd2_str.TrimEnd(",")
+            If (cmd2_str.Contains(gReFirstFld)) Then
+            Else
+                cmd2_str += "," + gReFirstFld
+            End If
+            For x As Integer = 0 To ar.Count - 1
+                Dim x1 As Integer
+                Dim dsUnique1 As New DataSet()
+
+                Dim cmd2 As String = Nothing
+                Dim paramValue As Object = Nothing
+                If ar.Item(x).ToString.Trim = Nothing Or ar.Item(x).ToString = "''" Then
+                    cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "] is null " + Replace(gReActualcond, "Where", "and") + " "
+                Else
+                    If (gCFDate.Contains(gReMinVal)) Then
+                        cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where format([" + gReMinVal + "],'dd/mm/yyyy')=Format(?,'dd/mm/yyyy') " + Replace(gReActualcond, "Where", "and") + " "
+                        paramValue = ar.Item(x).ToString()
+                    Else
+                        If (gCFStr.Contains(gReMinVal)) Then
+                            cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "]=? " + Replace(gReActualcond, "Where", "and") + " "
+                            paramValue = ar.Item(x).ToString()
                         Else
-                            dsUnique1.Tables(0).Rows(0).Item(j1) = dsUnique1.Tables(0).Rows(0).Item(i)
-
+                            cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "]=? " + Replace(gReActualcond, "Where", "and") + " "
+                            paramValue = arRaw.Item(x)
                         End If
+                    End If
+                End If
 
-                    Catch ex As Exception
+                Dim selCmd As New OleDbCommand(cmd2, cn)
+                If paramValue IsNot Nothing Then
+                    selCmd.Parameters.AddWithValue("?", paramValue)
+                End If
+                da = New OleDbDataAdapter(selCmd)
+                da.Fill(dsUnique1, "MyTable")
 
-                    End Try
+                dsUnique1.Tables(0).Columns.Add("RunningTotal", GetType(Decimal))
+                Dim total As Integer = 0
+                Dim i1 As Integer = 0
+                Dim j1 As Integer = 0
+                Dim FrstFld As String
 
-                    For k As Integer = 1 To dsUnique1.Tables(0).Rows.Count - 1
+                For i = 0 To dsUnique1.Tables(0).Columns.Count - 1
+                    If (dsUnique1.Tables(0).Columns.Item(i).ColumnName = "RunningTotal") Then
+                        j1 = i
+                    End If
+                Next
 
+                For i = 0 To dsUnique1.Tables(0).Columns.Count - 1
+                    FrstFld = gReFirstFld
+                    FrstFld = FrstFld.TrimStart("[")
+                    FrstFld = FrstFld.TrimEnd("]")
+                    If (FrstFld = dsUnique1.Tables(0).Columns.Item(i).ColumnName) Then
                         Try
-                            Dim xx As Decimal = 0
-                            Dim yy As Decimal = 0
-                            If (dsUnique1.Tables(0).Rows(k).Item(i) Is DBNull.Value) Then
-                                xx = 0
+                            If (dsUnique1.Tables(0).Rows(0).Item(i) Is DBNull.Value) Then
+                                dsUnique1.Tables(0).Rows(0).Item(j1) = 0
                             Else
-                                xx = Val(dsUnique1.Tables(0).Rows(k).Item(i))
-                            End If
+                                dsUnique1.Tables(0).Rows(0).Item(j1) = dsUnique1.Tables(0).Rows(0).Item(i)
 
-                            If (dsUnique1.Tables(0).Rows(k - 1).Item(j1) Is DBNull.Value) Then
-                                yy = 0
-                            Else
-                                yy = Val(dsUnique1.Tables(0).Rows(k - 1).Item(j1))
                             End If
-
-                            dsUnique1.Tables(0).Rows(k).Item(j1) = xx + yy
 
                         Catch ex As Exception
 
                         End Try
 
-                    Next
-                    Exit For
+                        For k As Integer = 1 To dsUnique1.Tables(0).Rows.Count - 1
 
+                            Try
+                                Dim xx As Decimal = 0
+                                Dim yy As Decimal = 0
+                                If (dsUnique1.Tables(0).Rows(k).Item(i) Is DBNull.Value) Then
+                                    xx = 0
+                                Else
+                                    xx = Val(dsUnique1.Tables(0).Rows(k).Item(i))
+                                End If
+
+                                If (dsUnique1.Tables(0).Rows(k - 1).Item(j1) Is DBNull.Value) Then
+                                    yy = 0
+                                Else
+                                    yy = Val(dsUnique1.Tables(0).Rows(k - 1).Item(j1))
+                                End If
+
+                                dsUnique1.Tables(0).Rows(k).Item(j1) = xx + yy
+
+                            Catch ex As Exception
+
+                            End Try
+
+                        Next
+                        Exit For
+
+                    End If
+                Next
+
+                If IsNothing(dsFinal) Then
+                    dsFinal = dsUnique1.Tables(0)
+                Else
+                    dsFinal.Merge(dsUnique1.Tables(0))
                 End If
+
+                cn.Close()
             Next
-
-            If IsNothing(dsFinal) Then
-                dsFinal = dsUnique1.Tables(0)
-            Else
-                dsFinal.Merge(dsUnique1.Tables(0))
-            End If
-
-            cn.Close()
-        Next
         Finally
             If dr IsNot Nothing Then dr.Close()
             cn.Close()

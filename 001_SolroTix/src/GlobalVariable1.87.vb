@@ -327,8 +327,8 @@ Partial Public Class GlobalVariable1
 
 
         Try
-        cnn = New OleDbConnection(("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;"""))
-        cnn.Open()
+            cnn = New OleDbConnection(("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;"""))
+            cnn.Open()
         Catch ex3 As Exception
             CheckVal = 1
             GoTo Outside

@@ -199,29 +199,29 @@ Partial Public Class GlobalVariable1
             'Result Page Desply
             Dim frm_ParetoAnalysisResult As New Temp_Frm_ParatoAnalysisResult
             Try
-            ' Rounding only affects the label text, for example "Pareto - 80% Value : 40000".
-            Pareto_Val = Math.Round(Pareto_Val, 2)
+                ' Rounding only affects the label text, for example "Pareto - 80% Value : 40000".
+                Pareto_Val = Math.Round(Pareto_Val, 2)
 
-            frm_ParetoAnalysisResult.Lbl_Parato1.Text = "Pareto - " & pareto_perc_str(0) & "% Value : " & CStr(Pareto_Val)
-            ' This rewrites the global, so later callers also see the second field in place of
-            ' "None".
-            If gReFirstFld = "None" Then : gReFirstFld = gReSecFld
-            Else : gReFirstFld = gReFirstFld : End If
-            gReSecFld = gReSecFld : frm_ParetoAnalysisResult.ChkFlag = Pareto_ChkFlag : frm_ParetoAnalysisResult.DisplayType = gRePeriodType
-            ' Both parts must convert to Integer; other text throws into the outer Catch before
-            ' export.
-            frm_ParetoAnalysisResult.Rule1 = CInt(pareto_perc_str(0)) : frm_ParetoAnalysisResult.Rule2 = CInt(pareto_perc_str(1))
-            frm_ParetoAnalysisResult.DataGridView1.DataSource = Nothing : frm_ParetoAnalysisResult.DataGridView2.DataSource = Nothing
-            frm_ParetoAnalysisResult.DataGridView1.DataSource = dt_1.DefaultView : frm_ParetoAnalysisResult.DataGridView2.DataSource = dt_2.DefaultView
-            'Rename Page Name.
-            CType(frm_ParetoAnalysisResult.TabControl1, TabControl).TabPages(0).Text = "Pareto - " & pareto_perc_str(0) : CType(frm_ParetoAnalysisResult.TabControl1, TabControl).TabPages(1).Text = "Pareto - " & pareto_perc_str(1)
-            ' The form is never shown. Load and export are called directly with Nothing arguments,
-            ' and the export must finish before Dispose on the next lines.
-            frm_ParetoAnalysisResult.Frm_ParatoAnalysisResult_Load(Nothing, Nothing)
-            frm_ParetoAnalysisResult.Btn_Export_Click(Nothing, Nothing)
-            frm_ParetoAnalysisResult.Hide()
-            frm_ParetoAnalysisResult.Dispose()
-            frm_ParetoAnalysisResult = Nothing
+                frm_ParetoAnalysisResult.Lbl_Parato1.Text = "Pareto - " & pareto_perc_str(0) & "% Value : " & CStr(Pareto_Val)
+                ' This rewrites the global, so later callers also see the second field in place of
+                ' "None".
+                If gReFirstFld = "None" Then : gReFirstFld = gReSecFld
+                Else : gReFirstFld = gReFirstFld : End If
+                gReSecFld = gReSecFld : frm_ParetoAnalysisResult.ChkFlag = Pareto_ChkFlag : frm_ParetoAnalysisResult.DisplayType = gRePeriodType
+                ' Both parts must convert to Integer; other text throws into the outer Catch before
+                ' export.
+                frm_ParetoAnalysisResult.Rule1 = CInt(pareto_perc_str(0)) : frm_ParetoAnalysisResult.Rule2 = CInt(pareto_perc_str(1))
+                frm_ParetoAnalysisResult.DataGridView1.DataSource = Nothing : frm_ParetoAnalysisResult.DataGridView2.DataSource = Nothing
+                frm_ParetoAnalysisResult.DataGridView1.DataSource = dt_1.DefaultView : frm_ParetoAnalysisResult.DataGridView2.DataSource = dt_2.DefaultView
+                'Rename Page Name.
+                CType(frm_ParetoAnalysisResult.TabControl1, TabControl).TabPages(0).Text = "Pareto - " & pareto_perc_str(0) : CType(frm_ParetoAnalysisResult.TabControl1, TabControl).TabPages(1).Text = "Pareto - " & pareto_perc_str(1)
+                ' The form is never shown. Load and export are called directly with Nothing arguments,
+                ' and the export must finish before Dispose on the next lines.
+                frm_ParetoAnalysisResult.Frm_ParatoAnalysisResult_Load(Nothing, Nothing)
+                frm_ParetoAnalysisResult.Btn_Export_Click(Nothing, Nothing)
+                frm_ParetoAnalysisResult.Hide()
+                frm_ParetoAnalysisResult.Dispose()
+                frm_ParetoAnalysisResult = Nothing
             Finally
                 If frm_ParetoAnalysisResult IsNot Nothing Then frm_ParetoAnalysisResult.Dispose()
             End Try

@@ -21,29 +21,29 @@ Partial Public Class GlobalVariable1
         End If
         conAccess.Open()
         Try
-        Dim selectCountSQL As String = " SELECT COUNT(isnull(" & GlobalVariable1.gReFirstFld & ")) FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & ""
-        Dim cmdAccess = New OleDbCommand(selectCountSQL, conAccess)
-        Dim DrAccess As OleDbDataReader
-        Dim DrAccessNew As OleDbDataReader
-        DrAccess = cmdAccess.ExecuteReader
-        Do While DrAccess.Read
-            A = DrAccess.Item(0)
-        Loop
-        DrAccess.Close()
-        cmdAccess.Cancel()
+            Dim selectCountSQL As String = " SELECT COUNT(isnull(" & GlobalVariable1.gReFirstFld & ")) FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & ""
+            Dim cmdAccess = New OleDbCommand(selectCountSQL, conAccess)
+            Dim DrAccess As OleDbDataReader
+            Dim DrAccessNew As OleDbDataReader
+            DrAccess = cmdAccess.ExecuteReader
+            Do While DrAccess.Read
+                A = DrAccess.Item(0)
+            Loop
+            DrAccess.Close()
+            cmdAccess.Cancel()
 
-        SQ1 = " SELECT SUM((" & GlobalVariable1.gReFirstFld & ") * (" & gReSecFld & "))  FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & ""
-        Dim cmdAccess1 = New OleDbCommand(SQ1, conAccess)
-        DrAccessNew = cmdAccess1.ExecuteReader
-        Do While DrAccessNew.Read
-            If DrAccessNew.Item(0) Is DBNull.Value = True Then
-                Sum = 0
-            Else
-                Sum = DrAccessNew.Item(0)
-            End If
-        Loop
-        DrAccessNew.Close()
-        cmdAccess1.Cancel()
+            SQ1 = " SELECT SUM((" & GlobalVariable1.gReFirstFld & ") * (" & gReSecFld & "))  FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & ""
+            Dim cmdAccess1 = New OleDbCommand(SQ1, conAccess)
+            DrAccessNew = cmdAccess1.ExecuteReader
+            Do While DrAccessNew.Read
+                If DrAccessNew.Item(0) Is DBNull.Value = True Then
+                    Sum = 0
+                Else
+                    Sum = DrAccessNew.Item(0)
+                End If
+            Loop
+            DrAccessNew.Close()
+            cmdAccess1.Cancel()
         Finally
         conAccess.Close()
         End Try

@@ -276,39 +276,39 @@ Partial Public Class GlobalVariable1
 
             Dim ABC As New Temp_Frm_ABCAnalysisResult()
             Try
-            ' The label shows the derived value, for example "ABC Analysis - 70% Value : 1400".
-            ABC.Lbl_Parato1.Text = "ABC Analysis" & " - " & Parts(0) & "% Value : " & ParetoPercentage
-            ' Option Compare Text makes this match "None" in any letter case.
-            If gReFirstFld = "None" Then
-                gReFirstFld = gReSecFld
-            Else
-                gReFirstFld = gReFirstFld
-            End If
-            gReSecFld = gReSecFld
-            ABC.ChkFlag = Pareto_ChkFlag
-            ABC.DisplayType = gRePeriodType
-            ' CInt rounds a fractional cut-off to a whole number and throws on non-numeric text.
-            ' The outer handler catches that and skips the export.
-            ABC.Rule1 = CInt(Parts(0))
-            ABC.Rule2 = CInt(Parts(1))
-            ABC.DataGridView1.DataSource = Nothing
-            ABC.DataGridView2.DataSource = Nothing
-            ABC.DataGridView3.DataSource = Nothing
-            ABC.DataGridView1.DataSource = ABC1Table.DefaultView
-            ABC.DataGridView2.DataSource = ABC2Table.DefaultView
-            ABC.DataGridView3.DataSource = ABC3Table.DefaultView
-            ABC.TabControl1.TabPages.Item(0).Text = "ABC-" & Parts(0)
-            ABC.TabControl1.TabPages.Item(1).Text = "ABC-" & Parts(1)
-            ABC.TabControl1.TabPages.Item(2).Text = "ABC-" & Parts(2)
-            ' The form is loaded and exported without being shown, then hidden and disposed. The
-            ' handlers are called with Nothing as sender and arguments, so they must not read
-            ' either.
-            With ABC
-                .Frm_ABCAnalysisResult_Load(Nothing, Nothing)
-                .Btn_Export_Click(Nothing, Nothing)
-                .Hide()
-                .Dispose()
-            End With
+                ' The label shows the derived value, for example "ABC Analysis - 70% Value : 1400".
+                ABC.Lbl_Parato1.Text = "ABC Analysis" & " - " & Parts(0) & "% Value : " & ParetoPercentage
+                ' Option Compare Text makes this match "None" in any letter case.
+                If gReFirstFld = "None" Then
+                    gReFirstFld = gReSecFld
+                Else
+                    gReFirstFld = gReFirstFld
+                End If
+                gReSecFld = gReSecFld
+                ABC.ChkFlag = Pareto_ChkFlag
+                ABC.DisplayType = gRePeriodType
+                ' CInt rounds a fractional cut-off to a whole number and throws on non-numeric text.
+                ' The outer handler catches that and skips the export.
+                ABC.Rule1 = CInt(Parts(0))
+                ABC.Rule2 = CInt(Parts(1))
+                ABC.DataGridView1.DataSource = Nothing
+                ABC.DataGridView2.DataSource = Nothing
+                ABC.DataGridView3.DataSource = Nothing
+                ABC.DataGridView1.DataSource = ABC1Table.DefaultView
+                ABC.DataGridView2.DataSource = ABC2Table.DefaultView
+                ABC.DataGridView3.DataSource = ABC3Table.DefaultView
+                ABC.TabControl1.TabPages.Item(0).Text = "ABC-" & Parts(0)
+                ABC.TabControl1.TabPages.Item(1).Text = "ABC-" & Parts(1)
+                ABC.TabControl1.TabPages.Item(2).Text = "ABC-" & Parts(2)
+                ' The form is loaded and exported without being shown, then hidden and disposed. The
+                ' handlers are called with Nothing as sender and arguments, so they must not read
+                ' either.
+                With ABC
+                    .Frm_ABCAnalysisResult_Load(Nothing, Nothing)
+                    .Btn_Export_Click(Nothing, Nothing)
+                    .Hide()
+                    .Dispose()
+                End With
             Finally
                 ABC.Dispose()
             End Try

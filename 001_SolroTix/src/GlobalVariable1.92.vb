@@ -441,9 +441,9 @@ Partial Public Class GlobalVariable1
             ' disposed.
             With frm
                 Try
-                .Temp_Frm_ABCDAnalysisResult_Load(Nothing, Nothing)
-                .Btn_Export_Click(Nothing, Nothing)
-                .Hide()
+                    .Temp_Frm_ABCDAnalysisResult_Load(Nothing, Nothing)
+                    .Btn_Export_Click(Nothing, Nothing)
+                    .Hide()
                 Finally
                     .Dispose()
                 End Try

@@ -309,76 +309,76 @@ ByVal ResultWorkBookPath As String, ByVal ResultWorkbookOpenStatus As Boolean)
         Dim con1 As New OleDbConnection
         con1.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;"
         Try
-        con1.Open()
-        ' The insert and the lookup below format the date with the same pattern, so both refer
-        ' to the same day.
-        Dim d As Date = Date.Now.Date()
-        Inscmd = Nothing
-        ' The three Booleans are joined into the SQL text as True or False, which Access SQL
-        ' reads as Boolean literals, and Test_Type is always 1. The placeholders take GFName,
-        ' TemplateType, Template_Heading and, last, ResultWorkBookPath, in that order.
-        Inscmd = "Insert Into" & " " & "[TCT_Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values " & "(" & "?,?,?," & "'" & d.ToString("MM/dd/yyyy") & "',"
-        Inscmd = Inscmd & FileInfo & "," & Enterpriseinfo & "," & IndexSheet & ","
-        Inscmd = Inscmd & 1 & "," & "?," & ResultWorkbookOpenStatus & ")"
-        Using updatecmd As New OleDbCommand(Inscmd)
-            Using updateda As New OleDbDataAdapter
-                updatecmd.Connection = con1
-                updatecmd.Parameters.AddWithValue("?", If(GFName, ""))
-                updatecmd.Parameters.AddWithValue("?", If(TemplateType, ""))
-                updatecmd.Parameters.AddWithValue("?", If(Template_Heading, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ResultWorkBookPath, ""))
-                updatecmd.ExecuteNonQuery()
+            con1.Open()
+            ' The insert and the lookup below format the date with the same pattern, so both refer
+            ' to the same day.
+            Dim d As Date = Date.Now.Date()
+            Inscmd = Nothing
+            ' The three Booleans are joined into the SQL text as True or False, which Access SQL
+            ' reads as Boolean literals, and Test_Type is always 1. The placeholders take GFName,
+            ' TemplateType, Template_Heading and, last, ResultWorkBookPath, in that order.
+            Inscmd = "Insert Into" & " " & "[TCT_Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values " & "(" & "?,?,?," & "'" & d.ToString("MM/dd/yyyy") & "',"
+            Inscmd = Inscmd & FileInfo & "," & Enterpriseinfo & "," & IndexSheet & ","
+            Inscmd = Inscmd & 1 & "," & "?," & ResultWorkbookOpenStatus & ")"
+            Using updatecmd As New OleDbCommand(Inscmd)
+                Using updateda As New OleDbDataAdapter
+                    updatecmd.Connection = con1
+                    updatecmd.Parameters.AddWithValue("?", If(GFName, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(TemplateType, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(Template_Heading, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ResultWorkBookPath, ""))
+                    updatecmd.ExecuteNonQuery()
+                End Using
             End Using
-        End Using
 
-        Inscmd = Nothing
-        Dim ReadFlg As OleDbDataReader
-        ' Temp_ID is the largest ID stored for today's date. It points at the row just
-        ' inserted only while no other insert for the same date happens between these two
-        ' statements.
-        Inscmd = "Select max(Temp_ID) from [TCT_Template_Creation] where  [Performed_Date] = cdate('" & d.ToString("MM/dd/yyyy") & "') " & "  "
-        Dim updaCmdc As New OleDbCommand(Inscmd)
-        Try
-            updaCmdc.Connection = con1
-            ReadFlg = updaCmdc.ExecuteReader
-            ' An aggregate with no GROUP BY returns exactly one row, so this loop reads one
-            ' value.
-            While ReadFlg.Read()
-                Temp_ID = ReadFlg(0)
-            End While
-            ReadFlg.Close()
-        Finally
-            If (updaCmdc IsNot Nothing) Then
+            Inscmd = Nothing
+            Dim ReadFlg As OleDbDataReader
+            ' Temp_ID is the largest ID stored for today's date. It points at the row just
+            ' inserted only while no other insert for the same date happens between these two
+            ' statements.
+            Inscmd = "Select max(Temp_ID) from [TCT_Template_Creation] where  [Performed_Date] = cdate('" & d.ToString("MM/dd/yyyy") & "') " & "  "
+            Dim updaCmdc As New OleDbCommand(Inscmd)
+            Try
+                updaCmdc.Connection = con1
+                ReadFlg = updaCmdc.ExecuteReader
+                ' An aggregate with no GROUP BY returns exactly one row, so this loop reads one
+                ' value.
+                While ReadFlg.Read()
+                    Temp_ID = ReadFlg(0)
+                End While
+                ReadFlg.Close()
+            Finally
+                If (updaCmdc IsNot Nothing) Then
 
-                DirectCast(updaCmdc, IDisposable).Dispose()
+                    DirectCast(updaCmdc, IDisposable).Dispose()
 
-            End If
-        End Try
+                End If
+            End Try
 
-        Inscmd = Nothing
+            Inscmd = Nothing
 
-        ' TCT_Temp_ID is joined into the text as a number and ties this row to the template
-        ' header. The 11 placeholders map in order, so gReintFld goes to Cond, ALgRePeriodType
-        ' to CheckOptions, gReGroupBy to MonthWise, ALgReCondtoDisp to VchType, gReMaxVal to
-        ' StartDate and gReMinVal to EndDate.
-        Inscmd = "Insert into [TCAAT_MultiThread] ([Function_Name],[CompanyName],[Query_SOAP_Req],[Cond],[CheckOptions],[MonthWise],[IncrVal],[VchType],[Task_Date],[StartDate],[EndDate],[TCT_Temp_ID],[CompanyNumber]) Values (?,?,?,?,?,?,?,?,Now(),?,?," & Temp_ID & ",?)"
-        Using updatecmd As New OleDbCommand(Inscmd)
-            Using updateda As New OleDbDataAdapter
-                updatecmd.Connection = con1
-                updatecmd.Parameters.AddWithValue("?", If(GFName, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ALgReFirstFld, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ALgReSecFld, ""))
-                updatecmd.Parameters.AddWithValue("?", If(gReintFld, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ALgRePeriodType, ""))
-                updatecmd.Parameters.AddWithValue("?", If(gReGroupBy, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ALgReIncrVal, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ALgReCondtoDisp, ""))
-                updatecmd.Parameters.AddWithValue("?", If(gReMaxVal, ""))
-                updatecmd.Parameters.AddWithValue("?", If(gReMinVal, ""))
-                updatecmd.Parameters.AddWithValue("?", If(TCAAT_CompanyNumber, ""))
-                updatecmd.ExecuteNonQuery()
+            ' TCT_Temp_ID is joined into the text as a number and ties this row to the template
+            ' header. The 11 placeholders map in order, so gReintFld goes to Cond, ALgRePeriodType
+            ' to CheckOptions, gReGroupBy to MonthWise, ALgReCondtoDisp to VchType, gReMaxVal to
+            ' StartDate and gReMinVal to EndDate.
+            Inscmd = "Insert into [TCAAT_MultiThread] ([Function_Name],[CompanyName],[Query_SOAP_Req],[Cond],[CheckOptions],[MonthWise],[IncrVal],[VchType],[Task_Date],[StartDate],[EndDate],[TCT_Temp_ID],[CompanyNumber]) Values (?,?,?,?,?,?,?,?,Now(),?,?," & Temp_ID & ",?)"
+            Using updatecmd As New OleDbCommand(Inscmd)
+                Using updateda As New OleDbDataAdapter
+                    updatecmd.Connection = con1
+                    updatecmd.Parameters.AddWithValue("?", If(GFName, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ALgReFirstFld, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ALgReSecFld, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(gReintFld, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ALgRePeriodType, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(gReGroupBy, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ALgReIncrVal, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ALgReCondtoDisp, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(gReMaxVal, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(gReMinVal, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(TCAAT_CompanyNumber, ""))
+                    updatecmd.ExecuteNonQuery()
+                End Using
             End Using
-        End Using
 
         Finally
             con1.Close()

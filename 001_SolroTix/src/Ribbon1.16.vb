@@ -89,31 +89,31 @@ Partial Public Class Ribbon1
             End Try
 
             Try
-            Using myConnection As SqlConnection = New SqlConnection(CRM_Connection_String)
-                myConnection.Open()
+                Using myConnection As SqlConnection = New SqlConnection(CRM_Connection_String)
+                    myConnection.Open()
 
-                'Check in CRM
-                Str = "select SerialNoKey_MST_New_Logic.Cust_ID,SerialNoKey_MST_New_Logic.Reg_EmailID ,Customer_Mst .Cust_Name  from   SerialNoKey_MST_New_Logic Join Customer_Mst on SerialNoKey_MST_New_Logic.Cust_ID = Customer_Mst .Cust_Id  where SerialNoKey_MST_New_Logic.Generated_SerialNo = @SerialNo"
-                Using comm As New SqlCommand(Str, myConnection)
-                    ' AddWithValue cannot take Nothing, so a missing key is sent as an empty
-                    ' string and the parameter always carries a value.
-                    comm.Parameters.AddWithValue("@SerialNo", If(Feedback_serialkey, String.Empty))
-                    MyReader = comm.ExecuteReader()
-                    ' If several rows match, the last one read wins. If none match, all three
-                    ' fields stay Nothing and the feedback form still opens with them.
-                    Do While MyReader.Read()
-                        ' The reader indexes follow the select list order: 0 is Cust_ID, 1 is
-                        ' Reg_EmailID and 2 is Cust_Name. Reordering the columns in Str means
-                        ' changing these indexes too.
-                        CustomerID = MyReader(0).ToString
-                        CustomerName = MyReader(2).ToString
-                        Cust_RegEmailId = MyReader(1).ToString
-                    Loop
-                    MyReader.Close()
+                    'Check in CRM
+                    Str = "select SerialNoKey_MST_New_Logic.Cust_ID,SerialNoKey_MST_New_Logic.Reg_EmailID ,Customer_Mst .Cust_Name  from   SerialNoKey_MST_New_Logic Join Customer_Mst on SerialNoKey_MST_New_Logic.Cust_ID = Customer_Mst .Cust_Id  where SerialNoKey_MST_New_Logic.Generated_SerialNo = @SerialNo"
+                    Using comm As New SqlCommand(Str, myConnection)
+                        ' AddWithValue cannot take Nothing, so a missing key is sent as an empty
+                        ' string and the parameter always carries a value.
+                        comm.Parameters.AddWithValue("@SerialNo", If(Feedback_serialkey, String.Empty))
+                        MyReader = comm.ExecuteReader()
+                        ' If several rows match, the last one read wins. If none match, all three
+                        ' fields stay Nothing and the feedback form still opens with them.
+                        Do While MyReader.Read()
+                            ' The reader indexes follow the select list order: 0 is Cust_ID, 1 is
+                            ' Reg_EmailID and 2 is Cust_Name. Reordering the columns in Str means
+                            ' changing these indexes too.
+                            CustomerID = MyReader(0).ToString
+                            CustomerName = MyReader(2).ToString
+                            Cust_RegEmailId = MyReader(1).ToString
+                        Loop
+                        MyReader.Close()
+                    End Using
+
+                    myConnection.Close()
                 End Using
-
-                myConnection.Close()
-            End Using
             Catch ex As Exception
                 processThread.Close()
                 MessageBox.Show(ex.Message, "SelveTec", MessageBoxButtons.OK, MessageBoxIcon.Information)
