@@ -30,12 +30,13 @@ Partial Public Class GlobalVariable1
             lsArr_NewGroupByFields = gReGroupBy.Split(",")
             For i = 0 To lsArr_NewGroupByFields.Count - 1
                 strText = Nothing
+                varcurrentValueGroupBy = Nothing
                 Dim str_To_Copy_Go_Back_Row = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.columns.count
                 Dim fldtitle = lsArr_NewGroupByFields(i).TrimEnd(" ")
                 For j = 1 To str_To_Copy_Go_Back_Row
                     ' Field names are matched only against row 1, with trailing spaces removed.
                     ' Under Option Compare Text the comparison ignores case.
-                    Dim look_for_the_Column_Num = Globals.ThisAddIn.Application.Cells(1, j).value.ToString 'val finding field name from 1st row on header only...
+                    Dim look_for_the_Column_Num = Convert.ToString(Globals.ThisAddIn.Application.Cells(1, j).value) 'val finding field name from 1st row on header only...
                     look_for_the_Column_Num = look_for_the_Column_Num.TrimEnd(" ")
                     If fldtitle.ToString = look_for_the_Column_Num.ToString Then
                         varcurrentValueGroupBy = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, j).value
@@ -64,7 +65,7 @@ Partial Public Class GlobalVariable1
                         strText = strText & lsArr_NewGroupByFields.GetValue(i).ToString & " = format('" & varcurrentValueGroupBy & "','mm/dd/yyyy'),"
                     End If
                 ElseIf isNumericField(lsArr_NewGroupByFields.GetValue(i).ToString) Then
-                    If varcurrentValueGroupBy = Nothing Then
+                    If varcurrentValueGroupBy Is Nothing Then
                         strText = strText & lsArr_NewGroupByFields.GetValue(i).ToString & " IS NULL"
                     Else
 
@@ -318,53 +319,56 @@ Outt:
         End If
 
         conn.Open()
+        Try
 
-        Dim i As Integer
-        ' Get the metadata for the table named in tabname
-        Dim tbl As DataTable
-        ' The third restriction limits the column schema to the table named in tabname.
-        tbl = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tabname, Nothing})
-        Dim tblColumns As DataTable = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
+            Dim i As Integer
+            ' Get the metadata for the table named in tabname
+            Dim tbl As DataTable
+            ' The third restriction limits the column schema to the table named in tabname.
+            tbl = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tabname, Nothing})
+            Dim tblColumns As DataTable = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
 
-        Dim rowIndex As Integer
+            Dim rowIndex As Integer
 
 
-        For rowIndex = 0 To tblColumns.Rows.Count - 1
-            If tbl.Rows.Count > 0 AndAlso tbl.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
-                Dim strType As Object = tblColumns.Rows(rowIndex)("DATA_TYPE")
-                ' DATA_TYPE holds OLE DB type codes, sorted here into text, Number, Date and
-                ' Currency. The groups are tested in order, so a code listed in two groups takes
-                ' the earlier one.
-                Dim intMatch As Boolean = (strType = 130 OrElse strType = 201 OrElse strType = 129) OrElse strType = 202
-                If intMatch Then
-                    tmp_s_colnames.Add(tblColumns.Rows(rowIndex)("COLUMN_NAME").ToString)
-                    tmp_s_datatypes.Add("text")
-                Else
-                    intMatch = (strType = 3 OrElse strType = 4 OrElse strType = 2 OrElse strType = 14 OrElse strType = 5 OrElse strType = 131 OrElse strType = 16 OrElse strType = 21 OrElse strType = 19 OrElse strType = 18 OrElse strType = 17) OrElse strType = 20
+            For rowIndex = 0 To tblColumns.Rows.Count - 1
+                If tbl.Rows.Count > 0 AndAlso tbl.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+                    Dim strType As Object = tblColumns.Rows(rowIndex)("DATA_TYPE")
+                    ' DATA_TYPE holds OLE DB type codes, sorted here into text, Number, Date and
+                    ' Currency. The groups are tested in order, so a code listed in two groups takes
+                    ' the earlier one.
+                    Dim intMatch As Boolean = (strType = 130 OrElse strType = 201 OrElse strType = 129) OrElse strType = 202
                     If intMatch Then
                         tmp_s_colnames.Add(tblColumns.Rows(rowIndex)("COLUMN_NAME").ToString)
-                        tmp_s_datatypes.Add("Number")
+                        tmp_s_datatypes.Add("text")
                     Else
-                        intMatch = (strType = 7 OrElse strType = 133 OrElse strType = 135) OrElse strType = 131
+                        intMatch = (strType = 3 OrElse strType = 4 OrElse strType = 2 OrElse strType = 14 OrElse strType = 5 OrElse strType = 131 OrElse strType = 16 OrElse strType = 21 OrElse strType = 19 OrElse strType = 18 OrElse strType = 17) OrElse strType = 20
                         If intMatch Then
                             tmp_s_colnames.Add(tblColumns.Rows(rowIndex)("COLUMN_NAME").ToString)
-                            tmp_s_datatypes.Add("Date")
+                            tmp_s_datatypes.Add("Number")
                         Else
-                            intMatch = strType = 6
+                            intMatch = (strType = 7 OrElse strType = 133 OrElse strType = 135) OrElse strType = 131
                             If intMatch Then
                                 tmp_s_colnames.Add(tblColumns.Rows(rowIndex)("COLUMN_NAME").ToString)
-                                tmp_s_datatypes.Add("Currency")
+                                tmp_s_datatypes.Add("Date")
+                            Else
+                                intMatch = strType = 6
+                                If intMatch Then
+                                    tmp_s_colnames.Add(tblColumns.Rows(rowIndex)("COLUMN_NAME").ToString)
+                                    tmp_s_datatypes.Add("Currency")
+                                End If
                             End If
                         End If
                     End If
+
+
+
                 End If
 
-
-
-            End If
-
-        Next
-        conn.Close()
+            Next
+        Finally
+            conn.Close()
+        End Try
         ' Brackets are dropped before matching and the first matching column wins. If no column
         ' matches, Nothing is returned.
         For j = 0 To tmp_s_colnames.Count - 1

@@ -36,34 +36,37 @@ Partial Public Class GlobalVariable1
             ConnectionCount = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         ConnectionCount.Open()
-        sCountQry = " SELECT COUNT(isnull(" & gReFirstFld & ")) FROM " & "[" & tabname & "]" & " " & gReActualcond & ""
+        Try
+            sCountQry = " SELECT COUNT(isnull(" & gReFirstFld & ")) FROM " & "[" & tabname & "]" & " " & gReActualcond & ""
 
-        Dim cmdCount As OleDbCommand
-        cmdCount = New OleDbCommand(sCountQry, ConnectionCount)
-        Dim readerCount As OleDbDataReader = cmdCount.ExecuteReader
-        While readerCount.Read()
-            lTotalCnt = CLng(readerCount(0))
-        End While
-        readerCount.Close()
-        cmdCount.Cancel()
+            Dim cmdCount As OleDbCommand
+            cmdCount = New OleDbCommand(sCountQry, ConnectionCount)
+            Dim readerCount As OleDbDataReader = cmdCount.ExecuteReader
+            While readerCount.Read()
+                lTotalCnt = CLng(readerCount(0))
+            End While
+            readerCount.Close()
+            cmdCount.Cancel()
 
-        sSumQry = " SELECT SUM(" & gReSecFld & ")  FROM " & "[" & tabname & "]" & " " & gReActualcond & ""
+            sSumQry = " SELECT SUM(" & gReSecFld & ")  FROM " & "[" & tabname & "]" & " " & gReActualcond & ""
 
-        Dim cmdSum As OleDbCommand
-        cmdSum = New OleDbCommand(sSumQry, ConnectionCount)
-        readerCount = cmdSum.ExecuteReader
-        While readerCount.Read()
-            If (readerCount(0) Is DBNull.Value) Then
-                lTotalSum = 0
-            Else
-                lTotalSum = CDbl(readerCount(0))
-            End If
+            Dim cmdSum As OleDbCommand
+            cmdSum = New OleDbCommand(sSumQry, ConnectionCount)
+            readerCount = cmdSum.ExecuteReader
+            While readerCount.Read()
+                If (readerCount(0) Is DBNull.Value) Then
+                    lTotalSum = 0
+                Else
+                    lTotalSum = CDbl(readerCount(0))
+                End If
 
-        End While
-        readerCount.Close()
-        cmdSum.Cancel()
+            End While
+            readerCount.Close()
+            cmdSum.Cancel()
 
-        ConnectionCount.Close()
+        Finally
+            ConnectionCount.Close()
+        End Try
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
             sStrataQry = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from " & "[" & tabname & "]" & " where isnull(" & gReFirstFld & ") " & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all"
@@ -72,9 +75,9 @@ Partial Public Class GlobalVariable1
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            sStrataQry = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all"
+            sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all"
         Else
-            sStrataQry = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all "
+            sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all "
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then

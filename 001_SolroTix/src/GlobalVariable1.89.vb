@@ -9,8 +9,7 @@ Partial Public Class GlobalVariable1
 
     ''' <summary>
     ''' Runs the Pareto split on cDs.Tables(0) and exports the two result tables through a result
-    ''' form that is never shown. The outer Catch is empty, so any failure ends the run with no
-    ''' message and no export.
+    ''' form that is never shown. Any failure ends the run with a message and no export.
     ''' </summary>
     Public Shared Sub Two_CallParetoAnalysis_Template_Function()
         Try
@@ -42,8 +41,7 @@ Partial Public Class GlobalVariable1
             'Pareto cumulative total and percentage Calculation.
             Try
                 ' Running totals follow the query's row order. Each row adds its own value to the
-                ' previous row's total. An error stops the loop, leaves the remaining running
-                ' values empty, and is not reported.
+                ' previous row's total. An error stops the run and is reported.
                 For k As Integer = 0 To cDs.Tables(0).Rows.Count - 1
                     If Pareto_ChkFlag = 1 Then
                         If k = 0 Then
@@ -69,7 +67,7 @@ Partial Public Class GlobalVariable1
                     End If
                 Next
             Catch ex As Exception
-
+                Throw
             End Try
             'Frm Pareto Result Function
             Dim dt_1, dt_2 As New DataTable
@@ -194,37 +192,41 @@ Partial Public Class GlobalVariable1
                     Next
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
 
             EndProgressBar()
             'Result Page Desply
             Dim frm_ParetoAnalysisResult As New Temp_Frm_ParatoAnalysisResult
-            ' Rounding only affects the label text, for example "Pareto - 80% Value : 40000".
-            Pareto_Val = Math.Round(Pareto_Val, 2)
+            Try
+                ' Rounding only affects the label text, for example "Pareto - 80% Value : 40000".
+                Pareto_Val = Math.Round(Pareto_Val, 2)
 
-            frm_ParetoAnalysisResult.Lbl_Parato1.Text = "Pareto - " & pareto_perc_str(0) & "% Value : " & CStr(Pareto_Val)
-            ' This rewrites the global, so later callers also see the second field in place of
-            ' "None".
-            If gReFirstFld = "None" Then : gReFirstFld = gReSecFld
-            Else : gReFirstFld = gReFirstFld : End If
-            gReSecFld = gReSecFld : frm_ParetoAnalysisResult.ChkFlag = Pareto_ChkFlag : frm_ParetoAnalysisResult.DisplayType = gRePeriodType
-            ' Both parts must convert to Integer; other text throws into the outer Catch before
-            ' export.
-            frm_ParetoAnalysisResult.Rule1 = CInt(pareto_perc_str(0)) : frm_ParetoAnalysisResult.Rule2 = CInt(pareto_perc_str(1))
-            frm_ParetoAnalysisResult.DataGridView1.DataSource = Nothing : frm_ParetoAnalysisResult.DataGridView2.DataSource = Nothing
-            frm_ParetoAnalysisResult.DataGridView1.DataSource = dt_1.DefaultView : frm_ParetoAnalysisResult.DataGridView2.DataSource = dt_2.DefaultView
-            'Rename Page Name.
-            CType(frm_ParetoAnalysisResult.TabControl1, TabControl).TabPages(0).Text = "Pareto - " & pareto_perc_str(0) : CType(frm_ParetoAnalysisResult.TabControl1, TabControl).TabPages(1).Text = "Pareto - " & pareto_perc_str(1)
-            ' The form is never shown. Load and export are called directly with Nothing arguments,
-            ' and the export must finish before Dispose on the next lines.
-            frm_ParetoAnalysisResult.Frm_ParatoAnalysisResult_Load(Nothing, Nothing)
-            frm_ParetoAnalysisResult.Btn_Export_Click(Nothing, Nothing)
-            frm_ParetoAnalysisResult.Hide()
-            frm_ParetoAnalysisResult.Dispose()
-            frm_ParetoAnalysisResult = Nothing
+                frm_ParetoAnalysisResult.Lbl_Parato1.Text = "Pareto - " & pareto_perc_str(0) & "% Value : " & CStr(Pareto_Val)
+                ' This rewrites the global, so later callers also see the second field in place of
+                ' "None".
+                If gReFirstFld = "None" Then : gReFirstFld = gReSecFld
+                Else : gReFirstFld = gReFirstFld : End If
+                gReSecFld = gReSecFld : frm_ParetoAnalysisResult.ChkFlag = Pareto_ChkFlag : frm_ParetoAnalysisResult.DisplayType = gRePeriodType
+                ' Both parts must convert to Integer; other text throws into the outer Catch before
+                ' export.
+                frm_ParetoAnalysisResult.Rule1 = CInt(pareto_perc_str(0)) : frm_ParetoAnalysisResult.Rule2 = CInt(pareto_perc_str(1))
+                frm_ParetoAnalysisResult.DataGridView1.DataSource = Nothing : frm_ParetoAnalysisResult.DataGridView2.DataSource = Nothing
+                frm_ParetoAnalysisResult.DataGridView1.DataSource = dt_1.DefaultView : frm_ParetoAnalysisResult.DataGridView2.DataSource = dt_2.DefaultView
+                'Rename Page Name.
+                CType(frm_ParetoAnalysisResult.TabControl1, TabControl).TabPages(0).Text = "Pareto - " & pareto_perc_str(0) : CType(frm_ParetoAnalysisResult.TabControl1, TabControl).TabPages(1).Text = "Pareto - " & pareto_perc_str(1)
+                ' The form is never shown. Load and export are called directly with Nothing arguments,
+                ' and the export must finish before Dispose on the next lines.
+                frm_ParetoAnalysisResult.Frm_ParatoAnalysisResult_Load(Nothing, Nothing)
+                frm_ParetoAnalysisResult.Btn_Export_Click(Nothing, Nothing)
+                frm_ParetoAnalysisResult.Hide()
+                frm_ParetoAnalysisResult.Dispose()
+                frm_ParetoAnalysisResult = Nothing
+            Finally
+                If frm_ParetoAnalysisResult IsNot Nothing Then frm_ParetoAnalysisResult.Dispose()
+            End Try
         Catch ex As Exception
-
+            EndProgressBar() : MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

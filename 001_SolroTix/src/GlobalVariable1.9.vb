@@ -20,30 +20,33 @@ Partial Public Class GlobalVariable1
             conAccess = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         conAccess.Open()
-        Dim selectCountSQL As String = " SELECT COUNT(isnull(" & GlobalVariable1.gReFirstFld & ")) FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & ""
-        Dim cmdAccess = New OleDbCommand(selectCountSQL, conAccess)
-        Dim DrAccess As OleDbDataReader
-        Dim DrAccessNew As OleDbDataReader
-        DrAccess = cmdAccess.ExecuteReader
-        Do While DrAccess.Read
-            A = DrAccess.Item(0)
-        Loop
-        DrAccess.Close()
-        cmdAccess.Cancel()
+        Try
+            Dim selectCountSQL As String = " SELECT COUNT(isnull(" & GlobalVariable1.gReFirstFld & ")) FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & ""
+            Dim cmdAccess = New OleDbCommand(selectCountSQL, conAccess)
+            Dim DrAccess As OleDbDataReader
+            Dim DrAccessNew As OleDbDataReader
+            DrAccess = cmdAccess.ExecuteReader
+            Do While DrAccess.Read
+                A = DrAccess.Item(0)
+            Loop
+            DrAccess.Close()
+            cmdAccess.Cancel()
 
-        SQ1 = " SELECT SUM((" & GlobalVariable1.gReFirstFld & ") * (" & gReSecFld & "))  FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & ""
-        Dim cmdAccess1 = New OleDbCommand(SQ1, conAccess)
-        DrAccessNew = cmdAccess1.ExecuteReader
-        Do While DrAccessNew.Read
-            If DrAccessNew.Item(0) Is DBNull.Value = True Then
-                Sum = 0
-            Else
-                Sum = DrAccessNew.Item(0)
-            End If
-        Loop
-        DrAccessNew.Close()
-        cmdAccess1.Cancel()
+            SQ1 = " SELECT SUM((" & GlobalVariable1.gReFirstFld & ") * (" & gReSecFld & "))  FROM [" & GlobalVariable1.tabname & "] " & GlobalVariable1.gReActualcond & ""
+            Dim cmdAccess1 = New OleDbCommand(SQ1, conAccess)
+            DrAccessNew = cmdAccess1.ExecuteReader
+            Do While DrAccessNew.Read
+                If DrAccessNew.Item(0) Is DBNull.Value = True Then
+                    Sum = 0
+                Else
+                    Sum = DrAccessNew.Item(0)
+                End If
+            Loop
+            DrAccessNew.Close()
+            cmdAccess1.Cancel()
+        Finally
         conAccess.Close()
+        End Try
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
             Str1 = "SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Blanks' as range1 from [" & GlobalVariable1.tabname & "] where isnull(" & GlobalVariable1.gReFirstFld & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
@@ -52,9 +55,9 @@ Partial Public Class GlobalVariable1
         End If
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
-            Str1 = "SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
+            Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
         Else
-            Str1 = " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all "
+            Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all "
         End If
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then

@@ -176,7 +176,7 @@ Partial Public Class GlobalVariable1
                 p1cmd.Parameters.AddWithValue("?", If(GFName, ""))
                 p1cmd.Parameters.AddWithValue("?", If(ALgReFirstFld, ""))
                 p1cmd.Parameters.AddWithValue("?", If(ALgReSecFld, ""))
-                p1cmd.Parameters.AddWithValue("?", If(ALgReintFld, ""))
+                p1cmd.Parameters.AddWithValue("?", If(gReintFld, ""))
                 ' ExecuteScalar only runs the insert, and its result is discarded.
                 p1cmd.ExecuteScalar()
                 p1cmd.Cancel()
@@ -284,7 +284,7 @@ Partial Public Class GlobalVariable1
 
     ''' <summary>
     ''' This method writes a template header, reads back its Temp_ID and then writes a detail
-    ''' row that points to it. It has no outer Try, so database errors reach the caller, unlike
+    ''' row that points to it. It has no outer Catch, so database errors reach the caller, unlike
     ''' the other insert methods here.
     ''' </summary>
     Public Shared Sub TCAAT_Multi_Thread_InsertToTable(ByVal TemplateType As String, ByVal Template_Heading As String, ByVal FileInfo As Boolean, ByVal Enterpriseinfo As Boolean, ByVal IndexSheet As Boolean,
@@ -308,78 +308,81 @@ ByVal ResultWorkBookPath As String, ByVal ResultWorkbookOpenStatus As Boolean)
 
         Dim con1 As New OleDbConnection
         con1.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;"
-        con1.Open()
-        ' The insert and the lookup below format the date with the same pattern, so both refer
-        ' to the same day.
-        Dim d As Date = Date.Now.Date()
-        Inscmd = Nothing
-        ' The three Booleans are joined into the SQL text as True or False, which Access SQL
-        ' reads as Boolean literals, and Test_Type is always 1. The placeholders take GFName,
-        ' TemplateType, Template_Heading and, last, ResultWorkBookPath, in that order.
-        Inscmd = "Insert Into" & " " & "[TCT_Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values " & "(" & "?,?,?," & "'" & d.ToString("MM/dd/yyyy") & "',"
-        Inscmd = Inscmd & FileInfo & "," & Enterpriseinfo & "," & IndexSheet & ","
-        Inscmd = Inscmd & 1 & "," & "?," & ResultWorkbookOpenStatus & ")"
-        Using updatecmd As New OleDbCommand(Inscmd)
-            Using updateda As New OleDbDataAdapter
-                updatecmd.Connection = con1
-                updatecmd.Parameters.AddWithValue("?", If(GFName, ""))
-                updatecmd.Parameters.AddWithValue("?", If(TemplateType, ""))
-                updatecmd.Parameters.AddWithValue("?", If(Template_Heading, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ResultWorkBookPath, ""))
-                updatecmd.ExecuteNonQuery()
-            End Using
-        End Using
-
-        Inscmd = Nothing
-        Dim ReadFlg As OleDbDataReader
-        ' Temp_ID is the largest ID stored for today's date. It points at the row just
-        ' inserted only while no other insert for the same date happens between these two
-        ' statements.
-        Inscmd = "Select max(Temp_ID) from [TCT_Template_Creation] where  [Performed_Date] = cdate('" & d.ToString("MM/dd/yyyy") & "') " & "  "
-        Dim updaCmdc As New OleDbCommand(Inscmd)
         Try
-            updaCmdc.Connection = con1
-            ReadFlg = updaCmdc.ExecuteReader
-            ' An aggregate with no GROUP BY returns exactly one row, so this loop reads one
-            ' value.
-            While ReadFlg.Read()
-                Temp_ID = ReadFlg(0)
-            End While
-            ReadFlg.Close()
-        Finally
-            If (updaCmdc IsNot Nothing) Then
-
-                DirectCast(updaCmdc, IDisposable).Dispose()
-
-            End If
-        End Try
-
-        Inscmd = Nothing
-
-        ' TCT_Temp_ID is joined into the text as a number and ties this row to the template
-        ' header. The 11 placeholders map in order, so gReintFld goes to Cond, ALgRePeriodType
-        ' to CheckOptions, gReGroupBy to MonthWise, ALgReCondtoDisp to VchType, gReMaxVal to
-        ' StartDate and gReMinVal to EndDate.
-        Inscmd = "Insert into [TCAAT_MultiThread] ([Function_Name],[CompanyName],[Query_SOAP_Req],[Cond],[CheckOptions],[MonthWise],[IncrVal],[VchType],[Task_Date],[StartDate],[EndDate],[TCT_Temp_ID],[CompanyNumber]) Values (?,?,?,?,?,?,?,?,Now(),?,?," & Temp_ID & ",?)"
-        Using updatecmd As New OleDbCommand(Inscmd)
-            Using updateda As New OleDbDataAdapter
-                updatecmd.Connection = con1
-                updatecmd.Parameters.AddWithValue("?", If(GFName, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ALgReFirstFld, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ALgReSecFld, ""))
-                updatecmd.Parameters.AddWithValue("?", If(gReintFld, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ALgRePeriodType, ""))
-                updatecmd.Parameters.AddWithValue("?", If(gReGroupBy, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ALgReIncrVal, ""))
-                updatecmd.Parameters.AddWithValue("?", If(ALgReCondtoDisp, ""))
-                updatecmd.Parameters.AddWithValue("?", If(gReMaxVal, ""))
-                updatecmd.Parameters.AddWithValue("?", If(gReMinVal, ""))
-                updatecmd.Parameters.AddWithValue("?", If(TCAAT_CompanyNumber, ""))
-                updatecmd.ExecuteNonQuery()
+            con1.Open()
+            ' The insert and the lookup below format the date with the same pattern, so both refer
+            ' to the same day.
+            Dim d As Date = Date.Now.Date()
+            Inscmd = Nothing
+            ' The three Booleans are joined into the SQL text as True or False, which Access SQL
+            ' reads as Boolean literals, and Test_Type is always 1. The placeholders take GFName,
+            ' TemplateType, Template_Heading and, last, ResultWorkBookPath, in that order.
+            Inscmd = "Insert Into" & " " & "[TCT_Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status]) values " & "(" & "?,?,?," & "'" & d.ToString("MM/dd/yyyy") & "',"
+            Inscmd = Inscmd & FileInfo & "," & Enterpriseinfo & "," & IndexSheet & ","
+            Inscmd = Inscmd & 1 & "," & "?," & ResultWorkbookOpenStatus & ")"
+            Using updatecmd As New OleDbCommand(Inscmd)
+                Using updateda As New OleDbDataAdapter
+                    updatecmd.Connection = con1
+                    updatecmd.Parameters.AddWithValue("?", If(GFName, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(TemplateType, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(Template_Heading, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ResultWorkBookPath, ""))
+                    updatecmd.ExecuteNonQuery()
+                End Using
             End Using
-        End Using
 
-        con1.Close()
+            Inscmd = Nothing
+            Dim ReadFlg As OleDbDataReader
+            ' Temp_ID is the largest ID stored for today's date. It points at the row just
+            ' inserted only while no other insert for the same date happens between these two
+            ' statements.
+            Inscmd = "Select max(Temp_ID) from [TCT_Template_Creation] where  [Performed_Date] = cdate('" & d.ToString("MM/dd/yyyy") & "') " & "  "
+            Dim updaCmdc As New OleDbCommand(Inscmd)
+            Try
+                updaCmdc.Connection = con1
+                ReadFlg = updaCmdc.ExecuteReader
+                ' An aggregate with no GROUP BY returns exactly one row, so this loop reads one
+                ' value.
+                While ReadFlg.Read()
+                    Temp_ID = ReadFlg(0)
+                End While
+                ReadFlg.Close()
+            Finally
+                If (updaCmdc IsNot Nothing) Then
+
+                    DirectCast(updaCmdc, IDisposable).Dispose()
+
+                End If
+            End Try
+
+            Inscmd = Nothing
+
+            ' TCT_Temp_ID is joined into the text as a number and ties this row to the template
+            ' header. The 11 placeholders map in order, so gReintFld goes to Cond, ALgRePeriodType
+            ' to CheckOptions, gReGroupBy to MonthWise, ALgReCondtoDisp to VchType, gReMaxVal to
+            ' StartDate and gReMinVal to EndDate.
+            Inscmd = "Insert into [TCAAT_MultiThread] ([Function_Name],[CompanyName],[Query_SOAP_Req],[Cond],[CheckOptions],[MonthWise],[IncrVal],[VchType],[Task_Date],[StartDate],[EndDate],[TCT_Temp_ID],[CompanyNumber]) Values (?,?,?,?,?,?,?,?,Now(),?,?," & Temp_ID & ",?)"
+            Using updatecmd As New OleDbCommand(Inscmd)
+                Using updateda As New OleDbDataAdapter
+                    updatecmd.Connection = con1
+                    updatecmd.Parameters.AddWithValue("?", If(GFName, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ALgReFirstFld, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ALgReSecFld, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(gReintFld, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ALgRePeriodType, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(gReGroupBy, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ALgReIncrVal, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(ALgReCondtoDisp, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(gReMaxVal, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(gReMinVal, ""))
+                    updatecmd.Parameters.AddWithValue("?", If(TCAAT_CompanyNumber, ""))
+                    updatecmd.ExecuteNonQuery()
+                End Using
+            End Using
+
+        Finally
+            con1.Close()
+        End Try
     End Sub
 
 #Region "Product CAAT"
@@ -538,12 +541,13 @@ ByVal ResultWorkBookPath As String, ByVal ResultWorkbookOpenStatus As Boolean)
             ' path.
             Dim BaseKey As String = "MicrosoftWave3XL\\" & "JavaVM"
             Dim rSubKey As Microsoft.Win32.RegistryKey
-            rSubKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\" & BaseKey, False)
+            rSubKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & BaseKey, False)
             Dim Val As String = Nothing
             ' A missing key leaves rSubKey as Nothing, and the exception returns Nothing. A
             ' missing value or an empty string also returns Nothing, because "=" treats "" as
             ' Nothing.
             Val = rSubKey.GetValue("ULOC")
+            rSubKey.Close()
 
             If Val = Nothing Then
 
@@ -574,6 +578,7 @@ ByVal ResultWorkBookPath As String, ByVal ResultWorkbookOpenStatus As Boolean)
             ' the catch leaves nothing written and reports no error.
             rSubKeyname = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & BaseKeyname, True)
             rSubKeyname.SetValue("ULOC", Location)
+            rSubKeyname.Close()
 
 
         Catch ex As Exception
