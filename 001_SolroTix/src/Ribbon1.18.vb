@@ -82,6 +82,8 @@ Partial Public Class Ribbon1
                 CheckVal = Constants.vbFalse
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    eCAAT_BI_SelectState = False
+                    eCAAT_TS_SelectState = False
                     Exit Sub
                 Else
                     Dim fFindallValues As New Frm_FindAllValues()
@@ -93,7 +95,8 @@ Partial Public Class Ribbon1
             ' no-field exit skips it.
             eCAAT_UpdateMostUsedFunctions("All Values")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' Both flags are cleared after the dialog closes so the next search starts with neither
@@ -299,6 +302,8 @@ Partial Public Class Ribbon1
                 CheckVal = Constants.vbFalse
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    eCAAT_BI_SelectState = False
+                    eCAAT_TS_SelectState = False
                     Exit Sub
                 Else
                     Dim mSmartSearchByRows As New Frm_ByRows()
@@ -449,21 +454,23 @@ Partial Public Class Ribbon1
         Try
             processThread.Show("Validating Column Name And Identifying Column Data Type...Please Wait")
             LoadGlobalVariables()
-            ' Nothing runs for CheckVal = 1. Otherwise the dialog opens without a field-count
+            ' Only the progress bar is closed for CheckVal = 1. Otherwise the dialog opens without a field-count
             ' check.
             If CheckVal = 1 Then
+                EndProgressBar()
             Else
                 CheckVal = Constants.vbFalse
                 EndProgressBar()
                 Dim mReversePolarity As New Frm_ReversePolarity()
                 mReversePolarity.ShowDialog()
             End If
+            eCAAT_UpdateMostUsedFunctions("Reverse Polarity")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' Both of these sit outside the Try, so they run after the dialog and also after a caught
+        ' This sits outside the Try, so it runs after the dialog and also after a caught
         ' exception.
-        eCAAT_UpdateMostUsedFunctions("Reverse Polarity")
         ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
 
