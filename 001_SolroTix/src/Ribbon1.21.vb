@@ -94,6 +94,7 @@ Partial Public Class Ribbon1
 
                         End Try
 
+                        Dim FailedSheets As New ArrayList
                         For index As Integer = 0 To mylist.Count - 1
                             ' Each sheet has its own Try, so a failing sheet is skipped and the
                             ' remaining sheets are still copied.
@@ -109,16 +110,27 @@ Partial Public Class Ribbon1
                                 Globals.ThisAddIn.Application.Workbooks.Item(OptimisedFIleName).Activate()
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add()
                                 Try
-                                    ' If the name is already taken or not allowed, the "_OpSh"
-                                    ' suffix is tried next. If that also fails, the sheet keeps
-                                    ' Excel's default name.
+                                    ' If the name is held by a blank sheet, that sheet gives it up.
+                                    ' Otherwise the "_OpSh" suffix is tried next. If that also
+                                    ' fails, the sheet keeps Excel's default name.
                                     Globals.ThisAddIn.Application.ActiveSheet.Name = mylist.Item(index)
                                 Catch ex As Exception
                                     Try
-                                        Globals.ThisAddIn.Application.ActiveSheet.Name = mylist.Item(index) & "_OpSh"
-                                    Catch ex1 As Exception
+                                        Dim TakenSheet As Object = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(mylist.Item(index))
+                                        If Globals.ThisAddIn.Application.WorksheetFunction.CountA(TakenSheet.UsedRange) = 0 Then
+                                            TakenSheet.Name = mylist.Item(index) & "_OpSh"
+                                            Globals.ThisAddIn.Application.ActiveSheet.Name = mylist.Item(index)
+                                        End If
+                                    Catch ex2 As Exception
 
                                     End Try
+                                    If Globals.ThisAddIn.Application.ActiveSheet.Name <> mylist.Item(index) Then
+                                        Try
+                                            Globals.ThisAddIn.Application.ActiveSheet.Name = mylist.Item(index) & "_OpSh"
+                                        Catch ex1 As Exception
+
+                                        End Try
+                                    End If
                                 End Try
                                 Globals.ThisAddIn.Application.ActiveSheet.Paste
                                 Dim MaxRowNum, MaxColNum As Long
@@ -185,7 +197,7 @@ Partial Public Class Ribbon1
                                 Globals.ThisAddIn.Application.Cells.EntireColumn.AutoFit
                                 Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
                             Catch ex As Exception
-
+                                FailedSheets.Add(mylist.Item(index))
                             End Try
                         Next
 
@@ -220,7 +232,11 @@ Partial Public Class Ribbon1
                         ' This drops the full-sheet copies that were left on the clipboard.
                         Clipboard.Clear()
                         Call EndProgressBar()
-                        MessageBox.Show("Successfully Optimised the workbook.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        If FailedSheets.Count = 0 Then
+                            MessageBox.Show("Successfully Optimised the workbook.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Else
+                            MessageBox.Show("The workbook was optimised, but these sheets could not be copied: " & String.Join(", ", FailedSheets.ToArray()), "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                        End If
                         Try
                             Dim file1 As New System.IO.FileInfo(Globals.ThisAddIn.Application.ActiveWorkbook.Path & "\" & WBName)
                             oldr = file1.Length / 1024
@@ -242,6 +258,7 @@ Partial Public Class Ribbon1
             Call ExcelDisplayAndScreenupdationTrueStatus()
             Call eCAAT_UpdateMostUsedFunctions("Optimise Workbook")
         Else
+            Call ExcelDisplayAndScreenupdationTrueStatus()
             Exit Sub
         End If
         Call ExcelDisplayAndScreenupdationTrueStatus()

@@ -486,7 +486,7 @@ Public Class CurateTests
         Dim a = Book()
         Press(a, "Mnu_OptimiseSheet")
         Assert.Contains("Successfully Optimised the workbook.", a.Messages)
-        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1_OpSh")
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1")
         Assert.Equal("G#h9", CStr(ws.Cells(4, 1).Value))
         Assert.Equal(1, CInt(a.Excel.ActiveWorkbook.Worksheets.Count))
     End Sub
