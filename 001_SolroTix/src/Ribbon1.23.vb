@@ -66,6 +66,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random -Profile - Summarized")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Cleared only in this handler, after the summary form has closed.
         eCAAT_Pro_SelectState = False
@@ -119,6 +121,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random -Profile - Classified")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Call ExcelDisplayAndScreenupdationTrueStatus()
@@ -168,6 +172,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random -Profile - Aging")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -216,6 +222,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random -Profile - MIS")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -261,6 +269,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random-Analysis - Outliers")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Call ExcelDisplayAndScreenupdationTrueStatus()
@@ -306,6 +316,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random-Analysis -Pareto Analysis")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' Restores alerts and screen updating directly after the Pareto form closes or fails.
@@ -353,6 +365,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random-Analysis - ABC")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -400,6 +414,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random-Analysis - ABCD")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -446,6 +462,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Quadrants")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -495,6 +513,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Percentiles")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
