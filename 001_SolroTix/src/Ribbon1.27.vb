@@ -82,9 +82,9 @@ Partial Public Class Ribbon1
     Private Sub Mnu_SaveWorkbooks_Click(sender As Object, e As RibbonControlEventArgs)
         Try
             For Each wb As Excel.Workbook In Globals.ThisAddIn.Application.Workbooks
-                ' Saves only workbooks that are not read-only and whose window of the same name is
+                ' Saves only workbooks that are not read-only and whose first window is
                 ' visible.
-                If Not wb.ReadOnly And Globals.ThisAddIn.Application.Windows(wb.Name).Visible = True Then
+                If Not wb.ReadOnly And wb.Windows(1).Visible = True Then
                     wb.Save()
                 End If
             Next
@@ -165,10 +165,10 @@ Partial Public Class Ribbon1
 
                 Dim Extension As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString()
 
-                ' Split breaks the name at every dot and only the first two parts are used, so
+                ' The name is split at its last dot, so
                 ' "Audit.xlsx" gives "Audit_undo.xlsx". With no dot, Extarr(1) raises an error,
                 ' the inner Catch swallows it, no undo copy is made, and reading aloud still runs.
-                Dim Extarr() As String = Extension.Split(".")
+                Dim Extarr() As String = System.Text.RegularExpressions.Regex.Split(Extension, "\.(?=[^.]*$)")
 
                 Extarr(0) = Extarr(0) + "_undo"
 
@@ -220,7 +220,7 @@ Partial Public Class Ribbon1
 
                 Dim Extension As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString()
 
-                Dim Extarr() As String = Extension.Split(".")
+                Dim Extarr() As String = System.Text.RegularExpressions.Regex.Split(Extension, "\.(?=[^.]*$)")
 
                 Extarr(0) = Extarr(0) & "_undo"
 
