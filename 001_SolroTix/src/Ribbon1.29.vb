@@ -63,6 +63,8 @@ Partial Public Class Ribbon1
                 CheckVal = 0
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    TCAAT_SelectState = False
+                    AutoTCAAT_SelectState = False
                     Exit Sub
                 End If
                 Dim Fm_TransposeSpecial As New Frm_TransposeSpecial
@@ -94,6 +96,8 @@ Partial Public Class Ribbon1
                 CheckVal = 0
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    TCAAT_SelectState = False
+                    AutoTCAAT_SelectState = False
                     Exit Sub
                 End If
                 Dim Frm_Sparklines As New Frm_Sparklines
