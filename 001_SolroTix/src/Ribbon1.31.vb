@@ -60,6 +60,7 @@ Partial Public Class Ribbon1
 
                 frm = New Frm_JoinAndCompute2Files
                 frm.ShowDialog()
+                frm.Dispose()
             End If
             ' Runs on both branches of the CheckVal test, as long as nothing exited or threw
             ' first.
@@ -123,6 +124,7 @@ Partial Public Class Ribbon1
 
                 frm = New Frm_JoinAndComputeMultipleFiles
                 frm.ShowDialog()
+                frm.Dispose()
             End If
             eCAAT_UpdateMostUsedFunctions("Join And Compute Multiple")
         Catch ex As Exception
@@ -176,6 +178,7 @@ Partial Public Class Ribbon1
 
                 frm = New Frm_SimpleJoin
                 frm.ShowDialog()
+                frm.Dispose()
             End If
             eCAAT_UpdateMostUsedFunctions("Quick Join")
         Catch ex As Exception
