@@ -41,9 +41,11 @@ Partial Public Class Ribbon1
                 frm.ShowDialog()
             End If
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This runs after the form even if the form threw, because the exception above is
-        ' swallowed. DisplayAlerts and ScreenUpdating are always switched back on.
+        ' caught. DisplayAlerts and ScreenUpdating are always switched back on.
         ExcelDisplayAndScreenupdationTrueStatus()
 
 End_Tag:
@@ -145,16 +147,19 @@ End_Tag:
         ' workbooks are not touched.
         Dim objApp As Microsoft.Office.Interop.Excel.Application = CreateObject("Excel.Application")
         Dim Workbook As Microsoft.Office.Interop.Excel.Workbook
+        Try
         objApp.Visible = False
         Workbook = objApp.Workbooks.Open(Path)
-        objApp.Wait("19:10:00") ' Waits until the time given
         objApp.Run(MacroName) 'Runs the macro specified 
         Workbook.Close()
         Workbook = Nothing
+        Finally
+        If Workbook IsNot Nothing Then Workbook.Close(False)
         ' The workbook is closed before Quit, and both references are cleared so the hidden
         ' instance can shut down.
         objApp.Quit()
         objApp = Nothing
+        End Try
         MsgBox("Macro has ran", MsgBoxStyle.Information)
     End Sub
 #End Region
@@ -191,6 +196,8 @@ End_Tag:
             ' This tally runs whether or not CheckVal allowed the forms to open.
             eCAAT_UpdateMostUsedFunctions("CompareNColumn-Two Files")
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
@@ -225,6 +232,8 @@ End_Tag:
             End If
             eCAAT_UpdateMostUsedFunctions("CompareNColumn-Three Files")
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
@@ -256,8 +265,10 @@ End_Tag:
                 Dim frm As New Frm_CompareNColumnFourFiles
                 frm.ShowDialog()
             End If
-            eCAAT_UpdateMostUsedFunctions("CompareNColumn-Three Files")
+            eCAAT_UpdateMostUsedFunctions("CompareNColumn-Four Files")
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
@@ -310,6 +321,8 @@ End_Tag:
             End If
             eCAAT_UpdateMostUsedFunctions("CompareNColumn")
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 ' Paths that jump here by GoTo skip ExcelDisplayAndScreenupdationTrueStatus. The Exit Sub paths
