@@ -32,9 +32,8 @@ Partial Public Class Ribbon1
                     ' Underscore is not in this list, so names using it pass.
                     If strText.Contains("~") Or strText.Contains("`") Or strText.Contains("!") Or strText.Contains("@") Or strText.Contains("#") Or strText.Contains("$") Or strText.Contains("%") Or strText.Contains("^") Or strText.Contains("&") Or strText.Contains("*") Or strText.Contains("(") Or strText.Contains(")") Or strText.Contains("-") Or strText.Contains("+") Or strText.Contains("=") Or strText.Contains("{") Or strText.Contains("}") Or strText.Contains("\") Or strText.Contains(";") Or strText.Contains(":") Or strText.Contains("'") Or strText.Contains("<") Or strText.Contains(">") Or strText.Contains("/") Or strText.Contains("?") Or strText.Contains(".") Or strText.Contains(",") Or strText.Contains(" ") Then
                         strSpecialCharctersflag = "Yes"
-                        ' The scan stops at the first flagged column, so an empty header further
-                        ' right is not reported here.
-                        Exit For
+                        ' The scan goes on past a flagged column, so an empty header further
+                        ' right is still reported here.
                     End If
                 End If
             Next
@@ -61,9 +60,17 @@ Partial Public Class Ribbon1
                         ' below applies to the copy and the original stays unchanged.
                         Globals.ThisAddIn.Application.Sheets(strSheetName).Copy(After:=Globals.ThisAddIn.Application.ActiveWorkbook.ActiveSheet)
                         ' If "Ext_" plus the name already exists or passes Excel's 31-character
-                        ' limit, the rename throws and the empty catch lets cleaning go on.
+                        ' limit, the rename throws and cleaning goes on with the copy; a failed copy
+                        ' stops the run without cleaning.
+                        Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "Ext_" + strSheetName
+                        Catch
+                        End Try
                     Catch ex As Exception
+                        EndProgressBar()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        CloseForm = "True"
+                        Exit Sub
                     End Try
 
 
@@ -77,9 +84,12 @@ Partial Public Class Ribbon1
 
             End If
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            CloseForm = "True"
+            Exit Sub
         End Try
-        ' Only reached after Yes, No, no flagged columns or an error; Cancel and empty headers
+        ' Only reached after Yes, No or no flagged columns; Cancel, empty headers and errors
         ' return earlier.
         EndProgressBar()
         processThread.Show("Validating Column Name And Identifying Column Data Type...Please Wait")
