@@ -133,13 +133,14 @@ Partial Public Class Ribbon1
                 Dim endRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
 
 
-                ' type1 is overwritten on every pass, so after the loop it is "FullEmpty" exactly
-                ' when the last header cell is empty, whatever the other headers hold.
+                ' The scan stops at the first header cell that has a name, so after the loop type1
+                ' is "FullEmpty" only when every header cell is empty.
                 For pLoop = 1 To endRow
                     If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, pLoop).Value Is Nothing Then
                         type1 = "FullEmpty"
                     Else
                         type1 = "SomeEmpty"
+                        Exit For
                     End If
                 Next
                 'MESSAGE 1 FULLY EMPTY COLUMN CHECK
@@ -180,10 +181,8 @@ Partial Public Class Ribbon1
 
 
                             Try
-                                ' The default answer is 0. Zero shows a message and exits. Text
-                                ' that is not a number, or a blank answer, makes CInt fail again
-                                ' at the loop below; that error is swallowed, so no rows are
-                                ' deleted, yet the reload is still requested.
+                                ' The default answer is 0. Zero, text that is not a number, or a
+                                ' blank answer shows a message and exits.
                                 Dim result As String = InputBox("Enter the Top 'X' Rows to Delete.", "Delete Top 'X' Rows", 0)
                                 Try
                                     If CInt(result) = 0 Then
@@ -191,7 +190,8 @@ Partial Public Class Ribbon1
                                         Exit Sub
                                     End If
                                 Catch ex As Exception
-
+                                    MessageBox.Show("Please enter top 'x' rows to delete.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Exit Sub
                                 End Try
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
                                 Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -261,15 +261,22 @@ Partial Public Class Ribbon1
                             Globals.ThisAddIn.Application.DisplayAlerts = False
                             ' Copy with After places the new sheet after the active one and makes
                             ' it the active sheet, so the rename applies to the copy. If the copy
-                            ' or rename fails, for example because the name is already taken or
-                            ' longer than Excel's 31-character limit, the error is swallowed and
-                            ' the next step still runs on whichever sheet is active.
+                            ' fails, nothing further is done. If only the rename fails, for example
+                            ' because the name is already taken or longer than Excel's 31-character
+                            ' limit, the next step still runs on the copy.
                             this_sheetName = Globals.ThisAddIn.Application.ActiveSheet.Name
                             Globals.ThisAddIn.Application.Sheets(If(this_sheetName, "")).Select()
                             Globals.ThisAddIn.Application.Sheets(If(this_sheetName, "")).Copy(After:=Globals.ThisAddIn.Application.ActiveWorkbook.ActiveSheet)
                             Globals.ThisAddIn.Application.ActiveSheet.Name = "Ext_" & If(this_sheetName, "")
                         Catch ex As Exception
-
+                            If this_sheetName Is Nothing OrElse Globals.ThisAddIn.Application.ActiveSheet.Name = this_sheetName Then
+                                EndProgressBar()
+                                CloseForm = "True"
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                MessageBox.Show("Unable to create a copy of the worksheet.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Exit Sub
+                            End If
                         End Try
                         RemoveSpecialCharFromColumns()
                         EndProgressBar()
