@@ -49,6 +49,7 @@ Partial Public Class Ribbon1
                     Catch ex As Exception
 
                     End Try
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
                     RemoveEmpty = "Yes"
                     ' This jumps straight to the reload, so the empty-column, header and row
                     ' checks are skipped on this run once the sheet is renamed.
@@ -188,16 +189,19 @@ NextLoop:
                             Dim InputValue As String = Nothing
                             InputValue = InputBox("Enter the Top 'X' Rows to Delete.", "Delete Top 'X' Rows", 0)
                             Try
-                                ' A non-numeric or empty entry, including Cancel, throws here and
-                                ' is swallowed. The CInt below then throws again, so no rows are
-                                ' deleted, yet RemoveEmpty is still set and the data reloads.
+                                ' A non-numeric or empty entry, including Cancel, throws here; the
+                                ' same message is shown and the routine exits without deleting rows.
                                 If CInt(InputValue) = 0 Then
                                     MessageBox.Show("Please enter top 'x' rows to delete.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     ' A zero entry exits without deleting rows or reloading.
                                     Exit Sub
                                 End If
                             Catch ex As Exception
-
+                                MessageBox.Show("Please enter top 'x' rows to delete.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                CloseForm = "True"
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                Exit Sub
                             End Try
 
                             Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -268,10 +272,24 @@ NextLoop:
                         ' the original keeps its headers.
                         Globals.ThisAddIn.Application.Sheets(ActCopySheetName).Copy(After:=Globals.ThisAddIn.Application.ActiveWorkbook.ActiveSheet)
                         ' If "Ext_" plus the name is already taken or exceeds Excel's 31-character
-                        ' limit, the error is swallowed and the copy keeps the name Excel gave it.
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "Ext_" & ActCopySheetName
+                        ' limit, the copy keeps the name Excel gave it, with characters other than
+                        ' letters, digits and underscores removed.
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "Ext_" & ActCopySheetName
+                        Catch ex As Exception
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = System.Text.RegularExpressions.Regex.Replace(Globals.ThisAddIn.Application.ActiveSheet.Name.ToString, "[^A-Za-z0-9_]", "")
+                        End Try
                     Catch ex As Exception
-
+                        ' A failed copy leaves the original active: stop rather than clean the sheet
+                        ' the user chose to keep.
+                        If ActCopySheetName Is Nothing OrElse Globals.ThisAddIn.Application.ActiveSheet.Name = ActCopySheetName Then
+                            EndProgressBar()
+                            CloseForm = "True"
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                            MessageBox.Show("Unable to create a copy of the worksheet.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Exit Sub
+                        End If
                     End Try
 
                     RemoveSpecialCharFromColumns()
