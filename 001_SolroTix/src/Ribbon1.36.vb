@@ -42,8 +42,8 @@ Partial Public Class Ribbon1
 
             ' Walk from the last row up, because deleting a row shifts the rows below it up, and a
             ' top-down loop would skip the row after each deletion. Rows are addressed from sheet
-            ' row 1 up to the UsedRange row count.
-            For eCAAT_intFieldCount = eCAAT_dblFieldCount To 1 Step -1
+            ' row 1 up to the last row of the UsedRange.
+            For eCAAT_intFieldCount = eCAAT_dblFieldCount + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row - 1 To 1 Step -1
                 ' The sheet is re-activated on every pass because the loop body works on
                 ' ActiveSheet. This keeps each deletion on the sheet captured at the start.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(eCAAT_CurrentSheetName).Activate()
@@ -89,7 +89,7 @@ Partial Public Class Ribbon1
             WINCER_PF.processThread.Show("Removing Empty Columns...Please Wait")
 
             ' Go right to left for the same reason: deleting a column shifts later columns left.
-            For eCAAT_intFieldCount = eCAAT_dblFieldCount To 1 Step -1
+            For eCAAT_intFieldCount = eCAAT_dblFieldCount + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column - 1 To 1 Step -1
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(eCAAT_CurrentSheetName).Activate()
                 'if the column is not having any single contents
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(eCAAT_intFieldCount)) = 0 Then
