@@ -35,7 +35,10 @@ Partial Public Class Ribbon1
 		Try
 			Verify_WhetherFileSavedInOneDrive()
 			' If the check itself throws, this test is skipped and the command carries on.
-			If File_StoredInOneDrive = "Yes" Or Multiple_InstanceStatus = "Yes" Then Exit Sub
+			If File_StoredInOneDrive = "Yes" Or Multiple_InstanceStatus = "Yes" Then
+				ExcelDisplayAndScreenupdationTrueStatus()
+				Exit Sub
+			End If
 		Catch ex As Exception
 		End Try
 		Try
@@ -44,6 +47,7 @@ Partial Public Class Ribbon1
 			RemovingSpecialCharctersFromColumnName()
 			' CloseForm = "True" ends the command before any dialog opens or usage is recorded.
 			If CloseForm = "True" Then
+				ExcelDisplayAndScreenupdationTrueStatus()
 				Exit Sub
 			End If
 			' When CheckVal is 1 no dialog opens; only the progress bar is ended.
@@ -55,6 +59,7 @@ Partial Public Class Ribbon1
 				' List To Filter needs at least one column of any type.
 				If gCFAllFields.Count = 0 Then
 					MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+					ExcelDisplayAndScreenupdationTrueStatus()
 					Exit Sub
 				End If
 				Dim f As New Frm_ListToFilter
@@ -82,6 +87,7 @@ Partial Public Class Ribbon1
 			LoadGlobalVariables()
 			RemovingSpecialCharctersFromColumnName()
 			If CloseForm = "True" Then
+				ExcelDisplayAndScreenupdationTrueStatus()
 				Exit Sub
 			End If
 			If CheckVal = 1 Then
@@ -92,6 +98,7 @@ Partial Public Class Ribbon1
 				' Filter And Extract needs at least one column of any type.
 				If gCFAllFields.Count = 0 Then
 					MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+					ExcelDisplayAndScreenupdationTrueStatus()
 					Exit Sub
 				End If
 				Dim f As New Frm_FilterAndExtractVch
@@ -117,6 +124,7 @@ Partial Public Class Ribbon1
 			Dim FileSavedInOneDrive As String = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 			If FileSavedInOneDrive.Contains("https://") = True Then
 				File_StoredInOneDrive = "Yes"
+				processThread.Close()
 				MessageBox.Show("This function cannot be performed on a file stored online (ex: OneDrive). Please save copy of the file in local drive & perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 				Exit Sub
 			End If
@@ -229,7 +237,7 @@ Partial Public Class Ribbon1
 		End Try
 	End Function
 	Private Function CheckExcelBit() As String
-		Dim ThisApplication As New Microsoft.Office.Interop.Excel.Application
+		Dim ThisApplication As Microsoft.Office.Interop.Excel.Application = Globals.ThisAddIn.Application
 		Dim PtrSize As Integer
 		' HinstancePtr takes 8 bytes in 64-bit Excel and 4 in 32-bit Excel.
 		PtrSize = System.Runtime.InteropServices.Marshal.SizeOf(ThisApplication.HinstancePtr)
@@ -295,6 +303,7 @@ Partial Public Class Ribbon1
 			LoadGlobalVariables()
 			RemovingSpecialCharctersFromColumnName()
 			If CloseForm = "True" Then
+				ExcelDisplayAndScreenupdationTrueStatus()
 				Exit Sub
 			End If
 			If CheckVal = 1 Then
@@ -305,6 +314,7 @@ Partial Public Class Ribbon1
 				' The transpose dialog needs at least one numeric column, held in gCFNum.
 				If gCFNum.Count = 0 Then
 					MessageBox.Show("No Numeric Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+					ExcelDisplayAndScreenupdationTrueStatus()
 					Exit Sub
 				End If
 				Dim ftc As New Frm_TransposeSpecial()
@@ -329,6 +339,7 @@ Partial Public Class Ribbon1
 			LoadGlobalVariables()
 			RemovingSpecialCharctersFromColumnName()
 			If CloseForm = "True" Then
+				ExcelDisplayAndScreenupdationTrueStatus()
 				Exit Sub
 			End If
 			If CheckVal = 1 Then
@@ -339,6 +350,7 @@ Partial Public Class Ribbon1
 				' The pivot-column dialog needs at least one numeric column, held in gCFNum.
 				If gCFNum.Count = 0 Then
 					MessageBox.Show("No Numeric Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+					ExcelDisplayAndScreenupdationTrueStatus()
 					Exit Sub
 				End If
 				Dim fform As New Frm_forPivotColumns()
@@ -362,6 +374,7 @@ Partial Public Class Ribbon1
 			LoadGlobalVariables()
 			RemovingSpecialCharctersFromColumnName()
 			If CloseForm = "True" Then
+				ExcelDisplayAndScreenupdationTrueStatus()
 				Exit Sub
 			End If
 			If CheckVal = 1 Then
@@ -372,6 +385,7 @@ Partial Public Class Ribbon1
 				' The sparkline dialog needs at least one numeric column, held in gCFNum.
 				If gCFNum.Count = 0 Then
 					MessageBox.Show("No Numeric Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+					ExcelDisplayAndScreenupdationTrueStatus()
 					Exit Sub
 				End If
 				Dim fSparklines As New Frm_Sparklines()
