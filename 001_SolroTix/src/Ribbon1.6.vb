@@ -58,6 +58,8 @@ Partial Public Class Ribbon1
             ' CheckVal = 1 path. It is skipped when an exception is caught.
             eCAAT_UpdateMostUsedFunctions("MIS")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This is outside the Try, so Excel display and screen updating are restored even after a
         ' caught exception.
@@ -106,6 +108,8 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("MIS-3D")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -148,6 +152,8 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("Summarize - Quick")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -186,6 +192,8 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("Summarize - KeyField")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -225,6 +233,8 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Count")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -264,6 +274,8 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Sum")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -304,6 +316,8 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Cum./Sub Total")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -341,20 +355,23 @@ Partial Public Class Ribbon1
 
             ' This handler has no CheckVal test, so the dialog opens whenever any field exists.
             If gCFAllFields.Count = 0 Then
+                EndProgressBar()
                 System.Windows.Forms.MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                ' This exit comes before EndProgressBar, so the progress bar is not ended on this
-                ' path.
+                ' The progress bar is ended and screen updating is restored before this exit.
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
 
             EndProgressBar()
             Dim Frm As New Frm_AnalysisStatistics_Validate_New
             Frm.ShowDialog()
+            ' As in the other buttons, usage is not recorded after a caught exception. The early
+            ' exits above also skip it.
+            eCAAT_UpdateMostUsedFunctions("Column Statistics")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' This is outside the Try, so usage is recorded even after a caught exception, unlike the
-        ' other buttons. The early exits above still skip it.
-        eCAAT_UpdateMostUsedFunctions("Column Statistics")
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
             Task.Run(Function() Add_MixPanel(Mnu_Statistics.Label, Group_Profile.Label, Mnu_ProfileDetails.Label))
@@ -395,6 +412,8 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("Benford's Law")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -433,6 +452,8 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("Time Series")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -471,6 +492,8 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("Trend Analysis")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -517,6 +540,8 @@ Partial Public Class Ribbon1
             End If
             eCAAT_UpdateMostUsedFunctions("Correlation")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
