@@ -52,8 +52,9 @@ Partial Public Class Ribbon1
                 MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            Dim frm As New Frm_Data_PatternAnalysis1
+            Using frm As New Frm_Data_PatternAnalysis1
             frm.ShowDialog()
+            End Using
         Catch ex As Exception
 
         End Try
@@ -94,16 +95,17 @@ Partial Public Class Ribbon1
             End If
             CheckVal = 0
 
-            ' Here the field check comes before EndProgressBar, and the usage recording and
-            ' Add_MixPanel sit inside the Try. So both run only when the dialog returns without an
-            ' exception.
+            ' Here the usage recording and Add_MixPanel sit inside the Try. So both run only when
+            ' the dialog returns without an exception.
             If gCFAllFields.Count = 0 Then
+                EndProgressBar()
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             EndProgressBar()
-            Dim frm As New FrmTopToLastXRecords
+            Using frm As New FrmTopToLastXRecords
             frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Top / Last X")
 
             Try
@@ -152,8 +154,9 @@ Partial Public Class Ribbon1
             ' The inner Try means a failure in the dialog still reaches
             ' eCAAT_UpdateMostUsedFunctions below.
             Try
-                Dim frm As New FrmIdentifyChanges
+                Using frm As New FrmIdentifyChanges
                 frm.ShowDialog()
+                End Using
             Catch ex As Exception
 
             End Try
@@ -200,8 +203,9 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmOutofValues
+            Using frm As New FrmOutofValues
             frm.ShowDialog()
+            End Using
 
         Catch ex As Exception
 
@@ -243,9 +247,10 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New Frm_Mask
+            Using frm As New Frm_Mask
 
             frm.ShowDialog()
+            End Using
 
         Catch ex As Exception
 
@@ -288,8 +293,9 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmSequence
+            Using frm As New FrmSequence
             frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Numeric Sequence")
         Catch ex As Exception
 
@@ -330,8 +336,9 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmDateDifference
+            Using frm As New FrmDateDifference
             frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Date Sequence")
         Catch ex As Exception
 
@@ -373,9 +380,10 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmGAPSNumeric
+            Using frm As New FrmGAPSNumeric
 
             frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Numeric")
         Catch ex As Exception
 
@@ -415,9 +423,10 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmGAPSCharacter
+            Using frm As New FrmGAPSCharacter
 
             frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Character")
         Catch ex As Exception
 
@@ -455,9 +464,10 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmGAPSDate
+            Using frm As New FrmGAPSDate
 
             frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Date")
         Catch ex As Exception
 
