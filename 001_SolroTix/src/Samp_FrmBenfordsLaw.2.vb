@@ -23,60 +23,60 @@ Partial Public Class Samp_FrmBenfordsLaw
                 ' Diff 2.1, Variance 7.0, BLawOccur 301 and Diff_Occurance 21.
                 BFL1stDigit = "   SELECT 1 AS Digit, 30.1 AS BlawPer, round((count(" & fieldToBLaw & ")/" & RTot & _
                     "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw
-                ' The digit is the first character of the value rounded to a whole number. So 1.6
-                ' counts as 2 and 9.6 counts as 1. Values under 0.5 and negative values match no
+                ' The digit is the first significant digit of the absolute value. So 1.6 counts
+                ' as 1, 9.6 counts as 9 and 0.3 counts as 3. Zero and empty values match no
                 ' digit row.
                 BFL1stDigit = BFL1stDigit & ") AS Actual_Occurrance, round((BlawPer*" & RTot & _
-                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Round(" & fieldToBLaw & _
-                    ",0),1,1)='1' Union All "
+                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Format(Abs(" & fieldToBLaw & _
+                    "),'0.00000000000000E+00'),1,1)='1' Union All "
                 BFL1stDigit = BFL1stDigit & "  SELECT 2 AS Digit, 17.6 AS BlawPer, " & _
                     " round((count(" & fieldToBLaw & ")/" & RTot & _
                     "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw
                 BFL1stDigit = BFL1stDigit & ") AS Actual_Occurrance, round((BlawPer*" & RTot & _
-                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Round(" & fieldToBLaw & _
-                    ",0),1,1)='2' Union All "
+                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Format(Abs(" & fieldToBLaw & _
+                    "),'0.00000000000000E+00'),1,1)='2' Union All "
                 BFL1stDigit = BFL1stDigit & "  SELECT 3 AS Digit, 12.5 AS BlawPer, " & _
                     "round((count(" & fieldToBLaw & ")/" & RTot & _
                     "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw
                 BFL1stDigit = BFL1stDigit & ") AS Actual_Occurrance, round((BlawPer*" & RTot & _
-                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Round(" & fieldToBLaw & _
-                    ",0),1,1)='3' Union All "
+                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Format(Abs(" & fieldToBLaw & _
+                    "),'0.00000000000000E+00'),1,1)='3' Union All "
                 BFL1stDigit = BFL1stDigit & "  SELECT 4 AS Digit, 9.7 AS BlawPer, round((count(" & fieldToBLaw & ")/" & RTot & _
                     "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw
                 BFL1stDigit = BFL1stDigit & ") AS Actual_Occurrance, round((BlawPer*" & RTot & _
-                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Round(" & fieldToBLaw & _
-                    ",0),1,1)='4' Union All "
+                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Format(Abs(" & fieldToBLaw & _
+                    "),'0.00000000000000E+00'),1,1)='4' Union All "
                 BFL1stDigit = BFL1stDigit & "  SELECT 5 AS Digit, 7.9 AS BlawPer, round((count(" & fieldToBLaw & ")/" & RTot & _
                     "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw
                 BFL1stDigit = BFL1stDigit & ") AS Actual_Occurrance, round((BlawPer*" & RTot & _
-                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Round(" & fieldToBLaw & _
-                    ",0),1,1)='5' Union All "
+                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Format(Abs(" & fieldToBLaw & _
+                    "),'0.00000000000000E+00'),1,1)='5' Union All "
                 BFL1stDigit = BFL1stDigit & "  SELECT 6 AS Digit, 6.7 AS BlawPer, round((count(" & fieldToBLaw & ")/" & RTot & _
                     "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw
                 BFL1stDigit = BFL1stDigit & ") AS Actual_Occurrance, round((BlawPer*" & RTot & _
-                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Round(" & fieldToBLaw & _
-                    ",0),1,1)='6' Union All "
+                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Format(Abs(" & fieldToBLaw & _
+                    "),'0.00000000000000E+00'),1,1)='6' Union All "
                 BFL1stDigit = BFL1stDigit & "  SELECT 7 AS Digit, 5.8 AS BlawPer, round((count(" & fieldToBLaw & ")/" & RTot & _
                     "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw
                 BFL1stDigit = BFL1stDigit & ") AS Actual_Occurrance, round((BlawPer*" & RTot & _
-                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Round(" & fieldToBLaw & _
-                    ",0),1,1)='7' Union All "
+                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Format(Abs(" & fieldToBLaw & _
+                    "),'0.00000000000000E+00'),1,1)='7' Union All "
                 BFL1stDigit = BFL1stDigit & "  SELECT 8 AS Digit, 5.1 AS BlawPer, round((count(" & fieldToBLaw & ")/" & RTot & _
                     "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw
                 BFL1stDigit = BFL1stDigit & ") AS Actual_Occurrance, round((BlawPer*" & RTot & _
-                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Round(" & fieldToBLaw & _
-                    ",0),1,1)='8' UNION ALL "
+                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Format(Abs(" & fieldToBLaw & _
+                    "),'0.00000000000000E+00'),1,1)='8' UNION ALL "
                 BFL1stDigit = BFL1stDigit & "  SELECT 9 AS Digit, 4.6 AS BlawPer, round((count(" & fieldToBLaw & ")/" & RTot & _
                     "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw
                 BFL1stDigit = BFL1stDigit & ") AS Actual_Occurrance, round((BlawPer*" & RTot & _
-                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Round(" & fieldToBLaw & _
-                    ",0),1,1)='9'"
+                    "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Format(Abs(" & fieldToBLaw & _
+                    "),'0.00000000000000E+00'),1,1)='9'"
                 ' GFName and BenfordFirstQuery are set before the binding call, and GFName becomes
                 ' the display name once results exist.
                 GFName = "Benfords_FirstDigit"
                 BenfordFirstQuery = BFL1stDigit
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                Dim Rfrm As New FrmNavigate
+                Using Rfrm As New FrmNavigate
                 STartProgressBar()
                 With Rfrm
                     If FrmResultsEarlyBinding() Then
@@ -107,6 +107,7 @@ Partial Public Class Samp_FrmBenfordsLaw
                     ' here.
                     .Dispose()
                 End With
+                End Using
             End If
             Me.Close()
         Catch
