@@ -73,7 +73,11 @@ Partial Public Class Samp_FrmBenfordsLaw
 
             ' GetRows returns a two-dimensional array indexed (field, row). Field 0 is Cnt, so (0,
             ' k) is the count for digit k.
-            the_result_array = rst.GetRows()
+            Try
+                the_result_array = rst.GetRows()
+            Finally
+                If rst.State = ADODB.ObjectStateEnum.adStateOpen Then rst.Close()
+            End Try
 
             Dim k As Integer = 0
             ' This loop assumes exactly ten rows in the union's digit order.
@@ -144,7 +148,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
         ' The recordset was opened with the connection string, not with cn. It therefore has its
         ' own connection and stays readable after cn is closed.
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
 
         ' This is the same Recordset object whether or not Open succeeded.
         Return rs
@@ -193,7 +197,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
         End Try
 
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
 
         Return rs
 
@@ -241,7 +245,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
         End Try
 
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
 
         Return rs
 
@@ -288,7 +292,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
         End Try
 
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
 
         Return rs
 
@@ -333,7 +337,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
 
         Return rs
 
@@ -379,7 +383,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
 
         Return rs
 
@@ -425,7 +429,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
 
         Return rs
 
@@ -471,7 +475,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
 
         Return rs
 
@@ -516,7 +520,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
 
         Return rs
 
