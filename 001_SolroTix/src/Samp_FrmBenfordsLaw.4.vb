@@ -60,7 +60,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
         ' Closing this connection leaves the returned recordset open, because the recordset holds
         ' its own connection built from the string above.
-        oADODBConnection123.Close()
+        If oADODBConnection123.State <> ADODB.ObjectStateEnum.adStateClosed Then oADODBConnection123.Close()
         Return oRS_GetContentFromDB123JetRC10_F
 
     End Function
@@ -103,7 +103,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        oADODBConnection123.Close()
+        If oADODBConnection123.State <> ADODB.ObjectStateEnum.adStateClosed Then oADODBConnection123.Close()
         Return oRS_GetContentFromDB123JetRC11_F
 
     End Function
@@ -145,7 +145,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        oADODBConnection123.Close()
+        If oADODBConnection123.State <> ADODB.ObjectStateEnum.adStateClosed Then oADODBConnection123.Close()
         Return oRS_GetContentFromDB123JetRC12_F
 
     End Function
@@ -185,7 +185,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        oADODBConnection123.Close()
+        If oADODBConnection123.State <> ADODB.ObjectStateEnum.adStateClosed Then oADODBConnection123.Close()
         Return oRS_GetContentFromDB123JetRC13_F
 
     End Function
@@ -226,7 +226,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        oADODBConnection123.Close()
+        If oADODBConnection123.State <> ADODB.ObjectStateEnum.adStateClosed Then oADODBConnection123.Close()
         Return oRS_GetContentFromDB123JetRC14_F
 
     End Function
@@ -268,7 +268,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        oADODBConnection123.Close()
+        If oADODBConnection123.State <> ADODB.ObjectStateEnum.adStateClosed Then oADODBConnection123.Close()
         Return oRS_GetContentFromDB123JetRC15_F
 
     End Function
@@ -310,7 +310,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        oADODBConnection123.Close()
+        If oADODBConnection123.State <> ADODB.ObjectStateEnum.adStateClosed Then oADODBConnection123.Close()
         Return oRS_GetContentFromDB123JetRC16_F
 
     End Function
@@ -350,7 +350,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        oADODBConnection123.Close()
+        If oADODBConnection123.State <> ADODB.ObjectStateEnum.adStateClosed Then oADODBConnection123.Close()
         Return oRS_GetContentFromDB123JetRC17_F
 
     End Function
@@ -391,7 +391,7 @@ Partial Public Class Samp_FrmBenfordsLaw
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        oADODBConnection123.Close()
+        If oADODBConnection123.State <> ADODB.ObjectStateEnum.adStateClosed Then oADODBConnection123.Close()
         Return oRS_GetContentFromDB123JetRC18_F
 
     End Function
