@@ -5,6 +5,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
     Private Sub Load_to_Excel_Sheet()
         Dim frm_FrmNavigate1 As New FrmNavigate
+        Try
         With frm_FrmNavigate1
             ' An empty table leaves the grid unbound, so RowCount is 0 and only the message is
             ' shown.
@@ -177,6 +178,9 @@ Partial Public Class Samp_FrmBenfordsLaw
 
             End If
         End With
+        Finally
+            If frm_FrmNavigate1 IsNot Nothing Then frm_FrmNavigate1.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
