@@ -459,6 +459,7 @@ Public Class Sampling_TopLastRecords
                 End If
 
                 oConn.Open()
+                Try
 
                 ' gReActualcond is either Nothing or begins with " WHERE ", so it can be appended
                 ' directly after the table name.
@@ -471,7 +472,9 @@ Public Class Sampling_TopLastRecords
                 While oDR.Read()
                     GroupFldVal.Add(oDR(0).ToString)
                 End While
-                oConn.Close()
+                Finally
+                    oConn.Close()
+                End Try
 
                 Adaptercount = GroupFldVal.Count - 1
                 For group As Integer = 0 To Adaptercount
@@ -668,8 +671,8 @@ Public Class Sampling_TopLastRecords
 
     ''' <summary>
     ''' Wraps the query in an outer select that applies the condition and groups by every selected
-    ''' field, then merges the rows into TopLastDataAdapter. Failures are swallowed, and the result
-    ''' is always 0.
+    ''' field, then merges the rows into TopLastDataAdapter. Failures are passed to the caller, and
+    ''' the result is otherwise always 0.
     ''' </summary>
     Public Function ResultQueryDataTable_TopLastXRecords(ByVal toplastqry As String) As String
 
@@ -682,6 +685,7 @@ Public Class Sampling_TopLastRecords
                 conw = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             conw.Open()
+            Try
 
             toplastqry = toplastqry.TrimEnd(" ")
             ' TrimEnd drops the trailing space and Substring removes the last 10 characters, which
@@ -706,9 +710,12 @@ Public Class Sampling_TopLastRecords
             End If
 
             toplastqry = Nothing
-            conw.Close()
+            Finally
+                conw.Close()
+            End Try
 
         Catch ex As Exception
+            Throw
         End Try
         Return 0
     End Function
@@ -730,6 +737,7 @@ Public Class Sampling_TopLastRecords
                 cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             cn.Open()
+            Try
             Dim oCmd3 As OleDb.OleDbCommand
             Dim oDR3 As OleDb.OleDbDataReader
 
@@ -741,6 +749,9 @@ Public Class Sampling_TopLastRecords
                 Chlb_GrpBy_Flds.Items.Add(oDR3(0).ToString)
             End While
             oDR3.Close()
+            Finally
+                cn.Close()
+            End Try
         Catch ex As Exception
         End Try
     End Sub
