@@ -45,7 +45,7 @@ Partial Public Class Server_Connection
 
             For i As Integer = 1 To Tot1
 
-                arlst.Add(IIf(MyRead123(i - 1).ToString = 0, 1, MyRead123(i - 1).ToString))
+                arlst.Add(IIf(IsDBNull(MyRead123(i - 1)) OrElse MyRead123(i - 1).ToString = 0, 1, MyRead123(i - 1).ToString))
             Next
             MyRead123.Close()
 
@@ -75,16 +75,20 @@ Partial Public Class Server_Connection
         Dim MySql As String
         Dim Mycomm As SqlCommand
         Dim MyRead As SqlDataReader
+        Dim AllRowsCount As Long
 
+        Try
         MySql = "select COUNT(*) FROM [" & Svr_gReTblNo & "] " & gReActualcond & ""
 
         Mycomm = New System.Data.SqlClient.SqlCommand(MySql, cnrcn1)
         MyRead = Mycomm.ExecuteReader()
         MyRead.Read()
-        Dim AllRowsCount As Long = MyRead(0)
+        AllRowsCount = MyRead(0)
         MyRead.Close()
 
+        Finally
         cnrcn1.Close()
+        End Try
         '------------------------------------------------
         Dim SecFld, ThdFld As String
         SecFld = Nothing
