@@ -100,7 +100,7 @@ Partial Public Class Server_Connection
                         If ClassifyDiff = Nothing Then
                             ssql = "Select * From (Select " & gReFirstFld & ",Count(IsNull(" & gReFirstFld & ")) As [Cnt_" & fld & "] " & fields & " FROM [" & Svr_gReTblNo & "] group by " & Grp_fields & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
                         Else
-                            ssql = "Select * From (Select " & gReFirstFld & ",Count(IsNull(" & gReFirstFld & ")) As [Cnt_" & fld & "]" & fields & " ," & ClassifyDiff & " FROM [" & Svr_gReTblNo & "] " & gReActualcond & " group by " & Grp_fields & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
+                            ssql = "Select * From (Select " & gReFirstFld & ",Count(IsNull(" & gReFirstFld & ")) As [Cnt_" & fld & "]" & fields & " ," & ClassifyDiff & " FROM [" & Svr_gReTblNo & "] group by " & Grp_fields & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
                         End If
 
                     ElseIf Align_Format = "No" Then
@@ -132,7 +132,7 @@ Partial Public Class Server_Connection
                         If ClassifyDiff = Nothing Then
                             ssql = "Select * From (Select " & gReFirstFld & "," & gReSecFld & " " & fields & " FROM [" & Svr_gReTblNo & "] group by " & Grp_fields & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
                         Else
-                            ssql = "Select * From (Select " & gReFirstFld & "," & gReSecFld & fields & " ," & ClassifyDiff & " FROM [" & Svr_gReTblNo & "] " & gReActualcond & " group by " & Grp_fields & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
+                            ssql = "Select * From (Select " & gReFirstFld & "," & gReSecFld & fields & " ," & ClassifyDiff & " FROM [" & Svr_gReTblNo & "] group by " & Grp_fields & " " & gReFirstFld & " Order by " & gReMinVal & " Asc) As Table1 " & gReActualcond & ""
                         End If
                     ElseIf Align_Format = "No" Then
                         If ClassifyDiff = Nothing Then
