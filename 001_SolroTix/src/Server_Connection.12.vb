@@ -38,6 +38,7 @@ Partial Public Class Server_Connection
         Dim cmd_Headerconn As System.Data.SqlClient.SqlCommand
         Dim rows As System.Data.SqlClient.SqlDataReader
 
+        Try
         str_Headerconn = " SELECT COUNT(isnull(" & gReFirstFld & ",1)) FROM [" & Svr_gReTblNo & "] " + gReActualcond
         cmd_Headerconn = New SqlCommand(str_Headerconn, sqlConnection1)
         rows = cmd_Headerconn.ExecuteReader()
@@ -47,6 +48,10 @@ Partial Public Class Server_Connection
         End While
         rows.Close()
         cmd_Headerconn.Cancel()
+        Catch
+            sqlConnection1.Dispose()
+            Throw
+        End Try
 
         Dim x As Long
         Try
@@ -55,9 +60,15 @@ Partial Public Class Server_Connection
             rows = cmd_Headerconn.ExecuteReader()
 
             While rows.Read
-                SUMTotalRecords = CDbl(rows.Item(0))
+                If Not IsDBNull(rows.Item(0)) Then
+                    SUMTotalRecords = CDbl(rows.Item(0))
+                End If
             End While
+            rows.Close()
         Catch ex As Exception
+            Throw
+        Finally
+            sqlConnection1.Dispose()
         End Try
 
         Dim RowsType As String
@@ -99,9 +110,9 @@ Partial Public Class Server_Connection
         End If
 
         If gReGroupBy = Nothing Then
-            NumericStratificationquery = "SELECT t.range AS [Range],  COUNT(*) AS [Count_" + gReFirstFld + "],  cast(((COUNT(isnull(" + gReFirstFld + ",1))*100.00000)/" + CStr(CountTotalRecords) + ".00000) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfCount_" + gReFirstFld + ",  cast(SUM(" + gReSecFld + ") as bigint) AS [Sum_" + gReSecFld + "],  cast(((cast(SUM(" + gReSecFld + ") as bigint)*100.00000)/" + CStr(SUMTotalRecords) + ".00000) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfSum_" + gReSecFld + "  FROM  ( " + RowsType
+            NumericStratificationquery = "SELECT t.range AS [Range],  COUNT(*) AS [Count_" + gReFirstFld + "],  cast(((COUNT(isnull(" + gReFirstFld + ",1))*100.00000)/" + CStr(CountTotalRecords) + ".00000) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfCount_" + gReFirstFld + ",  cast(SUM(" + gReSecFld + ") as bigint) AS [Sum_" + gReSecFld + "],  cast(((cast(SUM(" + gReSecFld + ") as bigint)*100.00000)/NULLIF(" + CStr(SUMTotalRecords) + ".00000,0)) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfSum_" + gReSecFld + "  FROM  ( " + RowsType
         Else
-            NumericStratificationquery = "SELECT t.range AS [Range],  COUNT(*) AS [Count_" + gReFirstFld + "],  cast(((COUNT(isnull(" + gReFirstFld + ",1))*100.00000)/" + CStr(CountTotalRecords) + ".00000) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfCount_" + gReFirstFld + ",  cast(SUM(" + gReSecFld + ") as bigint) AS [Sum_" + gReSecFld + "],  cast(((cast(SUM(" + gReSecFld + ") as bigint)*100.00000)/" + CStr(SUMTotalRecords) + ".00000) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfSum_" + gReSecFld + " ," + gReGroupByQry + " FROM  ( " + RowsType
+            NumericStratificationquery = "SELECT t.range AS [Range],  COUNT(*) AS [Count_" + gReFirstFld + "],  cast(((COUNT(isnull(" + gReFirstFld + ",1))*100.00000)/" + CStr(CountTotalRecords) + ".00000) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfCount_" + gReFirstFld + ",  cast(SUM(" + gReSecFld + ") as bigint) AS [Sum_" + gReSecFld + "],  cast(((cast(SUM(" + gReSecFld + ") as bigint)*100.00000)/NULLIF(" + CStr(SUMTotalRecords) + ".00000,0)) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfSum_" + gReSecFld + " ," + gReGroupByQry + " FROM  ( " + RowsType
         End If
 
 
