@@ -39,6 +39,7 @@ Partial Public Class Server_Connection
         Dim cnSales As New SqlClient.SqlConnection
         cnSales.ConnectionString = strConnection
         cnSales.Open()
+        Try
         strQry = "SELECT COUNT(isnull([" & gReFirstFld & "],1)) FROM [" & Svr_gReTblNo & "] " & gReActualcond
         Dim cmSales As New SqlClient.SqlCommand(strQry, cnSales)
         Dim currentRow As SqlClient.SqlDataReader
@@ -61,6 +62,9 @@ Partial Public Class Server_Connection
             cnSales.Close()
         Catch ex As Exception
         End Try
+        Finally
+            cnSales.Close()
+        End Try
         Try
             If gReGroupBy <> Nothing Then
                 gReGroupBy = gReGroupBy.TrimEnd(","c)
@@ -71,9 +75,9 @@ Partial Public Class Server_Connection
             sQry = Nothing
             Dim j As Long
             For j = 0 To gLowerBound.Count - 1
-                sQry &= "(" & gReFirstFld & " not between '" & EscapeLiteral(gLowerBound(j)) & "' AND '" & EscapeLiteral(gUpperBound(j)) & "') and "
+                sQry &= "([" & gReFirstFld & "] not between '" & EscapeLiteral(gLowerBound(j)) & "' AND '" & EscapeLiteral(gUpperBound(j)) & "') and "
             Next
-            sQry = sQry & gReFirstFld & ">'" & EscapeLiteral(gLowerBound(0)) & "' and " & gReFirstFld & "<'" & EscapeLiteral(gUpperBound(j - 1)) & "' "
+            sQry = sQry & "[" & gReFirstFld & "]>'" & EscapeLiteral(gLowerBound(0)) & "' and [" & gReFirstFld & "]<'" & EscapeLiteral(gUpperBound(j - 1)) & "' "
             sDateTbl = "SELECT " & AddSQLQuotes(gReFirstFld) & ",[" & gReSecFld & "], CASE WHEN [" & gReFirstFld & "]< ( '" & EscapeLiteral(gLowerBound(iCount)) & "') THEN 'Lower Bound' "
             sDateTbl = sDateTbl & " WHEN " & sQry & " THEN 'Out Of Range' "
             For i = 0 To gLowerBound.Count - 1
@@ -86,17 +90,17 @@ Partial Public Class Server_Connection
                 sDateTbl = sDateTbl & "WHEN [" & gReFirstFld & "] >=('" & EscapeLiteral(gUpperBound(gUpperBound.Count - 1)) & "') then 'Upper Bound' when [" & gReFirstFld & "] is null then 'Blanks' ELSE 'others' end AS range," & gReGroupBy & " FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") t GROUP BY " & gReGroupBy & ",t.range  order by  cast (case when (PATINDEX('%[0-9]%',t.range))>0 then substring(t.range,(PATINDEX('%[0-9]%',t.range)),3 ) else 0 end as int)"
             End If
             If gReGroupBy = Nothing Then
-                lCommand = "SELECT t.Range  AS [Range], COUNT(*) AS [Count_" & gReFirstFld & "], CAST(((COUNT(*)*100.00000)/" & lCount & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS PercentageOf_" & gReFirstFld & ",  cast(SUM(" & gReSecFld & ") as bigint) AS [Sum_" & gReSecFld & "], CAST(((cast(SUM(" & gReSecFld & ") as bigint)*100.00000)/" & dSum & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS PercentageOf_" & gReSecFld & " FROM ( " & sDateTbl
+                lCommand = "SELECT t.Range  AS [Range], COUNT(*) AS [Count_" & gReFirstFld & "], CAST(((COUNT(*)*100.00000)/" & lCount & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS [PercentageOf_" & gReFirstFld & "],  cast(SUM([" & gReSecFld & "]) as bigint) AS [Sum_" & gReSecFld & "], CAST(((cast(SUM([" & gReSecFld & "]) as bigint)*100.00000)/" & dSum & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS [PercentageOf_" & gReSecFld & "] FROM ( " & sDateTbl
             Else
-                lCommand = "SELECT t.Range  AS [Range], COUNT(*) AS [Count_" & gReFirstFld & "], CAST(((COUNT(*)*100.00000)/" & lCount & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS PercentageOf_" & gReFirstFld & ",  cast(SUM(" & gReSecFld & ") as bigint) AS [Sum_" & gReSecFld & "], CAST(((cast(SUM(" & gReSecFld & ") as bigint)*100.00000)/" & dSum & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS PercentageOf_" & gReSecFld & "," & gReGroupByQry & " FROM ( " & sDateTbl
+                lCommand = "SELECT t.Range  AS [Range], COUNT(*) AS [Count_" & gReFirstFld & "], CAST(((COUNT(*)*100.00000)/" & lCount & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS [PercentageOf_" & gReFirstFld & "],  cast(SUM([" & gReSecFld & "]) as bigint) AS [Sum_" & gReSecFld & "], CAST(((cast(SUM([" & gReSecFld & "]) as bigint)*100.00000)/" & dSum & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS [PercentageOf_" & gReSecFld & "]," & gReGroupByQry & " FROM ( " & sDateTbl
             End If
         Else
             Dim sQry1 As String = Nothing
             Dim j As Long
             For j = 0 To gLowerBound.Count - 1
-                sQry1 &= "(" & gReFirstFld & " not between '" & EscapeLiteral(gLowerBound(j)) & "' AND '" & EscapeLiteral(gUpperBound(j)) & "') and "
+                sQry1 &= "([" & gReFirstFld & "] not between '" & EscapeLiteral(gLowerBound(j)) & "' AND '" & EscapeLiteral(gUpperBound(j)) & "') and "
             Next
-            sQry1 = sQry1 & gReFirstFld & ">'" & EscapeLiteral(gLowerBound(0)) & "' and " & gReFirstFld & "<'" & EscapeLiteral(gUpperBound(j - 1)) & "' "
+            sQry1 = sQry1 & "[" & gReFirstFld & "]>'" & EscapeLiteral(gLowerBound(0)) & "' and [" & gReFirstFld & "]<'" & EscapeLiteral(gUpperBound(j - 1)) & "' "
             sDateTbl = "SELECT " & AddSQLQuotes(gReFirstFld) & ", CASE WHEN [" & gReFirstFld & "]< ( '" & EscapeLiteral(gLowerBound(iCount)) & "') THEN 'Lower Bound' "
             sDateTbl = sDateTbl & " WHEN " & sQry1 & " THEN 'Out Of Range' "
             For i = 0 To gLowerBound.Count - 1
@@ -110,10 +114,10 @@ Partial Public Class Server_Connection
                 sDateTbl = sDateTbl & "WHEN [" & gReFirstFld & "] >=('" & EscapeLiteral(gUpperBound(gUpperBound.Count - 1)) & "') then 'Upper Bound' when [" & gReFirstFld & "] is null then 'Blanks' ELSE 'others' end AS range," & gReGroupBy & " FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") t GROUP BY " & gReGroupBy & ",t.range  order by  cast (case when (PATINDEX('%[0-9]%',t.range))>0 then substring(t.range,(PATINDEX('%[0-9]%',t.range)),3 ) else 0 end as int)"
             End If
             If gReGroupBy = Nothing Then
-                lCommand = "SELECT t.Range  AS [Range], COUNT(*) AS [Count_" & gReFirstFld & "], CAST(((COUNT(*)*100.00000)/" & lCount & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS PercentageOf_" & gReFirstFld & "   FROM ( " & sDateTbl
+                lCommand = "SELECT t.Range  AS [Range], COUNT(*) AS [Count_" & gReFirstFld & "], CAST(((COUNT(*)*100.00000)/" & lCount & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS [PercentageOf_" & gReFirstFld & "]   FROM ( " & sDateTbl
             Else
 
-                lCommand = "SELECT t.Range  AS [Range], COUNT(*) AS [Count_" & gReFirstFld & "], CAST(((COUNT(*)*100.00000)/" & lCount & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS PercentageOf_" & gReFirstFld & " ," & gReGroupByQry & " FROM ( " & sDateTbl
+                lCommand = "SELECT t.Range  AS [Range], COUNT(*) AS [Count_" & gReFirstFld & "], CAST(((COUNT(*)*100.00000)/" & lCount & ".00000) AS decimal(31," & gpDecimalNumber & ")) AS [PercentageOf_" & gReFirstFld & "] ," & gReGroupByQry & " FROM ( " & sDateTbl
 
             End If
         End If
