@@ -14,7 +14,7 @@ Partial Public Class Server_Connection
         Catch ex As Exception
         End Try
         If gReGroupBy = Nothing Then
-            Dim groupch
+            Dim groupch As Long
             Dim actch As Long
             For i As Integer = 0 To gReSecFld.Length - 1
                 If UCase(gReSecFld(i)) = "N" Then
@@ -42,6 +42,8 @@ Partial Public Class Server_Connection
             Try
                 da.Fill(dt)
             Catch ex As Exception
+                cn.Close()
+                Throw
             End Try
 
             Try
@@ -67,12 +69,13 @@ Partial Public Class Server_Connection
                 End If
             Loop
             dr.Close()
-            Dim cn1 As New SqlConnection(Svr_ConnectionString)
+            Using cn1 As New SqlConnection(Svr_ConnectionString)
             Dim dr1 As IDataReader
             cn1.Open()
             For j As Integer = 0 To RetList.Count - 1
 
                 dr1 = ExecuteReader("IF  EXISTS (SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[dbo].[MyNewTable]') AND type in (N'U')) DROP TABLE [dbo].[MyNewTable] ", CommandType.Text, Nothing)
+                dr1.Close()
                 Dim mydr As IDataReader
 
                 If RetList(j) Is Nothing Then
@@ -95,16 +98,17 @@ Partial Public Class Server_Connection
                 strSQL1 = Nothing
                 escapedtable = "MyNewTable"
 
-                Dim MyDr2 As IDataReader = ExecuteReader("select top 1 " & gReFirstFld & " from [" & escapedtable & "] where " & gReFirstFld & " is not null " & gReActualcond & " ", CommandType.Text, Nothing)
+                Dim MyDr2 As IDataReader = ExecuteReader("select top 1 " & gReFirstFld & " from [" & escapedtable & "] where " & gReFirstFld & " is not null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " ", CommandType.Text, Nothing)
 
                 Do While MyDr2.Read
                     strSQL1 = MyDr2.Item(0)
                     Exit Do
                 Loop
-                dr.Close()
+                MyDr2.Close()
 
                 Dim groupch1 As Long = 0
-                Dim groupch = Nothing
+                Dim groupch As Long = 0
+                If strSQL1 Is Nothing Then Continue For
                 For i As Integer = 0 To strSQL1.Length - 1
                     If UCase(strSQL1(i)) = "N" Then
                         groupch1 = groupch1 + 1
@@ -131,6 +135,7 @@ Partial Public Class Server_Connection
                 Try
                     da1.Fill(dt)
                 Catch ex As Exception
+                    Throw
                 End Try
 
                 Try
@@ -146,11 +151,12 @@ Partial Public Class Server_Connection
                 End Try
             Next
             cn1.Close()
+            End Using
 
         End If
         cDs = New DataSet
         cDs.Tables.Add(retdt)
-        Return ReturnSQL.ToString
+        Return If(ReturnSQL, String.Empty)
     End Function
     Public Shared Function SameSameRows() As String
         If gReGroupBy <> Nothing Then gReGroupBy = gReGroupBy.Substring(0, gReGroupBy.Length - 1)
