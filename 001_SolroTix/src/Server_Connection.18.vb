@@ -26,7 +26,7 @@ Partial Public Class Server_Connection
                 End Using
                 conn.Close()
             End Using
-            Dim connstr As New SqlConnection
+            Using connstr As New SqlConnection
             connstr.ConnectionString = Svr_ConnectionString
             connstr.Open()
 
@@ -55,6 +55,7 @@ Partial Public Class Server_Connection
             addslno.ExecuteNonQuery()
             addslno.Cancel()
             connstr.Close()
+            End Using
             Dim PeriodeFld As String = gRePeriodType
             PeriodeFld = PeriodeFld.Replace("[" & Svr_gReTblNo & "].", "")
             CumulativeTotal = "SELECT " _
@@ -65,7 +66,7 @@ Partial Public Class Server_Connection
         Catch ex As Exception
 
         End Try
-        Return CumulativeTotal.ToString
+        Return CumulativeTotal
 
     End Function
 
@@ -78,7 +79,7 @@ Partial Public Class Server_Connection
 
         Try
             'Open SQL connection
-            Dim cnSql As New System.Data.SqlClient.SqlConnection
+            Using cnSql As New System.Data.SqlClient.SqlConnection
             cnSql.ConnectionString = Svr_ConnectionString
             cnSql.Open()
 
@@ -157,7 +158,7 @@ Partial Public Class Server_Connection
                 'assign dataset to DA and fill data to datset
                 da.Fill(tds, "MyTable")
 
-                tds.Tables(0).Columns.Add("SubTotal", GetType(Long))
+                tds.Tables(0).Columns.Add("SubTotal", GetType(Decimal))
 
                 Dim intCount1 As Integer = 0
 
@@ -198,9 +199,9 @@ Partial Public Class Server_Connection
 
                             Try
 
-                                Dim intVal1 As Integer = 0
+                                Dim intVal1 As Decimal = 0
 
-                                Dim intVal2 As Integer = 0
+                                Dim intVal2 As Decimal = 0
 
                                 If tds.Tables(0).Rows(intCount2)(i) Is DBNull.Value Then
                                     intVal1 = 0
@@ -242,6 +243,7 @@ Partial Public Class Server_Connection
             'result of datatable is transfered to dataset to show result in datagrid
             cDs = New DataSet()
             cDs.Tables.Add(dts)
+            End Using
 
         Catch ex As Exception
 
@@ -276,6 +278,7 @@ Partial Public Class Server_Connection
 
 
                 connSQL = New SqlConnection(Svr_ConnectionString)
+                Using connSQL
                 connSQL.Open()
                 If gCFTopLastOptions = "Details" Then
                     If gReIncrVal = "Bottom" Then
@@ -288,7 +291,7 @@ Partial Public Class Server_Connection
                                         & gReMaxVal & " " _
                                         & selectFld _
                                         & " FROM [" & Svr_gReTblNo & "] " _
-                                        & "Where " & gReMinVal & " = " & "'" & gUpperBound(j).ToString.Replace("'", "''") & "' " & gReActualcond _
+                                        & "Where " & gReMinVal & " = " & "'" & gUpperBound(j).ToString.Replace("'", "''") & "' " & Replace(gReActualcond, "Where", "and", 1, 1, CompareMethod.Text) _
                                         & " Order By " _
                                         & gReMinVal & "," & gReFirstFld & " Desc"
 
@@ -319,7 +322,7 @@ Partial Public Class Server_Connection
                                         & gReMaxVal & " " _
                                         & selectFld _
                                         & " FROM [" & Svr_gReTblNo & "] " _
-                                        & "Where " & gReMinVal & " = " & "'" & gUpperBound(j).ToString.Replace("'", "''") & "' " & gReActualcond _
+                                        & "Where " & gReMinVal & " = " & "'" & gUpperBound(j).ToString.Replace("'", "''") & "' " & Replace(gReActualcond, "Where", "and", 1, 1, CompareMethod.Text) _
                                         & " Order By " _
                                         & gReMinVal & "," & gReFirstFld & " Asc"
 
@@ -353,7 +356,7 @@ Partial Public Class Server_Connection
                                         & gReMaxVal & " " _
                                         & gReMinVal & "," & gReFirstFld & ", Count(" & gReFirstFld & ") As NumberOfOccurrence " _
                                         & "From [" & Svr_gReTblNo & "] " _
-                                        & "Where " & gReMinVal & " = " & "'" & gUpperBound(j).ToString.Replace("'", "''") & "' " _
+                                        & "Where " & gReMinVal & " = " & "'" & gUpperBound(j).ToString.Replace("'", "''") & "' " & Replace(gReActualcond, "Where", "and", 1, 1, CompareMethod.Text) & " " _
                                         & "Group By " & gReMinVal & "," & gReFirstFld _
                                         & " Having (Count(" & gReFirstFld & ")>=1) Order By " _
                                         & gReMinVal & ", " & gReFirstFld & " Desc"
@@ -385,7 +388,7 @@ Partial Public Class Server_Connection
                                         & gReMaxVal & " " _
                                         & gReMinVal & "," & gReFirstFld & ", Count(" & gReFirstFld & ") As NumberOfOccurrence " _
                                         & "From [" & Svr_gReTblNo & "] " _
-                                        & "Where " & gReMinVal & " = " & "'" & gUpperBound(j).ToString.Replace("'", "''") & "' " _
+                                        & "Where " & gReMinVal & " = " & "'" & gUpperBound(j).ToString.Replace("'", "''") & "' " & Replace(gReActualcond, "Where", "and", 1, 1, CompareMethod.Text) & " " _
                                         & "Group By " & gReMinVal & "," & gReFirstFld _
                                         & " Having (Count(" & gReFirstFld & ")>=1) Order By " _
                                         & gReMinVal & ", " & gReFirstFld & " Asc"
@@ -410,6 +413,7 @@ Partial Public Class Server_Connection
 
                     End If
                 End If
+                End Using
 
             Else
 
@@ -451,7 +455,7 @@ Partial Public Class Server_Connection
 
         End Try
 
-        Return TopLastRecords_Old.ToString
+        Return TopLastRecords_Old
 
     End Function
 
