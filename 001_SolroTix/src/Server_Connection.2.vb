@@ -326,7 +326,7 @@ Partial Public Class Server_Connection
                 gSQLQryStr = AnalyticalReview_Function()
                 ResultFormName = "Analytical Review"
             Case "SplitColumn"
-                Dim gQryStr As String = Nothing
+                Dim gQryStr As String = String.Empty
                 Try
                     ' Each selected field is bracketed and joined, e.g. {Name, City} gives
                     ' "[Name],[City]".
@@ -339,10 +339,10 @@ Partial Public Class Server_Connection
                 End Try
                 ' gReFirstFld is appended without brackets, so a name containing spaces must
                 ' arrive already bracketed.
-                gSQLQryStr = "select " & gQryStr & "," & gReFirstFld.ToString() & " from [" & Svr_gReTblNo & "]"
+                gSQLQryStr = "select " & If(String.IsNullOrEmpty(gQryStr), "", gQryStr & ",") & gReFirstFld.ToString() & " from [" & Svr_gReTblNo & "]"
                 ResultFormName = "Split Column"
             Case "CombineColumn"
-                Dim gQryStr As String = Nothing
+                Dim gQryStr As String = String.Empty
                 Try
                     For i As Integer = 0 To gRESelFld_ToDis.Count - 1
                         gQryStr = gQryStr & "[" & gRESelFld_ToDis(i).ToString() & "],"
@@ -351,7 +351,7 @@ Partial Public Class Server_Connection
                 Catch ex As Exception
 
                 End Try
-                gSQLQryStr = "select " & gQryStr & "," & gReFirstFld & " from [" & Svr_gReTblNo & "]"
+                gSQLQryStr = "select " & If(String.IsNullOrEmpty(gQryStr), "", gQryStr & ",") & gReFirstFld & " from [" & Svr_gReTblNo & "]"
                 ResultFormName = "Combine Column"
             Case "Lower Case"
                 gSQLQryStr = gQrySQL
