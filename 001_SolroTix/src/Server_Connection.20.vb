@@ -109,8 +109,8 @@ Partial Public Class Server_Connection
             Next
 
             Dim cDs1 As New DataTable, nDs1 As New DataTable
-            ' Exceptions while building cDs1 and nDs1 are swallowed, and the code below continues
-            ' with whatever rows were already added.
+            ' Exceptions while building cDs1 and nDs1 are reported and end the sub before any
+            ' result is stored, shown or exported.
             Try
 
                 For i As Integer = 0 To cDs.Tables(0).Columns.Count - 1
@@ -275,7 +275,9 @@ Partial Public Class Server_Connection
                 End If
 
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
             EndProgressBar()
@@ -378,6 +380,7 @@ Partial Public Class Server_Connection
                     End If
 
                     frm.ExportToExcel()
+                    frm.Dispose()
 
                     Try
 
@@ -512,11 +515,11 @@ Partial Public Class Server_Connection
                         End If
 
                     Catch ex As Exception
-
+                        MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
 
-                    ' Export errors are swallowed by the Catch above, so alerts and screen
-                    ' updating are still restored here.
+                    ' Export errors are reported by the Catch above and not rethrown, so alerts
+                    ' and screen updating are still restored here.
                     EndProgressBar()
 
                     Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -525,6 +528,8 @@ Partial Public Class Server_Connection
                     Return
 
                 End If
+
+                frm.Dispose()
 
             End If
 
