@@ -71,7 +71,7 @@ Partial Public Class Server_Connection
             ' Both columns are appended after the input columns, so their ordinals depend on the
             ' layout: 3 and 4 when Pareto_ChkFlag is 1, 4 and 5 for 2, and 5 and 6 for 3. The
             ' loops below index by these ordinals.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(System.Int32))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(GlobalVariable1.Pareto_ChkFlag = 1, GetType(System.Int32), GetType(System.Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(System.Decimal))
 
             ' Running totals follow the rows in their stored order, and no sorting happens here.
@@ -137,35 +137,35 @@ Partial Public Class Server_Connection
 
                     tblClassA.Columns(2).DataType = GetType(System.Decimal)
                     tblClassA.Columns(3).DataType = GetType(System.Decimal)
-                    tblClassA.Columns(4).DataType = GetType(System.Int32)
+                    tblClassA.Columns(4).DataType = GetType(System.Decimal)
                     tblClassA.Columns(5).DataType = GetType(System.Decimal)
 
                     tblClassB.Columns(2).DataType = GetType(System.Decimal)
                     tblClassB.Columns(3).DataType = GetType(System.Decimal)
-                    tblClassB.Columns(4).DataType = GetType(System.Int32)
+                    tblClassB.Columns(4).DataType = GetType(System.Decimal)
                     tblClassB.Columns(5).DataType = GetType(System.Decimal)
 
                     tblClassC.Columns(2).DataType = GetType(System.Decimal)
                     tblClassC.Columns(3).DataType = GetType(System.Decimal)
-                    tblClassC.Columns(4).DataType = GetType(System.Int32)
+                    tblClassC.Columns(4).DataType = GetType(System.Decimal)
                     tblClassC.Columns(5).DataType = GetType(System.Decimal)
 
                 ElseIf GlobalVariable1.Pareto_ChkFlag = 3 Then
 
                     tblClassA.Columns(2).DataType = GetType(System.Decimal)
-                    tblClassA.Columns(3).DataType = GetType(System.Int32)
+                    tblClassA.Columns(3).DataType = GetType(System.Decimal)
                     tblClassA.Columns(4).DataType = GetType(System.Decimal)
                     tblClassA.Columns(5).DataType = GetType(System.Decimal)
                     tblClassA.Columns(6).DataType = GetType(System.Decimal)
 
                     tblClassB.Columns(2).DataType = GetType(System.Decimal)
-                    tblClassB.Columns(3).DataType = GetType(System.Int32)
+                    tblClassB.Columns(3).DataType = GetType(System.Decimal)
                     tblClassB.Columns(4).DataType = GetType(System.Decimal)
                     tblClassB.Columns(5).DataType = GetType(System.Decimal)
                     tblClassB.Columns(6).DataType = GetType(System.Decimal)
 
                     tblClassC.Columns(2).DataType = GetType(System.Decimal)
-                    tblClassC.Columns(3).DataType = GetType(System.Int32)
+                    tblClassC.Columns(3).DataType = GetType(System.Decimal)
                     tblClassC.Columns(4).DataType = GetType(System.Decimal)
                     tblClassC.Columns(5).DataType = GetType(System.Decimal)
                     tblClassC.Columns(6).DataType = GetType(System.Decimal)
@@ -307,6 +307,7 @@ Partial Public Class Server_Connection
                     Next
                 End If
             Catch ex As Exception
+                Throw
             End Try
 
             EndProgressBar()
@@ -383,8 +384,8 @@ Partial Public Class Server_Connection
                     AryClassifyFld.Clear()
                     AryClassifyDel.Clear()
 
-                    ' Both settings are restored only at the end of the export path, so an
-                    ' exception from ExportToExcel goes to the outer Catch and leaves them off.
+                    ' Both settings are restored at the end of the export path, and an
+                    ' exception from ExportToExcel goes to the outer Catch, which restores them.
                     ' With alerts off, the SaveAs and the sheet deletions below run without
                     ' prompting.
                     Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -491,8 +492,8 @@ Partial Public Class Server_Connection
                             ' deletions would hit the saved copy.
                             Globals.ThisAddIn.Application.Workbooks(ActiveWb).Activate()
 
-                            ' A sheet name that does not exist throws, and the empty Catch then
-                            ' skips the remaining deletions and the final activation.
+                            ' A sheet name that does not exist throws, and the Catch then reports
+                            ' it and skips the remaining deletions and the final activation.
                             For délépro As Integer = 0 To AryClassifyDel.Count - 1
                                 Dim DeleteSheetShName As String = Nothing
                                 DeleteSheetShName = AryClassifyDel(délépro).ToString
@@ -507,7 +508,7 @@ Partial Public Class Server_Connection
                         End If
 
                     Catch ex As Exception
-
+                        MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
 
                     EndProgressBar()
@@ -518,8 +519,11 @@ Partial Public Class Server_Connection
                 End If
             End If
         Catch ex As Exception
-            ' Any failure that reaches here ends with EndPrb and shows no message.
+            ' Any failure that reaches here restores the host settings, ends with EndPrb and shows the message.
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             EndPrb()
+            MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
