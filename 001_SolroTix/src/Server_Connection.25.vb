@@ -25,7 +25,7 @@ Partial Public Class Server_Connection
                     gReSecFld = gReSecFld.TrimEnd("R")
                     gReSecFld = gReSecFld.TrimEnd("O")
                 End If
-                Actual_Query = "Select " & SelFld_ToDis1 & " from  [" & Svr_gReTblNo & "] where " & gReSecFld & " " & UCase(Replace(LCase(gReActualcond), "where", " " & gReintFld & " "))
+                Actual_Query = "Select " & SelFld_ToDis1 & " from  [" & Svr_gReTblNo & "] where " & gReSecFld & " " & Replace(gReActualcond, "where", " " & gReintFld & " ", 1, 1, CompareMethod.Text)
             ElseIf gRePeriodType = "Mixed Transaction" Then
                 Dim NumQuery As String = Nothing
                 If gReMinVal = Nothing = False Then
@@ -132,7 +132,7 @@ Partial Public Class Server_Connection
                     NumQuery = NumQuery.TrimEnd("R")
                     NumQuery = NumQuery.TrimEnd("O")
                 End If
-                Actual_Query = "Select " & SelFld_ToDis1 & " from  [" & Svr_gReTblNo & "] where " & NumQuery & " " & UCase(Replace(LCase(gReActualcond), "where", " " & gReintFld & " "))
+                Actual_Query = "Select " & SelFld_ToDis1 & " from  [" & Svr_gReTblNo & "] where " & NumQuery & " " & Replace(gReActualcond, "where", " " & gReintFld & " ", 1, 1, CompareMethod.Text)
             End If
             DrilFileName = Svr_gReTblNo
         Catch ex As Exception
@@ -151,13 +151,13 @@ Partial Public Class Server_Connection
             Dim SelGroup As String() = gRePeriodType.Split(",")
             Try
                 If gRePeriodType.Contains("BeginWith") Then
-                    AnalCond = AnalCond & "[" & gReFirstFld & "] like '" & gReMinVal & "%'  " & gReintFld & ""
+                    AnalCond = AnalCond & "[" & gReFirstFld & "] like '" & Replace(gReMinVal, "'", "''") & "%'  " & gReintFld & ""
                 End If
                 If gRePeriodType.Contains("EndWith") Then
-                    AnalCond = AnalCond & "[" & gReFirstFld & "] like '%" & gReMaxVal & "'  " & gReintFld & ""
+                    AnalCond = AnalCond & "[" & gReFirstFld & "] like '%" & Replace(gReMaxVal, "'", "''") & "'  " & gReintFld & ""
                 End If
                 If gRePeriodType.Contains("Contains") Then
-                    AnalCond = AnalCond & "[" & gReFirstFld & "] like '%" & gReIncrVal & "%'  " & gReintFld & ""
+                    AnalCond = AnalCond & "[" & gReFirstFld & "] like '%" & Replace(gReIncrVal, "'", "''") & "%'  " & gReintFld & ""
                 End If
             Catch ex As Exception
             End Try
@@ -183,7 +183,7 @@ Partial Public Class Server_Connection
             Next
             SelFld_ToDis = SelFld_ToDis.TrimStart(",")
 
-            Actual_Query = "Select " & SelFld_ToDis & " from  [" & Svr_gReTblNo & "] where " & AnalCond & " " & UCase(Replace(LCase(gReActualcond), "where", " " & gReintFld & " "))
+            Actual_Query = "Select " & SelFld_ToDis & " from  [" & Svr_gReTblNo & "] where " & AnalCond & " " & Replace(gReActualcond, "where", " " & gReintFld & " ", 1, 1, CompareMethod.Text)
             DrilFileName = Svr_gReTblNo
         Catch ex As Exception
         End Try
@@ -217,8 +217,10 @@ Partial Public Class Server_Connection
         Dim Cmd4 As New SqlCommand(proqui2, Cons3)
         dr3 = Cmd4.ExecuteReader
         While dr3.Read
-            sumtocount3 = CType(dr3.Item(0), Long)
+            If Not IsDBNull(dr3.Item(0)) Then sumtocount3 = CType(dr3.Item(0), Long)
         End While
+        dr3.Close()
+        Cons3.Close()
         Try
             If gReGroupBy = Nothing = False Then
                 gReGroupBy = gReGroupBy.TrimEnd(",")
@@ -250,9 +252,9 @@ Partial Public Class Server_Connection
         End If
         Dim StratifiedQuery As String
         If gReGroupBy = Nothing Then
-            StratifiedQuery = "select t.range as [Range], COUNT(*) as [Count_" & gReFirstFld.Replace("[", "").Replace("]", "") & "], cast(((COUNT(isnull(" & gReFirstFld & ",1))*100.00000)/" & frmcount & ".00000) as decimal(31," & gpDecimalNumber & ")) as [PercentageOf_" & gReFirstFld.Replace("[", "").Replace("]", "") & "], cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "], CAST(((cast(SUM(" & gReSecFld & ") as bigint)*100.00000)/" & sumtocount3 & ".00000) as decimal(31," & gpDecimalNumber & ")) as [PercentageOf_" & gReSecFld.Replace("[", "").Replace("]", "") & "] FROM ( " & Firstqry
+            StratifiedQuery = "select t.range as [Range], COUNT(*) as [Count_" & gReFirstFld.Replace("[", "").Replace("]", "") & "], cast(((COUNT(isnull(" & gReFirstFld & ",1))*100.00000)/" & frmcount & ".00000) as decimal(31," & gpDecimalNumber & ")) as [PercentageOf_" & gReFirstFld.Replace("[", "").Replace("]", "") & "], cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "], CAST(((cast(SUM(" & gReSecFld & ") as bigint)*100.00000)/NULLIF(" & sumtocount3 & ".00000,0)) as decimal(31," & gpDecimalNumber & ")) as [PercentageOf_" & gReSecFld.Replace("[", "").Replace("]", "") & "] FROM ( " & Firstqry
         Else
-            StratifiedQuery = "select t.range as [Range],  COUNT(*) as [Count_" & gReFirstFld.Replace("[", "").Replace("]", "") & "],  cast(((COUNT(isnull(" & gReFirstFld & ",1))*100.00000)/" & frmcount & ".00000) as decimal(31," & gpDecimalNumber & ")) as [PercentageOf_" & gReFirstFld.Replace("[", "").Replace("]", "") & "],  cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],  CAST(((cast(SUM(" & gReSecFld & ") as bigint)*100.00000)/" & sumtocount3 & ".00000) as decimal(31," & gpDecimalNumber & ")) as [PercentageOf_" & gReSecFld.Replace("[", "").Replace("]", "") & "] ," & gReGroupByQry & " FROM ( " & Firstqry
+            StratifiedQuery = "select t.range as [Range],  COUNT(*) as [Count_" & gReFirstFld.Replace("[", "").Replace("]", "") & "],  cast(((COUNT(isnull(" & gReFirstFld & ",1))*100.00000)/" & frmcount & ".00000) as decimal(31," & gpDecimalNumber & ")) as [PercentageOf_" & gReFirstFld.Replace("[", "").Replace("]", "") & "],  cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],  CAST(((cast(SUM(" & gReSecFld & ") as bigint)*100.00000)/NULLIF(" & sumtocount3 & ".00000,0)) as decimal(31," & gpDecimalNumber & ")) as [PercentageOf_" & gReSecFld.Replace("[", "").Replace("]", "") & "] ," & gReGroupByQry & " FROM ( " & Firstqry
         End If
         Return StratifiedQuery
     End Function
