@@ -280,7 +280,8 @@ Partial Public Class Server_Connection
             Try
                 da.Fill(dt1)
             Catch ex As Exception
-
+                sqlConnection.Close()
+                Throw
             End Try
 
 
@@ -305,6 +306,7 @@ Partial Public Class Server_Connection
 
             Dim dr As IDataReader = ExecuteReader("Select Distinct " & gReGroupBy & "  FROM [" & Svr_gReTblNo & "] " & gReActualcond & " ",
                                         CommandType.Text, Nothing)
+            Try
             Do While dr.Read()
 
                 If dr.Item(0) Is System.DBNull.Value Then
@@ -315,12 +317,15 @@ Partial Public Class Server_Connection
 
             Loop
 
+            Finally
             dr.Close()
+            End Try
 
             Dim sqlConnection As New SqlConnection(Svr_ConnectionString)
 
             sqlConnection.Open()
 
+            Try
             For j As Integer = 0 To sGB.Count - 1
 
 
@@ -329,7 +334,7 @@ Partial Public Class Server_Connection
 
                 If sGB.Item(j) Is Nothing Then
 
-                    Dim dr1 As IDataReader = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] WHere  " & gReGroupBy & "  is null " & gReActualcond,
+                    Dim dr1 As IDataReader = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t WHere  " & gReGroupBy & "  is null ",
                                                            CommandType.Text, Nothing)
                 Else
 
@@ -337,16 +342,16 @@ Partial Public Class Server_Connection
 
                         Dim dvalues As Date = sGB.Item(j)
 
-                        Dim dr1 As IDataReader = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] WHere " & gReGroupBy & " = '" & dvalues.ToString("dd MMM yyyy") & "' " & gReActualcond,
+                        Dim dr1 As IDataReader = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t WHere " & gReGroupBy & " = '" & dvalues.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ",
                                            CommandType.Text, Nothing)
 
                     ElseIf gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
 
-                        Dim dr1 As IDataReader = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] WHere " & gReGroupBy & " = " & sGB.Item(j) & "  " & gReActualcond,
+                        Dim dr1 As IDataReader = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t WHere " & gReGroupBy & " = " & sGB.Item(j) & "  ",
                                                 CommandType.Text, Nothing)
 
                     Else
-                        Dim dr1 As IDataReader = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] WHere " & gReGroupBy & " = '" & Replace(CStr(sGB.Item(j)), "'", "''") & "' " & gReActualcond,
+                        Dim dr1 As IDataReader = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t WHere " & gReGroupBy & " = '" & Replace(CStr(sGB.Item(j)), "'", "''") & "' ",
                                          CommandType.Text, Nothing)
                     End If
 
@@ -459,7 +464,7 @@ Partial Public Class Server_Connection
                 Try
                     da.Fill(dt1)
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 Try
@@ -476,15 +481,16 @@ Partial Public Class Server_Connection
 
 
             Next
-
+            Finally
             sqlConnection.Close()
+            End Try
 
         End If
 
         cDs = New DataSet
         cDs.Tables.Add(dt)
 
-        Return sFrTbl.ToString
+        Return sFrTbl
 
     End Function
 
