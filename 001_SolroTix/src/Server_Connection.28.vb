@@ -63,7 +63,8 @@ Partial Public Class Server_Connection
             Try
                 dp3.Fill(result3)
             Catch exp As Exception
-
+                cnnm.Close()
+                Throw
             End Try
             Try
                 If result3 IsNot Nothing Then
@@ -106,7 +107,7 @@ Partial Public Class Server_Connection
                         If GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReGroupBy) Then
                             Dim dt As Date = GrpByCndStr(j)
                             Dim dr11 As IDataReader
-                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & " = '" & dt.ToString("dd MMM yyyy") & "' ", CommandType.Text, Nothing), IDataReader)
+                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & " = '" & dt.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing), IDataReader)
                         ElseIf gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then 'Num or money fields
                             Dim dr11 As IDataReader
                             dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & " = " & GrpByCndStr(j) & "  ", CommandType.Text, Nothing), IDataReader)
@@ -141,6 +142,8 @@ Partial Public Class Server_Connection
                     Try
                         dp3.Fill(result3)
                     Catch exp As Exception
+                        cnnm.Close()
+                        Throw
                     End Try
                     Try
                         If result3 IsNot Nothing Then
@@ -178,20 +181,20 @@ Partial Public Class Server_Connection
 
                     If GrpByCndStr(j) Is Nothing OrElse GrpByCndStr(j) Is System.DBNull.Value Then
                         Dim dr2 As IDataReader
-                        dr2 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & "  is null " & gReActualcond, CommandType.Text, Nothing), IDataReader)
+                        dr2 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS SrcRows Where " & gReGroupBy & "  is null ", CommandType.Text, Nothing), IDataReader)
                     Else
                         If GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReGroupBy) Then
                             Dim dt As Date = GrpByCndStr(j)
                             Dim dr11 As IDataReader
-                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & " = '" & dt.ToString("dd MMM yyyy") & "' " & gReActualcond, CommandType.Text, Nothing), IDataReader)
+                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS SrcRows Where " & gReGroupBy & " = '" & dt.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing), IDataReader)
                         ElseIf gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then 'Num or money fields 
 
                             Dim dr11 As IDataReader
-                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & " = " & GrpByCndStr(j) & "  " & gReActualcond, CommandType.Text, Nothing), IDataReader)
+                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS SrcRows Where " & gReGroupBy & " = " & GrpByCndStr(j) & "  ", CommandType.Text, Nothing), IDataReader)
 
                         Else
                             Dim dr11 As IDataReader
-                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & " = '" & Replace(CStr(GrpByCndStr(j)), "'", "''") & "' " & gReActualcond, CommandType.Text, Nothing), IDataReader)
+                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS SrcRows Where " & gReGroupBy & " = '" & Replace(CStr(GrpByCndStr(j)), "'", "''") & "' ", CommandType.Text, Nothing), IDataReader)
                         End If
                     End If
 
@@ -218,6 +221,8 @@ Partial Public Class Server_Connection
                     Try
                         dp3.Fill(result3)
                     Catch exp As Exception
+                        cnnm2.Close()
+                        Throw
                     End Try
                     Try
                         If result3 IsNot Nothing Then
@@ -240,7 +245,7 @@ Partial Public Class Server_Connection
         cDs = New DataSet
         cDs.Tables.Add(cds1)
 
-        Return SqlStr.ToString
+        Return If(SqlStr, String.Empty)
     End Function
 
     Public Shared Function SystematicSampling() As String
