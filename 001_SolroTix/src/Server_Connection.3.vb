@@ -30,6 +30,7 @@ Partial Public Class Server_Connection
                 & "Source: " & ex.Errors(i).Source & vbCrLf _
                  & "Procedure: " & ex.Errors(i).Procedure & vbCrLf
             Next i
+            Throw
 
         Finally
             If Not (conn Is Nothing) Then
@@ -72,6 +73,10 @@ Partial Public Class Server_Connection
             conn.Open()
             reader = command.ExecuteReader(CommandBehavior.CloseConnection)
         Catch ex As Exception
+            If Not (conn Is Nothing) Then
+                conn.Dispose()
+            End If
+            Throw
         End Try
         Return reader
 
@@ -98,6 +103,7 @@ Partial Public Class Server_Connection
             If Not (trn Is Nothing) Then
                 trn.Rollback()
             End If
+            Throw
         Finally
 
             If Not (conn Is Nothing) AndAlso conn.State = ConnectionState.Open Then
@@ -133,6 +139,8 @@ Partial Public Class Server_Connection
 
         Catch ex As Exception
 
+        Finally
+            cnString.Dispose()
         End Try
 
     End Sub
