@@ -60,15 +60,16 @@ Partial Public Class Server_Connection
                 strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] where IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "]))=0 " & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
             End If
         Catch ex As Exception
+            Throw
         End Try
-        Return strAnalyticSqlQuery.ToString
+        Return strAnalyticSqlQuery
 
 
     End Function
     Public Shared Sub Remove_Brackets_for_global_fields()
         Try
-            gReFirstFld = gReFirstFld.Replace("[", "")
-            gReFirstFld = gReFirstFld.Replace("]", "")
+            gReFirstFld = Replace(gReFirstFld, "[", "")
+            gReFirstFld = Replace(gReFirstFld, "]", "")
 
             gReSecFld = gReSecFld.Replace("[", "")
             gReSecFld = gReSecFld.Replace("]", "")
@@ -83,9 +84,9 @@ Partial Public Class Server_Connection
         Dim Stima As String = Nothing
         Dim total As Integer = 0
         Dim ReFldCount As Long
-        Dim ReFldSum As Long
+        Dim ReFldSum As Double
         Dim i As Integer
-        Dim cnt As String = " SELECT COUNT(isnull(" & gReFirstFld & ")) FROM [" & Svr_gReTblNo & "] " & gReActualcond & ""
+        Dim cnt As String = " SELECT COUNT(isnull(" & gReFirstFld & ",0)) FROM [" & Svr_gReTblNo & "] " & gReActualcond & ""
         Dim Reader As IDataReader = ExecuteReader(cnt, CommandType.Text, Nothing)
 
         While Reader.Read()
@@ -98,12 +99,15 @@ Partial Public Class Server_Connection
         Dim sumoft As String = " SELECT SUM((" & gReFirstFld & ") * (" & gReSecFld & "))  FROM [" & Svr_gReTblNo & "] " & gReActualcond & ""
         Dim Reader1 As IDataReader = ExecuteReader(sumoft, CommandType.Text, Nothing)
 
+        Try
         While Reader1.Read()
 
-            ReFldSum = Reader1.Item(0)
+            If Not IsDBNull(Reader1.Item(0)) Then ReFldSum = Reader1.Item(0)
 
         End While
+        Finally
         Reader1.Close()
+        End Try
 
         Dim Str1 As String
 
@@ -161,7 +165,7 @@ Partial Public Class Server_Connection
                             " COUNT(*) AS [Count_" & Reportfirstfld & "], " & _
                             " round((((COUNT(" & gReFirstFld & ")*100)/" & ReFldCount & ")),2) AS [PercentageOfCount_" & Reportfirstfld & "], " & _
                            " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & Reportsecfld & "], " & _
-                            " round(((((SUM((" & gReFirstFld & ") * (" & gReSecFld & "))*100))/" & ReFldSum & ")),2) AS [PercentageOfSum_" & Reportsecfld & "] " & _
+                            " round(((((SUM((" & gReFirstFld & ") * (" & gReSecFld & "))*100))/" & ReFldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & Reportsecfld & "] " & _
                             " FROM  ( " & Str1
         Else
 
@@ -169,7 +173,7 @@ Partial Public Class Server_Connection
                                         " COUNT(*) AS [Count_" & Reportfirstfld & "], " & _
                                         " round((((COUNT(" & gReFirstFld & ")*100)/" & ReFldCount & ")),2) AS [PercentageOfCount_" & Reportfirstfld & "], " & _
                                        " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & Reportsecfld & "], " & _
-                                        " round(((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100)/" & ReFldSum & ")),2) AS [PercentageOfSum_" & Reportsecfld & "] " & "," & gReGroupByQry & " FROM  ( " & Str1
+                                        " round(((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100)/" & ReFldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & Reportsecfld & "] " & "," & gReGroupByQry & " FROM  ( " & Str1
 
         End If
 
