@@ -50,7 +50,7 @@ Partial Public Class Server_Connection
             StartPrB()
             ' gReIncrVal must hold two numbers joined by "-", the first and second cut-off.
             ' Without a "-", IncrVal(1) is out of range and the outer Catch ends the method with
-            ' no message.
+            ' a message.
             IncrVal = gReIncrVal.Split(New Char() {"-"c})
             IncrVal(0) = IncrVal(0).Trim()
             IncrVal(1) = IncrVal(1).Trim()
@@ -71,7 +71,7 @@ Partial Public Class Server_Connection
             cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
-            ' Any error ends this pass silently. Rows after the failing one keep DBNull in the new
+            ' Any error ends this pass with a warning. Rows after the failing one keep DBNull in the new
             ' columns, and the split below still runs.
             Try
                 ' Each running value is the row's own value plus the previous row's running value,
@@ -137,6 +137,7 @@ Partial Public Class Server_Connection
                     End If
                 Next
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
 
             Dim dTb1 As New System.Data.DataTable()
@@ -432,6 +433,9 @@ Partial Public Class Server_Connection
                 End If
 
             Catch ex As Exception
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
             End Try
             ' The progress bar is closed before the template and trend-line exits, so both paths
             ' leave it closed.
@@ -509,8 +513,8 @@ Partial Public Class Server_Connection
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.ScreenUpdating = False
 
-                ObjResult.ExportToExcel()
                 Try
+                    ObjResult.ExportToExcel()
                     ' Sheets are copied to a new file only when WB_Status is "New". Otherwise the
                     ' export stays in the current workbook.
                     If WB_Status = "New" Then
@@ -625,6 +629,7 @@ Partial Public Class Server_Connection
 
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End Try
 
                 ' Alerts and screen updating are turned back on only on the export path, where
@@ -633,8 +638,11 @@ Partial Public Class Server_Connection
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
             End If
+            ObjResult.Dispose()
 
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
     End Sub
 End Class
