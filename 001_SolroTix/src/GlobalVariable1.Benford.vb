@@ -4,7 +4,7 @@ Imports System.Data.OleDb
 Partial Public Class GlobalVariable1
     ''' <summary>
     ''' First-digit Benford query of FrmResultsEarlyBinding ("Benfords Law", "First") on the sheet table:
-    ''' one row per leading digit 1-9 of the rounded values, as the forms' own copies build it. In server
+    ''' one row per first significant digit 1-9 of the absolute values, as the forms' own copies build it. In server
     ''' mode the server variant is used.
     ''' </summary>
     Public Shared Function BFL_FirstDigit(ByVal fieldToBLaw As Object, ByVal RTot As Object) As String
@@ -14,7 +14,7 @@ Partial Public Class GlobalVariable1
         Dim law = {"30.1", "17.6", "12.5", "9.7", "7.9", "6.7", "5.8", "5.1", "4.6"}
         Dim parts As New List(Of String)
         For d = 1 To 9
-            parts.Add("SELECT " & d & " AS Digit, " & law(d - 1) & " AS BlawPer, round((count(" & fieldToBLaw & ")/" & RTot & "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw & ") AS Actual_Occurrance, round((BlawPer*" & RTot & "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Round(" & fieldToBLaw & ",0),1,1)='" & d & "'")
+            parts.Add("SELECT " & d & " AS Digit, " & law(d - 1) & " AS BlawPer, round((count(" & fieldToBLaw & ")/" & RTot & "*100),1) AS ActualPer, round((BlawPer-ActualPer),1) AS Diff, round( ((BlawPer-ActualPer)*100/BlawPer),1) AS Variance, count(" & fieldToBLaw & ") AS Actual_Occurrance, round((BlawPer*" & RTot & "/100),0) AS BLawOccur, round((BLawOccur-Actual_Occurrance),0) AS Diff_Occurance FROM [" & tabname & "] WHERE mid(Format(Abs(" & fieldToBLaw & "),'0.00000000000000E+00'),1,1)='" & d & "'")
         Next
         BenfordFirstQuery = String.Join(" Union All ", parts)
         Return BenfordFirstQuery

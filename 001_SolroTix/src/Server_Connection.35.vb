@@ -259,7 +259,7 @@ Partial Public Class Server_Connection
             " convert(decimal(5,0),(Benford.p*sum(Count(FirstDigit)) over()/100))-COUNT(FirstDigit) as Occurrence_Diff," &
             " convert(decimal(5,1),(100 *(Benford.p-convert(decimal(5,2),100.0*COUNT(FirstDigit)/SUM(COUNT(FirstDigit)) OVER ()))/Benford.p)) AS VariancePer FROM " &
             "( " &
-            " SELECT LEFT(post.{0},1) as firstDigit FROM [{1}] as post" &
+            " SELECT LEFT(CONVERT(varchar(30), ABS(CONVERT(float, post.{0})), 2), 1) as firstDigit FROM [{1}] as post" &
             " ) [ ] right outer join " &
             "( " &
             " Select [FD],[Per] from [BLAWFD]" &
