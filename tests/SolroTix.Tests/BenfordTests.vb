@@ -83,6 +83,23 @@ Public Class BenfordTests
                       "8|5.1|0|5.1|100|0|1|1", "9|4.6|10|-5.4|-117.4|1|0|-1"}, g.Skip(1).ToArray())
     End Sub
 
+    ''' <summary>Both Benford dialogs, first digit, on amounts with fractions and signs: each amount counts under its
+    ''' first significant digit (9.6 under 9, 0.3 under 3, -45 under 4), not under that of its rounded value.</summary>
+    <Fact>
+    Public Sub Mnu_BenfordsLaw_FirstDigit_CountsTheFirstSignificantDigitOfFractionsAndNegatives()
+        For Each button In {"Mnu_BenfordsLaw", "Mnu_Sampling_BenfordsLaw"}
+            Dim a = Settled(New AddIn({"Party", "Amount"}, {"A", 9.6}, {"B", 0.3}, {"C", -45}, {"D", 19.6}, {"E", 1.4}))
+            Dim g As List(Of String) = Nothing
+            Run(a, button, Sub(f) f.BeginInvoke(Sub() AddIn.Ctl(Of Button)(f, "btnGenerate").PerformClick()), Sub(f)
+                                                                                                            g = Grid(f)
+                                                                                                            f.Close()
+                                                                                                        End Sub)
+            Assert.True(g IsNot Nothing, button & ": " & String.Join(" / ", a.Messages))
+            Assert.Equal({"1|2", "2|0", "3|1", "4|1", "5|0", "6|0", "7|0", "8|0", "9|1"},
+                         g.Skip(1).Select(Function(r) r.Split("|"c)(0) & "|" & r.Split("|"c)(5)).ToArray())
+        Next
+    End Sub
+
     ''' <summary>Benford's law, fourth digit, on the sheet: the share of each fourth digit among the amounts of four
     ''' digits or more (rounded to whole numbers), against Benford's near-even shares.</summary>
     <Fact>
