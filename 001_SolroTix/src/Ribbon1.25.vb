@@ -159,9 +159,9 @@ Partial Public Class Ribbon1
             FODYPATH = "C:\ProgramData\PRISAREX\eCAAT\" + Environment.UserName + "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim fiSplit() As String
-            ' The workbook name is split on dots and only the first two parts are kept. For
-            ' example, "Sales.xlsx" gives "...\UndoFiles\Sales_undo.xlsx", while "a.b.xlsx"
-            ' gives "a_undo.b". A name without a dot throws, and the handler then runs with no
+            ' The workbook name is split at its last dot. For
+            ' example, "Sales.xlsx" gives "...\UndoFiles\Sales_undo.xlsx", and "a.b.xlsx"
+            ' gives "a.b_undo.xlsx". A name without a dot throws, and the handler then runs with no
             ' undo copy.
             fiSplit = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
             fiSplit(0) = fiSplit(0) + "_undo"
@@ -232,6 +232,8 @@ Partial Public Class Ribbon1
             Catch ex As Exception
             End Try
         Catch ex As Exception
+        Finally
+            ExcelDisplayAndScreenupdationTrueStatus()
         End Try
     End Sub
     Private Sub Mnu_WorksheetToImage_Click(sender As Object, e As RibbonControlEventArgs) Handles Mnu_WorksheetToImage.Click
