@@ -139,6 +139,7 @@ Partial Public Class Ribbon1
             GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
         Catch ex As Exception
             GlobalVariable1.EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -206,11 +207,11 @@ Partial Public Class Ribbon1
                 EndProgressBar()
             Else
                 CheckVal = 0
+                EndProgressBar()
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                EndProgressBar()
                 Dim Frm As New Frm_FunctionError
                 Frm.ShowDialog()
             End If
@@ -219,7 +220,7 @@ Partial Public Class Ribbon1
         End Try
         GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
         Try
-            Task.Run(Function() Add_MixPanel(Mnu_Inconsistent_Formulas.Label, Group_Curate.Label, Mnu_Highlight.Label))
+            Task.Run(Function() Add_MixPanel(Mnu_HighlightErrors.Label, Group_Curate.Label, Mnu_Highlight.Label))
         Catch ex As Exception
 
         End Try
