@@ -834,6 +834,15 @@ Public Class CurateTests
         Assert.Equal({"Please select the range to save as Image"}, a.Messages)
     End Sub
 
+    ''' <summary>A blank selection refused: Excel's screen updating and alerts are back on (they were left off).</summary>
+    <Fact>
+    Public Sub Mnu_RngToImg_EmptySelection_TurnsScreenUpdatingBackOn()
+        Dim a = Book()
+        a.Sheet.Range("F10").Select()
+        Press(a, "Mnu_RngToImg")
+        Assert.True(a.Excel.ScreenUpdating AndAlso a.Excel.DisplayAlerts)
+    End Sub
+
     ''' <summary>Answers the save dialog with that file name (Save), or cancels it when the name is Nothing.</summary>
     Private Shared Function SaveAs(file As String) As Action(Of Form)
         Return Sub(f)
