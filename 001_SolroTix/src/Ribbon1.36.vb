@@ -240,7 +240,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
-
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -252,8 +252,8 @@ Partial Public Class Ribbon1
             CheckVal = 0
             If gCFAllFields.Count = 0 Then
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-
-                ' This exit skips the usage record and the Excel display restore below.
+                ExcelDisplayAndScreenupdationTrueStatus()
+                ' This exit skips the usage record below.
                 Exit Sub
             End If
             Dim frm_C4 As New Frm_Compute4Conditions
@@ -303,7 +303,7 @@ close:
                 EndProgressBar()
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
             End If
