@@ -76,6 +76,17 @@ Public Class Investigate1Tests
         Assert.Equal({message}, a.Messages.ToArray())
     End Sub
 
+    ' Ended by that message, the job gives Excel back its alerts and screen updating.
+    <Theory>
+    <InlineData("Mnu_Range")>
+    <InlineData("Mnu_forPivotColumns")>
+    <InlineData("Mnu_for_Sparklines")>
+    Public Sub Jobs_OnTextOnlySheet_NoNumericField_TurnAlertsBackOn(button As String)
+        Dim a = Run(TextOnly, button)
+        Assert.Equal({"No Numeric Field available."}, a.Messages.ToArray())
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
     <Theory>
     <InlineData("Mnu_Value_Analysis", "No Character Field Available.")>
     <InlineData("Mnu_ABCD_Analysis", "No Character Field Available.")>
