@@ -39,7 +39,7 @@ Partial Public Class Server_Connection
         Dim rows As System.Data.SqlClient.SqlDataReader
 
         Try
-        str_Headerconn = " SELECT COUNT(isnull(" & gReFirstFld & ",1)) FROM [" & Svr_gReTblNo & "] " + gReActualcond
+        str_Headerconn = " SELECT COUNT(isnull([" & gReFirstFld & "],1)) FROM [" & Svr_gReTblNo & "] " + gReActualcond
         cmd_Headerconn = New SqlCommand(str_Headerconn, sqlConnection1)
         rows = cmd_Headerconn.ExecuteReader()
 
@@ -55,7 +55,7 @@ Partial Public Class Server_Connection
 
         Dim x As Long
         Try
-            str_Headerconn = " SELECT cast(SUM(" & gReSecFld & ") as bigint)  FROM [" & Svr_gReTblNo & "] " + gReActualcond
+            str_Headerconn = " SELECT cast(SUM([" & gReSecFld & "]) as bigint)  FROM [" & Svr_gReTblNo & "] " + gReActualcond
             cmd_Headerconn = New SqlCommand(str_Headerconn, sqlConnection1)
             rows = cmd_Headerconn.ExecuteReader()
 
@@ -85,34 +85,34 @@ Partial Public Class Server_Connection
         Dim upperbound3 As String = Nothing
 
         For n = 0 To gLowerBound.Count - 1
-            upperbound3 = upperbound3 + "(" & gReFirstFld & " not between " & gLowerBound(n) & " AND " & gUpperBound(n) & ") and "
+            upperbound3 = upperbound3 + "([" & gReFirstFld & "] not between " & gLowerBound(n) & " AND " & gUpperBound(n) & ") and "
         Next
 
-        upperbound3 = upperbound3 & gReFirstFld & ">" & gLowerBound(0) & " and "
-        upperbound3 = upperbound3 & gReFirstFld & "<" & gUpperBound(n - 1) & " "
+        upperbound3 = upperbound3 & "[" & gReFirstFld & "]>" & gLowerBound(0) & " and "
+        upperbound3 = upperbound3 & "[" & gReFirstFld & "]<" & gUpperBound(n - 1) & " "
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            RowsType = " SELECT " & gReSecFld & ", CASE WHEN " & gReFirstFld & "<" & gLowerBound(q) & " THEN 'Lower Bound' "
+            RowsType = " SELECT [" & gReSecFld & "], CASE WHEN [" & gReFirstFld & "]<" & gLowerBound(q) & " THEN 'Lower Bound' "
         Else
-            RowsType = " SELECT      " & gReFirstFld & ",    " & gReSecFld & ",  CASE WHEN   " & gReFirstFld & "<" & gLowerBound(q) & " THEN 'Lower Bound' "
+            RowsType = " SELECT      [" & gReFirstFld & "],    [" & gReSecFld & "],  CASE WHEN   [" & gReFirstFld & "]<" & gLowerBound(q) & " THEN 'Lower Bound' "
         End If
 
         For n = 0 To gLowerBound.Count - 1
             x = n + 1
-            RowsType = RowsType + " WHEN " & gReFirstFld & " >=" & gLowerBound(n) & " AND " & gReFirstFld & "<=" & gUpperBound(n) & " THEN 'Strata " & x & "   >=" & gLowerBound(n) & " to <= " & gUpperBound(n) & "' "
+            RowsType = RowsType + " WHEN [" & gReFirstFld & "] >=" & gLowerBound(n) & " AND [" & gReFirstFld & "]<=" & gUpperBound(n) & " THEN 'Strata " & x & "   >=" & gLowerBound(n) & " to <= " & gUpperBound(n) & "' "
 
         Next
 
         If gReGroupBy = Nothing Then
-            RowsType = RowsType + " WHEN " & gReFirstFld & ">" & gUpperBound(n - 1) & " THEN  'Upper Bound' WHEN  " & gReFirstFld & " is null THEN 'Blanks' WHEN " & upperbound3 & " THEN 'Out Of Range' END AS range FROM [" & Svr_gReTblNo & "] " + gReActualcond + ")  t GROUP BY t.range order by  cast (case when (PATINDEX('%[0-9]%',t.range))>0 then substring(t.range,(PATINDEX('%[0-9]%',t.range)),3 ) else 0 end as int)"
+            RowsType = RowsType + " WHEN [" & gReFirstFld & "]>" & gUpperBound(n - 1) & " THEN  'Upper Bound' WHEN  [" & gReFirstFld & "] is null THEN 'Blanks' WHEN " & upperbound3 & " THEN 'Out Of Range' END AS range FROM [" & Svr_gReTblNo & "] " + gReActualcond + ")  t GROUP BY t.range order by  cast (case when (PATINDEX('%[0-9]%',t.range))>0 then substring(t.range,(PATINDEX('%[0-9]%',t.range)),3 ) else 0 end as int)"
         Else
-            RowsType = RowsType + " WHEN " & gReFirstFld & ">" & gUpperBound(n - 1) & " THEN  'Upper Bound' WHEN  " & gReFirstFld & " is null THEN 'Blanks' WHEN " & upperbound3 & " THEN 'Out Of Range' END AS range," & gReGroupBy & " FROM [" & Svr_gReTblNo & "] " + gReActualcond + ")  t GROUP BY " & gReGroupBy & ",t.range order by  cast (case when (PATINDEX('%[0-9]%',t.range))>0 then substring(t.range,(PATINDEX('%[0-9]%',t.range)),3 ) else 0 end as int)"
+            RowsType = RowsType + " WHEN [" & gReFirstFld & "]>" & gUpperBound(n - 1) & " THEN  'Upper Bound' WHEN  [" & gReFirstFld & "] is null THEN 'Blanks' WHEN " & upperbound3 & " THEN 'Out Of Range' END AS range," & gReGroupBy & " FROM [" & Svr_gReTblNo & "] " + gReActualcond + ")  t GROUP BY " & gReGroupBy & ",t.range order by  cast (case when (PATINDEX('%[0-9]%',t.range))>0 then substring(t.range,(PATINDEX('%[0-9]%',t.range)),3 ) else 0 end as int)"
         End If
 
         If gReGroupBy = Nothing Then
-            NumericStratificationquery = "SELECT t.range AS [Range],  COUNT(*) AS [Count_" + gReFirstFld + "],  cast(((COUNT(isnull(" + gReFirstFld + ",1))*100.00000)/" + CStr(CountTotalRecords) + ".00000) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfCount_" + gReFirstFld + ",  cast(SUM(" + gReSecFld + ") as bigint) AS [Sum_" + gReSecFld + "],  cast(((cast(SUM(" + gReSecFld + ") as bigint)*100.00000)/NULLIF(" + CStr(SUMTotalRecords) + ".00000,0)) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfSum_" + gReSecFld + "  FROM  ( " + RowsType
+            NumericStratificationquery = "SELECT t.range AS [Range],  COUNT(*) AS [Count_" + gReFirstFld + "],  cast(((COUNT(isnull([" + gReFirstFld + "],1))*100.00000)/" + CStr(CountTotalRecords) + ".00000) as decimal(31," + CStr(gpDecimalNumber) + ")) AS [PercentageOfCount_" + gReFirstFld + "],  cast(SUM([" + gReSecFld + "]) as bigint) AS [Sum_" + gReSecFld + "],  cast(((cast(SUM([" + gReSecFld + "]) as bigint)*100.00000)/NULLIF(" + CStr(SUMTotalRecords) + ".00000,0)) as decimal(31," + CStr(gpDecimalNumber) + ")) AS [PercentageOfSum_" + gReSecFld + "]  FROM  ( " + RowsType
         Else
-            NumericStratificationquery = "SELECT t.range AS [Range],  COUNT(*) AS [Count_" + gReFirstFld + "],  cast(((COUNT(isnull(" + gReFirstFld + ",1))*100.00000)/" + CStr(CountTotalRecords) + ".00000) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfCount_" + gReFirstFld + ",  cast(SUM(" + gReSecFld + ") as bigint) AS [Sum_" + gReSecFld + "],  cast(((cast(SUM(" + gReSecFld + ") as bigint)*100.00000)/NULLIF(" + CStr(SUMTotalRecords) + ".00000,0)) as decimal(31," + CStr(gpDecimalNumber) + ")) AS PercentageOfSum_" + gReSecFld + " ," + gReGroupByQry + " FROM  ( " + RowsType
+            NumericStratificationquery = "SELECT t.range AS [Range],  COUNT(*) AS [Count_" + gReFirstFld + "],  cast(((COUNT(isnull([" + gReFirstFld + "],1))*100.00000)/" + CStr(CountTotalRecords) + ".00000) as decimal(31," + CStr(gpDecimalNumber) + ")) AS [PercentageOfCount_" + gReFirstFld + "],  cast(SUM([" + gReSecFld + "]) as bigint) AS [Sum_" + gReSecFld + "],  cast(((cast(SUM([" + gReSecFld + "]) as bigint)*100.00000)/NULLIF(" + CStr(SUMTotalRecords) + ".00000,0)) as decimal(31," + CStr(gpDecimalNumber) + ")) AS [PercentageOfSum_" + gReSecFld + "] ," + gReGroupByQry + " FROM  ( " + RowsType
         End If
 
 
