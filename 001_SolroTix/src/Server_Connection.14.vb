@@ -32,6 +32,7 @@ Partial Public Class Server_Connection
         '''''' '' Count Total''''''''''''
         SvcounttotalQry = "SELECT COUNT(isnull(" & GlobalVariable1.gReFirstFld & ",1)) FROM [" & Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond
 
+        Try
         SvcounttotalCommand = New SqlCommand(SvcounttotalQry, svcon)
         SvcounttotalReader = SvcounttotalCommand.ExecuteReader
 
@@ -40,6 +41,10 @@ Partial Public Class Server_Connection
         End While
         SvcounttotalReader.Close()
         SvcounttotalCommand.Cancel()
+        Catch
+            svcon.Close()
+            Throw
+        End Try
 
         ''''' Sum---
         Try
@@ -130,7 +135,7 @@ Partial Public Class Server_Connection
 
 
                     gColStrataQry = "Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
-                                            "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                                            "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
 
                     gColTempQry = gColTempQry & gColStrataQry
@@ -210,16 +215,16 @@ Partial Public Class Server_Connection
 
                 End Try
                 Try
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]' Or  " & GlobalVariable1.gReFirstFld & " is null) " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]' Or  " & GlobalVariable1.gReFirstFld & " is null) " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     If gColLBQry <> Nothing Then
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
 
                     If gColUBQry <> Nothing Then
 
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
                     End If
 
                     Try
@@ -237,7 +242,7 @@ Partial Public Class Server_Connection
                         Else
 
                             gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where (" & p & ") " & _
-                                                 "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                                                 "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                         End If
                     Catch ex As Exception
@@ -261,7 +266,7 @@ Partial Public Class Server_Connection
                 End Try
 
 
-                CharacterStratification = gColGroupByQry & gColTempQry & ") t GROUP BY t.Range1 order by substring(t.range1,8,2)"
+                CharacterStratification = gColGroupByQry & gColTempQry & ") t GROUP BY t.Range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
 
             Else
 
@@ -325,7 +330,7 @@ Partial Public Class Server_Connection
 
 
                     gColStrataQry = "Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
-                                                  "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                                                  "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
 
                     gColTempQry = gColTempQry & gColStrataQry
@@ -407,15 +412,15 @@ Partial Public Class Server_Connection
                 End Try
                 Try
 
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & GlobalVariable1.gReFirstFld & " is null)  " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & GlobalVariable1.gReFirstFld & " is null)  " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     If gColLBQry <> Nothing Then
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
                     If gColUBQry <> Nothing Then
 
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
                     End If
 
                     Try
@@ -432,7 +437,7 @@ Partial Public Class Server_Connection
                         Else
 
                             gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where  (" & p & ") " & _
-                                               "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                                               "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                         End If
                     Catch ex As Exception
@@ -453,7 +458,7 @@ Partial Public Class Server_Connection
 
                 End Try
 
-                CharacterStratification = gColGroupByQry & gColTempQry & ") t GROUP BY " & GlobalVariable1.gReGroupBy & " t.Range1 order by substring(t.range1,8,2)"
+                CharacterStratification = gColGroupByQry & gColTempQry & ") t GROUP BY " & GlobalVariable1.gReGroupBy & " t.Range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
 
             End If
         Else
@@ -512,7 +517,7 @@ Partial Public Class Server_Connection
 
 
                     gColStrataQry = "Select " & GlobalVariable1.gReFirstFld & ",  'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
-                                            "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                                            "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
 
                     gColTempQry = gColTempQry & gColStrataQry
@@ -590,15 +595,15 @@ Partial Public Class Server_Connection
 
                 End Try
                 Try
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]' Or  " & GlobalVariable1.gReFirstFld & " is null) " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]' Or  " & GlobalVariable1.gReFirstFld & " is null) " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
 
                     If gColLBQry <> Nothing Then
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
                     If gColUBQry <> Nothing Then
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ",  'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ",  'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
 
@@ -617,7 +622,7 @@ Partial Public Class Server_Connection
                         Else
 
                             gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", 'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where (" & p & ") " & _
-                                                 "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                                                 "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                         End If
                     Catch ex As Exception
@@ -638,7 +643,7 @@ Partial Public Class Server_Connection
                 Catch ex As Exception
 
                 End Try
-                CharacterStratification = gColGroupByQry & gColTempQry & ") t GROUP BY t.Range1 order by substring(t.range1,8,2)"
+                CharacterStratification = gColGroupByQry & gColTempQry & ") t GROUP BY t.Range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
 
             Else
 
@@ -701,7 +706,7 @@ Partial Public Class Server_Connection
 
 
                     gColStrataQry = "Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", 'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
-                                                  "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                                                  "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
 
                     gColTempQry = gColTempQry & gColStrataQry
@@ -778,15 +783,15 @@ Partial Public Class Server_Connection
 
                 End Try
                 Try
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",   'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & GlobalVariable1.gReFirstFld & " is null)  " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",   'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & GlobalVariable1.gReFirstFld & " is null)  " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
                     If gColLBQry <> Nothing Then
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",  'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",  'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
 
                     If gColUBQry <> Nothing Then
 
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",   'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",   'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
 
@@ -803,7 +808,7 @@ Partial Public Class Server_Connection
                         Else
 
                             gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",  'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where  (" & p & ") " & _
-                                                 "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all "
+                                                 "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                         End If
                     Catch ex As Exception
@@ -823,7 +828,7 @@ Partial Public Class Server_Connection
                 Catch ex As Exception
 
                 End Try
-                CharacterStratification = gColGroupByQry & gColTempQry & ") t GROUP BY " & GlobalVariable1.gReGroupBy & " t.Range1 order by substring(t.range1,8,2)"
+                CharacterStratification = gColGroupByQry & gColTempQry & ") t GROUP BY " & GlobalVariable1.gReGroupBy & " t.Range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
 
             End If
 
