@@ -30,7 +30,7 @@ Partial Public Class Server_Connection
         svcon.Open()
 
         '''''' '' Count Total''''''''''''
-        SvcounttotalQry = "SELECT COUNT(isnull(" & GlobalVariable1.gReFirstFld & ",1)) FROM [" & Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond
+        SvcounttotalQry = "SELECT COUNT(isnull([" & GlobalVariable1.gReFirstFld & "],1)) FROM [" & Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond
 
         Try
         SvcounttotalCommand = New SqlCommand(SvcounttotalQry, svcon)
@@ -48,7 +48,7 @@ Partial Public Class Server_Connection
 
         ''''' Sum---
         Try
-            svsumtotalQry = "SELECT cast(SUM(" & GlobalVariable1.gReSecFld & ") as bigint) FROM [" & Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond
+            svsumtotalQry = "SELECT cast(SUM([" & GlobalVariable1.gReSecFld & "]) as bigint) FROM [" & Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond
             svsumtotalCommand = New SqlCommand(svsumtotalQry, svcon)
             svsumtotalReader = svsumtotalCommand.ExecuteReader
             While svsumtotalReader.Read()
@@ -99,7 +99,7 @@ Partial Public Class Server_Connection
                 gColUBQry = CStr(Nothing)
 
                 gColGroupByQry = "SELECT t.Range1, COUNT(*) AS [COUNT_" & gCountFirstFld & "], (((COUNT(*)*100)/" & R & "))" & _
-                                " AS [PercentageOf_" & gCountFirstFld & "], (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & gSumSecFld & "], ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & gSumOfSecFld & "))" & _
+                                " AS [PercentageOf_" & gCountFirstFld & "], (SUM([" & GlobalVariable1.gReSecFld & "])) AS [Sum_" & gSumSecFld & "], ((((SUM([" & GlobalVariable1.gReSecFld & "]))*100)/" & gSumOfSecFld & "))" & _
                                 " AS [PercentageOf_" & gSumSecFld & "] from ( "
 
                 gColTempQry = CStr(Nothing)
@@ -116,10 +116,10 @@ Partial Public Class Server_Connection
                     Dim gEndPointIndex As Integer = gListValues.IndexOf(UB)
                     For j = gStartPointIndex To gEndPointIndex
 
-                        gColGroupBySCond = gColGroupBySCond & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                        gColGroupBySCond = gColGroupBySCond & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                         gColGroupBySCond = gColGroupBySCond & UCase(gListValues(j)) & "' OR "
-                        p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                        p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                         p = p & UCase(gListValues(j)) & "' AND "
 
@@ -134,7 +134,7 @@ Partial Public Class Server_Connection
                     End Try
 
 
-                    gColStrataQry = "Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
+                    gColStrataQry = "Select [" & GlobalVariable1.gReFirstFld & "], [" & GlobalVariable1.gReSecFld & "], 'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
                                             "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
 
@@ -157,12 +157,12 @@ Partial Public Class Server_Connection
                     If gStartPointIndex <> 0 Then
                         For j = gStartPointIndex - 1 To 0 Step -1
 
-                            gColLBQry = gColLBQry & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                            gColLBQry = gColLBQry & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                             gColLBQry = gColLBQry & UCase(gListValues(j)) & "' OR "
 
 
-                            p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                            p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                             p = p & UCase(gListValues(j)) & "' AND "
 
@@ -175,12 +175,12 @@ Partial Public Class Server_Connection
                     If gEndPointIndex <> 25 Then
                         For j = gEndPointIndex + 1 To 25
 
-                            gColUBQry = gColUBQry & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                            gColUBQry = gColUBQry & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                             gColUBQry = gColUBQry & UCase(gListValues(j)) & "' OR "
 
 
-                            p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                            p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                             p = p & UCase(gListValues(j)) & "' AND "
 
@@ -215,16 +215,16 @@ Partial Public Class Server_Connection
 
                 End Try
                 Try
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]' Or  " & GlobalVariable1.gReFirstFld & " is null) " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                    gColTempQry = gColTempQry & " Select [" & GlobalVariable1.gReFirstFld & "], [" & GlobalVariable1.gReSecFld & "], 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT([" & GlobalVariable1.gReFirstFld & "],1) not like '[A-Za-z]' Or  [" & GlobalVariable1.gReFirstFld & "] is null) " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     If gColLBQry <> Nothing Then
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                        gColTempQry = gColTempQry & " Select [" & GlobalVariable1.gReFirstFld & "], [" & GlobalVariable1.gReSecFld & "], 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
 
                     If gColUBQry <> Nothing Then
 
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                        gColTempQry = gColTempQry & " Select [" & GlobalVariable1.gReFirstFld & "], [" & GlobalVariable1.gReSecFld & "], 'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
                     End If
 
                     Try
@@ -241,8 +241,8 @@ Partial Public Class Server_Connection
 
                         Else
 
-                            gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where (" & p & ") " & _
-                                                 "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                            gColTempQry = gColTempQry & " Select [" & GlobalVariable1.gReFirstFld & "], [" & GlobalVariable1.gReSecFld & "], 'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where (" & p & ") " & _
+                                                 "And LEFT([" & GlobalVariable1.gReFirstFld & "],1) like '[A-Za-z]' and  [" & GlobalVariable1.gReFirstFld & "] is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                         End If
                     Catch ex As Exception
@@ -287,7 +287,7 @@ Partial Public Class Server_Connection
                 gColUBQry = CStr(Nothing)
 
                 gColGroupByQry = "SELECT t.Range1, COUNT(*) AS [COUNT_" & gCountFirstFld & "], (((COUNT(*)*100)/" & R & "))" & _
-                                                " AS [PercentageOf_" & gCountFirstFld & "], (SUM(" & GlobalVariable1.gReSecFld & ")) AS [Sum_" & gSumSecFld & "], ((((SUM(" & GlobalVariable1.gReSecFld & "))*100)/" & gSumOfSecFld & "))" & _
+                                                " AS [PercentageOf_" & gCountFirstFld & "], (SUM([" & GlobalVariable1.gReSecFld & "])) AS [Sum_" & gSumSecFld & "], ((((SUM([" & GlobalVariable1.gReSecFld & "]))*100)/" & gSumOfSecFld & "))" & _
                                                 " AS [PercentageOf_" & gSumSecFld & "]," & GlobalVariable1.gReGroupByQry & " from ( "
 
 
@@ -309,12 +309,12 @@ Partial Public Class Server_Connection
                     For j = gStartPointIndex To gEndPointIndex
 
 
-                        gColGroupBySCond = gColGroupBySCond & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                        gColGroupBySCond = gColGroupBySCond & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                         gColGroupBySCond = gColGroupBySCond & UCase(gListValues(j)) & "' OR "
 
 
-                        p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                        p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                         p = p & UCase(gListValues(j)) & "' AND "
 
@@ -329,7 +329,7 @@ Partial Public Class Server_Connection
                     End Try
 
 
-                    gColStrataQry = "Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
+                    gColStrataQry = "Select " & GlobalVariable1.gReGroupBy & " [" & GlobalVariable1.gReFirstFld & "], [" & GlobalVariable1.gReSecFld & "], 'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
                                                   "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
 
@@ -351,12 +351,12 @@ Partial Public Class Server_Connection
                     If gStartPointIndex <> 0 Then
                         For j = gStartPointIndex - 1 To 0 Step -1
 
-                            gColLBQry = gColLBQry & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                            gColLBQry = gColLBQry & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                             gColLBQry = gColLBQry & UCase(gListValues(j)) & "' OR "
 
 
-                            p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                            p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                             p = p & UCase(gListValues(j)) & "' AND "
 
@@ -369,12 +369,12 @@ Partial Public Class Server_Connection
                     If gEndPointIndex <> 25 Then
                         For j = gEndPointIndex + 1 To 25
 
-                            gColUBQry = gColUBQry & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                            gColUBQry = gColUBQry & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                             gColUBQry = gColUBQry & UCase(gListValues(j)) & "' OR "
 
 
-                            p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                            p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                             p = p & UCase(gListValues(j)) & "' AND "
 
@@ -412,15 +412,15 @@ Partial Public Class Server_Connection
                 End Try
                 Try
 
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & GlobalVariable1.gReFirstFld & " is null)  " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " [" & GlobalVariable1.gReFirstFld & "], [" & GlobalVariable1.gReSecFld & "], 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT([" & GlobalVariable1.gReFirstFld & "],1) not like '[A-Za-z]'  Or  [" & GlobalVariable1.gReFirstFld & "] is null)  " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     If gColLBQry <> Nothing Then
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " [" & GlobalVariable1.gReFirstFld & "], [" & GlobalVariable1.gReSecFld & "], 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
                     If gColUBQry <> Nothing Then
 
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " [" & GlobalVariable1.gReFirstFld & "], [" & GlobalVariable1.gReSecFld & "], 'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
                     End If
 
                     Try
@@ -436,8 +436,8 @@ Partial Public Class Server_Connection
 
                         Else
 
-                            gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where  (" & p & ") " & _
-                                               "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                            gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " [" & GlobalVariable1.gReFirstFld & "], [" & GlobalVariable1.gReSecFld & "], 'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where  (" & p & ") " & _
+                                               "And LEFT([" & GlobalVariable1.gReFirstFld & "],1) like '[A-Za-z]' and  [" & GlobalVariable1.gReFirstFld & "] is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                         End If
                     Catch ex As Exception
@@ -498,10 +498,10 @@ Partial Public Class Server_Connection
                     Dim gEndPointIndex As Integer = gListValues.IndexOf(UB)
                     For j = gStartPointIndex To gEndPointIndex
 
-                        gColGroupBySCond = gColGroupBySCond & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                        gColGroupBySCond = gColGroupBySCond & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                         gColGroupBySCond = gColGroupBySCond & UCase(gListValues(j)) & "' OR "
-                        p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                        p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                         p = p & UCase(gListValues(j)) & "' AND "
 
@@ -516,7 +516,7 @@ Partial Public Class Server_Connection
                     End Try
 
 
-                    gColStrataQry = "Select " & GlobalVariable1.gReFirstFld & ",  'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
+                    gColStrataQry = "Select [" & GlobalVariable1.gReFirstFld & "],  'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
                                             "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
 
@@ -539,12 +539,12 @@ Partial Public Class Server_Connection
                     If gStartPointIndex <> 0 Then
                         For j = gStartPointIndex - 1 To 0 Step -1
 
-                            gColLBQry = gColLBQry & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                            gColLBQry = gColLBQry & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                             gColLBQry = gColLBQry & UCase(gListValues(j)) & "' OR "
 
 
-                            p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                            p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                             p = p & UCase(gListValues(j)) & "' AND "
 
@@ -555,12 +555,12 @@ Partial Public Class Server_Connection
                     If gEndPointIndex <> 25 Then
                         For j = gEndPointIndex + 1 To 25
 
-                            gColUBQry = gColUBQry & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                            gColUBQry = gColUBQry & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                             gColUBQry = gColUBQry & UCase(gListValues(j)) & "' OR "
 
 
-                            p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                            p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                             p = p & UCase(gListValues(j)) & "' AND "
 
@@ -595,15 +595,15 @@ Partial Public Class Server_Connection
 
                 End Try
                 Try
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]' Or  " & GlobalVariable1.gReFirstFld & " is null) " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                    gColTempQry = gColTempQry & " Select [" & GlobalVariable1.gReFirstFld & "], 'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT([" & GlobalVariable1.gReFirstFld & "],1) not like '[A-Za-z]' Or  [" & GlobalVariable1.gReFirstFld & "] is null) " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
 
                     If gColLBQry <> Nothing Then
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                        gColTempQry = gColTempQry & " Select [" & GlobalVariable1.gReFirstFld & "], 'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
                     If gColUBQry <> Nothing Then
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ",  'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                        gColTempQry = gColTempQry & " Select [" & GlobalVariable1.gReFirstFld & "],  'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
 
@@ -621,8 +621,8 @@ Partial Public Class Server_Connection
 
                         Else
 
-                            gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReFirstFld & ", 'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where (" & p & ") " & _
-                                                 "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                            gColTempQry = gColTempQry & " Select [" & GlobalVariable1.gReFirstFld & "], 'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where (" & p & ") " & _
+                                                 "And LEFT([" & GlobalVariable1.gReFirstFld & "],1) like '[A-Za-z]' and  [" & GlobalVariable1.gReFirstFld & "] is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                         End If
                     Catch ex As Exception
@@ -685,12 +685,12 @@ Partial Public Class Server_Connection
                     For j = gStartPointIndex To gEndPointIndex
 
 
-                        gColGroupBySCond = gColGroupBySCond & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                        gColGroupBySCond = gColGroupBySCond & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                         gColGroupBySCond = gColGroupBySCond & UCase(gListValues(j)) & "' OR "
 
 
-                        p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                        p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                         p = p & UCase(gListValues(j)) & "' AND "
 
@@ -705,7 +705,7 @@ Partial Public Class Server_Connection
                     End Try
 
 
-                    gColStrataQry = "Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", 'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
+                    gColStrataQry = "Select " & GlobalVariable1.gReGroupBy & " [" & GlobalVariable1.gReFirstFld & "], 'Strata " & (i + 1) & " " & LB & " OR " & UB & "' AS Range1 " & _
                                                   "from [" & Svr_gReTblNo & "] where (" & gColGroupBySCond & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
 
@@ -727,11 +727,11 @@ Partial Public Class Server_Connection
                     If gStartPointIndex <> 0 Then
                         For j = gStartPointIndex - 1 To 0 Step -1
 
-                            gColLBQry = gColLBQry & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                            gColLBQry = gColLBQry & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                             gColLBQry = gColLBQry & UCase(gListValues(j)) & "' OR "
 
-                            p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                            p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                             p = p & UCase(gListValues(j)) & "' AND "
 
@@ -742,11 +742,11 @@ Partial Public Class Server_Connection
                     If gEndPointIndex <> 25 Then
                         For j = gEndPointIndex + 1 To 25
 
-                            gColUBQry = gColUBQry & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)='" & gListValues(j) & "' OR LEFT(" & GlobalVariable1.gReFirstFld & ",1)='"
+                            gColUBQry = gColUBQry & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)='" & gListValues(j) & "' OR LEFT([" & GlobalVariable1.gReFirstFld & "],1)='"
 
                             gColUBQry = gColUBQry & UCase(gListValues(j)) & "' OR "
 
-                            p = p & " LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'" & gListValues(j) & "' AND LEFT(" & GlobalVariable1.gReFirstFld & ",1)<>'"
+                            p = p & " LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'" & gListValues(j) & "' AND LEFT([" & GlobalVariable1.gReFirstFld & "],1)<>'"
 
                             p = p & UCase(gListValues(j)) & "' AND "
 
@@ -783,15 +783,15 @@ Partial Public Class Server_Connection
 
                 End Try
                 Try
-                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",   'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT(" & GlobalVariable1.gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & GlobalVariable1.gReFirstFld & " is null)  " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                    gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " [" & GlobalVariable1.gReFirstFld & "],   'Null' AS Range1 from [" & Svr_gReTblNo & "] where (LEFT([" & GlobalVariable1.gReFirstFld & "],1) not like '[A-Za-z]'  Or  [" & GlobalVariable1.gReFirstFld & "] is null)  " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
                     If gColLBQry <> Nothing Then
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",  'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " [" & GlobalVariable1.gReFirstFld & "],  'Lower Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColLBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
 
                     If gColUBQry <> Nothing Then
 
-                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",   'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                        gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " [" & GlobalVariable1.gReFirstFld & "],   'Upper Bound' AS Range1 from [" & Svr_gReTblNo & "] where (" & gColUBQry & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                     End If
 
@@ -807,8 +807,8 @@ Partial Public Class Server_Connection
                         If gStartPointIndex = 0 And gEndPointIndex = 25 Then
                         Else
 
-                            gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ",  'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where  (" & p & ") " & _
-                                                 "And LEFT(" & GlobalVariable1.gReFirstFld & ",1) like '[A-Za-z]' and  " & GlobalVariable1.gReFirstFld & " is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
+                            gColTempQry = gColTempQry & " Select " & GlobalVariable1.gReGroupBy & " [" & GlobalVariable1.gReFirstFld & "],  'OutOfRange' AS Range1 from [" & Svr_gReTblNo & "] where  (" & p & ") " & _
+                                                 "And LEFT([" & GlobalVariable1.gReFirstFld & "],1) like '[A-Za-z]' and  [" & GlobalVariable1.gReFirstFld & "] is not null " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
 
                         End If
                     Catch ex As Exception
