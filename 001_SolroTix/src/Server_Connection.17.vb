@@ -32,7 +32,7 @@ Partial Public Class Server_Connection
             Else
                 ReturnSQL = "Select CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & actch & ") + 1) as varchar(50)) as IsMissing " & " from [" & Svr_gReTblNo & "] as l " _
                   & " left outer join [" & Svr_gReTblNo & "] as r on right(l.[" & gReFirstFld & "]," & actch & ") + 1 = right(r.[" & gReFirstFld & "]," & actch & ") " _
-                  & " where CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & actch & ") + 1) as varchar(50)) is not null and right(r.[" & gReFirstFld & "]," & actch & ") is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)
+                  & " where CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & actch & ") + 1) as varchar(50)) is not null and right(r.[" & gReFirstFld & "]," & actch & ") is null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text)
             End If
             Dim cn As New SqlConnection(Svr_ConnectionString)
             cn.Open()
@@ -98,7 +98,7 @@ Partial Public Class Server_Connection
                 strSQL1 = Nothing
                 escapedtable = "MyNewTable"
 
-                Dim MyDr2 As IDataReader = ExecuteReader("select top 1 " & gReFirstFld & " from [" & escapedtable & "] where " & gReFirstFld & " is not null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " ", CommandType.Text, Nothing)
+                Dim MyDr2 As IDataReader = ExecuteReader("select top 1 [" & gReFirstFld & "] from [" & escapedtable & "] where [" & gReFirstFld & "] is not null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " ", CommandType.Text, Nothing)
 
                 Do While MyDr2.Read
                     strSQL1 = MyDr2.Item(0)
@@ -125,7 +125,7 @@ Partial Public Class Server_Connection
                 Else
                     ReturnSQL = "Select CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) as IsMissing,l." & gReGroupBy & " " & " from [" & escapedtable & "] as l " _
               & " left outer join [" & escapedtable & "] as r on right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1 = right(r.[" & gReFirstFld & "]," & groupch1 & ") " _
-              & " where CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) is not null and right(r.[" & gReFirstFld & "]," & groupch1 & ") is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)
+              & " where CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) is not null and right(r.[" & gReFirstFld & "]," & groupch1 & ") is null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text)
 
 
                 End If
@@ -178,7 +178,7 @@ Partial Public Class Server_Connection
         If gRePeriodType = "Details" Then
             Str = "Select " & AddSQLQuotes(gReIncrVal) & " From [" & Svr_gReTblNo & "] where " & str1 & ""
         ElseIf gRePeriodType = "Summary" Then
-            Str = "SELECT Top " & gCFTotalRows & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ",1)) AS NumberOfDups  FROM  [" & Svr_gReTblNo & "] where " & str1 & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal & ""
+            Str = "SELECT Top " & gCFTotalRows & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ",1)) AS NumberOfDups  FROM  [" & Svr_gReTblNo & "] where " & str1 & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal & ""
         End If
         GFName = "Duplicates In Same Rows"
         Return Str
