@@ -132,9 +132,9 @@ Partial Public Class Server_Connection
                 For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
                     Dim gReSorSt As String = Nothing
                     If cDs.Tables(0).Rows(i)(0) Is DBNull.Value Then
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & cDs.Tables(0).Rows(i)(2) & " and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
+                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & Convert.ToString(cDs.Tables(0).Rows(i)(2), System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
                     Else
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & cDs.Tables(0).Rows(i)(2) & " and [" & gReFirstFld & "] ='" & QuoteLiteral(cDs.Tables(0).Rows(i)(0)) & "' group by [" & gReFirstFld & "]"
+                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & Convert.ToString(cDs.Tables(0).Rows(i)(2), System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReFirstFld & "] ='" & QuoteLiteral(cDs.Tables(0).Rows(i)(0)) & "' group by [" & gReFirstFld & "]"
 
 
                     End If
@@ -156,9 +156,9 @@ Partial Public Class Server_Connection
                 For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
                     Dim gReSorSt As String = Nothing
                     If cDs.Tables(0).Rows(i)(0) Is DBNull.Value Then
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & cDs.Tables(0).Rows(i)(2) & " and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
+                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & Convert.ToString(cDs.Tables(0).Rows(i)(2), System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
                     Else
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & cDs.Tables(0).Rows(i)(2) & " and [" & gReFirstFld & "] =" & cDs.Tables(0).Rows(i)(0) & " group by [" & gReFirstFld & "]"
+                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & Convert.ToString(cDs.Tables(0).Rows(i)(2), System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReFirstFld & "] =" & Convert.ToString(cDs.Tables(0).Rows(i)(0), System.Globalization.CultureInfo.InvariantCulture) & " group by [" & gReFirstFld & "]"
 
                     End If
 
@@ -182,10 +182,10 @@ Partial Public Class Server_Connection
                 For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1 Step 1 'for each row in the List
                     Dim gReSorSt As String = Nothing
                     If cDs.Tables(0).Rows(i)(0) Is DBNull.Value Then
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & cDs.Tables(0).Rows(i)(2) & " and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
+                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & Convert.ToString(cDs.Tables(0).Rows(i)(2), System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReFirstFld & "] is null group by [" & gReFirstFld & "]"
                     Else
 
-                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & cDs.Tables(0).Rows(i)(2) & " and format([" & gReFirstFld & "],'mm/dd/yyyy') =format('" & QuoteLiteral(cDs.Tables(0).Rows(i)(0)) & "','mm/dd/yyyy') group by [" & gReFirstFld & "]"
+                        gReSorSt = "SELECT [" & gReFirstFld & "],MAX ([" & gReSecFld & "]) as [2ndMax_" & gReSecFld & "] FROM [" & tabname & "]" & " where [" & gReSecFld & "]<" & Convert.ToString(cDs.Tables(0).Rows(i)(2), System.Globalization.CultureInfo.InvariantCulture) & " and format([" & gReFirstFld & "],'mm/dd/yyyy') =format('" & QuoteLiteral(cDs.Tables(0).Rows(i)(0)) & "','mm/dd/yyyy') group by [" & gReFirstFld & "]"
 
                     End If
 
