@@ -49,7 +49,7 @@ Partial Public Class Server_Connection
                         End Try
                     End If
 
-                    Dim objConnection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                    Using objConnection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                     objConnection.Open()
 
                     ' Grouping code begin
@@ -96,7 +96,10 @@ Partial Public Class Server_Connection
 
                         Next
                     End If
+                    End Using
                 Catch ex As Exception
+                    strSQLstring = Nothing
+                    TopLast_Datatable.Clear()
                 End Try
                 ' Grouping code end
 
@@ -143,10 +146,13 @@ Partial Public Class Server_Connection
         Dim sumsql = "Select cast(sum(" & gReSecFld & ") as bigint) FROM [" & Svr_gReTblNo & "] " & gReActualcond
         Dim dr As IDataReader = ExecuteReader(sumsql, CommandType.Text, Nothing)
 
+        Try
         While dr.Read
-            dblTotal = dr(0)
+            If Not IsDBNull(dr(0)) Then dblTotal = dr(0)
         End While
+        Finally
         dr.Close()
+        End Try
         Dim list As String = ""
 
         list = gRePeriodType
@@ -210,24 +216,24 @@ Partial Public Class Server_Connection
             Dim secfld As String = Nothing
             If gReGroupBy = Nothing Then
                 For i = 0 To list1.Count - 2
-                    strsql = strsql & "SELECT 'Period " & i + 1 & " >= " & list1(i) & " and < " & list1(i + 1) & "' as Age_Period, " & "" & " [Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "] " & "" & " FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/" & dblTotal & ")*100 as [PercentageOf" & strAliasSecField & "]   FROM [" & Svr_gReTblNo & "] WHERE DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) >=" & list1(i) & " and (DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) <" & list1(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a   Union All "
+                    strsql = strsql & "SELECT 'Period " & i + 1 & " >= " & list1(i) & " and < " & list1(i + 1) & "' as Age_Period, " & "" & " [Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "] " & "" & " FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/nullif(" & dblTotal & ",0))*100 as [PercentageOf" & strAliasSecField & "]   FROM [" & Svr_gReTblNo & "] WHERE DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) >=" & list1(i) & " and (DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) <" & list1(i + 1) & ")" & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " ) as a   Union All "
                 Next
             Else
                 For i = 0 To list1.Count - 2
-                    strsql = strsql & "SELECT 'Period " & i + 1 & " >= " & list1(i) & " and < " & list1(i + 1) & "' as Age_Period, " & "" & " [Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "] ," & strGroupByAges & "" & " FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/" & dblTotal & ")*100 as [PercentageOf" & strAliasSecField & "] ," & gReGroupByQry & "  FROM [" & Svr_gReTblNo & "] WHERE DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) >=" & list1(i) & " and (DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) <" & list1(i + 1) & ")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a   Union All "
+                    strsql = strsql & "SELECT 'Period " & i + 1 & " >= " & list1(i) & " and < " & list1(i + 1) & "' as Age_Period, " & "" & " [Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "] ," & strGroupByAges & "" & " FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/nullif(" & dblTotal & ",0))*100 as [PercentageOf" & strAliasSecField & "] ," & gReGroupByQry & "  FROM [" & Svr_gReTblNo & "] WHERE DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) >=" & list1(i) & " and (DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) <" & list1(i + 1) & ")" & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "Group By " & gReGroupBy & " ) as a   Union All "
                 Next
             End If
 
             If gReGroupBy = Nothing Then
-                strsql = strsql & "SELECT 'Lower Bound < " & list1(0) & "' as Age_Period," & " " & "[Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "] " & "" & " FROM  (select COUNT(isnull(" & strAliasSecField & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/" & dblTotal & ")*100 as [PercentageOf" & strAliasSecField & "]   FROM [" & Svr_gReTblNo & "] WHERE  [" & gReFirstFld & "] IS NULL " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a  Union All "
+                strsql = strsql & "SELECT 'Lower Bound < " & list1(0) & "' as Age_Period," & " " & "[Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "] " & "" & " FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/nullif(" & dblTotal & ",0))*100 as [PercentageOf" & strAliasSecField & "]   FROM [" & Svr_gReTblNo & "] WHERE  ([" & gReFirstFld & "] IS NULL OR DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) <" & list1(0) & ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " ) as a  Union All "
             Else
-                strsql = strsql & "SELECT 'Lower Bound < " & list1(0) & "' as Age_Period," & " " & "[Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "] ," & strGroupByAges & "" & " FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/" & dblTotal & ")*100 as [PercentageOf" & strAliasSecField & "] ," & gReGroupByQry & "  FROM [" & Svr_gReTblNo & "] WHERE  [" & gReFirstFld & "] IS NULL " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a  Union All "
+                strsql = strsql & "SELECT 'Lower Bound < " & list1(0) & "' as Age_Period," & " " & "[Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "] ," & strGroupByAges & "" & " FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as [Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/nullif(" & dblTotal & ",0))*100 as [PercentageOf" & strAliasSecField & "] ," & gReGroupByQry & "  FROM [" & Svr_gReTblNo & "] WHERE  ([" & gReFirstFld & "] IS NULL OR DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) <" & list1(0) & ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "Group By " & gReGroupBy & " ) as a  Union All "
             End If
 
             If gReGroupBy = Nothing Then
-                strsql = strsql & "SELECT 'Upper Bound >= " & list1(list1.Count - 1) & "' as Age_Period, " & " [Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "]  FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as " & "[Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/" & dblTotal & ")*100 as [PercentageOf" & strAliasSecField & "]   FROM [" & Svr_gReTblNo & "] WHERE  DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) >=" & list1(list1.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) as a "
+                strsql = strsql & "SELECT 'Upper Bound >= " & list1(list1.Count - 1) & "' as Age_Period, " & " [Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "]  FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as " & "[Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/nullif(" & dblTotal & ",0))*100 as [PercentageOf" & strAliasSecField & "]   FROM [" & Svr_gReTblNo & "] WHERE  DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) >=" & list1(list1.Count - 1) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " ) as a "
             Else
-                strsql = strsql & "SELECT 'Upper Bound >= " & list1(list1.Count - 1) & "' as Age_Period, " & " [Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "] ," & strGroupByAges & "" & " FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as " & "[Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/" & dblTotal & ")*100 as [PercentageOf" & strAliasSecField & "] ," & gReGroupByQry & "  FROM [" & Svr_gReTblNo & "] WHERE  DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) >=" & list1(list1.Count - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "Group By " & gReGroupBy & " ) as a "
+                strsql = strsql & "SELECT 'Upper Bound >= " & list1(list1.Count - 1) & "' as Age_Period, " & " [Cnt_" & strAliasSecField & "],[Sum_" & strAliasSecField & "],[PercentageOf" & strAliasSecField & "] ," & strGroupByAges & "" & " FROM  (select COUNT(isnull(" & gReSecFld & ",1)) as [Cnt_" & strAliasSecField & "],cast(sum(" & gReSecFld & ") as bigint) as " & "[Sum_" & strAliasSecField & "],(cast(sum(" & gReSecFld & ") as decimal(31,5))/nullif(" & dblTotal & ",0))*100 as [PercentageOf" & strAliasSecField & "] ," & gReGroupByQry & "  FROM [" & Svr_gReTblNo & "] WHERE  DateDiff(" & """d""" & "," & gReFirstFld & ",convert(datetime,'" & gReIncrVal & "',106)) >=" & list1(list1.Count - 1) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "Group By " & gReGroupBy & " ) as a "
             End If
 
         End If
