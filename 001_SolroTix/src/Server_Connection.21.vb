@@ -56,6 +56,7 @@ Partial Public Class Server_Connection
                 con.Close()
             Catch ex As Exception
                 con.Close()
+                Return Nothing
             End Try
 
             If Not gReFirstFld = "None" And gReSecFld = "None" Then
@@ -77,7 +78,7 @@ Partial Public Class Server_Connection
                         Pareto_str = "select [" & QFirstFld & "],[" & QSecFld & "], counts.Cnt as [Count_" & QSecFld & "],counts.Sum1 as [Sum_" & QSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & QSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & QSecFld & "]) is null,0,Sum([" & QSecFld & "])) as Sum1,[" & QFirstFld & "], [" & QSecFld & "] from [" & QTblNo & "] " & gReActualcond & "   group by [" & QSecFld & "] ,[" & QFirstFld & "]) counts order by counts.Sum1 desc"
                     End If
                 ElseIf gRePeriodType = "Summary" Then
-                    Pareto_str = "select  [" & QFirstFld & "] as [" & QFirstFld & "], COUNT(isnull([" & QFirstFld & "],1)) as [Count_" & QFirstFld & "], COUNT(isnull([" & QFirstFld & "],1))*100.00000/" & Pareto_FldCount & " as [Percentage_" & QFirstFld & "], IIF(sum([" & QSecFld & "]) is null,0,sum([" & QSecFld & "])) as [Sum_" & QSecFld & "], IIF(sum([" & QSecFld & "]) is null,0,sum([" & QSecFld & "])) *100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & QSecFld & "]  FROM [" & QTblNo & "]  group by [" & QFirstFld & "] order by  Sum([" & QSecFld & "]) Desc"
+                    Pareto_str = "select  [" & QFirstFld & "] as [" & QFirstFld & "], COUNT(isnull([" & QFirstFld & "],1)) as [Count_" & QFirstFld & "], COUNT(isnull([" & QFirstFld & "],1))*100.00000/" & Pareto_FldCount & " as [Percentage_" & QFirstFld & "], IIF(sum([" & QSecFld & "]) is null,0,sum([" & QSecFld & "])) as [Sum_" & QSecFld & "], IIF(sum([" & QSecFld & "]) is null,0,sum([" & QSecFld & "])) *100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & QSecFld & "]  FROM [" & QTblNo & "] " & gReActualcond & "  group by [" & QFirstFld & "] order by  Sum([" & QSecFld & "]) Desc"
                 End If
             End If
 
