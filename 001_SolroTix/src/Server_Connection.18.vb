@@ -144,11 +144,11 @@ Partial Public Class Server_Connection
 
                 If objColl(k).ToString.Trim = Nothing Or objColl(k).ToString = "''" Then
 
-                    strQuery = "Select " & CumulativeTableName & " from [" & Svr_gReTblNo & "] where [" & gReMinVal & "] is null " & Replace(gReActualcond, "Where", "and", 1, , CompareMethod.Text) & " "
+                    strQuery = "Select " & CumulativeTableName & " from [" & Svr_gReTblNo & "] where [" & gReMinVal & "] is null " & Replace(gReActualcond, "Where", "and", 1, 1, CompareMethod.Text) & " "
                     cmdFill.CommandText = strQuery
                 Else
 
-                    strQuery = "Select " & CumulativeTableName & " from [" & Svr_gReTblNo & "] where [" & gReMinVal & "]=@MinVal " & Replace(gReActualcond, "Where", "and", 1, , CompareMethod.Text) & " "
+                    strQuery = "Select " & CumulativeTableName & " from [" & Svr_gReTblNo & "] where [" & gReMinVal & "]=@MinVal " & Replace(gReActualcond, "Where", "and", 1, 1, CompareMethod.Text) & " "
                     cmdFill.CommandText = strQuery
                     cmdFill.Parameters.AddWithValue("@MinVal", objColl(k).ToString)
                 End If

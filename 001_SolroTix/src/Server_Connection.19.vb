@@ -25,7 +25,7 @@ Partial Public Class Server_Connection
 
                     If gReActualcond = Nothing Then
                     Else
-                        gReActualcond = gReActualcond.Replace("WHERE", "AND")
+                        gReActualcond = Replace(gReActualcond, "WHERE", "AND", 1, 1, CompareMethod.Binary)
                     End If
 
                     Dim strSelectFields As String = Nothing
