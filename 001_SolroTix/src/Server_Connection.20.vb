@@ -67,12 +67,12 @@ Partial Public Class Server_Connection
             ' mode: 3 and 4 for flag 1, 4 and 5 for flag 2, and 5 and 6 for flag 3. The loop below
             ' writes by index, so the incoming table must have exactly 3, 4 or 5 columns for the
             ' matching flag.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(System.Int32))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(System.Int32), GetType(System.Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(System.Decimal))
 
             ' Running totals follow the table's current row order. Row 0 copies its own values and
             ' each later row adds the previous row's total, so counts 5, 3, 2 give CumulativeTotal
-            ' 5, 8, 10. CumulativeTotal is Int32, so a running sum beyond the Int32 range throws
+            ' 5, 8, 10. CumulativeTotal is Int32 for flag 1 (a count), so a running count beyond the Int32 range throws
             ' and the outer Catch ends the sub without a message.
             For ij As Integer = 0 To cDs.Tables(0).Rows.Count - 1
 
@@ -136,24 +136,24 @@ Partial Public Class Server_Connection
 
                     cDs1.Columns(2).DataType = GetType(System.Decimal)
                     cDs1.Columns(3).DataType = GetType(System.Decimal)
-                    cDs1.Columns(4).DataType = GetType(System.Int32)
+                    cDs1.Columns(4).DataType = GetType(System.Decimal)
                     cDs1.Columns(5).DataType = GetType(System.Decimal)
 
                     nDs1.Columns(2).DataType = GetType(System.Decimal)
                     nDs1.Columns(3).DataType = GetType(System.Decimal)
-                    nDs1.Columns(4).DataType = GetType(System.Int32)
+                    nDs1.Columns(4).DataType = GetType(System.Decimal)
                     nDs1.Columns(5).DataType = GetType(System.Decimal)
 
                 ElseIf Pareto_ChkFlag = 3 Then
 
                     cDs1.Columns(2).DataType = GetType(System.Decimal)
-                    cDs1.Columns(3).DataType = GetType(System.Int32)
+                    cDs1.Columns(3).DataType = GetType(System.Decimal)
                     cDs1.Columns(4).DataType = GetType(System.Decimal)
                     cDs1.Columns(5).DataType = GetType(System.Decimal)
                     cDs1.Columns(6).DataType = GetType(System.Decimal)
 
                     nDs1.Columns(2).DataType = GetType(System.Decimal)
-                    nDs1.Columns(3).DataType = GetType(System.Int32)
+                    nDs1.Columns(3).DataType = GetType(System.Decimal)
                     nDs1.Columns(4).DataType = GetType(System.Decimal)
                     nDs1.Columns(5).DataType = GetType(System.Decimal)
                     nDs1.Columns(6).DataType = GetType(System.Decimal)
