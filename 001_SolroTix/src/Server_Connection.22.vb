@@ -376,6 +376,7 @@ Partial Public Class Server_Connection
                 ' other than the two handled here shows and exports nothing.
                 If Result_Form = "ResultForm" Then
                     Result_Form_.ShowDialog()
+                    Result_Form_.Dispose()
                 ElseIf Result_Form = "ExcelSheet" Then
 
                     ' The name is kept because Copy switches the active workbook, and the code
@@ -401,6 +402,7 @@ Partial Public Class Server_Connection
                     End If
 
                     Result_Form_.ExportToExcel()
+                    Result_Form_.Dispose()
 
                     Try
 
