@@ -38,8 +38,8 @@ Partial Public Class Server_Connection
             ' split.
             StartPrB()
             ' gReIncrVal must hold two numbers separated by "-", so "80-20" gives arR(0) = "80"
-            ' and arR(1) = "20". Without a "-", reading arR(1) throws and the outer Catch ends the
-            ' sub.
+            ' and arR(1) = "20". Without a "-", reading arR(1) throws and the outer Catch shows the
+            ' error.
             Dim arR As String() = gReIncrVal.Split("-")
             arR(0) = arR(0).Trim()
             arR(1) = arR(1).Trim()
@@ -73,7 +73,7 @@ Partial Public Class Server_Connection
             ' Running totals follow the table's current row order. Row 0 copies its own values and
             ' each later row adds the previous row's total, so counts 5, 3, 2 give CumulativeTotal
             ' 5, 8, 10. CumulativeTotal is Int32 for flag 1 (a count), so a running count beyond the Int32 range throws
-            ' and the outer Catch ends the sub without a message.
+            ' and the outer Catch shows the error.
             For ij As Integer = 0 To cDs.Tables(0).Rows.Count - 1
 
                 If Pareto_ChkFlag = 1 Then
@@ -534,7 +534,10 @@ Partial Public Class Server_Connection
             End If
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
