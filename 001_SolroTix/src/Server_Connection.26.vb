@@ -23,15 +23,15 @@ Partial Public Class Server_Connection
             Select Case gReIncrVal
                 Case "Times"
                     If gReMinVal1 = "Details" Then
-                        Qry = "select " & pfld & ",cast(" & gReFirstFld & "/" & gReMinVal & " as decimal(31," & gpDecimalNumber & "))  As No_Of_Times,cast(" & gReFirstFld & "-" & gReMinVal & "*" & gReMaxVal & " as decimal(31," & gpDecimalNumber & ")) as Difference from [" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & gReMinVal & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & ""
+                        Qry = "select " & pfld & ",cast(" & gReFirstFld & "/" & gReMinVal & " as decimal(31," & gpDecimalNumber & "))  As No_Of_Times,cast(" & gReFirstFld & "-" & gReMinVal & "*" & gReMaxVal & " as decimal(31," & gpDecimalNumber & ")) as Difference from [" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & gReMinVal & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & ""
                     ElseIf gReMinVal1 = "Summary" Then
-                        Qry = "select " & gReFirstFld & ",cast(" & gReFirstFld & "/" & gReMinVal & " as decimal(31," & gpDecimalNumber & "))  As No_Of_Times,cast(" & gReFirstFld & "-" & gReMinVal & "*" & gReMaxVal & " as decimal(31," & gpDecimalNumber & ")) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from [" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & gReMinVal & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " Group By " & gReFirstFld & " "
+                        Qry = "select " & gReFirstFld & ",cast(" & gReFirstFld & "/" & gReMinVal & " as decimal(31," & gpDecimalNumber & "))  As No_Of_Times,cast(" & gReFirstFld & "-" & gReMinVal & "*" & gReMaxVal & " as decimal(31," & gpDecimalNumber & ")) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from [" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & gReMinVal & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " Group By " & gReFirstFld & " "
                     End If
                 Case "STDEV"
                     If gReMinVal1 = "Details" Then
-                        Qry = "select " & pfld & ",cast(" & gReFirstFld & "/" & gRePeriodType & " as decimal(31," & gpDecimalNumber & "))  As No_Of_Times,cast(" & gReFirstFld & "-" & gRePeriodType & "*" & gReMaxVal & " as decimal(31," & gpDecimalNumber & ")) as Difference from [" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & gRePeriodType & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & ""
+                        Qry = "select " & pfld & ",cast(" & gReFirstFld & "/" & gRePeriodType & " as decimal(31," & gpDecimalNumber & "))  As No_Of_Times,cast(" & gReFirstFld & "-" & gRePeriodType & "*" & gReMaxVal & " as decimal(31," & gpDecimalNumber & ")) as Difference from [" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & gRePeriodType & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & ""
                     ElseIf gReMinVal1 = "Summary" Then
-                        Qry = "select " & gReFirstFld & ",cast(" & gReFirstFld & "/" & gRePeriodType & " as decimal(31," & gpDecimalNumber & "))  As No_Of_Times,cast(" & gReFirstFld & "-" & gRePeriodType & "*" & gReMaxVal & " as decimal(31," & gpDecimalNumber & ")) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "]  from [" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & gRePeriodType & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  Group By " & gReFirstFld & " "
+                        Qry = "select " & gReFirstFld & ",cast(" & gReFirstFld & "/" & gRePeriodType & " as decimal(31," & gpDecimalNumber & "))  As No_Of_Times,cast(" & gReFirstFld & "-" & gRePeriodType & "*" & gReMaxVal & " as decimal(31," & gpDecimalNumber & ")) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "]  from [" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & gRePeriodType & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Group By " & gReFirstFld & " "
                     End If
             End Select
         Else
@@ -48,31 +48,31 @@ Partial Public Class Server_Connection
                 If gReMinVal1 = "Details" Then
                     If gReIncrVal = "Times" Then
                         If GetGrpVal(z) = "Blanks" Then
-                            Sel = "select " & pfld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(z) & "*" & gReMaxVal & ",0) as Difference from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(z) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
+                            Sel = "select " & pfld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(z) & "*" & gReMaxVal & ",0) as Difference from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & GetGrpValAvg(z) & " and [" & gReSecFld & "] IS NULL " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " " & ""
                         Else
-                            Sel = "select " & pfld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(z) & "*" & gReMaxVal & ",0) as Difference from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(z) & " and [" & gReSecFld & "]='" & Replace(GetGrpVal(z).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
+                            Sel = "select " & pfld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(z) & "*" & gReMaxVal & ",0) as Difference from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & GetGrpValAvg(z) & " and [" & gReSecFld & "]='" & Replace(GetGrpVal(z).ToString, "'", "''") & "' " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " " & ""
                         End If
                     ElseIf gReIncrVal = "STDEV" Then
                         If GetGrpVal(z) = "Blanks" Then
-                            Sel = "select " & pfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(z) & "*" & gReMaxVal & ",0) as Difference from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(z) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & ""
+                            Sel = "select " & pfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(z) & "*" & gReMaxVal & ",0) as Difference from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & GetGrpValStdevp(z) & " and [" & gReSecFld & "] IS NULL  " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & ""
                         Else
-                            Sel = "select " & pfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(z) & "*" & gReMaxVal & ",0) as Difference from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(z) & " and [" & gReSecFld & "]='" & Replace(GetGrpVal(z).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & ""
+                            Sel = "select " & pfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(z) & "*" & gReMaxVal & ",0) as Difference from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & GetGrpValStdevp(z) & " and [" & gReSecFld & "]='" & Replace(GetGrpVal(z).ToString, "'", "''") & "' " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & ""
                         End If
                     End If
 
                 ElseIf gReMinVal1 = "Summary" Then
                     If gReIncrVal = "Times" Then
                         If GetGrpVal(z) = "Blanks" Then
-                            Sel = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(z) & "*" & gReMaxVal & ",0) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(z) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  Group By " & gReFirstFld & " "
+                            Sel = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(z) & "*" & gReMaxVal & ",0) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & GetGrpValAvg(z) & " and [" & gReSecFld & "] IS NULL " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Group By " & gReFirstFld & " "
 
                         Else
-                            Sel = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(z) & "*" & gReMaxVal & ",0) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(z) & " and [" & gReSecFld & "]='" & Replace(GetGrpVal(z).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  Group By " & gReFirstFld & " "
+                            Sel = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(z) & "*" & gReMaxVal & ",0) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & GetGrpValAvg(z) & " and [" & gReSecFld & "]='" & Replace(GetGrpVal(z).ToString, "'", "''") & "' " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Group By " & gReFirstFld & " "
                         End If
                     ElseIf gReIncrVal = "STDEV" Then
                         If GetGrpVal(z) = "Blanks" Then
-                            Sel = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(z) & "*" & gReMaxVal & ",0) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(z) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  Group By " & gReFirstFld & " "
+                            Sel = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(z) & "*" & gReMaxVal & ",0) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & GetGrpValStdevp(z) & " and [" & gReSecFld & "] IS NULL  " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Group By " & gReFirstFld & " "
                         Else
-                            Sel = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(z) & "*" & gReMaxVal & ",0) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(z) & " and [" & gReSecFld & "]='" & Replace(GetGrpVal(z).ToString, "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  Group By " & gReFirstFld & " "
+                            Sel = "select " & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(z) & ",0)  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(z) & "*" & gReMaxVal & ",0) as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & Svr_gReTblNo & "] where " & gReFirstFld & "/" & gReMaxVal & ">" & GetGrpValStdevp(z) & " and [" & gReSecFld & "]='" & Replace(GetGrpVal(z).ToString, "'", "''") & "' " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Group By " & gReFirstFld & " "
                         End If
                     End If
                 End If
@@ -94,9 +94,13 @@ Partial Public Class Server_Connection
 
                 Catch ex As Exception
                     EndProgressBar()
+                Finally
+                    If Cmd IsNot Nothing Then Cmd.Dispose()
+                    If SqlAdp IsNot Nothing Then SqlAdp.Dispose()
                 End Try
 
             Next
+            SqlConn.Dispose()
             cDs = FnlDs
         End If
         Return Qry.ToString
