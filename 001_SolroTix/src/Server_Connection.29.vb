@@ -96,15 +96,15 @@ Partial Public Class Server_Connection
                 Else
                     StgWeek = "SELECT t.WeekNum  AS [WeekNumber],t.[Week_StartingDate],t.[Week_EndingDate], " & gRePeriodType & gReComma & gReGroupByQry & " FROM ( "
                 End If
-                SqlStrg = "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as [WeekNum],"""" as [Week_StartingDate],"""" as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & "< CDate('" & gLowerBound(0) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
-                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks'  as [WeekNum],"""" as [Week_StartingDate],"""" as [Week_EndingDate] from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
+                SqlStrg = "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as [WeekNum],'' as [Week_StartingDate],'' as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & "< CONVERT(datetime, '" & gLowerBound(0) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
+                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks'  as [WeekNum],'' as [Week_StartingDate],'' as [Week_EndingDate] from [" & Svr_gReTblNo & "] where " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
 
 
-                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Upper Bound'  as [WeekNum],"""" as [Week_StartingDate],"""" as [Week_EndingDate] from [" & Svr_gReTblNo & "] where " & gReFirstFld & "> CDate('" & gUpperBound(gUpperBound.Count - 1) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
+                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Upper Bound'  as [WeekNum],'' as [Week_StartingDate],'' as [Week_EndingDate] from [" & Svr_gReTblNo & "] where " & gReFirstFld & "> CONVERT(datetime, '" & gUpperBound(gUpperBound.Count - 1) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
 
                 Do
                     For y As Integer = i To gLowerBound.Count - 1
-                        SqlStrg = SqlStrg + "select " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ",'Weeknum " & y + 1 & "' as [WeekNum],('" & gLowerBound(y) & "') as [Week_StartingDate], ('" & gUpperBound(y) & "') as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(y) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(y) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all "
+                        SqlStrg = SqlStrg + "select " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ",'Weeknum " & y + 1 & "' as [WeekNum],('" & gLowerBound(y) & "') as [Week_StartingDate], ('" & gUpperBound(y) & "') as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & " >=CONVERT(datetime, '" & gLowerBound(y) & "') AND " & gReFirstFld & "<=CONVERT(datetime, '" & gUpperBound(y) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all "
                         i = i + 1
                         count = count + 1
                         If count = 39 Then
@@ -122,9 +122,9 @@ Partial Public Class Server_Connection
                     SqlStrg = SqlStrg.TrimEnd(CChar("n"))
                     SqlStrg = SqlStrg.TrimEnd(CChar("u"))
                     If gReGroupBy = Nothing Then
-                        SqlStrg = StgWeek & SqlStrg & ") t GROUP BY t.WeekNum,t.[Week_StartingDate],t.[Week_EndingDate]  order by val(mid(t.WeekNum,9,2))"
+                        SqlStrg = StgWeek & SqlStrg & ") t GROUP BY t.WeekNum,t.[Week_StartingDate],t.[Week_EndingDate]  order by CASE WHEN ISNUMERIC(SUBSTRING(t.WeekNum,9,2)) = 1 THEN CAST(SUBSTRING(t.WeekNum,9,2) AS INT) ELSE 0 END"
                     Else
-                        SqlStrg = StgWeek & SqlStrg & ") t GROUP BY " & gSecGroupbyFld & " t.WeekNum,t.[Week_StartingDate],t.[Week_EndingDate]  order by val(mid(t.WeekNum,9,2))"
+                        SqlStrg = StgWeek & SqlStrg & ") t GROUP BY " & gSecGroupbyFld & " t.WeekNum,t.[Week_StartingDate],t.[Week_EndingDate]  order by CASE WHEN ISNUMERIC(SUBSTRING(t.WeekNum,9,2)) = 1 THEN CAST(SUBSTRING(t.WeekNum,9,2) AS INT) ELSE 0 END"
                     End If
 
                     Try
@@ -142,6 +142,8 @@ Partial Public Class Server_Connection
                             MainDS.Merge(TmpDs)
                         End If
                     Catch ex As Exception
+                        SqlConnectionObj.Close()
+                        Throw
                     End Try
                     If i >= gLowerBound.Count Then
                         Exit Do
@@ -154,7 +156,7 @@ Partial Public Class Server_Connection
                 SqlConnectionObj.Close()
         End Select
 
-        Return SqlStrg.ToString
+        Return SqlStrg
 
     End Function
 #End Region
@@ -165,12 +167,12 @@ Partial Public Class Server_Connection
         Select Case gReintFld
             Case "Records From Both the Files"
                 SqlStrg = "Select " & AddSQLQuotes(gSecCurFileFlds) & " " & _
-                        "FROM [" & Svr_gReTblNo & "] pf " & gReActualcond & " join [" & gReSecTblNo & "] sf " & _
-                        "on pf." & gReFirstFld & " = sf." & gReSecFld
+                        "FROM [" & Svr_gReTblNo & "] pf join [" & gReSecTblNo & "] sf " & _
+                        "on pf." & gReFirstFld & " = sf." & gReSecFld & " " & gReActualcond
             Case "All Primary Files"
                 SqlStrg = "Select " & AddSQLQuotes(gReMinVal) & " " & _
-                "FROM [" & Svr_gReTblNo & "] pf " & gReActualcond & " LEFT OUTER join [" & gReSecTblNo & "] sf " & _
-                "on pf." & gReFirstFld & " = sf." & gReSecFld & " WHERE sf." & gReSecFld & " is Null"
+                "FROM [" & Svr_gReTblNo & "] pf LEFT OUTER join [" & gReSecTblNo & "] sf " & _
+                "on pf." & gReFirstFld & " = sf." & gReSecFld & " WHERE sf." & gReSecFld & " is Null " & Replace(gReActualcond, "where", " AND ", 1, 1, CompareMethod.Text)
             Case "All Secondary Files"
                 SqlStrg = "SELECT DISTINCT " & AddSQLQuotes(gReMaxVal) & " " & _
                     "FROM [" & gReSecTblNo & "] sf " & _
@@ -213,7 +215,7 @@ Partial Public Class Server_Connection
         If gReActualcond = Nothing Then
             cond = Nothing
         Else
-            cond = " Where " & gReActualcond
+            cond = " " & gReActualcond
         End If
         Dim nDes As Integer = 0
         Dim flagAv As Boolean = False
@@ -255,20 +257,23 @@ Partial Public Class Server_Connection
 
         Conditon1 = "insert into [" & mainCurFile & "](" & gReSecFld & ") (select " & gReSecFld & " FROM [" & Svr_gReTblNo & "] " & cond & ")"
         Dim Scns As String = Svr_ConnectionString
-        Dim Scn As New SqlClient.SqlConnection
+        Using Scn As New SqlClient.SqlConnection
         Scn.ConnectionString = Scns
         Scn.Open()
-        Dim Scmd As New SqlClient.SqlCommand(Conditon1, Scn)
+        Using Scmd As New SqlClient.SqlCommand(Conditon1, Scn)
         Scmd.ExecuteNonQuery()
         Scmd.Cancel()
+        End Using
         For i As Integer = 0 To AppendSecTblList.Count - 1
             Conditon1 = Nothing
             Conditon1 = "insert into [" & mainCurFile & "](" & gReSecFld & ") (select " & gReSecFld & " FROM [" & AppendSecTblList(i).Replace("$", "") & "] " & cond & ")"
-            Dim Scmd1 As New SqlClient.SqlCommand(Conditon1, Scn)
+            Using Scmd1 As New SqlClient.SqlCommand(Conditon1, Scn)
             Scmd1.ExecuteNonQuery()
             Scmd1.Cancel()
+            End Using
         Next
         Scn.Close()
+        End Using
 
         Conditon1 = "select " & GetCurrentFileFIeldsWithoutSC_NO() & " FROM [" & mainCurFile & "]"
 
