@@ -96,15 +96,15 @@ Partial Public Class Server_Connection
                 Else
                     StgWeek = "SELECT t.WeekNum  AS [WeekNumber],t.[Week_StartingDate],t.[Week_EndingDate], " & gRePeriodType & gReComma & gReGroupByQry & " FROM ( "
                 End If
-                SqlStrg = "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as [WeekNum],'' as [Week_StartingDate],'' as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & "< CONVERT(datetime, '" & gLowerBound(0) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
-                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks'  as [WeekNum],'' as [Week_StartingDate],'' as [Week_EndingDate] from [" & Svr_gReTblNo & "] where " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
+                SqlStrg = "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as [WeekNum],'' as [Week_StartingDate],'' as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & "< CONVERT(datetime, '" & gLowerBound(0) & "') " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all " & " "
+                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks'  as [WeekNum],'' as [Week_StartingDate],'' as [Week_EndingDate] from [" & Svr_gReTblNo & "] where " & gReFirstFld & " is null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all " & " "
 
 
-                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Upper Bound'  as [WeekNum],'' as [Week_StartingDate],'' as [Week_EndingDate] from [" & Svr_gReTblNo & "] where " & gReFirstFld & "> CONVERT(datetime, '" & gUpperBound(gUpperBound.Count - 1) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
+                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Upper Bound'  as [WeekNum],'' as [Week_StartingDate],'' as [Week_EndingDate] from [" & Svr_gReTblNo & "] where " & gReFirstFld & "> CONVERT(datetime, '" & gUpperBound(gUpperBound.Count - 1) & "') " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all " & " "
 
                 Do
                     For y As Integer = i To gLowerBound.Count - 1
-                        SqlStrg = SqlStrg + "select " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ",'Weeknum " & y + 1 & "' as [WeekNum],('" & gLowerBound(y) & "') as [Week_StartingDate], ('" & gUpperBound(y) & "') as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & " >=CONVERT(datetime, '" & gLowerBound(y) & "') AND " & gReFirstFld & "<=CONVERT(datetime, '" & gUpperBound(y) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all "
+                        SqlStrg = SqlStrg + "select " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ",'Weeknum " & y + 1 & "' as [WeekNum],('" & gLowerBound(y) & "') as [Week_StartingDate], ('" & gUpperBound(y) & "') as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & " >=CONVERT(datetime, '" & gLowerBound(y) & "') AND " & gReFirstFld & "<=CONVERT(datetime, '" & gUpperBound(y) & "') " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all "
                         i = i + 1
                         count = count + 1
                         If count = 39 Then
@@ -299,9 +299,9 @@ Partial Public Class Server_Connection
         CurAllFlds = CurAllFlds.TrimStart(CChar(","))
         Dim PatternLiteral As String = EscapeSqlLiteral(gReintFld)
         If gRePeriodType = "Show Valid Pattern" Then
-            SqlStrg = "Select " & AddSQLQuotes(CurAllFlds) & ", 'Valid Pattern' As 'Verify Pattern' FROM [" & Svr_gReTblNo & "] where [" & gReFirstFld & "] like '" & PatternLiteral & "' " & UCase(Replace(LCase(gReActualcond), "where", " AND ", 1, -1, CompareMethod.Text)) & " "
+            SqlStrg = "Select " & AddSQLQuotes(CurAllFlds) & ", 'Valid Pattern' As 'Verify Pattern' FROM [" & Svr_gReTblNo & "] where [" & gReFirstFld & "] like '" & PatternLiteral & "' " & Replace(gReActualcond, "where", " AND ", 1, 1, CompareMethod.Text) & " "
         ElseIf gRePeriodType = "Show Invalid Pattern" Then
-            SqlStrg = "Select " & AddSQLQuotes(CurAllFlds) & ", 'Invalid Pattern' As 'Verify Pattern' FROM [" & Svr_gReTblNo & "] where ([" & gReFirstFld & "] Not like '" & PatternLiteral & "' or [" & gReFirstFld & "] is null) " & UCase(Replace(LCase(gReActualcond), "where", " AND ", 1, -1, CompareMethod.Text)) & " "
+            SqlStrg = "Select " & AddSQLQuotes(CurAllFlds) & ", 'Invalid Pattern' As 'Verify Pattern' FROM [" & Svr_gReTblNo & "] where ([" & gReFirstFld & "] Not like '" & PatternLiteral & "' or [" & gReFirstFld & "] is null) " & Replace(gReActualcond, "where", " AND ", 1, 1, CompareMethod.Text) & " "
         ElseIf gRePeriodType = "Show Both Pattern" Then
             SqlStrg = "Select " & AddSQLQuotes(CurAllFlds) & ", case when [" & gReFirstFld & "] like '" & PatternLiteral & "' then 'Valid Patten' else 'Invalid Pattern' End As 'Verify Pattern' FROM [" & Svr_gReTblNo & "] " & gReActualcond & " "
         End If

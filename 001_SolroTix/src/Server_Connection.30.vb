@@ -55,9 +55,9 @@ Partial Public Class Server_Connection
             If gReIncrVal = "Both" Then
                 strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] " & gReActualcond & ""
             ElseIf gReIncrVal = "Difference" Then
-                strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] where IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "]))<>0 " & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
+                strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] where IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "]))<>0 " & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text)
             ElseIf gReIncrVal = "No Difference" Then
-                strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] where IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "]))=0 " & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
+                strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] where IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "]))=0 " & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text)
             End If
         Catch ex As Exception
             Throw
@@ -112,15 +112,15 @@ Partial Public Class Server_Connection
         Dim Str1 As String
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            Str1 = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ",0) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            Str1 = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ",0) " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            Str1 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ",0) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            Str1 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ",0) " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            Str1 = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            Str1 = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            Str1 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            Str1 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
 
