@@ -491,6 +491,14 @@ Public Class CurateTests
         Assert.Equal(1, CInt(a.Excel.ActiveWorkbook.Worksheets.Count))
     End Sub
 
+    ''' <summary>No at Optimise Workbook's prompt gives Excel back its screen and alerts.</summary>
+    <Fact>
+    Public Sub Mnu_OptimiseSheet_NoAtThePrompt_GivesExcelBackItsScreen()
+        Dim a = Book()
+        PressYes(a, "Mnu_OptimiseSheet", 0)
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
     <Fact>
     Public Sub Mnu_FileFormat_PublishesPdfBesideWorkbook()
         Dim a = Book()
