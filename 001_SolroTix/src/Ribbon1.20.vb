@@ -238,6 +238,11 @@ Partial Public Class Ribbon1
 
         Try
             If MessageBox.Show("Do you want to convert the workbook to Pdf Format?", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.Yes Then
+                If Globals.ThisAddIn.Application.ActiveWorkbook.Path = "" Then
+                    MessageBox.Show("Save the workbook to proceed", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    ExcelDisplayAndScreenupdationTrueStatus()
+                    Exit Sub
+                End If
                 ' Fetching file path
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 ' Alerts are off during the export so Excel does not prompt, for example about
@@ -259,12 +264,12 @@ Partial Public Class Ribbon1
                     Process.Start(pathOfFile & FileNamePart(0))
                 End If
             End If
+            'To update the list of most used function by the user'
+            eCAAT_UpdateMostUsedFunctions("PDF Format")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        'To update the list of most used function by the user'
-        eCAAT_UpdateMostUsedFunctions("PDF Format")
         ' Reached even when the export throws, which skips the flag resets just after the export.
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
