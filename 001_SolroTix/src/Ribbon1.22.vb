@@ -35,8 +35,9 @@ Partial Public Class Ribbon1
             End If
             ' ShowDialog blocks until the form closes, so the usage below is recorded only after
             ' the user is done.
-            Dim frmDomain As New Frm_ValidateDomain()
+            Using frmDomain As New Frm_ValidateDomain()
             frmDomain.ShowDialog()
+            End Using
             Call eCAAT_UpdateMostUsedFunctions("Validate Domain")
         Catch ex As Exception
 
@@ -74,8 +75,9 @@ Partial Public Class Ribbon1
                     Exit Sub
                 End If
             End If
-            Dim frmEmailIds As New Frm_ValidateEmailIds()
+            Using frmEmailIds As New Frm_ValidateEmailIds()
             frmEmailIds.ShowDialog()
+            End Using
             Call eCAAT_UpdateMostUsedFunctions("Validate Email Ids")
         Catch ex As Exception
 
@@ -106,8 +108,9 @@ Partial Public Class Ribbon1
             EndProgressBar()
 
 
-            Dim frmInsert As New Frm_InsertMultipleSheets()
+            Using frmInsert As New Frm_InsertMultipleSheets()
             frmInsert.ShowDialog()
+            End Using
             Call eCAAT_UpdateMostUsedFunctions("Insert Multiple Copies")
         Catch ex As Exception
 
@@ -138,8 +141,9 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If (gCFAllFields.Count = 0) Then MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
             End If
-            Dim frmExtract As New Frm_ExtractEmailID()
+            Using frmExtract As New Frm_ExtractEmailID()
             frmExtract.ShowDialog()
+            End Using
             Call eCAAT_UpdateMostUsedFunctions("Extract Email ID")
         Catch ex As Exception
 
@@ -203,8 +207,9 @@ Partial Public Class Ribbon1
                 If (gCFAllFields.Count = 0) Then MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
                 DemoLic_ValidationMsg()
                 Try
-                    Dim frmCompare As New Frm_CompareSheets_Changes()
+                    Using frmCompare As New Frm_CompareSheets_Changes()
                     frmCompare.ShowDialog()
+                    End Using
                 Catch ex As Exception
                 End Try
             End If
