@@ -86,9 +86,10 @@ Partial Public Class Ribbon1
                     eCAAT_TS_SelectState = False
                     Exit Sub
                 Else
-                    Dim fFindallValues As New Frm_FindAllValues()
+                    Using fFindallValues As New Frm_FindAllValues()
                     ' ShowDialog is modal, so the lines below run only after the form closes.
                     fFindallValues.ShowDialog()
+                    End Using
                 End If
             End If
             ' Usage is recorded only when the Try body runs to the end. An exception or the
@@ -132,8 +133,9 @@ Partial Public Class Ribbon1
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
-                        Dim fArrange As New Frm_Arrange()
+                        Using fArrange As New Frm_Arrange()
                         fArrange.ShowDialog()
+                        End Using
                     End If
                 End If
             End If
@@ -178,8 +180,9 @@ Partial Public Class Ribbon1
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
-                        Dim fNear As New Frm_Fuzzy_Near()
+                        Using fNear As New Frm_Fuzzy_Near()
                         fNear.ShowDialog()
+                        End Using
                     End If
                 End If
             End If
@@ -220,8 +223,9 @@ Partial Public Class Ribbon1
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
-                        Dim fNormalize As New Frm_Normalize()
+                        Using fNormalize As New Frm_Normalize()
                         fNormalize.ShowDialog()
+                        End Using
                     End If
                 End If
             End If
@@ -260,8 +264,9 @@ Partial Public Class Ribbon1
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
-                        Dim fSimilar As New Frm_Similar()
+                        Using fSimilar As New Frm_Similar()
                         fSimilar.ShowDialog()
+                        End Using
                     End If
                 End If
             End If
@@ -306,8 +311,9 @@ Partial Public Class Ribbon1
                     eCAAT_TS_SelectState = False
                     Exit Sub
                 Else
-                    Dim mSmartSearchByRows As New Frm_ByRows()
+                    Using mSmartSearchByRows As New Frm_ByRows()
                     mSmartSearchByRows.ShowDialog()
+                    End Using
                 End If
             End If
 
@@ -345,8 +351,9 @@ Partial Public Class Ribbon1
             Else
                 CheckVal = Constants.vbFalse
                 ' This dialog opens without a field-count check, whenever CheckVal is not 1.
-                Dim mSmartSearchByMultipleValues As New Frm_ByMultipleValue()
+                Using mSmartSearchByMultipleValues As New Frm_ByMultipleValue()
                 mSmartSearchByMultipleValues.ShowDialog()
+                End Using
 
             End If
 
@@ -382,8 +389,9 @@ Partial Public Class Ribbon1
                         MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
-                        Dim fSoundEx As New Frm_SoundEx()
+                        Using fSoundEx As New Frm_SoundEx()
                         fSoundEx.ShowDialog()
+                        End Using
                     End If
                 End If
             End If
@@ -422,8 +430,9 @@ Partial Public Class Ribbon1
                     MessageBox.Show("No Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 Else
-                    Dim fFixDates As New Frm_FixDates()
+                    Using fFixDates As New Frm_FixDates()
                     fFixDates.ShowDialog()
+                    End Using
                 End If
             End If
             eCAAT_UpdateMostUsedFunctions("Fix Date")
@@ -461,8 +470,9 @@ Partial Public Class Ribbon1
             Else
                 CheckVal = Constants.vbFalse
                 EndProgressBar()
-                Dim mReversePolarity As New Frm_ReversePolarity()
+                Using mReversePolarity As New Frm_ReversePolarity()
                 mReversePolarity.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Reverse Polarity")
         Catch ex As Exception

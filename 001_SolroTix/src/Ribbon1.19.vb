@@ -176,8 +176,9 @@ Partial Public Class Ribbon1
             Else
                 GlobalVariable1.CheckVal = 0
                 GlobalVariable1.EndProgressBar()
-                Dim objFrmFormatDate As New Frm_FormatDate
+                Using objFrmFormatDate As New Frm_FormatDate
                 objFrmFormatDate.ShowDialog()
+                End Using
             End If
         Catch ex As Exception
 
@@ -245,8 +246,9 @@ Partial Public Class Ribbon1
                 Else
                     GlobalVariable1.CheckVal = 0
                     GlobalVariable1.EndProgressBar()
-                    Dim ObjFrmDsR As New FrmDuplicatesInSameRow
+                    Using ObjFrmDsR As New FrmDuplicatesInSameRow
                     ObjFrmDsR.ShowDialog()
+                    End Using
 
                 End If
                 ' Reached only when the dialog was shown; a stop on CloseForm or CheckVal skips
@@ -352,8 +354,9 @@ Partial Public Class Ribbon1
                         ' at the end of this handler.
                         Exit Sub
                     Else
-                        Dim ObjFrmPANValidation As New Frm_PANValidation
+                        Using ObjFrmPANValidation As New Frm_PANValidation
                         ObjFrmPANValidation.ShowDialog()
+                        End Using
                     End If
 
                 End If
@@ -400,8 +403,9 @@ Partial Public Class Ribbon1
                         ' tracking below.
                         Exit Sub
                     Else
-                        Dim objFrmValidateGSTIN As New Frm_ValidateGSTIN
+                        Using objFrmValidateGSTIN As New Frm_ValidateGSTIN
                         objFrmValidateGSTIN.ShowDialog()
+                        End Using
                     End If
 
                 End If

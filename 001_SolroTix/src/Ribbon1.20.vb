@@ -57,8 +57,9 @@ Partial Public Class Ribbon1
                 GlobalVariable1.CheckVal = 0
                 'Function for ending the progress bar
                 EndProgressBar()
-                Dim LuhnAlgorithmForm As New Frm_LuhnAlgorithm
+                Using LuhnAlgorithmForm As New Frm_LuhnAlgorithm
                 LuhnAlgorithmForm.ShowDialog()
+                End Using
             End If
             'To update the list of most used used function by the user'
             eCAAT_UpdateMostUsedFunctions("Luhn Algorithm")
@@ -129,8 +130,9 @@ Partial Public Class Ribbon1
                     MessageBox.Show("More than one sheets to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     Exit Sub
                 End If
-                Dim HideUnhideSheetsForm As New Frm_HideUnhideSheets
+                Using HideUnhideSheetsForm As New Frm_HideUnhideSheets
                 HideUnhideSheetsForm.ShowDialog()
+                End Using
 
                 'To update the list of most used used function by the user'
                 eCAAT_UpdateMostUsedFunctions("By Sheet(s)")

@@ -53,11 +53,12 @@ Partial Public Class Ribbon1
                     ' Set just before the modal form and cleared after it. The Catch also clears
                     ' it, so a throw inside the form cannot leave it True.
                     Sampling_Status = True
-                    Dim FrmSummarize As FrmSummarize = New FrmSummarize
+                    Using FrmSummarize As FrmSummarize = New FrmSummarize
                     FrmSummarize.Text = "Summarized"
                     ' ShowDialog blocks until the form closes, so usage is recorded only after the
                     ' tool is dismissed.
                     FrmSummarize.ShowDialog()
+                    End Using
                 End If
             End If
             Sampling_Status = False
@@ -163,9 +164,10 @@ Partial Public Class Ribbon1
                     Exit Sub
                 Else
                     Sampling_Status = True
-                    Dim FrmAging As FrmAging = New FrmAging
+                    Using FrmAging As FrmAging = New FrmAging
                     FrmAging.Text = "Aging (Periodicity)"
                     FrmAging.ShowDialog()
+                    End Using
                 End If
             End If
             Sampling_Status = False
@@ -213,9 +215,10 @@ Partial Public Class Ribbon1
                     Exit Sub
                 Else
                     Sampling_Status = True
-                    Dim FrmMIS_Sampling As FrmMIS_Sampling = New FrmMIS_Sampling
+                    Using FrmMIS_Sampling As FrmMIS_Sampling = New FrmMIS_Sampling
                     ' This form's title is left as set by the form itself.
                     FrmMIS_Sampling.ShowDialog()
+                    End Using
                 End If
             End If
             Sampling_Status = False
@@ -260,9 +263,10 @@ Partial Public Class Ribbon1
                     Exit Sub
                 Else
                     Sampling_Status = True
-                    Dim FrmAnalysisOutLiers As FrmAnalysisOutLiers = New FrmAnalysisOutLiers
+                    Using FrmAnalysisOutLiers As FrmAnalysisOutLiers = New FrmAnalysisOutLiers
                     FrmAnalysisOutLiers.Text = "Outliers"
                     FrmAnalysisOutLiers.ShowDialog()
+                    End Using
                 End If
             End If
             Sampling_Status = False
