@@ -51,8 +51,9 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New FrmMIS_Sampling
+                Using Frm As New FrmMIS_Sampling
                 Frm.ShowDialog()
+                End Using
             End If
             ' This runs after the dialog closes, however it was closed, and also after the
             ' CheckVal = 1 path. It is skipped when an exception is caught.
@@ -103,8 +104,9 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New Frm_MIS_3D
+                Using Frm As New Frm_MIS_3D
                 Frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("MIS-3D")
         Catch ex As Exception
@@ -146,9 +148,10 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmSummarize
+                Using frm As New FrmSummarize
 
                 frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Summarize - Quick")
         Catch ex As Exception
@@ -187,8 +190,9 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmASKeyField
+                Using frm As New FrmASKeyField
                 frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Summarize - KeyField")
         Catch ex As Exception
@@ -227,9 +231,10 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmAnalysisCount
+                Using frm As New FrmAnalysisCount
 
                 frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Count")
         Catch ex As Exception
@@ -268,9 +273,10 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmAnalysisTotal
+                Using frm As New FrmAnalysisTotal
 
                 frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Sum")
         Catch ex As Exception
@@ -310,9 +316,10 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmAnalysisCumulativeTotal
+                Using frm As New FrmAnalysisCumulativeTotal
 
                 frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Cum./Sub Total")
         Catch ex As Exception
@@ -363,8 +370,9 @@ Partial Public Class Ribbon1
             End If
 
             EndProgressBar()
-            Dim Frm As New Frm_AnalysisStatistics_Validate_New
+            Using Frm As New Frm_AnalysisStatistics_Validate_New
             Frm.ShowDialog()
+            End Using
             ' As in the other buttons, usage is not recorded after a caught exception. The early
             ' exits above also skip it.
             eCAAT_UpdateMostUsedFunctions("Column Statistics")
@@ -406,9 +414,10 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmBenfordsLaw
+                Using frm As New FrmBenfordsLaw
 
                 frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Benford's Law")
         Catch ex As Exception
@@ -447,8 +456,9 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New Frm_TimeSeriesNew
+                Using Frm As New Frm_TimeSeriesNew
                 Frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Time Series")
         Catch ex As Exception
@@ -487,8 +497,9 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New Frm_TrendAnalysis_New
+                Using Frm As New Frm_TrendAnalysis_New
                 Frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Trend Analysis")
         Catch ex As Exception
@@ -535,8 +546,9 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("Atleast two Numeric Fields required to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New frmCorrelation
+                Using Frm As New frmCorrelation
                 Frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Correlation")
         Catch ex As Exception

@@ -55,12 +55,11 @@ Partial Public Class Ribbon1
             Using frm As New Frm_Data_PatternAnalysis1
             frm.ShowDialog()
             End Using
+            eCAAT_UpdateMostUsedFunctions("Quadrants")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' This sits outside the Try, so it runs after the dialog closes and also after any
-        ' exception in the block above, but not after an Exit Sub.
-        eCAAT_UpdateMostUsedFunctions("Quadrants")
         ExcelDisplayAndScreenupdationTrueStatus()
 
         Try
@@ -114,7 +113,8 @@ Partial Public Class Ribbon1
 
             End Try
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This also runs after an exception in the block, because the Catch falls through to here.
         ExcelDisplayAndScreenupdationTrueStatus()
@@ -151,20 +151,15 @@ Partial Public Class Ribbon1
 
             ' Runs before the dialog is created, so its message appears first.
             DemoLic_ValidationMsg()
-            ' The inner Try means a failure in the dialog still reaches
-            ' eCAAT_UpdateMostUsedFunctions below.
-            Try
-                Using frm As New FrmIdentifyChanges
+            Using frm As New FrmIdentifyChanges
                 frm.ShowDialog()
-                End Using
-            Catch ex As Exception
-
-            End Try
+            End Using
 
             eCAAT_UpdateMostUsedFunctions("Identify Changes")
 
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
@@ -176,7 +171,7 @@ Partial Public Class Ribbon1
     End Sub
 
     ''' <summary>
-    ''' Opens the outliers-by-bounds dialog. As with Quadrants, usage is recorded outside the Try.
+    ''' Opens the outliers-by-bounds dialog. As with Quadrants, usage is recorded only when the dialog returns.
     ''' </summary>
     Private Sub Mnu_OutofBounds_Click(ByVal sender As System.Object, ByVal e As RibbonControlEventArgs) Handles Mnu_OutofBounds.Click
         Try
@@ -206,11 +201,11 @@ Partial Public Class Ribbon1
             Using frm As New FrmOutofValues
             frm.ShowDialog()
             End Using
-
+            eCAAT_UpdateMostUsedFunctions("Outliers - By Bounds")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        eCAAT_UpdateMostUsedFunctions("Outliers - By Bounds")
         ExcelDisplayAndScreenupdationTrueStatus()
 
         Try
@@ -251,11 +246,11 @@ Partial Public Class Ribbon1
 
             frm.ShowDialog()
             End Using
-
+            eCAAT_UpdateMostUsedFunctions("Outliers - By Mask")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        eCAAT_UpdateMostUsedFunctions("Outliers - By Mask")
         ExcelDisplayAndScreenupdationTrueStatus()
 
         Try
@@ -298,7 +293,8 @@ Partial Public Class Ribbon1
             End Using
             eCAAT_UpdateMostUsedFunctions("Numeric Sequence")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
@@ -341,7 +337,8 @@ Partial Public Class Ribbon1
             End Using
             eCAAT_UpdateMostUsedFunctions("Date Sequence")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
@@ -386,7 +383,8 @@ Partial Public Class Ribbon1
             End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Numeric")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
@@ -429,7 +427,8 @@ Partial Public Class Ribbon1
             End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Character")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
@@ -470,7 +469,8 @@ Partial Public Class Ribbon1
             End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Date")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
