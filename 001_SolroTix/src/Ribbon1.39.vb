@@ -13,7 +13,16 @@ Partial Public Class Ribbon1
         If DalleVex_Activation.Global_DalleVex_Activation.IsInternetAvailable() = True Then
             Dim apiResponse As String = Await DalleVex_Activation.Global_DalleVex_Activation.Check_for_Desk_Audit_Updates()
             If Not String.IsNullOrWhiteSpace(apiResponse) Then
-                Dim apiResults = JsonConvert.DeserializeObject(Of ApiResponse)(apiResponse)
+                Dim apiResults As ApiResponse = Nothing
+                Try
+                apiResults = JsonConvert.DeserializeObject(Of ApiResponse)(apiResponse)
+                Catch ex As JsonException
+                End Try
+                If apiResults Is Nothing Then
+                    WINCER_PF.processThread.Close()
+                    MessageBox.Show("Issue in connectivity with server,Please check updates again", "DalleVex", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
+                End If
                 If (apiResults.success And apiResults.message = "Force updates available") Then
                     WINCER_PF.processThread.Close()
                     Dim DR As DialogResult = MessageBox.Show("Important Update: A newer version of eCAAT is available and must be installed to continue using the application." & Environment.NewLine & Environment.NewLine &
@@ -48,6 +57,7 @@ MessageBoxIcon.Warning)
                                 Process.Start(startupPath)
                                 Globals.ThisAddIn.Application.Quit()
                             Catch ex As Exception
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End Try
                         End If
                     Else
@@ -92,12 +102,17 @@ MessageBoxIcon.Warning)
                                 Process.Start(startupPath)
                                 Globals.ThisAddIn.Application.Quit()
                             Catch ex As Exception
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End Try
                         End If
                     End If
                 ElseIf (apiResults.success And apiResults.message = "Using Latest version") Then
                     WINCER_PF.processThread.Close()
                     MessageBox.Show(apiResults.message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
+                Else
+                    WINCER_PF.processThread.Close()
+                    MessageBox.Show("Issue in connectivity with server,Please check updates again", "DalleVex", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
             Else
