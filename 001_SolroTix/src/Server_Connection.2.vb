@@ -445,6 +445,7 @@ Partial Public Class Server_Connection
             Else
                 cDs = Svr_FillDataset(gSQLQryStr, CommandType.Text, Nothing)
             End If
+        ElseIf GFName = "MIS" And gReIncrVal = "WeekOfYear" Then
         Else
             cDs = Svr_FillDataset(gSQLQryStr, CommandType.Text, Nothing)
         End If
