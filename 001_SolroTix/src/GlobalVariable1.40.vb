@@ -74,7 +74,7 @@ Partial Public Class GlobalVariable1
                 ChkValue = (Pareto_FldSum * patt(0)) / 100
             End If
 
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
             Try
@@ -150,19 +150,19 @@ Partial Public Class GlobalVariable1
                 ElseIf Pareto_ChkFlag = 2 Then
                     RuleTable1.Columns(2).DataType = GetType(Decimal)
                     RuleTable1.Columns(3).DataType = GetType(Decimal)
-                    RuleTable1.Columns(4).DataType = GetType(Integer)
+                    RuleTable1.Columns(4).DataType = GetType(Decimal)
                     RuleTable1.Columns(5).DataType = GetType(Decimal)
                     RuleTable2.Columns(2).DataType = GetType(Decimal)
                     RuleTable2.Columns(3).DataType = GetType(Decimal)
-                    RuleTable2.Columns(4).DataType = GetType(Integer)
+                    RuleTable2.Columns(4).DataType = GetType(Decimal)
                     RuleTable2.Columns(5).DataType = GetType(Decimal)
                     RuleTable3.Columns(2).DataType = GetType(Decimal)
                     RuleTable3.Columns(3).DataType = GetType(Decimal)
-                    RuleTable3.Columns(4).DataType = GetType(Integer)
+                    RuleTable3.Columns(4).DataType = GetType(Decimal)
                     RuleTable3.Columns(5).DataType = GetType(Decimal)
                     RuleTable4.Columns(2).DataType = GetType(Decimal)
                     RuleTable4.Columns(3).DataType = GetType(Decimal)
-                    RuleTable4.Columns(4).DataType = GetType(Integer)
+                    RuleTable4.Columns(4).DataType = GetType(Decimal)
                     RuleTable4.Columns(5).DataType = GetType(Decimal)
                 ElseIf Pareto_ChkFlag = 3 Then
                     RuleTable1.Columns(2).DataType = GetType(Decimal)

@@ -63,7 +63,7 @@ Partial Public Class GlobalVariable1
             ElseIf Pareto_ChkFlag = 3 Then
                 ActualAmt_VariableValue = ((Pareto_FldSum * par(0)) / 100)
             End If
-            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 2, GetType(System.Decimal), GetType(System.Int32)))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(System.Int32), GetType(System.Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(System.Decimal))
             For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1
                 If Pareto_ChkFlag = 1 Then

@@ -36,7 +36,7 @@ Partial Public Class GlobalVariable1
             End If
             ' These columns are appended after the query columns, so they land at 3/4, 4/5 or 5/6
             ' by flag. Running this twice on the same table throws on the duplicate column name.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
             'Pareto cumulative total and percentage Calculation.
             Try
@@ -89,11 +89,11 @@ Partial Public Class GlobalVariable1
                 ElseIf Pareto_ChkFlag = 2 Then
                     dt_1.Columns(2).DataType = GetType(Decimal)
                     dt_1.Columns(3).DataType = GetType(Decimal)
-                    dt_1.Columns(4).DataType = GetType(Integer)
+                    dt_1.Columns(4).DataType = GetType(Decimal)
                     dt_1.Columns(5).DataType = GetType(Decimal)
                     dt_2.Columns(2).DataType = GetType(Decimal)
                     dt_2.Columns(3).DataType = GetType(Decimal)
-                    dt_2.Columns(4).DataType = GetType(Integer)
+                    dt_2.Columns(4).DataType = GetType(Decimal)
                     dt_2.Columns(5).DataType = GetType(Decimal)
                 ElseIf Pareto_ChkFlag = 3 Then
                     dt_1.Columns(2).DataType = GetType(Decimal)

@@ -45,11 +45,11 @@ Partial Public Class GlobalVariable1
             ' The new columns are appended at the end, so their index depends on the incoming
             ' layout. Flag 1 expects 3 source columns, flag 2 expects 4 and flag 3 expects 5. A
             ' table that already has these column names throws DuplicateNameException here.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(System.Int32))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(System.Int32), GetType(System.Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(System.Decimal))
             ' Each row's total and percentage columns carry the running sum of the two source
             ' columns just before them. This only holds if rows arrive already ranked.
-            ' CumulativeTotal is Int32, so a sum past its range throws.
+            ' CumulativeTotal is Int32 for flag 1 (a count), so a count past its range throws.
             Dim SumRunTotal As Decimal = 0
             For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1
                 If Pareto_ChkFlag = 1 Then
@@ -109,15 +109,15 @@ Partial Public Class GlobalVariable1
                 ElseIf Pareto_ChkFlag = 2 Then
                     dtA1.Columns(2).DataType = GetType(System.Decimal)
                     dtA1.Columns(3).DataType = GetType(System.Decimal)
-                    dtA1.Columns(4).DataType = GetType(System.Int32)
+                    dtA1.Columns(4).DataType = GetType(System.Decimal)
                     dtA1.Columns(5).DataType = GetType(System.Decimal)
                     dtA2.Columns(2).DataType = GetType(System.Decimal)
                     dtA2.Columns(3).DataType = GetType(System.Decimal)
-                    dtA2.Columns(4).DataType = GetType(System.Int32)
+                    dtA2.Columns(4).DataType = GetType(System.Decimal)
                     dtA2.Columns(5).DataType = GetType(System.Decimal)
                     dtA3.Columns(2).DataType = GetType(System.Decimal)
                     dtA3.Columns(3).DataType = GetType(System.Decimal)
-                    dtA3.Columns(4).DataType = GetType(System.Int32)
+                    dtA3.Columns(4).DataType = GetType(System.Decimal)
                     dtA3.Columns(5).DataType = GetType(System.Decimal)
                 ElseIf Pareto_ChkFlag = 3 Then
                     dtA1.Columns(2).DataType = GetType(System.Decimal)

@@ -51,7 +51,7 @@ Partial Public Class GlobalVariable1
             ' The new columns are appended, so they land at indexes 3 and 4 for flag 1, 4 and 5
             ' for flag 2, and 5 and 6 for flag 3. The loop below writes by those indexes. If the
             ' DataSet already has these columns, Add throws and the outer handler exits with a message.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 2, GetType(Decimal), GetType(Integer)))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
             Try

@@ -67,7 +67,7 @@ Partial Public Class GlobalVariable1
             ' These are appended after the loaded columns, which fixes the indexes used below. If
             ' cDs already holds either name, Add throws and the outer Catch ends the routine with
             ' no result.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
 
@@ -148,25 +148,25 @@ Partial Public Class GlobalVariable1
                     dt1_desc.Columns(1).DataType = GetType(Decimal)
                     dt1_desc.Columns(2).DataType = GetType(Decimal)
                     dt1_desc.Columns(3).DataType = GetType(Decimal)
-                    dt1_desc.Columns(4).DataType = GetType(Integer)
+                    dt1_desc.Columns(4).DataType = GetType(Decimal)
                     dt1_desc.Columns(5).DataType = GetType(Decimal)
 
                     dt2_desc.Columns(1).DataType = GetType(Decimal)
                     dt2_desc.Columns(2).DataType = GetType(Decimal)
                     dt2_desc.Columns(3).DataType = GetType(Decimal)
-                    dt2_desc.Columns(4).DataType = GetType(Integer)
+                    dt2_desc.Columns(4).DataType = GetType(Decimal)
                     dt2_desc.Columns(5).DataType = GetType(Decimal)
 
                     dt3_desc.Columns(1).DataType = GetType(Decimal)
                     dt3_desc.Columns(2).DataType = GetType(Decimal)
                     dt3_desc.Columns(3).DataType = GetType(Decimal)
-                    dt3_desc.Columns(4).DataType = GetType(Integer)
+                    dt3_desc.Columns(4).DataType = GetType(Decimal)
                     dt3_desc.Columns(5).DataType = GetType(Decimal)
 
                     dt4_desc.Columns(1).DataType = GetType(Decimal)
                     dt4_desc.Columns(2).DataType = GetType(Decimal)
                     dt4_desc.Columns(3).DataType = GetType(Decimal)
-                    dt4_desc.Columns(4).DataType = GetType(Integer)
+                    dt4_desc.Columns(4).DataType = GetType(Decimal)
                     dt4_desc.Columns(5).DataType = GetType(Decimal)
                 ElseIf Pareto_ChkFlag = 3 Then
                     dt1_desc.Columns(1).DataType = GetType(Decimal)

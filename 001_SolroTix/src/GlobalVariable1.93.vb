@@ -72,7 +72,7 @@ Partial Public Class GlobalVariable1
             ' writes to them by position. Flag 1 therefore expects exactly three source columns,
             ' flag 2 four and flag 3 five. Any other shape writes the running totals into the
             ' wrong columns.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
             Try
                 ' Each row's total is its own value plus the previous row's total, so the row
@@ -141,19 +141,19 @@ Partial Public Class GlobalVariable1
                 ElseIf Pareto_ChkFlag = 2 Then
                     dt1.Columns(2).DataType = GetType(Decimal)
                     dt1.Columns(3).DataType = GetType(Decimal)
-                    dt1.Columns(4).DataType = GetType(Integer)
+                    dt1.Columns(4).DataType = GetType(Decimal)
                     dt1.Columns(5).DataType = GetType(Decimal)
                     dt2.Columns(2).DataType = GetType(Decimal)
                     dt2.Columns(3).DataType = GetType(Decimal)
-                    dt2.Columns(4).DataType = GetType(Integer)
+                    dt2.Columns(4).DataType = GetType(Decimal)
                     dt2.Columns(5).DataType = GetType(Decimal)
                     dt3.Columns(2).DataType = GetType(Decimal)
                     dt3.Columns(3).DataType = GetType(Decimal)
-                    dt3.Columns(4).DataType = GetType(Integer)
+                    dt3.Columns(4).DataType = GetType(Decimal)
                     dt3.Columns(5).DataType = GetType(Decimal)
                     dt4.Columns(2).DataType = GetType(Decimal)
                     dt4.Columns(3).DataType = GetType(Decimal)
-                    dt4.Columns(4).DataType = GetType(Integer)
+                    dt4.Columns(4).DataType = GetType(Decimal)
                     dt4.Columns(5).DataType = GetType(Decimal)
                 ElseIf Pareto_ChkFlag = 3 Then
                     dt1.Columns(2).DataType = GetType(Decimal)

@@ -68,7 +68,7 @@ Partial Public Class Server_Connection
             ' The two new columns are appended last, but the loop below writes them by position.
             ' They land at the written indexes only when the query returns 3 columns (flag 1), 4
             ' (flag 1 grouped or flag 2), 5 (flag 2 grouped or flag 3) or 6 (flag 3 grouped).
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
             ' Any error ends this pass with a warning. Rows after the failing one keep DBNull in the new
@@ -179,26 +179,26 @@ Partial Public Class Server_Connection
                         dTb1.Columns(1).DataType = GetType(Decimal)
                         dTb1.Columns(2).DataType = GetType(Decimal)
                         dTb1.Columns(3).DataType = GetType(Decimal)
-                        dTb1.Columns(4).DataType = GetType(Integer)
+                        dTb1.Columns(4).DataType = GetType(Decimal)
                         dTb1.Columns(5).DataType = GetType(Decimal)
 
                         dTb2.Columns(0).DataType = GetType(Decimal)
                         dTb2.Columns(1).DataType = GetType(Decimal)
                         dTb2.Columns(2).DataType = GetType(Decimal)
                         dTb2.Columns(3).DataType = GetType(Decimal)
-                        dTb2.Columns(4).DataType = GetType(Integer)
+                        dTb2.Columns(4).DataType = GetType(Decimal)
                         dTb2.Columns(5).DataType = GetType(Decimal)
                     Else
                         dTb1.Columns(2).DataType = GetType(Decimal)
                         dTb1.Columns(3).DataType = GetType(Decimal)
                         dTb1.Columns(4).DataType = GetType(Decimal)
-                        dTb1.Columns(5).DataType = GetType(Integer)
+                        dTb1.Columns(5).DataType = GetType(Decimal)
                         dTb1.Columns(6).DataType = GetType(Decimal)
 
                         dTb2.Columns(2).DataType = GetType(Decimal)
                         dTb2.Columns(3).DataType = GetType(Decimal)
                         dTb2.Columns(4).DataType = GetType(Decimal)
-                        dTb2.Columns(5).DataType = GetType(Integer)
+                        dTb2.Columns(5).DataType = GetType(Decimal)
                         dTb2.Columns(6).DataType = GetType(Decimal)
                     End If
 

@@ -51,7 +51,7 @@ Partial Public Class Server_Connection
             ' has three source columns, so these become 3 and 4. Grouping adds one, flag 2 adds
             ' one and flag 3 adds two, so flag 3 with grouping writes 6 and 7. A second run on the
             ' same table throws a DuplicateNameException here, which the outer handler catches.
-            GlobalVariable1.cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            GlobalVariable1.cDs.Tables(0).Columns.Add("CumulativeTotal", If(GlobalVariable1.Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             GlobalVariable1.cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
             Try
                 ' Each row adds its own source values to the totals already stored on the row
@@ -176,34 +176,34 @@ Partial Public Class Server_Connection
                         dt.Columns(1).DataType = GetType(Decimal)
                         dt.Columns(2).DataType = GetType(Decimal)
                         dt.Columns(3).DataType = GetType(Decimal)
-                        dt.Columns(4).DataType = GetType(Integer)
+                        dt.Columns(4).DataType = GetType(Decimal)
                         dt.Columns(5).DataType = GetType(Decimal)
 
                         dt2.Columns(0).DataType = GetType(Decimal)
                         dt2.Columns(1).DataType = GetType(Decimal)
                         dt2.Columns(2).DataType = GetType(Decimal)
                         dt2.Columns(3).DataType = GetType(Decimal)
-                        dt2.Columns(4).DataType = GetType(Integer)
+                        dt2.Columns(4).DataType = GetType(Decimal)
                         dt2.Columns(5).DataType = GetType(Decimal)
 
                         dt3.Columns(0).DataType = GetType(Decimal)
                         dt3.Columns(1).DataType = GetType(Decimal)
                         dt3.Columns(2).DataType = GetType(Decimal)
                         dt3.Columns(3).DataType = GetType(Decimal)
-                        dt3.Columns(4).DataType = GetType(Integer)
+                        dt3.Columns(4).DataType = GetType(Decimal)
                         dt3.Columns(5).DataType = GetType(Decimal)
                     Else
 
                         dt.Columns(2).DataType = GetType(Decimal)
                         dt.Columns(3).DataType = GetType(Decimal)
                         dt.Columns(4).DataType = GetType(Decimal)
-                        dt.Columns(5).DataType = GetType(Integer)
+                        dt.Columns(5).DataType = GetType(Decimal)
                         dt.Columns(6).DataType = GetType(Decimal)
 
                         dt2.Columns(2).DataType = GetType(Decimal)
                         dt2.Columns(3).DataType = GetType(Decimal)
                         dt2.Columns(4).DataType = GetType(Decimal)
-                        dt2.Columns(5).DataType = GetType(Integer)
+                        dt2.Columns(5).DataType = GetType(Decimal)
                         dt2.Columns(6).DataType = GetType(Decimal)
 
                         dt3.Columns(2).DataType = GetType(Decimal)

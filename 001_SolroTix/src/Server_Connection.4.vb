@@ -68,7 +68,7 @@ Partial Public Class Server_Connection
             ' many columns the query returned: 3 and 4 for flag 1, 4 and 5 for flag 2, 5 and 6 for
             ' flag 3. Every fixed index below assumes this layout. Columns.Add throws if the table
             ' already holds a column of the same name.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
 
             Try
@@ -144,22 +144,22 @@ Partial Public Class Server_Connection
                     'Amount or Qty
                     fir_Tab.Columns.Item(2).DataType = GetType(Decimal)
                     fir_Tab.Columns.Item(3).DataType = GetType(Decimal)
-                    fir_Tab.Columns.Item(4).DataType = GetType(Integer)
+                    fir_Tab.Columns.Item(4).DataType = GetType(Decimal)
                     fir_Tab.Columns.Item(5).DataType = GetType(Decimal)
 
                     sec_Tab.Columns.Item(2).DataType = GetType(Decimal)
                     sec_Tab.Columns.Item(3).DataType = GetType(Decimal)
-                    sec_Tab.Columns.Item(4).DataType = GetType(Integer)
+                    sec_Tab.Columns.Item(4).DataType = GetType(Decimal)
                     sec_Tab.Columns.Item(5).DataType = GetType(Decimal)
 
                     tir_Tab.Columns.Item(2).DataType = GetType(Decimal)
                     tir_Tab.Columns.Item(3).DataType = GetType(Decimal)
-                    tir_Tab.Columns.Item(4).DataType = GetType(Integer)
+                    tir_Tab.Columns.Item(4).DataType = GetType(Decimal)
                     tir_Tab.Columns.Item(5).DataType = GetType(Decimal)
 
                     four_Tab.Columns.Item(2).DataType = GetType(Decimal)
                     four_Tab.Columns.Item(3).DataType = GetType(Decimal)
-                    four_Tab.Columns.Item(4).DataType = GetType(Integer)
+                    four_Tab.Columns.Item(4).DataType = GetType(Decimal)
                     four_Tab.Columns.Item(5).DataType = GetType(Decimal)
 
                 ElseIf Pareto_ChkFlag = 3 Then

@@ -67,7 +67,7 @@ Partial Public Class Server_Connection
         ' Both columns are appended after the query columns. The indexes used below therefore
         ' assume cDs.Tables(0) has exactly three columns for flag 1, four for flag 2 and five for
         ' flag 3. The running totals then sit at indexes 3-4, 4-5 and 5-6.
-        cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(Integer))
+        cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
         cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
         ' A failure stops the loop. Rows from that point keep DBNull in both new columns, and the
         ' classification below still runs.
@@ -143,19 +143,19 @@ Partial Public Class Server_Connection
             ElseIf Pareto_ChkFlag = 2 Then
                 Pareto_Ds1.Columns(2).DataType = GetType(Decimal)
                 Pareto_Ds1.Columns(3).DataType = GetType(Decimal)
-                Pareto_Ds1.Columns(4).DataType = GetType(Integer)
+                Pareto_Ds1.Columns(4).DataType = GetType(Decimal)
                 Pareto_Ds1.Columns(5).DataType = GetType(Decimal)
                 Pareto_Ds2.Columns(2).DataType = GetType(Decimal)
                 Pareto_Ds2.Columns(3).DataType = GetType(Decimal)
-                Pareto_Ds2.Columns(4).DataType = GetType(Integer)
+                Pareto_Ds2.Columns(4).DataType = GetType(Decimal)
                 Pareto_Ds2.Columns(5).DataType = GetType(Decimal)
                 Pareto_Ds3.Columns(2).DataType = GetType(Decimal)
                 Pareto_Ds3.Columns(3).DataType = GetType(Decimal)
-                Pareto_Ds3.Columns(4).DataType = GetType(Integer)
+                Pareto_Ds3.Columns(4).DataType = GetType(Decimal)
                 Pareto_Ds3.Columns(5).DataType = GetType(Decimal)
                 Pareto_Ds4.Columns(2).DataType = GetType(Decimal)
                 Pareto_Ds4.Columns(3).DataType = GetType(Decimal)
-                Pareto_Ds4.Columns(4).DataType = GetType(Integer)
+                Pareto_Ds4.Columns(4).DataType = GetType(Decimal)
                 Pareto_Ds4.Columns(5).DataType = GetType(Decimal)
             ElseIf Pareto_ChkFlag = 3 Then
                 Pareto_Ds1.Columns(2).DataType = GetType(Decimal)
