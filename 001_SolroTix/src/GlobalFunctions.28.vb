@@ -134,14 +134,16 @@ Partial Public Class GlobalFunctions
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 Else
-                    Dim TopToLastXRecord = New FrmTopToLastXRecords
+                    Using TopToLastXRecord As New FrmTopToLastXRecords
                     TopToLastXRecord.ShowDialog()
+                    End Using
                 End If
             End If
             ' This is recorded only if the dialog closes without an exception.
             eCAAT_UpdateMostUsedFunctions("Top / Last X")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
