@@ -156,6 +156,7 @@ Partial Public Class GlobalFunctions
 
             If (gCFAllFields.Count = 0) Then
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 Dim Frm_AnalysisStatistics_Obj As New Frm_AnalysisStatistics_Validate_New
