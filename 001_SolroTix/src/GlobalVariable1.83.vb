@@ -281,7 +281,7 @@ Partial Public Class GlobalVariable1
                     ' Builds a bracketed field list from gRESelFld_ToDis, so {"Name","Amount"}
                     ' gives "[Name],[Amount]". gReFirstFld is appended as given, without brackets,
                     ' so it must already be a usable column expression.
-                    Dim KeyFields As String = Nothing
+                    Dim KeyFields As String = String.Empty
                     Try
                         For jjjh As Integer = 0 To gRESelFld_ToDis.Count - 1
                             KeyFields = KeyFields & "[" & gRESelFld_ToDis(jjjh).ToString() & "],"
@@ -289,10 +289,10 @@ Partial Public Class GlobalVariable1
                         KeyFields = KeyFields.TrimEnd(",")
                     Catch ex As Exception
                     End Try
-                    QryString = "select " & KeyFields & "," & gReFirstFld.ToString() & " from [" & tabname & "]"
+                    QryString = "select " & If(String.IsNullOrEmpty(KeyFields), "", KeyFields & ",") & gReFirstFld.ToString() & " from [" & tabname & "]"
                     ResultFormName = "Split Column"
                 ElseIf GFName = "CombineColumn" Then 'Adhoc
-                    Dim KeyFields As String = Nothing
+                    Dim KeyFields As String = String.Empty
                     Try
                         For numm As Integer = 0 To gRESelFld_ToDis.Count - 1
                             KeyFields = KeyFields & "[" & gRESelFld_ToDis(numm).ToString() & "],"
@@ -300,7 +300,7 @@ Partial Public Class GlobalVariable1
                         KeyFields = KeyFields.TrimEnd(",")
                     Catch ex As Exception
                     End Try
-                    QryString = "select " & KeyFields & "," & gReFirstFld & " from [" & tabname & "]"
+                    QryString = "select " & If(String.IsNullOrEmpty(KeyFields), "", KeyFields & ",") & gReFirstFld & " from [" & tabname & "]"
                     ResultFormName = "Combine Column"
                 ElseIf GFName = "SortFields" Then 'Adhoc
                     QryString = SortQuery
