@@ -131,9 +131,9 @@ Partial Public Class Server_Connection
                 Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & r & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by substring(t.range1,8,2)"
+                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             Else
-                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by substring(t.range1,8,2)"
+                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             End If
 
         End If
@@ -145,10 +145,10 @@ Partial Public Class Server_Connection
                 Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & r & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by substring(t.range1,8,2)"
+                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
 
             Else
-                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by substring(t.range1,8,2)"
+                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             End If
         End If
 

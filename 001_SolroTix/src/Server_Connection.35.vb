@@ -201,9 +201,9 @@ Partial Public Class Server_Connection
                 TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Strata " & Convert.ToString(Lcntr) & " >=" & gLowerBound(cond) & " to <= " & gUpperBound(cond) & "' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(cond) & " AND " & gReFirstFld & "<=" & gUpperBound(cond) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1 order by substring(t.range1,8,2)"
+                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             Else
-                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by substring(t.range1,8,2)"
+                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             End If
         End If
 
@@ -215,9 +215,9 @@ Partial Public Class Server_Connection
 
             Next
             If gReGroupBy = Nothing Then
-                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1 order by substring(t.range1,8,2)"
+                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             Else
-                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by substring(t.range1,8,2)"
+                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             End If
         End If
 

@@ -75,9 +75,9 @@ Partial Public Class Server_Connection
                 RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & strata & " >=" & gLowerBound(m) & " to <= " & gUpperBound(m) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(m) & " AND " & gReFirstFld & "<=" & gUpperBound(m) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all")
             Next
             If gReGroupBy = Nothing Then
-                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1 order by substring(t.range1,8,2)")
+                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)")
             Else
-                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by substring(t.range1,8,2)")
+                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)")
             End If
         End If
         If LCase(gReFirstFld) <> LCase(gReSecFld) Then
@@ -86,9 +86,9 @@ Partial Public Class Server_Connection
                 RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & strata & " >=" & gLowerBound(m) & " to <= " & gUpperBound(m) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(m) & " AND " & gReFirstFld & "<=" & gUpperBound(m) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  union all")
             Next
             If gReGroupBy = Nothing Then
-                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1 order by Substring(t.range1,8,2)")
+                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1 order by LEN(RTRIM(Substring(t.range1,8,2))), Substring(t.range1,8,2)")
             Else
-                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by Substring(t.range1,8,2)")
+                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(Substring(t.range1,8,2))), Substring(t.range1,8,2)")
             End If
         End If
         strdis = gReFirstFld
