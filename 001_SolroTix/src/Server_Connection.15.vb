@@ -152,7 +152,7 @@ Partial Public Class Server_Connection
                     Else
                         If gCFDate.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                             Dim [cDate] As Date = CType(Itemarray2.Item(i), Date)
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("dd MMM yyyy") & "' ", CommandType.Text, Nothing), IDataReader)
+                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing), IDataReader)
                         ElseIf gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                             Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " Where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'  ", CommandType.Text, Nothing), IDataReader)
                         Else
@@ -251,7 +251,7 @@ Partial Public Class Server_Connection
                     Else
                         If gCFDate.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                             Dim [cDate] As Date = CType(Itemarray2.Item(i), Date)
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("dd MMM yyyy") & "'  " & " and " & gReActualcond, CommandType.Text, Nothing), IDataReader)
+                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'  " & " and " & gReActualcond, CommandType.Text, Nothing), IDataReader)
                         ElseIf gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                             Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'    " & "and " & gReActualcond, CommandType.Text, Nothing), IDataReader)
                         Else

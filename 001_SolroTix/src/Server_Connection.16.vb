@@ -81,7 +81,7 @@ Partial Public Class Server_Connection
                         If GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
                             Dim dvDt As Date
                             dvDt = MyArrList(rc)
-                            dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & GlobalVariable1.gReGroupBy & " = '" & dvDt.ToString("dd MMM yyyy") & "' ", CommandType.Text, Nothing)
+                            dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & GlobalVariable1.gReGroupBy & " = '" & dvDt.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing)
                         Else
                             If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Or GlobalVariable1.gCFMoney.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
                                 dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & GlobalVariable1.gReGroupBy & " = " & MyArrList(rc) & "  ", CommandType.Text, Nothing)
@@ -212,7 +212,7 @@ Partial Public Class Server_Connection
                         If gCFDate.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                             Dim dvDt As Date
                             dvDt = MyArrList(rc)
-                            dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = '" & dvDt.ToString("dd MMM yyyy") & "'  and " & gReActualcond, CommandType.Text, Nothing)
+                            dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = '" & dvDt.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'  and " & gReActualcond, CommandType.Text, Nothing)
                         Else
                             If gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                                 dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = " & MyArrList(rc) & "   and " & gReActualcond & "", CommandType.Text, Nothing)

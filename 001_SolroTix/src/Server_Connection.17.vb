@@ -83,7 +83,7 @@ Partial Public Class Server_Connection
                 Else
                     If gCFDate.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Then
                         Dim Rdate As Date = RetList(j)
-                        mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = '" & Rdate.ToString("dd MMM yyyy") & "' ", CommandType.Text, Nothing)
+                        mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = '" & Rdate.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing)
                     ElseIf gCFNum.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Or gCFMoney.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Then
                         mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = " & RetList(j) & "  ", CommandType.Text, Nothing)
                     Else
