@@ -86,7 +86,7 @@ Public Class Frm_AppendFiles_Consolidate
             Dim Rows As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
             ' Walk from the bottom up, because deleting a row shifts the rows below it up; a
             ' top-down loop would skip the row after each deletion.
-            For r As Long = Rows To 1 Step -1
+            For r As Long = Rows + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row - 1 To 1 Step -1
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Rows(r)) = 0 Then
                     Globals.ThisAddIn.Application.ActiveSheet.Rows(r).EntireRow.Delete
                 End If
@@ -105,7 +105,7 @@ Public Class Frm_AppendFiles_Consolidate
         Try
             Dim Columns As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
             ' Right to left for the same reason: a deleted column shifts the later columns left.
-            For c As Long = Columns To 1 Step -1
+            For c As Long = Columns + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column - 1 To 1 Step -1
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(c)) = 0 Then
                     Globals.ThisAddIn.Application.ActiveSheet.Columns(c).EntireColumn.Delete()
                 End If

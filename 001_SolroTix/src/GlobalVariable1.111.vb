@@ -17,7 +17,7 @@ Partial Public Class GlobalVariable1
 
             ' Walk from the bottom up, because deleting a row shifts the rows below it upward.
             ' Going down would skip the row that moves into the deleted slot.
-            For idx = ActiveRows To 1 Step -1
+            For idx = ActiveRows + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row - 1 To 1 Step -1
                 ' CountA also counts cells holding a formula that returns "", so such a row is
                 ' kept.
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Rows(idx)) = 0 Then
@@ -44,7 +44,7 @@ Partial Public Class GlobalVariable1
             ActiveColumns = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
 
             ' Walk from right to left, because deleting a column shifts the later columns left.
-            For idx = ActiveColumns To 1 Step -1
+            For idx = ActiveColumns + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column - 1 To 1 Step -1
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(idx)) = 0 Then
                     Globals.ThisAddIn.Application.ActiveSheet.Columns(idx).EntireColumn.Delete
                 End If
