@@ -19,9 +19,10 @@ Partial Public Class FrmTopToLastXRecords
             End If
 
             connection.Open()
+            Try
             toplastqry = toplastqry.TrimEnd(" "c)
             ' The trimmed query must end with exactly ten characters to drop. A shorter string
-            ' throws, and the Catch leaves the results unchanged.
+            ' throws, and the Catch passes the error to the caller.
             toplastqry = toplastqry.Substring(0, toplastqry.Length - 10)
 
             ' The cut query becomes a derived table aliased Tem. gReActualcond sits between that
@@ -40,8 +41,11 @@ Partial Public Class FrmTopToLastXRecords
             End If
 
             toplastqry = Nothing
-            connection.Close()
+            Finally
+                connection.Close()
+            End Try
         Catch
+            Throw
         End Try
         Return 0
     End Function
