@@ -119,7 +119,7 @@ Partial Public Class FrmBenfordsLaw
             ' exception reaches the caller from here.
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
         Return rs
     End Function
     ''' <summary>
@@ -158,7 +158,7 @@ Partial Public Class FrmBenfordsLaw
         Catch ex As Exception
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
         Return rs
     End Function
     ''' <summary>
@@ -195,7 +195,7 @@ Partial Public Class FrmBenfordsLaw
         Catch ex As Exception
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
         Return rs
     End Function
     ''' <summary>
@@ -232,7 +232,7 @@ Partial Public Class FrmBenfordsLaw
         Catch ex As Exception
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
         Return rs
     End Function
     ''' <summary>
@@ -269,7 +269,7 @@ Partial Public Class FrmBenfordsLaw
         Catch ex As Exception
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
         Return rs
     End Function
     ''' <summary>
@@ -306,7 +306,7 @@ Partial Public Class FrmBenfordsLaw
         Catch ex As Exception
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
         Return rs
     End Function
     ''' <summary>
@@ -343,7 +343,7 @@ Partial Public Class FrmBenfordsLaw
         Catch ex As Exception
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
         Return rs
     End Function
     ''' <summary>
@@ -380,7 +380,7 @@ Partial Public Class FrmBenfordsLaw
         Catch ex As Exception
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
         Return rs
     End Function
     ''' <summary>
@@ -417,7 +417,7 @@ Partial Public Class FrmBenfordsLaw
         Catch ex As Exception
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        cn.Close()
+        If cn.State = ADODB.ObjectStateEnum.adStateOpen Then cn.Close()
         Return rs
     End Function
 End Class
