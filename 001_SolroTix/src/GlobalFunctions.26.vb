@@ -295,9 +295,11 @@ Partial Public Class GlobalFunctions
                 Dim objTemp As New Frm_ReversePolarity
                 objTemp.ShowDialog()
             End If
+            GlobalVariable1.eCAAT_UpdateMostUsedFunctions("Reverse Polarity") 'tab,mosfunctions
         Catch ex As Exception
+            Call GlobalVariable1.EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        GlobalVariable1.eCAAT_UpdateMostUsedFunctions("Reverse Polarity") 'tab,mosfunctions
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
 
