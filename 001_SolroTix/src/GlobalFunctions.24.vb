@@ -267,6 +267,10 @@ Partial Public Class GlobalFunctions
         Try
             Dim result As DialogResult = MessageBox.Show("Do you want to convert the workbook to Pdf Format?", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
             If result = DialogResult.Yes Then
+                If Globals.ThisAddIn.Application.ActiveWorkbook.Path = "" Then
+                    MessageBox.Show("Save the workbook to proceed", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    Exit Sub
+                End If
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 ' Alerts are off so Excel shows no prompts during the export. They are turned back
                 ' on after it.
@@ -285,12 +289,12 @@ Partial Public Class GlobalFunctions
                     System.Diagnostics.Process.Start(filepath & strArr(0))
                 End If
             End If
+            eCAAT_UpdateMostUsedFunctions("PDF Format")
         Catch ex As Exception
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
-        eCAAT_UpdateMostUsedFunctions("PDF Format")
     End Sub
 
 End Class
