@@ -45,6 +45,7 @@ Partial Public Class Ribbon1
         ' continues.
         If CloseForm = "True" Then
             GlobalVariable1.IsitForSampling = False
+            ExcelDisplayAndScreenupdationTrueStatus()
             Exit Sub
         End If
         ' The progress bar is ended before any message box or dialog is shown.
@@ -52,6 +53,7 @@ Partial Public Class Ribbon1
         If gCFDate.Count = 0 Then
             MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             GlobalVariable1.IsitForSampling = False
+            ExcelDisplayAndScreenupdationTrueStatus()
         Else
             ' A missing numeric field is only a warning here; the date field is the one that is
             ' required.
@@ -63,6 +65,7 @@ Partial Public Class Ribbon1
                 ' dialog.
                 If obj = 2 Then
                     GlobalVariable1.IsitForSampling = False
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
             End If
@@ -102,12 +105,14 @@ Partial Public Class Ribbon1
         RemovingSpecialCharctersFromColumnName()
         If CloseForm = "True" Then
             GlobalVariable1.IsitForSampling = False
+            ExcelDisplayAndScreenupdationTrueStatus()
             Exit Sub
         End If
         EndProgressBar()
         If gCFStr.Count = 0 Then
             MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             GlobalVariable1.IsitForSampling = False
+            ExcelDisplayAndScreenupdationTrueStatus()
         Else
             If gCFNum.Count = 0 Then
                 Dim obj As Integer
@@ -116,6 +121,7 @@ Partial Public Class Ribbon1
                 ' without a numeric field.
                 If obj = 2 Then
                     GlobalVariable1.IsitForSampling = False
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
             End If
@@ -153,6 +159,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()    'Remove Special Character(s) From Column Names
 
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             ' When CheckVal is 1 no dialog opens, but the use is still recorded below and the
@@ -166,12 +173,14 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFDate.Count = 0 Then
                     MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 ' Unlike the stratified commands, aging treats a missing numeric field as
                 ' blocking, not as a warning.
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
 
@@ -209,6 +218,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()    'Remove Special Character(s) From Column Names
 
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             Sampling_Status = True
@@ -220,6 +230,7 @@ Partial Public Class Ribbon1
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Sampling_Status = False
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 If gCFNum.Count = 0 Then
@@ -264,6 +275,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()   ' ''Remove Special Character(s) From Column Names
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -273,6 +285,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
 
@@ -313,6 +326,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()    'Remove Special Character(s) From Column Names
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -322,6 +336,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
 
@@ -362,6 +377,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()    'Remove Special Character(s) From Column Names
 
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -371,6 +387,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
 
@@ -416,6 +433,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()    'Remove Special Character(s) From Column Names
 
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
 
@@ -425,6 +443,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Sampling_Status = False
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
 
@@ -460,6 +479,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()    'Remove Special Character(s) From Column Names
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -469,6 +489,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 Sampling_Status = True
@@ -508,6 +529,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()    'Remove Special Character(s) From Column Names
 
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -519,6 +541,7 @@ Partial Public Class Ribbon1
                 ' lists are empty.
                 If gCFNum.Count = 0 And gCFMoney.Count = 0 Then
                     MessageBox.Show("No Numeric Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
 
@@ -558,6 +581,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()    'Remove Special Character(s) From Column Names
 
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -567,6 +591,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 Sampling_Status = True
