@@ -133,6 +133,18 @@ Public Class SamplingTests
         Assert.Equal({"No Character Field Available.", "No Date Field Available."}, numbers.Messages)
     End Sub
 
+    ''' <summary>Refused for a missing type, a sampling job gives Excel back its alerts and screen updating.</summary>
+    <Theory>
+    <InlineData("Mnu_TopLastX")>
+    <InlineData("Mnu_Sampl_SatDateB")>
+    <InlineData("Mnu_Sampl_Aging_TwoFld")>
+    Public Sub Sampling_JobsRefusedForAMissingType_TurnAlertsBackOn(button As String)
+        Dim numbers = Settled(New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2}, {300, 3}))
+        numbers.Press(button)
+        Assert.Single(numbers.Messages)
+        Assert.True(numbers.Excel.DisplayAlerts AndAlso numbers.Excel.ScreenUpdating)
+    End Sub
+
     <Fact>
     Public Sub Sampling_NumericJobsOnATextOnlySheet_SayNoNumericField()
         Dim text = Settled(New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"}, {"Cobalt", "East"}))
