@@ -305,14 +305,14 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = vbNullString Then
                             dt.Columns(1).DataType = GetType(Decimal)
                             dt.Columns(2).DataType = GetType(Decimal)
-                            dt.Columns(3).DataType = GetType(Integer)
+                            dt.Columns(3).DataType = GetType(Decimal)
                             dt.Columns(4).DataType = GetType(Decimal)
                             dt.Columns(5).DataType = GetType(Decimal)
                             dt.Columns(6).DataType = GetType(Decimal)
 
                             dt1.Columns(1).DataType = GetType(Decimal)
                             dt1.Columns(2).DataType = GetType(Decimal)
-                            dt1.Columns(3).DataType = GetType(Integer)
+                            dt1.Columns(3).DataType = GetType(Decimal)
                             dt1.Columns(4).DataType = GetType(Decimal)
                             dt1.Columns(5).DataType = GetType(Decimal)
                             dt1.Columns(6).DataType = GetType(Decimal)

@@ -194,13 +194,13 @@ Partial Public Class GlobalVariable1
                 ElseIf Pareto_ChkFlag = 3 Then
                     If (gReGroupBy = Nothing) Then
                         dt1_pareto.Columns(2).DataType = GetType(System.Decimal)
-                        dt1_pareto.Columns(3).DataType = GetType(System.Int32)
+                        dt1_pareto.Columns(3).DataType = GetType(System.Decimal)
                         dt1_pareto.Columns(4).DataType = GetType(System.Decimal)
                         dt1_pareto.Columns(5).DataType = GetType(System.Decimal)
                         dt1_pareto.Columns(6).DataType = GetType(System.Decimal)
 
                         dt2_pareto.Columns(2).DataType = GetType(System.Decimal)
-                        dt2_pareto.Columns(3).DataType = GetType(System.Int32)
+                        dt2_pareto.Columns(3).DataType = GetType(System.Decimal)
                         dt2_pareto.Columns(4).DataType = GetType(System.Decimal)
                         dt2_pareto.Columns(5).DataType = GetType(System.Decimal)
                         dt2_pareto.Columns(6).DataType = GetType(System.Decimal)

@@ -331,19 +331,19 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = Nothing Then
                             dt1.Columns(1).DataType = GetType(Decimal)
                             dt1.Columns(2).DataType = GetType(Decimal)
-                            dt1.Columns(3).DataType = GetType(Integer)
+                            dt1.Columns(3).DataType = GetType(Decimal)
                             dt1.Columns(4).DataType = GetType(Decimal)
                             dt1.Columns(5).DataType = GetType(Decimal)
                             dt1.Columns(6).DataType = GetType(Decimal)
                             dt2.Columns(1).DataType = GetType(Decimal)
                             dt2.Columns(2).DataType = GetType(Decimal)
-                            dt2.Columns(3).DataType = GetType(Integer)
+                            dt2.Columns(3).DataType = GetType(Decimal)
                             dt2.Columns(4).DataType = GetType(Decimal)
                             dt2.Columns(5).DataType = GetType(Decimal)
                             dt2.Columns(6).DataType = GetType(Decimal)
                             dt3.Columns(1).DataType = GetType(Decimal)
                             dt3.Columns(2).DataType = GetType(Decimal)
-                            dt3.Columns(3).DataType = GetType(Integer)
+                            dt3.Columns(3).DataType = GetType(Decimal)
                             dt3.Columns(4).DataType = GetType(Decimal)
                             dt3.Columns(5).DataType = GetType(Decimal)
                             dt3.Columns(6).DataType = GetType(Decimal)
@@ -352,7 +352,7 @@ Partial Public Class GlobalVariable1
                             ' this block instead of abandoning the whole classification.
                             Try
                                 dt4.Columns(2).DataType = GetType(Decimal)
-                                dt4.Columns(3).DataType = GetType(Integer)
+                                dt4.Columns(3).DataType = GetType(Decimal)
                             Catch ex As Exception
                             End Try
                             dt4.Columns(4).DataType = GetType(Decimal)

@@ -244,19 +244,19 @@ Partial Public Class GlobalVariable1
                     If gReGroupBy = Nothing Then
                         DsAry_T1.Columns(1).DataType = GetType(Decimal)
                         DsAry_T1.Columns(2).DataType = GetType(Decimal)
-                        DsAry_T1.Columns(3).DataType = GetType(Integer)
+                        DsAry_T1.Columns(3).DataType = GetType(Decimal)
                         DsAry_T1.Columns(4).DataType = GetType(Decimal)
                         DsAry_T1.Columns(5).DataType = GetType(Decimal)
                         DsAry_T1.Columns(6).DataType = GetType(Decimal)
                         DsAry_T2.Columns(1).DataType = GetType(Decimal)
                         DsAry_T2.Columns(2).DataType = GetType(Decimal)
-                        DsAry_T2.Columns(3).DataType = GetType(Integer)
+                        DsAry_T2.Columns(3).DataType = GetType(Decimal)
                         DsAry_T2.Columns(4).DataType = GetType(Decimal)
                         DsAry_T2.Columns(5).DataType = GetType(Decimal)
                         DsAry_T2.Columns(6).DataType = GetType(Decimal)
                         DsAry_T3.Columns(1).DataType = GetType(Decimal)
                         DsAry_T3.Columns(2).DataType = GetType(Decimal)
-                        DsAry_T3.Columns(3).DataType = GetType(Integer)
+                        DsAry_T3.Columns(3).DataType = GetType(Decimal)
                         DsAry_T3.Columns(4).DataType = GetType(Decimal)
                         DsAry_T3.Columns(5).DataType = GetType(Decimal)
                         DsAry_T3.Columns(6).DataType = GetType(Decimal)
@@ -265,7 +265,7 @@ Partial Public Class GlobalVariable1
                         ' remaining statements in the same Try block are skipped.
                         Try
                             DsAry_T4.Columns(2).DataType = GetType(Decimal)
-                            DsAry_T4.Columns(3).DataType = GetType(Integer)
+                            DsAry_T4.Columns(3).DataType = GetType(Decimal)
                         Catch ex As Exception
 
                         End Try
