@@ -205,13 +205,13 @@ Partial Public Class Server_Connection
                 ElseIf Pareto_ChkFlag = 3 Then
                     If gReGroupBy = Nothing Then
                         dTb1.Columns(2).DataType = GetType(Decimal)
-                        dTb1.Columns(3).DataType = GetType(Integer)
+                        dTb1.Columns(3).DataType = GetType(Decimal)
                         dTb1.Columns(4).DataType = GetType(Decimal)
                         dTb1.Columns(5).DataType = GetType(Decimal)
                         dTb1.Columns(6).DataType = GetType(Decimal)
 
                         dTb2.Columns(2).DataType = GetType(Decimal)
-                        dTb2.Columns(3).DataType = GetType(Integer)
+                        dTb2.Columns(3).DataType = GetType(Decimal)
                         dTb2.Columns(4).DataType = GetType(Decimal)
                         dTb2.Columns(5).DataType = GetType(Decimal)
                         dTb2.Columns(6).DataType = GetType(Decimal)

@@ -165,25 +165,25 @@ Partial Public Class Server_Connection
                 ElseIf Pareto_ChkFlag = 3 Then
                     'Amount And Qty
                     fir_Tab.Columns.Item(2).DataType = GetType(Decimal)
-                    fir_Tab.Columns.Item(3).DataType = GetType(Integer)
+                    fir_Tab.Columns.Item(3).DataType = GetType(Decimal)
                     fir_Tab.Columns.Item(4).DataType = GetType(Decimal)
                     fir_Tab.Columns.Item(5).DataType = GetType(Decimal)
                     fir_Tab.Columns.Item(6).DataType = GetType(Decimal)
 
                     sec_Tab.Columns.Item(2).DataType = GetType(Decimal)
-                    sec_Tab.Columns.Item(3).DataType = GetType(Integer)
+                    sec_Tab.Columns.Item(3).DataType = GetType(Decimal)
                     sec_Tab.Columns.Item(4).DataType = GetType(Decimal)
                     sec_Tab.Columns.Item(5).DataType = GetType(Decimal)
                     sec_Tab.Columns.Item(6).DataType = GetType(Decimal)
 
                     tir_Tab.Columns.Item(2).DataType = GetType(Decimal)
-                    tir_Tab.Columns.Item(3).DataType = GetType(Integer)
+                    tir_Tab.Columns.Item(3).DataType = GetType(Decimal)
                     tir_Tab.Columns.Item(4).DataType = GetType(Decimal)
                     tir_Tab.Columns.Item(5).DataType = GetType(Decimal)
                     tir_Tab.Columns.Item(6).DataType = GetType(Decimal)
 
                     four_Tab.Columns.Item(2).DataType = GetType(Decimal)
-                    four_Tab.Columns.Item(3).DataType = GetType(Integer)
+                    four_Tab.Columns.Item(3).DataType = GetType(Decimal)
                     four_Tab.Columns.Item(4).DataType = GetType(Decimal)
                     four_Tab.Columns.Item(5).DataType = GetType(Decimal)
                     four_Tab.Columns.Item(6).DataType = GetType(Decimal)
