@@ -38,6 +38,7 @@ Partial Public Class FrmTopToLastXRecords
                     oledbconexcel = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
                 oledbconexcel.Open()
+                Try
                 ' To End**************
                 query = "select distinct " & bString3 & " from " & "[" & GlobalVariable1.tabname & "] " & gReActualcond & "  order by " & bString3 & " Asc"
                 Dim oledbcmdexcel As New OleDbCommand(CStr(query), oledbconexcel)
@@ -50,7 +51,9 @@ Partial Public Class FrmTopToLastXRecords
                     myarray1.Add(srdrexcel.Item(0).ToString)
                 End While
                 ' The reader has already been read to the end, so closing here loses nothing.
-                oledbconexcel.Close()
+                Finally
+                    oledbconexcel.Close()
+                End Try
 
                 For count = 0 To myarray1.Count - 1
                     ' "Top" sorts gReFirstFld ascending and so takes the first N rows. Any other
