@@ -247,15 +247,15 @@ Partial Public Class Server_Connection
                 For i As Integer = 0 To Itemarray2.Count - 1
                     Dim Rd_1 As IDataReader = ExecuteReader("IF  EXISTS (SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[dbo].[MyNewTable]') AND type in (N'U')) DROP TABLE [dbo].[MyNewTable] ", CommandType.Text, Nothing)
                     If Itemarray2.Item(i) Is Nothing OrElse Itemarray2.Item(i) Is DBNull.Value Then
-                        Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " " & "is null  and " & gReActualcond, CommandType.Text, Nothing), IDataReader)
+                        Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t " & "where " & " " & gReGroupBy & " " & "is null  ", CommandType.Text, Nothing), IDataReader)
                     Else
                         If gCFDate.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                             Dim [cDate] As Date = CType(Itemarray2.Item(i), Date)
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'  " & " and " & gReActualcond, CommandType.Text, Nothing), IDataReader)
+                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'  ", CommandType.Text, Nothing), IDataReader)
                         ElseIf gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'    " & "and " & gReActualcond, CommandType.Text, Nothing), IDataReader)
+                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t" & " where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'    ", CommandType.Text, Nothing), IDataReader)
                         Else
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'  " & "and " & gReActualcond, CommandType.Text, Nothing), IDataReader)
+                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t" & " where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'  ", CommandType.Text, Nothing), IDataReader)
                         End If
                     End If
                     subSQL123 = "MyNewTable"

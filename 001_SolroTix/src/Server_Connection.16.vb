@@ -207,17 +207,17 @@ Partial Public Class Server_Connection
 
 
                     If MyArrList(rc) Is Nothing OrElse MyArrList(rc) Is DBNull.Value Then
-                        dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where  " & gReGroupBy & " is null and " & gReActualcond, CommandType.Text, Nothing)
+                        dr = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t where  " & gReGroupBy & " is null ", CommandType.Text, Nothing)
                     Else
                         If gCFDate.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                             Dim dvDt As Date
                             dvDt = MyArrList(rc)
-                            dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = '" & dvDt.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'  and " & gReActualcond, CommandType.Text, Nothing)
+                            dr = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t where " & gReGroupBy & " = '" & dvDt.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'  ", CommandType.Text, Nothing)
                         Else
                             If gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                                dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = " & MyArrList(rc) & "   and " & gReActualcond & "", CommandType.Text, Nothing)
+                                dr = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t where " & gReGroupBy & " = " & MyArrList(rc) & "   ", CommandType.Text, Nothing)
                             Else
-                                dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = '" & CStr(MyArrList(rc)).Replace("'", "''") & "'  and " & gReActualcond & "", CommandType.Text, Nothing)
+                                dr = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t where " & gReGroupBy & " = '" & CStr(MyArrList(rc)).Replace("'", "''") & "'  ", CommandType.Text, Nothing)
                             End If
                         End If
                     End If
