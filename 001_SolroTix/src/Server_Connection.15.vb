@@ -143,6 +143,7 @@ Partial Public Class Server_Connection
                 Dim Sconn As New SqlConnection(Svr_ConnectionString)
 
                 Sconn.Open()
+                Try
                 For i As Integer = 0 To Itemarray2.Count - 1
 
                     Dim Rd_1 As IDataReader = ExecuteReader("IF  EXISTS (SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[dbo].[MyNewTable]') AND type in (N'U')) DROP TABLE [dbo].[MyNewTable] ", CommandType.Text, Nothing)
@@ -191,7 +192,9 @@ Partial Public Class Server_Connection
                     Catch ex As Exception
                     End Try
                 Next i
+                Finally
                 Sconn.Close()
+                End Try
             End If
         Else
 
@@ -244,6 +247,7 @@ Partial Public Class Server_Connection
                 Dim Sconn As New SqlConnection(Svr_ConnectionString)
 
                 Sconn.Open()
+                Try
                 For i As Integer = 0 To Itemarray2.Count - 1
                     Dim Rd_1 As IDataReader = ExecuteReader("IF  EXISTS (SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[dbo].[MyNewTable]') AND type in (N'U')) DROP TABLE [dbo].[MyNewTable] ", CommandType.Text, Nothing)
                     If Itemarray2.Item(i) Is Nothing OrElse Itemarray2.Item(i) Is DBNull.Value Then
@@ -288,7 +292,9 @@ Partial Public Class Server_Connection
                     Catch ex As Exception
                     End Try
                 Next i
+                Finally
                 Sconn.Close()
+                End Try
             End If
         End If
         cDs = New DataSet

@@ -67,6 +67,7 @@ Partial Public Class Server_Connection
 
                 Con = New SqlConnection(Svr_ConnectionString)
                 Con.Open()
+                Try
                 For rc = 0 To MyArrList.Count - 1
 
                     Dim dr As IDataReader
@@ -134,7 +135,9 @@ Partial Public Class Server_Connection
                     End Try
                 Next
 
+                Finally
                 Con.Close()
+                End Try
 
 
             End If
@@ -198,6 +201,7 @@ Partial Public Class Server_Connection
 
                 Con = New SqlConnection(Svr_ConnectionString)
                 Con.Open()
+                Try
                 For rc = 0 To MyArrList.Count - 1
 
                     Dim dr As IDataReader
@@ -263,7 +267,9 @@ Partial Public Class Server_Connection
                     End Try
                 Next
 
+                Finally
                 Con.Close()
+                End Try
 
             End If
         End If
