@@ -155,7 +155,7 @@ Partial Public Class Server_Connection
                             Dim [cDate] As Date = CType(Itemarray2.Item(i), Date)
                             Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing), IDataReader)
                         ElseIf gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " Where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'  ", CommandType.Text, Nothing), IDataReader)
+                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " Where " & gReGroupBy & " = '" & Replace(Convert.ToString(Itemarray2.Item(i), System.Globalization.CultureInfo.InvariantCulture), "'", "''") & "'  ", CommandType.Text, Nothing), IDataReader)
                         Else
                             Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " Where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "' ", CommandType.Text, Nothing), IDataReader)
                         End If
@@ -257,7 +257,7 @@ Partial Public Class Server_Connection
                             Dim [cDate] As Date = CType(Itemarray2.Item(i), Date)
                             Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'  ", CommandType.Text, Nothing), IDataReader)
                         ElseIf gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t" & " where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'    ", CommandType.Text, Nothing), IDataReader)
+                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t" & " where " & gReGroupBy & " = '" & Replace(Convert.ToString(Itemarray2.Item(i), System.Globalization.CultureInfo.InvariantCulture), "'", "''") & "'    ", CommandType.Text, Nothing), IDataReader)
                         Else
                             Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t" & " where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'  ", CommandType.Text, Nothing), IDataReader)
                         End If

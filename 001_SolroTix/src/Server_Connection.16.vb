@@ -85,7 +85,7 @@ Partial Public Class Server_Connection
                             dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & GlobalVariable1.gReGroupBy & " = '" & dvDt.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing)
                         Else
                             If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Or GlobalVariable1.gCFMoney.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                                dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & GlobalVariable1.gReGroupBy & " = " & MyArrList(rc) & "  ", CommandType.Text, Nothing)
+                                dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & GlobalVariable1.gReGroupBy & " = " & Convert.ToString(MyArrList(rc), System.Globalization.CultureInfo.InvariantCulture) & "  ", CommandType.Text, Nothing)
                             Else
                                 dr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "]  where " & GlobalVariable1.gReGroupBy & " = '" & CStr(MyArrList(rc)).Replace("'", "''") & "' ", CommandType.Text, Nothing)
                             End If
@@ -219,7 +219,7 @@ Partial Public Class Server_Connection
                             dr = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t where " & gReGroupBy & " = '" & dvDt.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'  ", CommandType.Text, Nothing)
                         Else
                             If gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                                dr = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t where " & gReGroupBy & " = " & MyArrList(rc) & "   ", CommandType.Text, Nothing)
+                                dr = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t where " & gReGroupBy & " = " & Convert.ToString(MyArrList(rc), System.Globalization.CultureInfo.InvariantCulture) & "   ", CommandType.Text, Nothing)
                             Else
                                 dr = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t where " & gReGroupBy & " = '" & CStr(MyArrList(rc)).Replace("'", "''") & "'  ", CommandType.Text, Nothing)
                             End If

@@ -85,7 +85,7 @@ Partial Public Class Server_Connection
                         Dim Rdate As Date = RetList(j)
                         mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = '" & Rdate.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing)
                     ElseIf gCFNum.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Or gCFMoney.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                        mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = " & RetList(j) & "  ", CommandType.Text, Nothing)
+                        mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = " & Convert.ToString(RetList(j), System.Globalization.CultureInfo.InvariantCulture) & "  ", CommandType.Text, Nothing)
                     Else
                         Using cmdGroup As New SqlCommand("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = @GroupValue ", cn1)
                             cmdGroup.Parameters.AddWithValue("@GroupValue", CStr(RetList(j)))
