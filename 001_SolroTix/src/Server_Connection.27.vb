@@ -347,7 +347,7 @@ Partial Public Class Server_Connection
 
                     ElseIf gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
 
-                        Dim dr1 As IDataReader = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t WHere " & gReGroupBy & " = " & sGB.Item(j) & "  ",
+                        Dim dr1 As IDataReader = ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS t WHere " & gReGroupBy & " = " & Convert.ToString(sGB.Item(j), System.Globalization.CultureInfo.InvariantCulture) & "  ",
                                                 CommandType.Text, Nothing)
 
                     Else

@@ -110,7 +110,7 @@ Partial Public Class Server_Connection
                             dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & " = '" & dt.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing), IDataReader)
                         ElseIf gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then 'Num or money fields
                             Dim dr11 As IDataReader
-                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & " = " & GrpByCndStr(j) & "  ", CommandType.Text, Nothing), IDataReader)
+                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & " = " & Convert.ToString(GrpByCndStr(j), System.Globalization.CultureInfo.InvariantCulture) & "  ", CommandType.Text, Nothing), IDataReader)
                         Else
                             Dim dr11 As IDataReader
                             dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] Where " & gReGroupBy & " = '" & Replace(CStr(GrpByCndStr(j)), "'", "''") & "' ", CommandType.Text, Nothing), IDataReader)
@@ -190,7 +190,7 @@ Partial Public Class Server_Connection
                         ElseIf gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then 'Num or money fields 
 
                             Dim dr11 As IDataReader
-                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS SrcRows Where " & gReGroupBy & " = " & GrpByCndStr(j) & "  ", CommandType.Text, Nothing), IDataReader)
+                            dr11 = CType(Server_Connection.ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM [" & Svr_gReTblNo & "] " & gReActualcond & ") AS SrcRows Where " & gReGroupBy & " = " & Convert.ToString(GrpByCndStr(j), System.Globalization.CultureInfo.InvariantCulture) & "  ", CommandType.Text, Nothing), IDataReader)
 
                         Else
                             Dim dr11 As IDataReader
