@@ -173,6 +173,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 ' ShowDialog is modal, so the restore and tracking below run only after the form

@@ -119,9 +119,9 @@ Partial Public Class Ribbon1
         Try
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
-            ' A "True" value ends the command before the date check, skipping the display restore
-            ' and the usage report.
+            ' A "True" value ends the command before the date check, skipping the usage report.
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -130,9 +130,10 @@ Partial Public Class Ribbon1
                 CheckVal = 0
                 EndProgressBar()
                 ' An empty gCFDate stops the command with a message. This Exit Sub also skips the
-                ' display restore and the usage report.
+                ' usage report.
                 If gCFDate.Count = 0 Then
                     MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
 

@@ -129,9 +129,9 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             ' The check comes right after the column-name cleanup, so CloseForm is read as that
-            ' step left it. Leaving here also skips ExcelDisplayAndScreenupdationTrueStatus and
-            ' the usage event below.
+            ' step left it. Leaving here also skips the usage event below.
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -143,6 +143,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFDate.Count = 0 Then
                     MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 Dim Frm_NewDate As New Frm_NewDate
@@ -181,6 +182,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -190,6 +192,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 Dim Frm_Validate_Totals As New Frm_Validate_Totals
@@ -224,6 +227,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -318,6 +322,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -361,6 +366,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -404,6 +410,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             DemoLic_ValidationMsg()

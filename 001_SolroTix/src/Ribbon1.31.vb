@@ -27,9 +27,9 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()
 
 
-            ' Exit Sub inside this Try leaves the method entirely, so neither
-            ' ExcelDisplayAndScreenupdationTrueStatus nor Add_MixPanel runs.
+            ' Exit Sub inside this Try leaves the method entirely, so Add_MixPanel does not run.
             If CloseForm = "True" Then
+                GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
 
@@ -46,9 +46,10 @@ Partial Public Class Ribbon1
                 EndProgressBar()
 
                 ' A join needs at least two sheets, so a count of 0 or 1 shows the message and
-                ' exits. That exit also skips screen restore and usage logging.
+                ' exits. That exit also skips usage logging.
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
 
@@ -99,6 +100,7 @@ Partial Public Class Ribbon1
 
 
             If CloseForm = "True" Then
+                GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
 
@@ -113,6 +115,7 @@ Partial Public Class Ribbon1
 
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
 
@@ -155,6 +158,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()
 
             If CloseForm = "True" Then
+                GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             'Demo Validation
@@ -168,6 +172,7 @@ Partial Public Class Ribbon1
 
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
 
@@ -213,6 +218,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()
 
             If CloseForm = "True" Then
+                GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -265,6 +271,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()
 
             If CloseForm = "True" Then
+                GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
 
@@ -279,6 +286,7 @@ Partial Public Class Ribbon1
                 ' not look at gCFAllFields.
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
 
                 End If
@@ -316,6 +324,7 @@ Partial Public Class Ribbon1
 
 
             If CloseForm = "True" Then
+                GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -328,6 +337,7 @@ Partial Public Class Ribbon1
                 ' The character stratify also gates on gCFNum, not on a character field list.
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
 
                 End If
@@ -360,6 +370,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()
 
             If CloseForm = "True" Then
+                GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
 
@@ -373,6 +384,7 @@ Partial Public Class Ribbon1
 
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
 
                 End If
@@ -408,6 +420,7 @@ Partial Public Class Ribbon1
 
 
             If CloseForm = "True" Then
+                GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -419,6 +432,7 @@ Partial Public Class Ribbon1
 
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
 
                 End If

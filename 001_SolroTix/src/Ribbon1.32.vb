@@ -179,6 +179,7 @@ End_Tag:
                 '============Code for Additional Functions added on 20240416=============
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 If gCFAllFields.Count = 0 Then
@@ -218,6 +219,7 @@ End_Tag:
                 '============Code for Additional Functions added on 20240416=============
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 If gCFAllFields.Count = 0 Then
@@ -253,6 +255,7 @@ End_Tag:
                 '============Code for Additional Functions added on 20240416=============
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 If gCFAllFields.Count = 0 Then
@@ -284,9 +287,12 @@ End_Tag:
         Try
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
-            ' The "True" check is case-insensitive under Option Compare Text. This path jumps past
-            ' the display restore and goes straight to usage logging.
-            If CloseForm = "True" Then GoTo End_Tag
+            ' The "True" check is case-insensitive under Option Compare Text. This path restores the
+            ' display and goes straight to usage logging.
+            If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
+                GoTo End_Tag
+            End If
             DemoLic_ValidationMsg()
             If CheckVal = 1 Then
                 EndProgressBar()
@@ -297,6 +303,7 @@ End_Tag:
                 '============Code for Additional Functions added on 20240416=============
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 If gCFAllFields.Count = 0 Then
@@ -325,8 +332,8 @@ End_Tag:
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
-' Paths that jump here by GoTo skip ExcelDisplayAndScreenupdationTrueStatus. The Exit Sub paths
-' above skip both the restore and the logging.
+' Paths that jump here by GoTo skip ExcelDisplayAndScreenupdationTrueStatus unless they call it
+' first. The Exit Sub paths above skip the logging.
 End_Tag:
 
         Try
@@ -347,7 +354,10 @@ End_Tag:
 
         LoadGlobalVariables()
         RemovingSpecialCharctersFromColumnName()
-        If CloseForm = "True" Then GoTo End_Tag
+        If CloseForm = "True" Then
+            ExcelDisplayAndScreenupdationTrueStatus()
+            GoTo End_Tag
+        End If
 
         If CheckVal = 1 Then
             GoTo End_Tag
