@@ -88,6 +88,17 @@ Public Class Investigate1Tests
     End Sub
 
     <Theory>
+    <InlineData("Mnu_StratifyNumeric", "TextOnly", "No Numeric Field Available.")>
+    <InlineData("Mnu_Totals", "TextOnly", "No Numeric Field Available.")>
+    <InlineData("Mnu_HighlightMispelledWords", "NumberOnly", "No Character Field Available.")>
+    <InlineData("Mnu_CompareNColumn", "Mixed", "Need more than one file to perform this function.")>
+    Public Sub Jobs_EndedByTheirOwnMessage_TurnAlertsBackOn(button As String, sheet As String, message As String)
+        Dim a = Run(If(sheet = "TextOnly", TextOnly, If(sheet = "NumberOnly", NumberOnly, Mixed)), button)
+        Assert.Equal({message}, a.Messages.ToArray())
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
+    <Theory>
     <InlineData("Mnu_Value_Analysis", "No Character Field Available.")>
     <InlineData("Mnu_ABCD_Analysis", "No Character Field Available.")>
     <InlineData("Mnu_Compute_Compare", "No Character Field Available.")>
