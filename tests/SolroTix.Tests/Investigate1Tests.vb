@@ -98,6 +98,23 @@ Public Class Investigate1Tests
         Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
     End Sub
 
+    ''' <summary>A header left blank: No (remove top rows) then Cancel in the row-count box ends the job, no dialog.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyNumeric_CancelInTheTopRowsBox_EndsTheJob()
+        Dim a As New AddIn({"Party", Nothing, "Amount"}, {"Acme", "North", 100}, {"Bolt", "South", 250})
+        Dim shown As New List(Of String)
+        AddIn.WithMessageAnswer("No", Sub() Press(a, "Mnu_StratifyNumeric", Sub(f)
+                                                                              shown.Add(f.GetType().Name)
+                                                                              f.Close()
+                                                                          End Sub, Sub(f)
+                                                                                       shown.Add(f.GetType().Name)
+                                                                                       f.Close()
+                                                                                   End Sub))
+        Assert.Equal({"Please enter top 'x' rows to delete."}, a.Messages.ToArray())
+        Assert.DoesNotContain("FrmStatifyNumeric", shown)
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
     <Theory>
     <InlineData("Mnu_Value_Analysis", "No Character Field Available.")>
     <InlineData("Mnu_ABCD_Analysis", "No Character Field Available.")>
