@@ -63,45 +63,45 @@ Partial Public Class GlobalVariable1
         RangeText += GlobalVariable1.gReFirstFld & "<" & GlobalVariable1.gUpperBound.Item(a - 1) & " "
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
-            SqlCmd = "SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Blanks' as range1 from [" & GlobalVariable1.tabname & "] where isnull(" & GlobalVariable1.gReFirstFld & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
+            SqlCmd = "SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Blanks' as range1 from [" & GlobalVariable1.tabname & "] where isnull(" & GlobalVariable1.gReFirstFld & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            SqlCmd = " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Blanks' as range1 from [" & GlobalVariable1.tabname & "] where isnull(" & GlobalVariable1.gReFirstFld & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all "
+            SqlCmd = " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Blanks' as range1 from [" & GlobalVariable1.tabname & "] where isnull(" & GlobalVariable1.gReFirstFld & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
-            SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'OutOfRange' as range1 from [" & GlobalVariable1.tabname & "] where " & RangeText & " " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
+            SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'OutOfRange' as range1 from [" & GlobalVariable1.tabname & "] where " & RangeText & " " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'OutOfRange' as range1 from [" & GlobalVariable1.tabname & "] where " & RangeText & " " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all "
+            SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'OutOfRange' as range1 from [" & GlobalVariable1.tabname & "] where " & RangeText & " " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
-            SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound.Item(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
+            SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound.Item(0) & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound.Item(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all "
+            SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound.Item(0) & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
             Dim v As Integer
             For v = 0 To (GlobalVariable1.gLowerBound.Count - 1) Step 1
                 Dim cntr = v + 1
-                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", " & "'" & "Strata " & cntr & " >=" & GlobalVariable1.gLowerBound.Item(v) & " to <= " & GlobalVariable1.gUpperBound.Item(v) & "'" & " as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " >=" & GlobalVariable1.gLowerBound.Item(v) & " AND " & GlobalVariable1.gReFirstFld & "<=" & GlobalVariable1.gUpperBound.Item(v) & " " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " union all"
+                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", " & "'" & "Strata " & cntr & " >=" & GlobalVariable1.gLowerBound.Item(v) & " to <= " & GlobalVariable1.gUpperBound.Item(v) & "'" & " as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " >=" & GlobalVariable1.gLowerBound.Item(v) & " AND " & GlobalVariable1.gReFirstFld & "<=" & GlobalVariable1.gUpperBound.Item(v) & " " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all"
             Next
             If GlobalVariable1.gReGroupBy = vbNullString Then
-                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound.Item(v - 1) & " " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " )t GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound.Item(v - 1) & " " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " )t GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ",'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound.Item(v - 1) & " " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  )  t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ",'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound.Item(v - 1) & " " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  )  t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
         If LCase(GlobalVariable1.gReFirstFld) <> LCase(GlobalVariable1.gReSecFld) Then
             Dim v As Integer
             For v = 0 To (GlobalVariable1.gLowerBound.Count - 1) Step 1
                 Dim cntr = v + 1
-                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", " & "'" & "Strata " & cntr & " >=" & GlobalVariable1.gLowerBound.Item(v) & " to <= " & GlobalVariable1.gUpperBound.Item(v) & "'" & " as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " >=" & GlobalVariable1.gLowerBound.Item(v) & " AND " & GlobalVariable1.gReFirstFld & "<=" & GlobalVariable1.gUpperBound.Item(v) & " " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  union all"
+                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", " & "'" & "Strata " & cntr & " >=" & GlobalVariable1.gLowerBound.Item(v) & " to <= " & GlobalVariable1.gUpperBound.Item(v) & "'" & " as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " >=" & GlobalVariable1.gLowerBound.Item(v) & " AND " & GlobalVariable1.gReFirstFld & "<=" & GlobalVariable1.gUpperBound.Item(v) & " " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  union all"
             Next
             If GlobalVariable1.gReGroupBy = vbNullString Then
-                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound.Item(v - 1) & " " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound.Item(v - 1) & " " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ",'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound.Item(v - 1) & " " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & " )t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                SqlCmd += " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ",'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound.Item(v - 1) & " " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
 

@@ -65,7 +65,7 @@ Partial Public Class GlobalVariable1
                 SQLQuery = "Select * from [" & tabname & "] Where [" & gReSecFld & "] = """ & EscapeLiteral(TextVal, """"c) & """"
 
             ElseIf gRePeriodType = "Default_Exact_Dup_Det" Then
-                SQLQuery = "Select * FROM  [" & tabname & "] as a where " & gReSecFld & " in (Select " & gReSecFld & " FROM [" & tabname & "] as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)>1  " & gReMaxVal & ") and " & UCase(Replace(LCase(gReActualcond), "where", "")) & "   ORDER BY " & gReFirstFld
+                SQLQuery = "Select * FROM  [" & tabname & "] as a where " & gReSecFld & " in (Select " & gReSecFld & " FROM [" & tabname & "] as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)>1  " & gReMaxVal & ") and " & Replace(gReActualcond, "where", "", 1, 1, CompareMethod.Text) & "   ORDER BY " & gReFirstFld
 
             ElseIf gRePeriodType = "Default_Exact_Dup_Sum" Then
 
@@ -167,7 +167,7 @@ Partial Public Class GlobalVariable1
                 SQLQuery = "Select * from [" & tabname & "] Where [" & gReSecFld & "] = """ & EscapeLiteral(TextVal, """"c) & """"
 
             ElseIf gRePeriodType = "User_Exact_Dup_Det" Then
-                SQLQuery = "Select * FROM  [" & tabname & "] as a where " & gReSecFld & " in (Select " & gReSecFld & " FROM [" & tabname & "] as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)>1  " & gReMaxVal & ") and " & UCase(Replace(LCase(gReActualcond), "where", "")) & "   ORDER BY " & gReFirstFld
+                SQLQuery = "Select * FROM  [" & tabname & "] as a where " & gReSecFld & " in (Select " & gReSecFld & " FROM [" & tabname & "] as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)>1  " & gReMaxVal & ") and " & Replace(gReActualcond, "where", "", 1, 1, CompareMethod.Text) & "   ORDER BY " & gReFirstFld
 
             ElseIf gRePeriodType = "User_Exact_Dup_Sum" Then
 

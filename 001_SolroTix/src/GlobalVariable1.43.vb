@@ -76,7 +76,7 @@ Partial Public Class GlobalVariable1
                 If gReActualcond = Nothing Then
                     UIDQuery = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  [" & tabname & "] as a where " & gReSecFld & " in (Select " & gReSecFld & " FROM [" & tabname & "] as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)>1  " & gReMaxVal & ") ORDER BY " & gReFirstFld
                 Else
-                    UIDQuery = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  [" & tabname & "] as a where " & gReSecFld & " in (Select " & gReSecFld & " FROM [" & tabname & "] as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)>1  " & gReMaxVal & ") and " & UCase(Strings.Replace(LCase(gReActualcond), "where", "", 1, -1, CompareMethod.Text)) & "   ORDER BY " & gReFirstFld
+                    UIDQuery = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  [" & tabname & "] as a where " & gReSecFld & " in (Select " & gReSecFld & " FROM [" & tabname & "] as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)>1  " & gReMaxVal & ") and " & Strings.Replace(gReActualcond, "where", "", 1, 1, CompareMethod.Text) & "   ORDER BY " & gReFirstFld
                 End If
             Else
             End If
@@ -122,7 +122,7 @@ Partial Public Class GlobalVariable1
         If gReActualcond = Nothing Then
             UIDQuery = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  [" & tabname & "] as a where " & gReSecFld & " in (Select " & gReSecFld & " FROM [" & tabname & "] as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)<2  " & gReMaxVal & ") ORDER BY " & gReFirstFld
         Else
-            UIDQuery = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  [" & tabname & "] as a where " & gReSecFld & " in (Select " & gReSecFld & " FROM [" & tabname & "] as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)<2  " & gReMaxVal & ") and " & UCase(Strings.Replace(LCase(gReActualcond), "where", "", 1, -1, CompareMethod.Text)) & "  ORDER BY " & gReFirstFld
+            UIDQuery = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  [" & tabname & "] as a where " & gReSecFld & " in (Select " & gReSecFld & " FROM [" & tabname & "] as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)<2  " & gReMaxVal & ") and " & Strings.Replace(gReActualcond, "where", "", 1, 1, CompareMethod.Text) & "  ORDER BY " & gReFirstFld
         End If
 
         Return UIDQuery.ToString()

@@ -9,7 +9,7 @@ Partial Public Class GlobalVariable1
         Dim DD_proc_str As String = Nothing
         Dim Ren_acs As String = Nothing
         Try
-            Ren_acs = gReActualcond.Replace("WHERE ", "WHERE t.")
+            Ren_acs = Replace(gReActualcond, "WHERE ", "WHERE t.", 1, 1, CompareMethod.Text)
             Ren_acs = Ren_acs.Replace("AND  ", "AND t.")
         Catch ex As Exception
 
@@ -107,44 +107,44 @@ Partial Public Class GlobalVariable1
                     Case "Date"
                         If gReintFld = "ShowAllData" Then
 
-                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
+                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
 
                         ElseIf gReintFld = "ShowDifferenceOnly" Then
 
-                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
+                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " and DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
 
                         End If
                     Case "Month"
                         If gReintFld = "ShowAllData" Then
 
-                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & "  union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
+                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & "  union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
                         Else
 
-                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") Order by sc_no"
+                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " and DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") Order by sc_no"
                         End If
                     Case "Quarter"
                         If gReintFld = "ShowAllData" Then
 
-                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
+                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
                         Else
 
-                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1 union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
+                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " and DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1 union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
                         End If
                     Case "Week"
                         If gReintFld = "ShowAllData" Then
 
-                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
+                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
                         Else
 
-                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
+                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " and DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
                         End If
                     Case "Year"
                         If gReintFld = "ShowAllData" Then
 
-                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
+                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
                         Else
 
-                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1 union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
+                            DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " and DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1 union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
                         End If
                 End Select
                 Using cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
@@ -297,44 +297,44 @@ Partial Public Class GlobalVariable1
                 Case "Date"
                     If gReintFld = "ShowAllData" Then
 
-                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "]  FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " union  select  " & gReMinVal & ",0 as [DateDiffCol]  FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
+                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "]  FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " union  select  " & gReMinVal & ",0 as [DateDiffCol]  FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
 
                     ElseIf gReintFld = "ShowDifferenceOnly" Then
 
-                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "]  FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol]  FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ")  "
+                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "]  FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " and DATEDIFF('y', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol]  FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ")  "
 
                     End If
                 Case "Month"
                     If gReintFld = "ShowAllData" Then
 
-                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & "  union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ")"
+                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & "  union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ")"
                     Else
 
-                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
+                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " and DATEDIFF('m', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
                     End If
                 Case "Quarter"
                     If gReintFld = "ShowAllData" Then
 
-                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ")"
+                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ")"
                     Else
 
-                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1 union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
+                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " and DATEDIFF('q', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1 union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
                     End If
                 Case "Week"
                     If gReintFld = "ShowAllData" Then
 
-                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ")"
+                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ")"
                     Else
 
-                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
+                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " and DATEDIFF('ww', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1  union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
                     End If
                 Case "Year"
                     If gReintFld = "ShowAllData" Then
 
-                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ")"
+                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ")"
                     Else
 
-                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1 union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
+                        DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(Ren_acs, "where ", " and ", 1, 1, CompareMethod.Text) & " and DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1 union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
                     End If
             End Select
             Using cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")

@@ -29,7 +29,7 @@ Partial Public Class GlobalVariable1
 
                     ElseIf gReIncrVal = "Top" Then
                         For i As Integer = 0 To gUpperBound.Count - 1
-                            ssql = ssql & "SELECT Top " & gReMaxVal & " " & strSelfield & " FROM [" & tabname & "] Where " & gReMinVal & " = '" & gUpperBound(i).ToString.Replace("'", "''") & "' " & Strings.Replace(gReActualcond, "WHERE", "AND") & " Union All "
+                            ssql = ssql & "SELECT Top " & gReMaxVal & " " & strSelfield & " FROM [" & tabname & "] Where " & gReMinVal & " = '" & gUpperBound(i).ToString.Replace("'", "''") & "' " & Strings.Replace(gReActualcond, "WHERE", "AND", 1, 1, CompareMethod.Text) & " Union All "
                         Next
                         ssql = ssql.TrimEnd(" ")
                         ssql = ssql.TrimEnd("l")
@@ -192,7 +192,7 @@ Partial Public Class GlobalVariable1
                 Try
                     If gReActualcond = Nothing Then
                     Else
-                        gReActualcond = gReActualcond.Replace("WHERE", "AND")
+                        gReActualcond = If(LTrim(gReActualcond) Like "WHERE *", " AND " & Mid(LTrim(gReActualcond), 7), gReActualcond)
                     End If
 
                     Dim strSelfield As String = Nothing

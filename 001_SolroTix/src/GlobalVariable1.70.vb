@@ -101,7 +101,7 @@ Partial Public Class GlobalVariable1
 
                     End Try
 
-                    Union4 = "select " + gReFirstFld + ", " + gReSecFld + ", 'Strata " & i + 1 & " " & LowerValue & " OR " & UpperValue & "' AS Range1 from [" + tabname + "] where (" + Union2 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union4 = "select " + gReFirstFld + ", " + gReSecFld + ", 'Strata " & i + 1 & " " & LowerValue & " OR " & UpperValue & "' AS Range1 from [" + tabname + "] where (" + Union2 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     Union1 += Union4
                 Next
 
@@ -145,12 +145,12 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
                 End Try
                 Try
-                    Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]' Or  " + gReFirstFld + " is null) " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]' Or  " + gReFirstFld + " is null) " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     If Union5 <> Nothing Then
-                        Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union5 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                        Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union5 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     End If
                     If Union7 <> Nothing Then
-                        Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'Upper Bound' AS Range1 from [" + tabname + "] where (" + Union7 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                        Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'Upper Bound' AS Range1 from [" + tabname + "] where (" + Union7 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     End If
                     Try
                         Dim IsLetrStr As String = Nothing
@@ -161,7 +161,7 @@ Partial Public Class GlobalVariable1
                         Dim CheletrU As Integer = LoadValueToArr.IndexOf(IsLetrStr1)
                         If CheletrL = "0" And CheletrU = "25" Then
                         Else
-                            Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'OutOfRange' AS Range1 from [" + tabname + "] where (" + Union3 + ") And LEFT(" + gReFirstFld + ",1) like '[A-Za-z]' and  " + gReFirstFld + " is not null " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                            Union1 = Union1 + " select " + gReFirstFld + ", " + gReSecFld + ", 'OutOfRange' AS Range1 from [" + tabname + "] where (" + Union3 + ") And LEFT(" + gReFirstFld + ",1) like '[A-Za-z]' and  " + gReFirstFld + " is not null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                         End If
                     Catch ex As Exception
 
@@ -222,7 +222,7 @@ Partial Public Class GlobalVariable1
                     Catch ex As Exception
 
                     End Try
-                    Union4 = "select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Strata " & i + 1 & " " & LowerValue & " OR " & UpperValue & "' AS Range1 from [" + tabname + "] where (" + Union2 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union4 = "select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Strata " & i + 1 & " " & LowerValue & " OR " & UpperValue & "' AS Range1 from [" + tabname + "] where (" + Union2 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     Union1 += Union4
 
                 Next
@@ -267,12 +267,12 @@ Partial Public Class GlobalVariable1
 
                 End Try
                 Try
-                    Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]'  Or  " + gReFirstFld + " is null)  " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]'  Or  " + gReFirstFld + " is null)  " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     If Union8 <> Nothing Then
-                        Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union8 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                        Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union8 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     End If
                     If Union5 <> Nothing Then
-                        Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Upper Bound' AS Range1 from [" + tabname + "] where (" + Union5 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                        Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'Upper Bound' AS Range1 from [" + tabname + "] where (" + Union5 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     End If
                     Try
                         Dim IsLetrStr As String = Nothing
@@ -283,7 +283,7 @@ Partial Public Class GlobalVariable1
                         Dim CheletrU As Integer = LoadValueToArr.IndexOf(IsLetrStr1)
                         If CheletrL = "0" And CheletrU = "25" Then
                         Else
-                            Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'OutOfRange' AS Range1 from [" + tabname + "] where  (" + Union3 + ") And LEFT(" + gReFirstFld + ",1) like '[A-Za-z]' and  " + gReFirstFld + " is not null " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                            Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ", " + gReSecFld + ", 'OutOfRange' AS Range1 from [" + tabname + "] where  (" + Union3 + ") And LEFT(" + gReFirstFld + ",1) like '[A-Za-z]' and  " + gReFirstFld + " is not null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                         End If
                     Catch ex As Exception
 
@@ -335,7 +335,7 @@ Partial Public Class GlobalVariable1
                     Catch ex As Exception
 
                     End Try
-                    Union4 = "select " + gReFirstFld + ",  'Strata " & i + 1 & " " & LowerValue & " OR " & UpperValue & "' AS Range1 from [" + tabname + "] where (" + Union2 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union4 = "select " + gReFirstFld + ",  'Strata " & i + 1 & " " & LowerValue & " OR " & UpperValue & "' AS Range1 from [" + tabname + "] where (" + Union2 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     Union1 += Union4
                 Next
 
@@ -380,12 +380,12 @@ Partial Public Class GlobalVariable1
 
                 End Try
                 Try
-                    Union1 = Union1 + " select " + gReFirstFld + ", 'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]' Or  " + gReFirstFld + " is null) " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union1 = Union1 + " select " + gReFirstFld + ", 'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]' Or  " + gReFirstFld + " is null) " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     If Union5 <> Nothing Then
-                        Union1 = Union1 + " select " + gReFirstFld + ", 'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union5 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                        Union1 = Union1 + " select " + gReFirstFld + ", 'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union5 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     End If
                     If Union7 <> Nothing Then
-                        Union1 = Union1 + " select " + gReFirstFld + ",  'Upper Bound' AS Range1 from [" + tabname + "] where (" + Union7 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                        Union1 = Union1 + " select " + gReFirstFld + ",  'Upper Bound' AS Range1 from [" + tabname + "] where (" + Union7 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     End If
                     Try
                         Dim IsLetrStr As String = Nothing
@@ -396,7 +396,7 @@ Partial Public Class GlobalVariable1
                         Dim CheletrU As Integer = LoadValueToArr.IndexOf(IsLetrStr1)
                         If CheletrL = "0" And CheletrU = "25" Then
                         Else
-                            Union1 = Union1 + " select " + gReFirstFld + ", 'OutOfRange' AS Range1 from [" + tabname + "] where (" + Union3 + ") And LEFT(" + gReFirstFld + ",1) like '[A-Za-z]' and  " + gReFirstFld + " is not null " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                            Union1 = Union1 + " select " + gReFirstFld + ", 'OutOfRange' AS Range1 from [" + tabname + "] where (" + Union3 + ") And LEFT(" + gReFirstFld + ",1) like '[A-Za-z]' and  " + gReFirstFld + " is not null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                         End If
                     Catch ex As Exception
 
@@ -447,7 +447,7 @@ Partial Public Class GlobalVariable1
                     Catch ex As Exception
 
                     End Try
-                    Union4 = "select " + gReGroupBy + " " + gReFirstFld + ", " + "'Strata " & i + 1 & " " & LowerValue & " OR " & UpperValue & "' AS Range1 from [" + tabname + "] where (" + Union2 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union4 = "select " + gReGroupBy + " " + gReFirstFld + ", " + "'Strata " & i + 1 & " " & LowerValue & " OR " & UpperValue & "' AS Range1 from [" + tabname + "] where (" + Union2 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     Union1 += Union4
                 Next
 
@@ -492,12 +492,12 @@ Partial Public Class GlobalVariable1
 
                 End Try
                 Try
-                    Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",   'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]'  Or  " + gReFirstFld + " is null)  " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                    Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",   'Null' AS Range1 from [" + tabname + "] where (LEFT(" + gReFirstFld + ",1) not like '[A-Za-z]'  Or  " + gReFirstFld + " is null)  " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     If Union8 <> Nothing Then
-                        Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",  'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union8 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                        Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",  'Lower Bound' AS Range1 from [" + tabname + "] where (" + Union8 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     End If
                     If Union5 <> Nothing Then
-                        Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",   'Upper Bound' AS Range1 from [" + tabname + "] where (" + Union5 + ") " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                        Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",   'Upper Bound' AS Range1 from [" + tabname + "] where (" + Union5 + ") " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                     End If
                     Try
                         Dim IsLetrStr As String = Nothing
@@ -508,7 +508,7 @@ Partial Public Class GlobalVariable1
                         Dim CheletrU As Integer = LoadValueToArr.IndexOf(IsLetrStr1)
                         If CheletrL = "0" And CheletrU = "25" Then
                         Else
-                            Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",  'OutOfRange' AS Range1 from [" + tabname + "] where  (" + Union3 + ") And LEFT(" + gReFirstFld + ",1) like '[A-Za-z]' and  " + gReFirstFld + " is not null " & UCase(Replace((LCase(gReActualcond)), "where", " and ")) + " union all "
+                            Union1 = Union1 + " select " + gReGroupBy + " " + gReFirstFld + ",  'OutOfRange' AS Range1 from [" + tabname + "] where  (" + Union3 + ") And LEFT(" + gReFirstFld + ",1) like '[A-Za-z]' and  " + gReFirstFld + " is not null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) + " union all "
                         End If
                     Catch ex As Exception
 

@@ -124,17 +124,17 @@ Partial Public Class GlobalVariable1
                 Dim cmd2 As String = Nothing
                 Dim paramValue As Object = Nothing
                 If ar.Item(x).ToString.Trim = Nothing Or ar.Item(x).ToString = "''" Then
-                    cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "] is null " + Replace(gReActualcond, "Where", "and") + " "
+                    cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "] is null " + Replace(gReActualcond, "Where", "and", 1, 1, CompareMethod.Text) + " "
                 Else
                     If (gCFDate.Contains(gReMinVal)) Then
-                        cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where format([" + gReMinVal + "],'dd/mm/yyyy')=Format(?,'dd/mm/yyyy') " + Replace(gReActualcond, "Where", "and") + " "
+                        cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where format([" + gReMinVal + "],'dd/mm/yyyy')=Format(?,'dd/mm/yyyy') " + Replace(gReActualcond, "Where", "and", 1, 1, CompareMethod.Text) + " "
                         paramValue = ar.Item(x).ToString()
                     Else
                         If (gCFStr.Contains(gReMinVal)) Then
-                            cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "]=? " + Replace(gReActualcond, "Where", "and") + " "
+                            cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "]=? " + Replace(gReActualcond, "Where", "and", 1, 1, CompareMethod.Text) + " "
                             paramValue = ar.Item(x).ToString()
                         Else
-                            cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "]=? " + Replace(gReActualcond, "Where", "and") + " "
+                            cmd2 = "Select " + cmd2_str + " from [" + tabname + "] where [" + gReMinVal + "]=? " + Replace(gReActualcond, "Where", "and", 1, 1, CompareMethod.Text) + " "
                             paramValue = arRaw.Item(x)
                         End If
                     End If

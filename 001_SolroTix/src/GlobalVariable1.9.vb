@@ -49,28 +49,28 @@ Partial Public Class GlobalVariable1
         End Try
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
-            Str1 = "SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Blanks' as range1 from [" & GlobalVariable1.tabname & "] where isnull(" & GlobalVariable1.gReFirstFld & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
+            Str1 = "SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Blanks' as range1 from [" & GlobalVariable1.tabname & "] where isnull(" & GlobalVariable1.gReFirstFld & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            Str1 = " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Blanks' as range1 from [" & GlobalVariable1.tabname & "] where isnull(" & GlobalVariable1.gReFirstFld & ") " & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all "
+            Str1 = " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Blanks' as range1 from [" & GlobalVariable1.tabname & "] where isnull(" & GlobalVariable1.gReFirstFld & ") " & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
-            Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all"
+            Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & UCase(Replace(LCase(GlobalVariable1.gReActualcond), "where", " and ")) & "  Union all "
+            Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & "," & GlobalVariable1.gReSecFld & ", 'Lower Bound' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " <" & GlobalVariable1.gLowerBound(0) & Replace(GlobalVariable1.gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
         If LCase(GlobalVariable1.gReFirstFld) = LCase(GlobalVariable1.gReSecFld) Then
             For pData = 0 To GlobalVariable1.gLowerBound.Count - 1
                 Count1 = pData + 1
-                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Strata " & Count1 & " >=" & GlobalVariable1.gLowerBound(pData) & " to <= " & GlobalVariable1.gUpperBound(pData) & "' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " >=" & GlobalVariable1.gLowerBound(pData) & " AND " & GlobalVariable1.gReFirstFld & "<=" & GlobalVariable1.gUpperBound(pData) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") & " union all"
+                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Strata " & Count1 & " >=" & GlobalVariable1.gLowerBound(pData) & " to <= " & GlobalVariable1.gUpperBound(pData) & "' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " >=" & GlobalVariable1.gLowerBound(pData) & " AND " & GlobalVariable1.gReFirstFld & "<=" & GlobalVariable1.gUpperBound(pData) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " union all"
             Next
 
             If GlobalVariable1.gReGroupBy = Nothing Then
-                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
                 '***Code added on 3Feb2020 ***'
             Else
-                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") & " )t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
                 '***CODE ADDED UPTO HERE ***'
             End If
         End If
@@ -78,13 +78,13 @@ Partial Public Class GlobalVariable1
         If LCase(GlobalVariable1.gReFirstFld) <> LCase(GlobalVariable1.gReSecFld) Then
             For pData = 0 To GlobalVariable1.gLowerBound.Count - 1
                 Count1 = pData + 1
-                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Strata " & Count1 & " >=" & GlobalVariable1.gLowerBound(pData) & " to <= " & GlobalVariable1.gUpperBound(pData) & "' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " >=" & GlobalVariable1.gLowerBound(pData) & " AND " & GlobalVariable1.gReFirstFld & "<=" & GlobalVariable1.gUpperBound(pData) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") & " union all"
+                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Strata " & Count1 & " >=" & GlobalVariable1.gLowerBound(pData) & " to <= " & GlobalVariable1.gUpperBound(pData) & "' as range1 from [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & " >=" & GlobalVariable1.gLowerBound(pData) & " AND " & GlobalVariable1.gReFirstFld & "<=" & GlobalVariable1.gUpperBound(pData) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " union all"
             Next
 
             If GlobalVariable1.gReGroupBy = Nothing Then
-                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") & " )t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
 

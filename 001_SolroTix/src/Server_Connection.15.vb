@@ -17,7 +17,7 @@ Partial Public Class Server_Connection
                 If gReActualcond = Nothing Then
                     f = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  " & "[" & Svr_gReTblNo & "]" & " as a where " & gReSecFld & " in " & "(Select " & gReSecFld & " FROM " & "[" & Svr_gReTblNo & "]" & " as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)>1  " & gReMaxVal & ") ORDER BY " & gReFirstFld & ""
                 Else
-                    f = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  " & "[" & Svr_gReTblNo & "]" & " as a where " & gReSecFld & " in " & "(Select " & gReSecFld & " FROM " & "[" & Svr_gReTblNo & "]" & " as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)>1  " & gReMaxVal & ") and " & Replace(LCase(gReActualcond), "where", "") & "   ORDER BY " & gReFirstFld
+                    f = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  " & "[" & Svr_gReTblNo & "]" & " as a where " & gReSecFld & " in " & "(Select " & gReSecFld & " FROM " & "[" & Svr_gReTblNo & "]" & " as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)>1  " & gReMaxVal & ") and " & Replace(gReActualcond, "where", "", 1, 1, CompareMethod.Text) & "   ORDER BY " & gReFirstFld
                 End If
             End If
         ElseIf gRePeriodType = "Summary" Then
@@ -58,7 +58,7 @@ Partial Public Class Server_Connection
         If gReActualcond = Nothing Then
             final = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  " & "[" & Svr_gReTblNo & "]" & " as a where " & gReSecFld & " in " & "(Select " & gReSecFld & " FROM " & "[" & Svr_gReTblNo & "]" & " as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)<2  " & gReMaxVal & ") ORDER BY " & gReFirstFld & ""
         Else
-            final = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  " & "[" & Svr_gReTblNo & "]" & " as a where " & gReSecFld & " in " & "(Select " & gReSecFld & " FROM " & "[" & Svr_gReTblNo & "]" & " as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)<2  " & gReMaxVal & ") and " & UCase(Replace(LCase(gReActualcond), "where", "")) & "  ORDER BY " & gReFirstFld
+            final = "Select " & AddSQLQuotesWithA(gReIncrVal) & "  FROM  " & "[" & Svr_gReTblNo & "]" & " as a where " & gReSecFld & " in " & "(Select " & gReSecFld & " FROM " & "[" & Svr_gReTblNo & "]" & " as Tmp " & gReActualcond & " Group By " & gReFirstFld & " HAVING Count(*)<2  " & gReMaxVal & ") and " & Replace(gReActualcond, "where", "", 1, 1, CompareMethod.Text) & "  ORDER BY " & gReFirstFld
         End If
         Return final.ToString
     End Function

@@ -175,35 +175,35 @@ Partial Public Class Server_Connection
 
         '---Insert NULL-------------------
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            TblQuery = "SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            TblQuery = "SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " is null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            TblQuery = " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            TblQuery = " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " is null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
         '--- Insert OutofRange-------------------
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & spacingStr & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & spacingStr & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & spacingStr & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & spacingStr & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
         '---Insert Lower Bound-------------------
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
         '---Insert Strata-------------------
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
             For cond = 0 To gLowerBound.Count - 1
                 Lcntr = cond + 1
-                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Strata " & Convert.ToString(Lcntr) & " >=" & gLowerBound(cond) & " to <= " & gUpperBound(cond) & "' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(cond) & " AND " & gReFirstFld & "<=" & gUpperBound(cond) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all"
+                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Strata " & Convert.ToString(Lcntr) & " >=" & gLowerBound(cond) & " to <= " & gUpperBound(cond) & "' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(cond) & " AND " & gReFirstFld & "<=" & gUpperBound(cond) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
+                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " )t GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             Else
-                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
+                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             End If
         End If
 
@@ -211,13 +211,13 @@ Partial Public Class Server_Connection
         If LCase(gReFirstFld) <> LCase(gReSecFld) Then
             For cond = 0 To gLowerBound.Count - 1
                 Lcntr = cond + 1
-                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & Convert.ToString(Lcntr) & " >=" & gLowerBound(cond) & " to <= " & gUpperBound(cond) & "' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(cond) & " AND " & gReFirstFld & "<=" & gUpperBound(cond) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  union all"
+                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & Convert.ToString(Lcntr) & " >=" & gLowerBound(cond) & " to <= " & gUpperBound(cond) & "' as range1 from [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(cond) & " AND " & gReFirstFld & "<=" & gUpperBound(cond) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  union all"
 
             Next
             If gReGroupBy = Nothing Then
-                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
+                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             Else
-                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
+                TblQuery = TblQuery & " SELECT " & GlobalVariable1.gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & Server_Connection.Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(cond - 1) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             End If
         End If
 

@@ -54,41 +54,41 @@ Partial Public Class Server_Connection
         Dim RangeQry As String
         Dim strdis As String
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            RangeQry = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " is Null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            RangeQry = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " is Null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            RangeQry = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " is Null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            RangeQry = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " is Null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            RangeQry = RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & Svr_gReTblNo & "] where " & p & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            RangeQry = RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & Svr_gReTblNo & "] where " & p & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            RangeQry = RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & Svr_gReTblNo & "] where " & p & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            RangeQry = RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & Svr_gReTblNo & "] where " & p & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all")
+            RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all")
         Else
-            RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all ")
+            RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all ")
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
 
             For m = 0 To gLowerBound.Count - 1
                 strata = m + 1
-                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & strata & " >=" & gLowerBound(m) & " to <= " & gUpperBound(m) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(m) & " AND " & gReFirstFld & "<=" & gUpperBound(m) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all")
+                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & strata & " >=" & gLowerBound(m) & " to <= " & gUpperBound(m) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(m) & " AND " & gReFirstFld & "<=" & gUpperBound(m) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " union all")
             Next
             If gReGroupBy = Nothing Then
-                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)")
+                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " )t GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)")
             Else
-                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)")
+                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)")
             End If
         End If
         If LCase(gReFirstFld) <> LCase(gReSecFld) Then
             For m = 0 To gLowerBound.Count - 1
                 strata = m + 1
-                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & strata & " >=" & gLowerBound(m) & " to <= " & gUpperBound(m) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(m) & " AND " & gReFirstFld & "<=" & gUpperBound(m) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  union all")
+                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & strata & " >=" & gLowerBound(m) & " to <= " & gUpperBound(m) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(m) & " AND " & gReFirstFld & "<=" & gUpperBound(m) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  union all")
             Next
             If gReGroupBy = Nothing Then
-                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1 order by LEN(RTRIM(Substring(t.range1,8,2))), Substring(t.range1,8,2)")
+                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY t.range1 order by LEN(RTRIM(Substring(t.range1,8,2))), Substring(t.range1,8,2)")
             Else
-                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(Substring(t.range1,8,2))), Substring(t.range1,8,2)")
+                RangeQry = (RangeQry & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(Substring(t.range1,8,2))), Substring(t.range1,8,2)")
             End If
         End If
         strdis = gReFirstFld
