@@ -24,4 +24,26 @@ Partial Public Class SamplingTests
         Assert.StartsWith("Strata 1 a OR m|2|66.66", String.Join("|", got(0)))
         Assert.StartsWith("Strata 2 n OR z|1|33.33", String.Join("|", got(1)))
     End Sub
+
+    ''' <summary>Letter bands under a condition whose value holds the word "where": the row the condition leaves out
+    ''' stays out of its stratum.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_SatCharacterB_UnderAConditionOnAValueHoldingWhere_LeavesThatRowOut()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50}, {"Somewhere", 25}, {"Zeta", 10}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_SatCharacterB", Then_("FrmStratifiedRandomCharacter",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat").SelectedItem = "Party"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultCharStratIncrementValue").Text = "13"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Party] <> 'Somewhere'"
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Somewhere 25 fails the condition: a-m keeps Acme 100 and Bolt 50, n-z only Zeta 10.
+        Assert.Equal({"Strata 1 a OR m", "Strata 2 n OR z"}, got.Select(Function(r) r(0)).ToArray())
+        Assert.StartsWith("Strata 2 n OR z|1|33.33", String.Join("|", got(1)))
+        Assert.EndsWith("|10|6.25", String.Join("|", got(1)))
+    End Sub
 End Class
