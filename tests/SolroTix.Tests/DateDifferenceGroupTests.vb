@@ -12,4 +12,14 @@ Partial Public Class AnalyseTests
         Assert.Equal(4, g.Count - 1)
         Assert.Contains(g, Function(r) r.StartsWith("|") AndAlso r.EndsWith("|4"))
     End Sub
+
+    ''' <summary>A condition whose value holds the word "where" and a space: the rows that meet it get their days.</summary>
+    <Fact>
+    Public Sub Mnu_DateDiffB_UnderAConditionOnAValueHoldingWhere_AddsTheDaysOfTheRowsThatMeetIt()
+        Dim a As New AddIn({"Party", "Posted"}, {"Nowhere Ltd", #2024-01-01#}, {"Acme", #2024-01-02#}, {"Nowhere Ltd", #2024-01-04#})
+        Dim g = ResultGrid(a, "Mnu_DateDiffB", Sub(f) AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Party] = 'Nowhere Ltd'")
+        Assert.True(g IsNot Nothing, String.Join(" / ", a.Messages))
+        ' Acme is left out: the two Nowhere Ltd dates lie 3 days apart.
+        Assert.Equal({"Nowhere Ltd|3", "Nowhere Ltd|0"}, g.Skip(1).Select(Function(r) r.Split("|"c)(0) & "|" & r.Split("|"c)(2)))
+    End Sub
 End Class
