@@ -116,8 +116,9 @@ Partial Public Class Ribbon1
         Try
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
-            ' Returning here also skips the display restore and the usage tracking below.
+            ' Returning here also skips the usage tracking below; the display is restored first.
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 If CheckVal = 1 Then
@@ -131,6 +132,7 @@ Partial Public Class Ribbon1
                     ' nothing for the dialog to work on.
                     If gCFAllFields.Count = 0 Then
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
                         Using fArrange As New Frm_Arrange()
@@ -144,7 +146,7 @@ Partial Public Class Ribbon1
 
         End Try
         ' Runs after the Try block, so Excel display and screen updating are restored whether the
-        ' dialog opened or an exception was caught. Early Exit Sub paths above bypass it.
+        ' dialog opened or an exception was caught. Early Exit Sub paths above restore it first.
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
             ' Task.Run sends the tracking call to the thread pool so the click returns without
@@ -169,6 +171,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 If CheckVal = 1 Then
@@ -178,6 +181,7 @@ Partial Public Class Ribbon1
                     EndProgressBar()
                     If gCFAllFields.Count = 0 Then
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
                         Using fNear As New Frm_Fuzzy_Near()
@@ -212,6 +216,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 If CheckVal = 1 Then
@@ -221,6 +226,7 @@ Partial Public Class Ribbon1
                     EndProgressBar()
                     If gCFAllFields.Count = 0 Then
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
                         Using fNormalize As New Frm_Normalize()
@@ -253,6 +259,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 If CheckVal = 1 Then
@@ -262,6 +269,7 @@ Partial Public Class Ribbon1
                     EndProgressBar()
                     If gCFAllFields.Count = 0 Then
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
                         Using fSimilar As New Frm_Similar()
@@ -376,6 +384,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 If CheckVal = 1 Then
@@ -387,6 +396,7 @@ Partial Public Class Ribbon1
                     ' not all fields.
                     If gCFStr.Count = 0 Then
                         MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
                         Using fSoundEx As New Frm_SoundEx()
@@ -428,6 +438,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Using fFixDates As New Frm_FixDates()

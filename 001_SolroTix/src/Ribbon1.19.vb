@@ -350,8 +350,9 @@ Partial Public Class Ribbon1
                     ' here.
                     If GlobalVariable1.gCFStr.Count = 0 Then
                         MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        ' Exit Sub returns before the screen-updating restore and usage tracking
-                        ' at the end of this handler.
+                        ' Exit Sub returns before the usage tracking at the end of this handler, so
+                        ' the screen updating is restored here.
+                        GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
                         Using ObjFrmPANValidation As New Frm_PANValidation
@@ -399,8 +400,9 @@ Partial Public Class Ribbon1
                     GlobalVariable1.EndProgressBar()
                     If GlobalVariable1.gCFStr.Count = 0 Then
                         MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        ' As in PAN validation, this return skips the screen-updating restore and
-                        ' tracking below.
+                        ' As in PAN validation, this return skips the tracking below, so the screen
+                        ' updating is restored here.
+                        GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
                         Using objFrmValidateGSTIN As New Frm_ValidateGSTIN

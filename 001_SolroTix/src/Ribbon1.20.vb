@@ -46,6 +46,7 @@ Partial Public Class Ribbon1
 
             ' Compared case-insensitively under Option Compare Text.
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             'Function for starting the progress bar     
@@ -128,6 +129,7 @@ Partial Public Class Ribbon1
                 'Check if more than one sheet available to do this function
                 If GlobalVariable1.AvailableSheets.Count <= 1 Then
                     MessageBox.Show("More than one sheets to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 Using HideUnhideSheetsForm As New Frm_HideUnhideSheets

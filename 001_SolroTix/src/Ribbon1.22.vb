@@ -30,6 +30,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If (gCFAllFields.Count = 0) Then
                     MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
             End If
@@ -72,6 +73,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If (gCFAllFields.Count = 0) Then
                     MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
             End If
@@ -104,7 +106,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()
             ' Exits when CloseForm holds "True" (case ignored under Option Compare Text), before
             ' the form opens or usage is recorded.
-            If (CloseForm = "True") Then Exit Sub
+            If (CloseForm = "True") Then Call ExcelDisplayAndScreenupdationTrueStatus() : Exit Sub
             EndProgressBar()
 
 
@@ -139,7 +141,7 @@ Partial Public Class Ribbon1
             Else
                 CheckVal = 0
                 EndProgressBar()
-                If (gCFAllFields.Count = 0) Then MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+                If (gCFAllFields.Count = 0) Then MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Call ExcelDisplayAndScreenupdationTrueStatus() : Exit Sub
             End If
             Using frmExtract As New Frm_ExtractEmailID()
             frmExtract.ShowDialog()
@@ -198,13 +200,13 @@ Partial Public Class Ribbon1
         Try
             Call LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
-            If (CloseForm = "True") Then Exit Sub
+            If (CloseForm = "True") Then Call ExcelDisplayAndScreenupdationTrueStatus() : Exit Sub
             If (CheckVal = 1) Then
                 EndProgressBar()
             Else
                 CheckVal = 0
                 EndProgressBar()
-                If (gCFAllFields.Count = 0) Then MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+                If (gCFAllFields.Count = 0) Then MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Call ExcelDisplayAndScreenupdationTrueStatus() : Exit Sub
                 DemoLic_ValidationMsg()
                 Try
                     Using frmCompare As New Frm_CompareSheets_Changes()

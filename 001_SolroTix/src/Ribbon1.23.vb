@@ -31,9 +31,10 @@ Partial Public Class Ribbon1
         Try
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
-            ' Leaving here is inside the Try, so the progress bar is not ended, and the display
-            ' restore and usage logging below are skipped.
+            ' Leaving here is inside the Try, so the usage logging below is skipped; the display
+            ' is restored before leaving, as on the other early exits.
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             ' When CheckVal is 1, only the progress bar is closed and no form opens. The usage
@@ -48,6 +49,7 @@ Partial Public Class Ribbon1
                 ' The summary form opens only when at least one numeric column was found.
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     ' Set just before the modal form and cleared after it. The Catch also clears
@@ -72,7 +74,7 @@ Partial Public Class Ribbon1
         End Try
         ' Cleared only in this handler, after the summary form has closed.
         eCAAT_Pro_SelectState = False
-        ' Runs whether or not the Try above threw, except after the early Exit Sub paths.
+        ' Runs whether or not the Try above threw; the early Exit Sub paths restore it themselves.
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
             ' The lambda runs on a thread-pool thread, so the labels are read there. This Catch
@@ -98,6 +100,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -108,6 +111,7 @@ Partial Public Class Ribbon1
                 ' Classification needs at least one character column before its form opens.
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     If gCFNum.Count = 0 Then
@@ -147,6 +151,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -158,9 +163,11 @@ Partial Public Class Ribbon1
                 ' when both are missing only the date message is shown.
                 If gCFDate.Count = 0 Then
                     MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 ElseIf gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -198,6 +205,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -209,9 +217,11 @@ Partial Public Class Ribbon1
                 ' check. Only one message is ever shown.
                 If gCFDate.Count = 0 Then
                     MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 ElseIf gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -249,6 +259,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -260,6 +271,7 @@ Partial Public Class Ribbon1
                 ' both lists to be empty to refuse.
                 If gCFNum.Count = 0 And gCFMoney.Count = 0 Then
                     MessageBox.Show("No Numeric Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -298,6 +310,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -308,6 +321,7 @@ Partial Public Class Ribbon1
                 ' Pareto only needs at least one column of any type.
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -347,6 +361,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -357,6 +372,7 @@ Partial Public Class Ribbon1
                 ' ABC only needs at least one column of any type, unlike ABCD.
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -392,6 +408,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -403,9 +420,11 @@ Partial Public Class Ribbon1
                 ' so it decides which message is shown when both are missing.
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 ElseIf gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -441,6 +460,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -451,9 +471,11 @@ Partial Public Class Ribbon1
                 ' Same requirement as ABCD: a character column and then a numeric column.
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 ElseIf gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -490,6 +512,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -500,9 +523,11 @@ Partial Public Class Ribbon1
                 ' Same requirement as ABCD: a character column and then a numeric column.
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 ElseIf gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     ' Set to 1 before the form is created and shown. Every path that opens this
