@@ -507,6 +507,17 @@ Public Class CurateTests
         Assert.Single(IO.Directory.GetFiles(IO.Path.GetDirectoryName(full), IO.Path.GetFileNameWithoutExtension(full) & "*.pdf"))
     End Sub
 
+    ''' <summary>PDF Format on a workbook never saved: Yes at the prompt asks to save it first, and Excel gets its alerts and
+    ''' screen updating back.</summary>
+    <Fact>
+    Public Sub Mnu_FileFormat_NeverSavedWorkbook_AsksToSaveAndGivesExcelBackItsScreen()
+        Dim a = Book()
+        a.Excel.Workbooks.Add()
+        PressYes(a, "Mnu_FileFormat", 1)
+        Assert.Equal({"Do you want to convert the workbook to Pdf Format?", "Save the workbook to proceed"}, a.Messages.ToArray())
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
     ''' <summary>Names, types and texts of a form's controls, for failure output.</summary>
     Private Shared Function Names(f As Control) As String
         Return String.Join(", ", f.Controls.Cast(Of Control)().Select(Function(c) c.Name & ":" & c.GetType().Name & "[" & c.Text & "]" & " " & Names(c)))
