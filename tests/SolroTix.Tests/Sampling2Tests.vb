@@ -201,6 +201,18 @@ Public Class Sampling2Tests
         Assert.Equal({"50|South|1|50", "100|North|2|200", "100|South|1|100"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>No at the prompt about the special characters in the sheet's name ends the job with Excel's alerts and
+    ''' screen updating back on.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_QuickSummarise_NoToRenamingTheSheet_TurnsAlertsBackOn()
+        Dim a = Settled(New AddIn({"Region", "Amount"}, {"North", 100}, {"South", 50}))
+        a.Sheet.Name = "A-B"
+        AddIn.WithMessageAnswer("No", Sub() a.Press("Mnu_Sampling_QuickSummarise"))
+        Assert.Empty(a.Messages)
+        Assert.Equal("A-B", CStr(a.Sheet.Name))
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
     ''' <summary>Classified sampling groups a character column with its row count and the sum of a number column.</summary>
     <Fact>
     Public Sub Mnu_Sampling_Classify_GroupsRegionWithCountAndSum()
