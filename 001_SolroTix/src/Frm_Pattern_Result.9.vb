@@ -73,14 +73,14 @@ Partial Public Class Frm_Pattern_Result
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " & _
                                                "Where (" + GlobalVariable1.gReFirstFld + " > " & Ary_Min & ") and (" & GlobalVariable1.gReSecFld & " > " & Ary_Min1 & ") " & _
-                                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
 
                         ElseIf GlobalVariable1.CelValue = "Lowerbound" Then
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " & _
                                                "Where (" + GlobalVariable1.gReFirstFld + " < " & Ary_Min & ") and (" & GlobalVariable1.gReSecFld & " < " & Ary_Min1 & ") " & _
-                                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
 
                         ElseIf GlobalVariable1.CelValue = "OutOfRange" Then
@@ -95,61 +95,61 @@ Partial Public Class Frm_Pattern_Result
                                                 "And (" & GlobalVariable1.gReFirstFld & " not between " & P_Re13 & " AND " & P_Re14 & ") " &
                                                 "and (" & GlobalVariable1.gReFirstFld & " not between " & P_Re15 & " AND " & P_Re16 & ") " &
                                                 "And (" & GlobalVariable1.gReFirstFld & " not between " & P_Re17 & " AND " & P_Re18 & ") " & _
-                                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf GlobalVariable1.CelValue = "C " & P_Re1 & " - " & P_Re2 & "" Then
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " &
                                               "where (" & GlobalVariable1.gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " & _
-                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf GlobalVariable1.CelValue = "C " & P_Re3 & " - " & P_Re4 & "" Then
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " &
                                               "where (" & GlobalVariable1.gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " & _
-                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf GlobalVariable1.CelValue = "C " & P_Re5 & " - " & P_Re6 & "" Then
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " &
                                               "where (" & GlobalVariable1.gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " & _
-                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf GlobalVariable1.CelValue = "C " & P_Re7 & " - " & P_Re8 & "" Then
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " &
                                               "where (" & GlobalVariable1.gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " & _
-                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf GlobalVariable1.CelValue = "C " & P_Re9 & " - " & P_Re10 & "" Then
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " &
                                               "where (" & GlobalVariable1.gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " & _
-                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf GlobalVariable1.CelValue = "C " & P_Re11 & " - " & P_Re12 & "" Then
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " &
                                               "where (" & GlobalVariable1.gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " & _
-                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf GlobalVariable1.CelValue = "C " & P_Re13 & " - " & P_Re14 & "" Then
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " &
                                               "where (" & GlobalVariable1.gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " & _
-                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf GlobalVariable1.CelValue = "C " & P_Re15 & " - " & P_Re16 & "" Then
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " &
                                               "where (" & GlobalVariable1.gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " & _
-                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf GlobalVariable1.CelValue = "C " & P_Re17 & " - " & P_Re18 & "" Then
 
                             QryStr = "Select " + FDSSTR + " from [" + GlobalVariable1.tabname + "] " &
                                               "where (" & GlobalVariable1.gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " & _
-                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                                               Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
 
@@ -160,47 +160,47 @@ Partial Public Class Frm_Pattern_Result
                             If GlobalVariable1.CelValue = "C 3.1" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.1' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.2" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.2' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.3" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.3' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.4" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.4' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.5" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.5' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.6" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.6' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.7" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.7' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.8" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.8' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.9" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.9' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             End If
 
@@ -209,47 +209,47 @@ Partial Public Class Frm_Pattern_Result
                             If GlobalVariable1.CelValue = "C 3.1" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.1' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.2" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.2' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.3" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.3' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.4" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.4' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.5" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.5' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.6" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.6' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.7" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.7' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.8" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.8' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.9" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.9' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             End If
 
@@ -262,47 +262,47 @@ Partial Public Class Frm_Pattern_Result
                             If GlobalVariable1.CelValue = "C 3.1" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.1' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "  " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.2" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.2' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.3" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.3' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.4" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.4' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "  " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.5" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.5' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.6" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.6' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & " " &
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.7" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.7' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & " " & _
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.8" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.8' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & " " & _
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.9" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.9' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & " " & _
-                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
+                                Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Order By " & GlobalVariable1.gReFirstFld & ""
 
                             End If
 
@@ -311,47 +311,47 @@ Partial Public Class Frm_Pattern_Result
                             If GlobalVariable1.CelValue = "C 3.1" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.1' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.2" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.2' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.3" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.3' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.4" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.4' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.5" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.5' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.6" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.6' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.7" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.7' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.8" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.8' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.9" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.9' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             End If
 

@@ -33,20 +33,20 @@ Partial Public Class Frm_PercAnalysisResultData
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If GlobalVariable1.gReMinVal1 = Nothing Then
                     If GlobalVariable1.CelValue.ToString = Nothing Then
-                        QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "] is Null  " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "] is Null  " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
                         If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) Then
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & Convert.ToString(GlobalVariable1.CelValue, CultureInfo.InvariantCulture) & " " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & Convert.ToString(GlobalVariable1.CelValue, CultureInfo.InvariantCulture) & " " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
 
 
                         ElseIf GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld) Then
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy') " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy') " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
 
 
                         Else
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "' " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "' " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
 
 
                         End If
@@ -56,39 +56,39 @@ Partial Public Class Frm_PercAnalysisResultData
                     If GlobalVariable1.CelValue.ToString = Nothing Then
 
 
-                        QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReMinVal1 + "] is Null and " & If(GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld), "[" & GlobalVariable1.gReFirstFld & "]=" & SqlNumberText(GlobalVariable1.CelValue1), If(GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld), "format([" & GlobalVariable1.gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy')", "[" & GlobalVariable1.gReFirstFld & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "'")) & " " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReMinVal1 + "] is Null and " & If(GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld), "[" & GlobalVariable1.gReFirstFld & "]=" & SqlNumberText(GlobalVariable1.CelValue1), If(GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld), "format([" & GlobalVariable1.gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy')", "[" & GlobalVariable1.gReFirstFld & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "'")) & " " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
 
                         If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReMinVal1) Then
 
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue1) & " and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue1) & " and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReMinVal1) Then
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy') and format([" & GlobalVariable1.gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy')" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy') and format([" & GlobalVariable1.gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy')" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
 
                         ElseIf GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReMinVal1) Then
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy') and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy') and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
 
                         ElseIf GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReMinVal1) Then
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue1) & " and format([" & GlobalVariable1.gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy') " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue1) & " and format([" & GlobalVariable1.gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy') " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
 
                         ElseIf GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFStr.Contains(GlobalVariable1.gReMinVal1) Then
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue1) & " and [" & GlobalVariable1.gReMinVal1 & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "' " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue1) & " and [" & GlobalVariable1.gReMinVal1 & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "' " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf GlobalVariable1.gCFStr.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReMinVal1) Then
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFStr.Contains(GlobalVariable1.gReMinVal1) Then
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy') and [" & GlobalVariable1.gReMinVal1 & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "'" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy') and [" & GlobalVariable1.gReMinVal1 & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "'" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf GlobalVariable1.gCFStr.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReMinVal1) Then
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and format([" & GlobalVariable1.gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy') " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and format([" & GlobalVariable1.gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy') " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         Else
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and [" & GlobalVariable1.gReMinVal1 & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "' " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and [" & GlobalVariable1.gReMinVal1 & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "' " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         End If
 
                     End If
