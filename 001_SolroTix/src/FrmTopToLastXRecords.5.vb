@@ -39,18 +39,18 @@ Partial Public Class FrmTopToLastXRecords
                 End If
                 oledbconexcel.Open()
                 Try
-                ' To End**************
-                query = "select distinct " & bString3 & " from " & "[" & GlobalVariable1.tabname & "] " & gReActualcond & "  order by " & bString3 & " Asc"
-                Dim oledbcmdexcel As New OleDbCommand(CStr(query), oledbconexcel)
-                oledbcmdexcel.CommandType = CommandType.Text
-                Dim srdrexcel As OleDbDataReader
-                srdrexcel = oledbcmdexcel.ExecuteReader
-                While srdrexcel.Read
-                    ' A Null reads back as "" through ToString, which sends it to the IsNull
-                    ' branches below.
-                    myarray1.Add(srdrexcel.Item(0).ToString)
-                End While
-                ' The reader has already been read to the end, so closing here loses nothing.
+                    ' To End**************
+                    query = "select distinct " & bString3 & " from " & "[" & GlobalVariable1.tabname & "] " & gReActualcond & "  order by " & bString3 & " Asc"
+                    Dim oledbcmdexcel As New OleDbCommand(CStr(query), oledbconexcel)
+                    oledbcmdexcel.CommandType = CommandType.Text
+                    Dim srdrexcel As OleDbDataReader
+                    srdrexcel = oledbcmdexcel.ExecuteReader
+                    While srdrexcel.Read
+                        ' A Null reads back as "" through ToString, which sends it to the IsNull
+                        ' branches below.
+                        myarray1.Add(srdrexcel.Item(0).ToString)
+                    End While
+                    ' The reader has already been read to the end, so closing here loses nothing.
                 Finally
                     oledbconexcel.Close()
                 End Try

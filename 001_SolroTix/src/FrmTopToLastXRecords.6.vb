@@ -20,27 +20,27 @@ Partial Public Class FrmTopToLastXRecords
 
             connection.Open()
             Try
-            toplastqry = toplastqry.TrimEnd(" "c)
-            ' The trimmed query must end with exactly ten characters to drop. A shorter string
-            ' throws, and the Catch passes the error to the caller.
-            toplastqry = toplastqry.Substring(0, toplastqry.Length - 10)
+                toplastqry = toplastqry.TrimEnd(" "c)
+                ' The trimmed query must end with exactly ten characters to drop. A shorter string
+                ' throws, and the Catch passes the error to the caller.
+                toplastqry = toplastqry.Substring(0, toplastqry.Length - 10)
 
-            ' The cut query becomes a derived table aliased Tem. gReActualcond sits between that
-            ' alias and GROUP BY, so it must be empty or a full WHERE clause. With gReSecFld "A"
-            ' and gReGroupBy "B": Select A from(...) Tem group by B ,A.
-            res = "Select " & gReSecFld & " from(" & toplastqry & ") Tem " & gReActualcond & " group by " & gReGroupBy & " ," & gReSecFld & ""
-            Dim command As New OleDbDataAdapter(res, connection)
-            ds1 = New DataSet()
-            command.Fill(ds1, "MyTable")
-            ' The first call keeps the table itself. Later calls merge their rows into it, so
-            ' results pile up until TopLastDataAdapter is set back to Nothing.
-            If IsNothing(TopLastDataAdapter) = True Then
-                TopLastDataAdapter = ds1.Tables(0)
-            Else
-                TopLastDataAdapter.Merge(ds1.Tables(0))
-            End If
+                ' The cut query becomes a derived table aliased Tem. gReActualcond sits between that
+                ' alias and GROUP BY, so it must be empty or a full WHERE clause. With gReSecFld "A"
+                ' and gReGroupBy "B": Select A from(...) Tem group by B ,A.
+                res = "Select " & gReSecFld & " from(" & toplastqry & ") Tem " & gReActualcond & " group by " & gReGroupBy & " ," & gReSecFld & ""
+                Dim command As New OleDbDataAdapter(res, connection)
+                ds1 = New DataSet()
+                command.Fill(ds1, "MyTable")
+                ' The first call keeps the table itself. Later calls merge their rows into it, so
+                ' results pile up until TopLastDataAdapter is set back to Nothing.
+                If IsNothing(TopLastDataAdapter) = True Then
+                    TopLastDataAdapter = ds1.Tables(0)
+                Else
+                    TopLastDataAdapter.Merge(ds1.Tables(0))
+                End If
 
-            toplastqry = Nothing
+                toplastqry = Nothing
             Finally
                 connection.Close()
             End Try

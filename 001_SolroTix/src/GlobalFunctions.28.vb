@@ -135,7 +135,7 @@ Partial Public Class GlobalFunctions
                     Exit Sub
                 Else
                     Using TopToLastXRecord As New FrmTopToLastXRecords
-                    TopToLastXRecord.ShowDialog()
+                        TopToLastXRecord.ShowDialog()
                     End Using
                 End If
             End If

@@ -87,8 +87,8 @@ Partial Public Class Ribbon1
                     Exit Sub
                 Else
                     Using fFindallValues As New Frm_FindAllValues()
-                    ' ShowDialog is modal, so the lines below run only after the form closes.
-                    fFindallValues.ShowDialog()
+                        ' ShowDialog is modal, so the lines below run only after the form closes.
+                        fFindallValues.ShowDialog()
                     End Using
                 End If
             End If
@@ -136,7 +136,7 @@ Partial Public Class Ribbon1
                         Exit Sub
                     Else
                         Using fArrange As New Frm_Arrange()
-                        fArrange.ShowDialog()
+                            fArrange.ShowDialog()
                         End Using
                     End If
                 End If
@@ -185,7 +185,7 @@ Partial Public Class Ribbon1
                         Exit Sub
                     Else
                         Using fNear As New Frm_Fuzzy_Near()
-                        fNear.ShowDialog()
+                            fNear.ShowDialog()
                         End Using
                     End If
                 End If
@@ -230,7 +230,7 @@ Partial Public Class Ribbon1
                         Exit Sub
                     Else
                         Using fNormalize As New Frm_Normalize()
-                        fNormalize.ShowDialog()
+                            fNormalize.ShowDialog()
                         End Using
                     End If
                 End If
@@ -273,7 +273,7 @@ Partial Public Class Ribbon1
                         Exit Sub
                     Else
                         Using fSimilar As New Frm_Similar()
-                        fSimilar.ShowDialog()
+                            fSimilar.ShowDialog()
                         End Using
                     End If
                 End If
@@ -320,7 +320,7 @@ Partial Public Class Ribbon1
                     Exit Sub
                 Else
                     Using mSmartSearchByRows As New Frm_ByRows()
-                    mSmartSearchByRows.ShowDialog()
+                        mSmartSearchByRows.ShowDialog()
                     End Using
                 End If
             End If
@@ -360,7 +360,7 @@ Partial Public Class Ribbon1
                 CheckVal = Constants.vbFalse
                 ' This dialog opens without a field-count check, whenever CheckVal is not 1.
                 Using mSmartSearchByMultipleValues As New Frm_ByMultipleValue()
-                mSmartSearchByMultipleValues.ShowDialog()
+                    mSmartSearchByMultipleValues.ShowDialog()
                 End Using
 
             End If
@@ -400,7 +400,7 @@ Partial Public Class Ribbon1
                         Exit Sub
                     Else
                         Using fSoundEx As New Frm_SoundEx()
-                        fSoundEx.ShowDialog()
+                            fSoundEx.ShowDialog()
                         End Using
                     End If
                 End If
@@ -442,7 +442,7 @@ Partial Public Class Ribbon1
                     Exit Sub
                 Else
                     Using fFixDates As New Frm_FixDates()
-                    fFixDates.ShowDialog()
+                        fFixDates.ShowDialog()
                     End Using
                 End If
             End If
@@ -482,7 +482,7 @@ Partial Public Class Ribbon1
                 CheckVal = Constants.vbFalse
                 EndProgressBar()
                 Using mReversePolarity As New Frm_ReversePolarity()
-                mReversePolarity.ShowDialog()
+                    mReversePolarity.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Reverse Polarity")

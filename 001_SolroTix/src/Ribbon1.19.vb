@@ -177,7 +177,7 @@ Partial Public Class Ribbon1
                 GlobalVariable1.CheckVal = 0
                 GlobalVariable1.EndProgressBar()
                 Using objFrmFormatDate As New Frm_FormatDate
-                objFrmFormatDate.ShowDialog()
+                    objFrmFormatDate.ShowDialog()
                 End Using
             End If
         Catch ex As Exception
@@ -247,7 +247,7 @@ Partial Public Class Ribbon1
                     GlobalVariable1.CheckVal = 0
                     GlobalVariable1.EndProgressBar()
                     Using ObjFrmDsR As New FrmDuplicatesInSameRow
-                    ObjFrmDsR.ShowDialog()
+                        ObjFrmDsR.ShowDialog()
                     End Using
 
                 End If
@@ -356,7 +356,7 @@ Partial Public Class Ribbon1
                         Exit Sub
                     Else
                         Using ObjFrmPANValidation As New Frm_PANValidation
-                        ObjFrmPANValidation.ShowDialog()
+                            ObjFrmPANValidation.ShowDialog()
                         End Using
                     End If
 
@@ -406,7 +406,7 @@ Partial Public Class Ribbon1
                         Exit Sub
                     Else
                         Using objFrmValidateGSTIN As New Frm_ValidateGSTIN
-                        objFrmValidateGSTIN.ShowDialog()
+                            objFrmValidateGSTIN.ShowDialog()
                         End Using
                     End If
 

@@ -59,7 +59,7 @@ Partial Public Class Ribbon1
                 'Function for ending the progress bar
                 EndProgressBar()
                 Using LuhnAlgorithmForm As New Frm_LuhnAlgorithm
-                LuhnAlgorithmForm.ShowDialog()
+                    LuhnAlgorithmForm.ShowDialog()
                 End Using
             End If
             'To update the list of most used used function by the user'
@@ -133,7 +133,7 @@ Partial Public Class Ribbon1
                     Exit Sub
                 End If
                 Using HideUnhideSheetsForm As New Frm_HideUnhideSheets
-                HideUnhideSheetsForm.ShowDialog()
+                    HideUnhideSheetsForm.ShowDialog()
                 End Using
 
                 'To update the list of most used used function by the user'

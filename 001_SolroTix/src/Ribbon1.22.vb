@@ -37,7 +37,7 @@ Partial Public Class Ribbon1
             ' ShowDialog blocks until the form closes, so the usage below is recorded only after
             ' the user is done.
             Using frmDomain As New Frm_ValidateDomain()
-            frmDomain.ShowDialog()
+                frmDomain.ShowDialog()
             End Using
             Call eCAAT_UpdateMostUsedFunctions("Validate Domain")
         Catch ex As Exception
@@ -78,7 +78,7 @@ Partial Public Class Ribbon1
                 End If
             End If
             Using frmEmailIds As New Frm_ValidateEmailIds()
-            frmEmailIds.ShowDialog()
+                frmEmailIds.ShowDialog()
             End Using
             Call eCAAT_UpdateMostUsedFunctions("Validate Email Ids")
         Catch ex As Exception
@@ -111,7 +111,7 @@ Partial Public Class Ribbon1
 
 
             Using frmInsert As New Frm_InsertMultipleSheets()
-            frmInsert.ShowDialog()
+                frmInsert.ShowDialog()
             End Using
             Call eCAAT_UpdateMostUsedFunctions("Insert Multiple Copies")
         Catch ex As Exception
@@ -144,7 +144,7 @@ Partial Public Class Ribbon1
                 If (gCFAllFields.Count = 0) Then MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Call ExcelDisplayAndScreenupdationTrueStatus() : Exit Sub
             End If
             Using frmExtract As New Frm_ExtractEmailID()
-            frmExtract.ShowDialog()
+                frmExtract.ShowDialog()
             End Using
             Call eCAAT_UpdateMostUsedFunctions("Extract Email ID")
         Catch ex As Exception
@@ -210,7 +210,7 @@ Partial Public Class Ribbon1
                 DemoLic_ValidationMsg()
                 Try
                     Using frmCompare As New Frm_CompareSheets_Changes()
-                    frmCompare.ShowDialog()
+                        frmCompare.ShowDialog()
                     End Using
                 Catch ex As Exception
                 End Try

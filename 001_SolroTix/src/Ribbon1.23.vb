@@ -56,10 +56,10 @@ Partial Public Class Ribbon1
                     ' it, so a throw inside the form cannot leave it True.
                     Sampling_Status = True
                     Using FrmSummarize As FrmSummarize = New FrmSummarize
-                    FrmSummarize.Text = "Summarized"
-                    ' ShowDialog blocks until the form closes, so usage is recorded only after the
-                    ' tool is dismissed.
-                    FrmSummarize.ShowDialog()
+                        FrmSummarize.Text = "Summarized"
+                        ' ShowDialog blocks until the form closes, so usage is recorded only after the
+                        ' tool is dismissed.
+                        FrmSummarize.ShowDialog()
                     End Using
                 End If
             End If
@@ -172,8 +172,8 @@ Partial Public Class Ribbon1
                 Else
                     Sampling_Status = True
                     Using FrmAging As FrmAging = New FrmAging
-                    FrmAging.Text = "Aging (Periodicity)"
-                    FrmAging.ShowDialog()
+                        FrmAging.Text = "Aging (Periodicity)"
+                        FrmAging.ShowDialog()
                     End Using
                 End If
             End If
@@ -226,8 +226,8 @@ Partial Public Class Ribbon1
                 Else
                     Sampling_Status = True
                     Using FrmMIS_Sampling As FrmMIS_Sampling = New FrmMIS_Sampling
-                    ' This form's title is left as set by the form itself.
-                    FrmMIS_Sampling.ShowDialog()
+                        ' This form's title is left as set by the form itself.
+                        FrmMIS_Sampling.ShowDialog()
                     End Using
                 End If
             End If
@@ -276,8 +276,8 @@ Partial Public Class Ribbon1
                 Else
                     Sampling_Status = True
                     Using FrmAnalysisOutLiers As FrmAnalysisOutLiers = New FrmAnalysisOutLiers
-                    FrmAnalysisOutLiers.Text = "Outliers"
-                    FrmAnalysisOutLiers.ShowDialog()
+                        FrmAnalysisOutLiers.Text = "Outliers"
+                        FrmAnalysisOutLiers.ShowDialog()
                     End Using
                 End If
             End If

@@ -148,17 +148,17 @@ End_Tag:
         Dim objApp As Microsoft.Office.Interop.Excel.Application = CreateObject("Excel.Application")
         Dim Workbook As Microsoft.Office.Interop.Excel.Workbook
         Try
-        objApp.Visible = False
-        Workbook = objApp.Workbooks.Open(Path)
-        objApp.Run(MacroName) 'Runs the macro specified 
-        Workbook.Close()
-        Workbook = Nothing
+            objApp.Visible = False
+            Workbook = objApp.Workbooks.Open(Path)
+            objApp.Run(MacroName) 'Runs the macro specified 
+            Workbook.Close()
+            Workbook = Nothing
         Finally
-        If Workbook IsNot Nothing Then Workbook.Close(False)
-        ' The workbook is closed before Quit, and both references are cleared so the hidden
-        ' instance can shut down.
-        objApp.Quit()
-        objApp = Nothing
+            If Workbook IsNot Nothing Then Workbook.Close(False)
+            ' The workbook is closed before Quit, and both references are cleared so the hidden
+            ' instance can shut down.
+            objApp.Quit()
+            objApp = Nothing
         End Try
         MsgBox("Macro has ran", MsgBoxStyle.Information)
     End Sub

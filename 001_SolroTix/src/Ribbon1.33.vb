@@ -63,7 +63,7 @@ Partial Public Class Ribbon1
                         ' limit, the rename throws and cleaning goes on with the copy; a failed copy
                         ' stops the run without cleaning.
                         Try
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "Ext_" + strSheetName
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "Ext_" + strSheetName
                         Catch
                         End Try
                     Catch ex As Exception

@@ -15,7 +15,7 @@ Partial Public Class Ribbon1
             If Not String.IsNullOrWhiteSpace(apiResponse) Then
                 Dim apiResults As ApiResponse = Nothing
                 Try
-                apiResults = JsonConvert.DeserializeObject(Of ApiResponse)(apiResponse)
+                    apiResults = JsonConvert.DeserializeObject(Of ApiResponse)(apiResponse)
                 Catch ex As JsonException
                 End Try
                 If apiResults Is Nothing Then

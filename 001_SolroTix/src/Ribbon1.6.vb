@@ -52,7 +52,7 @@ Partial Public Class Ribbon1
                     Exit Sub
                 End If
                 Using Frm As New FrmMIS_Sampling
-                Frm.ShowDialog()
+                    Frm.ShowDialog()
                 End Using
             End If
             ' This runs after the dialog closes, however it was closed, and also after the
@@ -105,7 +105,7 @@ Partial Public Class Ribbon1
                     Exit Sub
                 End If
                 Using Frm As New Frm_MIS_3D
-                Frm.ShowDialog()
+                    Frm.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("MIS-3D")
@@ -150,7 +150,7 @@ Partial Public Class Ribbon1
                 End If
                 Using frm As New FrmSummarize
 
-                frm.ShowDialog()
+                    frm.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Summarize - Quick")
@@ -191,7 +191,7 @@ Partial Public Class Ribbon1
                     Exit Sub
                 End If
                 Using frm As New FrmASKeyField
-                frm.ShowDialog()
+                    frm.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Summarize - KeyField")
@@ -233,7 +233,7 @@ Partial Public Class Ribbon1
                 End If
                 Using frm As New FrmAnalysisCount
 
-                frm.ShowDialog()
+                    frm.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Count")
@@ -275,7 +275,7 @@ Partial Public Class Ribbon1
                 End If
                 Using frm As New FrmAnalysisTotal
 
-                frm.ShowDialog()
+                    frm.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Sum")
@@ -318,7 +318,7 @@ Partial Public Class Ribbon1
                 End If
                 Using frm As New FrmAnalysisCumulativeTotal
 
-                frm.ShowDialog()
+                    frm.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Cum./Sub Total")
@@ -371,7 +371,7 @@ Partial Public Class Ribbon1
 
             EndProgressBar()
             Using Frm As New Frm_AnalysisStatistics_Validate_New
-            Frm.ShowDialog()
+                Frm.ShowDialog()
             End Using
             ' As in the other buttons, usage is not recorded after a caught exception. The early
             ' exits above also skip it.
@@ -416,7 +416,7 @@ Partial Public Class Ribbon1
                 End If
                 Using frm As New FrmBenfordsLaw
 
-                frm.ShowDialog()
+                    frm.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Benford's Law")
@@ -457,7 +457,7 @@ Partial Public Class Ribbon1
                     Exit Sub
                 End If
                 Using Frm As New Frm_TimeSeriesNew
-                Frm.ShowDialog()
+                    Frm.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Time Series")
@@ -498,7 +498,7 @@ Partial Public Class Ribbon1
                     Exit Sub
                 End If
                 Using Frm As New Frm_TrendAnalysis_New
-                Frm.ShowDialog()
+                    Frm.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Trend Analysis")
@@ -547,7 +547,7 @@ Partial Public Class Ribbon1
                     Exit Sub
                 End If
                 Using Frm As New frmCorrelation
-                Frm.ShowDialog()
+                    Frm.ShowDialog()
                 End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Correlation")

@@ -53,7 +53,7 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
             Using frm As New Frm_Data_PatternAnalysis1
-            frm.ShowDialog()
+                frm.ShowDialog()
             End Using
             eCAAT_UpdateMostUsedFunctions("Quadrants")
         Catch ex As Exception
@@ -103,7 +103,7 @@ Partial Public Class Ribbon1
             End If
             EndProgressBar()
             Using frm As New FrmTopToLastXRecords
-            frm.ShowDialog()
+                frm.ShowDialog()
             End Using
             eCAAT_UpdateMostUsedFunctions("Top / Last X")
 
@@ -199,7 +199,7 @@ Partial Public Class Ribbon1
             End If
 
             Using frm As New FrmOutofValues
-            frm.ShowDialog()
+                frm.ShowDialog()
             End Using
             eCAAT_UpdateMostUsedFunctions("Outliers - By Bounds")
         Catch ex As Exception
@@ -244,7 +244,7 @@ Partial Public Class Ribbon1
 
             Using frm As New Frm_Mask
 
-            frm.ShowDialog()
+                frm.ShowDialog()
             End Using
             eCAAT_UpdateMostUsedFunctions("Outliers - By Mask")
         Catch ex As Exception
@@ -289,7 +289,7 @@ Partial Public Class Ribbon1
             End If
 
             Using frm As New FrmSequence
-            frm.ShowDialog()
+                frm.ShowDialog()
             End Using
             eCAAT_UpdateMostUsedFunctions("Numeric Sequence")
         Catch ex As Exception
@@ -333,7 +333,7 @@ Partial Public Class Ribbon1
             End If
 
             Using frm As New FrmDateDifference
-            frm.ShowDialog()
+                frm.ShowDialog()
             End Using
             eCAAT_UpdateMostUsedFunctions("Date Sequence")
         Catch ex As Exception
@@ -379,7 +379,7 @@ Partial Public Class Ribbon1
 
             Using frm As New FrmGAPSNumeric
 
-            frm.ShowDialog()
+                frm.ShowDialog()
             End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Numeric")
         Catch ex As Exception
@@ -423,7 +423,7 @@ Partial Public Class Ribbon1
 
             Using frm As New FrmGAPSCharacter
 
-            frm.ShowDialog()
+                frm.ShowDialog()
             End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Character")
         Catch ex As Exception
@@ -465,7 +465,7 @@ Partial Public Class Ribbon1
 
             Using frm As New FrmGAPSDate
 
-            frm.ShowDialog()
+                frm.ShowDialog()
             End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Date")
         Catch ex As Exception

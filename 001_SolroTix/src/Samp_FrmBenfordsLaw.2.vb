@@ -77,36 +77,36 @@ Partial Public Class Samp_FrmBenfordsLaw
                 BenfordFirstQuery = BFL1stDigit
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Using Rfrm As New FrmNavigate
-                STartProgressBar()
-                With Rfrm
-                    If FrmResultsEarlyBinding() Then
-                        If cDs.Tables(0).Rows.Count = 0 Then
+                    STartProgressBar()
+                    With Rfrm
+                        If FrmResultsEarlyBinding() Then
+                            If cDs.Tables(0).Rows.Count = 0 Then
+                                EndProgressBar()
+                                MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Return 0
+                            End If
+                        Else
+                            MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             EndProgressBar()
-                            MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Return 0
                         End If
-                    Else
-                        MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         EndProgressBar()
-                        Return 0
-                    End If
-                    EndProgressBar()
-                    ' Globals are cleared before the summary fields below are filled in, so those
-                    ' values survive.
-                    EmptyGlobalVariables()
-                    'populate resultsfrm summary variables
-                    gReFirstFld = fieldToBLaw
-                    gReSecFld = "First Digit"
-                    GFName = "Benfords Law"
-                    ' This logs the number of digit rows returned, which is at most 9, not the
-                    ' number of records tested.
-                    AddToAuditLog(cDs.Tables(0).Rows.Count())
-                    ExtensionMethods.ExtensionMethods.DoubleBuffered(Rfrm.DataGridView1, True)
-                    .ShowDialog()
-                    ' A form shown with ShowDialog is not disposed on close, so it is released
-                    ' here.
-                    .Dispose()
-                End With
+                        ' Globals are cleared before the summary fields below are filled in, so those
+                        ' values survive.
+                        EmptyGlobalVariables()
+                        'populate resultsfrm summary variables
+                        gReFirstFld = fieldToBLaw
+                        gReSecFld = "First Digit"
+                        GFName = "Benfords Law"
+                        ' This logs the number of digit rows returned, which is at most 9, not the
+                        ' number of records tested.
+                        AddToAuditLog(cDs.Tables(0).Rows.Count())
+                        ExtensionMethods.ExtensionMethods.DoubleBuffered(Rfrm.DataGridView1, True)
+                        .ShowDialog()
+                        ' A form shown with ShowDialog is not disposed on close, so it is released
+                        ' here.
+                        .Dispose()
+                    End With
                 End Using
             End If
             Me.Close()

@@ -461,17 +461,17 @@ Public Class Sampling_TopLastRecords
                 oConn.Open()
                 Try
 
-                ' gReActualcond is either Nothing or begins with " WHERE ", so it can be appended
-                ' directly after the table name.
-                SelCols = "select distinct " & dbcol & " from [" & tabname & "] " & gReActualcond & "  order by " & dbcol & " Asc"
+                    ' gReActualcond is either Nothing or begins with " WHERE ", so it can be appended
+                    ' directly after the table name.
+                    SelCols = "select distinct " & dbcol & " from [" & tabname & "] " & gReActualcond & "  order by " & dbcol & " Asc"
 
-                oCmd = New OleDb.OleDbCommand(SelCols, oConn)
-                oCmd.CommandType = CommandType.Text
-                oDR = oCmd.ExecuteReader()
+                    oCmd = New OleDb.OleDbCommand(SelCols, oConn)
+                    oCmd.CommandType = CommandType.Text
+                    oDR = oCmd.ExecuteReader()
 
-                While oDR.Read()
-                    GroupFldVal.Add(oDR(0).ToString)
-                End While
+                    While oDR.Read()
+                        GroupFldVal.Add(oDR(0).ToString)
+                    End While
                 Finally
                     oConn.Close()
                 End Try
@@ -687,29 +687,29 @@ Public Class Sampling_TopLastRecords
             conw.Open()
             Try
 
-            toplastqry = toplastqry.TrimEnd(" ")
-            ' TrimEnd drops the trailing space and Substring removes the last 10 characters, which
-            ' is " Union All". For example, "...order by X Asc Union All " becomes "...order by X
-            ' Asc". Each piece built in TopLastXRecords_GroupBy must end in exactly that suffix.
-            toplastqry = toplastqry.Substring(0, toplastqry.Length - 10)
-            ' For example, with gReSecFld "A,B" and gReGroupBy "G", this becomes "Select A,B
-            ' from(<union>) Tem <condition> group by G ,A,B". gReActualcond is applied both here
-            ' and in the distinct query at 1122.
-            res = "Select " & gReSecFld & " from(" & toplastqry & ") Tem " & gReActualcond & " group by " & gReGroupBy & " ," & gReSecFld
+                toplastqry = toplastqry.TrimEnd(" ")
+                ' TrimEnd drops the trailing space and Substring removes the last 10 characters, which
+                ' is " Union All". For example, "...order by X Asc Union All " becomes "...order by X
+                ' Asc". Each piece built in TopLastXRecords_GroupBy must end in exactly that suffix.
+                toplastqry = toplastqry.Substring(0, toplastqry.Length - 10)
+                ' For example, with gReSecFld "A,B" and gReGroupBy "G", this becomes "Select A,B
+                ' from(<union>) Tem <condition> group by G ,A,B". gReActualcond is applied both here
+                ' and in the distinct query at 1122.
+                res = "Select " & gReSecFld & " from(" & toplastqry & ") Tem " & gReActualcond & " group by " & gReGroupBy & " ," & gReSecFld
 
-            Dim da As New OleDb.OleDbDataAdapter(res, conw)
-            ds1 = New DataSet
-            da.Fill(ds1, "MyTable")
+                Dim da As New OleDb.OleDbDataAdapter(res, conw)
+                ds1 = New DataSet
+                da.Fill(ds1, "MyTable")
 
-            ' TopLastDataAdapter starts as an empty DataTable, so this test is false on the first
-            ' call and the first result is merged into it. Rows accumulate across calls.
-            If IsNothing(TopLastDataAdapter) Then
-                TopLastDataAdapter = ds1.Tables(0)
-            Else
-                TopLastDataAdapter.Merge(ds1.Tables(0))
-            End If
+                ' TopLastDataAdapter starts as an empty DataTable, so this test is false on the first
+                ' call and the first result is merged into it. Rows accumulate across calls.
+                If IsNothing(TopLastDataAdapter) Then
+                    TopLastDataAdapter = ds1.Tables(0)
+                Else
+                    TopLastDataAdapter.Merge(ds1.Tables(0))
+                End If
 
-            toplastqry = Nothing
+                toplastqry = Nothing
             Finally
                 conw.Close()
             End Try
@@ -738,17 +738,17 @@ Public Class Sampling_TopLastRecords
             End If
             cn.Open()
             Try
-            Dim oCmd3 As OleDb.OleDbCommand
-            Dim oDR3 As OleDb.OleDbDataReader
+                Dim oCmd3 As OleDb.OleDbCommand
+                Dim oDR3 As OleDb.OleDbDataReader
 
-            oCmd3 = New OleDb.OleDbCommand(mstr, cn)
-            oCmd3.CommandType = CommandType.Text
-            oDR3 = oCmd3.ExecuteReader()
+                oCmd3 = New OleDb.OleDbCommand(mstr, cn)
+                oCmd3.CommandType = CommandType.Text
+                oDR3 = oCmd3.ExecuteReader()
 
-            While oDR3.Read()
-                Chlb_GrpBy_Flds.Items.Add(oDR3(0).ToString)
-            End While
-            oDR3.Close()
+                While oDR3.Read()
+                    Chlb_GrpBy_Flds.Items.Add(oDR3(0).ToString)
+                End While
+                oDR3.Close()
             Finally
                 cn.Close()
             End Try

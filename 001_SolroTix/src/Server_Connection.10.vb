@@ -78,16 +78,16 @@ Partial Public Class Server_Connection
         Dim AllRowsCount As Long
 
         Try
-        MySql = "select COUNT(*) FROM [" & Svr_gReTblNo & "] " & gReActualcond & ""
+            MySql = "select COUNT(*) FROM [" & Svr_gReTblNo & "] " & gReActualcond & ""
 
-        Mycomm = New System.Data.SqlClient.SqlCommand(MySql, cnrcn1)
-        MyRead = Mycomm.ExecuteReader()
-        MyRead.Read()
-        AllRowsCount = MyRead(0)
-        MyRead.Close()
+            Mycomm = New System.Data.SqlClient.SqlCommand(MySql, cnrcn1)
+            MyRead = Mycomm.ExecuteReader()
+            MyRead.Read()
+            AllRowsCount = MyRead(0)
+            MyRead.Close()
 
         Finally
-        cnrcn1.Close()
+            cnrcn1.Close()
         End Try
         '------------------------------------------------
         Dim SecFld, ThdFld As String

@@ -40,28 +40,28 @@ Partial Public Class Server_Connection
         cnSales.ConnectionString = strConnection
         cnSales.Open()
         Try
-        strQry = "SELECT COUNT(isnull([" & gReFirstFld & "],1)) FROM [" & Svr_gReTblNo & "] " & gReActualcond
-        Dim cmSales As New SqlClient.SqlCommand(strQry, cnSales)
-        Dim currentRow As SqlClient.SqlDataReader
-        currentRow = cmSales.ExecuteReader()
-        Do While currentRow.Read()
-            lCount = currentRow.Item(0)
-        Loop
-        currentRow.Close()
-        cmSales.Cancel()
-        Try
-            SumQuery = "SELECT cast(SUM([" & gReSecFld & "]) as bigint) FROM [" & Svr_gReTblNo & "] " & gReActualcond
-            Dim cmSales1 As New SqlClient.SqlCommand(SumQuery, cnSales)
-            currentRow = cmSales1.ExecuteReader()
+            strQry = "SELECT COUNT(isnull([" & gReFirstFld & "],1)) FROM [" & Svr_gReTblNo & "] " & gReActualcond
+            Dim cmSales As New SqlClient.SqlCommand(strQry, cnSales)
+            Dim currentRow As SqlClient.SqlDataReader
+            currentRow = cmSales.ExecuteReader()
             Do While currentRow.Read()
-                dSum = currentRow.Item(0)
+                lCount = currentRow.Item(0)
             Loop
-
             currentRow.Close()
-            cmSales1.Cancel()
-            cnSales.Close()
-        Catch ex As Exception
-        End Try
+            cmSales.Cancel()
+            Try
+                SumQuery = "SELECT cast(SUM([" & gReSecFld & "]) as bigint) FROM [" & Svr_gReTblNo & "] " & gReActualcond
+                Dim cmSales1 As New SqlClient.SqlCommand(SumQuery, cnSales)
+                currentRow = cmSales1.ExecuteReader()
+                Do While currentRow.Read()
+                    dSum = currentRow.Item(0)
+                Loop
+
+                currentRow.Close()
+                cmSales1.Cancel()
+                cnSales.Close()
+            Catch ex As Exception
+            End Try
         Finally
             cnSales.Close()
         End Try

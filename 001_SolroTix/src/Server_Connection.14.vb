@@ -33,14 +33,14 @@ Partial Public Class Server_Connection
         SvcounttotalQry = "SELECT COUNT(isnull([" & GlobalVariable1.gReFirstFld & "],1)) FROM [" & Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond
 
         Try
-        SvcounttotalCommand = New SqlCommand(SvcounttotalQry, svcon)
-        SvcounttotalReader = SvcounttotalCommand.ExecuteReader
+            SvcounttotalCommand = New SqlCommand(SvcounttotalQry, svcon)
+            SvcounttotalReader = SvcounttotalCommand.ExecuteReader
 
-        While SvcounttotalReader.Read()
-            R = SvcounttotalReader(0)
-        End While
-        SvcounttotalReader.Close()
-        SvcounttotalCommand.Cancel()
+            While SvcounttotalReader.Read()
+                R = SvcounttotalReader(0)
+            End While
+            SvcounttotalReader.Close()
+            SvcounttotalCommand.Cancel()
         Catch
             svcon.Close()
             Throw

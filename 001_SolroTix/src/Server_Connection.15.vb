@@ -144,56 +144,56 @@ Partial Public Class Server_Connection
 
                 Sconn.Open()
                 Try
-                For i As Integer = 0 To Itemarray2.Count - 1
+                    For i As Integer = 0 To Itemarray2.Count - 1
 
-                    Dim Rd_1 As IDataReader = ExecuteReader("IF  EXISTS (SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[dbo].[MyNewTable]') AND type in (N'U')) DROP TABLE [dbo].[MyNewTable] ", CommandType.Text, Nothing)
+                        Dim Rd_1 As IDataReader = ExecuteReader("IF  EXISTS (SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[dbo].[MyNewTable]') AND type in (N'U')) DROP TABLE [dbo].[MyNewTable] ", CommandType.Text, Nothing)
 
-                    If Itemarray2.Item(i) Is Nothing OrElse Itemarray2.Item(i) Is DBNull.Value Then
-                        Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " " & "is null ", CommandType.Text, Nothing), IDataReader)
-                    Else
-                        If gCFDate.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                            Dim [cDate] As Date = CType(Itemarray2.Item(i), Date)
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing), IDataReader)
-                        ElseIf gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " Where " & gReGroupBy & " = '" & Replace(Convert.ToString(Itemarray2.Item(i), System.Globalization.CultureInfo.InvariantCulture), "'", "''") & "'  ", CommandType.Text, Nothing), IDataReader)
+                        If Itemarray2.Item(i) Is Nothing OrElse Itemarray2.Item(i) Is DBNull.Value Then
+                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " " & "is null ", CommandType.Text, Nothing), IDataReader)
                         Else
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " Where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "' ", CommandType.Text, Nothing), IDataReader)
-                        End If
-                    End If
-
-                    subSQL123 = "MyNewTable"
-                    nGroupINterval = gRePeriodType
-
-                    final = String.Concat("Select " & "Gap_From, Gap_To" & "," & "((Gap_To-Gap_From+1) /" & CInt(nGroupINterval) & ") as [Range] " & " from " & "(select Gap_To, rank () " & "over (order by Gap_To) - " & CInt(nGroupINterval) & " as upper_rank " & " from " & "(SELECT " & "[" & gReFirstFld & "]" & "+n as Gap_To  " & "       from " & "[" & subSQL123 & "]" & "  " & "        , (SELECT 0 n   UNION " & "       Select -" & CInt(nGroupINterval) & "    " & "  ) T GROUP BY " & "[" & gReFirstFld & "]" & "+n HAVING MAx(n) = -" & CInt(nGroupINterval) & " ) upper_1 ) upper_2 " & " full join " & "(select Gap_From " & ", rank () over (order " & "by Gap_From) as lower_rank  " & "from " & "(SELECT " & "[" & gReFirstFld & "]" & "+n as Gap_From " & "      from " & "[" & subSQL123 & "]" & "   " & "     , (SELECT 0 n         " & "        UNION     " & "                  SELECT " & CInt(nGroupINterval) & " ) T  " & "           GROUP BY " & "[" & gReFirstFld & "]" & "+n  " & "       HAVING MIN(n) = " & CInt(nGroupINterval) & "   " & " ) lower_1 ) lower_2" & " on upper_2.upper_rank " & " = lower_2.lower_rank " & "Where Gap_to" & ">=" & gReMinVal & " And Gap_From<=" & gReMaxVal, "   order by coalesce " & "(Gap_From, Gap_To)")
-                    Dim dt As DataTable = New DataTable
-                    Dim cmd As SqlCommand
-                    Dim sda As SqlDataAdapter
-                    cmd = New SqlCommand(final, Sconn)
-                    sda = New SqlDataAdapter(cmd)
-                    Try
-                        sda.Fill(dt)
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        dt.Columns.Add(gReGroupBy.Replace("[", "").Replace("]", ""), GetType(String))
-                        For p As Integer = 0 To dt.Rows.Count - 1
-                            dt.Rows(p)(dt.Columns.Count - 1) = Itemarray2.Item(i)
-                        Next
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        If dt IsNot Nothing Then
-                            If (caap1 Is Nothing) Then
-                                caap1 = dt
+                            If gCFDate.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
+                                Dim [cDate] As Date = CType(Itemarray2.Item(i), Date)
+                                Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing), IDataReader)
+                            ElseIf gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
+                                Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " Where " & gReGroupBy & " = '" & Replace(Convert.ToString(Itemarray2.Item(i), System.Globalization.CultureInfo.InvariantCulture), "'", "''") & "'  ", CommandType.Text, Nothing), IDataReader)
                             Else
-                                caap1.Merge(dt)
+                                Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM " & "[" & Svr_gReTblNo & "]" & " Where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "' ", CommandType.Text, Nothing), IDataReader)
                             End If
                         End If
-                    Catch ex As Exception
-                    End Try
-                Next i
+
+                        subSQL123 = "MyNewTable"
+                        nGroupINterval = gRePeriodType
+
+                        final = String.Concat("Select " & "Gap_From, Gap_To" & "," & "((Gap_To-Gap_From+1) /" & CInt(nGroupINterval) & ") as [Range] " & " from " & "(select Gap_To, rank () " & "over (order by Gap_To) - " & CInt(nGroupINterval) & " as upper_rank " & " from " & "(SELECT " & "[" & gReFirstFld & "]" & "+n as Gap_To  " & "       from " & "[" & subSQL123 & "]" & "  " & "        , (SELECT 0 n   UNION " & "       Select -" & CInt(nGroupINterval) & "    " & "  ) T GROUP BY " & "[" & gReFirstFld & "]" & "+n HAVING MAx(n) = -" & CInt(nGroupINterval) & " ) upper_1 ) upper_2 " & " full join " & "(select Gap_From " & ", rank () over (order " & "by Gap_From) as lower_rank  " & "from " & "(SELECT " & "[" & gReFirstFld & "]" & "+n as Gap_From " & "      from " & "[" & subSQL123 & "]" & "   " & "     , (SELECT 0 n         " & "        UNION     " & "                  SELECT " & CInt(nGroupINterval) & " ) T  " & "           GROUP BY " & "[" & gReFirstFld & "]" & "+n  " & "       HAVING MIN(n) = " & CInt(nGroupINterval) & "   " & " ) lower_1 ) lower_2" & " on upper_2.upper_rank " & " = lower_2.lower_rank " & "Where Gap_to" & ">=" & gReMinVal & " And Gap_From<=" & gReMaxVal, "   order by coalesce " & "(Gap_From, Gap_To)")
+                        Dim dt As DataTable = New DataTable
+                        Dim cmd As SqlCommand
+                        Dim sda As SqlDataAdapter
+                        cmd = New SqlCommand(final, Sconn)
+                        sda = New SqlDataAdapter(cmd)
+                        Try
+                            sda.Fill(dt)
+                        Catch ex As Exception
+                        End Try
+                        Try
+                            dt.Columns.Add(gReGroupBy.Replace("[", "").Replace("]", ""), GetType(String))
+                            For p As Integer = 0 To dt.Rows.Count - 1
+                                dt.Rows(p)(dt.Columns.Count - 1) = Itemarray2.Item(i)
+                            Next
+                        Catch ex As Exception
+                        End Try
+                        Try
+                            If dt IsNot Nothing Then
+                                If (caap1 Is Nothing) Then
+                                    caap1 = dt
+                                Else
+                                    caap1.Merge(dt)
+                                End If
+                            End If
+                        Catch ex As Exception
+                        End Try
+                    Next i
                 Finally
-                Sconn.Close()
+                    Sconn.Close()
                 End Try
             End If
         Else
@@ -248,52 +248,52 @@ Partial Public Class Server_Connection
 
                 Sconn.Open()
                 Try
-                For i As Integer = 0 To Itemarray2.Count - 1
-                    Dim Rd_1 As IDataReader = ExecuteReader("IF  EXISTS (SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[dbo].[MyNewTable]') AND type in (N'U')) DROP TABLE [dbo].[MyNewTable] ", CommandType.Text, Nothing)
-                    If Itemarray2.Item(i) Is Nothing OrElse Itemarray2.Item(i) Is DBNull.Value Then
-                        Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t " & "where " & " " & gReGroupBy & " " & "is null  ", CommandType.Text, Nothing), IDataReader)
-                    Else
-                        If gCFDate.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                            Dim [cDate] As Date = CType(Itemarray2.Item(i), Date)
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'  ", CommandType.Text, Nothing), IDataReader)
-                        ElseIf gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t" & " where " & gReGroupBy & " = '" & Replace(Convert.ToString(Itemarray2.Item(i), System.Globalization.CultureInfo.InvariantCulture), "'", "''") & "'    ", CommandType.Text, Nothing), IDataReader)
+                    For i As Integer = 0 To Itemarray2.Count - 1
+                        Dim Rd_1 As IDataReader = ExecuteReader("IF  EXISTS (SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[dbo].[MyNewTable]') AND type in (N'U')) DROP TABLE [dbo].[MyNewTable] ", CommandType.Text, Nothing)
+                        If Itemarray2.Item(i) Is Nothing OrElse Itemarray2.Item(i) Is DBNull.Value Then
+                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t " & "where " & " " & gReGroupBy & " " & "is null  ", CommandType.Text, Nothing), IDataReader)
                         Else
-                            Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t" & " where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'  ", CommandType.Text, Nothing), IDataReader)
-                        End If
-                    End If
-                    subSQL123 = "MyNewTable"
-                    nGroupINterval = gRePeriodType
-                    final = String.Concat("Select " & "Gap_From, Gap_To" & "," & "((Gap_To-Gap_From+1) /" & CInt(nGroupINterval) & ") as [Range] " & " from " & "(select Gap_To, rank () " & "over (order by Gap_To) - " & CInt(nGroupINterval) & " as upper_rank " & " from " & "(SELECT " & "[" & gReFirstFld & "]" & "+n as Gap_To  " & "       from " & "[" & subSQL123 & "]" & "  " & "        , (SELECT 0 n   UNION " & "       Select -" & CInt(nGroupINterval) & "    " & "  ) T GROUP BY " & "[" & gReFirstFld & "]" & "+n HAVING MAx(n) = -" & CInt(nGroupINterval) & " ) upper_1 ) upper_2 " & " full join " & "(select Gap_From " & ", rank () over (order " & "by Gap_From) as lower_rank  " & "from " & "(SELECT " & "[" & gReFirstFld & "]" & "+n as Gap_From " & "      from " & "[" & subSQL123 & "]" & "   " & "     , (SELECT 0 n         " & "        UNION     " & "                  SELECT " & CInt(nGroupINterval) & " ) T  " & "           GROUP BY " & "[" & gReFirstFld & "]" & "+n  " & "       HAVING MIN(n) = " & CInt(nGroupINterval) & "   " & " ) lower_1 ) lower_2" & " on upper_2.upper_rank " & " = lower_2.lower_rank " & "Where Gap_to" & ">=" & gReMinVal & " And Gap_From<=" & gReMaxVal, "   order by coalesce " & "(Gap_From, Gap_To)")
-                    Dim dt As DataTable = New DataTable
-                    Dim cmd As SqlCommand
-                    Dim sda As SqlDataAdapter
-                    cmd = New SqlCommand(final, Sconn)
-                    sda = New SqlDataAdapter(cmd)
-                    Try
-                        sda.Fill(dt)
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        dt.Columns.Add(gReGroupBy.Replace("[", "").Replace("]", ""), GetType(String))
-                        For p As Integer = 0 To dt.Rows.Count - 1
-                            dt.Rows(p)(dt.Columns.Count - 1) = Itemarray2.Item(i)
-                        Next
-                    Catch ex As Exception
-                    End Try
-                    Try
-                        If dt IsNot Nothing Then
-                            If (caap1 Is Nothing) Then
-                                caap1 = dt
+                            If gCFDate.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
+                                Dim [cDate] As Date = CType(Itemarray2.Item(i), Date)
+                                Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t " & "where " & " " & gReGroupBy & " = '" & [cDate].ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "'  ", CommandType.Text, Nothing), IDataReader)
+                            ElseIf gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Or gCFMoney.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
+                                Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t" & " where " & gReGroupBy & " = '" & Replace(Convert.ToString(Itemarray2.Item(i), System.Globalization.CultureInfo.InvariantCulture), "'", "''") & "'    ", CommandType.Text, Nothing), IDataReader)
                             Else
-                                caap1.Merge(dt)
+                                Dim Rd1 As IDataReader = CType(ExecuteScalar("SELECT * INTO MyNewTable FROM (SELECT * FROM " & "[" & Svr_gReTblNo & "]" & " " & gReActualcond & ") AS t" & " where " & gReGroupBy & " = '" & Replace(CStr(Itemarray2.Item(i)), "'", "''") & "'  ", CommandType.Text, Nothing), IDataReader)
                             End If
                         End If
-                    Catch ex As Exception
-                    End Try
-                Next i
+                        subSQL123 = "MyNewTable"
+                        nGroupINterval = gRePeriodType
+                        final = String.Concat("Select " & "Gap_From, Gap_To" & "," & "((Gap_To-Gap_From+1) /" & CInt(nGroupINterval) & ") as [Range] " & " from " & "(select Gap_To, rank () " & "over (order by Gap_To) - " & CInt(nGroupINterval) & " as upper_rank " & " from " & "(SELECT " & "[" & gReFirstFld & "]" & "+n as Gap_To  " & "       from " & "[" & subSQL123 & "]" & "  " & "        , (SELECT 0 n   UNION " & "       Select -" & CInt(nGroupINterval) & "    " & "  ) T GROUP BY " & "[" & gReFirstFld & "]" & "+n HAVING MAx(n) = -" & CInt(nGroupINterval) & " ) upper_1 ) upper_2 " & " full join " & "(select Gap_From " & ", rank () over (order " & "by Gap_From) as lower_rank  " & "from " & "(SELECT " & "[" & gReFirstFld & "]" & "+n as Gap_From " & "      from " & "[" & subSQL123 & "]" & "   " & "     , (SELECT 0 n         " & "        UNION     " & "                  SELECT " & CInt(nGroupINterval) & " ) T  " & "           GROUP BY " & "[" & gReFirstFld & "]" & "+n  " & "       HAVING MIN(n) = " & CInt(nGroupINterval) & "   " & " ) lower_1 ) lower_2" & " on upper_2.upper_rank " & " = lower_2.lower_rank " & "Where Gap_to" & ">=" & gReMinVal & " And Gap_From<=" & gReMaxVal, "   order by coalesce " & "(Gap_From, Gap_To)")
+                        Dim dt As DataTable = New DataTable
+                        Dim cmd As SqlCommand
+                        Dim sda As SqlDataAdapter
+                        cmd = New SqlCommand(final, Sconn)
+                        sda = New SqlDataAdapter(cmd)
+                        Try
+                            sda.Fill(dt)
+                        Catch ex As Exception
+                        End Try
+                        Try
+                            dt.Columns.Add(gReGroupBy.Replace("[", "").Replace("]", ""), GetType(String))
+                            For p As Integer = 0 To dt.Rows.Count - 1
+                                dt.Rows(p)(dt.Columns.Count - 1) = Itemarray2.Item(i)
+                            Next
+                        Catch ex As Exception
+                        End Try
+                        Try
+                            If dt IsNot Nothing Then
+                                If (caap1 Is Nothing) Then
+                                    caap1 = dt
+                                Else
+                                    caap1.Merge(dt)
+                                End If
+                            End If
+                        Catch ex As Exception
+                        End Try
+                    Next i
                 Finally
-                Sconn.Close()
+                    Sconn.Close()
                 End Try
             End If
         End If

@@ -70,87 +70,87 @@ Partial Public Class Server_Connection
             Loop
             dr.Close()
             Using cn1 As New SqlConnection(Svr_ConnectionString)
-            Dim dr1 As IDataReader
-            cn1.Open()
-            For j As Integer = 0 To RetList.Count - 1
+                Dim dr1 As IDataReader
+                cn1.Open()
+                For j As Integer = 0 To RetList.Count - 1
 
-                dr1 = ExecuteReader("IF  EXISTS (SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[dbo].[MyNewTable]') AND type in (N'U')) DROP TABLE [dbo].[MyNewTable] ", CommandType.Text, Nothing)
-                dr1.Close()
-                Dim mydr As IDataReader
+                    dr1 = ExecuteReader("IF  EXISTS (SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[dbo].[MyNewTable]') AND type in (N'U')) DROP TABLE [dbo].[MyNewTable] ", CommandType.Text, Nothing)
+                    dr1.Close()
+                    Dim mydr As IDataReader
 
-                If RetList(j) Is Nothing Then
-                    mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " is null ", CommandType.Text, Nothing)
-                Else
-                    If gCFDate.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                        Dim Rdate As Date = RetList(j)
-                        mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = '" & Rdate.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing)
-                    ElseIf gCFNum.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Or gCFMoney.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                        mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = " & Convert.ToString(RetList(j), System.Globalization.CultureInfo.InvariantCulture) & "  ", CommandType.Text, Nothing)
+                    If RetList(j) Is Nothing Then
+                        mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " is null ", CommandType.Text, Nothing)
                     Else
-                        Using cmdGroup As New SqlCommand("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = @GroupValue ", cn1)
-                            cmdGroup.Parameters.AddWithValue("@GroupValue", CStr(RetList(j)))
-                            cmdGroup.ExecuteNonQuery()
-                        End Using
-                    End If
-
-                End If
-                Dim escapedtable, strSQL1 As String
-                strSQL1 = Nothing
-                escapedtable = "MyNewTable"
-
-                Dim MyDr2 As IDataReader = ExecuteReader("select top 1 [" & gReFirstFld & "] from [" & escapedtable & "] where [" & gReFirstFld & "] is not null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " ", CommandType.Text, Nothing)
-
-                Do While MyDr2.Read
-                    strSQL1 = MyDr2.Item(0)
-                    Exit Do
-                Loop
-                MyDr2.Close()
-
-                Dim groupch1 As Long = 0
-                Dim groupch As Long = 0
-                If strSQL1 Is Nothing Then Continue For
-                For i As Integer = 0 To strSQL1.Length - 1
-                    If UCase(strSQL1(i)) = "N" Then
-                        groupch1 = groupch1 + 1
-                    ElseIf UCase(strSQL1(i)) = "C" Then
-                        groupch = groupch + 1
-                    End If
-
-                Next
-
-                If gReActualcond = Nothing Then
-                    ReturnSQL = "Select CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) as IsMissing,l." & gReGroupBy & " " & " from [" & escapedtable & "] as l " _
-              & " left outer join [" & escapedtable & "] as r on right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1 = right(r.[" & gReFirstFld & "]," & groupch1 & ") " _
-              & " where CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) is not null and right(r.[" & gReFirstFld & "]," & groupch1 & ") is null "
-                Else
-                    ReturnSQL = "Select CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) as IsMissing,l." & gReGroupBy & " " & " from [" & escapedtable & "] as l " _
-              & " left outer join [" & escapedtable & "] as r on right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1 = right(r.[" & gReFirstFld & "]," & groupch1 & ") " _
-              & " where CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) is not null and right(r.[" & gReFirstFld & "]," & groupch1 & ") is null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text)
-
-
-                End If
-                Dim dt As New DataTable
-                Dim cmd1 As New SqlCommand(ReturnSQL, cn1)
-                Dim da1 As New SqlDataAdapter(cmd1)
-                Try
-                    da1.Fill(dt)
-                Catch ex As Exception
-                    Throw
-                End Try
-
-                Try
-                    If dt IsNot Nothing Then
-                        If retdt Is Nothing Then
-                            retdt = dt
+                        If gCFDate.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Then
+                            Dim Rdate As Date = RetList(j)
+                            mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = '" & Rdate.ToString("yyyy-MM-dd'T'HH:mm:ss.fff", System.Globalization.CultureInfo.InvariantCulture) & "' ", CommandType.Text, Nothing)
+                        ElseIf gCFNum.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Or gCFMoney.Contains((gReGroupBy.Replace("[", "").Replace("]", ""))) Then
+                            mydr = ExecuteScalar("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = " & Convert.ToString(RetList(j), System.Globalization.CultureInfo.InvariantCulture) & "  ", CommandType.Text, Nothing)
                         Else
-                            retdt.Merge(dt)
+                            Using cmdGroup As New SqlCommand("SELECT * INTO MyNewTable FROM [" & Svr_gReTblNo & "] where " & gReGroupBy & " = @GroupValue ", cn1)
+                                cmdGroup.Parameters.AddWithValue("@GroupValue", CStr(RetList(j)))
+                                cmdGroup.ExecuteNonQuery()
+                            End Using
                         End If
 
                     End If
-                Catch ex As Exception
-                End Try
-            Next
-            cn1.Close()
+                    Dim escapedtable, strSQL1 As String
+                    strSQL1 = Nothing
+                    escapedtable = "MyNewTable"
+
+                    Dim MyDr2 As IDataReader = ExecuteReader("select top 1 [" & gReFirstFld & "] from [" & escapedtable & "] where [" & gReFirstFld & "] is not null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & " ", CommandType.Text, Nothing)
+
+                    Do While MyDr2.Read
+                        strSQL1 = MyDr2.Item(0)
+                        Exit Do
+                    Loop
+                    MyDr2.Close()
+
+                    Dim groupch1 As Long = 0
+                    Dim groupch As Long = 0
+                    If strSQL1 Is Nothing Then Continue For
+                    For i As Integer = 0 To strSQL1.Length - 1
+                        If UCase(strSQL1(i)) = "N" Then
+                            groupch1 = groupch1 + 1
+                        ElseIf UCase(strSQL1(i)) = "C" Then
+                            groupch = groupch + 1
+                        End If
+
+                    Next
+
+                    If gReActualcond = Nothing Then
+                        ReturnSQL = "Select CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) as IsMissing,l." & gReGroupBy & " " & " from [" & escapedtable & "] as l " _
+                  & " left outer join [" & escapedtable & "] as r on right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1 = right(r.[" & gReFirstFld & "]," & groupch1 & ") " _
+                  & " where CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) is not null and right(r.[" & gReFirstFld & "]," & groupch1 & ") is null "
+                    Else
+                        ReturnSQL = "Select CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) as IsMissing,l." & gReGroupBy & " " & " from [" & escapedtable & "] as l " _
+                  & " left outer join [" & escapedtable & "] as r on right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1 = right(r.[" & gReFirstFld & "]," & groupch1 & ") " _
+                  & " where CAST(left(l.[" & gReFirstFld & "]," & groupch & ") AS varchar(50)) + CAST((right(l.[" & gReFirstFld & "]," & groupch1 & ") + 1) as varchar(50)) is not null and right(r.[" & gReFirstFld & "]," & groupch1 & ") is null " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text)
+
+
+                    End If
+                    Dim dt As New DataTable
+                    Dim cmd1 As New SqlCommand(ReturnSQL, cn1)
+                    Dim da1 As New SqlDataAdapter(cmd1)
+                    Try
+                        da1.Fill(dt)
+                    Catch ex As Exception
+                        Throw
+                    End Try
+
+                    Try
+                        If dt IsNot Nothing Then
+                            If retdt Is Nothing Then
+                                retdt = dt
+                            Else
+                                retdt.Merge(dt)
+                            End If
+
+                        End If
+                    Catch ex As Exception
+                    End Try
+                Next
+                cn1.Close()
             End Using
 
         End If

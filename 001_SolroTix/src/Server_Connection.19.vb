@@ -50,52 +50,52 @@ Partial Public Class Server_Connection
                     End If
 
                     Using objConnection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                    objConnection.Open()
+                        objConnection.Open()
 
-                    ' Grouping code begin
-                    If gCFTopLastOptions = "Details" Then
-                        For iBound = 0 To gUpperBound.Count - 1
-                            processThread.Show("Grouping """ & gUpperBound.Item(iBound).ToString & """ related data...Please Wait")
+                        ' Grouping code begin
+                        If gCFTopLastOptions = "Details" Then
+                            For iBound = 0 To gUpperBound.Count - 1
+                                processThread.Show("Grouping """ & gUpperBound.Item(iBound).ToString & """ related data...Please Wait")
 
-                            If TopLastDistinct = "Distinct" Then
-                                strSQLstring = "SELECT Top " & gReMaxVal & " " & strSelectFields & " FROM [" & tabname & "] Where [" & tabname & "].[" & gReMinVal & "] = '" & gUpperBound.Item(iBound).ToString.Replace("'", "''") & "' " & gReActualcond & " Group By " & strFirstColumn & ",[" & tabname & "].[" & gReMinVal & "] Order By [" & tabname & "].[" & gReMinVal & "]," & strFirstColumn & " " & strSortOrder & ""
-                            Else
-                                strSQLstring = "SELECT Top " & gReMaxVal & " " & strSelectFields & " FROM [" & tabname & "] Where " & gReMinVal & " = '" & gUpperBound.Item(iBound).ToString.Replace("'", "''") & "' " & gReActualcond & " Order By " & gReMinVal & "," & gReFirstFld & " " & strSortOrder & ""
-                            End If
+                                If TopLastDistinct = "Distinct" Then
+                                    strSQLstring = "SELECT Top " & gReMaxVal & " " & strSelectFields & " FROM [" & tabname & "] Where [" & tabname & "].[" & gReMinVal & "] = '" & gUpperBound.Item(iBound).ToString.Replace("'", "''") & "' " & gReActualcond & " Group By " & strFirstColumn & ",[" & tabname & "].[" & gReMinVal & "] Order By [" & tabname & "].[" & gReMinVal & "]," & strFirstColumn & " " & strSortOrder & ""
+                                Else
+                                    strSQLstring = "SELECT Top " & gReMaxVal & " " & strSelectFields & " FROM [" & tabname & "] Where " & gReMinVal & " = '" & gUpperBound.Item(iBound).ToString.Replace("'", "''") & "' " & gReActualcond & " Order By " & gReMinVal & "," & gReFirstFld & " " & strSortOrder & ""
+                                End If
 
-                            Dim myDataSet As New DataSet
-                            Dim da As New OleDbDataAdapter(strSQLstring, objConnection)
+                                Dim myDataSet As New DataSet
+                                Dim da As New OleDbDataAdapter(strSQLstring, objConnection)
 
-                            da.Fill(myDataSet, "MyTable")
+                                da.Fill(myDataSet, "MyTable")
 
-                            If IsNothing(TopLast_Datatable) Then
-                                TopLast_Datatable = myDataSet.Tables(0)
-                            Else
-                                TopLast_Datatable.Merge(myDataSet.Tables(0))
-                            End If
+                                If IsNothing(TopLast_Datatable) Then
+                                    TopLast_Datatable = myDataSet.Tables(0)
+                                Else
+                                    TopLast_Datatable.Merge(myDataSet.Tables(0))
+                                End If
 
-                            EndProgressBar()
-                        Next
-                    ElseIf gCFTopLastOptions = "Summary" Then
+                                EndProgressBar()
+                            Next
+                        ElseIf gCFTopLastOptions = "Summary" Then
 
-                        For iBound = 0 To gUpperBound.Count - 1
-                            processThread.Show("Grouping """ & gUpperBound.Item(iBound).ToString & """ related data...Please Wait")
-                            strSQLstring = "Select Top " & gReMaxVal & " " & "" & gReMinVal & "," & gReFirstFld & ", Count(" & gReFirstFld & ") As NumberOfOccurrence From [" & tabname & "] Where " & gReMinVal & " = '" & gUpperBound.Item(iBound).ToString.Replace("'", "''") & "' " & gReActualcond & " Group By " & gReMinVal & "," & gReFirstFld & " Having (Count(" & gReFirstFld & ")>=1) Order By " & gReMinVal & ", " & gReFirstFld & " " & strSortOrder & ""
-                            Dim myDataSet As New DataSet
-                            Dim da As New OleDbDataAdapter(strSQLstring, objConnection)
+                            For iBound = 0 To gUpperBound.Count - 1
+                                processThread.Show("Grouping """ & gUpperBound.Item(iBound).ToString & """ related data...Please Wait")
+                                strSQLstring = "Select Top " & gReMaxVal & " " & "" & gReMinVal & "," & gReFirstFld & ", Count(" & gReFirstFld & ") As NumberOfOccurrence From [" & tabname & "] Where " & gReMinVal & " = '" & gUpperBound.Item(iBound).ToString.Replace("'", "''") & "' " & gReActualcond & " Group By " & gReMinVal & "," & gReFirstFld & " Having (Count(" & gReFirstFld & ")>=1) Order By " & gReMinVal & ", " & gReFirstFld & " " & strSortOrder & ""
+                                Dim myDataSet As New DataSet
+                                Dim da As New OleDbDataAdapter(strSQLstring, objConnection)
 
-                            da.Fill(myDataSet, "MyTable")
+                                da.Fill(myDataSet, "MyTable")
 
-                            If IsNothing(TopLast_Datatable) Then
-                                TopLast_Datatable = myDataSet.Tables(0)
-                            Else
-                                TopLast_Datatable.Merge(myDataSet.Tables(0))
-                            End If
+                                If IsNothing(TopLast_Datatable) Then
+                                    TopLast_Datatable = myDataSet.Tables(0)
+                                Else
+                                    TopLast_Datatable.Merge(myDataSet.Tables(0))
+                                End If
 
-                            EndProgressBar()
+                                EndProgressBar()
 
-                        Next
-                    End If
+                            Next
+                        End If
                     End Using
                 Catch ex As Exception
                     strSQLstring = Nothing
@@ -147,11 +147,11 @@ Partial Public Class Server_Connection
         Dim dr As IDataReader = ExecuteReader(sumsql, CommandType.Text, Nothing)
 
         Try
-        While dr.Read
-            If Not IsDBNull(dr(0)) Then dblTotal = dr(0)
-        End While
+            While dr.Read
+                If Not IsDBNull(dr(0)) Then dblTotal = dr(0)
+            End While
         Finally
-        dr.Close()
+            dr.Close()
         End Try
         Dim list As String = ""
 

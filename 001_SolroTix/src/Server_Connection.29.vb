@@ -258,21 +258,21 @@ Partial Public Class Server_Connection
         Conditon1 = "insert into [" & mainCurFile & "](" & gReSecFld & ") (select " & gReSecFld & " FROM [" & Svr_gReTblNo & "] " & cond & ")"
         Dim Scns As String = Svr_ConnectionString
         Using Scn As New SqlClient.SqlConnection
-        Scn.ConnectionString = Scns
-        Scn.Open()
-        Using Scmd As New SqlClient.SqlCommand(Conditon1, Scn)
-        Scmd.ExecuteNonQuery()
-        Scmd.Cancel()
-        End Using
-        For i As Integer = 0 To AppendSecTblList.Count - 1
-            Conditon1 = Nothing
-            Conditon1 = "insert into [" & mainCurFile & "](" & gReSecFld & ") (select " & gReSecFld & " FROM [" & AppendSecTblList(i).Replace("$", "") & "] " & cond & ")"
-            Using Scmd1 As New SqlClient.SqlCommand(Conditon1, Scn)
-            Scmd1.ExecuteNonQuery()
-            Scmd1.Cancel()
+            Scn.ConnectionString = Scns
+            Scn.Open()
+            Using Scmd As New SqlClient.SqlCommand(Conditon1, Scn)
+                Scmd.ExecuteNonQuery()
+                Scmd.Cancel()
             End Using
-        Next
-        Scn.Close()
+            For i As Integer = 0 To AppendSecTblList.Count - 1
+                Conditon1 = Nothing
+                Conditon1 = "insert into [" & mainCurFile & "](" & gReSecFld & ") (select " & gReSecFld & " FROM [" & AppendSecTblList(i).Replace("$", "") & "] " & cond & ")"
+                Using Scmd1 As New SqlClient.SqlCommand(Conditon1, Scn)
+                    Scmd1.ExecuteNonQuery()
+                    Scmd1.Cancel()
+                End Using
+            Next
+            Scn.Close()
         End Using
 
         Conditon1 = "select " & GetCurrentFileFIeldsWithoutSC_NO() & " FROM [" & mainCurFile & "]"

@@ -100,13 +100,13 @@ Partial Public Class Server_Connection
         Dim Reader1 As IDataReader = ExecuteReader(sumoft, CommandType.Text, Nothing)
 
         Try
-        While Reader1.Read()
+            While Reader1.Read()
 
-            If Not IsDBNull(Reader1.Item(0)) Then ReFldSum = Reader1.Item(0)
+                If Not IsDBNull(Reader1.Item(0)) Then ReFldSum = Reader1.Item(0)
 
-        End While
+            End While
         Finally
-        Reader1.Close()
+            Reader1.Close()
         End Try
 
         Dim Str1 As String
