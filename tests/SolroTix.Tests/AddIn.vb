@@ -47,6 +47,7 @@ Public Class AddIn
             Sub()
                 For Each f In Application.OpenForms.Cast(Of Form)().ToList()
                     If Not f.Visible OrElse seen.Contains(f) Then Continue For
+                    If Answering IsNot Nothing AndAlso f.GetType().Name = "MessageBoxForm" AndAlso f.Controls.OfType(Of Button)().Any(Function(b) b.Text.Replace("&", "") = Answering) Then Continue For
                     seen.Add(f)
                     If f.GetType().Name = "MessageBoxForm" Then
                         Messages.Add(MessageText(f))
@@ -131,6 +132,9 @@ Public Class AddIn
         Next
     End Sub
 
+    ''' <summary>The button text WithMessageAnswer presses while it runs; Press leaves such boxes to it.</summary>
+    Private Shared Answering As String
+
     ''' <summary>Runs the job while a faster timer answers its message boxes with the button of that text.</summary>
     Public Shared Sub WithMessageAnswer(answer As String, job As Action)
         Dim timer As New Timer With {.Interval = 50}
@@ -145,9 +149,11 @@ Public Class AddIn
                 Next
             End Sub
         timer.Start()
+        Answering = answer
         Try
             job()
         Finally
+            Answering = Nothing
             timer.Stop()
         End Try
     End Sub
