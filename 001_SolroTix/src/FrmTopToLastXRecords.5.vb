@@ -38,19 +38,22 @@ Partial Public Class FrmTopToLastXRecords
                     oledbconexcel = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
                 oledbconexcel.Open()
-                ' To End**************
-                query = "select distinct " & bString3 & " from " & "[" & GlobalVariable1.tabname & "] " & gReActualcond & "  order by " & bString3 & " Asc"
-                Dim oledbcmdexcel As New OleDbCommand(CStr(query), oledbconexcel)
-                oledbcmdexcel.CommandType = CommandType.Text
-                Dim srdrexcel As OleDbDataReader
-                srdrexcel = oledbcmdexcel.ExecuteReader
-                While srdrexcel.Read
-                    ' A Null reads back as "" through ToString, which sends it to the IsNull
-                    ' branches below.
-                    myarray1.Add(srdrexcel.Item(0).ToString)
-                End While
-                ' The reader has already been read to the end, so closing here loses nothing.
-                oledbconexcel.Close()
+                Try
+                    ' To End**************
+                    query = "select distinct " & bString3 & " from " & "[" & GlobalVariable1.tabname & "] " & gReActualcond & "  order by " & bString3 & " Asc"
+                    Dim oledbcmdexcel As New OleDbCommand(CStr(query), oledbconexcel)
+                    oledbcmdexcel.CommandType = CommandType.Text
+                    Dim srdrexcel As OleDbDataReader
+                    srdrexcel = oledbcmdexcel.ExecuteReader
+                    While srdrexcel.Read
+                        ' A Null reads back as "" through ToString, which sends it to the IsNull
+                        ' branches below.
+                        myarray1.Add(srdrexcel.Item(0).ToString)
+                    End While
+                    ' The reader has already been read to the end, so closing here loses nothing.
+                Finally
+                    oledbconexcel.Close()
+                End Try
 
                 For count = 0 To myarray1.Count - 1
                     ' "Top" sorts gReFirstFld ascending and so takes the first N rows. Any other

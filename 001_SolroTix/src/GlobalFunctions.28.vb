@@ -134,14 +134,16 @@ Partial Public Class GlobalFunctions
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 Else
-                    Dim TopToLastXRecord = New FrmTopToLastXRecords
-                    TopToLastXRecord.ShowDialog()
+                    Using TopToLastXRecord As New FrmTopToLastXRecords
+                        TopToLastXRecord.ShowDialog()
+                    End Using
                 End If
             End If
             ' This is recorded only if the dialog closes without an exception.
             eCAAT_UpdateMostUsedFunctions("Top / Last X")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -154,6 +156,7 @@ Partial Public Class GlobalFunctions
 
             If (gCFAllFields.Count = 0) Then
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 Dim Frm_AnalysisStatistics_Obj As New Frm_AnalysisStatistics_Validate_New

@@ -63,7 +63,7 @@ Partial Public Class GlobalVariable1
             ElseIf Pareto_ChkFlag = 3 Then
                 ActualAmt_VariableValue = ((Pareto_FldSum * par(0)) / 100)
             End If
-            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 2, GetType(System.Decimal), GetType(System.Int32)))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(System.Int32), GetType(System.Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(System.Decimal))
             For i As Integer = 0 To cDs.Tables(0).Rows.Count - 1
                 If Pareto_ChkFlag = 1 Then
@@ -119,12 +119,12 @@ Partial Public Class GlobalVariable1
                     DataTable2.Columns(5).DataType = GetType(System.Decimal)
                 ElseIf Pareto_ChkFlag = 3 Then
                     DataTable1.Columns(2).DataType = GetType(System.Decimal)
-                    DataTable1.Columns(3).DataType = GetType(System.Int32)
+                    DataTable1.Columns(3).DataType = GetType(System.Decimal)
                     DataTable1.Columns(4).DataType = GetType(System.Decimal)
                     DataTable1.Columns(5).DataType = GetType(System.Decimal)
                     DataTable1.Columns(6).DataType = GetType(System.Decimal)
                     DataTable2.Columns(2).DataType = GetType(System.Decimal)
-                    DataTable2.Columns(3).DataType = GetType(System.Int32)
+                    DataTable2.Columns(3).DataType = GetType(System.Decimal)
                     DataTable2.Columns(4).DataType = GetType(System.Decimal)
                     DataTable2.Columns(5).DataType = GetType(System.Decimal)
                     DataTable2.Columns(6).DataType = GetType(System.Decimal)

@@ -82,18 +82,22 @@ Partial Public Class Ribbon1
                 CheckVal = Constants.vbFalse
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    eCAAT_BI_SelectState = False
+                    eCAAT_TS_SelectState = False
                     Exit Sub
                 Else
-                    Dim fFindallValues As New Frm_FindAllValues()
-                    ' ShowDialog is modal, so the lines below run only after the form closes.
-                    fFindallValues.ShowDialog()
+                    Using fFindallValues As New Frm_FindAllValues()
+                        ' ShowDialog is modal, so the lines below run only after the form closes.
+                        fFindallValues.ShowDialog()
+                    End Using
                 End If
             End If
             ' Usage is recorded only when the Try body runs to the end. An exception or the
             ' no-field exit skips it.
             eCAAT_UpdateMostUsedFunctions("All Values")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' Both flags are cleared after the dialog closes so the next search starts with neither
@@ -112,8 +116,9 @@ Partial Public Class Ribbon1
         Try
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
-            ' Returning here also skips the display restore and the usage tracking below.
+            ' Returning here also skips the usage tracking below; the display is restored first.
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 If CheckVal = 1 Then
@@ -127,10 +132,12 @@ Partial Public Class Ribbon1
                     ' nothing for the dialog to work on.
                     If gCFAllFields.Count = 0 Then
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
-                        Dim fArrange As New Frm_Arrange()
-                        fArrange.ShowDialog()
+                        Using fArrange As New Frm_Arrange()
+                            fArrange.ShowDialog()
+                        End Using
                     End If
                 End If
             End If
@@ -139,7 +146,7 @@ Partial Public Class Ribbon1
 
         End Try
         ' Runs after the Try block, so Excel display and screen updating are restored whether the
-        ' dialog opened or an exception was caught. Early Exit Sub paths above bypass it.
+        ' dialog opened or an exception was caught. Early Exit Sub paths above restore it first.
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
             ' Task.Run sends the tracking call to the thread pool so the click returns without
@@ -164,6 +171,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 If CheckVal = 1 Then
@@ -173,10 +181,12 @@ Partial Public Class Ribbon1
                     EndProgressBar()
                     If gCFAllFields.Count = 0 Then
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
-                        Dim fNear As New Frm_Fuzzy_Near()
-                        fNear.ShowDialog()
+                        Using fNear As New Frm_Fuzzy_Near()
+                            fNear.ShowDialog()
+                        End Using
                     End If
                 End If
             End If
@@ -206,6 +216,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 If CheckVal = 1 Then
@@ -215,10 +226,12 @@ Partial Public Class Ribbon1
                     EndProgressBar()
                     If gCFAllFields.Count = 0 Then
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
-                        Dim fNormalize As New Frm_Normalize()
-                        fNormalize.ShowDialog()
+                        Using fNormalize As New Frm_Normalize()
+                            fNormalize.ShowDialog()
+                        End Using
                     End If
                 End If
             End If
@@ -246,6 +259,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 If CheckVal = 1 Then
@@ -255,10 +269,12 @@ Partial Public Class Ribbon1
                     EndProgressBar()
                     If gCFAllFields.Count = 0 Then
                         MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
-                        Dim fSimilar As New Frm_Similar()
-                        fSimilar.ShowDialog()
+                        Using fSimilar As New Frm_Similar()
+                            fSimilar.ShowDialog()
+                        End Using
                     End If
                 End If
             End If
@@ -299,10 +315,13 @@ Partial Public Class Ribbon1
                 CheckVal = Constants.vbFalse
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    eCAAT_BI_SelectState = False
+                    eCAAT_TS_SelectState = False
                     Exit Sub
                 Else
-                    Dim mSmartSearchByRows As New Frm_ByRows()
-                    mSmartSearchByRows.ShowDialog()
+                    Using mSmartSearchByRows As New Frm_ByRows()
+                        mSmartSearchByRows.ShowDialog()
+                    End Using
                 End If
             End If
 
@@ -340,8 +359,9 @@ Partial Public Class Ribbon1
             Else
                 CheckVal = Constants.vbFalse
                 ' This dialog opens without a field-count check, whenever CheckVal is not 1.
-                Dim mSmartSearchByMultipleValues As New Frm_ByMultipleValue()
-                mSmartSearchByMultipleValues.ShowDialog()
+                Using mSmartSearchByMultipleValues As New Frm_ByMultipleValue()
+                    mSmartSearchByMultipleValues.ShowDialog()
+                End Using
 
             End If
 
@@ -364,6 +384,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             Else
                 If CheckVal = 1 Then
@@ -375,10 +396,12 @@ Partial Public Class Ribbon1
                     ' not all fields.
                     If gCFStr.Count = 0 Then
                         MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
-                        Dim fSoundEx As New Frm_SoundEx()
-                        fSoundEx.ShowDialog()
+                        Using fSoundEx As New Frm_SoundEx()
+                            fSoundEx.ShowDialog()
+                        End Using
                     End If
                 End If
             End If
@@ -415,10 +438,12 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
-                    Dim fFixDates As New Frm_FixDates()
-                    fFixDates.ShowDialog()
+                    Using fFixDates As New Frm_FixDates()
+                        fFixDates.ShowDialog()
+                    End Using
                 End If
             End If
             eCAAT_UpdateMostUsedFunctions("Fix Date")
@@ -449,21 +474,24 @@ Partial Public Class Ribbon1
         Try
             processThread.Show("Validating Column Name And Identifying Column Data Type...Please Wait")
             LoadGlobalVariables()
-            ' Nothing runs for CheckVal = 1. Otherwise the dialog opens without a field-count
+            ' Only the progress bar is closed for CheckVal = 1. Otherwise the dialog opens without a field-count
             ' check.
             If CheckVal = 1 Then
+                EndProgressBar()
             Else
                 CheckVal = Constants.vbFalse
                 EndProgressBar()
-                Dim mReversePolarity As New Frm_ReversePolarity()
-                mReversePolarity.ShowDialog()
+                Using mReversePolarity As New Frm_ReversePolarity()
+                    mReversePolarity.ShowDialog()
+                End Using
             End If
+            eCAAT_UpdateMostUsedFunctions("Reverse Polarity")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' Both of these sit outside the Try, so they run after the dialog and also after a caught
+        ' This sits outside the Try, so it runs after the dialog and also after a caught
         ' exception.
-        eCAAT_UpdateMostUsedFunctions("Reverse Polarity")
         ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
 

@@ -176,8 +176,9 @@ Partial Public Class Ribbon1
             Else
                 GlobalVariable1.CheckVal = 0
                 GlobalVariable1.EndProgressBar()
-                Dim objFrmFormatDate As New Frm_FormatDate
-                objFrmFormatDate.ShowDialog()
+                Using objFrmFormatDate As New Frm_FormatDate
+                    objFrmFormatDate.ShowDialog()
+                End Using
             End If
         Catch ex As Exception
 
@@ -245,8 +246,9 @@ Partial Public Class Ribbon1
                 Else
                     GlobalVariable1.CheckVal = 0
                     GlobalVariable1.EndProgressBar()
-                    Dim ObjFrmDsR As New FrmDuplicatesInSameRow
-                    ObjFrmDsR.ShowDialog()
+                    Using ObjFrmDsR As New FrmDuplicatesInSameRow
+                        ObjFrmDsR.ShowDialog()
+                    End Using
 
                 End If
                 ' Reached only when the dialog was shown; a stop on CloseForm or CheckVal skips
@@ -348,12 +350,14 @@ Partial Public Class Ribbon1
                     ' here.
                     If GlobalVariable1.gCFStr.Count = 0 Then
                         MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        ' Exit Sub returns before the screen-updating restore and usage tracking
-                        ' at the end of this handler.
+                        ' Exit Sub returns before the usage tracking at the end of this handler, so
+                        ' the screen updating is restored here.
+                        GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
-                        Dim ObjFrmPANValidation As New Frm_PANValidation
-                        ObjFrmPANValidation.ShowDialog()
+                        Using ObjFrmPANValidation As New Frm_PANValidation
+                            ObjFrmPANValidation.ShowDialog()
+                        End Using
                     End If
 
                 End If
@@ -396,12 +400,14 @@ Partial Public Class Ribbon1
                     GlobalVariable1.EndProgressBar()
                     If GlobalVariable1.gCFStr.Count = 0 Then
                         MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        ' As in PAN validation, this return skips the screen-updating restore and
-                        ' tracking below.
+                        ' As in PAN validation, this return skips the tracking below, so the screen
+                        ' updating is restored here.
+                        GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
                         Exit Sub
                     Else
-                        Dim objFrmValidateGSTIN As New Frm_ValidateGSTIN
-                        objFrmValidateGSTIN.ShowDialog()
+                        Using objFrmValidateGSTIN As New Frm_ValidateGSTIN
+                            objFrmValidateGSTIN.ShowDialog()
+                        End Using
                     End If
 
                 End If

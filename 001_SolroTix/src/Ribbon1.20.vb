@@ -46,6 +46,7 @@ Partial Public Class Ribbon1
 
             ' Compared case-insensitively under Option Compare Text.
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             'Function for starting the progress bar     
@@ -57,8 +58,9 @@ Partial Public Class Ribbon1
                 GlobalVariable1.CheckVal = 0
                 'Function for ending the progress bar
                 EndProgressBar()
-                Dim LuhnAlgorithmForm As New Frm_LuhnAlgorithm
-                LuhnAlgorithmForm.ShowDialog()
+                Using LuhnAlgorithmForm As New Frm_LuhnAlgorithm
+                    LuhnAlgorithmForm.ShowDialog()
+                End Using
             End If
             'To update the list of most used used function by the user'
             eCAAT_UpdateMostUsedFunctions("Luhn Algorithm")
@@ -127,10 +129,12 @@ Partial Public Class Ribbon1
                 'Check if more than one sheet available to do this function
                 If GlobalVariable1.AvailableSheets.Count <= 1 Then
                     MessageBox.Show("More than one sheets to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
-                Dim HideUnhideSheetsForm As New Frm_HideUnhideSheets
-                HideUnhideSheetsForm.ShowDialog()
+                Using HideUnhideSheetsForm As New Frm_HideUnhideSheets
+                    HideUnhideSheetsForm.ShowDialog()
+                End Using
 
                 'To update the list of most used used function by the user'
                 eCAAT_UpdateMostUsedFunctions("By Sheet(s)")
@@ -238,6 +242,11 @@ Partial Public Class Ribbon1
 
         Try
             If MessageBox.Show("Do you want to convert the workbook to Pdf Format?", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.Yes Then
+                If Globals.ThisAddIn.Application.ActiveWorkbook.Path = "" Then
+                    MessageBox.Show("Save the workbook to proceed", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    ExcelDisplayAndScreenupdationTrueStatus()
+                    Exit Sub
+                End If
                 ' Fetching file path
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 ' Alerts are off during the export so Excel does not prompt, for example about
@@ -259,12 +268,12 @@ Partial Public Class Ribbon1
                     Process.Start(pathOfFile & FileNamePart(0))
                 End If
             End If
+            'To update the list of most used function by the user'
+            eCAAT_UpdateMostUsedFunctions("PDF Format")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        'To update the list of most used function by the user'
-        eCAAT_UpdateMostUsedFunctions("PDF Format")
         ' Reached even when the export throws, which skips the flag resets just after the export.
         ExcelDisplayAndScreenupdationTrueStatus()
         Try

@@ -30,13 +30,15 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If (gCFAllFields.Count = 0) Then
                     MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
             End If
             ' ShowDialog blocks until the form closes, so the usage below is recorded only after
             ' the user is done.
-            Dim frmDomain As New Frm_ValidateDomain()
-            frmDomain.ShowDialog()
+            Using frmDomain As New Frm_ValidateDomain()
+                frmDomain.ShowDialog()
+            End Using
             Call eCAAT_UpdateMostUsedFunctions("Validate Domain")
         Catch ex As Exception
 
@@ -71,11 +73,13 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If (gCFAllFields.Count = 0) Then
                     MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
             End If
-            Dim frmEmailIds As New Frm_ValidateEmailIds()
-            frmEmailIds.ShowDialog()
+            Using frmEmailIds As New Frm_ValidateEmailIds()
+                frmEmailIds.ShowDialog()
+            End Using
             Call eCAAT_UpdateMostUsedFunctions("Validate Email Ids")
         Catch ex As Exception
 
@@ -102,12 +106,13 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()
             ' Exits when CloseForm holds "True" (case ignored under Option Compare Text), before
             ' the form opens or usage is recorded.
-            If (CloseForm = "True") Then Exit Sub
+            If (CloseForm = "True") Then Call ExcelDisplayAndScreenupdationTrueStatus() : Exit Sub
             EndProgressBar()
 
 
-            Dim frmInsert As New Frm_InsertMultipleSheets()
-            frmInsert.ShowDialog()
+            Using frmInsert As New Frm_InsertMultipleSheets()
+                frmInsert.ShowDialog()
+            End Using
             Call eCAAT_UpdateMostUsedFunctions("Insert Multiple Copies")
         Catch ex As Exception
 
@@ -136,10 +141,11 @@ Partial Public Class Ribbon1
             Else
                 CheckVal = 0
                 EndProgressBar()
-                If (gCFAllFields.Count = 0) Then MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+                If (gCFAllFields.Count = 0) Then MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Call ExcelDisplayAndScreenupdationTrueStatus() : Exit Sub
             End If
-            Dim frmExtract As New Frm_ExtractEmailID()
-            frmExtract.ShowDialog()
+            Using frmExtract As New Frm_ExtractEmailID()
+                frmExtract.ShowDialog()
+            End Using
             Call eCAAT_UpdateMostUsedFunctions("Extract Email ID")
         Catch ex As Exception
 
@@ -194,17 +200,18 @@ Partial Public Class Ribbon1
         Try
             Call LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
-            If (CloseForm = "True") Then Exit Sub
+            If (CloseForm = "True") Then Call ExcelDisplayAndScreenupdationTrueStatus() : Exit Sub
             If (CheckVal = 1) Then
                 EndProgressBar()
             Else
                 CheckVal = 0
                 EndProgressBar()
-                If (gCFAllFields.Count = 0) Then MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+                If (gCFAllFields.Count = 0) Then MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Call ExcelDisplayAndScreenupdationTrueStatus() : Exit Sub
                 DemoLic_ValidationMsg()
                 Try
-                    Dim frmCompare As New Frm_CompareSheets_Changes()
-                    frmCompare.ShowDialog()
+                    Using frmCompare As New Frm_CompareSheets_Changes()
+                        frmCompare.ShowDialog()
+                    End Using
                 Catch ex As Exception
                 End Try
             End If

@@ -31,9 +31,10 @@ Partial Public Class Ribbon1
         Try
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
-            ' Leaving here is inside the Try, so the progress bar is not ended, and the display
-            ' restore and usage logging below are skipped.
+            ' Leaving here is inside the Try, so the usage logging below is skipped; the display
+            ' is restored before leaving, as on the other early exits.
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             ' When CheckVal is 1, only the progress bar is closed and no form opens. The usage
@@ -48,16 +49,18 @@ Partial Public Class Ribbon1
                 ' The summary form opens only when at least one numeric column was found.
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     ' Set just before the modal form and cleared after it. The Catch also clears
                     ' it, so a throw inside the form cannot leave it True.
                     Sampling_Status = True
-                    Dim FrmSummarize As FrmSummarize = New FrmSummarize
-                    FrmSummarize.Text = "Summarized"
-                    ' ShowDialog blocks until the form closes, so usage is recorded only after the
-                    ' tool is dismissed.
-                    FrmSummarize.ShowDialog()
+                    Using FrmSummarize As FrmSummarize = New FrmSummarize
+                        FrmSummarize.Text = "Summarized"
+                        ' ShowDialog blocks until the form closes, so usage is recorded only after the
+                        ' tool is dismissed.
+                        FrmSummarize.ShowDialog()
+                    End Using
                 End If
             End If
             Sampling_Status = False
@@ -66,10 +69,12 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random -Profile - Summarized")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Cleared only in this handler, after the summary form has closed.
         eCAAT_Pro_SelectState = False
-        ' Runs whether or not the Try above threw, except after the early Exit Sub paths.
+        ' Runs whether or not the Try above threw; the early Exit Sub paths restore it themselves.
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
             ' The lambda runs on a thread-pool thread, so the labels are read there. This Catch
@@ -95,6 +100,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -105,6 +111,7 @@ Partial Public Class Ribbon1
                 ' Classification needs at least one character column before its form opens.
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     If gCFNum.Count = 0 Then
@@ -119,6 +126,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random -Profile - Classified")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Call ExcelDisplayAndScreenupdationTrueStatus()
@@ -142,6 +151,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -153,21 +163,26 @@ Partial Public Class Ribbon1
                 ' when both are missing only the date message is shown.
                 If gCFDate.Count = 0 Then
                     MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 ElseIf gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
-                    Dim FrmAging As FrmAging = New FrmAging
-                    FrmAging.Text = "Aging (Periodicity)"
-                    FrmAging.ShowDialog()
+                    Using FrmAging As FrmAging = New FrmAging
+                        FrmAging.Text = "Aging (Periodicity)"
+                        FrmAging.ShowDialog()
+                    End Using
                 End If
             End If
             Sampling_Status = False
             Call eCAAT_UpdateMostUsedFunctions("Random -Profile - Aging")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -190,6 +205,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -201,21 +217,26 @@ Partial Public Class Ribbon1
                 ' check. Only one message is ever shown.
                 If gCFDate.Count = 0 Then
                     MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 ElseIf gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
-                    Dim FrmMIS_Sampling As FrmMIS_Sampling = New FrmMIS_Sampling
-                    ' This form's title is left as set by the form itself.
-                    FrmMIS_Sampling.ShowDialog()
+                    Using FrmMIS_Sampling As FrmMIS_Sampling = New FrmMIS_Sampling
+                        ' This form's title is left as set by the form itself.
+                        FrmMIS_Sampling.ShowDialog()
+                    End Using
                 End If
             End If
             Sampling_Status = False
             Call eCAAT_UpdateMostUsedFunctions("Random -Profile - MIS")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -238,6 +259,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -249,18 +271,22 @@ Partial Public Class Ribbon1
                 ' both lists to be empty to refuse.
                 If gCFNum.Count = 0 And gCFMoney.Count = 0 Then
                     MessageBox.Show("No Numeric Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
-                    Dim FrmAnalysisOutLiers As FrmAnalysisOutLiers = New FrmAnalysisOutLiers
-                    FrmAnalysisOutLiers.Text = "Outliers"
-                    FrmAnalysisOutLiers.ShowDialog()
+                    Using FrmAnalysisOutLiers As FrmAnalysisOutLiers = New FrmAnalysisOutLiers
+                        FrmAnalysisOutLiers.Text = "Outliers"
+                        FrmAnalysisOutLiers.ShowDialog()
+                    End Using
                 End If
             End If
             Sampling_Status = False
             Call eCAAT_UpdateMostUsedFunctions("Random-Analysis - Outliers")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Call ExcelDisplayAndScreenupdationTrueStatus()
@@ -284,6 +310,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -294,6 +321,7 @@ Partial Public Class Ribbon1
                 ' Pareto only needs at least one column of any type.
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -306,6 +334,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random-Analysis -Pareto Analysis")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' Restores alerts and screen updating directly after the Pareto form closes or fails.
@@ -331,6 +361,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -341,6 +372,7 @@ Partial Public Class Ribbon1
                 ' ABC only needs at least one column of any type, unlike ABCD.
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -353,6 +385,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random-Analysis - ABC")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -374,6 +408,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -385,9 +420,11 @@ Partial Public Class Ribbon1
                 ' so it decides which message is shown when both are missing.
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 ElseIf gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -400,6 +437,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Random-Analysis - ABCD")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -421,6 +460,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -431,9 +471,11 @@ Partial Public Class Ribbon1
                 ' Same requirement as ABCD: a character column and then a numeric column.
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 ElseIf gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     Sampling_Status = True
@@ -446,6 +488,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Quadrants")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -468,6 +512,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             Call RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                Call ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -478,9 +523,11 @@ Partial Public Class Ribbon1
                 ' Same requirement as ABCD: a character column and then a numeric column.
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 ElseIf gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Call ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 Else
                     ' Set to 1 before the form is created and shown. Every path that opens this
@@ -495,6 +542,8 @@ Partial Public Class Ribbon1
             Call eCAAT_UpdateMostUsedFunctions("Percentiles")
         Catch ex As Exception
             Sampling_Status = False
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Call ExcelDisplayAndScreenupdationTrueStatus()
         Try

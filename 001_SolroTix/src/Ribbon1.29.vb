@@ -63,6 +63,8 @@ Partial Public Class Ribbon1
                 CheckVal = 0
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    TCAAT_SelectState = False
+                    AutoTCAAT_SelectState = False
                     Exit Sub
                 End If
                 Dim Fm_TransposeSpecial As New Frm_TransposeSpecial
@@ -94,6 +96,8 @@ Partial Public Class Ribbon1
                 CheckVal = 0
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    TCAAT_SelectState = False
+                    AutoTCAAT_SelectState = False
                     Exit Sub
                 End If
                 Dim Frm_Sparklines As New Frm_Sparklines
@@ -125,9 +129,9 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             ' The check comes right after the column-name cleanup, so CloseForm is read as that
-            ' step left it. Leaving here also skips ExcelDisplayAndScreenupdationTrueStatus and
-            ' the usage event below.
+            ' step left it. Leaving here also skips the usage event below.
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -139,6 +143,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFDate.Count = 0 Then
                     MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 Dim Frm_NewDate As New Frm_NewDate
@@ -177,6 +182,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -186,6 +192,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFNum.Count = 0 Then
                     MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 Dim Frm_Validate_Totals As New Frm_Validate_Totals
@@ -220,6 +227,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -314,6 +322,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -357,6 +366,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             If CheckVal = 1 Then
@@ -400,6 +410,7 @@ Partial Public Class Ribbon1
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
             DemoLic_ValidationMsg()

@@ -41,9 +41,11 @@ Partial Public Class Ribbon1
                 frm.ShowDialog()
             End If
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This runs after the form even if the form threw, because the exception above is
-        ' swallowed. DisplayAlerts and ScreenUpdating are always switched back on.
+        ' caught. DisplayAlerts and ScreenUpdating are always switched back on.
         ExcelDisplayAndScreenupdationTrueStatus()
 
 End_Tag:
@@ -145,16 +147,19 @@ End_Tag:
         ' workbooks are not touched.
         Dim objApp As Microsoft.Office.Interop.Excel.Application = CreateObject("Excel.Application")
         Dim Workbook As Microsoft.Office.Interop.Excel.Workbook
-        objApp.Visible = False
-        Workbook = objApp.Workbooks.Open(Path)
-        objApp.Wait("19:10:00") ' Waits until the time given
-        objApp.Run(MacroName) 'Runs the macro specified 
-        Workbook.Close()
-        Workbook = Nothing
-        ' The workbook is closed before Quit, and both references are cleared so the hidden
-        ' instance can shut down.
-        objApp.Quit()
-        objApp = Nothing
+        Try
+            objApp.Visible = False
+            Workbook = objApp.Workbooks.Open(Path)
+            objApp.Run(MacroName) 'Runs the macro specified 
+            Workbook.Close()
+            Workbook = Nothing
+        Finally
+            If Workbook IsNot Nothing Then Workbook.Close(False)
+            ' The workbook is closed before Quit, and both references are cleared so the hidden
+            ' instance can shut down.
+            objApp.Quit()
+            objApp = Nothing
+        End Try
         MsgBox("Macro has ran", MsgBoxStyle.Information)
     End Sub
 #End Region
@@ -174,6 +179,7 @@ End_Tag:
                 '============Code for Additional Functions added on 20240416=============
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 If gCFAllFields.Count = 0 Then
@@ -191,6 +197,8 @@ End_Tag:
             ' This tally runs whether or not CheckVal allowed the forms to open.
             eCAAT_UpdateMostUsedFunctions("CompareNColumn-Two Files")
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
@@ -211,6 +219,7 @@ End_Tag:
                 '============Code for Additional Functions added on 20240416=============
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 If gCFAllFields.Count = 0 Then
@@ -225,6 +234,8 @@ End_Tag:
             End If
             eCAAT_UpdateMostUsedFunctions("CompareNColumn-Three Files")
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
@@ -244,6 +255,7 @@ End_Tag:
                 '============Code for Additional Functions added on 20240416=============
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 If gCFAllFields.Count = 0 Then
@@ -256,8 +268,10 @@ End_Tag:
                 Dim frm As New Frm_CompareNColumnFourFiles
                 frm.ShowDialog()
             End If
-            eCAAT_UpdateMostUsedFunctions("CompareNColumn-Three Files")
+            eCAAT_UpdateMostUsedFunctions("CompareNColumn-Four Files")
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
@@ -273,9 +287,12 @@ End_Tag:
         Try
             LoadGlobalVariables()
             RemovingSpecialCharctersFromColumnName()
-            ' The "True" check is case-insensitive under Option Compare Text. This path jumps past
-            ' the display restore and goes straight to usage logging.
-            If CloseForm = "True" Then GoTo End_Tag
+            ' The "True" check is case-insensitive under Option Compare Text. This path restores the
+            ' display and goes straight to usage logging.
+            If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
+                GoTo End_Tag
+            End If
             DemoLic_ValidationMsg()
             If CheckVal = 1 Then
                 EndProgressBar()
@@ -286,6 +303,7 @@ End_Tag:
                 '============Code for Additional Functions added on 20240416=============
                 If AvailableSheets.Count <= 1 Then
                     MessageBox.Show("Need more than one file to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 If gCFAllFields.Count = 0 Then
@@ -310,10 +328,12 @@ End_Tag:
             End If
             eCAAT_UpdateMostUsedFunctions("CompareNColumn")
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
-' Paths that jump here by GoTo skip ExcelDisplayAndScreenupdationTrueStatus. The Exit Sub paths
-' above skip both the restore and the logging.
+' Paths that jump here by GoTo skip ExcelDisplayAndScreenupdationTrueStatus unless they call it
+' first. The Exit Sub paths above skip the logging.
 End_Tag:
 
         Try
@@ -334,7 +354,10 @@ End_Tag:
 
         LoadGlobalVariables()
         RemovingSpecialCharctersFromColumnName()
-        If CloseForm = "True" Then GoTo End_Tag
+        If CloseForm = "True" Then
+            ExcelDisplayAndScreenupdationTrueStatus()
+            GoTo End_Tag
+        End If
 
         If CheckVal = 1 Then
             GoTo End_Tag

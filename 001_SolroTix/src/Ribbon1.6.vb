@@ -51,13 +51,16 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New FrmMIS_Sampling
-                Frm.ShowDialog()
+                Using Frm As New FrmMIS_Sampling
+                    Frm.ShowDialog()
+                End Using
             End If
             ' This runs after the dialog closes, however it was closed, and also after the
             ' CheckVal = 1 path. It is skipped when an exception is caught.
             eCAAT_UpdateMostUsedFunctions("MIS")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This is outside the Try, so Excel display and screen updating are restored even after a
         ' caught exception.
@@ -101,11 +104,14 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New Frm_MIS_3D
-                Frm.ShowDialog()
+                Using Frm As New Frm_MIS_3D
+                    Frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("MIS-3D")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -142,12 +148,15 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmSummarize
+                Using frm As New FrmSummarize
 
-                frm.ShowDialog()
+                    frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Summarize - Quick")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -181,11 +190,14 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmASKeyField
-                frm.ShowDialog()
+                Using frm As New FrmASKeyField
+                    frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Summarize - KeyField")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -219,12 +231,15 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmAnalysisCount
+                Using frm As New FrmAnalysisCount
 
-                frm.ShowDialog()
+                    frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Count")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -258,12 +273,15 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmAnalysisTotal
+                Using frm As New FrmAnalysisTotal
 
-                frm.ShowDialog()
+                    frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Sum")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -298,12 +316,15 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmAnalysisCumulativeTotal
+                Using frm As New FrmAnalysisCumulativeTotal
 
-                frm.ShowDialog()
+                    frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Totals - Cum./Sub Total")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -341,20 +362,24 @@ Partial Public Class Ribbon1
 
             ' This handler has no CheckVal test, so the dialog opens whenever any field exists.
             If gCFAllFields.Count = 0 Then
+                EndProgressBar()
                 System.Windows.Forms.MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                ' This exit comes before EndProgressBar, so the progress bar is not ended on this
-                ' path.
+                ' The progress bar is ended and screen updating is restored before this exit.
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
 
             EndProgressBar()
-            Dim Frm As New Frm_AnalysisStatistics_Validate_New
-            Frm.ShowDialog()
+            Using Frm As New Frm_AnalysisStatistics_Validate_New
+                Frm.ShowDialog()
+            End Using
+            ' As in the other buttons, usage is not recorded after a caught exception. The early
+            ' exits above also skip it.
+            eCAAT_UpdateMostUsedFunctions("Column Statistics")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' This is outside the Try, so usage is recorded even after a caught exception, unlike the
-        ' other buttons. The early exits above still skip it.
-        eCAAT_UpdateMostUsedFunctions("Column Statistics")
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
             Task.Run(Function() Add_MixPanel(Mnu_Statistics.Label, Group_Profile.Label, Mnu_ProfileDetails.Label))
@@ -389,12 +414,15 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmBenfordsLaw
+                Using frm As New FrmBenfordsLaw
 
-                frm.ShowDialog()
+                    frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Benford's Law")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -428,11 +456,14 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New Frm_TimeSeriesNew
-                Frm.ShowDialog()
+                Using Frm As New Frm_TimeSeriesNew
+                    Frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Time Series")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -466,11 +497,14 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New Frm_TrendAnalysis_New
-                Frm.ShowDialog()
+                Using Frm As New Frm_TrendAnalysis_New
+                    Frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Trend Analysis")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try
@@ -512,11 +546,14 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("Atleast two Numeric Fields required to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New frmCorrelation
-                Frm.ShowDialog()
+                Using Frm As New frmCorrelation
+                    Frm.ShowDialog()
+                End Using
             End If
             eCAAT_UpdateMostUsedFunctions("Correlation")
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
         Try

@@ -52,14 +52,14 @@ Partial Public Class Ribbon1
                 MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            Dim frm As New Frm_Data_PatternAnalysis1
-            frm.ShowDialog()
+            Using frm As New Frm_Data_PatternAnalysis1
+                frm.ShowDialog()
+            End Using
+            eCAAT_UpdateMostUsedFunctions("Quadrants")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' This sits outside the Try, so it runs after the dialog closes and also after any
-        ' exception in the block above, but not after an Exit Sub.
-        eCAAT_UpdateMostUsedFunctions("Quadrants")
         ExcelDisplayAndScreenupdationTrueStatus()
 
         Try
@@ -94,16 +94,17 @@ Partial Public Class Ribbon1
             End If
             CheckVal = 0
 
-            ' Here the field check comes before EndProgressBar, and the usage recording and
-            ' Add_MixPanel sit inside the Try. So both run only when the dialog returns without an
-            ' exception.
+            ' Here the usage recording and Add_MixPanel sit inside the Try. So both run only when
+            ' the dialog returns without an exception.
             If gCFAllFields.Count = 0 Then
+                EndProgressBar()
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
             EndProgressBar()
-            Dim frm As New FrmTopToLastXRecords
-            frm.ShowDialog()
+            Using frm As New FrmTopToLastXRecords
+                frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Top / Last X")
 
             Try
@@ -112,7 +113,8 @@ Partial Public Class Ribbon1
 
             End Try
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This also runs after an exception in the block, because the Catch falls through to here.
         ExcelDisplayAndScreenupdationTrueStatus()
@@ -149,19 +151,15 @@ Partial Public Class Ribbon1
 
             ' Runs before the dialog is created, so its message appears first.
             DemoLic_ValidationMsg()
-            ' The inner Try means a failure in the dialog still reaches
-            ' eCAAT_UpdateMostUsedFunctions below.
-            Try
-                Dim frm As New FrmIdentifyChanges
+            Using frm As New FrmIdentifyChanges
                 frm.ShowDialog()
-            Catch ex As Exception
-
-            End Try
+            End Using
 
             eCAAT_UpdateMostUsedFunctions("Identify Changes")
 
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
@@ -173,7 +171,7 @@ Partial Public Class Ribbon1
     End Sub
 
     ''' <summary>
-    ''' Opens the outliers-by-bounds dialog. As with Quadrants, usage is recorded outside the Try.
+    ''' Opens the outliers-by-bounds dialog. As with Quadrants, usage is recorded only when the dialog returns.
     ''' </summary>
     Private Sub Mnu_OutofBounds_Click(ByVal sender As System.Object, ByVal e As RibbonControlEventArgs) Handles Mnu_OutofBounds.Click
         Try
@@ -200,13 +198,14 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmOutofValues
-            frm.ShowDialog()
-
+            Using frm As New FrmOutofValues
+                frm.ShowDialog()
+            End Using
+            eCAAT_UpdateMostUsedFunctions("Outliers - By Bounds")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        eCAAT_UpdateMostUsedFunctions("Outliers - By Bounds")
         ExcelDisplayAndScreenupdationTrueStatus()
 
         Try
@@ -243,14 +242,15 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New Frm_Mask
+            Using frm As New Frm_Mask
 
-            frm.ShowDialog()
-
+                frm.ShowDialog()
+            End Using
+            eCAAT_UpdateMostUsedFunctions("Outliers - By Mask")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        eCAAT_UpdateMostUsedFunctions("Outliers - By Mask")
         ExcelDisplayAndScreenupdationTrueStatus()
 
         Try
@@ -288,11 +288,13 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmSequence
-            frm.ShowDialog()
+            Using frm As New FrmSequence
+                frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Numeric Sequence")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
@@ -330,11 +332,13 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmDateDifference
-            frm.ShowDialog()
+            Using frm As New FrmDateDifference
+                frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Date Sequence")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
@@ -373,12 +377,14 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmGAPSNumeric
+            Using frm As New FrmGAPSNumeric
 
-            frm.ShowDialog()
+                frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Numeric")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
@@ -415,12 +421,14 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmGAPSCharacter
+            Using frm As New FrmGAPSCharacter
 
-            frm.ShowDialog()
+                frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Character")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 
@@ -455,12 +463,14 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            Dim frm As New FrmGAPSDate
+            Using frm As New FrmGAPSDate
 
-            frm.ShowDialog()
+                frm.ShowDialog()
+            End Using
             eCAAT_UpdateMostUsedFunctions("Gaps - Date")
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ExcelDisplayAndScreenupdationTrueStatus()
 

@@ -459,19 +459,22 @@ Public Class Sampling_TopLastRecords
                 End If
 
                 oConn.Open()
+                Try
 
-                ' gReActualcond is either Nothing or begins with " WHERE ", so it can be appended
-                ' directly after the table name.
-                SelCols = "select distinct " & dbcol & " from [" & tabname & "] " & gReActualcond & "  order by " & dbcol & " Asc"
+                    ' gReActualcond is either Nothing or begins with " WHERE ", so it can be appended
+                    ' directly after the table name.
+                    SelCols = "select distinct " & dbcol & " from [" & tabname & "] " & gReActualcond & "  order by " & dbcol & " Asc"
 
-                oCmd = New OleDb.OleDbCommand(SelCols, oConn)
-                oCmd.CommandType = CommandType.Text
-                oDR = oCmd.ExecuteReader()
+                    oCmd = New OleDb.OleDbCommand(SelCols, oConn)
+                    oCmd.CommandType = CommandType.Text
+                    oDR = oCmd.ExecuteReader()
 
-                While oDR.Read()
-                    GroupFldVal.Add(oDR(0).ToString)
-                End While
-                oConn.Close()
+                    While oDR.Read()
+                        GroupFldVal.Add(oDR(0).ToString)
+                    End While
+                Finally
+                    oConn.Close()
+                End Try
 
                 Adaptercount = GroupFldVal.Count - 1
                 For group As Integer = 0 To Adaptercount
@@ -668,8 +671,8 @@ Public Class Sampling_TopLastRecords
 
     ''' <summary>
     ''' Wraps the query in an outer select that applies the condition and groups by every selected
-    ''' field, then merges the rows into TopLastDataAdapter. Failures are swallowed, and the result
-    ''' is always 0.
+    ''' field, then merges the rows into TopLastDataAdapter. Failures are passed to the caller, and
+    ''' the result is otherwise always 0.
     ''' </summary>
     Public Function ResultQueryDataTable_TopLastXRecords(ByVal toplastqry As String) As String
 
@@ -682,33 +685,37 @@ Public Class Sampling_TopLastRecords
                 conw = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             conw.Open()
+            Try
 
-            toplastqry = toplastqry.TrimEnd(" ")
-            ' TrimEnd drops the trailing space and Substring removes the last 10 characters, which
-            ' is " Union All". For example, "...order by X Asc Union All " becomes "...order by X
-            ' Asc". Each piece built in TopLastXRecords_GroupBy must end in exactly that suffix.
-            toplastqry = toplastqry.Substring(0, toplastqry.Length - 10)
-            ' For example, with gReSecFld "A,B" and gReGroupBy "G", this becomes "Select A,B
-            ' from(<union>) Tem <condition> group by G ,A,B". gReActualcond is applied both here
-            ' and in the distinct query at 1122.
-            res = "Select " & gReSecFld & " from(" & toplastqry & ") Tem " & gReActualcond & " group by " & gReGroupBy & " ," & gReSecFld
+                toplastqry = toplastqry.TrimEnd(" ")
+                ' TrimEnd drops the trailing space and Substring removes the last 10 characters, which
+                ' is " Union All". For example, "...order by X Asc Union All " becomes "...order by X
+                ' Asc". Each piece built in TopLastXRecords_GroupBy must end in exactly that suffix.
+                toplastqry = toplastqry.Substring(0, toplastqry.Length - 10)
+                ' For example, with gReSecFld "A,B" and gReGroupBy "G", this becomes "Select A,B
+                ' from(<union>) Tem <condition> group by G ,A,B". gReActualcond is applied both here
+                ' and in the distinct query at 1122.
+                res = "Select " & gReSecFld & " from(" & toplastqry & ") Tem " & gReActualcond & " group by " & gReGroupBy & " ," & gReSecFld
 
-            Dim da As New OleDb.OleDbDataAdapter(res, conw)
-            ds1 = New DataSet
-            da.Fill(ds1, "MyTable")
+                Dim da As New OleDb.OleDbDataAdapter(res, conw)
+                ds1 = New DataSet
+                da.Fill(ds1, "MyTable")
 
-            ' TopLastDataAdapter starts as an empty DataTable, so this test is false on the first
-            ' call and the first result is merged into it. Rows accumulate across calls.
-            If IsNothing(TopLastDataAdapter) Then
-                TopLastDataAdapter = ds1.Tables(0)
-            Else
-                TopLastDataAdapter.Merge(ds1.Tables(0))
-            End If
+                ' TopLastDataAdapter starts as an empty DataTable, so this test is false on the first
+                ' call and the first result is merged into it. Rows accumulate across calls.
+                If IsNothing(TopLastDataAdapter) Then
+                    TopLastDataAdapter = ds1.Tables(0)
+                Else
+                    TopLastDataAdapter.Merge(ds1.Tables(0))
+                End If
 
-            toplastqry = Nothing
-            conw.Close()
+                toplastqry = Nothing
+            Finally
+                conw.Close()
+            End Try
 
         Catch ex As Exception
+            Throw
         End Try
         Return 0
     End Function
@@ -730,17 +737,21 @@ Public Class Sampling_TopLastRecords
                 cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             cn.Open()
-            Dim oCmd3 As OleDb.OleDbCommand
-            Dim oDR3 As OleDb.OleDbDataReader
+            Try
+                Dim oCmd3 As OleDb.OleDbCommand
+                Dim oDR3 As OleDb.OleDbDataReader
 
-            oCmd3 = New OleDb.OleDbCommand(mstr, cn)
-            oCmd3.CommandType = CommandType.Text
-            oDR3 = oCmd3.ExecuteReader()
+                oCmd3 = New OleDb.OleDbCommand(mstr, cn)
+                oCmd3.CommandType = CommandType.Text
+                oDR3 = oCmd3.ExecuteReader()
 
-            While oDR3.Read()
-                Chlb_GrpBy_Flds.Items.Add(oDR3(0).ToString)
-            End While
-            oDR3.Close()
+                While oDR3.Read()
+                    Chlb_GrpBy_Flds.Items.Add(oDR3(0).ToString)
+                End While
+                oDR3.Close()
+            Finally
+                cn.Close()
+            End Try
         Catch ex As Exception
         End Try
     End Sub

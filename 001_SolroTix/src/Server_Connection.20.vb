@@ -38,8 +38,8 @@ Partial Public Class Server_Connection
             ' split.
             StartPrB()
             ' gReIncrVal must hold two numbers separated by "-", so "80-20" gives arR(0) = "80"
-            ' and arR(1) = "20". Without a "-", reading arR(1) throws and the outer Catch ends the
-            ' sub.
+            ' and arR(1) = "20". Without a "-", reading arR(1) throws and the outer Catch shows the
+            ' error.
             Dim arR As String() = gReIncrVal.Split("-")
             arR(0) = arR(0).Trim()
             arR(1) = arR(1).Trim()
@@ -67,13 +67,13 @@ Partial Public Class Server_Connection
             ' mode: 3 and 4 for flag 1, 4 and 5 for flag 2, and 5 and 6 for flag 3. The loop below
             ' writes by index, so the incoming table must have exactly 3, 4 or 5 columns for the
             ' matching flag.
-            cDs.Tables(0).Columns.Add("CumulativeTotal", GetType(System.Int32))
+            cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(System.Int32), GetType(System.Decimal)))
             cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(System.Decimal))
 
             ' Running totals follow the table's current row order. Row 0 copies its own values and
             ' each later row adds the previous row's total, so counts 5, 3, 2 give CumulativeTotal
-            ' 5, 8, 10. CumulativeTotal is Int32, so a running sum beyond the Int32 range throws
-            ' and the outer Catch ends the sub without a message.
+            ' 5, 8, 10. CumulativeTotal is Int32 for flag 1 (a count), so a running count beyond the Int32 range throws
+            ' and the outer Catch shows the error.
             For ij As Integer = 0 To cDs.Tables(0).Rows.Count - 1
 
                 If Pareto_ChkFlag = 1 Then
@@ -109,8 +109,8 @@ Partial Public Class Server_Connection
             Next
 
             Dim cDs1 As New DataTable, nDs1 As New DataTable
-            ' Exceptions while building cDs1 and nDs1 are swallowed, and the code below continues
-            ' with whatever rows were already added.
+            ' Exceptions while building cDs1 and nDs1 are reported and end the sub before any
+            ' result is stored, shown or exported.
             Try
 
                 For i As Integer = 0 To cDs.Tables(0).Columns.Count - 1
@@ -136,24 +136,24 @@ Partial Public Class Server_Connection
 
                     cDs1.Columns(2).DataType = GetType(System.Decimal)
                     cDs1.Columns(3).DataType = GetType(System.Decimal)
-                    cDs1.Columns(4).DataType = GetType(System.Int32)
+                    cDs1.Columns(4).DataType = GetType(System.Decimal)
                     cDs1.Columns(5).DataType = GetType(System.Decimal)
 
                     nDs1.Columns(2).DataType = GetType(System.Decimal)
                     nDs1.Columns(3).DataType = GetType(System.Decimal)
-                    nDs1.Columns(4).DataType = GetType(System.Int32)
+                    nDs1.Columns(4).DataType = GetType(System.Decimal)
                     nDs1.Columns(5).DataType = GetType(System.Decimal)
 
                 ElseIf Pareto_ChkFlag = 3 Then
 
                     cDs1.Columns(2).DataType = GetType(System.Decimal)
-                    cDs1.Columns(3).DataType = GetType(System.Int32)
+                    cDs1.Columns(3).DataType = GetType(System.Decimal)
                     cDs1.Columns(4).DataType = GetType(System.Decimal)
                     cDs1.Columns(5).DataType = GetType(System.Decimal)
                     cDs1.Columns(6).DataType = GetType(System.Decimal)
 
                     nDs1.Columns(2).DataType = GetType(System.Decimal)
-                    nDs1.Columns(3).DataType = GetType(System.Int32)
+                    nDs1.Columns(3).DataType = GetType(System.Decimal)
                     nDs1.Columns(4).DataType = GetType(System.Decimal)
                     nDs1.Columns(5).DataType = GetType(System.Decimal)
                     nDs1.Columns(6).DataType = GetType(System.Decimal)
@@ -275,7 +275,9 @@ Partial Public Class Server_Connection
                 End If
 
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
             EndProgressBar()
@@ -378,6 +380,7 @@ Partial Public Class Server_Connection
                     End If
 
                     frm.ExportToExcel()
+                    frm.Dispose()
 
                     Try
 
@@ -512,11 +515,11 @@ Partial Public Class Server_Connection
                         End If
 
                     Catch ex As Exception
-
+                        MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
 
-                    ' Export errors are swallowed by the Catch above, so alerts and screen
-                    ' updating are still restored here.
+                    ' Export errors are reported by the Catch above and not rethrown, so alerts
+                    ' and screen updating are still restored here.
                     EndProgressBar()
 
                     Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -526,10 +529,15 @@ Partial Public Class Server_Connection
 
                 End If
 
+                frm.Dispose()
+
             End If
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

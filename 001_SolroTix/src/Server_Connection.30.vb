@@ -55,20 +55,21 @@ Partial Public Class Server_Connection
             If gReIncrVal = "Both" Then
                 strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] " & gReActualcond & ""
             ElseIf gReIncrVal = "Difference" Then
-                strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] where IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "]))<>0 " & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
+                strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] where IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "]))<>0 " & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text)
             ElseIf gReIncrVal = "No Difference" Then
-                strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] where IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "]))=0 " & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
+                strAnalyticSqlQuery = "Select " & selectedFields & ", IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "])) as [Absolute Difference],IIf(abs([" & gReSecFld & "]) <> 0, round(((IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-abs([" & gReSecFld & "]))/(abs([" & gReSecFld & "])))*100,3), 0) As [Percentage Difference] from [" & Svr_gReTblNo & "] where IIf(abs([" & gReFirstFld & "]) IS NULL, 0, abs([" & gReFirstFld & "]))-IIf(abs([" & gReSecFld & "]) IS NULL, 0, abs([" & gReSecFld & "]))=0 " & " " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text)
             End If
         Catch ex As Exception
+            Throw
         End Try
-        Return strAnalyticSqlQuery.ToString
+        Return strAnalyticSqlQuery
 
 
     End Function
     Public Shared Sub Remove_Brackets_for_global_fields()
         Try
-            gReFirstFld = gReFirstFld.Replace("[", "")
-            gReFirstFld = gReFirstFld.Replace("]", "")
+            gReFirstFld = Replace(gReFirstFld, "[", "")
+            gReFirstFld = Replace(gReFirstFld, "]", "")
 
             gReSecFld = gReSecFld.Replace("[", "")
             gReSecFld = gReSecFld.Replace("]", "")
@@ -83,9 +84,9 @@ Partial Public Class Server_Connection
         Dim Stima As String = Nothing
         Dim total As Integer = 0
         Dim ReFldCount As Long
-        Dim ReFldSum As Long
+        Dim ReFldSum As Double
         Dim i As Integer
-        Dim cnt As String = " SELECT COUNT(isnull(" & gReFirstFld & ")) FROM [" & Svr_gReTblNo & "] " & gReActualcond & ""
+        Dim cnt As String = " SELECT COUNT(isnull(" & gReFirstFld & ",0)) FROM [" & Svr_gReTblNo & "] " & gReActualcond & ""
         Dim Reader As IDataReader = ExecuteReader(cnt, CommandType.Text, Nothing)
 
         While Reader.Read()
@@ -98,25 +99,28 @@ Partial Public Class Server_Connection
         Dim sumoft As String = " SELECT SUM((" & gReFirstFld & ") * (" & gReSecFld & "))  FROM [" & Svr_gReTblNo & "] " & gReActualcond & ""
         Dim Reader1 As IDataReader = ExecuteReader(sumoft, CommandType.Text, Nothing)
 
-        While Reader1.Read()
+        Try
+            While Reader1.Read()
 
-            ReFldSum = Reader1.Item(0)
+                If Not IsDBNull(Reader1.Item(0)) Then ReFldSum = Reader1.Item(0)
 
-        End While
-        Reader1.Close()
+            End While
+        Finally
+            Reader1.Close()
+        End Try
 
         Dim Str1 As String
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            Str1 = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ",0) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            Str1 = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ",0) " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            Str1 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ",0) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            Str1 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ",0) " & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            Str1 = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
+            Str1 = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all"
         Else
-            Str1 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
+            Str1 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " <" & gLowerBound(0) & "" & Replace(gReActualcond, "where", " and ", 1, 1, CompareMethod.Text) & "  Union all "
         End If
 
 
@@ -127,9 +131,9 @@ Partial Public Class Server_Connection
                 Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & r & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by substring(t.range1,8,2)"
+                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             Else
-                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by substring(t.range1,8,2)"
+                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             End If
 
         End If
@@ -141,10 +145,10 @@ Partial Public Class Server_Connection
                 Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & r & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by substring(t.range1,8,2)"
+                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
 
             Else
-                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by substring(t.range1,8,2)"
+                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by LEN(RTRIM(substring(t.range1,8,2))), substring(t.range1,8,2)"
             End If
         End If
 
@@ -161,7 +165,7 @@ Partial Public Class Server_Connection
                             " COUNT(*) AS [Count_" & Reportfirstfld & "], " & _
                             " round((((COUNT(" & gReFirstFld & ")*100)/" & ReFldCount & ")),2) AS [PercentageOfCount_" & Reportfirstfld & "], " & _
                            " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & Reportsecfld & "], " & _
-                            " round(((((SUM((" & gReFirstFld & ") * (" & gReSecFld & "))*100))/" & ReFldSum & ")),2) AS [PercentageOfSum_" & Reportsecfld & "] " & _
+                            " round(((((SUM((" & gReFirstFld & ") * (" & gReSecFld & "))*100))/" & ReFldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & Reportsecfld & "] " & _
                             " FROM  ( " & Str1
         Else
 
@@ -169,7 +173,7 @@ Partial Public Class Server_Connection
                                         " COUNT(*) AS [Count_" & Reportfirstfld & "], " & _
                                         " round((((COUNT(" & gReFirstFld & ")*100)/" & ReFldCount & ")),2) AS [PercentageOfCount_" & Reportfirstfld & "], " & _
                                        " (SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & Reportsecfld & "], " & _
-                                        " round(((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100)/" & ReFldSum & ")),2) AS [PercentageOfSum_" & Reportsecfld & "] " & "," & gReGroupByQry & " FROM  ( " & Str1
+                                        " round(((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100)/" & ReFldSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & Reportsecfld & "] " & "," & gReGroupByQry & " FROM  ( " & Str1
 
         End If
 

@@ -486,9 +486,17 @@ Public Class CurateTests
         Dim a = Book()
         Press(a, "Mnu_OptimiseSheet")
         Assert.Contains("Successfully Optimised the workbook.", a.Messages)
-        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1_OpSh")
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1")
         Assert.Equal("G#h9", CStr(ws.Cells(4, 1).Value))
         Assert.Equal(1, CInt(a.Excel.ActiveWorkbook.Worksheets.Count))
+    End Sub
+
+    ''' <summary>No at Optimise Workbook's prompt gives Excel back its screen and alerts.</summary>
+    <Fact>
+    Public Sub Mnu_OptimiseSheet_NoAtThePrompt_GivesExcelBackItsScreen()
+        Dim a = Book()
+        PressYes(a, "Mnu_OptimiseSheet", 0)
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
     End Sub
 
     <Fact>
@@ -497,6 +505,17 @@ Public Class CurateTests
         Dim full = CStr(a.Excel.ActiveWorkbook.FullName)
         PressYes(a, "Mnu_FileFormat", 1)
         Assert.Single(IO.Directory.GetFiles(IO.Path.GetDirectoryName(full), IO.Path.GetFileNameWithoutExtension(full) & "*.pdf"))
+    End Sub
+
+    ''' <summary>PDF Format on a workbook never saved: Yes at the prompt asks to save it first, and Excel gets its alerts and
+    ''' screen updating back.</summary>
+    <Fact>
+    Public Sub Mnu_FileFormat_NeverSavedWorkbook_AsksToSaveAndGivesExcelBackItsScreen()
+        Dim a = Book()
+        a.Excel.Workbooks.Add()
+        PressYes(a, "Mnu_FileFormat", 1)
+        Assert.Equal({"Do you want to convert the workbook to Pdf Format?", "Save the workbook to proceed"}, a.Messages.ToArray())
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
     End Sub
 
     ''' <summary>Names, types and texts of a form's controls, for failure output.</summary>
@@ -832,6 +851,15 @@ Public Class CurateTests
         a.Sheet.Range("F10").Select()
         Press(a, "Mnu_RngToImg")
         Assert.Equal({"Please select the range to save as Image"}, a.Messages)
+    End Sub
+
+    ''' <summary>A blank selection refused: Excel's screen updating and alerts are back on (they were left off).</summary>
+    <Fact>
+    Public Sub Mnu_RngToImg_EmptySelection_TurnsScreenUpdatingBackOn()
+        Dim a = Book()
+        a.Sheet.Range("F10").Select()
+        Press(a, "Mnu_RngToImg")
+        Assert.True(a.Excel.ScreenUpdating AndAlso a.Excel.DisplayAlerts)
     End Sub
 
     ''' <summary>Answers the save dialog with that file name (Save), or cancels it when the name is Nothing.</summary>

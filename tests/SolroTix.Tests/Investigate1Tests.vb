@@ -76,6 +76,45 @@ Public Class Investigate1Tests
         Assert.Equal({message}, a.Messages.ToArray())
     End Sub
 
+    ' Ended by that message, the job gives Excel back its alerts and screen updating.
+    <Theory>
+    <InlineData("Mnu_Range")>
+    <InlineData("Mnu_forPivotColumns")>
+    <InlineData("Mnu_for_Sparklines")>
+    Public Sub Jobs_OnTextOnlySheet_NoNumericField_TurnAlertsBackOn(button As String)
+        Dim a = Run(TextOnly, button)
+        Assert.Equal({"No Numeric Field available."}, a.Messages.ToArray())
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
+    <Theory>
+    <InlineData("Mnu_StratifyNumeric", "TextOnly", "No Numeric Field Available.")>
+    <InlineData("Mnu_Totals", "TextOnly", "No Numeric Field Available.")>
+    <InlineData("Mnu_HighlightMispelledWords", "NumberOnly", "No Character Field Available.")>
+    <InlineData("Mnu_CompareNColumn", "Mixed", "Need more than one file to perform this function.")>
+    Public Sub Jobs_EndedByTheirOwnMessage_TurnAlertsBackOn(button As String, sheet As String, message As String)
+        Dim a = Run(If(sheet = "TextOnly", TextOnly, If(sheet = "NumberOnly", NumberOnly, Mixed)), button)
+        Assert.Equal({message}, a.Messages.ToArray())
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
+    ''' <summary>A header left blank: No (remove top rows) then Cancel in the row-count box ends the job, no dialog.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyNumeric_CancelInTheTopRowsBox_EndsTheJob()
+        Dim a As New AddIn({"Party", Nothing, "Amount"}, {"Acme", "North", 100}, {"Bolt", "South", 250})
+        Dim shown As New List(Of String)
+        AddIn.WithMessageAnswer("No", Sub() Press(a, "Mnu_StratifyNumeric", Sub(f)
+                                                                              shown.Add(f.GetType().Name)
+                                                                              f.Close()
+                                                                          End Sub, Sub(f)
+                                                                                       shown.Add(f.GetType().Name)
+                                                                                       f.Close()
+                                                                                   End Sub))
+        Assert.Equal({"Please enter top 'x' rows to delete."}, a.Messages.ToArray())
+        Assert.DoesNotContain("FrmStatifyNumeric", shown)
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
     <Theory>
     <InlineData("Mnu_Value_Analysis", "No Character Field Available.")>
     <InlineData("Mnu_ABCD_Analysis", "No Character Field Available.")>
