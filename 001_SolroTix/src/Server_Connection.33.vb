@@ -57,8 +57,8 @@ Partial Public Class Server_Connection
                 ' Each row adds its own source values to the totals already stored on the row
                 ' above. The loop must therefore run top to bottom, and the totals follow the
                 ' table's current row order: percentages 40, 25, 15 give 40, 65, 80. Any
-                ' exception, such as a DBNull operand, ends the loop silently, and later rows keep
-                ' empty cumulative cells.
+                ' exception, such as a DBNull operand, ends the loop with a message, and later rows keep
+                ' empty cumulative cells; the split below sums the source column itself.
                 For Row As Integer = 0 To GlobalVariable1.cDs.Tables(0).Rows.Count - 1
                     If GlobalVariable1.Pareto_ChkFlag = 1 Then
                         If GlobalVariable1.gReGroupBy = Nothing Then
@@ -117,6 +117,7 @@ Partial Public Class Server_Connection
                     End If
                 Next
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             ' dt, dt2 and dt3 receive classes A, B and C. They share the source's column names, so
             ' a source row copies over index by index.
@@ -124,8 +125,8 @@ Partial Public Class Server_Connection
             Dim dt2 As New System.Data.DataTable
             Dim dt3 As New System.Data.DataTable
             ' Any exception from here to the matching Catch ends both the typing and the split.
-            ' The method still goes on to store, show or export the three tables with whatever
-            ' rows they hold.
+            ' The method then shows the error and ends, so the partly filled tables are neither
+            ' stored, shown nor exported.
             Try
                 ' Columns.Add with only a name creates String columns, so the numeric columns are
                 ' retyped below; otherwise the copied numbers would be stored as text. Retyping is
@@ -208,7 +209,7 @@ Partial Public Class Server_Connection
 
                         dt3.Columns(2).DataType = GetType(Decimal)
                         dt3.Columns(3).DataType = GetType(Decimal)
-                        dt3.Columns(4).DataType = GetType(Integer)
+                        dt3.Columns(4).DataType = GetType(Decimal)
                         dt3.Columns(5).DataType = GetType(Decimal)
                         dt3.Columns(6).DataType = GetType(Decimal)
                     End If
@@ -298,8 +299,8 @@ Partial Public Class Server_Connection
                             dt2.Columns(7).DataType = GetType(Decimal)
 
                             Try
-                                dt3.Columns(2).DataType = GetType(Decimal)
-                                dt3.Columns(3).DataType = GetType(Integer)
+                                dt3.Columns(2).DataType = GetType(Integer)
+                                dt3.Columns(3).DataType = GetType(Decimal)
                             Catch ex As Exception
 
                             End Try
@@ -322,8 +323,7 @@ Partial Public Class Server_Connection
                             ' This sums the same source column that feeds CumulativePercentage, so
                             ' the split does not depend on the first loop having finished. A
                             ' DBNull value here makes CDec throw. The handler at the end of this
-                            ' block then stops the split, and the three tables keep only the rows
-                            ' added so far.
+                            ' block then stops the split, shows the error and ends the run.
                             ParetoFrameValue += CDec(GlobalVariable1.cDs.Tables(0).Rows(Row)(2))
                             If ParetoFrameValue >= TExts(0) Then
                                 ParetoFrameCount += 1
@@ -589,6 +589,9 @@ Partial Public Class Server_Connection
                 End If
 
             Catch ex As Exception
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
             EndProgressBar()
@@ -781,7 +784,7 @@ Partial Public Class Server_Connection
                             Globals.ThisAddIn.Application.Workbooks(fname).Activate()
                         End If
                     Catch ex As Exception
-
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
                     EndProgressBar()
                     Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -789,8 +792,9 @@ Partial Public Class Server_Connection
                 End If
             End If
         Catch ex As Exception
-            ' Errors that reach this point end the run without any message.
+            ' Errors that reach this point end the run with a message.
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
