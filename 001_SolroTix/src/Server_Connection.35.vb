@@ -44,8 +44,9 @@ Partial Public Class Server_Connection
                 Cn.Close()
                 Dim ryKey_FG As String = "MicrosoftWave3XL\\JavaSVM"
                 Dim regkeyFGRE As Microsoft.Win32.RegistryKey
-                regkeyFGRE = Registry.CurrentUser.OpenSubKey("Software", True)
-                regkeyFGRE = regkeyFGRE.CreateSubKey(ryKey_FG)
+                Dim regkeySoftware As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
+                regkeyFGRE = regkeySoftware.CreateSubKey(ryKey_FG)
+                regkeySoftware.Close()
 
                 GlobalVariable1.PanelStatus_Arry.Add(regkeyFGRE.GetValue("gReP1"))
                 GlobalVariable1.PanelStatus_Arry.Add(regkeyFGRE.GetValue("gReP2"))
@@ -53,6 +54,7 @@ Partial Public Class Server_Connection
                 GlobalVariable1.PanelStatus_Arry.Add(regkeyFGRE.GetValue("gReP4"))
                 GlobalVariable1.PanelStatus_Arry.Add(regkeyFGRE.GetValue("gReP5"))
                 GlobalVariable1.PanelStatus_Arry.Add(regkeyFGRE.GetValue("gReP6"))
+                regkeyFGRE.Close()
 
             End Try
 
@@ -134,6 +136,7 @@ Partial Public Class Server_Connection
         Dim SQl_TotNAcr As String
 
         Dim Con_Ex As New SqlConnection(Server_Connection.Svr_ConnectionString)
+        Try
         Con_Ex.Open()
 
         SQl_TotACr = " SELECT Count(isnull(" & GlobalVariable1.gReFirstFld & ",0)) FROM [" & Server_Connection.Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond & " "
@@ -160,7 +163,9 @@ Partial Public Class Server_Connection
         reAGI_1.Close()
         CmdAGI_1.Cancel()
 
-        Con_Ex.Close()
+        Finally
+            Con_Ex.Close()
+        End Try
 
         Dim Lcntr As Integer = 1
 
@@ -235,9 +240,9 @@ Partial Public Class Server_Connection
         Fld2 = Fld2.TrimStart("'")
 
         If gReGroupBy = Nothing Then
-            Query = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & Fld1 & "],  (((COUNT(" & gReFirstFld & ")*100)/" & Tot_RecCount & ")) AS [PercentageOfCount_" & Fld1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & Fld2 & "],  ((((SUM(" & gReSecFld & "))*100)/" & Tot_Sum_RecCount & ")) AS [PercentageOfSum_" & Fld2 & "]  FROM  ( " & TblQuery
+            Query = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & Fld1 & "],  (((COUNT(" & gReFirstFld & ")*100.0)/NULLIF(" & Tot_RecCount & ",0))) AS [PercentageOfCount_" & Fld1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & Fld2 & "],  ((((SUM(" & gReSecFld & "))*100.0)/NULLIF(" & Tot_Sum_RecCount & ",0))) AS [PercentageOfSum_" & Fld2 & "]  FROM  ( " & TblQuery
         Else
-            Query = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & Fld1 & "],  (((COUNT(" & gReFirstFld & ")*100)/" & Tot_RecCount & ")) AS [PercentageOfCount_" & Fld1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & Fld2 & "],  ((((SUM(" & gReSecFld & "))*100.00000)/" & Tot_Sum_RecCount & ")) AS [PercentageOfSum_" & Fld2 & "] ," & gReGroupByQry & " FROM  ( " & TblQuery
+            Query = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & Fld1 & "],  (((COUNT(" & gReFirstFld & ")*100.0)/NULLIF(" & Tot_RecCount & ",0))) AS [PercentageOfCount_" & Fld1 & "],  (SUM(" & gReSecFld & ")) AS [Sum_" & Fld2 & "],  ((((SUM(" & gReSecFld & "))*100.00000)/NULLIF(" & Tot_Sum_RecCount & ",0))) AS [PercentageOfSum_" & Fld2 & "] ," & gReGroupByQry & " FROM  ( " & TblQuery
         End If
 
         GlobalVariable1.DrilFileName = Svr_gReTblNo
@@ -248,6 +253,7 @@ Partial Public Class Server_Connection
 
     Public Shared Function BFL_FirstDigit(ByVal fieldToBLaw, ByVal RTot) As String
         Try
+            GlobalVariable1.BenfordFirstQuery = Nothing
             RTot = Total_Acc_Count(fieldToBLaw)
             Dim Qry As String
 
@@ -288,7 +294,7 @@ Partial Public Class Server_Connection
             "convert(decimal(5,1),(100 *(Benford.p-convert(decimal(5,2),100.0*COUNT(SecondDigit)/SUM(COUNT(SecondDigit)) OVER ()))/Benford.p)) AS VariancePer " &
             " FROM " &
             "( " &
-            "  SELECT right(left(convert(integer,a.{0}),2),1) as SecondDigit FROM [{1}] as a where len(abs(a.{2}))>=2" &
+            "  SELECT right(left(abs(convert(integer,a.{0})),2),1) as SecondDigit FROM [{1}] as a where len(abs(convert(integer,a.{2})))>=2" &
             " ) [ ] right outer join ( Select [SD],[Per] from [BLAWSD]  ) Benford(d,p) on Benford.d = [ ].SecondDigit" &
             " GROUP BY SecondDigit, Benford.p,Benford.d Order by Benford.d", fieldToBLaw, Svr_gReTblNo, fieldToBLaw)
 
