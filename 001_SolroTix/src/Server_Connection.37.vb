@@ -68,7 +68,7 @@ Partial Public Class Server_Connection
         Try
             If gReTblNo = 0 Then gReTblNo = gCurrentFileNo
             Dim InsertQuery As String
-            Dim ServerPath As String = Svr_Con_Initial_Catalog & "." & Svr_Con_UName & "." & Svr_Con_Pwd
+            Dim ServerPath As String = Svr_Con_Initial_Catalog & "." & Svr_Con_UName & "."
             Dim ReviewNo As String = Svr_Con_Server_Name
             Dim IncrVal As String = Nothing
             If gReGroupBy = vbNullString Then gReGroupBy = ""
