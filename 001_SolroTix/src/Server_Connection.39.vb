@@ -33,6 +33,7 @@ Partial Public Class Server_Connection
         sqlconn = New SqlConnection
         sqlconn.ConnectionString = Server_Connection.Svr_ConnectionString
         sqlconn.Open()
+        Try
         SqlStr = Nothing
         ' The literals are fixed flags for this path: Index_Sheet 0 and TrendLine_Status 1. The
         ' non-trend method writes 1 and 0.
@@ -133,7 +134,9 @@ Partial Public Class Server_Connection
                 End Using
             End Using
         Next
-        sqlconn.Close()
+        Finally
+            sqlconn.Close()
+        End Try
 
     End Sub
 
@@ -163,6 +166,7 @@ Partial Public Class Server_Connection
         sqlconn = New SqlConnection
         sqlconn.ConnectionString = Server_Connection.Svr_ConnectionString
         sqlconn.Open()
+        Try
         SqlStr = Nothing
         ' Index_Sheet 1 and TrendLine_Status 0 mark this as a non-trend run.
         SqlStr = "Insert Into [Template_Creation] ([Template_Name],[Template_Type],[Template_Heading],[Performed_Date],[File_Info],[Enterprise_Info],[Index_Sheet],[Test_Type],[Result_WorkBook_Path],[Result_WorkBook_Open_Status],[TrendLine_Status]) values (@Template_Name,'By Menu','Analyse',@Performed_Date,0,0,1,1,@Result_WorkBook_Path,1,0)"
@@ -221,7 +225,9 @@ Partial Public Class Server_Connection
                 End Using
             End Using
         Next
-        sqlconn.Close()
+        Finally
+            sqlconn.Close()
+        End Try
 
     End Sub
 
