@@ -16,9 +16,9 @@ Partial Public Class Server_Connection
 
 
     Public Shared Sub Create_Sample_DB_In_Current_Instance(MsgStatus As Windows.Forms.DialogResult, sql_conn_str_1 As String)
+        Dim sqlCon_master As SqlConnection = Nothing
         Try
             Call GlobalVariable1.STartProgressBar()
-            Dim sqlCon_master As SqlConnection
             Dim conn_str As String = Svr_ConnectionString
             Try
                 ' Every occurrence of the current catalog name in the connection string becomes
@@ -96,6 +96,8 @@ WHERE  TABLE_TYPE = 'BASE TABLE'
                 ElseIf MsgStatus = Windows.Forms.DialogResult.No And isDBexist = False Then
 
                 ElseIf MsgStatus = Windows.Forms.DialogResult.Cancel Then
+                    sqlCon_master.Close()
+                    Call GlobalVariable1.EndProgressBar()
                     Exit Sub
                 End If
 
@@ -126,6 +128,7 @@ WHERE  TABLE_TYPE = 'BASE TABLE'
                 ''''****change to DB sCAAT_Sample
                 conn_str = Replace(conn_str, "master", "sCAAT_Sample")
                 Try
+                    sqlCon_master.Close()
                     sqlCon_master = New SqlConnection(conn_str)
                     sqlCon_master.Open()
                 Catch ex As Exception
@@ -391,7 +394,11 @@ WHERE  TABLE_TYPE = 'BASE TABLE'
 
             End Try
         Catch ex As Exception
-
+            If sqlCon_master IsNot Nothing Then
+                sqlCon_master.Close()
+            End If
+            Call GlobalVariable1.EndProgressBar()
+            MessageBox.Show("Error : " & ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         ''******
     End Sub
