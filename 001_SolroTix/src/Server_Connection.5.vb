@@ -19,7 +19,8 @@ Partial Public Class Server_Connection
     Public Shared Function CallPatternAnalysis() As String
         ' Every path returns String.Empty. Results leave only through shared state: the class
         ' tables in ABCD_cDs1 to ABCD_cDs4, the result window, or an exported workbook. Errors not
-        ' caught by an inner Try reach the outer Catch, which closes the progress bar and returns.
+        ' caught by an inner Try reach the outer Catch, which closes the progress bar, switches
+        ' alerts and screen updating back on, reports the error and returns.
         Try
         ' cDs.Tables(0) is read only after FrmResultsEarlyBinding returns True. On False,
         ' WINCER_Err_Msg is shown and nothing is computed.
@@ -69,8 +70,7 @@ Partial Public Class Server_Connection
         ' flag 3. The running totals then sit at indexes 3-4, 4-5 and 5-6.
         cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
         cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
-        ' A failure stops the loop. Rows from that point keep DBNull in both new columns, and the
-        ' classification below still runs.
+        ' A failure stops the loop, is reported, and ends the run before classification.
         Try
             ' Each row adds its own values to the previous row's totals, so rows must be processed
             ' in order from 0. Flag 1 example: column 1 values 5, 3, 2 give CumulativeTotal 5, 8,
@@ -104,6 +104,9 @@ Partial Public Class Server_Connection
                 End If
             Next
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            Return String.Empty
         End Try
 #End Region
 
@@ -112,8 +115,8 @@ Partial Public Class Server_Connection
         ' With As New on a list of names, each name gets its own DataTable. They receive classes
         ' A, B, C and D in that order.
         Dim Pareto_Ds1, Pareto_Ds2, Pareto_Ds3, Pareto_Ds4 As New DataTable
-        ' An error in this block leaves the class tables holding the rows added so far, and the
-        ' run continues with them.
+        ' An error in this block is reported and ends the run before the class tables are stored,
+        ' shown or exported.
         Try
             Dim i As Integer
             ' A column added by name alone is typed String. The two cumulative columns are copied
@@ -364,6 +367,9 @@ Partial Public Class Server_Connection
                 Next
             End If
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            Return String.Empty
         End Try
         EndProgressBar()
 
@@ -402,7 +408,7 @@ Partial Public Class Server_Connection
         ' When TrendLineStatus is True, nothing is shown or exported.
         If TrendLineStatus = False Then
 
-            Dim ffrm As New Frm_PatternAnalysisResult
+            Using ffrm As New Frm_PatternAnalysisResult
 
             ' For example, LumpVal 3499.996 displays as "ABCD Analysis - 70% Value : 3500".
             Dim LumpVal_Rount As Double = Math.Round(LumpVal, 2)
@@ -562,7 +568,7 @@ Partial Public Class Server_Connection
 
                     End If
                 Catch ex As Exception
-
+                    System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
                 End Try
 
                 EndProgressBar()
@@ -572,11 +578,15 @@ Partial Public Class Server_Connection
 
             End If
 
+            End Using
         End If
 
 
         Catch ex As Exception
             EndPrb()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             Return String.Empty
         End Try
         Return String.Empty
