@@ -54,7 +54,13 @@ Partial Public Class Server_Connection
                 oConnString = "Data Source=" & Svr_Con_Server_Name & ";Initial Catalog=" & Svr_Con_Initial_Catalog & ";Persist Security Info=True;Integrated Security=SSPI;"
 
             ElseIf Authenticate_Mode = "Sql_Authentication" Then
-                oConnString = "Data Source=" & Svr_Con_Server_Name & ";Initial Catalog=" & Svr_Con_Initial_Catalog & ";Persist Security Info=True;User ID= " & Svr_Con_UName & ";Password= " & Svr_Con_Pwd & ""
+                Dim csb As New SqlConnectionStringBuilder()
+                csb.DataSource = If(Svr_Con_Server_Name, "")
+                csb.InitialCatalog = If(Svr_Con_Initial_Catalog, "")
+                csb.PersistSecurityInfo = True
+                csb.UserID = If(Svr_Con_UName, "")
+                csb.Password = If(Svr_Con_Pwd, "")
+                oConnString = csb.ConnectionString
 
             End If
 
@@ -169,6 +175,7 @@ Partial Public Class Server_Connection
                 conn.Close()
             End Using
         Catch ex As Exception
+            Throw
 
         End Try
 
@@ -218,7 +225,7 @@ Partial Public Class Server_Connection
 
                     sqlstatement = Nothing
                     ' Doubling ] keeps the name one bracketed identifier, e.g. a]b becomes [a]]b].
-                    sqlstatement = "Select Count (*) from [" & If(Svr_gReTblNo, "").Replace("]", "]]") & "]"
+                    sqlstatement = "Select Count (*) from [" & If(TablName, "").Replace("]", "]]") & "]"
                 End Using
 
                 Using cmdCount As New SqlCommand(sqlstatement)
@@ -237,6 +244,7 @@ Partial Public Class Server_Connection
                 conn.Close()
             End Using
         Catch ex As Exception
+            Throw
 
         End Try
 
