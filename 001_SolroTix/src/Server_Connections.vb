@@ -28,15 +28,15 @@ Partial Public Class Server_Connection
                     command.Parameters.AddWithValue("@tableName", If(TableName, String.Empty))
                     dr = command.ExecuteReader
                     Do While dr.Read
-                        ' With Option Compare Text, these type checks ignore case. Columns of any
-                        ' other type are left out of the new table.
+                        ' With Option Compare Text, these type checks ignore case. A column of any
+                        ' other type stops the rebuild before My_Table is created.
                         If dr(1) = "datetime" Then
                             str2 = (str2 & "[" & dr(0) & "] " & dr(1) & ", ")
                         ElseIf dr(1) = "float" Or dr(1) = "int" Or dr(1) = "bigint" Then
                             str2 = (str2 & "[" & dr(0) & "] " & dr(1) & ", ")
                         ElseIf dr(1) = "nvarchar" Or dr(1) = "varchar" Then
                             If dr(1) = "nvarchar" Then
-                                str2 = (str2 & "[" & dr(0) & "] " & dr(1) & ", ")
+                                str2 = (str2 & "[" & dr(0) & "] nvarchar(max), ")
                             ElseIf dr(1) = "varchar" Then
                                 ' Every varchar column is rebuilt as varchar(500), whatever its
                                 ' original length.
@@ -45,6 +45,8 @@ Partial Public Class Server_Connection
 
                         ElseIf dr(1) = "money" Then
                             str2 = (str2 & "[" & dr(0) & "] " & dr(1) & ", ")
+                        Else
+                            Throw New InvalidOperationException("Column [" & dr(0) & "] (" & dr(1) & ") cannot be rebuilt")
                         End If
                     Loop
                     dr.Close()
