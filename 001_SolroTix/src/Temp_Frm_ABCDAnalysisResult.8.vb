@@ -7,7 +7,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
 
     ''' <summary>
     ''' Checks that the cell text parses as a Double in the current culture, then returns the
-    ''' trimmed text itself, not a reformatted number. For example, " 1500.25 " gives "1500.25".
+    ''' number in invariant form, with a period as decimal separator. For example, " 1500.25 " gives "1500.25".
     ''' Text that does not parse throws FormatException, which the calling handler's Catch swallows.
     ''' </summary>
     Private Function NumericLiteral(value As Object) As String
@@ -16,11 +16,11 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
         If Not Double.TryParse(s, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then
             Throw New FormatException()
         End If
-        Return s
+        Return d.ToString("R", CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>
-    ''' The query keeps the active filter: each WHERE in gReActualcond, in any case, becomes " and
+    ''' The query keeps the active filter: the first WHERE in gReActualcond, in any case, becomes " and
     ''' ", so the filter is ANDed after the key condition. An empty filter adds nothing. Any
     ''' exception below is swallowed and no drill-down opens.
     ''' </summary>
