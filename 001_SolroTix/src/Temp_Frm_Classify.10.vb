@@ -164,8 +164,11 @@ Partial Public Class Temp_Frm_Classify
         If lstAuthSecNumFlds.SelectedItem.ToString.Contains("SumOf") Then
             Exit Sub
         End If
-        ' Each selection appends another term, e.g. choosing Amount adds "Sum(Amount) As Amount,",
-        ' so the string keeps its trailing comma and grows with every selection change.
+        ' Each selection appends its term, e.g. choosing Amount adds "Sum(Amount) As Amount,",
+        ' after any term left by an earlier selection from this list is taken out.
+        For Each PrevItem As Object In lstAuthSecNumFlds.Items
+            GlobalVariable1.DisplayFlds = Replace(GlobalVariable1.DisplayFlds, "Sum(" + PrevItem.ToString + ") As " + PrevItem.ToString + ",", "")
+        Next
         GlobalVariable1.DisplayFlds += "Sum(" + lstAuthSecNumFlds.SelectedItem.ToString + ") As " + lstAuthSecNumFlds.SelectedItem.ToString + ","
         GlobalVariable1.DisplayGrpFlds = Sal
     End Sub
@@ -291,9 +294,8 @@ Partial Public Class Temp_Frm_Classify
                 End If
                 If lstAuthMatchingNumFlds.Items.Count = 0 Then
                 Else
-                    ' With no secondary field selected this throws, the Catch ends the build, and
-                    ' the dialog opens with the names added so far.
-                    GlobalVariable1.Cls_Fld_Displays.Add(lstAuthSecNumFlds.SelectedItem.ToString)
+                    ' With no secondary field selected there is no comparison field to add.
+                    If lstAuthSecNumFlds.SelectedItem IsNot Nothing Then GlobalVariable1.Cls_Fld_Displays.Add(lstAuthSecNumFlds.SelectedItem.ToString)
                 End If
                 If lstDifferenceFlds.Items.Count = 0 Then
                 Else
