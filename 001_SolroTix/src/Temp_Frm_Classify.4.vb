@@ -191,11 +191,11 @@ Partial Public Class Temp_Frm_Classify
                     Dim Tr1 As String = TrValue
                     ' Option Compare Text makes these key comparisons case-insensitive, so "abc"
                     ' and "ABC" in adjacent rows fall into one group.
-                    If Tr1 = Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReSummaryColRow).Value Then
+                    If Tr1 = CStr(Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReSummaryColRow).Value) Then
                         TrArr.Add(i)
                     Else
                         Dim Tr2 As String = TrValue
-                        If Tr2 <> Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReSummaryColRow).Value Then
+                        If Tr2 <> CStr(Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReSummaryColRow).Value) Then
                             TrArr.Add(i)
                             ' The run's second-field cells are copied as one vertical block and
                             ' pasted transposed, so a run of three rows fills three adjacent
@@ -233,13 +233,13 @@ Partial Public Class Temp_Frm_Classify
                         TrValue = Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i, gReGroupByRow).Value
                         Dim TR1 As String = TrValue
                         TrValue1 = Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i, gReFirstFldRow).Value
-                        If TR1 = Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReGroupByRow).Value Then
+                        If TR1 = CStr(Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReGroupByRow).Value) Then
                             Dim TrF1 As String = TrValue1
-                            If TrF1 = Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReFirstFldRow).Value Then
+                            If TrF1 = CStr(Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReFirstFldRow).Value) Then
                                 TrArr.Add(i)
                             Else
                                 Dim Tr2 As String = TrValue1
-                                If Tr2 <> Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReFirstFldRow).Value Then
+                                If Tr2 <> CStr(Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReFirstFldRow).Value) Then
                                     TrArr.Add(i)
                                     Dim x1 As Integer = TrArr(0)
                                     Dim y1 As Integer = gReSecFldRow
@@ -264,7 +264,7 @@ Partial Public Class Temp_Frm_Classify
                             End If
                         Else
                             Dim Tr2 As String = TrValue
-                            If Tr2 <> Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReGroupByRow).Value Then
+                            If Tr2 <> CStr(Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReGroupByRow).Value) Then
                                 TrArr.Add(i)
                                 Dim x1 As Integer = TrArr(0)
                                 Dim y1 As Integer = gReSecFldRow
@@ -291,11 +291,11 @@ Partial Public Class Temp_Frm_Classify
                     Else
                         TrValue = Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i, gReFirstFldRow).Value
                         Dim Tr1 As String = TrValue
-                        If Tr1 = Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReFirstFldRow).Value Then
+                        If Tr1 = CStr(Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReFirstFldRow).Value) Then
                             TrArr.Add(i)
                         Else
                             Dim Tr2 As String = TrValue
-                            If Tr2 <> Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReFirstFldRow).Value Then
+                            If Tr2 <> CStr(Globals.ThisAddIn.Application.Worksheets(TrendSheetName).Cells(i + 1, gReFirstFldRow).Value) Then
 
                                 TrArr.Add(i)
                                 Dim x1 As Integer = TrArr(0)
@@ -329,6 +329,8 @@ Partial Public Class Temp_Frm_Classify
                     Globals.ThisAddIn.Application.Worksheets(TrSheetName).Cells(1, 1).Value = "No Records available"
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
+                    EndPrb()
+                    Me.Close()
                     Exit Sub
                 End If
             Catch ex As Exception
