@@ -16,12 +16,12 @@ Partial Public Class Temp_Frm_Classify
 
     ''' <summary>
     ''' Copies the classified records in cDs.Tables(0) into a new worksheet, then bolds and freezes
-    ''' the header row and aligns and formats the columns. Any failure is swallowed, and the form
-    ''' stays open.
+    ''' the header row and aligns and formats the columns. Any failure is reported in a message, and
+    ''' the form stays open.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet()
         Try
-            Dim frm As New FrmNavigate
+            Using frm As New FrmNavigate
             With frm
                 If cDs.Tables(0).Rows.Count <> 0 Then
                     frm.DataGridView1.DataSource = cDs.Tables(0)
@@ -193,6 +193,7 @@ Partial Public Class Temp_Frm_Classify
                 Catch ex As Exception
 
                 End Try
+                Globals.ThisAddIn.Application.ScreenUpdating = True
 
                 ' The header row is centred after the per-column right alignment, so row 1
                 ' overrides it.
@@ -207,8 +208,10 @@ Partial Public Class Temp_Frm_Classify
                 frm.Hide()
                 frm.Dispose()
             End With
+            End Using
             Cursor = Cursors.Default
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
