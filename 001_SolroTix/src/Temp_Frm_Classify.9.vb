@@ -41,13 +41,14 @@ Partial Public Class Temp_Frm_Classify
     End Sub
     ''' <summary>
     ''' Copies every classified record from cDs.Tables(0) into a new worksheet, then formats it. Any
-    ''' error ends the method silently.
+    ''' error ends the method with a message.
     ''' </summary>
     Private Sub DetailedClassify()
+        Dim objFrmNavigate As FrmNavigate = Nothing
         Try
             ' The form is not shown here. It only hosts the grid that produces the tab-separated
             ' clipboard text.
-            Dim objFrmNavigate As New FrmNavigate
+            objFrmNavigate = New FrmNavigate
             Dim objFrmNavigate_Ref As FrmNavigate = objFrmNavigate
             If GlobalVariable1.cDs.Tables(0).Rows.Count <> 0 Then
                 objFrmNavigate.DataGridView1.DataSource = GlobalVariable1.cDs.Tables(0)
@@ -194,7 +195,10 @@ Partial Public Class Temp_Frm_Classify
             objFrmNavigate_Ref = Nothing
             Cursor = Cursors.Default
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If objFrmNavigate IsNot Nothing Then objFrmNavigate.Dispose()
+            Cursor = Cursors.Default
         End Try
     End Sub
 End Class
