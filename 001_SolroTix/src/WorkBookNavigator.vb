@@ -65,7 +65,7 @@ Public Class WorkBookNavigator
             Label3.Text = ""
             Exit Sub
         Else
-            If CopySheet.Contains("Hide") = True Then
+            If CopySheet.EndsWith("(Hide)") = True Then
 
                 ' Strip the six-character "(Hide)" suffix that WBHU_Click appends, so the name
                 ' matches the real sheet name again.
@@ -96,6 +96,10 @@ Public Class WorkBookNavigator
     Private Sub WBNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WBNew.Click
         ' CopySheet must already hold a sheet name from a list click; the new sheet goes right
         ' after it.
+        If CopySheet = Nothing OrElse CopySheet = GlobalVariable1.WBName Then
+            MessageBox.Show("Please select a sheet", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         Dim Newsheet = GlobalVariable1.objExcel.ActiveWorkbook.Worksheets.Add(After:=GlobalVariable1.objWorkBook.Sheets(CopySheet))
         ' Alerts are off only around the save so Excel shows no prompts; they are restored at
         ' once.
@@ -110,6 +114,10 @@ Public Class WorkBookNavigator
 
     Private Sub WBCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WBCopy.Click
         CopySheet = Trim(Me.WBListBox.SelectedItem.ToString)
+        If CopySheet = GlobalVariable1.WBName OrElse CopySheet.EndsWith("(Hide)") Then
+            MessageBox.Show("Please select a visible sheet to copy", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         ' The copy lands directly after its source and becomes the active sheet, which is why its
         ' name is read from ActiveSheet below.
         GlobalVariable1.objExcel.ActiveWorkbook.Worksheets(CopySheet).Copy(after:=GlobalVariable1.objExcel.ActiveWorkbook.Sheets(CopySheet))
@@ -187,7 +195,7 @@ Public Class WorkBookNavigator
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Me.WBListBox.Items.Remove(CopySheet)
             ' The name is read back from Excel instead of taken from the input.
-            CopySheet = GlobalVariable1.objExcel.activeworkbook.activesheet.name
+            CopySheet = GlobalVariable1.objExcel.ActiveWorkbook.Sheets(AddSheetName).name
             Me.WBListBox.Items.Add(CopySheet)
             Exit Sub
         End If
@@ -200,6 +208,9 @@ Public Class WorkBookNavigator
         If CopySheet = GlobalVariable1.WBName Then
             MessageBox.Show("The active WorkBook cannot be hide", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
+            Exit Sub
+        End If
+        If CopySheet.EndsWith("(Hide)") Then
             Exit Sub
         End If
         If GlobalVariable1.objExcel.ActiveWorkbook.Sheets(CopySheet).Visible = True Then
@@ -215,6 +226,9 @@ Public Class WorkBookNavigator
     Private Sub UnHide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnHide.Click
         ' This expects the selected entry to end in "(Hide)"; the last six characters are cut off
         ' to get the sheet name.
+        If Not Me.WBListBox.SelectedItem.ToString.EndsWith("(Hide)") Then
+            Exit Sub
+        End If
         CopySheet = Trim(Me.WBListBox.SelectedItem.Substring(0, Me.WBListBox.SelectedItem.Length - 6))
 
         If GlobalVariable1.objExcel.ActiveWorkbook.Sheets(CopySheet).Visible = True Then
@@ -230,10 +244,11 @@ Public Class WorkBookNavigator
         ' The navigator closes before the save dialog, and DoEvents lets the close finish first.
         Me.Close()
         Application.DoEvents()
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+            Exit Sub
+        End If
 
-        ' A cancelled dialog leaves FileName empty, which equals Nothing here, so the new workbook
-        ' stays unsaved.
+        ' An empty FileName equals Nothing here, so the new workbook stays unsaved.
         If SaveFileDialog1.FileName = Nothing Then
             Exit Sub
 
@@ -253,7 +268,9 @@ Public Class WorkBookNavigator
         If OpenFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then
             Exit Sub
         End If
-        Globals.ThisAddIn.Application.Workbooks.Open(OpenFileDialog1.FileName)
+        For Each OpenFileName As String In OpenFileDialog1.FileNames
+            Globals.ThisAddIn.Application.Workbooks.Open(OpenFileName)
+        Next
         Me.Close()
         Application.DoEvents()
     End Sub
@@ -288,7 +305,9 @@ Public Class WorkBookNavigator
         ' 6 is MsgBoxResult.Yes.
         If Response = 6 Then
 
-            SaveFileDialog1.ShowDialog()
+            If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+                Exit Sub
+            End If
             If SaveFileDialog1.FileName = Nothing Then
                 Exit Sub
             End If
