@@ -101,7 +101,7 @@ Partial Public Class frmCorrelation
             EmptyGlobalVariables()
             gSelDBFormat = Nothing
 
-            If lstAvlFlds.SelectedIndex.ToString = Nothing Then
+            If lstAvlFlds.SelectedIndex = -1 Then
                 ErrorProvider1.SetError(lstAvlFlds, "Please select the correlation first field")
                 ' cmdOK carries DialogResult.OK, so resetting it to None keeps the dialog open for
                 ' correction.
@@ -128,6 +128,8 @@ Partial Public Class frmCorrelation
             If cbogrpbyFld.SelectedItem <> Nothing Then
                 If SelFlds_Corelation.Contains(cbogrpbyFld.SelectedItem.ToString) = True Then
                     MessageBox.Show("Group By field must be different from the fields selected for Correlation", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    SelFlds_Corelation.Clear()
+                    Me.DialogResult = Windows.Forms.DialogResult.None
                     Exit Sub
                 End If
                 gSelDBFormat = "[" & cbogrpbyFld.SelectedItem.ToString & "]"
@@ -142,6 +144,7 @@ Partial Public Class frmCorrelation
             With _FrmResultNew1
                 EndProgressBar()
                 .ShowDialog()
+                .Dispose()
             End With
 
         Catch
