@@ -61,11 +61,11 @@ Partial Public Class Frm_ABCAnalysis
         Dim CBO_Str As String
 
         CBO_Str = Nothing
-        CBO_Str = Cbo_SummaryField.SelectedItem.ToString
+        If Cbo_SummaryField.SelectedItem IsNot Nothing Then CBO_Str = Cbo_SummaryField.SelectedItem.ToString
 
         ' Keeps the chosen field out of the extra display list. Remove does nothing if the item is
         ' absent, and no handler here puts a removed field back when the selection changes.
-        Chk_AddFieldsToDisplay.Items.Remove(CBO_Str)
+        If CBO_Str IsNot Nothing Then Chk_AddFieldsToDisplay.Items.Remove(CBO_Str)
 
     End Sub
     ''' <summary>
@@ -117,9 +117,9 @@ Partial Public Class Frm_ABCAnalysis
         Dim Dev_Str As String
 
         Dev_Str = Nothing
-        Dev_Str = cboAnalysisField.SelectedItem.ToString
+        If cboAnalysisField.SelectedItem IsNot Nothing Then Dev_Str = cboAnalysisField.SelectedItem.ToString
 
-        Chk_AddFieldsToDisplay.Items.Remove(Dev_Str)
+        If Dev_Str IsNot Nothing Then Chk_AddFieldsToDisplay.Items.Remove(Dev_Str)
     End Sub
     Private Sub CmdFX_Click_1(sender As Object, e As EventArgs) Handles CmdFX.Click
         Dim frmAnaliticalFilter As New FrmAnaliticalFilter
