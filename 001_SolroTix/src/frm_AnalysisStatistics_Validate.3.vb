@@ -132,9 +132,10 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             ' created.
             Field_statistics_SelIndex = TabStatistics.SelectedIndex
 
-            Dim FrmAnalysisStatistics As New FrmAnalysisStatistics
+            Using FrmAnalysisStatistics As New FrmAnalysisStatistics
             ' ShowDialog blocks until the results window closes. This form closes only after that.
             FrmAnalysisStatistics.ShowDialog()
+            End Using
             Me.Close()
         Catch ex As Exception
 
@@ -216,10 +217,10 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             Dim subkey As String = "MicrosoftWave3XL\\JavaVM"
             ' OpenSubKey is given True so the key is writable. The subkey below is created under
             ' it or opened if it exists.
-            Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
+            Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
             ' All three Set buttons write under this same subkey. Each writes only its own value
             ' names, so saving one tab leaves the others' saved values as they were.
-            key = key.CreateSubKey(subkey)
+            Using key As RegistryKey = parentKey.CreateSubKey(subkey)
             If cb_NAbsolute.Checked = True Then
                 key.SetValue("gReNAbs", "1")
             Else
@@ -297,6 +298,8 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             End If
             'Close the key after adding value
             key.Close()
+            End Using
+            End Using
             ' This message appears only if every write above succeeded. Any failure skips straight
             ' to the empty Catch and shows nothing.
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -313,8 +316,8 @@ Partial Public Class Frm_AnalysisStatistics_Validate
     Private Sub btn_SetDate_Click(sender As Object, e As EventArgs) Handles btn_SetDate.Click
         Try
             Dim subkey As String = "MicrosoftWave3XL\\JavaVM"
-            Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
-            key = key.CreateSubKey(subkey)
+            Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
+            Using key As RegistryKey = parentKey.CreateSubKey(subkey)
             ' Months are numbered by calendar position, January = 1 through December = 12. For
             ' example, cb_DPSep is stored as gReDPM9.
             If cb_DPJan.Checked = True Then
@@ -438,6 +441,8 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             End If
             'Close the key after adding value
             key.Close()
+            End Using
+            End Using
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
 
@@ -450,8 +455,8 @@ Partial Public Class Frm_AnalysisStatistics_Validate
     Private Sub btn_SetCharacter_Click(sender As Object, e As EventArgs) Handles btn_SetCharacter.Click
         Try
             Dim subkey As String = "MicrosoftWave3XL\\JavaVM"
-            Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
-            key = key.CreateSubKey(subkey)
+            Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
+            Using key As RegistryKey = parentKey.CreateSubKey(subkey)
             ' The four general text options come first. One value per letter follows, from
             ' gReCStartA to gReCStartZ.
             If cb_CNoOfRows.Checked = True Then
@@ -608,6 +613,8 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             End If
             'Close the key after adding value
             key.Close()
+            End Using
+            End Using
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
