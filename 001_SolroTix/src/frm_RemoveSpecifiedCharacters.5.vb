@@ -416,7 +416,7 @@ Partial Public Class frm_RemoveSpecifiedCharacters
                 Call R_SpecificChar(RemoveSpecificChar)
             End If
             If Chk_S20.Checked = True Then
-                RemoveSpecificChar = "Ø "
+                RemoveSpecificChar = "Ø"
                 Call R_SpecificChar(RemoveSpecificChar)
             End If
 
@@ -630,7 +630,7 @@ Partial Public Class frm_RemoveSpecifiedCharacters
 
 
             If Chk_ASCII_31.Checked = True Then
-                RemoveSpecificChar = "^^[k]"
+                RemoveSpecificChar = "^^"
                 Call R_SpecificChar(RemoveSpecificChar)
             End If
             If Chk_ASCII_32.Checked = True Then
@@ -746,7 +746,7 @@ Partial Public Class frm_RemoveSpecifiedCharacters
             ' empty after trimming must not reach R_SpecificChar, because String.Replace throws
             ' ArgumentException for an empty search string.
             RemoveSpecificChar = Trim(Txt_SpecificText.Text)
-            Call R_SpecificChar(RemoveSpecificChar)
+            If RemoveSpecificChar <> "" Then Call R_SpecificChar(RemoveSpecificChar)
 
         End If
         ' The dialog closes after one pass, even when nothing was ticked or nothing matched. To
