@@ -240,8 +240,8 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
             delim = ":"
         ElseIf cb.SelectedItem.ToString = "Comma(,)" Then
             ' A comma is returned as the word "Comma" because each entry joins its fields with
-            ' ","; a literal comma could not be told apart from those separators. Text typed under
-            ' Others is passed on as entered and is not checked for commas.
+            ' ","; a literal comma could not be told apart from those separators. A single comma
+            ' typed under Others is returned the same way; other text is passed on as entered.
             delim = "Comma"
         ElseIf cb.SelectedItem.ToString = "Space" Then
             delim = " "
@@ -255,15 +255,16 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
             delim = "@"
         ElseIf cb.SelectedItem.ToString = "Others" Then
             delim = tb.Text.ToString
+            If delim = "," Then delim = "Comma"
         End If
 
         Return delim
 
     End Function
     ''' <summary>
-    ''' Returns the index of the first entry that contains SearchString, or -1 when none does. The
-    ''' test is an ordinal, case-sensitive substring match against the whole entry, delimiters
-    ''' included, so "Name" also matches an entry "FullName,;". With no match the loop leaves index
+    ''' Returns the index of the first entry whose column field is SearchString, or -1 when none
+    ''' does. The test is an ordinal, case-sensitive match of SearchString followed by a comma at
+    ''' the start of the entry, so "Name" does not match an entry "FullName,;". With no match the loop leaves index
     ''' equal to Count, which maps to -1. An empty list runs For 0 To -1, leaves index 0 with Count
     ''' 0, and also gives -1.
     ''' </summary>
@@ -271,7 +272,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
         Dim index As Integer
 
         For index = 0 To StringList.Count - 1
-            If StringList(index).Contains(SearchString) Then
+            If StringList(index).StartsWith(SearchString & ",", StringComparison.Ordinal) Then
                 Exit For
             End If
         Next
@@ -297,11 +298,11 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
         Dim delimiter2 As String = Nothing
 
 
-        ' SelectedItem is compared with Nothing, so only a combo with no selection at all skips
-        ' its row. The "--Please select Column Name--" entry is a real item and counts as a chosen
-        ' column. Every row is checked before anything is built. Checking stops at the first row
+        ' SelectedIndex is compared with 0, so a combo with no selection or with the
+        ' "--Please select Column Name--" entry skips its row. Every row is checked before
+        ' anything is built. Checking stops at the first row
         ' that lacks its first delimiter or its Others text.
-        If cb_Col1.SelectedItem <> Nothing Then
+        If cb_Col1.SelectedIndex > 0 Then
             If cbo_SplitValue1.SelectedItem = Nothing Then
                 ErrorProvider1.SetError(cbo_SplitValue1, "Please select the delimiter")
                 Exit Sub
@@ -314,7 +315,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
                 End If
             End If
         End If
-        If cb_col2.SelectedItem <> Nothing Then
+        If cb_col2.SelectedIndex > 0 Then
             If cbo_SplitValue2.SelectedItem = Nothing Then
                 ErrorProvider1.SetError(cbo_SplitValue2, "Please select the delimiter")
                 Exit Sub
@@ -325,7 +326,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
                 End If
             End If
         End If
-        If cb_Col3.SelectedItem <> Nothing Then
+        If cb_Col3.SelectedIndex > 0 Then
             If cbo_SplitValue3.SelectedItem = Nothing Then
                 ErrorProvider1.SetError(cbo_SplitValue3, "Please select the delimiter")
                 Exit Sub
@@ -338,7 +339,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
 
 
         End If
-        If cb_Col4.SelectedItem <> Nothing Then
+        If cb_Col4.SelectedIndex > 0 Then
             If cbo_SplitValue4.SelectedItem = Nothing Then
                 ErrorProvider1.SetError(cbo_SplitValue4, "Please select the delimiter")
                 Exit Sub
@@ -351,7 +352,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
 
 
         End If
-        If cb_Col5.SelectedItem <> Nothing Then
+        If cb_Col5.SelectedIndex > 0 Then
             If cbo_SplitValue5.SelectedItem = Nothing Then
                 ErrorProvider1.SetError(cbo_SplitValue5, "Please select the delimiter")
                 Exit Sub
@@ -364,7 +365,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
 
 
         End If
-        If cb_Col6.SelectedItem <> Nothing Then
+        If cb_Col6.SelectedIndex > 0 Then
             If cbo_SplitValue6.SelectedItem = Nothing Then
                 ErrorProvider1.SetError(cbo_SplitValue6, "Please select the delimiter")
                 Exit Sub
@@ -377,7 +378,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
 
 
         End If
-        If cb_Col7.SelectedItem <> Nothing Then
+        If cb_Col7.SelectedIndex > 0 Then
             If cb_SplitValue7.SelectedItem = Nothing Then
                 ErrorProvider1.SetError(cb_SplitValue7, "Please select the delimiter")
                 Exit Sub
@@ -390,7 +391,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
 
 
         End If
-        If cb_Col8.SelectedItem <> Nothing Then
+        If cb_Col8.SelectedIndex > 0 Then
             If cb_SplitValue8.SelectedItem = Nothing Then
                 ErrorProvider1.SetError(cb_SplitValue8, "Please select the delimiter")
                 Exit Sub
@@ -413,7 +414,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
                 ' the remaining rows are still processed.
                 Try
                     If i = 1 Then
-                        If cb_Col1.SelectedItem <> Nothing Then
+                        If cb_Col1.SelectedIndex > 0 Then
                             delimiter = getDelim(cbo_SplitValue1, tb_SplitValue1)
 
                             Dim index As Integer
@@ -467,7 +468,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
                     End If
 
                     If i = 2 Then
-                        If cb_col2.SelectedItem <> Nothing Then
+                        If cb_col2.SelectedIndex > 0 Then
                             delimiter = getDelim(cbo_SplitValue2, tb_SplitValue2)
 
                             Dim index2 As Integer
@@ -511,7 +512,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
                         End If
                     End If
                     If i = 3 Then
-                        If cb_Col3.SelectedItem <> Nothing Then
+                        If cb_Col3.SelectedIndex > 0 Then
                             delimiter = getDelim(cbo_SplitValue3, tb_SplitValue3)
 
                             Dim index3 As Integer
@@ -556,7 +557,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
                     End If
 
                     If i = 4 Then
-                        If cb_Col4.SelectedItem <> Nothing Then
+                        If cb_Col4.SelectedIndex > 0 Then
                             delimiter = getDelim(cbo_SplitValue4, tb_SplitValue4)
 
                             Dim index4 As Integer
@@ -600,7 +601,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
                         End If
                     End If
                     If i = 5 Then
-                        If cb_Col5.SelectedItem <> Nothing Then
+                        If cb_Col5.SelectedIndex > 0 Then
                             delimiter = getDelim(cbo_SplitValue5, tb_SplitValue5)
 
                             Dim index5 As Integer
@@ -642,7 +643,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
                         End If
                     End If
                     If i = 6 Then
-                        If cb_Col6.SelectedItem <> Nothing Then
+                        If cb_Col6.SelectedIndex > 0 Then
                             delimiter = getDelim(cbo_SplitValue6, tb_SplitValue6)
 
                             Dim index6 As Integer
@@ -684,7 +685,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
                         End If
                     End If
                     If i = 7 Then
-                        If cb_Col7.SelectedItem <> Nothing Then
+                        If cb_Col7.SelectedIndex > 0 Then
                             delimiter = getDelim(cb_SplitValue7, tb_SplitValue7)
 
                             Dim index7 As Integer
@@ -727,7 +728,7 @@ Public Class frm_SelectmultiplecolumnsforDelimiter
                         End If
                     End If
                     If i = 8 Then
-                        If cb_Col8.SelectedItem <> Nothing Then
+                        If cb_Col8.SelectedIndex > 0 Then
                             delimiter = getDelim(cb_SplitValue8, tb_SplitValue8)
 
                             Dim index8 As Integer
