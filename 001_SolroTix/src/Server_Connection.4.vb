@@ -106,7 +106,7 @@ Partial Public Class Server_Connection
                     End If
                 Next
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             Dim fir_Tab As New DataTable
@@ -377,7 +377,9 @@ Partial Public Class Server_Connection
 
 
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return String.Empty
             End Try
 
             EndProgressBar()
@@ -527,14 +529,18 @@ Partial Public Class Server_Connection
                         Globals.ThisAddIn.Application.Workbooks(XL_Name).Activate()
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
                 EndProgressBar()
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
             End If
+            ObjResult.Dispose()
 
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             EndPrb()
         End Try
 
