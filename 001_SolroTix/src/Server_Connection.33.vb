@@ -660,8 +660,8 @@ Partial Public Class Server_Connection
                     AryClassifyFld.Clear()
                     AryClassifyDel.Clear()
                     ' These settings suppress Excel prompts, including the overwrite question from
-                    ' SaveAs and the confirmation from Sheet.Delete. They are turned back on only
-                    ' at the end of this branch; the outer handler does not reset them.
+                    ' SaveAs and the confirmation from Sheet.Delete. They are turned back on at the
+                    ' end of this branch, and by the outer handler on an error.
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ScreenUpdating = False
                     obj.ExportToExcel()
@@ -790,9 +790,12 @@ Partial Public Class Server_Connection
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
                 End If
+                obj.Dispose()
             End If
         Catch ex As Exception
             ' Errors that reach this point end the run with a message.
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             EndPrb()
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -38,8 +38,8 @@ Partial Public Class Server_Connection
             StartPrB()
 
             ' gReIncrVal must hold at least four parts split by "-", such as "70 - 20 - 7 - 3".
-            ' Fewer parts throw at the indexing below, and the outer handler ends the run with no
-            ' result. Parts beyond four are ignored. The trimmed text is also used as is in the
+            ' Fewer parts throw at the indexing below, and the outer handler ends the run with a
+            ' message. Parts beyond four are ignored. The trimmed text is also used as is in the
             ' label and tab captions.
             Dim rule_Arr() As String = gReIncrVal.Split("-")
             rule_Arr(0) = rule_Arr(0).Trim
@@ -542,6 +542,7 @@ Partial Public Class Server_Connection
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Return String.Empty
