@@ -47,7 +47,9 @@ Partial Public Class Server_Connection
         Dim ABCDTwoSecFld As String = EscapeIdentifier(gReSecFld)
         Dim ABCDTwoTblName As String = EscapeIdentifier(Svr_gReTblNo)
 
-        If gReSecFld <> "None" Then
+        If gReFirstFld = "None" And gReSecFld <> "None" Then
+            ABCDTwoSumQuery = "Select count(*),Sum([" & ABCDTwoSecFld & "]) from [" & ABCDTwoTblName & "] " & gReActualcond & ""
+        ElseIf gReSecFld <> "None" Then
             ABCDTwoSumQuery = "Select count(*),Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) from [" & ABCDTwoTblName & "] " & gReActualcond & ""
         Else
             ABCDTwoSumQuery = "Select count(*) from [" & ABCDTwoTblName & "] " & gReActualcond & ""
@@ -75,6 +77,7 @@ Partial Public Class Server_Connection
             ABCDTwoFldSqlConnectionObj.Close()
         Catch ex As Exception
             ABCDTwoFldSqlConnectionObj.Close()
+            Throw
         End Try
 
         '3 Cases
@@ -101,10 +104,10 @@ Partial Public Class Server_Connection
             Pareto_ChkFlag = 2
             If gReGroupBy = Nothing Then
 
-                ABCDTwoFldQuery = "select [" & ABCDTwoSecFld & "], counts.Cnt as [Count_" & ABCDTwoSecFld & "], counts.Sum1 as [Sum_" & ABCDTwoSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & ABCDTwoSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "])) as Sum1,  [" & ABCDTwoSecFld & "] from [" & ABCDTwoTblName & "] " & gReActualcond & "  group by  [" & ABCDTwoSecFld & "]) counts order by counts.Sum1 desc"
+                ABCDTwoFldQuery = "select [" & ABCDTwoSecFld & "], counts.Cnt as [Count_" & ABCDTwoSecFld & "], counts.Sum1 as [Sum_" & ABCDTwoSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & ABCDTwoSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & ABCDTwoSecFld & "]) is null,0,Sum([" & ABCDTwoSecFld & "])) as Sum1,  [" & ABCDTwoSecFld & "] from [" & ABCDTwoTblName & "] " & gReActualcond & "  group by  [" & ABCDTwoSecFld & "]) counts order by counts.Sum1 desc"
             Else
 
-                ABCDTwoFldQuery = "select [" & ABCDTwoSecFld & "], counts.Cnt as [Count_" & ABCDTwoSecFld & "]," & gReGroupBy.TrimEnd(",") & ", counts.Sum1 as [Sum_" & ABCDTwoSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & ABCDTwoSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "])) as Sum1,  [" & ABCDTwoSecFld & "]," & gReGroupBy.TrimEnd(",") & " from [" & ABCDTwoTblName & "] " & gReActualcond & "  group by  [" & ABCDTwoSecFld & "]," & gReGroupBy.TrimEnd(",") & ") counts order by counts.Sum1 desc"
+                ABCDTwoFldQuery = "select [" & ABCDTwoSecFld & "], counts.Cnt as [Count_" & ABCDTwoSecFld & "]," & gReGroupBy.TrimEnd(",") & ", counts.Sum1 as [Sum_" & ABCDTwoSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & ABCDTwoSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & ABCDTwoSecFld & "]) is null,0,Sum([" & ABCDTwoSecFld & "])) as Sum1,  [" & ABCDTwoSecFld & "]," & gReGroupBy.TrimEnd(",") & " from [" & ABCDTwoTblName & "] " & gReActualcond & "  group by  [" & ABCDTwoSecFld & "]," & gReGroupBy.TrimEnd(",") & ") counts order by counts.Sum1 desc"
             End If
 
 
@@ -120,7 +123,7 @@ Partial Public Class Server_Connection
                         ABCDTwoFldQuery = "select [" & ABCDTwoFirstFld & "],[" & ABCDTwoSecFld & "], counts.Cnt as [Count_" & ABCDTwoFirstFld & "],counts.Sum1 as [Sum_" & ABCDTwoSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & ABCDTwoSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "])) as Sum1,[" & ABCDTwoFirstFld & "], [" & ABCDTwoSecFld & "] from [" & ABCDTwoTblName & "] " & gReActualcond & "   group by [" & ABCDTwoSecFld & "] ,[" & ABCDTwoFirstFld & "]) counts order by counts.Sum1 desc"
                     End If
                 ElseIf gRePeriodType = "Summary" Then
-                    ABCDTwoFldQuery = "select [" & ABCDTwoFirstFld & "] as [" & ABCDTwoFirstFld & "], COUNT(isnull([" & ABCDTwoFirstFld & "],0)) as [Count_" & ABCDTwoFirstFld & "], COUNT(isnull([" & ABCDTwoFirstFld & "],0))*100.00000/" & Pareto_FldCount & " as [Percentage_" & ABCDTwoFirstFld & "],  IIF(sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "])) as [Sum_" & ABCDTwoSecFld & "], IIF(sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]))*100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & ABCDTwoSecFld & "]  FROM [" & ABCDTwoTblName & "]  group by [" & ABCDTwoFirstFld & "] order by Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) Desc"
+                    ABCDTwoFldQuery = "select [" & ABCDTwoFirstFld & "] as [" & ABCDTwoFirstFld & "], COUNT(isnull([" & ABCDTwoFirstFld & "],0)) as [Count_" & ABCDTwoFirstFld & "], COUNT(isnull([" & ABCDTwoFirstFld & "],0))*100.00000/" & Pareto_FldCount & " as [Percentage_" & ABCDTwoFirstFld & "],  IIF(sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "])) as [Sum_" & ABCDTwoSecFld & "], IIF(sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]))*100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & ABCDTwoSecFld & "]  FROM [" & ABCDTwoTblName & "] " & gReActualcond & "  group by [" & ABCDTwoFirstFld & "] order by Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) Desc"
                 End If
 
 
@@ -132,7 +135,7 @@ Partial Public Class Server_Connection
                         ABCDTwoFldQuery = "select [" & ABCDTwoFirstFld & "],[" & ABCDTwoSecFld & "]," & gReGroupBy.TrimEnd(",") & ", counts.Cnt as [Count_" & ABCDTwoFirstFld & "],counts.Sum1 as [Sum_" & ABCDTwoSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & ABCDTwoSecFld & "] from (select Count(*) as Cnt,IIF(Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "])) as Sum1,[" & ABCDTwoFirstFld & "], [" & ABCDTwoSecFld & "]," & gReGroupBy.TrimEnd(",") & " from [" & ABCDTwoTblName & "] " & gReActualcond & "   group by [" & ABCDTwoSecFld & "] ,[" & ABCDTwoFirstFld & "]," & gReGroupBy.TrimEnd(",") & ") counts order by counts.Sum1 desc"
                     End If
                 ElseIf gRePeriodType = "Summary" Then
-                    ABCDTwoFldQuery = "select [" & ABCDTwoFirstFld & "] as [" & ABCDTwoFirstFld & "]," & gReGroupBy.TrimEnd(",") & ", COUNT(isnull([" & ABCDTwoFirstFld & "],0)) as [Count_" & ABCDTwoFirstFld & "], COUNT(isnull([" & ABCDTwoFirstFld & "],0))*100.00000/" & Pareto_FldCount & " as [Percentage_" & ABCDTwoFirstFld & "],  IIF(sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "])) as [Sum_" & ABCDTwoSecFld & "], IIF(sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]))*100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & ABCDTwoSecFld & "]  FROM [" & ABCDTwoTblName & "]  group by [" & ABCDTwoFirstFld & "]," & gReGroupBy.TrimEnd(",") & " order by Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) Desc"
+                    ABCDTwoFldQuery = "select [" & ABCDTwoFirstFld & "] as [" & ABCDTwoFirstFld & "]," & gReGroupBy.TrimEnd(",") & ", COUNT(isnull([" & ABCDTwoFirstFld & "],0)) as [Count_" & ABCDTwoFirstFld & "], COUNT(isnull([" & ABCDTwoFirstFld & "],0))*100.00000/" & Pareto_FldCount & " as [Percentage_" & ABCDTwoFirstFld & "],  IIF(sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "])) as [Sum_" & ABCDTwoSecFld & "], IIF(sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) is null,0,sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]))*100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & ABCDTwoSecFld & "]  FROM [" & ABCDTwoTblName & "] " & gReActualcond & "  group by [" & ABCDTwoFirstFld & "]," & gReGroupBy.TrimEnd(",") & " order by Sum([" & ABCDTwoFirstFld & "] * [" & ABCDTwoSecFld & "]) Desc"
 
                 End If
 
