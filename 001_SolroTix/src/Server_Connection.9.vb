@@ -31,6 +31,7 @@ Partial Public Class Server_Connection
             PA_Svr_Conn.Close()
         Catch ex As Exception
             PA_Svr_Conn.Close()
+            Throw
         End Try
 
         If (gReFirstFld <> "None" And gReSecFld = "None") Then
