@@ -388,7 +388,13 @@ WHERE  TABLE_TYPE = 'BASE TABLE'
                 If Authenticate_Mode = "Windows_Authentication" Then
                     Svr_ConnectionString = "Data Source=" + Svr_Con_Server_Name + ";Initial Catalog=" + Svr_Con_Initial_Catalog + ";Persist Security Info=True;Integrated Security=SSPI;"
                 ElseIf Authenticate_Mode = "Sql_Authentication" Then
-                    Svr_ConnectionString = "Data Source=" + Svr_Con_Server_Name + ";Initial Catalog=" + Svr_Con_Initial_Catalog + ";Persist Security Info=True;User ID= " + Svr_Con_UName + ";Password= " + Svr_Con_Pwd + ""
+                    Dim csb As New SqlConnectionStringBuilder()
+                    csb.DataSource = If(Svr_Con_Server_Name, "")
+                    csb.InitialCatalog = If(Svr_Con_Initial_Catalog, "")
+                    csb.PersistSecurityInfo = True
+                    csb.UserID = If(Svr_Con_UName, "")
+                    csb.Password = If(Svr_Con_Pwd, "")
+                    Svr_ConnectionString = csb.ConnectionString
                 End If
             Catch ex10 As Exception
 
