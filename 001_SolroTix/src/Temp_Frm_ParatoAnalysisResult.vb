@@ -360,7 +360,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
             Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
             Me.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -542,7 +542,8 @@ Public Class Temp_Frm_ParatoAnalysisResult
                     Next
                 End If
 
-                Mean = Convert.ToDecimal(SumValue / Count)
+                If Count = 0 Then MaxValue = 0 : MinValue = 0
+                Mean = If(Count = 0, 0, Convert.ToDecimal(SumValue / Count))
                 Mean = Math.Round(CType(Mean, Decimal), 2)
                 If ColName.Contains("PercentageOf") Then SumValue = Math.Round(SumValue)
                 lblStat.Text = "                             Count: " & Count.ToString("#,#") & "             Sum: " & SumValue.ToString("#,#") & "             Max: " & MaxValue.ToString("#,#") & "            Min: " & MinValue.ToString("#,#") & "            Avg: " & Mean.ToString("#,#")
@@ -725,15 +726,15 @@ Public Class Temp_Frm_ParatoAnalysisResult
     End Sub
 
     Private Sub DataGridView2_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView2.ColumnHeaderMouseClick
-        For Each column As DataGridViewColumn In DataGridView1.Columns
+        For Each column As DataGridViewColumn In DataGridView2.Columns
             column.SortMode = DataGridViewColumnSortMode.Automatic
         Next
-        With DataGridView1
+        With DataGridView2
             .AllowUserToAddRows = False
             .MultiSelect = False
         End With
-        DataGridView1.Columns(e.ColumnIndex).Selected = True
-        Me.Tag = DataGridView1.Columns(e.ColumnIndex).Tag
+        DataGridView2.Columns(e.ColumnIndex).Selected = True
+        Me.Tag = DataGridView2.Columns(e.ColumnIndex).Tag
         ColumnIndex = e.ColumnIndex
         ShowStatistics()
         UpDateMyStatus()
@@ -876,7 +877,8 @@ Public Class Temp_Frm_ParatoAnalysisResult
             DrillDataSet = FillDataset(DrilQuery, CommandType.Text, Nothing)
             Norecord = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         ResultFormName = "Pareto Analysis"
         If Not Norecord < 1 Then
