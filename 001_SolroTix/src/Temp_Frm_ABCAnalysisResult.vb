@@ -328,7 +328,8 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).EntireRow.font.bold = True
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
             Dim objWorkSheet2 As Object
@@ -513,7 +514,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
 
             Me.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -572,14 +573,16 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                 Catch ex As Exception
                     vmin = 0
                 End Try
-                For i As Integer = 0 To If(TabControl1.SelectedIndex = 0, DataGridView1, DataGridView2).RowCount - 1
+                For i As Integer = 0 To If(TabControl1.SelectedIndex = 0, DataGridView1, If(TabControl1.SelectedIndex = 1, DataGridView2, DataGridView3)).RowCount - 1
                     Dim cval As Object
                     Dim cont As Object
                     Try
                         If TabControl1.SelectedIndex = 0 Then
                             cval = DataGridView1.Rows(i).Cells(ColName).Value
-                        Else
+                        ElseIf TabControl1.SelectedIndex = 1 Then
                             cval = DataGridView2.Rows(i).Cells(ColName).Value
+                        Else
+                            cval = DataGridView3.Rows(i).Cells(ColName).Value
                         End If
                         If cval.ToString = Nothing Then
                             cont = 0
@@ -608,8 +611,10 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                 Next
                 If TabControl1.SelectedIndex = 0 Then
                     NullCnt = DataGridView1.Rows.Count - ValCnt.ToString
-                Else
+                ElseIf TabControl1.SelectedIndex = 1 Then
                     NullCnt = DataGridView2.Rows.Count - ValCnt.ToString
+                Else
+                    NullCnt = DataGridView3.Rows.Count - ValCnt.ToString
                 End If
                 lblStat.Text = "Count Of Null Values:   " & NullCnt.ToString("#,#") & "                             Count of Non-Null Values:   " & ValCnt.ToString("#,#") & "                          Maximum Value:  " & vmax.ToString() & "            Minimum Value:     " & vmin.ToString() & ""
                 lblStat.Visible = True
@@ -625,7 +630,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                     If TabControl1.SelectedIndex = 0 Then
                         vmax = DataGridView1.Rows(0).Cells(ColName).Value
                     Else
-                        vmax = DataGridView2.Rows(0).Cells(ColName).Value
+                        vmax = If(TabControl1.SelectedIndex = 1, DataGridView2, DataGridView3).Rows(0).Cells(ColName).Value
                     End If
                 Catch ex As Exception
                     vmax = Double.MinValue
@@ -634,7 +639,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                     If TabControl1.SelectedIndex = 0 Then
                         vmin = DataGridView1.Rows(0).Cells(ColName).Value
                     Else
-                        vmin = DataGridView2.Rows(0).Cells(ColName).Value
+                        vmin = If(TabControl1.SelectedIndex = 1, DataGridView2, DataGridView3).Rows(0).Cells(ColName).Value
                     End If
                 Catch ex As Exception
                     vmin = Double.MaxValue
@@ -661,11 +666,11 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         End If
                     Next
                 Else
-                    For i As Integer = 0 To DataGridView2.RowCount - 1
+                    For i As Integer = 0 To If(TabControl1.SelectedIndex = 1, DataGridView2, DataGridView3).RowCount - 1
                         Dim cval As Double
                         Dim cont As Double
                         Try
-                            cval = DataGridView2.Rows(i).Cells(ColName).Value
+                            cval = If(TabControl1.SelectedIndex = 1, DataGridView2, DataGridView3).Rows(i).Cells(ColName).Value
                             cont = 1
                         Catch ex As Exception
                             cval = 0
@@ -682,7 +687,8 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         End If
                     Next
                 End If
-                AvgVal = Convert.ToDecimal(SumVal / ValCnt)
+                If ValCnt = 0 Then vmax = 0 : vmin = 0
+                AvgVal = If(ValCnt = 0, 0, Convert.ToDecimal(SumVal / ValCnt))
                 AvgVal = Convert.ToDouble(Math.Round(CDec(AvgVal), 2))
                 If ColName.Contains("PercentageOf") Then
                     SumVal = Math.Round(SumVal)
@@ -714,7 +720,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                     If TabControl1.SelectedIndex = 0 Then
                         vmax = DataGridView1.Rows(0).Cells(ColName).Value.ToString
                     Else
-                        vmax = DataGridView2.Rows(0).Cells(ColName).Value.ToString
+                        vmax = If(TabControl1.SelectedIndex = 1, DataGridView2, DataGridView3).Rows(0).Cells(ColName).Value.ToString
                     End If
                 Catch ex As Exception
                     vmax = Date.MinValue
@@ -723,7 +729,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                     If TabControl1.SelectedIndex = 0 Then
                         vmin = DataGridView1.Rows(0).Cells(ColName).Value
                     Else
-                        vmin = DataGridView2.Rows(0).Cells(ColName).Value
+                        vmin = If(TabControl1.SelectedIndex = 1, DataGridView2, DataGridView3).Rows(0).Cells(ColName).Value
                     End If
                 Catch ex As Exception
                     vmin = Date.MaxValue
@@ -779,11 +785,11 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
 
                     Next
                 Else
-                    For i As Integer = 0 To DataGridView2.RowCount - 1
+                    For i As Integer = 0 To If(TabControl1.SelectedIndex = 1, DataGridView2, DataGridView3).RowCount - 1
                         Dim cval As Date
                         Dim cont As Double
                         Try
-                            cval = DataGridView2.Rows(i).Cells(ColName).Value
+                            cval = If(TabControl1.SelectedIndex = 1, DataGridView2, DataGridView3).Rows(i).Cells(ColName).Value
                             cont = 1
                         Catch ex As Exception
                             cval = Today
@@ -1064,9 +1070,9 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             Return ""
         End If
         Dim text As String = CStr(value)
-        Dim parsed As Double
-        If Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, parsed) Then
-            Return text
+        Dim parsed As Decimal
+        If Decimal.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, parsed) Then
+            Return parsed.ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
         Return "'" & Replace(text, "'", "''") & "'"
     End Function
@@ -1086,7 +1092,8 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             DrillDataSet = FillDataset(DrilQuery, CommandType.Text, Nothing)
             DrillRecordCount = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         ResultFormName = "ABC Analysis"
