@@ -40,8 +40,10 @@ Partial Public Class Frm_ParatoAnalysis
             grp_DisplayOptions.Visible = False
         End If
         Dim ComboVal As String = Nothing
+        If Cbo_SummaryField.SelectedItem IsNot Nothing Then
         ComboVal = Cbo_SummaryField.SelectedItem.ToString
         Chk_AddFieldsToDisplay.Items.Remove(ComboVal)
+        End If
 
 
     End Sub
@@ -79,8 +81,10 @@ Partial Public Class Frm_ParatoAnalysis
             grp_DisplayOptions.Visible = False
         End If
         Dim ComboVal As String = Nothing
+        If cboAnalysisField.SelectedItem IsNot Nothing Then
         ComboVal = cboAnalysisField.SelectedItem.ToString
         Chk_AddFieldsToDisplay.Items.Remove(ComboVal)
+        End If
 
 
     End Sub
@@ -202,6 +206,7 @@ Partial Public Class Frm_ParatoAnalysis
             Ary_Min.Clear()
             Ary_Max.Clear()
             For row As Integer = 0 To DataGridView1.Rows.Count - 1
+              Try
                 'Get the value of the first column for that row.
                 CelValue = DataGridView1.Rows(row).Cells(0).Value
                 Dim PrimValue As Object = DataGridView1.Rows(row).Cells(0).Value
@@ -306,6 +311,8 @@ Partial Public Class Frm_ParatoAnalysis
                 Catch ex As Exception
                 End Try
 
+              Catch ex As Exception
+              End Try
             Next
             NestedDataset.Tables.Add(SamplingDataAdapter)
         Catch ex As Exception
