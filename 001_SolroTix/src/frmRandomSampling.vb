@@ -150,9 +150,13 @@ Public Class FrmRandomSampling
 
                 If ExcelSheetLoc_WBLocation = Nothing Then
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    DialogResult = Windows.Forms.DialogResult.None
+                    EndProgressBar()
                     Exit Sub
                 ElseIf ExcelSheetLoc_WBName = Nothing Then
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    DialogResult = Windows.Forms.DialogResult.None
+                    EndProgressBar()
                     Exit Sub
                 End If
 
@@ -256,7 +260,7 @@ Public Class FrmRandomSampling
             gmin = txtResultStartingRecordNumber.Value
             gmax = txtResultEndingRecordNumber.Value
 
-            txtTo.Value = gmax
+            If OptRange.Checked = False Then txtTo.Value = gmax
 
             If txtFrom.Value >= txtTo.Value Then
                 MessageBox.Show("In Condition/Range, From value is greater than To value", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -375,6 +379,7 @@ Public Class FrmRandomSampling
                             If cDs.Tables(0).Rows.Count = 0 Then
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                results.Dispose()
                                 Exit Sub
                             End If
 
@@ -413,6 +418,7 @@ Public Class FrmRandomSampling
                                 Catch ex As Exception
                                     EndProgressBar()
                                     MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    results.Dispose()
                                     GoTo L0
 
                                 End Try
@@ -439,6 +445,7 @@ Public Class FrmRandomSampling
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
                                 Globals.ThisAddIn.Application.ScreenUpdating = True
 
+                                results.Dispose()
                                 Exit Sub
                             End If
                         Else
@@ -457,6 +464,7 @@ Public Class FrmRandomSampling
                             If cDs.Tables(0).Rows.Count = 0 Then
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                results.Dispose()
                                 Exit Sub
                             End If
 
@@ -495,6 +503,7 @@ Public Class FrmRandomSampling
                                 Catch ex As Exception
                                     EndProgressBar()
                                     MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    results.Dispose()
                                     GoTo L0
 
                                 End Try
@@ -520,6 +529,7 @@ Public Class FrmRandomSampling
 
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
                                 Globals.ThisAddIn.Application.ScreenUpdating = True
+                                results.Dispose()
                                 Exit Sub
                             End If
                         Else
