@@ -58,6 +58,7 @@ Partial Public Class FrmBenfordsLaw
                 ' GetRows returns an array indexed (field, row). Field 0 is Cnt, and there is one
                 ' row per digit.
                 Dim Rows As Object = rs.GetRows
+                rs.Close()
 
                 ' The total does not depend on the order of the ten rows. For example, digit
                 ' counts 0, 30, 18, 12, 10, 8, 7, 6, 5, 4 sum to 100.
