@@ -14,10 +14,11 @@ Partial Public Class FrmJoinFiles
     ''' written.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet()
+        Dim Obj_Review_Sample1 As FrmNavigate = Nothing
         Try
             ' This form is never shown. Its grid only turns the table into tab-separated clipboard
             ' text for the paste below.
-            Dim Obj_Review_Sample1 = New FrmNavigate()
+            Obj_Review_Sample1 = New FrmNavigate()
 
             Dim obj_ As FrmNavigate = Obj_Review_Sample1
             Dim objexcel As Object
@@ -249,6 +250,8 @@ Partial Public Class FrmJoinFiles
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If Obj_Review_Sample1 IsNot Nothing Then Obj_Review_Sample1.Dispose()
         End Try
 
     End Sub
