@@ -47,17 +47,16 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 If Not CelValue.ToString = Nothing Then
 
                     If gCFNum.Contains(gReFirstFld) = True Then
-                        ' In Details mode the second grid column holds the gReSecFld value, which
-                        ' is always passed through SqlNumberLiteral. Non-numeric values still come
-                        ' out quoted.
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumberLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                        ' In Details mode the second grid column holds the gReSecFld value.
+                        ' SecFldCondition matches it by the field's type, and a null as "is Null".
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumberLiteral(CelValue) & SecFldCondition(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & SecFldCondition(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "'" & SecFldCondition(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     End If
                 Else
-                    QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                    QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & SecFldCondition(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 End If
             Else
                 ' Any DisplayType other than "Summary" or "Details" builds the same single-field
@@ -102,16 +101,30 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
         ' quotes doubled, so the SQL stays well formed.
         Return "'" & Replace(Convert.ToString(value), "'", "''") & "'"
     End Function
+    ''' <summary>
+    ''' The condition on the second field: "is Null" for a null cell, a quoted string for a text
+    ''' field (so a code such as "00123" keeps its zeros), otherwise SqlNumberLiteral's value.
+    ''' </summary>
+    Private Function SecFldCondition(ByVal value As Object) As String
+        If value Is Nothing OrElse IsDBNull(value) Then
+            Return " and [" & gReSecFld & "] is Null"
+        End If
+        If gCFStr.Contains(gReSecFld) = True Then
+            Return " and [" & gReSecFld & "]='" & Replace(Convert.ToString(value), "'", "''") & "'"
+        End If
+        Return " and [" & gReSecFld & "]=" & SqlNumberLiteral(value)
+    End Function
     Private Sub DrillDownResult(ByVal DrilQuery As String)
 
         Dim Row_Count As Integer = 0
-        ' If FillDataset throws, Row_Count stays 0 and the user gets the "no records" message
-        ' instead of an error.
+        ' If FillDataset throws, the error is shown and no drill-down opens.
         DrillDataSet.Clear()
         Try
             DrillDataSet = FillDataset(DrilQuery, CommandType.Text, Nothing)
             Row_Count = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         ResultFormName = "Pattern Analysis"
         If (Row_Count >= 1) Then
