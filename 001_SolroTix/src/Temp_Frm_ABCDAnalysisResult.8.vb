@@ -68,16 +68,16 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = vbNullString Then
-                    ' The second key, from column 1, always goes through NumericLiteral, whatever
-                    ' its field type. A non-numeric second key stops the drill-down.
-                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                    ' The second key, from column 1, is matched by its field's type
+                    ' (SecFldCondition).
+                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & SecFldCondition(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & SecFldCondition(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & SecFldCondition(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & SecFldCondition(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     End If
                 End If
             Else
@@ -135,14 +135,14 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & SecFldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & SecFldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & SecFldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & SecFldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     End If
                 End If
             Else
