@@ -39,15 +39,15 @@ Partial Public Class Temp_Frm_Classify
                 For i As Integer = 0 To cboAnalysisClassifyClassification.CheckedItems.Count - 1
                     FirstFld &= cboAnalysisClassifyClassification.CheckedItems(i).ToString() & ","
                 Next
-                FirstFld = FirstFld.TrimEnd(",")
+                If FirstFld IsNot Nothing Then FirstFld = FirstFld.TrimEnd(",")
                 For j As Integer = 0 To lvSelFlds.CheckedItems.Count - 1
                     SecondaryFld &= lvSelFlds.CheckedItems(j).ToString() & ","
                 Next
-                SecondaryFld = SecondaryFld.TrimEnd(",")
+                If SecondaryFld IsNot Nothing Then SecondaryFld = SecondaryFld.TrimEnd(",")
                 For GrpNum As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
                     GroupFld &= lstGrpSelFlds.CheckedItems(GrpNum).ToString() & ","
                 Next
-                GroupFld = GroupFld.TrimEnd(",")
+                If GroupFld IsNot Nothing Then GroupFld = GroupFld.TrimEnd(",")
                 If lstDifferenceFlds.Items.Count = 0 Then
                     ClassifyDiff = Nothing
                 Else
@@ -259,7 +259,7 @@ Partial Public Class Temp_Frm_Classify
                 Dim sql As String = Nothing
                 If Svr_sCAAT_Active = False Then
                     If CelValue.ToString = Nothing Then
-                        sql = "Select " + flds + " from [" & tabname & "] WHERE " & gReFirstFld & " is Null Or " & gReFirstFld & " = ''" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        sql = "Select " + flds + " from [" & tabname & "] WHERE (" & gReFirstFld & " is Null Or " & gReFirstFld & " = '') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         sql = "Select " + flds + " from [" & tabname & "] WHERE " & gReFirstFld & "='" & CelValue.ToString.Replace("'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
