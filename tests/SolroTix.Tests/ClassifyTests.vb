@@ -52,4 +52,46 @@ Public Class ClassifyTests
         Assert.StartsWith("Acme|2|160|100|", grid(1))
         Assert.Equal(2, grid.Count)
     End Sub
+
+    ''' <summary>Brings the tab page holding the control to the front (a button on a hidden page does not click).</summary>
+    Private Shared Function Shown(Of T As Control)(f As Form, name As String) As T
+        Dim c = AddIn.Ctl(Of T)(f, name)
+        Dim p As Control = c.Parent
+        While p IsNot Nothing
+            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
+            p = p.Parent
+        End While
+        Return c
+    End Function
+
+    ''' <summary>The result condition (fx) with no group field ticked: the condition dialog offers the sum and the
+    ''' Compute page's result (Amount - Tax), not only the fields read before the empty group list.</summary>
+    <Fact>
+    Public Sub Mnu_Classify_ResultConditionWithNoGroupField_OffersTheDifferenceResult()
+        Dim a As New AddIn(New Object() {"Party", "Amount", "Tax"}, New Object() {"Acme", 100, 5}, New Object() {"Bolt", 50, 2})
+        Dim fields As List(Of String) = Nothing
+        a.Press("Mnu_Classify",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    Dim sums = AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds")
+                    AddIn.Tick(sums, "Amount", "Tax")
+                    sums.SelectedIndex = 0 ' its SelectedIndexChanged lists the ticked fields on the Compute page
+                    Shown(Of ListBox)(f, "ListBox1").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_ComputeCond").SelectedItem = "-"
+                    AddIn.Ctl(Of ListBox)(f, "ListBox2").SelectedItem = "Tax"
+                    AddIn.Ctl(Of Button)(f, "Btn_Add").PerformClick()
+                    Shown(Of RadioButton)(f, "Rb_ResultCondition").Checked = True
+                    f.BeginInvoke(New Action(Sub()
+                                                 Shown(Of Button)(f, "CmdFX").PerformClick()
+                                                 If f.Visible Then f.Close()
+                                             End Sub))
+                End Sub,
+                Sub(f)
+                    fields = AddIn.Ctl(Of ComboBox)(f, "CboField1").Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToList()
+                    f.Close()
+                End Sub)
+        Assert.True(fields IsNot Nothing, "no condition dialog; messages: " & String.Join(" / ", a.Messages))
+        Assert.Contains("SumOfAmount (N)", fields)
+        Assert.Contains("Compute_Result1 (N)", fields)
+    End Sub
 End Class
