@@ -8,13 +8,13 @@ Partial Public Class Frm_SplitBasedOnDelimiter
         ' Loop through the array
         Dim x As Integer
         For x = 0 To StringList.Count - 1
-            ' Use String.Contains to determine String
-            If StringList(x).Contains(SearchString) Then
+            ' Substring test that ignores case (the callers lower-case the list)
+            If StringList(x).IndexOf(SearchString, StringComparison.OrdinalIgnoreCase) >= 0 Then
                 Exit For
             End If
         Next
         ' After a For loop runs to the end without Exit For, x equals StringList.Count, so this
-        ' test tells a match from no match. Contains is a case-sensitive substring test, so the
+        ' test tells a match from no match. The test ignores case and matches substrings, so the
         ' first element that merely includes SearchString is returned: "ab" finds "cab" at index 0
         ' in {"cab","ab"}.
         If x < StringList.Count Then
