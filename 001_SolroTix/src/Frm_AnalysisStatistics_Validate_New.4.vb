@@ -486,14 +486,13 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
     ''' </summary>
     Private Sub btn_SetNumeric_Click(sender As Object, e As EventArgs) Handles btn_SetNumeric.Click
         Try
-            Dim rkey As RegistryKey
             ' The subkey text must stay identical here and in btn_SetDate_Click, so both groups of
             ' defaults land under one key.
             Dim subKey As String = "MicrosoftWave3XL\\" & "JavaVM"
             ' The key is opened writable because CreateSubKey needs write access to its parent.
             ' CreateSubKey opens the subkey if it already exists and creates it otherwise.
-            rkey = Registry.CurrentUser.OpenSubKey("Software", True)
-            rkey = rkey.CreateSubKey(subKey)
+            Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
+            Using rkey As RegistryKey = parentKey.CreateSubKey(subKey)
 
             ''Column Statistics - Numeric field
             If cb_NAbsolute.Checked = True Then
@@ -586,10 +585,12 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
                 rkey.SetValue("gReNVari", "0")
             End If
 
-            ' If any SetValue above throws, the empty Catch skips both this Close and the
-            ' confirmation message, and the user gets no notice. Values written before the failure
-            ' stay written.
+            ' If any SetValue above throws, the Using blocks close both keys and the empty Catch
+            ' skips the confirmation message, so the user gets no notice. Values written before the
+            ' failure stay written.
             rkey.Close()
+            End Using
+            End Using
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
@@ -604,10 +605,9 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
     ''' </summary>
     Private Sub btn_SetDate_Click(sender As Object, e As EventArgs) Handles btn_SetDate.Click
         Try
-            Dim rkey As RegistryKey
             Dim subKey As String = "MicrosoftWave3XL\\" & "JavaVM"
-            rkey = Registry.CurrentUser.OpenSubKey("Software", True)
-            rkey = rkey.CreateSubKey(subKey)
+            Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
+            Using rkey As RegistryKey = parentKey.CreateSubKey(subKey)
 
             ''Date field
 
@@ -757,6 +757,8 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
             End If
 
             rkey.Close()
+            End Using
+            End Using
 
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 

@@ -19,8 +19,8 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
             ' The True argument opens Software for writing. CreateSubKey then opens the key if it
             ' already exists or creates it, so saving works on a first run. Any exception in this
             ' block ends it silently, without the confirmation message.
-            Dim reg3 As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
-            reg3 = reg3.CreateSubKey(path_EnableVBMacros)
+            Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
+            Using reg3 As RegistryKey = parentKey.CreateSubKey(path_EnableVBMacros)
             ' Every flag is stored as the string "1" or "0", not as a number. Anything that reads
             ' these values back must compare strings. Each name here must match the one written by
             ' Btn_LoadDefaultSettings_Click.
@@ -174,9 +174,11 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
             Else
                 reg3.SetValue("gReCStartZ", "0")
             End If
-            ' The key is closed only after all 30 values are set. The confirmation is shown only
-            ' when every write succeeded.
+            ' The key is closed here after all 30 values are set, or by the Using blocks when a write
+            ' throws. The confirmation is shown only when every write succeeded.
             reg3.Close()
+            End Using
+            End Using
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
         End Try
