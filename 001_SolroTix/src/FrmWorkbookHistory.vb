@@ -59,10 +59,8 @@ Public Class FrmWorkbookHistory
                         & dbName & ";Persist Security Info=True" _
                         & ";Integrated Security=SSPI" & ";"
                 Else
-                    connstring = "Data Source=" & Svr_Con_Server_Name & ";Initial Catalog=" _
-                              & dbName & ";Persist Security Info=True" _
-                              & ";User ID= " & Svr_Con_UName _
-                              & ";Password= " & Svr_Con_Pwd & " "
+                    connstring = (New SqlConnectionStringBuilder With {.DataSource = If(Svr_Con_Server_Name, ""), .InitialCatalog = If(dbName, ""), _
+                              .PersistSecurityInfo = True, .UserID = If(Svr_Con_UName, ""), .Password = If(Svr_Con_Pwd, "")}).ConnectionString
                 End If
                 Dim conn As New SqlConnection(connstring)
                 ' There is no Catch here, so a failing database ends the load; Finally only
@@ -310,10 +308,8 @@ Public Class FrmWorkbookHistory
                            & ";Persist Security Info=True" _
                             & ";Integrated Security=SSPI" & ";"
             Else
-                connstring = "Data Source=" & Svr_Con_Server_Name & ";Initial Catalog=master" _
-                             & ";Persist Security Info=True" _
-                             & ";User ID= " & Svr_Con_UName _
-                             & ";Password= " & Svr_Con_Pwd & ""
+                connstring = (New SqlConnectionStringBuilder With {.DataSource = If(Svr_Con_Server_Name, ""), .InitialCatalog = "master", _
+                             .PersistSecurityInfo = True, .UserID = If(Svr_Con_UName, ""), .Password = If(Svr_Con_Pwd, "")}).ConnectionString
             End If
             Using conn As New SqlConnection(connstring)
                 conn.Open()

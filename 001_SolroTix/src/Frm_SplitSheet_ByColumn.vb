@@ -60,7 +60,7 @@ Public Class Frm_SplitSheet_ByColumn
                         ' Any other authentication mode leaves Svr_ConnectionString unchanged.
                         Svr_ConnectionString = "Data Source=" & Svr_Con_Server_Name & ";" & "Initial Catalog=" & Svr_Con_Initial_Catalog & ";Persist Security Info=True;" & "Integrated Security=SSPI;"
                     ElseIf Authenticate_Mode = "Sql_Authentication" Then
-                        Svr_ConnectionString = "Data Source=" & Svr_Con_Server_Name & ";" & "Initial Catalog=" & Svr_Con_Initial_Catalog & ";" & "Persist Security Info=True;" & "User ID= " & Svr_Con_UName & ";" & "Password= " & Svr_Con_Pwd & ""
+                        Svr_ConnectionString = (New SqlClient.SqlConnectionStringBuilder With {.DataSource = If(Svr_Con_Server_Name, ""), .InitialCatalog = If(Svr_Con_Initial_Catalog, ""), .PersistSecurityInfo = True, .UserID = If(Svr_Con_UName, ""), .Password = If(Svr_Con_Pwd, "")}).ConnectionString
                     End If
                 Catch ex As Exception
                 End Try
