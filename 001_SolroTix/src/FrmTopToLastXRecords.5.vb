@@ -263,14 +263,14 @@ Partial Public Class FrmTopToLastXRecords
     End Function
 
     ''' <summary>
-    ''' Returns the text unchanged when Double.TryParse accepts it. Otherwise it returns the text
+    ''' Returns the number in the invariant culture when Double.TryParse accepts the text. Otherwise it returns the text
     ''' quoted with single quotes doubled, for example "12.5" gives 12.5 and "n/a" gives 'n/a'.
     ''' </summary>
     Private Function NumberLiteral(ByVal value As Object) As String
         Dim text As String = CStr(value)
         Dim parsed As Double
         If Double.TryParse(text, parsed) Then
-            Return text
+            Return parsed.ToString("R", System.Globalization.CultureInfo.InvariantCulture)
         End If
         Return "'" & Replace(text, "'", "''") & "'"
     End Function

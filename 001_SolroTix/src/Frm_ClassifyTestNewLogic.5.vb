@@ -16,14 +16,14 @@ Partial Public Class Frm_ClassifyTestNewLogic
     Inherits Form
 
     ''' <summary>
-    ''' Returns the text unchanged when it parses as a number in the current culture, otherwise a
+    ''' Returns the number in the invariant culture when it parses in the current culture, otherwise a
     ''' quoted string with quotes doubled, e.g. "12.5" gives 12.5 and "O'Brien" gives 'O''Brien'.
     ''' </summary>
     Private Shared Function NumericLiteral(ByVal value As Object) As String
         Dim text As String = CStr(value)
         Dim parsed As Double
         If Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, parsed) Then
-            Return text
+            Return parsed.ToString("R", Globalization.CultureInfo.InvariantCulture)
         End If
         Return "'" & text.Replace("'", "''") & "'"
     End Function

@@ -220,7 +220,7 @@ Partial Public Class Frm_ClusterAnalysisResult
         Dim text As String = value & ""
         Dim number As Double
         If Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, number) Then
-            Return text
+            Return number.ToString("R", System.Globalization.CultureInfo.InvariantCulture)
         End If
         Return "'" & Replace(text, "'", "''") & "'"
     End Function

@@ -43,7 +43,7 @@ Partial Public Class Frm_NumericAnalysisResult
         ' TryParse also accepts the words NaN and Infinity, which are not valid SQL numbers.
         ' Rejecting them sends those values down the quoted-string path instead.
         If text.Length = 0 OrElse (Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, number) AndAlso Not Double.IsNaN(number) AndAlso Not Double.IsInfinity(number)) Then
-            Return text
+            Return If(text.Length = 0, text, number.ToString("R", Globalization.CultureInfo.InvariantCulture))
         End If
         ' Non-numeric text becomes a quoted literal with embedded quotes doubled, so O'Brien is
         ' written as 'O''Brien'. A plain value such as 12.5 is returned bare by the line above.
