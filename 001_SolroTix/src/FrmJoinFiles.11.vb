@@ -13,8 +13,9 @@ Partial Public Class FrmJoinFiles
     ''' though a failure part-way still leaves a half-formatted sheet.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet2()
+        Dim f1 As FrmNavigate = Nothing
         Try
-            Dim f1 As New FrmNavigate
+            f1 = New FrmNavigate
             Dim f2 As FrmNavigate
             f2 = f1
             If cDs.Tables(0).Rows.Count <> 0 Then
@@ -204,6 +205,8 @@ Partial Public Class FrmJoinFiles
             Cursor = Cursors.Default
         Catch ex As Exception
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If f1 IsNot Nothing Then f1.Dispose()
         End Try
     End Sub
 

@@ -18,8 +18,9 @@ Partial Public Class FrmJoinFiles
     Inherits System.Windows.Forms.Form
 
     Private Sub Load_to_Excel_Sheet3()
+        Dim frmnew As FrmNavigate = Nothing
         Try
-            Dim frmnew As New FrmNavigate
+            frmnew = New FrmNavigate
 
             With frmnew
                 If GlobalVariable1.cDs.Tables.Item(0).Rows.Count <> 0 Then
@@ -214,6 +215,8 @@ Partial Public Class FrmJoinFiles
             Cursor = Cursors.Default
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
+        Finally
+            If frmnew IsNot Nothing Then frmnew.Dispose()
         End Try
     End Sub
 End Class
