@@ -1,0 +1,47 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+Partial Public Class Investigate4Tests
+    ''' <summary>Analysis - Numeric (Search and Run) grouped by Party, in its result form under a locale whose decimal
+    ''' separator is a comma: a double-click on Acme's row of amount 10.5 drills down to that record, with no message.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_NumericAnalysisGroupedUnderACommaLocale_DoubleClickOnADecimalAmount_DrillsDown()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 10.5}, {"Bolt", 20.25}, {"Acme", 30})
+        Dim drilled As List(Of String) = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Messages.AddRange(a.RunFromSearch("Numeric",
+                Sub(f)
+                    Select Case f.Name
+                        Case "Frm_NumericAnalysis"
+                            Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify"), "Amount")
+                            Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToTotal"), "Amount")
+                            AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                            AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "99"
+                            AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "100"
+                            AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                            AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Party")
+                            AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                            Click(f, "buttonOk")
+                        Case "Frm_NumericAnalysisResult"
+                            Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+                            Dim r = g.Rows.Cast(Of DataGridViewRow)().First(Function(x) Not x.IsNewRow AndAlso CDbl(x.Cells(1).Value) = 10.5)
+                            g.CurrentCell = r.Cells(0)
+                            g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, r.Index)})
+                            f.Close()
+                        Case "FrmDrillDownResult"
+                            drilled = Cells(AddIn.Ctl(Of DataGridView)(f, "DataGridView1"))
+                            f.Close()
+                        Case Else
+                            f.Close()
+                    End Select
+                End Sub, "Analysis"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal({"Acme|10.5"}, drilled)
+        Assert.Empty(a.Messages)
+    End Sub
+End Class
