@@ -73,7 +73,7 @@ Partial Public Class Frm_ABCAnalysis
                         ' Only a value that is numeric and not held as a String goes in unquoted.
                         ' Numeric-looking text is quoted like character data.
                         If IsNumeric(CntValue) AndAlso Not TypeOf CntValue Is String Then
-                            FldVal = FldVal & ss.GetValue(iv).ToString & "=" & CntValue & ","
+                            FldVal = FldVal & ss.GetValue(iv).ToString & "=" & Convert.ToString(CntValue, System.Globalization.CultureInfo.InvariantCulture) & ","
                         Else
                             FldVal = FldVal & ss.GetValue(iv).ToString & "='" & Replace(CStr(CntValue), "'", "''") & "',"
                         End If

@@ -81,7 +81,7 @@ Partial Public Class Frm_ABCAnalysis
                             SQLString = "Select  " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) = True Then
-                                SQLString = "Select  " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                SQLString = "Select  " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                             ElseIf gCFDate.Contains(gReFirstFld) = True Then
                                 SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
@@ -92,14 +92,14 @@ Partial Public Class Frm_ABCAnalysis
                     ElseIf gRePeriodType = "Details" Then
 
                         If Convert.ToString(CelValue) = Nothing Then
-                            SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & Convert.ToString(DataGridView1.Rows(r).Cells(1).Value, System.Globalization.CultureInfo.InvariantCulture) & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) = True Then
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReSecFld & "]=" & Convert.ToString(DataGridView1.Rows(r).Cells(1).Value, System.Globalization.CultureInfo.InvariantCulture) & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & Convert.ToString(DataGridView1.Rows(r).Cells(1).Value, System.Globalization.CultureInfo.InvariantCulture) & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             Else
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & Convert.ToString(DataGridView1.Rows(r).Cells(1).Value, System.Globalization.CultureInfo.InvariantCulture) & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             End If
                         End If
                     Else
@@ -107,7 +107,7 @@ Partial Public Class Frm_ABCAnalysis
                             SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) = True Then
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             ElseIf gCFDate.Contains(gReFirstFld) = True Then
                                 SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
