@@ -13,7 +13,7 @@ Partial Public Class Server_Connection
             If gReSecFld = "None" Then
                 Pareto_TotalCountQry = "Select count(*) from [" & Svr_gReTblNo & "] " & gReActualcond & ""
             Else
-                Pareto_TotalCountQry = "Select count(*),Sum([" & gReFirstFld & "] * [" & gReSecFld & "]) from [" & Svr_gReTblNo & "] " & gReActualcond & ""
+                Pareto_TotalCountQry = "Select count(*),Sum(" & If(gReFirstFld = "None", "[" & gReSecFld & "]", "[" & gReFirstFld & "] * [" & gReSecFld & "]") & ") from [" & Svr_gReTblNo & "] " & gReActualcond & ""
             End If
 
 
@@ -30,6 +30,7 @@ Partial Public Class Server_Connection
                 sqlDatareader1.Close()
 
             Catch ex As Exception
+                Return Nothing
             End Try
 
             If gReFirstFld <> "None" And gReSecFld = "None" Then
@@ -38,16 +39,16 @@ Partial Public Class Server_Connection
                 If gReGroupBy = Nothing Then
 
                     If gCFDate.Contains(gReFirstFld) Then
-                        P_Query = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "], " & " counts.cnt as " & "[Count_" & gReFirstFld & "]" & "," & "(counts.cnt/" & Pareto_FldCount & ")*100 as [Percentage_" & gReFirstFld & "]" & " from" & "(select count(*) as cnt, " & "[" & gReFirstFld & "] " & "from [" & Svr_gReTblNo & "] " & gReActualcond & " " & "group by [" & gReFirstFld & "])counts " & "order by counts.cnt desc"
+                        P_Query = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "], " & " counts.cnt as " & "[Count_" & gReFirstFld & "]" & "," & "(counts.cnt*1.0/" & Pareto_FldCount & ")*100 as [Percentage_" & gReFirstFld & "]" & " from" & "(select count(*) as cnt, " & "[" & gReFirstFld & "] " & "from [" & Svr_gReTblNo & "] " & gReActualcond & " " & "group by [" & gReFirstFld & "])counts " & "order by counts.cnt desc"
                     Else
-                        P_Query = "select " & "[" & gReFirstFld & "]," & " counts.cnt as " & "[Count_" & gReFirstFld & "]" & ", " & "(counts.cnt/" & Pareto_FldCount & ")*100 as [Percentage_" & gReFirstFld & "]" & " from" & "(select count(*) as cnt, " & "[" & gReFirstFld & "] " & "from [" & Svr_gReTblNo & "] " & gReActualcond & " " & "group by [" & gReFirstFld & "])counts " & "order by counts.cnt desc"
+                        P_Query = "select " & "[" & gReFirstFld & "]," & " counts.cnt as " & "[Count_" & gReFirstFld & "]" & ", " & "(counts.cnt*1.0/" & Pareto_FldCount & ")*100 as [Percentage_" & gReFirstFld & "]" & " from" & "(select count(*) as cnt, " & "[" & gReFirstFld & "] " & "from [" & Svr_gReTblNo & "] " & gReActualcond & " " & "group by [" & gReFirstFld & "])counts " & "order by counts.cnt desc"
                     End If
                 Else
 
                     If gCFDate.Contains(gReFirstFld) Then
-                        P_Query = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " , " & "counts.cnt as " & "[Count_" & gReFirstFld & "]" & "," & "(counts.cnt/" & Pareto_FldCount & ")*100 as [Percentage_" & gReFirstFld & "]" & " from" & "(select count(*) as cnt, " & "[" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + "  " & "from [" & Svr_gReTblNo & "] " & gReActualcond & " " & "group by [" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " " & ")counts " & "order by counts.cnt desc"
+                        P_Query = "select FORMAT([" & gReFirstFld & "],'dd/MM/yyyy') as [" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " , " & "counts.cnt as " & "[Count_" & gReFirstFld & "]" & "," & "(counts.cnt*1.0/" & Pareto_FldCount & ")*100 as [Percentage_" & gReFirstFld & "]" & " from" & "(select count(*) as cnt, " & "[" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + "  " & "from [" & Svr_gReTblNo & "] " & gReActualcond & " " & "group by [" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " " & ")counts " & "order by counts.cnt desc"
                     Else
-                        P_Query = "select " & "[" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " , " & "counts.cnt as " & "[Count_" & gReFirstFld & "]" & ", " & "(counts.cnt/" & Pareto_FldCount & ")*100 as [Percentage_" & gReFirstFld & "]" & " from" & "(select count(*) as cnt, " & "[" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + "  " & "from [" & Svr_gReTblNo & "] " & gReActualcond & " " & "group by [" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " " & ")counts " & "order by counts.cnt desc"
+                        P_Query = "select " & "[" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " , " & "counts.cnt as " & "[Count_" & gReFirstFld & "]" & ", " & "(counts.cnt*1.0/" & Pareto_FldCount & ")*100 as [Percentage_" & gReFirstFld & "]" & " from" & "(select count(*) as cnt, " & "[" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + "  " & "from [" & Svr_gReTblNo & "] " & gReActualcond & " " & "group by [" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " " & ")counts " & "order by counts.cnt desc"
                     End If
                 End If
 
@@ -55,7 +56,7 @@ Partial Public Class Server_Connection
                 Pareto_ChkFlag = 2
 
                 If gReGroupBy = Nothing Then
-                    P_Query = "select [" & gReSecFld & "]," & " counts.Cnt " & "as [Count_" & gReSecFld & "]" & "," & "counts.Sum1" & " as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] from " & "(select Count(*) as Cnt,IIF(Sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,Sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as Sum1, " & " [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & "group by [" & gReMinVal & "], [" & gReSecFld & "]) counts " & "order by counts.Sum1 desc"
+                    P_Query = "select [" & gReSecFld & "]," & " counts.Cnt " & "as [Count_" & gReSecFld & "]" & "," & "counts.Sum1" & " as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] from " & "(select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1, " & " [" & gReSecFld & "] from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & "group by [" & gReMinVal & "], [" & gReSecFld & "]) counts " & "order by counts.Sum1 desc"
                 Else
                     P_Query = "select [" & gReSecFld & "]," & gReGroupBy.TrimEnd(CType(",", Char)) + " , " & "counts.Cnt " & "as [Count_" & gReSecFld & "]" & "," & "counts.Sum1" & " as [Sum_" & gReSecFld & "],(counts.Sum1/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & ")*100 as [Percentage_" & gReSecFld & "] from " & "(select Count(*) as Cnt,IIF(Sum([" & gReSecFld & "]) is null,0,Sum([" & gReSecFld & "])) as Sum1, " & " [" & gReSecFld & "]" & "," & gReGroupBy.TrimEnd(CType(",", Char)) + "  from [" & Svr_gReTblNo & "] " & gReActualcond & "  " & "group by [" & gReSecFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " ) counts " & "order by counts.Sum1 desc"
                 End If
@@ -71,7 +72,7 @@ Partial Public Class Server_Connection
                         End If
 
                     ElseIf gRePeriodType = "Summary" Then
-                        P_Query = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],0)) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],0))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) *100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "] " & " FROM [" & Svr_gReTblNo & "] " & " group by [" & gReMinVal & "], [" & gReFirstFld & "] order by  Sum([" & gReSecFld & "]) Desc"
+                        P_Query = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],0)) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],0))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) *100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "] " & " FROM [" & Svr_gReTblNo & "] " & gReActualcond & " group by [" & gReMinVal & "], [" & gReFirstFld & "] order by  Sum([" & gReSecFld & "]) Desc"
                     End If
 
                 Else
@@ -83,7 +84,7 @@ Partial Public Class Server_Connection
                         End If
 
                     ElseIf gRePeriodType = "Summary" Then
-                        P_Query = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + ", COUNT(isnull([" & gReFirstFld & "],0)) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],0))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) *100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "] " & " FROM [" & Svr_gReTblNo & "] " & " group by [" & gReMinVal & "], [" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " order by  Sum([" & gReSecFld & "]) Desc"
+                        P_Query = "select  [" & gReFirstFld & "] as [" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + ", COUNT(isnull([" & gReFirstFld & "],0)) as [Count_" & gReFirstFld & "], COUNT(isnull([" & gReFirstFld & "],0))*100.00000/" & Pareto_FldCount & " as [Percentage_" & gReFirstFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) as [Sum_" & gReSecFld & "], IIF(sum([" & gReFirstFld & "] * [" & gReSecFld & "]) is null,0,sum([" & gReFirstFld & "] * [" & gReSecFld & "])) *100.00000/" & Convert.ToString(Pareto_FldSum, System.Globalization.CultureInfo.InvariantCulture) & " as [Percentage_" & gReSecFld & "] " & " FROM [" & Svr_gReTblNo & "] " & gReActualcond & " group by [" & gReMinVal & "], [" & gReFirstFld & "]," + gReGroupBy.TrimEnd(CType(",", Char)) + " order by  Sum([" & gReSecFld & "]) Desc"
                     End If
 
                 End If
