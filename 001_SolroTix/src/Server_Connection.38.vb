@@ -16,6 +16,7 @@ Partial Public Class Server_Connection
 
         Dim AccessConnection As New SqlClient.SqlConnection(Svr_ConnectionString)
         AccessConnection.Open()
+        Try
 
         SQRY = " SELECT (Count(isnull(" & gReFirstFld & ",0))) FROM [" & Svr_gReTblNo & "] " & gReActualcond & " "
         Dim GetInfoCOMMAND As New SqlClient.SqlCommand(SQRY, AccessConnection)
@@ -39,7 +40,9 @@ Partial Public Class Server_Connection
         End While
         gGetInforeader.Close()
         GetInfoCOMMAND3.Cancel()
-        AccessConnection.Close()
+        Finally
+            AccessConnection.Close()
+        End Try
 
         Dim m As Integer
         Dim strata As Integer = 1
@@ -103,16 +106,16 @@ Partial Public Class Server_Connection
         If gReGroupBy = Nothing Then
             NumericStratification_Two = "SELECT t.range1 AS [Range],  " +
                                         "COUNT(*) AS [Count_" & strdis & "],  " +
-                                        "(((COUNT(" & gReFirstFld & ")*100)/" & Sum1 & ")) AS [PercentageOfCount_" & strdis & "],  " +
+                                        "(((COUNT(" & gReFirstFld & ")*100.00000)/" & Sum1 & ")) AS [PercentageOfCount_" & strdis & "],  " +
                                         "(SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & Secstrdis & "],  " +
-                                        "((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100)/" & Sum2 & ")) AS [PercentageOfSum_" & Secstrdis & "]  " +
+                                        "((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100.00000)/NULLIF(" & Sum2 & ",0))) AS [PercentageOfSum_" & Secstrdis & "]  " +
                                         "FROM  ( " & RangeQry
         Else
             NumericStratification_Two = "SELECT t.range1 AS [Range],  " +
                                         "COUNT(*) AS [Count_" & strdis & "],  " +
-                                        "(((COUNT(" & gReFirstFld & ")*100)/" & Sum1 & ")) AS [PercentageOfCount_" & strdis & "],  " +
+                                        "(((COUNT(" & gReFirstFld & ")*100.00000)/" & Sum1 & ")) AS [PercentageOfCount_" & strdis & "],  " +
                                         "(SUM((" & gReFirstFld & ") * (" & gReSecFld & "))) AS [Sum_" & Secstrdis & "],  " +
-                                         "((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100.00000)/" & Sum2 & ")) AS [PercentageOfSum_" & Secstrdis & "] ," & gReGroupByQry & " FROM  ( " & RangeQry
+                                         "((((SUM((" & gReFirstFld & ") * (" & gReSecFld & ")))*100.00000)/NULLIF(" & Sum2 & ",0))) AS [PercentageOfSum_" & Secstrdis & "] ," & gReGroupByQry & " FROM  ( " & RangeQry
         End If
         DrilFileName = Svr_gReTblNo
         GFName = "SNumeric Two"
@@ -146,21 +149,21 @@ Partial Public Class Server_Connection
                 End If
             Case "Only_In_Primary"
                 If gReGroupBy = Nothing Then
-                    gSQry = "SELECT " & gTempStr2 & " FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " Not In (SELECT " & gReSecFld & " FROM " & Svr_gReTblNo & ")"
+                    gSQry = "SELECT " & gTempStr2 & " FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " Not In (SELECT " & gReSecFld & " FROM " & Svr_gReTblNo & " WHERE " & gReSecFld & " IS NOT NULL)"
                 Else
-                    gSQry = "SELECT " & gTempStr2 & " FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " Not In (SELECT " & gReSecFld & " FROM " & Svr_gReTblNo & ") Group By " & gReGroupBy & "," & gReFirstFld & "," & gTempStr2 & ""
+                    gSQry = "SELECT " & gTempStr2 & " FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " Not In (SELECT " & gReSecFld & " FROM " & Svr_gReTblNo & " WHERE " & gReSecFld & " IS NOT NULL) Group By " & gReGroupBy & "," & gReFirstFld & "," & gTempStr2 & ""
                 End If
             Case "Only_In_Secondary"
                 If gReGroupBy = Nothing Then
-                    gSQry = "SELECT " & gTempStr2 & " FROM " & Svr_gReTblNo & " WHERE " & gReSecFld + " Not In (SELECT " & gReFirstFld & " FROM " & Svr_gReTblNo & ")"
+                    gSQry = "SELECT " & gTempStr2 & " FROM " & Svr_gReTblNo & " WHERE " & gReSecFld + " Not In (SELECT " & gReFirstFld & " FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld & " IS NOT NULL)"
                 Else
-                    gSQry = "SELECT " & gTempStr2 & " FROM " & Svr_gReTblNo & " WHERE " & gReSecFld + " Not In (SELECT " & gReFirstFld & " FROM " & Svr_gReTblNo & ") Group By " & gReGroupBy & "," & gReSecFld & "," & gTempStr2 & ""
+                    gSQry = "SELECT " & gTempStr2 & " FROM " & Svr_gReTblNo & " WHERE " & gReSecFld + " Not In (SELECT " & gReFirstFld & " FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld & " IS NOT NULL) Group By " & gReGroupBy & "," & gReSecFld & "," & gTempStr2 & ""
                 End If
             Case "Consolidate"
                 If gReGroupBy = Nothing Then
-                    gSQry = "SELECT " & gTempStr2 & ",'Avl_In_Both' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " = " + gReSecFld + " Union All SELECT " & gTempStr2 & ",'Unique_In_Both' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " <> " + gReSecFld + " Union All SELECT " & gTempStr2 & ",'Only_In_Primary' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " Not In (SELECT " & gReSecFld & " FROM " & Svr_gReTblNo & ") Union All SELECT " & gTempStr2 & ",'Only_In_Secondary' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReSecFld + " Not In (SELECT " & gReFirstFld & " FROM " & Svr_gReTblNo & ")"
+                    gSQry = "SELECT " & gTempStr2 & ",'Avl_In_Both' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " = " + gReSecFld + " Union All SELECT " & gTempStr2 & ",'Unique_In_Both' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " <> " + gReSecFld + " Union All SELECT " & gTempStr2 & ",'Only_In_Primary' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " Not In (SELECT " & gReSecFld & " FROM " & Svr_gReTblNo & " WHERE " & gReSecFld & " IS NOT NULL) Union All SELECT " & gTempStr2 & ",'Only_In_Secondary' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReSecFld + " Not In (SELECT " & gReFirstFld & " FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld & " IS NOT NULL)"
                 Else
-                    gSQry = "SELECT " & gTempStr2 & ",'Avl_In_Both' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " = " + gReSecFld + " Group By " & gReGroupBy & "," & gReFirstFld & "," & gTempStr2 & " Union All SELECT " & gTempStr2 & ",'Unique_In_Both' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " <> " + gReSecFld + " Group By " & gReGroupBy & "," & gReFirstFld & "," & gTempStr2 & " Union All SELECT " & gTempStr2 & ",'Only_In_Primary' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " Not In (SELECT " & gReSecFld & " FROM " & Svr_gReTblNo & ") Group By " & gReGroupBy & "," & gReFirstFld & "," & gTempStr2 & " Union All SELECT " & gTempStr2 & ",'Only_In_Secondary' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReSecFld + " Not In (SELECT " & gReFirstFld & " FROM " & Svr_gReTblNo & ") Group By " & gReGroupBy & "," & gReSecFld & "," & gTempStr2 & ""
+                    gSQry = "SELECT " & gTempStr2 & ",'Avl_In_Both' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " = " + gReSecFld + " Group By " & gReGroupBy & "," & gReFirstFld & "," & gTempStr2 & " Union All SELECT " & gTempStr2 & ",'Unique_In_Both' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " <> " + gReSecFld + " Group By " & gReGroupBy & "," & gReFirstFld & "," & gTempStr2 & " Union All SELECT " & gTempStr2 & ",'Only_In_Primary' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld + " Not In (SELECT " & gReSecFld & " FROM " & Svr_gReTblNo & " WHERE " & gReSecFld & " IS NOT NULL) Group By " & gReGroupBy & "," & gReFirstFld & "," & gTempStr2 & " Union All SELECT " & gTempStr2 & ",'Only_In_Secondary' As Remarks FROM " & Svr_gReTblNo & " WHERE " & gReSecFld + " Not In (SELECT " & gReFirstFld & " FROM " & Svr_gReTblNo & " WHERE " & gReFirstFld & " IS NOT NULL) Group By " & gReGroupBy & "," & gReSecFld & "," & gTempStr2 & ""
                 End If
         End Select
         GFName = "CompareColumns"
