@@ -28,6 +28,7 @@ Partial Public Class Server_Connection
             End While
             rec.Close()
         Catch ex As Exception
+            Return Nothing
         End Try
 
         If gReFirstFld <> "None" And gReSecFld = "None" Then
