@@ -35,8 +35,8 @@ Partial Public Class GlobalVariable1
                 ' duplicate rows. With NOT IN, a single NULL key in a subquery makes that part
                 ' return no rows.
                 IncrVals3rd = "Select distinct " & AddSQLQuotes(gReMinVal) & " from [" & tabname & "] pf where " & gReFirstFld & " Not In (select " & gReSecFld & " from [" & setabname & "] sf) UNION Select " &
-                gReMaxVal & " from [" & setabname & "] sf where " & gReFirstFld & " Not In (select " & gReFirstFld & " from [" & tabname & "] pf) AND " & gReFirstFld & " Not In (select " & gReFirstFld & " from [" & ThdTable & "] tf)" &
-                " UNION Select " & AddSQLQuotes(StableFlds) & " from [" & ThdTable & "] tf where " & gReFirstFld & " Not In (select " & gReFirstFld & " from [" & tabname & "] pf)"
+                gReMaxVal & " from [" & setabname & "] sf where " & gReSecFld & " Not In (select " & gReFirstFld & " from [" & tabname & "] pf) AND " & gReSecFld & " Not In (select " & gReSecFld & " from [" & ThdTable & "] tf)" &
+                " UNION Select " & AddSQLQuotes(StableFlds) & " from [" & ThdTable & "] tf where " & gReSecFld & " Not In (select " & gReFirstFld & " from [" & tabname & "] pf)"
 
             Case "All Primary Files"
 
@@ -49,14 +49,14 @@ Partial Public Class GlobalVariable1
             Case "All Secondary Files"
 
                 IncrVals3rd = "SELECT DISTINCT " & AddSQLQuotes(gReMaxVal) & " FROM [" & setabname & "] sf " &
-                "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  sf." & gReFirstFld & " = pf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & ThdTable & "] tf Where sf." & gReFirstFld & " = tf." & gReSecFld & ")"
+                "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  sf." & gReSecFld & " = pf." & gReFirstFld & ") AND " &
+                "NOT EXISTS (SELECT * From [" & ThdTable & "] tf Where sf." & gReSecFld & " = tf." & gReSecFld & ")"
 
             Case "All Third Files"
 
                 IncrVals3rd = "SELECT DISTINCT " & AddSQLQuotes(StableFlds) & " FROM [" & ThdTable & "] tf " &
-                "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  tf." & gReFirstFld & " = pf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & setabname & "] sf Where tf." & gReFirstFld & " = sf." & gReSecFld & ")"
+                "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  tf." & gReSecFld & " = pf." & gReFirstFld & ") AND " &
+                "NOT EXISTS (SELECT * From [" & setabname & "] sf Where tf." & gReSecFld & " = sf." & gReSecFld & ")"
 
             Case "All Records in Primary"
                 ' Inner join across all three tables: only keys present everywhere survive.
@@ -94,8 +94,8 @@ Partial Public Class GlobalVariable1
             Case "Unmatched Records from both Tables"
 
                 IncrVals2nd = "Select distinct " & AddSQLQuotes(gReMinVal) & " from [" & tabname & "] pf where " & gReFirstFld & " Not In (select " & gReSecFld & " from [" & setabname & "] sf) UNION Select " &
-                gReMaxVal & " from [" & setabname & "] sf where " & gReFirstFld & " Not In (select " & gReFirstFld & " from [" & tabname & "] pf) AND " & gReFirstFld & " Not In (select " & gReFirstFld & " from [" & ThdTable & "] tf)" &
-                " UNION Select " & AddSQLQuotes(StableFlds) & " from [" & ThdTable & "] tf where " & gReFirstFld & " Not In (select " & gReFirstFld & " from [" & tabname & "] pf)"
+                gReMaxVal & " from [" & setabname & "] sf where " & gReSecFld & " Not In (select " & gReFirstFld & " from [" & tabname & "] pf) AND " & gReSecFld & " Not In (select " & gReSecFld & " from [" & ThdTable & "] tf)" &
+                " UNION Select " & AddSQLQuotes(StableFlds) & " from [" & ThdTable & "] tf where " & gReSecFld & " Not In (select " & gReFirstFld & " from [" & tabname & "] pf)"
 
             Case "All Primary Files"
 
@@ -107,25 +107,25 @@ Partial Public Class GlobalVariable1
             Case "All Secondary Files"
 
                 IncrVals2nd = "SELECT DISTINCT " & AddSQLQuotes(gReMaxVal) & " FROM [" & setabname & "] sf " &
-                "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  sf." & gReFirstFld & " = pf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & ThdTable & "] tf Where sf." & gReFirstFld & " = tf." & gReSecFld & ")" & If(GFName = "CompareNColumn_FourFiles", " AND " &
-                "NOT EXISTS (SELECT * From [" & FourthTable & "] ff Where sf." & gReFirstFld & " = ff." & gReSecFld & ")", "")
+                "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  sf." & gReSecFld & " = pf." & gReFirstFld & ") AND " &
+                "NOT EXISTS (SELECT * From [" & ThdTable & "] tf Where sf." & gReSecFld & " = tf." & gReSecFld & ")" & If(GFName = "CompareNColumn_FourFiles", " AND " &
+                "NOT EXISTS (SELECT * From [" & FourthTable & "] ff Where sf." & gReSecFld & " = ff." & gReSecFld & ")", "")
 
             Case "All Third Files"
 
                 ' Uses ThdTableFlds, and the fourth-table case uses FourthTableFlds, where
                 ' ThreeWayMatching uses StableFlds.
                 IncrVals2nd = "SELECT DISTINCT " & AddSQLQuotes(ThdTableFlds) & " FROM [" & ThdTable & "] tf " &
-                "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  tf." & gReFirstFld & " = pf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & setabname & "] sf Where tf." & gReFirstFld & " = sf." & gReSecFld & ")" & If(GFName = "CompareNColumn_FourFiles", " AND " &
-                "NOT EXISTS (SELECT * From [" & FourthTable & "] ff Where tf." & gReFirstFld & " = ff." & gReSecFld & ")", "")
+                "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  tf." & gReSecFld & " = pf." & gReFirstFld & ") AND " &
+                "NOT EXISTS (SELECT * From [" & setabname & "] sf Where tf." & gReSecFld & " = sf." & gReSecFld & ")" & If(GFName = "CompareNColumn_FourFiles", " AND " &
+                "NOT EXISTS (SELECT * From [" & FourthTable & "] ff Where tf." & gReSecFld & " = ff." & gReSecFld & ")", "")
 
             Case "All Fourth Files"
 
                 IncrVals2nd = "SELECT DISTINCT " & AddSQLQuotes(FourthTableFlds) & " FROM [" & FourthTable & "] ff " &
-                "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  ff." & gReFirstFld & " = pf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & setabname & "] sf Where ff." & gReFirstFld & " = sf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & ThdTable & "] tf Where ff." & gReFirstFld & " = tf." & gReSecFld & ")"
+                "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  ff." & gReSecFld & " = pf." & gReFirstFld & ") AND " &
+                "NOT EXISTS (SELECT * From [" & setabname & "] sf Where ff." & gReSecFld & " = sf." & gReSecFld & ") AND " &
+                "NOT EXISTS (SELECT * From [" & ThdTable & "] tf Where ff." & gReSecFld & " = tf." & gReSecFld & ")"
 
             Case "All Records in Primary"
                 IncrVals2nd = "SELECT DISTINCT " & AddSQLQuotes(gReMinVal) &
