@@ -983,6 +983,35 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme|North|100|Acme|120|Acme|ok", "Acme|South|50|Acme|120|Acme|ok"}, found.ToArray())
     End Sub
 
+    ''' <summary>The key is Party in the first sheet and Name in the second and third: the second sheet's Delta is in neither other sheet.</summary>
+    <Fact>
+    Public Sub Mnu_3WayMatching_OnlyInSecondSheet_ComparesEachSheetOnItsOwnKey()
+        Dim a = TwoSheets({"Name", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim third = wb.Worksheets.Add(After:=wb.Worksheets(2))
+        third.Name = "Third"
+        For Each rc In {({1, 1, "Name"}), ({1, 2, "Note"}), ({2, 1, "Acme"}), ({2, 2, "ok"}), ({3, 1, "Beta"}), ({3, 2, "late"})}
+            third.Cells(rc(0), rc(1)).Value = rc(2)
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.YesAnswers = 1 ' the second and third sheets have unique values
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 2)
+        a.Press("Mnu_3WayMatching",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Rates")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Third")
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_PriFld").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_SecFld").SelectedItem = "Name"
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_3WayFld").SelectedItem = "Name"
+                                                    AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+                                                    AddIn.Ctl(Of CheckBox)(f, "Chk_OnlyInSecondary").Checked = True
+                                                    Click(f, "cmdOK")
+                                                End Sub))), res, res, res, res)
+        Assert.Equal({"Delta|9"}, found.ToArray())
+    End Sub
+
     ''' <summary>The join dialogs pressed OK with nothing chosen stop with their own message.</summary>
     <Theory>
     <InlineData("Mnu_JoinFiles", "Btn_Ok", "Select at least one option")>
