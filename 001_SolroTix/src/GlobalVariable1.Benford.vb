@@ -9,6 +9,7 @@ Partial Public Class GlobalVariable1
     ''' </summary>
     Public Shared Function BFL_FirstDigit(ByVal fieldToBLaw As Object, ByVal RTot As Object) As String
         If Svr_sCAAT_Active Then Return Server_Connection.BFL_FirstDigit(fieldToBLaw, RTot)
+        BenfordFirstQuery = Nothing
         RTot = Total_Acc_Count(fieldToBLaw)
         If RTot <= 0 Then Return BenfordFirstQuery
         Dim law = {"30.1", "17.6", "12.5", "9.7", "7.9", "6.7", "5.8", "5.1", "4.6"}
