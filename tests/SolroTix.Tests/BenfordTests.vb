@@ -161,4 +161,29 @@ Public Class BenfordTests
         ' Five of the ten amounts start with 1: 50% against 30.1%.
         Assert.Equal("1|30.1|50", String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(a.Excel.ActiveWorkbook.Worksheets("Benfords Law").Cells(2, c).Value))))
     End Sub
+
+    ''' <summary>Benford's law as eLambda runs it over two sheets, the second with no amounts: only the first gets a result
+    ''' sheet; the second does not get the first sheet's result again (as "Benfords Law1").</summary>
+    <Fact>
+    Public Sub Mnu_BenfordsLaw_ViaELambda_ASheetWithoutAmountsGetsNoCopyOfTheFormerResult()
+        Dim a = Amounts()
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws.Name = "Sheet2"
+        ws.Cells(1, 1).Value = "Party"
+        ws.Cells(1, 2).Value = "Amount"
+        ws.Cells(2, 1).Value = "K"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Run(a, "Mnu_BenfordsLaw", Sub(f) f.BeginInvoke(Sub()
+                                                           SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                           SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
+                                                           SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                                                           SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet2")
+                                                           AddIn.Ctl(Of Button)(f, "btnGenerate").PerformClick()
+                                                           If f.Visible Then f.Close()
+                                                       End Sub))
+        Dim sheets = wb.Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name)).ToArray()
+        Assert.Equal({"Sheet1", "Benfords Law", "Sheet2"}, sheets)
+    End Sub
 End Class
