@@ -44,7 +44,7 @@ Partial Public Class GlobalVariable1
 
             ' The cut-off string holds four parts separated by "-", for example "70-20-5-5". Fewer
             ' than four parts throws on the HVAL indexes, and the outer catch ends the run with
-            ' nothing shown. A part with its own minus sign would also be split here.
+            ' a message. A part with its own minus sign would also be split here.
             HVAL = gReIncrVal.Split("-")
             HVAL(0) = HVAL(0).Trim()
             HVAL(1) = HVAL(1).Trim()
@@ -810,7 +810,8 @@ Partial Public Class GlobalVariable1
 
 
                         ' Alerts stay off so Excel does not prompt on SaveAs or on sheet deletion.
-                        ' Both settings are restored at the end of this branch.
+                        ' Both settings are restored at the end of this branch, and by the outer
+                        ' handler on an error.
                         Globals.ThisAddIn.Application.DisplayAlerts = False
                         Globals.ThisAddIn.Application.ScreenUpdating = False
 
@@ -936,16 +937,21 @@ Partial Public Class GlobalVariable1
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
 
+                        FrmData.Dispose()
                         Exit Sub
                     End If
+                    FrmData.Dispose()
                 End If
 
             End If
 
         Catch ex As Exception
             ' Any other failure, including a cut-off string with fewer than four parts, ends the
-            ' run here with no message.
+            ' run here with a message.
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
