@@ -20,26 +20,26 @@ Partial Public Class Temp_Frm_Classify
                 If cboAnalysisClassifyClassification.CheckedItems.Count > 1 Then
                     EndProgressBar()
                     MessageBox.Show("Cannot perform multiple Analysis fields for this function. Please select single field in Classify.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Return
+                    GoTo nex
                 End If
                 If lvSelFlds.CheckedItems.Count > 1 Then
                     EndProgressBar()
                     MessageBox.Show("Cannot perform multiple summarize in this function. Please select single summarize field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Return
+                    GoTo nex
                 End If
                 ' The threshold is later inserted into the trend filter as "[CountOf<field>] >
-                ' value", so an empty value is refused.
-                If txt_TrConditionVal.Text = "" Then
+                ' value", so an empty value, or one that is not a number, is refused.
+                If txt_TrConditionVal.Text = "" OrElse (Chk_Count_Occurrence.Checked AndAlso Not Double.TryParse(txt_TrConditionVal.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing)) Then
                     EndProgressBar()
                     ErrorProvider1.SetError(txt_TrConditionVal, "Please enter the value")
-                    Return
+                    GoTo nex
                 End If
                 Try
                     ' Any exception from this check is swallowed and the run continues.
                     If rb_ResultsSummary.Checked And cb_SummaryCol.SelectedItem = "" Then
                         EndProgressBar()
                         MessageBox.Show("Please select summary column.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Return
+                        GoTo nex
                     End If
                 Catch ex As Exception
                 End Try
@@ -49,10 +49,10 @@ Partial Public Class Temp_Frm_Classify
                 If ExcelSheetLoc_NewWB = "New_WB" Then
                     If ExcelSheetLoc_WBLocation = Nothing Then
                         MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Exit Sub
+                        GoTo nex
                     ElseIf ExcelSheetLoc_WBName = Nothing Then
                         MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Exit Sub
+                        GoTo nex
                     End If
                 End If
             End If
@@ -89,15 +89,14 @@ Partial Public Class Temp_Frm_Classify
                 ' peel off the trailing space, D, N, A and space in that order, leaving "A>1 AND
                 ' B<2". Each TrimEnd strips every trailing copy of its character but stops at the
                 ' space before AND, so the last condition keeps its own text. With an empty list
-                ' the string is still Nothing and the first TrimEnd throws. The catch then leaves
-                ' Classify_CompareCond as Nothing and skips the DisplayFlds and DisplayGrpFlds
-                ' trims.
-                strCondSelCond = strCondSelCond.TrimEnd(" ")
+                ' the string is still Nothing and is read as empty, so Classify_CompareCond stays
+                ' Nothing and the DisplayFlds and DisplayGrpFlds trims still run.
+                strCondSelCond = If(strCondSelCond, "").TrimEnd(" ")
                 strCondSelCond = strCondSelCond.TrimEnd("D")
                 strCondSelCond = strCondSelCond.TrimEnd("N")
                 strCondSelCond = strCondSelCond.TrimEnd("A")
                 strCondSelCond = strCondSelCond.TrimEnd(" ")
-                Classify_CompareCond = strCondSelCond
+                If strCondSelCond <> "" Then Classify_CompareCond = strCondSelCond
                 DisplayFlds = DisplayFlds.TrimEnd(",")
                 DisplayGrpFlds = DisplayGrpFlds.TrimEnd(",")
             Catch ex As Exception
@@ -196,8 +195,7 @@ Partial Public Class Temp_Frm_Classify
         Try
             Dim strSheetName As String = Nothing
             Dim strWorkBookNm As String = Nothing
-            ' Captured before any copy or activation changes the active workbook, so a
-            ' new-workbook export can return to it.
+            ' Captured before any copy or activation changes the active workbook.
             strWorkBookNm = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             strSheetName = Globals.ThisAddIn.Application.ActiveSheet.Name
             AryClassifyFld.Add(strSheetName)
@@ -305,7 +303,7 @@ Partial Public Class Temp_Frm_Classify
                                     MessageBox.Show("Please select a Field to Summarize On", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Me.Show()
                                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                    Exit Sub
+                                    GoTo nex
                                 End If
                             End If
                         End If
@@ -315,7 +313,7 @@ Partial Public Class Temp_Frm_Classify
                                 MessageBox.Show("Please select a Field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Me.Show()
                                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                Exit Sub
+                                GoTo nex
                             Else
                                 Dim strGrp As String = ""
                                 Dim arr As New ArrayList()
@@ -332,7 +330,7 @@ Partial Public Class Temp_Frm_Classify
                                             MessageBox.Show("Cannot Group By Field " & strActfld & Nothing, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                                             Me.DialogResult = Windows.Forms.DialogResult.None
-                                            Exit Sub
+                                            GoTo nex
 
                                         End If
 
@@ -538,6 +536,8 @@ ClassifyCompleted:
                                                 Globals.ThisAddIn.Application.ScreenUpdating = False
                                                 frmResults.LoadClassify()
                                                 frmResults.ExportToExcel()
+                                                Dim strKeepFirstFld As String = gReFirstFld, strKeepSecFld As String = gReSecFld
+                                                Dim strKeepGroupBy As String = gReGroupBy, strKeepDiff As String = ClassifyDiff
                                                 Try
                                                     If Chk_DetailedResult.Checked = True Then
                                                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
@@ -545,7 +545,8 @@ ClassifyCompleted:
                                                         ' named by its first recorded name plus "$", using
                                                         ' its headers as fields. For field Region and
                                                         ' summarize field Amount these are ClassifyOn_Region
-                                                        ' and SumOfAmount.
+                                                        ' and SumOfAmount. The fields it replaces are put
+                                                        ' back afterwards for the next sheet and field.
                                                         tabname = AryClassifyFld(0).ToString
                                                         tabname = tabname & "$"
                                                         gReFirstFld = "ClassifyOn_" & strActfld & Nothing
@@ -564,7 +565,7 @@ ClassifyCompleted:
                                                             If cDs.Tables(0).Rows.Count = 0 Then
                                                                 EndProgressBar()
                                                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                                                Exit Sub
+                                                                GoTo nex
                                                             Else
                                                                 DetailedClassify()
                                                             End If
@@ -574,6 +575,8 @@ ClassifyCompleted:
                                                 Catch ex As Exception
                                                     EndProgressBar()
                                                 End Try
+                                                gReFirstFld = strKeepFirstFld : gReSecFld = strKeepSecFld
+                                                gReGroupBy = strKeepGroupBy : ClassifyDiff = strKeepDiff
                                                 Try
                                                     If ExcelSheetLoc_NewWB = "New_WB" Then
                                                         Dim strSaveAs As String = ExcelSheetLoc_WBLocation
@@ -619,11 +622,11 @@ ClassifyCompleted:
                                                 End Try
                                                 Try
                                                     If ExcelSheetLoc_NewWB = "New_WB" Then
-                                                        ' The source workbook is reactivated by the name
-                                                        ' captured before the loop, because the copy left
+                                                        ' The processed workbook is reactivated through its
+                                                        ' listed window, because the copy left
                                                         ' the new workbook active. The sheets in
                                                         ' AryClassifyDel are deleted there.
-                                                        Globals.ThisAddIn.Application.Workbooks(strWorkBookNm).Activate()
+                                                        Globals.ThisAddIn.Application.Windows(strVariableWB).Activate()
                                                         For i1 As Integer = 0 To AryClassifyDel.Count - 1
                                                             Dim strSheetOrg As String = Nothing
                                                             strSheetOrg = AryClassifyDel(i1).ToString()
@@ -642,7 +645,7 @@ ClassifyCompleted:
                                     Else
                                         EndProgressBar()
                                         MessageBox.Show("Error in Result Binding" & vbCrLf & WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                        Exit Sub
+                                        GoTo nex
                                     End If
 
                                 End If
@@ -655,7 +658,8 @@ ClassifyCompleted:
                                 Catch ex As Exception
                                 End Try
                                 ' A single field goes through the trend filter when it is enabled.
-                                ' With several fields, each one is logged and exported here.
+                                ' With several fields, each one is logged here, and exported
+                                ' here unless it was already exported to a worksheet above.
                                 If cboAnalysisClassifyClassification.CheckedItems.Count = 1 Then
                                     '*************
                                     'Trendline
@@ -669,10 +673,16 @@ ClassifyCompleted:
                                         If Chk_Count_Occurrence.Checked = True Then
                                             ' With gReFirstFld "[Region]" and a value of 5 the
                                             ' filter reads "[CountOfRegion]  >5", with the typed
-                                            ' value inserted as is. CopyToDataTable throws when no
-                                            ' row passes, and the outer catch then ends the whole
-                                            ' run with a message.
-                                            dtnew = dtnew.Select("[CountOf" & gReFirstFld.Replace("[", "").Replace("]", "").TrimEnd(" ") & "]  >" & txt_TrConditionVal.Text).CopyToDataTable()
+                                            ' value inserted as is. When no row passes, an empty
+                                            ' table is kept and no records are reported.
+                                            Dim trRows() As DataRow = dtnew.Select("[CountOf" & gReFirstFld.Replace("[", "").Replace("]", "").TrimEnd(" ") & "]  >" & txt_TrConditionVal.Text)
+                                            If trRows.Length = 0 Then
+                                                EndProgressBar()
+                                                MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                dtnew = dtnew.Clone()
+                                            Else
+                                                dtnew = trRows.CopyToDataTable()
+                                            End If
                                             cDs.Tables.Add(dtnew)
                                         Else
                                             cDs.Tables.Add(dtnew)
@@ -687,8 +697,10 @@ ClassifyCompleted:
                                 Else
                                     EndProgressBar()
                                     AddToAuditLog(cDs.Tables(0).Rows.Count)
+                                    If Rb_ExcelSheet.Checked = False Or Svr_sCAAT_Active = True Then
                                     frmResults.LoadClassify()
                                     frmResults.ExportToExcel()
+                                    End If
                                 End If
                                 res = Nothing
                                 Me.Cursor = Cursors.Default
@@ -708,7 +720,7 @@ sheetnotexist:
                     Me.Close()
                     MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Exit Sub
+                    GoTo nex
                 End Try
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Next
