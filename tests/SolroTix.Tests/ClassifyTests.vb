@@ -53,6 +53,57 @@ Public Class ClassifyTests
         Assert.Equal(2, grid.Count)
     End Sub
 
+    ''' <summary>Two fields to classify, output to a sheet of this workbook: each field's result is written once, with no
+    ''' message.</summary>
+    <Fact>
+    Public Sub Mnu_Classify_TwoFieldsToAWorksheet_WritesEachFieldsResultOnce()
+        Dim a As New AddIn(New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100}, New Object() {"Bolt", "South", 50})
+        a.Press("Mnu_Classify",
+                Sub(f)
+                    f.BeginInvoke(New Action(Sub()
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party", "Region")
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                                                 AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                                 AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                 If f.Visible Then f.Close()
+                                             End Sub))
+                End Sub,
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End Sub)
+        Dim names = Enumerable.Range(1, CInt(a.Excel.ActiveWorkbook.Worksheets.Count)).Select(Function(i) CStr(a.Excel.ActiveWorkbook.Worksheets(i).Name)).ToArray()
+        Assert.Equal({"Sheet1", "Ext_Classify_Party", "Ext_Classify_Region"}, names)
+        ' (Exported a second time, each result was followed by "No Records meet the set Criteria".)
+        Assert.Empty(a.Messages)
+    End Sub
+
+    ''' <summary>The field to classify also ticked to group by: the refusal leaves the dialog open for a new choice, with
+    ''' Excel's screen updating and alerts on again.</summary>
+    <Fact>
+    Public Sub Mnu_Classify_GroupByTheClassifiedField_RefusedWithExcelUpdatingAgain()
+        Dim a As New AddIn(New Object() {"Party", "Amount"}, New Object() {"Acme", 100}, New Object() {"Bolt", 50})
+        Dim updating As Boolean? = Nothing, alerts As Boolean? = Nothing
+        a.Press("Mnu_Classify",
+                Sub(f)
+                    f.BeginInvoke(New Action(Sub()
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Party")
+                                                 AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                 If f.Visible Then
+                                                     updating = CBool(a.Excel.ScreenUpdating)
+                                                     alerts = CBool(a.Excel.DisplayAlerts)
+                                                     f.Close()
+                                                 End If
+                                             End Sub))
+                End Sub)
+        Assert.Contains("Cannot Group By Field Party", a.Messages)
+        Assert.True(updating.HasValue, "the dialog closed; messages: " & String.Join(" / ", a.Messages))
+        Assert.True(updating.Value)
+        Assert.True(alerts.Value)
+    End Sub
+
     ''' <summary>Brings the tab page holding the control to the front (a button on a hidden page does not click).</summary>
     Private Shared Function Shown(Of T As Control)(f As Form, name As String) As T
         Dim c = AddIn.Ctl(Of T)(f, name)
