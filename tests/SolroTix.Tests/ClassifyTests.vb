@@ -103,6 +103,57 @@ Public Class ClassifyTests
         Assert.True(updating.Value)
         Assert.True(alerts.Value)
     End Sub
+    ''' <summary>Classify & Classify (the detailed result) as eLambda runs it over Sheet1 and Sheet2: Sheet2 is classified on
+    ''' its own fields, as Sheet1 is, not on the names of Sheet1's result sheet.</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_ClassifyAndClassify_ClassifiesEachListedSheet()
+        Dim a As New AddIn(New Object() {"Party", "Amount", "Tax"}, New Object() {"Acme", 100, 10}, New Object() {"Bolt", 50, 5})
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets("Sheet1").Copy(After:=wb.Worksheets(1))
+        wb.Worksheets(2).Name = "Sheet2"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim messages = a.RunFromSearch("eLambda", Sub(f)
+                                                      Select Case f.Name
+                                                          Case "Frm_SampleFunction"
+                                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), "Sheet1", "Sheet2")
+                                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                          Case "Frm_eLambda_FunctionsList"
+                                                              Dim g = AddIn.Ctl(Of DataGridView)(f, "DGVResults1")
+                                                              g.ClearSelection()
+                                                              g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = "Classify").Selected = True
+                                                              AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick()
+                                                          Case "Frm_ExcelSheet_Location" ' the existing workbook
+                                                              AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                          Case "Temp_Frm_Classify"
+                                                              AfterLoad(f, Sub()
+                                                                               AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                                                                               AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount", "Tax")
+                                                                               AddIn.Ctl(Of CheckBox)(f, "Chk_DetailedResult").Checked = True
+                                                                               AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                                           End Sub)
+                                                          Case Else
+                                                              f.Close()
+                                                      End Select
+                                                  End Sub)
+        ' One classify result (CountOfParty in B1) for each listed sheet.
+        Dim results = Enumerable.Range(1, CInt(wb.Worksheets.Count)).Where(Function(i) CStr(wb.Worksheets(i).Cells(1, 2).Value) = "CountOfParty").ToArray()
+        Assert.True(results.Length = 2, String.Join(" / ", messages))
+        Assert.DoesNotContain(messages, Function(m) m.StartsWith("Error in Result Binding"))
+    End Sub
+
+    ''' <summary>Runs the step once the dialog's Load is over: under eLambda the Load itself opens the sheet-location
+    ''' dialog, and the step waits for that to be answered.</summary>
+    Private Shared Sub AfterLoad(f As Form, stepToRun As Action)
+        Dim t As New Timer With {.Interval = 300}
+        AddHandler t.Tick, Sub()
+                               If Application.OpenForms.OfType(Of SolroTix.Frm_ExcelSheet_Location)().Any() Then Return
+                               t.Stop()
+                               t.Dispose()
+                               stepToRun()
+                           End Sub
+        t.Start()
+    End Sub
 
     ''' <summary>Brings the tab page holding the control to the front (a button on a hidden page does not click).</summary>
     Private Shared Function Shown(Of T As Control)(f As Form, name As String) As T
