@@ -25,10 +25,10 @@ Partial Public Class Frm_ClassifyTestNewLogic
                     ' a blank location stops here too.
                     If ExcelSheetLoc_WBLocation = Nothing Then
                         MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Exit Sub
+                        GoTo nex
                     ElseIf ExcelSheetLoc_WBName = Nothing Then
                         MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Exit Sub
+                        GoTo nex
                     End If
                 End If
             End If
@@ -67,14 +67,14 @@ Partial Public Class Frm_ClassifyTestNewLogic
                 ' These five TrimEnd calls strip the trailing " AND " from the joined conditions.
                 ' Example: "X>0 AND Y<5 AND " becomes "X>0 AND Y<5". Each call removes every
                 ' trailing copy of its one character, in this order. With no items the string is
-                ' still Nothing, so TrimEnd throws. The empty Catch then leaves
-                ' Classify_CompareCond as Nothing, and the DisplayFlds trims below are skipped.
-                CaptureClassifyCondition = CaptureClassifyCondition.TrimEnd(" ")
+                ' still Nothing and is read as empty, so Classify_CompareCond stays Nothing and
+                ' the DisplayFlds trims below still run.
+                CaptureClassifyCondition = If(CaptureClassifyCondition, "").TrimEnd(" ")
                 CaptureClassifyCondition = CaptureClassifyCondition.TrimEnd("D")
                 CaptureClassifyCondition = CaptureClassifyCondition.TrimEnd("N")
                 CaptureClassifyCondition = CaptureClassifyCondition.TrimEnd("A")
                 CaptureClassifyCondition = CaptureClassifyCondition.TrimEnd(" ")
-                Classify_CompareCond = CaptureClassifyCondition
+                If CaptureClassifyCondition <> "" Then Classify_CompareCond = CaptureClassifyCondition
                 DisplayFlds = DisplayFlds.TrimEnd(",")
                 DisplayGrpFlds = DisplayGrpFlds.TrimEnd(",")
             Catch ex As Exception
@@ -285,7 +285,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                     MessageBox.Show("Please select a Field to Summarize On", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Show()
                                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                    Exit Sub
+                                    GoTo nex
                                 End If
                             End If
                         End If
@@ -297,7 +297,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                     MessageBox.Show("Please select a Field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Show()
                                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                    Exit Sub
+                                    GoTo nex
                                 End If
                             End If
 
@@ -316,7 +316,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                         ' Setting DialogResult to None keeps a modal dialog from
                                         ' closing, so the user can change the grouping.
                                         DialogResult = Windows.Forms.DialogResult.None
-                                        Exit Sub
+                                        GoTo nex
                                     End If
                                 End If
                             Next
@@ -521,6 +521,10 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                                                 ' export as the table for the detailed pass. If the
                                                                 ' export recorded none, the index throws and the
                                                                 ' empty Catch skips the detailed pass.
+                                                                ' The fields it replaces are put back afterwards for
+                                                                ' the next sheet.
+                                                                Dim KeepFirstFld As String = gReFirstFld, KeepSecFld As String = gReSecFld
+                                                                Dim KeepGroupBy As String = gReGroupBy, KeepDiff As String = ClassifyDiff
                                                                 tabname = AryClassifyFld.Item(0).ToString
                                                                 tabname = tabname & "$"
                                                                 gReFirstFld = "ClassifyOn_" & ClassifyFld & ""
@@ -541,12 +545,14 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                                                     If cDs.Tables(0).Rows.Count = 0 Then
                                                                         EndProgressBar()
                                                                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                                                        Exit Sub
+                                                                        GoTo nex
                                                                     Else
                                                                         DetailedClassify()
                                                                     End If
                                                                 End If
                                                                 GFName = "Classify"
+                                                                gReFirstFld = KeepFirstFld : gReSecFld = KeepSecFld
+                                                                gReGroupBy = KeepGroupBy : ClassifyDiff = KeepDiff
                                                             End If
                                                         Catch ex As Exception
 
@@ -593,17 +599,17 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                                         Catch ex As Exception
                                                             EndProgressBar()
                                                             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                                            Globals.ThisAddIn.Application.Workbooks(WorkBookname).Activate()
+                                                            Globals.ThisAddIn.Application.Windows(LambdaWorkbookName).Activate()
                                                             Continue For
                                                         End Try
                                                         Try
                                                             ' After the copy, the result sheets listed in
-                                                            ' AryClassifyDel are deleted from the source
-                                                            ' workbook, and the new workbook is activated again.
+                                                            ' AryClassifyDel are deleted from the workbook just
+                                                            ' processed, and the new workbook is activated again.
                                                             ' DisplayAlerts is False so Excel does not ask to
                                                             ' confirm each delete.
                                                             If ExcelSheetLoc_NewWB = "New_WB" Then
-                                                                Globals.ThisAddIn.Application.Workbooks(WorkBookname).Activate()
+                                                                Globals.ThisAddIn.Application.Windows(LambdaWorkbookName).Activate()
                                                                 For cnt As Integer = 0 To AryClassifyDel.Count - 1
                                                                     Dim DelShName As String = Nothing
                                                                     DelShName = AryClassifyDel(cnt).ToString
@@ -620,7 +626,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                             Else
                                                 EndProgressBar()
                                                 MessageBox.Show("Error in Result Binding" & vbNewLine & WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                                Exit Sub
+                                                GoTo nex
                                             End If
                                         End If
                                         If Sampling_BySelection_ByCharacter = True Then
@@ -641,10 +647,21 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                                 If Chk_Count_Occurrence.Checked = True Then
                                                     ' This keeps only rows whose CountOf<field> is above
                                                     ' the threshold. Example: "[Region]" and "5" give
-                                                    ' the filter "[CountOfRegion]  >5". CopyToDataTable
-                                                    ' throws when no row matches, and the outer Catch
-                                                    ' then ends the whole run.
-                                                    mTable = lTable.Select("[CountOf" & gReFirstFld.Replace("[", "").Replace("]", "").TrimEnd(" ") & "]  >" & txt_TrConditionVal.Text).CopyToDataTable()
+                                                    ' the filter "[CountOfRegion]  >5". When no row
+                                                    ' matches, or the threshold is not a number, an empty
+                                                    ' table is kept and no records are reported.
+                                                    Dim trRows() As DataRow = {}
+                                                    Try
+                                                        trRows = lTable.Select("[CountOf" & gReFirstFld.Replace("[", "").Replace("]", "").TrimEnd(" ") & "]  >" & txt_TrConditionVal.Text)
+                                                    Catch ex As Exception
+                                                    End Try
+                                                    If trRows.Length = 0 Then
+                                                        EndProgressBar()
+                                                        MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                        mTable = lTable.Clone()
+                                                    Else
+                                                        mTable = trRows.CopyToDataTable()
+                                                    End If
                                                 Else
                                                     mTable = lTable
                                                 End If
@@ -673,14 +690,16 @@ Partial Public Class Frm_ClassifyTestNewLogic
                     Close()
                     MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Exit Sub
+                    GoTo nex
                 End Try
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
 
             Next
         Catch ex As Exception
         End Try
-        ' Restores the Excel settings that were turned off at the start of the run.
+        ' Restores the Excel settings that were turned off at the start of the run; refusals
+        ' and early ends come here too.
+nex:
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
