@@ -91,18 +91,18 @@ Partial Public Class FrmASKeyField
                         ' removed one character class at a time. Example: "X>1 AND Y<2 AND "
                         ' becomes "X>1 AND Y<2". The space before AND stops TrimEnd("A") from
                         ' eating into the last condition. With an empty list, Author_flds stays
-                        ' Nothing, TrimEnd throws, and the Catch leaves Classify_CompareCond as
-                        ' Nothing, so no extra condition is added.
+                        ' Nothing and is read as empty, so Classify_CompareCond stays Nothing (no
+                        ' extra condition) and the DisplayFlds trims still run.
                         For intitem As Integer = 0 To Me.lstAuthMatchingNumFlds.Items.Count - 1
                             Author_flds = Author_flds & lstAuthMatchingNumFlds.Items(intitem).ToString & " AND "
                         Next
-                        Author_flds = Author_flds.TrimEnd(" ")
+                        Author_flds = If(Author_flds, "").TrimEnd(" ")
                         Author_flds = Author_flds.TrimEnd("D")
                         Author_flds = Author_flds.TrimEnd("N")
                         Author_flds = Author_flds.TrimEnd("A")
                         Author_flds = Author_flds.TrimEnd(" ")
 
-                        Classify_CompareCond = Author_flds
+                        If Author_flds <> "" Then Classify_CompareCond = Author_flds
                         DisplayFlds = DisplayFlds.TrimEnd(",")
                         DisplayGrpFlds = DisplayGrpFlds.TrimEnd(",")
                     Catch ex As Exception

@@ -72,18 +72,18 @@ Partial Public Class FrmASKeyField
                 Try
                     ' Joins the matching conditions with " AND ", then trims the trailing
                     ' separator one character class at a time. Example: "x>1 AND y<2 AND " becomes
-                    ' "x>1 AND y<2". With an empty list the string stays Nothing, the first
-                    ' TrimEnd throws, and the Catch leaves Classify_CompareCond Nothing, meaning
-                    ' no extra filter. The DisplayFlds trims below are then skipped as well.
+                    ' "x>1 AND y<2". With an empty list the string stays Nothing and is read as
+                    ' empty, so Classify_CompareCond stays Nothing, meaning no extra filter, and
+                    ' the DisplayFlds trims below still run.
                     For i As Integer = 0 To lstAuthMatchingNumFlds.Items.Count - 1
                         AuthMatchingNumFld = AuthMatchingNumFld & lstAuthMatchingNumFlds.Items(i).ToString & " AND "
                     Next
-                    AuthMatchingNumFld = AuthMatchingNumFld.TrimEnd(" ")
+                    AuthMatchingNumFld = If(AuthMatchingNumFld, "").TrimEnd(" ")
                     AuthMatchingNumFld = AuthMatchingNumFld.TrimEnd("D")
                     AuthMatchingNumFld = AuthMatchingNumFld.TrimEnd("N")
                     AuthMatchingNumFld = AuthMatchingNumFld.TrimEnd("A")
                     AuthMatchingNumFld = AuthMatchingNumFld.TrimEnd(" ")
-                    Classify_CompareCond = AuthMatchingNumFld
+                    If AuthMatchingNumFld <> "" Then Classify_CompareCond = AuthMatchingNumFld
                     'remove comma
                     DisplayFlds = DisplayFlds.TrimEnd(",")
                     DisplayGrpFlds = DisplayGrpFlds.TrimEnd(",")
