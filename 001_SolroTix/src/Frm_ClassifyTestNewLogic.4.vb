@@ -58,17 +58,17 @@ Partial Public Class Frm_ClassifyTestNewLogic
                     For h = 0 To cboAnalysisClassifyClassification.CheckedItems.Count - 1
                         FirstFld = FirstFld + cboAnalysisClassifyClassification.CheckedItems.Item(h).ToString + ","
                     Next
-                    FirstFld = FirstFld.TrimEnd(",")
+                    If FirstFld IsNot Nothing Then FirstFld = FirstFld.TrimEnd(",")
 
                     For h = 0 To lvSelFlds.CheckedItems.Count - 1
                         SecondaryFld = SecondaryFld + lvSelFlds.CheckedItems.Item(h).ToString + ","
                     Next
-                    SecondaryFld = SecondaryFld.TrimEnd(",")
+                    If SecondaryFld IsNot Nothing Then SecondaryFld = SecondaryFld.TrimEnd(",")
 
                     For h = 0 To lstGrpSelFlds.CheckedItems.Count - 1
                         GroupFld = GroupFld + lstGrpSelFlds.CheckedItems.Item(h).ToString + ","
                     Next
-                    GroupFld = GroupFld.TrimEnd(",")
+                    If GroupFld IsNot Nothing Then GroupFld = GroupFld.TrimEnd(",")
 
                     If lstDifferenceFlds.Items.Count = 0 Then
                         ClassifyDiff = Nothing

@@ -49,16 +49,15 @@ Partial Public Class Frm_Compute_Compare
                 For i As Integer = 0 To lvSelFlds.CheckedItems.Count - 1
                     SecondaryFld = SecondaryFld & lvSelFlds.CheckedItems.Item(i).ToString & ","
                 Next
-                ' With no field checked, SecondaryFld is still Nothing here, so TrimEnd throws and
-                ' the Catch skips the group and difference steps; the filter dialog still opens.
-                ' Checking A and B builds "A,B," and TrimEnd leaves "A,B".
-                SecondaryFld = SecondaryFld.TrimEnd(",")
+                ' With no field checked, SecondaryFld stays Nothing. Checking A and B builds "A,B,"
+                ' and TrimEnd leaves "A,B".
+                If SecondaryFld IsNot Nothing Then SecondaryFld = SecondaryFld.TrimEnd(",")
 
                 For k As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
                     GroupFld = GroupFld & lstGrpSelFlds.CheckedItems.Item(k).ToString & ","
                 Next
 
-                GroupFld = GroupFld.TrimEnd(",")
+                If GroupFld IsNot Nothing Then GroupFld = GroupFld.TrimEnd(",")
 
                 If lstDifferenceFlds.Items.Count = 0 Then
                     ClassifyDiff = Nothing
