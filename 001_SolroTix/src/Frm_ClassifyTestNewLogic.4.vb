@@ -287,13 +287,13 @@ Partial Public Class Frm_ClassifyTestNewLogic
                 Dim fstrQuery As String = Nothing
                 If Svr_sCAAT_Active = True Then
                     If CelValue.ToString = Nothing Then
-                        fstrQuery = "Select " + CriFlitersFlds + " from [" + Svr_gReTblNo + "] WHERE " + gReFirstFld + " is Null Or " + gReFirstFld + " = ''" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        fstrQuery = "Select " + CriFlitersFlds + " from [" + Svr_gReTblNo + "] WHERE (" + gReFirstFld + " is Null Or " + gReFirstFld + " = '') " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
                         fstrQuery = "Select " + CriFlitersFlds + " from [" + Svr_gReTblNo + "] WHERE " + gReFirstFld + "='" & Replace(CStr(CelValue), "'", "''") & "' " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     End If
                 ElseIf Svr_sCAAT_Active = False Then
                     If CelValue.ToString = Nothing Then
-                        fstrQuery = "Select " + CriFlitersFlds + " from [" + tabname + "] WHERE " + gReFirstFld + " is Null Or " + gReFirstFld + " = ''" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        fstrQuery = "Select " + CriFlitersFlds + " from [" + tabname + "] WHERE (" + gReFirstFld + " is Null Or " + gReFirstFld + " = '') " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
                         fstrQuery = "Select " + CriFlitersFlds + " from [" + tabname + "] WHERE " + gReFirstFld + "='" & Replace(CStr(CelValue), "'", "''") & "' " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     End If
