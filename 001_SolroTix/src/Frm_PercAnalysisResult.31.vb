@@ -61,9 +61,9 @@ Partial Public Class Frm_PercAnalysisResult
                     If gCFDate.Contains(gReFirstFld) Then
                         ' Each row adds one bracketed pair, e.g. "([F1]=5 and [F2]=7) OR ", so the
                         ' AND binds inside each row before the ORs join rows.
-                        StrWhere = StrWhere + "(format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuotedText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral_31(CelValue1) & ") OR "
+                        StrWhere = StrWhere + "(format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuotedText(CelValue) & "','dd/MM/yyyy') and " & SecondFieldCondition(CelValue1) & ") OR "
                     Else
-                        StrWhere = StrWhere + "([" + gReFirstFld + "]=" & NumericLiteral_31(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral_31(CelValue1) & ") OR "
+                        StrWhere = StrWhere + "([" + gReFirstFld + "]=" & NumericLiteral_31(CelValue) & " and " & SecondFieldCondition(CelValue1) & ") OR "
                     End If
 
                 Next

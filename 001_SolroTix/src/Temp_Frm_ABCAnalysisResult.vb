@@ -932,14 +932,14 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & SecFldCondition(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & SecFldCondition(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & SecFldCondition(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & SecFldCondition(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else
@@ -984,14 +984,14 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & SecFldCondition(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & SecFldCondition(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & SecFldCondition(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & SecFldCondition(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else
@@ -1036,14 +1036,14 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & SecFldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & SecFldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & SecFldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & SecFldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else
@@ -1082,6 +1082,16 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             Return ""
         End If
         Return Replace(CStr(value), "'", "''")
+    End Function
+
+    Private Function SecFldCondition(ByVal value As Object) As String
+        If value Is Nothing OrElse IsDBNull(value) Then
+            Return " and [" & gReSecFld & "] is Null"
+        End If
+        If gCFStr.Contains(gReSecFld) Then
+            Return " and [" & gReSecFld & "]='" & SqlText(value) & "'"
+        End If
+        Return " and [" & gReSecFld & "]=" & SqlNumber(value)
     End Function
 
     Private Sub DrillDownResult(ByVal DrilQuery As String)

@@ -229,14 +229,14 @@ Partial Public Class Frm_ParatoAnalysis
                         End If
                     ElseIf gRePeriodType = "Details" Then
                         If Convert.ToString(CelValue) = Nothing Then
-                            Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & SecFldCondition(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & SecFldCondition(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             ElseIf gCFDate.Contains(gReFirstFld) Then
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue.ToString.Replace("'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue.ToString.Replace("'", "''") & "','dd/MM/yyyy')" & SecFldCondition(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             Else
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & CelValue.ToString.Replace("'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & CelValue.ToString.Replace("'", "''") & "'" & SecFldCondition(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             End If
                         End If
                     Else
@@ -319,6 +319,10 @@ Partial Public Class Frm_ParatoAnalysis
 
         End Try
         Return NestedDataset
+    End Function
+    Private Shared Function SecFldCondition(value As Object) As String
+        If value Is Nothing OrElse IsDBNull(value) Then Return " and [" & gReSecFld & "] is Null"
+        Return " and [" & gReSecFld & "]=" & NumericLiteral(value)
     End Function
     Private Shared Function NumericLiteral(value As Object) As String
         If TypeOf value Is String Then
