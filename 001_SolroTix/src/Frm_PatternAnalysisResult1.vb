@@ -1035,8 +1035,7 @@ reset:          lblStat.Text = Nothing
     End Sub
 
     Private Sub DrillDownResult(ByVal DrilQuery As String)
-        ' If the query fails, the set stays cleared and lRecCount stays 0, which leads to the
-        ' no-records message.
+        ' If the query fails, its error is shown and no drill-down opens.
         DrillDataSet.Clear()
         Dim lRecCount As Integer = 0
 
@@ -1045,7 +1044,8 @@ reset:          lblStat.Text = Nothing
             DrillDataSet = FillDataset(DrilQuery, CommandType.Text, Nothing)
             lRecCount = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         ''*** Logic to show result in Grid ***'
         ResultFormName = "Pattern Analysis"
