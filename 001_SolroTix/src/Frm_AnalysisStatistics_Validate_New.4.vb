@@ -492,104 +492,104 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
             ' The key is opened writable because CreateSubKey needs write access to its parent.
             ' CreateSubKey opens the subkey if it already exists and creates it otherwise.
             Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
-            Using rkey As RegistryKey = parentKey.CreateSubKey(subKey)
+                Using rkey As RegistryKey = parentKey.CreateSubKey(subKey)
 
-            ''Column Statistics - Numeric field
-            If cb_NAbsolute.Checked = True Then
-                rkey.SetValue("gReNAbs", "1")
-            Else
-                rkey.SetValue("gReNAbs", "0")
-            End If
+                    ''Column Statistics - Numeric field
+                    If cb_NAbsolute.Checked = True Then
+                        rkey.SetValue("gReNAbs", "1")
+                    Else
+                        rkey.SetValue("gReNAbs", "0")
+                    End If
 
-            If cb_NAverageNegetive.Checked = True Then
-                rkey.SetValue("gReNAvgNeg", "1")
-            Else
-                rkey.SetValue("gReNAvgNeg", "0")
-            End If
+                    If cb_NAverageNegetive.Checked = True Then
+                        rkey.SetValue("gReNAvgNeg", "1")
+                    Else
+                        rkey.SetValue("gReNAvgNeg", "0")
+                    End If
 
-            If cb_NAveragePositive.Checked = True Then
-                rkey.SetValue("gReNAvgPos", "1")
-            Else
-                rkey.SetValue("gReNAvgPos", "0")
-            End If
+                    If cb_NAveragePositive.Checked = True Then
+                        rkey.SetValue("gReNAvgPos", "1")
+                    Else
+                        rkey.SetValue("gReNAvgPos", "0")
+                    End If
 
-            If cb_NMaxValue.Checked = True Then
-                rkey.SetValue("gReNMaxVal", "1")
-            Else
-                rkey.SetValue("gReNMaxVal", "0")
-            End If
+                    If cb_NMaxValue.Checked = True Then
+                        rkey.SetValue("gReNMaxVal", "1")
+                    Else
+                        rkey.SetValue("gReNMaxVal", "0")
+                    End If
 
-            If cb_NMinValue.Checked = True Then
-                rkey.SetValue("gReNMinVal", "1")
-            Else
-                rkey.SetValue("gReNMinVal", "0")
-            End If
+                    If cb_NMinValue.Checked = True Then
+                        rkey.SetValue("gReNMinVal", "1")
+                    Else
+                        rkey.SetValue("gReNMinVal", "0")
+                    End If
 
-            If cb_NNetvalue.Checked = True Then
-                rkey.SetValue("gReNNetVal", "1")
-            Else
-                rkey.SetValue("gReNNetVal", "0")
-            End If
+                    If cb_NNetvalue.Checked = True Then
+                        rkey.SetValue("gReNNetVal", "1")
+                    Else
+                        rkey.SetValue("gReNNetVal", "0")
+                    End If
 
-            If cb_NNullValues.Checked = True Then
-                rkey.SetValue("gReNNUllNo", "1")
-            Else
-                rkey.SetValue("gReNNUllNo", "0")
-            End If
+                    If cb_NNullValues.Checked = True Then
+                        rkey.SetValue("gReNNUllNo", "1")
+                    Else
+                        rkey.SetValue("gReNNUllNo", "0")
+                    End If
 
-            If cb_NNumberNegetive.Checked = True Then
-                rkey.SetValue("gReNNegNo", "1")
-            Else
-                rkey.SetValue("gReNNegNo", "0")
-            End If
+                    If cb_NNumberNegetive.Checked = True Then
+                        rkey.SetValue("gReNNegNo", "1")
+                    Else
+                        rkey.SetValue("gReNNegNo", "0")
+                    End If
 
-            If cb_NNumberPositive.Checked = True Then
-                rkey.SetValue("gReNPosNo", "1")
-            Else
-                rkey.SetValue("gReNPosNo", "0")
-            End If
+                    If cb_NNumberPositive.Checked = True Then
+                        rkey.SetValue("gReNPosNo", "1")
+                    Else
+                        rkey.SetValue("gReNPosNo", "0")
+                    End If
 
-            If cb_NNumberZeroValue.Checked = True Then
-                rkey.SetValue("gReNZeroNo", "1")
-            Else
-                rkey.SetValue("gReNZeroNo", "0")
-            End If
+                    If cb_NNumberZeroValue.Checked = True Then
+                        rkey.SetValue("gReNZeroNo", "1")
+                    Else
+                        rkey.SetValue("gReNZeroNo", "0")
+                    End If
 
-            If cb_NRange.Checked = True Then
-                rkey.SetValue("gReNRange", "1")
-            Else
-                rkey.SetValue("gReNRange", "0")
-            End If
+                    If cb_NRange.Checked = True Then
+                        rkey.SetValue("gReNRange", "1")
+                    Else
+                        rkey.SetValue("gReNRange", "0")
+                    End If
 
-            If cb_NSum.Checked = True Then
-                rkey.SetValue("gReNSumAll", "1")
-            Else
-                rkey.SetValue("gReNSumAll", "0")
-            End If
+                    If cb_NSum.Checked = True Then
+                        rkey.SetValue("gReNSumAll", "1")
+                    Else
+                        rkey.SetValue("gReNSumAll", "0")
+                    End If
 
-            If cb_NSumNegetive.Checked = True Then
-                rkey.SetValue("gReNSumNeg", "1")
-            Else
-                rkey.SetValue("gReNSumNeg", "0")
-            End If
+                    If cb_NSumNegetive.Checked = True Then
+                        rkey.SetValue("gReNSumNeg", "1")
+                    Else
+                        rkey.SetValue("gReNSumNeg", "0")
+                    End If
 
-            If cb_NTotalRows.Checked = True Then
-                rkey.SetValue("gReNTot", "1")
-            Else
-                rkey.SetValue("gReNTot", "0")
-            End If
+                    If cb_NTotalRows.Checked = True Then
+                        rkey.SetValue("gReNTot", "1")
+                    Else
+                        rkey.SetValue("gReNTot", "0")
+                    End If
 
-            If cb_NVariance.Checked = True Then
-                rkey.SetValue("gReNVari", "1")
-            Else
-                rkey.SetValue("gReNVari", "0")
-            End If
+                    If cb_NVariance.Checked = True Then
+                        rkey.SetValue("gReNVari", "1")
+                    Else
+                        rkey.SetValue("gReNVari", "0")
+                    End If
 
-            ' If any SetValue above throws, the Using blocks close both keys and the empty Catch
-            ' skips the confirmation message, so the user gets no notice. Values written before the
-            ' failure stay written.
-            rkey.Close()
-            End Using
+                    ' If any SetValue above throws, the Using blocks close both keys and the empty Catch
+                    ' skips the confirmation message, so the user gets no notice. Values written before the
+                    ' failure stay written.
+                    rkey.Close()
+                End Using
             End Using
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
@@ -607,157 +607,157 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
         Try
             Dim subKey As String = "MicrosoftWave3XL\\" & "JavaVM"
             Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
-            Using rkey As RegistryKey = parentKey.CreateSubKey(subKey)
+                Using rkey As RegistryKey = parentKey.CreateSubKey(subKey)
 
-            ''Date field
+                    ''Date field
 
-            If cb_DPJan.Checked = True Then
-                ' Every value under this key is a string, not a DWORD, so readers must compare
-                ' against "1" rather than a number.
-                rkey.SetValue("gReDPM1", "1")
-            Else
-                rkey.SetValue("gReDPM1", "0")
-            End If
+                    If cb_DPJan.Checked = True Then
+                        ' Every value under this key is a string, not a DWORD, so readers must compare
+                        ' against "1" rather than a number.
+                        rkey.SetValue("gReDPM1", "1")
+                    Else
+                        rkey.SetValue("gReDPM1", "0")
+                    End If
 
-            If cb_DPFeb.Checked = True Then
-                rkey.SetValue("gReDPM2", "1")
-            Else
-                rkey.SetValue("gReDPM2", "0")
-            End If
+                    If cb_DPFeb.Checked = True Then
+                        rkey.SetValue("gReDPM2", "1")
+                    Else
+                        rkey.SetValue("gReDPM2", "0")
+                    End If
 
-            If cb_DPMar.Checked = True Then
-                rkey.SetValue("gReDPM3", "1")
-            Else
-                rkey.SetValue("gReDPM3", "0")
-            End If
-
-
-            If cb_DPApr.Checked = True Then
-                rkey.SetValue("gReDPM4", "1")
-            Else
-                rkey.SetValue("gReDPM4", "0")
-            End If
-
-            If cb_DPMay.Checked = True Then
-                rkey.SetValue("gReDPM5", "1")
-            Else
-                rkey.SetValue("gReDPM5", "0")
-            End If
-
-            If cb_DPJune.Checked = True Then
-                rkey.SetValue("gReDPM6", "1")
-            Else
-                rkey.SetValue("gReDPM6", "0")
-            End If
-
-            If cb_DPJuly.Checked = True Then
-                rkey.SetValue("gReDPM7", "1")
-            Else
-                rkey.SetValue("gReDPM7", "0")
-            End If
-
-            If cb_DPAug.Checked = True Then
-                rkey.SetValue("gReDPM8", "1")
-            Else
-                rkey.SetValue("gReDPM8", "0")
-            End If
-
-            If cb_DPSep.Checked = True Then
-                rkey.SetValue("gReDPM9", "1")
-            Else
-                rkey.SetValue("gReDPM9", "0")
-            End If
-
-            If cb_DPOct.Checked = True Then
-                rkey.SetValue("gReDPM10", "1")
-            Else
-                rkey.SetValue("gReDPM10", "0")
-            End If
-
-            If cb_DPNov.Checked = True Then
-                rkey.SetValue("gReDPM11", "1")
-            Else
-                rkey.SetValue("gReDPM11", "0")
-            End If
-
-            If cb_DPDec.Checked = True Then
-                rkey.SetValue("gReDPM12", "1")
-            Else
-                rkey.SetValue("gReDPM12", "0")
-            End If
-
-            If cb_DNoRecords.Checked = True Then
-                rkey.SetValue("gReDTot", "1")
-            Else
-                rkey.SetValue("gReDTot", "0")
-            End If
-
-            If cb_DNullValues.Checked = True Then
-                rkey.SetValue("gReDNlNo", "1")
-            Else
-                rkey.SetValue("gReDNlNo", "0")
-            End If
-
-            If cb_DLatestDate.Checked = True Then
-                rkey.SetValue("gReDLatD", "1")
-            Else
-                rkey.SetValue("gReDLatD", "0")
-            End If
-
-            If cb_DEarliestDate.Checked = True Then
-                rkey.SetValue("gReDEarD", "1")
-            Else
-                rkey.SetValue("gReDEarD", "0")
-            End If
-
-            ' The weekday numbering here starts at Monday, unlike DayOfWeek in .NET where Sunday
-            ' is 0.
-            If cb_DMonday.Checked = True Then
-                rkey.SetValue("gReDPW1", "1")
-            Else
-                rkey.SetValue("gReDPW1", "0")
-            End If
-
-            If cb_DTuesday.Checked = True Then
-                rkey.SetValue("gReDPW2", "1")
-            Else
-                rkey.SetValue("gReDPW2", "0")
-
-            End If
-
-            If cb_DWednesday.Checked = True Then
-                rkey.SetValue("gReDPW3", "1")
-            Else
-                rkey.SetValue("gReDPW3", "0")
-            End If
-
-            If cb_DThursday.Checked = True Then
-                rkey.SetValue("gReDPW4", "1")
-            Else
-                rkey.SetValue("gReDPW4", "0")
-            End If
+                    If cb_DPMar.Checked = True Then
+                        rkey.SetValue("gReDPM3", "1")
+                    Else
+                        rkey.SetValue("gReDPM3", "0")
+                    End If
 
 
-            If cb_DFriday.Checked = True Then
-                rkey.SetValue("gReDPW5", "1")
-            Else
-                rkey.SetValue("gReDPW5", "0")
-            End If
+                    If cb_DPApr.Checked = True Then
+                        rkey.SetValue("gReDPM4", "1")
+                    Else
+                        rkey.SetValue("gReDPM4", "0")
+                    End If
 
-            If cb_dSaturday.Checked = True Then
-                rkey.SetValue("gReDPW6", "1")
-            Else
-                rkey.SetValue("gReDPW6", "0")
-            End If
+                    If cb_DPMay.Checked = True Then
+                        rkey.SetValue("gReDPM5", "1")
+                    Else
+                        rkey.SetValue("gReDPM5", "0")
+                    End If
 
-            If cb_DSunday.Checked = True Then
-                rkey.SetValue("gReDPW7", "1")
-            Else
-                rkey.SetValue("gReDPW7", "0")
-            End If
+                    If cb_DPJune.Checked = True Then
+                        rkey.SetValue("gReDPM6", "1")
+                    Else
+                        rkey.SetValue("gReDPM6", "0")
+                    End If
 
-            rkey.Close()
-            End Using
+                    If cb_DPJuly.Checked = True Then
+                        rkey.SetValue("gReDPM7", "1")
+                    Else
+                        rkey.SetValue("gReDPM7", "0")
+                    End If
+
+                    If cb_DPAug.Checked = True Then
+                        rkey.SetValue("gReDPM8", "1")
+                    Else
+                        rkey.SetValue("gReDPM8", "0")
+                    End If
+
+                    If cb_DPSep.Checked = True Then
+                        rkey.SetValue("gReDPM9", "1")
+                    Else
+                        rkey.SetValue("gReDPM9", "0")
+                    End If
+
+                    If cb_DPOct.Checked = True Then
+                        rkey.SetValue("gReDPM10", "1")
+                    Else
+                        rkey.SetValue("gReDPM10", "0")
+                    End If
+
+                    If cb_DPNov.Checked = True Then
+                        rkey.SetValue("gReDPM11", "1")
+                    Else
+                        rkey.SetValue("gReDPM11", "0")
+                    End If
+
+                    If cb_DPDec.Checked = True Then
+                        rkey.SetValue("gReDPM12", "1")
+                    Else
+                        rkey.SetValue("gReDPM12", "0")
+                    End If
+
+                    If cb_DNoRecords.Checked = True Then
+                        rkey.SetValue("gReDTot", "1")
+                    Else
+                        rkey.SetValue("gReDTot", "0")
+                    End If
+
+                    If cb_DNullValues.Checked = True Then
+                        rkey.SetValue("gReDNlNo", "1")
+                    Else
+                        rkey.SetValue("gReDNlNo", "0")
+                    End If
+
+                    If cb_DLatestDate.Checked = True Then
+                        rkey.SetValue("gReDLatD", "1")
+                    Else
+                        rkey.SetValue("gReDLatD", "0")
+                    End If
+
+                    If cb_DEarliestDate.Checked = True Then
+                        rkey.SetValue("gReDEarD", "1")
+                    Else
+                        rkey.SetValue("gReDEarD", "0")
+                    End If
+
+                    ' The weekday numbering here starts at Monday, unlike DayOfWeek in .NET where Sunday
+                    ' is 0.
+                    If cb_DMonday.Checked = True Then
+                        rkey.SetValue("gReDPW1", "1")
+                    Else
+                        rkey.SetValue("gReDPW1", "0")
+                    End If
+
+                    If cb_DTuesday.Checked = True Then
+                        rkey.SetValue("gReDPW2", "1")
+                    Else
+                        rkey.SetValue("gReDPW2", "0")
+
+                    End If
+
+                    If cb_DWednesday.Checked = True Then
+                        rkey.SetValue("gReDPW3", "1")
+                    Else
+                        rkey.SetValue("gReDPW3", "0")
+                    End If
+
+                    If cb_DThursday.Checked = True Then
+                        rkey.SetValue("gReDPW4", "1")
+                    Else
+                        rkey.SetValue("gReDPW4", "0")
+                    End If
+
+
+                    If cb_DFriday.Checked = True Then
+                        rkey.SetValue("gReDPW5", "1")
+                    Else
+                        rkey.SetValue("gReDPW5", "0")
+                    End If
+
+                    If cb_dSaturday.Checked = True Then
+                        rkey.SetValue("gReDPW6", "1")
+                    Else
+                        rkey.SetValue("gReDPW6", "0")
+                    End If
+
+                    If cb_DSunday.Checked = True Then
+                        rkey.SetValue("gReDPW7", "1")
+                    Else
+                        rkey.SetValue("gReDPW7", "0")
+                    End If
+
+                    rkey.Close()
+                End Using
             End Using
 
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)

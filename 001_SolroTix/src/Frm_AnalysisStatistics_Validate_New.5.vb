@@ -20,164 +20,164 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
             ' already exists or creates it, so saving works on a first run. Any exception in this
             ' block ends it silently, without the confirmation message.
             Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
-            Using reg3 As RegistryKey = parentKey.CreateSubKey(path_EnableVBMacros)
-            ' Every flag is stored as the string "1" or "0", not as a number. Anything that reads
-            ' these values back must compare strings. Each name here must match the one written by
-            ' Btn_LoadDefaultSettings_Click.
-            If cb_CNoOfRows.Checked = True Then
-                reg3.SetValue("gReCTot", "1")
-            Else
-                reg3.SetValue("gReCTot", "0")
-            End If
-            If cb_CStatingValue.Checked = True Then
-                reg3.SetValue("gReCSVal", "1")
-            Else
-                reg3.SetValue("gReCSVal", "0")
-            End If
-            If cb_CEndingValue.Checked = True Then
-                reg3.SetValue("gReCEVal", "1")
-            Else
-                reg3.SetValue("gReCEVal", "0")
-            End If
-            If cb_CNullValues.Checked = True Then
-                reg3.SetValue("gReCNUllNo", "1")
-            Else
-                reg3.SetValue("gReCNUllNo", "0")
-            End If
-            If cb_CStartA.Checked = True Then
-                reg3.SetValue("gReCStartA", "1")
-            Else
-                reg3.SetValue("gReCStartA", "0")
-            End If
-            If cb_CStartB.Checked = True Then
-                reg3.SetValue("gReCStartB", "1")
-            Else
-                reg3.SetValue("gReCStartB", "0")
-            End If
-            If cb_CStartC.Checked = True Then
-                reg3.SetValue("gReCStartC", "1")
-            Else
-                reg3.SetValue("gReCStartC", "0")
-            End If
-            If cb_CStartD.Checked = True Then
-                reg3.SetValue("gReCStartD", "1")
-            Else
-                reg3.SetValue("gReCStartD", "0")
-            End If
-            If cb_CStartE.Checked = True Then
-                reg3.SetValue("gReCStartE", "1")
-            Else
-                reg3.SetValue("gReCStartE", "0")
-            End If
-            If cb_CStartF.Checked = True Then
-                reg3.SetValue("gReCStartF", "1")
-            Else
-                reg3.SetValue("gReCStartF", "0")
-            End If
-            If cb_CStartG.Checked = True Then
-                reg3.SetValue("gReCStartG", "1")
-            Else
-                reg3.SetValue("gReCStartG", "0")
-            End If
-            If cb_CStartH.Checked = True Then
-                reg3.SetValue("gReCStartH", "1")
-            Else
-                reg3.SetValue("gReCStartH", "0")
-            End If
-            If cb_CStartI.Checked = True Then
-                reg3.SetValue("gReCStartI", "1")
-            Else
-                reg3.SetValue("gReCStartI", "0")
-            End If
-            If cb_CStartJ.Checked = True Then
-                reg3.SetValue("gReCStartJ", "1")
-            Else
-                reg3.SetValue("gReCStartJ", "0")
-            End If
-            If cb_CStartK.Checked = True Then
-                reg3.SetValue("gReCStartK", "1")
-            Else
-                reg3.SetValue("gReCStartK", "0")
-            End If
-            If cb_CStartL.Checked = True Then
-                reg3.SetValue("gReCStartL", "1")
-            Else
-                reg3.SetValue("gReCStartL", "0")
-            End If
-            If cb_CStartM.Checked = True Then
-                reg3.SetValue("gReCStartM", "1")
-            Else
-                reg3.SetValue("gReCStartM", "0")
-            End If
-            If cb_CStartN.Checked = True Then
-                reg3.SetValue("gReCStartN", "1")
-            Else
-                reg3.SetValue("gReCStartN", "0")
-            End If
-            If cb_CStartO.Checked = True Then
-                reg3.SetValue("gReCStartO", "1")
-            Else
-                reg3.SetValue("gReCStartO", "0")
-            End If
-            If cb_CStartP.Checked = True Then
-                reg3.SetValue("gReCStartP", "1")
-            Else
-                reg3.SetValue("gReCStartP", "0")
-            End If
-            If cb_CStartQ.Checked = True Then
-                reg3.SetValue("gReCStartQ", "1")
-            Else
-                reg3.SetValue("gReCStartQ", "0")
-            End If
-            If cb_CStartR.Checked = True Then
-                reg3.SetValue("gReCStartR", "1")
-            Else
-                reg3.SetValue("gReCStartR", "0")
-            End If
-            If cb_CStartS.Checked = True Then
-                reg3.SetValue("gReCStartS", "1")
-            Else
-                reg3.SetValue("gReCStartS", "0")
-            End If
-            If cb_CStartT.Checked = True Then
-                reg3.SetValue("gReCStartT", "1")
-            Else
-                reg3.SetValue("gReCStartT", "0")
-            End If
-            If cb_CStartU.Checked = True Then
-                reg3.SetValue("gReCStartU", "1")
-            Else
-                reg3.SetValue("gReCStartU", "0")
-            End If
-            If cb_CStartV.Checked = True Then
-                reg3.SetValue("gReCStartV", "1")
-            Else
-                reg3.SetValue("gReCStartV", "0")
-            End If
-            If cb_CStartW.Checked = True Then
-                reg3.SetValue("gReCStartW", "1")
-            Else
-                reg3.SetValue("gReCStartW", "0")
-            End If
-            If cb_CStartX.Checked = True Then
-                reg3.SetValue("gReCStartX", "1")
-            Else
-                reg3.SetValue("gReCStartX", "0")
-            End If
-            If cb_CStartY.Checked = True Then
-                reg3.SetValue("gReCStartY", "1")
-            Else
-                reg3.SetValue("gReCStartY", "0")
-            End If
-            If cb_CStartZ.Checked = True Then
-                reg3.SetValue("gReCStartZ", "1")
-            Else
-                reg3.SetValue("gReCStartZ", "0")
-            End If
-            ' The key is closed here after all 30 values are set, or by the Using blocks when a write
-            ' throws. The confirmation is shown only when every write succeeded.
-            reg3.Close()
-            End Using
+                Using reg3 As RegistryKey = parentKey.CreateSubKey(path_EnableVBMacros)
+                    ' Every flag is stored as the string "1" or "0", not as a number. Anything that reads
+                    ' these values back must compare strings. Each name here must match the one written by
+                    ' Btn_LoadDefaultSettings_Click.
+                    If cb_CNoOfRows.Checked = True Then
+                        reg3.SetValue("gReCTot", "1")
+                    Else
+                        reg3.SetValue("gReCTot", "0")
+                    End If
+                    If cb_CStatingValue.Checked = True Then
+                        reg3.SetValue("gReCSVal", "1")
+                    Else
+                        reg3.SetValue("gReCSVal", "0")
+                    End If
+                    If cb_CEndingValue.Checked = True Then
+                        reg3.SetValue("gReCEVal", "1")
+                    Else
+                        reg3.SetValue("gReCEVal", "0")
+                    End If
+                    If cb_CNullValues.Checked = True Then
+                        reg3.SetValue("gReCNUllNo", "1")
+                    Else
+                        reg3.SetValue("gReCNUllNo", "0")
+                    End If
+                    If cb_CStartA.Checked = True Then
+                        reg3.SetValue("gReCStartA", "1")
+                    Else
+                        reg3.SetValue("gReCStartA", "0")
+                    End If
+                    If cb_CStartB.Checked = True Then
+                        reg3.SetValue("gReCStartB", "1")
+                    Else
+                        reg3.SetValue("gReCStartB", "0")
+                    End If
+                    If cb_CStartC.Checked = True Then
+                        reg3.SetValue("gReCStartC", "1")
+                    Else
+                        reg3.SetValue("gReCStartC", "0")
+                    End If
+                    If cb_CStartD.Checked = True Then
+                        reg3.SetValue("gReCStartD", "1")
+                    Else
+                        reg3.SetValue("gReCStartD", "0")
+                    End If
+                    If cb_CStartE.Checked = True Then
+                        reg3.SetValue("gReCStartE", "1")
+                    Else
+                        reg3.SetValue("gReCStartE", "0")
+                    End If
+                    If cb_CStartF.Checked = True Then
+                        reg3.SetValue("gReCStartF", "1")
+                    Else
+                        reg3.SetValue("gReCStartF", "0")
+                    End If
+                    If cb_CStartG.Checked = True Then
+                        reg3.SetValue("gReCStartG", "1")
+                    Else
+                        reg3.SetValue("gReCStartG", "0")
+                    End If
+                    If cb_CStartH.Checked = True Then
+                        reg3.SetValue("gReCStartH", "1")
+                    Else
+                        reg3.SetValue("gReCStartH", "0")
+                    End If
+                    If cb_CStartI.Checked = True Then
+                        reg3.SetValue("gReCStartI", "1")
+                    Else
+                        reg3.SetValue("gReCStartI", "0")
+                    End If
+                    If cb_CStartJ.Checked = True Then
+                        reg3.SetValue("gReCStartJ", "1")
+                    Else
+                        reg3.SetValue("gReCStartJ", "0")
+                    End If
+                    If cb_CStartK.Checked = True Then
+                        reg3.SetValue("gReCStartK", "1")
+                    Else
+                        reg3.SetValue("gReCStartK", "0")
+                    End If
+                    If cb_CStartL.Checked = True Then
+                        reg3.SetValue("gReCStartL", "1")
+                    Else
+                        reg3.SetValue("gReCStartL", "0")
+                    End If
+                    If cb_CStartM.Checked = True Then
+                        reg3.SetValue("gReCStartM", "1")
+                    Else
+                        reg3.SetValue("gReCStartM", "0")
+                    End If
+                    If cb_CStartN.Checked = True Then
+                        reg3.SetValue("gReCStartN", "1")
+                    Else
+                        reg3.SetValue("gReCStartN", "0")
+                    End If
+                    If cb_CStartO.Checked = True Then
+                        reg3.SetValue("gReCStartO", "1")
+                    Else
+                        reg3.SetValue("gReCStartO", "0")
+                    End If
+                    If cb_CStartP.Checked = True Then
+                        reg3.SetValue("gReCStartP", "1")
+                    Else
+                        reg3.SetValue("gReCStartP", "0")
+                    End If
+                    If cb_CStartQ.Checked = True Then
+                        reg3.SetValue("gReCStartQ", "1")
+                    Else
+                        reg3.SetValue("gReCStartQ", "0")
+                    End If
+                    If cb_CStartR.Checked = True Then
+                        reg3.SetValue("gReCStartR", "1")
+                    Else
+                        reg3.SetValue("gReCStartR", "0")
+                    End If
+                    If cb_CStartS.Checked = True Then
+                        reg3.SetValue("gReCStartS", "1")
+                    Else
+                        reg3.SetValue("gReCStartS", "0")
+                    End If
+                    If cb_CStartT.Checked = True Then
+                        reg3.SetValue("gReCStartT", "1")
+                    Else
+                        reg3.SetValue("gReCStartT", "0")
+                    End If
+                    If cb_CStartU.Checked = True Then
+                        reg3.SetValue("gReCStartU", "1")
+                    Else
+                        reg3.SetValue("gReCStartU", "0")
+                    End If
+                    If cb_CStartV.Checked = True Then
+                        reg3.SetValue("gReCStartV", "1")
+                    Else
+                        reg3.SetValue("gReCStartV", "0")
+                    End If
+                    If cb_CStartW.Checked = True Then
+                        reg3.SetValue("gReCStartW", "1")
+                    Else
+                        reg3.SetValue("gReCStartW", "0")
+                    End If
+                    If cb_CStartX.Checked = True Then
+                        reg3.SetValue("gReCStartX", "1")
+                    Else
+                        reg3.SetValue("gReCStartX", "0")
+                    End If
+                    If cb_CStartY.Checked = True Then
+                        reg3.SetValue("gReCStartY", "1")
+                    Else
+                        reg3.SetValue("gReCStartY", "0")
+                    End If
+                    If cb_CStartZ.Checked = True Then
+                        reg3.SetValue("gReCStartZ", "1")
+                    Else
+                        reg3.SetValue("gReCStartZ", "0")
+                    End If
+                    ' The key is closed here after all 30 values are set, or by the Using blocks when a write
+                    ' throws. The confirmation is shown only when every write succeeded.
+                    reg3.Close()
+                End Using
             End Using
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception

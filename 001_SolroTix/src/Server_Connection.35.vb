@@ -137,31 +137,31 @@ Partial Public Class Server_Connection
 
         Dim Con_Ex As New SqlConnection(Server_Connection.Svr_ConnectionString)
         Try
-        Con_Ex.Open()
+            Con_Ex.Open()
 
-        SQl_TotACr = " SELECT Count(isnull(" & GlobalVariable1.gReFirstFld & ",0)) FROM [" & Server_Connection.Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond & " "
-        Dim CmdAGI As New SqlCommand(SQl_TotACr, Con_Ex)
-        Dim reAGI As SqlDataReader = CmdAGI.ExecuteReader
-        While reAGI.Read
-            Tot_RecCount = reAGI.GetValue(0)
-        End While
-        reAGI.Close()
-        CmdAGI.Cancel()
+            SQl_TotACr = " SELECT Count(isnull(" & GlobalVariable1.gReFirstFld & ",0)) FROM [" & Server_Connection.Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond & " "
+            Dim CmdAGI As New SqlCommand(SQl_TotACr, Con_Ex)
+            Dim reAGI As SqlDataReader = CmdAGI.ExecuteReader
+            While reAGI.Read
+                Tot_RecCount = reAGI.GetValue(0)
+            End While
+            reAGI.Close()
+            CmdAGI.Cancel()
 
-        SQl_TotNAcr = " SELECT SUM(" & GlobalVariable1.gReSecFld & ") FROM [" & Server_Connection.Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond & " "
+            SQl_TotNAcr = " SELECT SUM(" & GlobalVariable1.gReSecFld & ") FROM [" & Server_Connection.Svr_gReTblNo & "] " & GlobalVariable1.gReActualcond & " "
 
-        Dim CmdAGI_1 As New SqlCommand(SQl_TotNAcr, Con_Ex)
-        Dim reAGI_1 As SqlDataReader = CmdAGI_1.ExecuteReader
-        While reAGI_1.Read
-            If reAGI_1.Item(0) Is DBNull.Value Then
-                Tot_Sum_RecCount = 0
-            Else
-                Tot_Sum_RecCount = reAGI_1.GetValue(0)
-            End If
+            Dim CmdAGI_1 As New SqlCommand(SQl_TotNAcr, Con_Ex)
+            Dim reAGI_1 As SqlDataReader = CmdAGI_1.ExecuteReader
+            While reAGI_1.Read
+                If reAGI_1.Item(0) Is DBNull.Value Then
+                    Tot_Sum_RecCount = 0
+                Else
+                    Tot_Sum_RecCount = reAGI_1.GetValue(0)
+                End If
 
-        End While
-        reAGI_1.Close()
-        CmdAGI_1.Cancel()
+            End While
+            reAGI_1.Close()
+            CmdAGI_1.Cancel()
 
         Finally
             Con_Ex.Close()

@@ -18,28 +18,28 @@ Partial Public Class Server_Connection
         AccessConnection.Open()
         Try
 
-        SQRY = " SELECT (Count(isnull(" & gReFirstFld & ",0))) FROM [" & Svr_gReTblNo & "] " & gReActualcond & " "
-        Dim GetInfoCOMMAND As New SqlClient.SqlCommand(SQRY, AccessConnection)
-        Dim gGetInforeader As SqlClient.SqlDataReader = GetInfoCOMMAND.ExecuteReader
-        While gGetInforeader.Read
-            Sum1 = CDbl(gGetInforeader.Item(0))
-        End While
-        gGetInforeader.Close()
-        GetInfoCOMMAND.Cancel()
+            SQRY = " SELECT (Count(isnull(" & gReFirstFld & ",0))) FROM [" & Svr_gReTblNo & "] " & gReActualcond & " "
+            Dim GetInfoCOMMAND As New SqlClient.SqlCommand(SQRY, AccessConnection)
+            Dim gGetInforeader As SqlClient.SqlDataReader = GetInfoCOMMAND.ExecuteReader
+            While gGetInforeader.Read
+                Sum1 = CDbl(gGetInforeader.Item(0))
+            End While
+            gGetInforeader.Close()
+            GetInfoCOMMAND.Cancel()
 
 
-        nQry5 = " SELECT SUM((" & gReFirstFld & ") * (" & gReSecFld & "))  FROM [" & Svr_gReTblNo & "] " & gReActualcond & " "
-        Dim GetInfoCOMMAND3 As New SqlClient.SqlCommand(nQry5, AccessConnection)
-        gGetInforeader = GetInfoCOMMAND3.ExecuteReader
-        While gGetInforeader.Read
-            If gGetInforeader.Item(0) Is DBNull.Value Then
-                Sum2 = 0
-            Else
-                Sum2 = CDbl(gGetInforeader.Item(0))
-            End If
-        End While
-        gGetInforeader.Close()
-        GetInfoCOMMAND3.Cancel()
+            nQry5 = " SELECT SUM((" & gReFirstFld & ") * (" & gReSecFld & "))  FROM [" & Svr_gReTblNo & "] " & gReActualcond & " "
+            Dim GetInfoCOMMAND3 As New SqlClient.SqlCommand(nQry5, AccessConnection)
+            gGetInforeader = GetInfoCOMMAND3.ExecuteReader
+            While gGetInforeader.Read
+                If gGetInforeader.Item(0) Is DBNull.Value Then
+                    Sum2 = 0
+                Else
+                    Sum2 = CDbl(gGetInforeader.Item(0))
+                End If
+            End While
+            gGetInforeader.Close()
+            GetInfoCOMMAND3.Cancel()
         Finally
             AccessConnection.Close()
         End Try

@@ -410,173 +410,173 @@ Partial Public Class Server_Connection
 
             Using ffrm As New Frm_PatternAnalysisResult
 
-            ' For example, LumpVal 3499.996 displays as "ABCD Analysis - 70% Value : 3500".
-            Dim LumpVal_Rount As Double = Math.Round(LumpVal, 2)
-            ffrm.Lbl_Parato1.Text = "ABCD Analysis - " & Arytemp(0) & "% Value : " & LumpVal_Rount
-            ffrm.ChkFlag = Pareto_ChkFlag
-            ffrm.DisplayType = gRePeriodType
-            ffrm.Rule1 = Arytemp(0)
-            ffrm.Rule2 = Arytemp(1)
-            ffrm.DataGridView1.DataSource = Nothing
-            ffrm.DataGridView2.DataSource = Nothing
-            ffrm.DataGridView3.DataSource = Nothing
-            ffrm.DataGridView4.DataSource = Nothing
-            ffrm.DataGridView5.DataSource = Nothing
-            ffrm.DataGridView1.DataSource = Pareto_Ds1.DefaultView
-            ffrm.DataGridView2.DataSource = Pareto_Ds2.DefaultView
-            ffrm.DataGridView3.DataSource = Pareto_Ds3.DefaultView
-            ffrm.DataGridView4.DataSource = Pareto_Ds4.DefaultView
-            ' The fifth tab shows the full table, including both cumulative columns.
-            ffrm.DataGridView5.DataSource = cDs.Tables(0).DefaultView
-            ffrm.TabControl1.TabPages(0).Text = "ABCD-" & Arytemp(0)
-            ffrm.TabControl1.TabPages(1).Text = "ABCD-" & Arytemp(1)
-            ffrm.TabControl1.TabPages(2).Text = "ABCD-" & Arytemp(2)
-            ffrm.TabControl1.TabPages(3).Text = "ABCD-" & Arytemp(3)
-            ffrm.TabControl1.TabPages(4).Text = "All"
+                ' For example, LumpVal 3499.996 displays as "ABCD Analysis - 70% Value : 3500".
+                Dim LumpVal_Rount As Double = Math.Round(LumpVal, 2)
+                ffrm.Lbl_Parato1.Text = "ABCD Analysis - " & Arytemp(0) & "% Value : " & LumpVal_Rount
+                ffrm.ChkFlag = Pareto_ChkFlag
+                ffrm.DisplayType = gRePeriodType
+                ffrm.Rule1 = Arytemp(0)
+                ffrm.Rule2 = Arytemp(1)
+                ffrm.DataGridView1.DataSource = Nothing
+                ffrm.DataGridView2.DataSource = Nothing
+                ffrm.DataGridView3.DataSource = Nothing
+                ffrm.DataGridView4.DataSource = Nothing
+                ffrm.DataGridView5.DataSource = Nothing
+                ffrm.DataGridView1.DataSource = Pareto_Ds1.DefaultView
+                ffrm.DataGridView2.DataSource = Pareto_Ds2.DefaultView
+                ffrm.DataGridView3.DataSource = Pareto_Ds3.DefaultView
+                ffrm.DataGridView4.DataSource = Pareto_Ds4.DefaultView
+                ' The fifth tab shows the full table, including both cumulative columns.
+                ffrm.DataGridView5.DataSource = cDs.Tables(0).DefaultView
+                ffrm.TabControl1.TabPages(0).Text = "ABCD-" & Arytemp(0)
+                ffrm.TabControl1.TabPages(1).Text = "ABCD-" & Arytemp(1)
+                ffrm.TabControl1.TabPages(2).Text = "ABCD-" & Arytemp(2)
+                ffrm.TabControl1.TabPages(3).Text = "ABCD-" & Arytemp(3)
+                ffrm.TabControl1.TabPages(4).Text = "All"
 
-            ' Option Compare Text makes this comparison case-insensitive. For any other
-            ' Result_Form value, the form is built but neither shown nor exported.
-            If Result_Form = "ResultForm" Then
-                ffrm.ShowDialog()
-            ElseIf Result_Form = "ExcelSheet" Then
+                ' Option Compare Text makes this comparison case-insensitive. For any other
+                ' Result_Form value, the form is built but neither shown nor exported.
+                If Result_Form = "ResultForm" Then
+                    ffrm.ShowDialog()
+                ElseIf Result_Form = "ExcelSheet" Then
 
-                ' Sheets.Copy with no target opens a new workbook and makes it active. This name
-                ' is kept so the source workbook can be reactivated for the deletes.
-                Dim ExlWbName As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-                ' These lists are cleared so that only sheet names added during this export are
-                ' copied and deleted below.
-                AryClassifyFld.Clear()
-                AryClassifyDel.Clear()
-                ' With alerts off, Sheets.Delete and a SaveAs over an existing file run without
-                ' prompts. Both settings are switched back on at the end of this branch.
-                Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ScreenUpdating = False
-                If GroupByStatus = "True" Then
-                    ' For a String, "= Nothing" is also True for "", so an empty gReGroupBy skips
-                    ' GroupByValidation.
-                    If gReGroupBy = Nothing Then
-                    Else
-                        ffrm.GroupByValidation()
+                    ' Sheets.Copy with no target opens a new workbook and makes it active. This name
+                    ' is kept so the source workbook can be reactivated for the deletes.
+                    Dim ExlWbName As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+                    ' These lists are cleared so that only sheet names added during this export are
+                    ' copied and deleted below.
+                    AryClassifyFld.Clear()
+                    AryClassifyDel.Clear()
+                    ' With alerts off, Sheets.Delete and a SaveAs over an existing file run without
+                    ' prompts. Both settings are switched back on at the end of this branch.
+                    Globals.ThisAddIn.Application.DisplayAlerts = False
+                    Globals.ThisAddIn.Application.ScreenUpdating = False
+                    If GroupByStatus = "True" Then
+                        ' For a String, "= Nothing" is also True for "", so an empty gReGroupBy skips
+                        ' GroupByValidation.
+                        If gReGroupBy = Nothing Then
+                        Else
+                            ffrm.GroupByValidation()
+                        End If
                     End If
-                End If
-                If GroupByStatus = "True" Then
-                    If gReGroupBy = Nothing Then
-                    Else
-                        ffrm.GroupByValidation()
+                    If GroupByStatus = "True" Then
+                        If gReGroupBy = Nothing Then
+                        Else
+                            ffrm.GroupByValidation()
+                        End If
                     End If
-                End If
-                ffrm.ExportToExcel()
+                    ffrm.ExportToExcel()
 
-                ' An Excel error during copy, save or delete is caught here, so the settings below
-                ' are still restored.
-                Try
+                    ' An Excel error during copy, save or delete is caught here, so the settings below
+                    ' are still restored.
+                    Try
 
-                    ' For any other WB_Status, nothing is copied, saved or deleted here.
-                    If WB_Status = "New" Then
+                        ' For any other WB_Status, nothing is copied, saved or deleted here.
+                        If WB_Status = "New" Then
 
-                        Dim filePath As String = WB_Location & "\"
-                        Dim xlWbName As String = WB_Name & ".xlsx"
-                        Dim QrCnt As Integer = 0
+                            Dim filePath As String = WB_Location & "\"
+                            Dim xlWbName As String = WB_Name & ".xlsx"
+                            Dim QrCnt As Integer = 0
 
-                        ' Only counts from 1 to 15 are handled; any other count copies no sheets.
-                        ' Copying the named sheets as one array puts them all into one new
-                        ' workbook, which becomes the active workbook saved below.
-                        QrCnt = AryClassifyFld.Count
-                        Select Case QrCnt
-                            Case 1
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Copy()
-                            Case 2
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Copy()
-                            Case 3
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2)}).Copy()
-                            Case 4
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3)}).Copy()
-                            Case 5
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4)}).Copy()
-                            Case 6
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5)}).Copy()
-                            Case 7
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6)}).Copy()
-                            Case 8
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7)}).Copy()
-                            Case 9
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8)}).Copy()
-                            Case 10
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9)}).Copy()
-                            Case 11
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10)}).Copy()
-                            Case 12
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11)}).Copy()
-                            Case 13
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12)}).Copy()
-                            Case 14
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13)}).Copy()
-                            Case 15
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
-                            Case Else
-                                Exit Try
-                        End Select
+                            ' Only counts from 1 to 15 are handled; any other count copies no sheets.
+                            ' Copying the named sheets as one array puts them all into one new
+                            ' workbook, which becomes the active workbook saved below.
+                            QrCnt = AryClassifyFld.Count
+                            Select Case QrCnt
+                                Case 1
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Copy()
+                                Case 2
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Copy()
+                                Case 3
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2)}).Copy()
+                                Case 4
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3)}).Copy()
+                                Case 5
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4)}).Copy()
+                                Case 6
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5)}).Copy()
+                                Case 7
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6)}).Copy()
+                                Case 8
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7)}).Copy()
+                                Case 9
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8)}).Copy()
+                                Case 10
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9)}).Copy()
+                                Case 11
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10)}).Copy()
+                                Case 12
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11)}).Copy()
+                                Case 13
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12)}).Copy()
+                                Case 14
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13)}).Copy()
+                                Case 15
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                Case Else
+                                    Exit Try
+                            End Select
 
-                        ChDir(filePath)
-                        ' xlOpenXMLWorkbook matches the .xlsx extension added to xlWbName. With
-                        ' alerts off, an existing file at this path is replaced without asking.
-                        CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook).SaveAs(filePath & xlWbName, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
+                            ChDir(filePath)
+                            ' xlOpenXMLWorkbook matches the .xlsx extension added to xlWbName. With
+                            ' alerts off, an existing file at this path is replaced without asking.
+                            CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook).SaveAs(filePath & xlWbName, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
 
-                        ' Application.Sheets acts on the active workbook. The source is activated
-                        ' first so the deletes do not hit the new copy.
-                        Globals.ThisAddIn.Application.Workbooks(ExlWbName).Activate()
-                        For delExCnt As Integer = 0 To AryClassifyDel.Count - 1
-                            Dim SheetName As String = Nothing
-                            SheetName = AryClassifyDel(delExCnt).ToString
-                            Globals.ThisAddIn.Application.DisplayAlerts = False
-                            Globals.ThisAddIn.Application.Sheets(SheetName).Delete()
-                        Next
-                        ' After SaveAs, the new workbook's name is the file name with its
-                        ' extension, so xlWbName finds it.
-                        Globals.ThisAddIn.Application.Workbooks(xlWbName).Activate()
+                            ' Application.Sheets acts on the active workbook. The source is activated
+                            ' first so the deletes do not hit the new copy.
+                            Globals.ThisAddIn.Application.Workbooks(ExlWbName).Activate()
+                            For delExCnt As Integer = 0 To AryClassifyDel.Count - 1
+                                Dim SheetName As String = Nothing
+                                SheetName = AryClassifyDel(delExCnt).ToString
+                                Globals.ThisAddIn.Application.DisplayAlerts = False
+                                Globals.ThisAddIn.Application.Sheets(SheetName).Delete()
+                            Next
+                            ' After SaveAs, the new workbook's name is the file name with its
+                            ' extension, so xlWbName finds it.
+                            Globals.ThisAddIn.Application.Workbooks(xlWbName).Activate()
 
 
-                    End If
-                Catch ex As Exception
+                        End If
+                    Catch ex As Exception
                     System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
-                End Try
+                    End Try
 
-                EndProgressBar()
-                Globals.ThisAddIn.Application.DisplayAlerts = True
-                Globals.ThisAddIn.Application.ScreenUpdating = True
-                Return String.Empty
+                    EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Return String.Empty
 
-            End If
+                End If
 
             End Using
         End If

@@ -133,8 +133,8 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             Field_statistics_SelIndex = TabStatistics.SelectedIndex
 
             Using FrmAnalysisStatistics As New FrmAnalysisStatistics
-            ' ShowDialog blocks until the results window closes. This form closes only after that.
-            FrmAnalysisStatistics.ShowDialog()
+                ' ShowDialog blocks until the results window closes. This form closes only after that.
+                FrmAnalysisStatistics.ShowDialog()
             End Using
             Me.Close()
         Catch ex As Exception
@@ -218,87 +218,87 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             ' OpenSubKey is given True so the key is writable. The subkey below is created under
             ' it or opened if it exists.
             Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
-            ' All three Set buttons write under this same subkey. Each writes only its own value
-            ' names, so saving one tab leaves the others' saved values as they were.
-            Using key As RegistryKey = parentKey.CreateSubKey(subkey)
-            If cb_NAbsolute.Checked = True Then
-                key.SetValue("gReNAbs", "1")
-            Else
-                key.SetValue("gReNAbs", "0")
-            End If
-            If cb_NAverageNegetive.Checked = True Then
-                key.SetValue("gReNAvgNeg", "1")
-            Else
-                key.SetValue("gReNAvgNeg", "0")
-            End If
-            If cb_NAveragePositive.Checked = True Then
-                key.SetValue("gReNAvgPos", "1")
-            Else
-                key.SetValue("gReNAvgPos", "0")
-            End If
-            If cb_NMaxValue.Checked = True Then
-                key.SetValue("gReNMaxVal", "1")
-            Else
-                key.SetValue("gReNMaxVal", "0")
-            End If
-            If cb_NMinValue.Checked = True Then
-                key.SetValue("gReNMinVal", "1")
-            Else
-                key.SetValue("gReNMinVal", "0")
-            End If
-            If cb_NNetvalue.Checked = True Then
-                key.SetValue("gReNNetVal", "1")
-            Else
-                key.SetValue("gReNNetVal", "0")
-            End If
-            If cb_NNullValues.Checked = True Then
-                key.SetValue("gReNNUllNo", "1")
-            Else
-                key.SetValue("gReNNUllNo", "0")
-            End If
-            If cb_NNumberNegetive.Checked = True Then
-                key.SetValue("gReNNegNo", "1")
-            Else
-                key.SetValue("gReNNegNo", "0")
-            End If
-            If cb_NNumberPositive.Checked = True Then
-                key.SetValue("gReNPosNo", "1")
-            Else
-                key.SetValue("gReNPosNo", "0")
-            End If
-            If cb_NNumberZeroValue.Checked = True Then
-                key.SetValue("gReNZeroNo", "1")
-            Else
-                key.SetValue("gReNZeroNo", "0")
-            End If
-            If cb_NRange.Checked = True Then
-                key.SetValue("gReNRange", "1")
-            Else
-                key.SetValue("gReNRange", "0")
-            End If
-            If cb_NSum.Checked = True Then
-                key.SetValue("gReNSumAll", "1")
-            Else
-                key.SetValue("gReNSumAll", "0")
-            End If
-            If cb_NSumNegetive.Checked = True Then
-                key.SetValue("gReNSumNeg", "1")
-            Else
-                key.SetValue("gReNSumNeg", "0")
-            End If
-            If cb_NTotalRows.Checked = True Then
-                key.SetValue("gReNTot", "1")
-            Else
-                key.SetValue("gReNTot", "0")
-            End If
-            If cb_NVariance.Checked = True Then
-                key.SetValue("gReNVari", "1")
-            Else
-                key.SetValue("gReNVari", "0")
-            End If
-            'Close the key after adding value
-            key.Close()
-            End Using
+                ' All three Set buttons write under this same subkey. Each writes only its own value
+                ' names, so saving one tab leaves the others' saved values as they were.
+                Using key As RegistryKey = parentKey.CreateSubKey(subkey)
+                    If cb_NAbsolute.Checked = True Then
+                        key.SetValue("gReNAbs", "1")
+                    Else
+                        key.SetValue("gReNAbs", "0")
+                    End If
+                    If cb_NAverageNegetive.Checked = True Then
+                        key.SetValue("gReNAvgNeg", "1")
+                    Else
+                        key.SetValue("gReNAvgNeg", "0")
+                    End If
+                    If cb_NAveragePositive.Checked = True Then
+                        key.SetValue("gReNAvgPos", "1")
+                    Else
+                        key.SetValue("gReNAvgPos", "0")
+                    End If
+                    If cb_NMaxValue.Checked = True Then
+                        key.SetValue("gReNMaxVal", "1")
+                    Else
+                        key.SetValue("gReNMaxVal", "0")
+                    End If
+                    If cb_NMinValue.Checked = True Then
+                        key.SetValue("gReNMinVal", "1")
+                    Else
+                        key.SetValue("gReNMinVal", "0")
+                    End If
+                    If cb_NNetvalue.Checked = True Then
+                        key.SetValue("gReNNetVal", "1")
+                    Else
+                        key.SetValue("gReNNetVal", "0")
+                    End If
+                    If cb_NNullValues.Checked = True Then
+                        key.SetValue("gReNNUllNo", "1")
+                    Else
+                        key.SetValue("gReNNUllNo", "0")
+                    End If
+                    If cb_NNumberNegetive.Checked = True Then
+                        key.SetValue("gReNNegNo", "1")
+                    Else
+                        key.SetValue("gReNNegNo", "0")
+                    End If
+                    If cb_NNumberPositive.Checked = True Then
+                        key.SetValue("gReNPosNo", "1")
+                    Else
+                        key.SetValue("gReNPosNo", "0")
+                    End If
+                    If cb_NNumberZeroValue.Checked = True Then
+                        key.SetValue("gReNZeroNo", "1")
+                    Else
+                        key.SetValue("gReNZeroNo", "0")
+                    End If
+                    If cb_NRange.Checked = True Then
+                        key.SetValue("gReNRange", "1")
+                    Else
+                        key.SetValue("gReNRange", "0")
+                    End If
+                    If cb_NSum.Checked = True Then
+                        key.SetValue("gReNSumAll", "1")
+                    Else
+                        key.SetValue("gReNSumAll", "0")
+                    End If
+                    If cb_NSumNegetive.Checked = True Then
+                        key.SetValue("gReNSumNeg", "1")
+                    Else
+                        key.SetValue("gReNSumNeg", "0")
+                    End If
+                    If cb_NTotalRows.Checked = True Then
+                        key.SetValue("gReNTot", "1")
+                    Else
+                        key.SetValue("gReNTot", "0")
+                    End If
+                    If cb_NVariance.Checked = True Then
+                        key.SetValue("gReNVari", "1")
+                    Else
+                        key.SetValue("gReNVari", "0")
+                    End If
+                    'Close the key after adding value
+                    key.Close()
+                End Using
             End Using
             ' This message appears only if every write above succeeded. Any failure skips straight
             ' to the empty Catch and shows nothing.
@@ -317,131 +317,131 @@ Partial Public Class Frm_AnalysisStatistics_Validate
         Try
             Dim subkey As String = "MicrosoftWave3XL\\JavaVM"
             Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
-            Using key As RegistryKey = parentKey.CreateSubKey(subkey)
-            ' Months are numbered by calendar position, January = 1 through December = 12. For
-            ' example, cb_DPSep is stored as gReDPM9.
-            If cb_DPJan.Checked = True Then
-                key.SetValue("gReDPM1", "1")
-            Else
-                key.SetValue("gReDPM1", "0")
-            End If
-            If cb_DPFeb.Checked = True Then
-                key.SetValue("gReDPM2", "1")
-            Else
-                key.SetValue("gReDPM2", "0")
-            End If
-            If cb_DPMar.Checked = True Then
-                key.SetValue("gReDPM3", "1")
-            Else
-                key.SetValue("gReDPM3", "0")
-            End If
-            If cb_DPApr.Checked = True Then
-                key.SetValue("gReDPM4", "1")
-            Else
-                key.SetValue("gReDPM4", "0")
-            End If
-            If cb_DPMay.Checked = True Then
-                key.SetValue("gReDPM5", "1")
-            Else
-                key.SetValue("gReDPM5", "0")
-            End If
-            If cb_DPJune.Checked = True Then
-                key.SetValue("gReDPM6", "1")
-            Else
-                key.SetValue("gReDPM6", "0")
-            End If
-            If cb_DPJuly.Checked = True Then
-                key.SetValue("gReDPM7", "1")
-            Else
-                key.SetValue("gReDPM7", "0")
-            End If
-            If cb_DPAug.Checked = True Then
-                key.SetValue("gReDPM8", "1")
-            Else
-                key.SetValue("gReDPM8", "0")
-            End If
-            If cb_DPSep.Checked = True Then
-                key.SetValue("gReDPM9", "1")
-            Else
-                key.SetValue("gReDPM9", "0")
-            End If
-            If cb_DPOct.Checked = True Then
-                key.SetValue("gReDPM10", "1")
-            Else
-                key.SetValue("gReDPM10", "0")
-            End If
-            If cb_DPNov.Checked = True Then
-                key.SetValue("gReDPM11", "1")
-            Else
-                key.SetValue("gReDPM11", "0")
-            End If
-            If cb_DPDec.Checked = True Then
-                key.SetValue("gReDPM12", "1")
-            Else
-                key.SetValue("gReDPM12", "0")
-            End If
-            ' The four general date options use their own names, separate from the numbered month
-            ' and weekday series.
-            If cb_DNoRecords.Checked = True Then
-                key.SetValue("gReDTot", "1")
-            Else
-                key.SetValue("gReDTot", "0")
-            End If
-            If cb_DNullValues.Checked = True Then
-                key.SetValue("gReDNlNo", "1")
-            Else
-                key.SetValue("gReDNlNo", "0")
-            End If
-            If cb_DLatestDate.Checked = True Then
-                key.SetValue("gReDLatD", "1")
-            Else
-                key.SetValue("gReDLatD", "0")
-            End If
-            If cb_DEarliestDate.Checked = True Then
-                key.SetValue("gReDEarD", "1")
-            Else
-                key.SetValue("gReDEarD", "0")
-            End If
-            ' Weekdays are numbered Monday = 1 through Sunday = 7. This differs from .NET
-            ' DayOfWeek, where Sunday is 0 and Saturday is 6.
-            If cb_DMonday.Checked = True Then
-                key.SetValue("gReDPW1", "1")
-            Else
-                key.SetValue("gReDPW1", "0")
-            End If
-            If cb_DTuesday.Checked = True Then
-                key.SetValue("gReDPW2", "1")
-            Else
-                key.SetValue("gReDPW2", "0")
-            End If
-            If cb_DWednesday.Checked = True Then
-                key.SetValue("gReDPW3", "1")
-            Else
-                key.SetValue("gReDPW3", "0")
-            End If
-            If cb_DThursday.Checked = True Then
-                key.SetValue("gReDPW4", "1")
-            Else
-                key.SetValue("gReDPW4", "0")
-            End If
-            If cb_DFriday.Checked = True Then
-                key.SetValue("gReDPW5", "1")
-            Else
-                key.SetValue("gReDPW5", "0")
-            End If
-            If cb_dSaturday.Checked = True Then
-                key.SetValue("gReDPW6", "1")
-            Else
-                key.SetValue("gReDPW6", "0")
-            End If
-            If cb_DSunday.Checked = True Then
-                key.SetValue("gReDPW7", "1")
-            Else
-                key.SetValue("gReDPW7", "0")
-            End If
-            'Close the key after adding value
-            key.Close()
-            End Using
+                Using key As RegistryKey = parentKey.CreateSubKey(subkey)
+                    ' Months are numbered by calendar position, January = 1 through December = 12. For
+                    ' example, cb_DPSep is stored as gReDPM9.
+                    If cb_DPJan.Checked = True Then
+                        key.SetValue("gReDPM1", "1")
+                    Else
+                        key.SetValue("gReDPM1", "0")
+                    End If
+                    If cb_DPFeb.Checked = True Then
+                        key.SetValue("gReDPM2", "1")
+                    Else
+                        key.SetValue("gReDPM2", "0")
+                    End If
+                    If cb_DPMar.Checked = True Then
+                        key.SetValue("gReDPM3", "1")
+                    Else
+                        key.SetValue("gReDPM3", "0")
+                    End If
+                    If cb_DPApr.Checked = True Then
+                        key.SetValue("gReDPM4", "1")
+                    Else
+                        key.SetValue("gReDPM4", "0")
+                    End If
+                    If cb_DPMay.Checked = True Then
+                        key.SetValue("gReDPM5", "1")
+                    Else
+                        key.SetValue("gReDPM5", "0")
+                    End If
+                    If cb_DPJune.Checked = True Then
+                        key.SetValue("gReDPM6", "1")
+                    Else
+                        key.SetValue("gReDPM6", "0")
+                    End If
+                    If cb_DPJuly.Checked = True Then
+                        key.SetValue("gReDPM7", "1")
+                    Else
+                        key.SetValue("gReDPM7", "0")
+                    End If
+                    If cb_DPAug.Checked = True Then
+                        key.SetValue("gReDPM8", "1")
+                    Else
+                        key.SetValue("gReDPM8", "0")
+                    End If
+                    If cb_DPSep.Checked = True Then
+                        key.SetValue("gReDPM9", "1")
+                    Else
+                        key.SetValue("gReDPM9", "0")
+                    End If
+                    If cb_DPOct.Checked = True Then
+                        key.SetValue("gReDPM10", "1")
+                    Else
+                        key.SetValue("gReDPM10", "0")
+                    End If
+                    If cb_DPNov.Checked = True Then
+                        key.SetValue("gReDPM11", "1")
+                    Else
+                        key.SetValue("gReDPM11", "0")
+                    End If
+                    If cb_DPDec.Checked = True Then
+                        key.SetValue("gReDPM12", "1")
+                    Else
+                        key.SetValue("gReDPM12", "0")
+                    End If
+                    ' The four general date options use their own names, separate from the numbered month
+                    ' and weekday series.
+                    If cb_DNoRecords.Checked = True Then
+                        key.SetValue("gReDTot", "1")
+                    Else
+                        key.SetValue("gReDTot", "0")
+                    End If
+                    If cb_DNullValues.Checked = True Then
+                        key.SetValue("gReDNlNo", "1")
+                    Else
+                        key.SetValue("gReDNlNo", "0")
+                    End If
+                    If cb_DLatestDate.Checked = True Then
+                        key.SetValue("gReDLatD", "1")
+                    Else
+                        key.SetValue("gReDLatD", "0")
+                    End If
+                    If cb_DEarliestDate.Checked = True Then
+                        key.SetValue("gReDEarD", "1")
+                    Else
+                        key.SetValue("gReDEarD", "0")
+                    End If
+                    ' Weekdays are numbered Monday = 1 through Sunday = 7. This differs from .NET
+                    ' DayOfWeek, where Sunday is 0 and Saturday is 6.
+                    If cb_DMonday.Checked = True Then
+                        key.SetValue("gReDPW1", "1")
+                    Else
+                        key.SetValue("gReDPW1", "0")
+                    End If
+                    If cb_DTuesday.Checked = True Then
+                        key.SetValue("gReDPW2", "1")
+                    Else
+                        key.SetValue("gReDPW2", "0")
+                    End If
+                    If cb_DWednesday.Checked = True Then
+                        key.SetValue("gReDPW3", "1")
+                    Else
+                        key.SetValue("gReDPW3", "0")
+                    End If
+                    If cb_DThursday.Checked = True Then
+                        key.SetValue("gReDPW4", "1")
+                    Else
+                        key.SetValue("gReDPW4", "0")
+                    End If
+                    If cb_DFriday.Checked = True Then
+                        key.SetValue("gReDPW5", "1")
+                    Else
+                        key.SetValue("gReDPW5", "0")
+                    End If
+                    If cb_dSaturday.Checked = True Then
+                        key.SetValue("gReDPW6", "1")
+                    Else
+                        key.SetValue("gReDPW6", "0")
+                    End If
+                    If cb_DSunday.Checked = True Then
+                        key.SetValue("gReDPW7", "1")
+                    Else
+                        key.SetValue("gReDPW7", "0")
+                    End If
+                    'Close the key after adding value
+                    key.Close()
+                End Using
             End Using
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
@@ -456,164 +456,164 @@ Partial Public Class Frm_AnalysisStatistics_Validate
         Try
             Dim subkey As String = "MicrosoftWave3XL\\JavaVM"
             Using parentKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software", True)
-            Using key As RegistryKey = parentKey.CreateSubKey(subkey)
-            ' The four general text options come first. One value per letter follows, from
-            ' gReCStartA to gReCStartZ.
-            If cb_CNoOfRows.Checked = True Then
-                key.SetValue("gReCTot", "1")
-            Else
-                key.SetValue("gReCTot", "0")
-            End If
-            If cb_CStatingValue.Checked = True Then
-                key.SetValue("gReCSVal", "1")
-            Else
-                key.SetValue("gReCSVal", "0")
-            End If
-            If cb_CEndingValue.Checked = True Then
-                key.SetValue("gReCEVal", "1")
-            Else
-                key.SetValue("gReCEVal", "0")
-            End If
-            If cb_CNullValues.Checked = True Then
-                key.SetValue("gReCNUllNo", "1")
-            Else
-                key.SetValue("gReCNUllNo", "0")
-            End If
-            ' The letter value names end in the letter itself. For example, cb_CStartQ is saved as
-            ' gReCStartQ.
-            If cb_CStartA.Checked = True Then
-                key.SetValue("gReCStartA", "1")
-            Else
-                key.SetValue("gReCStartA", "0")
-            End If
-            If cb_CStartB.Checked = True Then
-                key.SetValue("gReCStartB", "1")
-            Else
-                key.SetValue("gReCStartB", "0")
-            End If
-            If cb_CStartC.Checked = True Then
-                key.SetValue("gReCStartC", "1")
-            Else
-                key.SetValue("gReCStartC", "0")
-            End If
-            If cb_CStartD.Checked = True Then
-                key.SetValue("gReCStartD", "1")
-            Else
-                key.SetValue("gReCStartD", "0")
-            End If
-            If cb_CStartE.Checked = True Then
-                key.SetValue("gReCStartE", "1")
-            Else
-                key.SetValue("gReCStartE", "0")
-            End If
-            If cb_CStartF.Checked = True Then
-                key.SetValue("gReCStartF", "1")
-            Else
-                key.SetValue("gReCStartF", "0")
-            End If
-            If cb_CStartG.Checked = True Then
-                key.SetValue("gReCStartG", "1")
-            Else
-                key.SetValue("gReCStartG", "0")
-            End If
-            If cb_CStartH.Checked = True Then
-                key.SetValue("gReCStartH", "1")
-            Else
-                key.SetValue("gReCStartH", "0")
-            End If
-            If cb_CStartI.Checked = True Then
-                key.SetValue("gReCStartI", "1")
-            Else
-                key.SetValue("gReCStartI", "0")
-            End If
-            If cb_CStartJ.Checked = True Then
-                key.SetValue("gReCStartJ", "1")
-            Else
-                key.SetValue("gReCStartJ", "0")
-            End If
-            If cb_CStartK.Checked = True Then
-                key.SetValue("gReCStartK", "1")
-            Else
-                key.SetValue("gReCStartK", "0")
-            End If
-            If cb_CStartL.Checked = True Then
-                key.SetValue("gReCStartL", "1")
-            Else
-                key.SetValue("gReCStartL", "0")
-            End If
-            If cb_CStartM.Checked = True Then
-                key.SetValue("gReCStartM", "1")
-            Else
-                key.SetValue("gReCStartM", "0")
-            End If
-            If cb_CStartN.Checked = True Then
-                key.SetValue("gReCStartN", "1")
-            Else
-                key.SetValue("gReCStartN", "0")
-            End If
-            If cb_CStartO.Checked = True Then
-                key.SetValue("gReCStartO", "1")
-            Else
-                key.SetValue("gReCStartO", "0")
-            End If
-            If cb_CStartP.Checked = True Then
-                key.SetValue("gReCStartP", "1")
-            Else
-                key.SetValue("gReCStartP", "0")
-            End If
-            If cb_CStartQ.Checked = True Then
-                key.SetValue("gReCStartQ", "1")
-            Else
-                key.SetValue("gReCStartQ", "0")
-            End If
-            If cb_CStartR.Checked = True Then
-                key.SetValue("gReCStartR", "1")
-            Else
-                key.SetValue("gReCStartR", "0")
-            End If
-            If cb_CStartS.Checked = True Then
-                key.SetValue("gReCStartS", "1")
-            Else
-                key.SetValue("gReCStartS", "0")
-            End If
-            If cb_CStartT.Checked = True Then
-                key.SetValue("gReCStartT", "1")
-            Else
-                key.SetValue("gReCStartT", "0")
-            End If
-            If cb_CStartU.Checked = True Then
-                key.SetValue("gReCStartU", "1")
-            Else
-                key.SetValue("gReCStartU", "0")
-            End If
-            If cb_CStartV.Checked = True Then
-                key.SetValue("gReCStartV", "1")
-            Else
-                key.SetValue("gReCStartV", "0")
-            End If
-            If cb_CStartW.Checked = True Then
-                key.SetValue("gReCStartW", "1")
-            Else
-                key.SetValue("gReCStartW", "0")
-            End If
-            If cb_CStartX.Checked = True Then
-                key.SetValue("gReCStartX", "1")
-            Else
-                key.SetValue("gReCStartX", "0")
-            End If
-            If cb_CStartY.Checked = True Then
-                key.SetValue("gReCStartY", "1")
-            Else
-                key.SetValue("gReCStartY", "0")
-            End If
-            If cb_CStartZ.Checked = True Then
-                key.SetValue("gReCStartZ", "1")
-            Else
-                key.SetValue("gReCStartZ", "0")
-            End If
-            'Close the key after adding value
-            key.Close()
-            End Using
+                Using key As RegistryKey = parentKey.CreateSubKey(subkey)
+                    ' The four general text options come first. One value per letter follows, from
+                    ' gReCStartA to gReCStartZ.
+                    If cb_CNoOfRows.Checked = True Then
+                        key.SetValue("gReCTot", "1")
+                    Else
+                        key.SetValue("gReCTot", "0")
+                    End If
+                    If cb_CStatingValue.Checked = True Then
+                        key.SetValue("gReCSVal", "1")
+                    Else
+                        key.SetValue("gReCSVal", "0")
+                    End If
+                    If cb_CEndingValue.Checked = True Then
+                        key.SetValue("gReCEVal", "1")
+                    Else
+                        key.SetValue("gReCEVal", "0")
+                    End If
+                    If cb_CNullValues.Checked = True Then
+                        key.SetValue("gReCNUllNo", "1")
+                    Else
+                        key.SetValue("gReCNUllNo", "0")
+                    End If
+                    ' The letter value names end in the letter itself. For example, cb_CStartQ is saved as
+                    ' gReCStartQ.
+                    If cb_CStartA.Checked = True Then
+                        key.SetValue("gReCStartA", "1")
+                    Else
+                        key.SetValue("gReCStartA", "0")
+                    End If
+                    If cb_CStartB.Checked = True Then
+                        key.SetValue("gReCStartB", "1")
+                    Else
+                        key.SetValue("gReCStartB", "0")
+                    End If
+                    If cb_CStartC.Checked = True Then
+                        key.SetValue("gReCStartC", "1")
+                    Else
+                        key.SetValue("gReCStartC", "0")
+                    End If
+                    If cb_CStartD.Checked = True Then
+                        key.SetValue("gReCStartD", "1")
+                    Else
+                        key.SetValue("gReCStartD", "0")
+                    End If
+                    If cb_CStartE.Checked = True Then
+                        key.SetValue("gReCStartE", "1")
+                    Else
+                        key.SetValue("gReCStartE", "0")
+                    End If
+                    If cb_CStartF.Checked = True Then
+                        key.SetValue("gReCStartF", "1")
+                    Else
+                        key.SetValue("gReCStartF", "0")
+                    End If
+                    If cb_CStartG.Checked = True Then
+                        key.SetValue("gReCStartG", "1")
+                    Else
+                        key.SetValue("gReCStartG", "0")
+                    End If
+                    If cb_CStartH.Checked = True Then
+                        key.SetValue("gReCStartH", "1")
+                    Else
+                        key.SetValue("gReCStartH", "0")
+                    End If
+                    If cb_CStartI.Checked = True Then
+                        key.SetValue("gReCStartI", "1")
+                    Else
+                        key.SetValue("gReCStartI", "0")
+                    End If
+                    If cb_CStartJ.Checked = True Then
+                        key.SetValue("gReCStartJ", "1")
+                    Else
+                        key.SetValue("gReCStartJ", "0")
+                    End If
+                    If cb_CStartK.Checked = True Then
+                        key.SetValue("gReCStartK", "1")
+                    Else
+                        key.SetValue("gReCStartK", "0")
+                    End If
+                    If cb_CStartL.Checked = True Then
+                        key.SetValue("gReCStartL", "1")
+                    Else
+                        key.SetValue("gReCStartL", "0")
+                    End If
+                    If cb_CStartM.Checked = True Then
+                        key.SetValue("gReCStartM", "1")
+                    Else
+                        key.SetValue("gReCStartM", "0")
+                    End If
+                    If cb_CStartN.Checked = True Then
+                        key.SetValue("gReCStartN", "1")
+                    Else
+                        key.SetValue("gReCStartN", "0")
+                    End If
+                    If cb_CStartO.Checked = True Then
+                        key.SetValue("gReCStartO", "1")
+                    Else
+                        key.SetValue("gReCStartO", "0")
+                    End If
+                    If cb_CStartP.Checked = True Then
+                        key.SetValue("gReCStartP", "1")
+                    Else
+                        key.SetValue("gReCStartP", "0")
+                    End If
+                    If cb_CStartQ.Checked = True Then
+                        key.SetValue("gReCStartQ", "1")
+                    Else
+                        key.SetValue("gReCStartQ", "0")
+                    End If
+                    If cb_CStartR.Checked = True Then
+                        key.SetValue("gReCStartR", "1")
+                    Else
+                        key.SetValue("gReCStartR", "0")
+                    End If
+                    If cb_CStartS.Checked = True Then
+                        key.SetValue("gReCStartS", "1")
+                    Else
+                        key.SetValue("gReCStartS", "0")
+                    End If
+                    If cb_CStartT.Checked = True Then
+                        key.SetValue("gReCStartT", "1")
+                    Else
+                        key.SetValue("gReCStartT", "0")
+                    End If
+                    If cb_CStartU.Checked = True Then
+                        key.SetValue("gReCStartU", "1")
+                    Else
+                        key.SetValue("gReCStartU", "0")
+                    End If
+                    If cb_CStartV.Checked = True Then
+                        key.SetValue("gReCStartV", "1")
+                    Else
+                        key.SetValue("gReCStartV", "0")
+                    End If
+                    If cb_CStartW.Checked = True Then
+                        key.SetValue("gReCStartW", "1")
+                    Else
+                        key.SetValue("gReCStartW", "0")
+                    End If
+                    If cb_CStartX.Checked = True Then
+                        key.SetValue("gReCStartX", "1")
+                    Else
+                        key.SetValue("gReCStartX", "0")
+                    End If
+                    If cb_CStartY.Checked = True Then
+                        key.SetValue("gReCStartY", "1")
+                    Else
+                        key.SetValue("gReCStartY", "0")
+                    End If
+                    If cb_CStartZ.Checked = True Then
+                        key.SetValue("gReCStartZ", "1")
+                    Else
+                        key.SetValue("gReCStartZ", "0")
+                    End If
+                    'Close the key after adding value
+                    key.Close()
+                End Using
             End Using
             MessageBox.Show("Selected settings will be retained during next execution", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
