@@ -19,7 +19,8 @@ Partial Public Class Server_Connection
     Public Shared Function CallPatternAnalysis() As String
         ' Every path returns String.Empty. Results leave only through shared state: the class
         ' tables in ABCD_cDs1 to ABCD_cDs4, the result window, or an exported workbook. Errors not
-        ' caught by an inner Try reach the outer Catch, which closes the progress bar and returns.
+        ' caught by an inner Try reach the outer Catch, which closes the progress bar, switches
+        ' alerts and screen updating back on, reports the error and returns.
         Try
         ' cDs.Tables(0) is read only after FrmResultsEarlyBinding returns True. On False,
         ' WINCER_Err_Msg is shown and nothing is computed.
@@ -69,8 +70,7 @@ Partial Public Class Server_Connection
         ' flag 3. The running totals then sit at indexes 3-4, 4-5 and 5-6.
         cDs.Tables(0).Columns.Add("CumulativeTotal", If(Pareto_ChkFlag = 1, GetType(Integer), GetType(Decimal)))
         cDs.Tables(0).Columns.Add("CumulativePercentage", GetType(Decimal))
-        ' A failure stops the loop. Rows from that point keep DBNull in both new columns, and the
-        ' classification below still runs.
+        ' A failure stops the loop, is reported, and ends the run before classification.
         Try
             ' Each row adds its own values to the previous row's totals, so rows must be processed
             ' in order from 0. Flag 1 example: column 1 values 5, 3, 2 give CumulativeTotal 5, 8,
@@ -104,6 +104,9 @@ Partial Public Class Server_Connection
                 End If
             Next
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            Return String.Empty
         End Try
 #End Region
 
@@ -112,8 +115,8 @@ Partial Public Class Server_Connection
         ' With As New on a list of names, each name gets its own DataTable. They receive classes
         ' A, B, C and D in that order.
         Dim Pareto_Ds1, Pareto_Ds2, Pareto_Ds3, Pareto_Ds4 As New DataTable
-        ' An error in this block leaves the class tables holding the rows added so far, and the
-        ' run continues with them.
+        ' An error in this block is reported and ends the run before the class tables are stored,
+        ' shown or exported.
         Try
             Dim i As Integer
             ' A column added by name alone is typed String. The two cumulative columns are copied
@@ -364,6 +367,9 @@ Partial Public Class Server_Connection
                 Next
             End If
         Catch ex As Exception
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            Return String.Empty
         End Try
         EndProgressBar()
 
@@ -402,181 +408,185 @@ Partial Public Class Server_Connection
         ' When TrendLineStatus is True, nothing is shown or exported.
         If TrendLineStatus = False Then
 
-            Dim ffrm As New Frm_PatternAnalysisResult
+            Using ffrm As New Frm_PatternAnalysisResult
 
-            ' For example, LumpVal 3499.996 displays as "ABCD Analysis - 70% Value : 3500".
-            Dim LumpVal_Rount As Double = Math.Round(LumpVal, 2)
-            ffrm.Lbl_Parato1.Text = "ABCD Analysis - " & Arytemp(0) & "% Value : " & LumpVal_Rount
-            ffrm.ChkFlag = Pareto_ChkFlag
-            ffrm.DisplayType = gRePeriodType
-            ffrm.Rule1 = Arytemp(0)
-            ffrm.Rule2 = Arytemp(1)
-            ffrm.DataGridView1.DataSource = Nothing
-            ffrm.DataGridView2.DataSource = Nothing
-            ffrm.DataGridView3.DataSource = Nothing
-            ffrm.DataGridView4.DataSource = Nothing
-            ffrm.DataGridView5.DataSource = Nothing
-            ffrm.DataGridView1.DataSource = Pareto_Ds1.DefaultView
-            ffrm.DataGridView2.DataSource = Pareto_Ds2.DefaultView
-            ffrm.DataGridView3.DataSource = Pareto_Ds3.DefaultView
-            ffrm.DataGridView4.DataSource = Pareto_Ds4.DefaultView
-            ' The fifth tab shows the full table, including both cumulative columns.
-            ffrm.DataGridView5.DataSource = cDs.Tables(0).DefaultView
-            ffrm.TabControl1.TabPages(0).Text = "ABCD-" & Arytemp(0)
-            ffrm.TabControl1.TabPages(1).Text = "ABCD-" & Arytemp(1)
-            ffrm.TabControl1.TabPages(2).Text = "ABCD-" & Arytemp(2)
-            ffrm.TabControl1.TabPages(3).Text = "ABCD-" & Arytemp(3)
-            ffrm.TabControl1.TabPages(4).Text = "All"
+                ' For example, LumpVal 3499.996 displays as "ABCD Analysis - 70% Value : 3500".
+                Dim LumpVal_Rount As Double = Math.Round(LumpVal, 2)
+                ffrm.Lbl_Parato1.Text = "ABCD Analysis - " & Arytemp(0) & "% Value : " & LumpVal_Rount
+                ffrm.ChkFlag = Pareto_ChkFlag
+                ffrm.DisplayType = gRePeriodType
+                ffrm.Rule1 = Arytemp(0)
+                ffrm.Rule2 = Arytemp(1)
+                ffrm.DataGridView1.DataSource = Nothing
+                ffrm.DataGridView2.DataSource = Nothing
+                ffrm.DataGridView3.DataSource = Nothing
+                ffrm.DataGridView4.DataSource = Nothing
+                ffrm.DataGridView5.DataSource = Nothing
+                ffrm.DataGridView1.DataSource = Pareto_Ds1.DefaultView
+                ffrm.DataGridView2.DataSource = Pareto_Ds2.DefaultView
+                ffrm.DataGridView3.DataSource = Pareto_Ds3.DefaultView
+                ffrm.DataGridView4.DataSource = Pareto_Ds4.DefaultView
+                ' The fifth tab shows the full table, including both cumulative columns.
+                ffrm.DataGridView5.DataSource = cDs.Tables(0).DefaultView
+                ffrm.TabControl1.TabPages(0).Text = "ABCD-" & Arytemp(0)
+                ffrm.TabControl1.TabPages(1).Text = "ABCD-" & Arytemp(1)
+                ffrm.TabControl1.TabPages(2).Text = "ABCD-" & Arytemp(2)
+                ffrm.TabControl1.TabPages(3).Text = "ABCD-" & Arytemp(3)
+                ffrm.TabControl1.TabPages(4).Text = "All"
 
-            ' Option Compare Text makes this comparison case-insensitive. For any other
-            ' Result_Form value, the form is built but neither shown nor exported.
-            If Result_Form = "ResultForm" Then
-                ffrm.ShowDialog()
-            ElseIf Result_Form = "ExcelSheet" Then
+                ' Option Compare Text makes this comparison case-insensitive. For any other
+                ' Result_Form value, the form is built but neither shown nor exported.
+                If Result_Form = "ResultForm" Then
+                    ffrm.ShowDialog()
+                ElseIf Result_Form = "ExcelSheet" Then
 
-                ' Sheets.Copy with no target opens a new workbook and makes it active. This name
-                ' is kept so the source workbook can be reactivated for the deletes.
-                Dim ExlWbName As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-                ' These lists are cleared so that only sheet names added during this export are
-                ' copied and deleted below.
-                AryClassifyFld.Clear()
-                AryClassifyDel.Clear()
-                ' With alerts off, Sheets.Delete and a SaveAs over an existing file run without
-                ' prompts. Both settings are switched back on at the end of this branch.
-                Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ScreenUpdating = False
-                If GroupByStatus = "True" Then
-                    ' For a String, "= Nothing" is also True for "", so an empty gReGroupBy skips
-                    ' GroupByValidation.
-                    If gReGroupBy = Nothing Then
-                    Else
-                        ffrm.GroupByValidation()
+                    ' Sheets.Copy with no target opens a new workbook and makes it active. This name
+                    ' is kept so the source workbook can be reactivated for the deletes.
+                    Dim ExlWbName As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+                    ' These lists are cleared so that only sheet names added during this export are
+                    ' copied and deleted below.
+                    AryClassifyFld.Clear()
+                    AryClassifyDel.Clear()
+                    ' With alerts off, Sheets.Delete and a SaveAs over an existing file run without
+                    ' prompts. Both settings are switched back on at the end of this branch.
+                    Globals.ThisAddIn.Application.DisplayAlerts = False
+                    Globals.ThisAddIn.Application.ScreenUpdating = False
+                    If GroupByStatus = "True" Then
+                        ' For a String, "= Nothing" is also True for "", so an empty gReGroupBy skips
+                        ' GroupByValidation.
+                        If gReGroupBy = Nothing Then
+                        Else
+                            ffrm.GroupByValidation()
+                        End If
                     End If
+                    If GroupByStatus = "True" Then
+                        If gReGroupBy = Nothing Then
+                        Else
+                            ffrm.GroupByValidation()
+                        End If
+                    End If
+                    ffrm.ExportToExcel()
+
+                    ' An Excel error during copy, save or delete is caught here, so the settings below
+                    ' are still restored.
+                    Try
+
+                        ' For any other WB_Status, nothing is copied, saved or deleted here.
+                        If WB_Status = "New" Then
+
+                            Dim filePath As String = WB_Location & "\"
+                            Dim xlWbName As String = WB_Name & ".xlsx"
+                            Dim QrCnt As Integer = 0
+
+                            ' Only counts from 1 to 15 are handled; any other count copies no sheets.
+                            ' Copying the named sheets as one array puts them all into one new
+                            ' workbook, which becomes the active workbook saved below.
+                            QrCnt = AryClassifyFld.Count
+                            Select Case QrCnt
+                                Case 1
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Copy()
+                                Case 2
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Copy()
+                                Case 3
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2)}).Copy()
+                                Case 4
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3)}).Copy()
+                                Case 5
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4)}).Copy()
+                                Case 6
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5)}).Copy()
+                                Case 7
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6)}).Copy()
+                                Case 8
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7)}).Copy()
+                                Case 9
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8)}).Copy()
+                                Case 10
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9)}).Copy()
+                                Case 11
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10)}).Copy()
+                                Case 12
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11)}).Copy()
+                                Case 13
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12)}).Copy()
+                                Case 14
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13)}).Copy()
+                                Case 15
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
+                                    Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                Case Else
+                                    Exit Try
+                            End Select
+
+                            ChDir(filePath)
+                            ' xlOpenXMLWorkbook matches the .xlsx extension added to xlWbName. With
+                            ' alerts off, an existing file at this path is replaced without asking.
+                            CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook).SaveAs(filePath & xlWbName, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
+
+                            ' Application.Sheets acts on the active workbook. The source is activated
+                            ' first so the deletes do not hit the new copy.
+                            Globals.ThisAddIn.Application.Workbooks(ExlWbName).Activate()
+                            For delExCnt As Integer = 0 To AryClassifyDel.Count - 1
+                                Dim SheetName As String = Nothing
+                                SheetName = AryClassifyDel(delExCnt).ToString
+                                Globals.ThisAddIn.Application.DisplayAlerts = False
+                                Globals.ThisAddIn.Application.Sheets(SheetName).Delete()
+                            Next
+                            ' After SaveAs, the new workbook's name is the file name with its
+                            ' extension, so xlWbName finds it.
+                            Globals.ThisAddIn.Application.Workbooks(xlWbName).Activate()
+
+
+                        End If
+                    Catch ex As Exception
+                    System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+                    End Try
+
+                    EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Return String.Empty
+
                 End If
-                If GroupByStatus = "True" Then
-                    If gReGroupBy = Nothing Then
-                    Else
-                        ffrm.GroupByValidation()
-                    End If
-                End If
-                ffrm.ExportToExcel()
 
-                ' An Excel error during copy, save or delete is caught here, so the settings below
-                ' are still restored.
-                Try
-
-                    ' For any other WB_Status, nothing is copied, saved or deleted here.
-                    If WB_Status = "New" Then
-
-                        Dim filePath As String = WB_Location & "\"
-                        Dim xlWbName As String = WB_Name & ".xlsx"
-                        Dim QrCnt As Integer = 0
-
-                        ' Only counts from 1 to 15 are handled; any other count copies no sheets.
-                        ' Copying the named sheets as one array puts them all into one new
-                        ' workbook, which becomes the active workbook saved below.
-                        QrCnt = AryClassifyFld.Count
-                        Select Case QrCnt
-                            Case 1
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Copy()
-                            Case 2
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Copy()
-                            Case 3
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2)}).Copy()
-                            Case 4
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3)}).Copy()
-                            Case 5
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4)}).Copy()
-                            Case 6
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5)}).Copy()
-                            Case 7
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6)}).Copy()
-                            Case 8
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7)}).Copy()
-                            Case 9
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8)}).Copy()
-                            Case 10
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9)}).Copy()
-                            Case 11
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10)}).Copy()
-                            Case 12
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11)}).Copy()
-                            Case 13
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12)}).Copy()
-                            Case 14
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13)}).Copy()
-                            Case 15
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
-                                Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
-                            Case Else
-                                Exit Try
-                        End Select
-
-                        ChDir(filePath)
-                        ' xlOpenXMLWorkbook matches the .xlsx extension added to xlWbName. With
-                        ' alerts off, an existing file at this path is replaced without asking.
-                        CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook).SaveAs(filePath & xlWbName, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
-
-                        ' Application.Sheets acts on the active workbook. The source is activated
-                        ' first so the deletes do not hit the new copy.
-                        Globals.ThisAddIn.Application.Workbooks(ExlWbName).Activate()
-                        For delExCnt As Integer = 0 To AryClassifyDel.Count - 1
-                            Dim SheetName As String = Nothing
-                            SheetName = AryClassifyDel(delExCnt).ToString
-                            Globals.ThisAddIn.Application.DisplayAlerts = False
-                            Globals.ThisAddIn.Application.Sheets(SheetName).Delete()
-                        Next
-                        ' After SaveAs, the new workbook's name is the file name with its
-                        ' extension, so xlWbName finds it.
-                        Globals.ThisAddIn.Application.Workbooks(xlWbName).Activate()
-
-
-                    End If
-                Catch ex As Exception
-
-                End Try
-
-                EndProgressBar()
-                Globals.ThisAddIn.Application.DisplayAlerts = True
-                Globals.ThisAddIn.Application.ScreenUpdating = True
-                Return String.Empty
-
-            End If
-
+            End Using
         End If
 
 
         Catch ex As Exception
             EndPrb()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             Return String.Empty
         End Try
         Return String.Empty

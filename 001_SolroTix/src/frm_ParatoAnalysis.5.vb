@@ -40,8 +40,10 @@ Partial Public Class Frm_ParatoAnalysis
             grp_DisplayOptions.Visible = False
         End If
         Dim ComboVal As String = Nothing
+        If Cbo_SummaryField.SelectedItem IsNot Nothing Then
         ComboVal = Cbo_SummaryField.SelectedItem.ToString
         Chk_AddFieldsToDisplay.Items.Remove(ComboVal)
+        End If
 
 
     End Sub
@@ -79,8 +81,10 @@ Partial Public Class Frm_ParatoAnalysis
             grp_DisplayOptions.Visible = False
         End If
         Dim ComboVal As String = Nothing
+        If cboAnalysisField.SelectedItem IsNot Nothing Then
         ComboVal = cboAnalysisField.SelectedItem.ToString
         Chk_AddFieldsToDisplay.Items.Remove(ComboVal)
+        End If
 
 
     End Sub
@@ -202,6 +206,7 @@ Partial Public Class Frm_ParatoAnalysis
             Ary_Min.Clear()
             Ary_Max.Clear()
             For row As Integer = 0 To DataGridView1.Rows.Count - 1
+              Try
                 'Get the value of the first column for that row.
                 CelValue = DataGridView1.Rows(row).Cells(0).Value
                 Dim PrimValue As Object = DataGridView1.Rows(row).Cells(0).Value
@@ -224,14 +229,14 @@ Partial Public Class Frm_ParatoAnalysis
                         End If
                     ElseIf gRePeriodType = "Details" Then
                         If Convert.ToString(CelValue) = Nothing Then
-                            Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & SecFldCondition(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & SecFldCondition(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             ElseIf gCFDate.Contains(gReFirstFld) Then
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue.ToString.Replace("'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue.ToString.Replace("'", "''") & "','dd/MM/yyyy')" & SecFldCondition(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             Else
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & CelValue.ToString.Replace("'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & CelValue.ToString.Replace("'", "''") & "'" & SecFldCondition(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             End If
                         End If
                     Else
@@ -306,12 +311,18 @@ Partial Public Class Frm_ParatoAnalysis
                 Catch ex As Exception
                 End Try
 
+              Catch ex As Exception
+              End Try
             Next
             NestedDataset.Tables.Add(SamplingDataAdapter)
         Catch ex As Exception
 
         End Try
         Return NestedDataset
+    End Function
+    Private Shared Function SecFldCondition(value As Object) As String
+        If value Is Nothing OrElse IsDBNull(value) Then Return " and [" & gReSecFld & "] is Null"
+        Return " and [" & gReSecFld & "]=" & NumericLiteral(value)
     End Function
     Private Shared Function NumericLiteral(value As Object) As String
         If TypeOf value Is String Then
