@@ -28,8 +28,8 @@ Partial Public Class Temp_Frm_Classify
                     GoTo nex
                 End If
                 ' The threshold is later inserted into the trend filter as "[CountOf<field>] >
-                ' value", so an empty value, or one that is not a number, is refused.
-                If txt_TrConditionVal.Text = "" OrElse (Chk_Count_Occurrence.Checked AndAlso Not Double.TryParse(txt_TrConditionVal.Text, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, Nothing)) Then
+                ' value", so an empty value is refused.
+                If txt_TrConditionVal.Text = "" Then
                     EndProgressBar()
                     ErrorProvider1.SetError(txt_TrConditionVal, "Please enter the value")
                     GoTo nex
@@ -673,9 +673,14 @@ ClassifyCompleted:
                                         If Chk_Count_Occurrence.Checked = True Then
                                             ' With gReFirstFld "[Region]" and a value of 5 the
                                             ' filter reads "[CountOfRegion]  >5", with the typed
-                                            ' value inserted as is. When no row passes, an empty
-                                            ' table is kept and no records are reported.
-                                            Dim trRows() As DataRow = dtnew.Select("[CountOf" & gReFirstFld.Replace("[", "").Replace("]", "").TrimEnd(" ") & "]  >" & txt_TrConditionVal.Text)
+                                            ' value inserted as is. When no row passes, or the value
+                                            ' cannot be compared, an empty table is kept and no
+                                            ' records are reported.
+                                            Dim trRows() As DataRow = {}
+                                            Try
+                                                trRows = dtnew.Select("[CountOf" & gReFirstFld.Replace("[", "").Replace("]", "").TrimEnd(" ") & "]  >" & txt_TrConditionVal.Text)
+                                            Catch ex As Exception
+                                            End Try
                                             If trRows.Length = 0 Then
                                                 EndProgressBar()
                                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -155,17 +155,6 @@ Public Class ClassifyTests
         t.Start()
     End Sub
 
-    ''' <summary>Brings the tab page holding the control to the front (a button on a hidden page does not click).</summary>
-    Private Shared Function Shown(Of T As Control)(f As Form, name As String) As T
-        Dim c = AddIn.Ctl(Of T)(f, name)
-        Dim p As Control = c.Parent
-        While p IsNot Nothing
-            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
-            p = p.Parent
-        End While
-        Return c
-    End Function
-
     ''' <summary>The result condition (fx) with no group field ticked: the condition dialog offers the sum and the
     ''' Compute page's result (Amount - Tax), not only the fields read before the empty group list.</summary>
     <Fact>
@@ -178,13 +167,13 @@ Public Class ClassifyTests
                     Dim sums = AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds")
                     AddIn.Tick(sums, "Amount", "Tax")
                     sums.SelectedIndex = 0 ' its SelectedIndexChanged lists the ticked fields on the Compute page
-                    Shown(Of ListBox)(f, "ListBox1").SelectedItem = "Amount"
+                    Investigate3Tests.Shown(Of ListBox)(f, "ListBox1").SelectedItem = "Amount"
                     AddIn.Ctl(Of ComboBox)(f, "Cbo_ComputeCond").SelectedItem = "-"
                     AddIn.Ctl(Of ListBox)(f, "ListBox2").SelectedItem = "Tax"
                     AddIn.Ctl(Of Button)(f, "Btn_Add").PerformClick()
-                    Shown(Of RadioButton)(f, "Rb_ResultCondition").Checked = True
+                    Investigate3Tests.Shown(Of RadioButton)(f, "Rb_ResultCondition").Checked = True
                     f.BeginInvoke(New Action(Sub()
-                                                 Shown(Of Button)(f, "CmdFX").PerformClick()
+                                                 Investigate3Tests.Shown(Of Button)(f, "CmdFX").PerformClick()
                                                  If f.Visible Then f.Close()
                                              End Sub))
                 End Sub,

@@ -4,18 +4,6 @@ Imports Xunit
 ' Group By (Mnu_ClassifyNew): the result condition.
 Partial Public Class ProfileTests
 
-    ''' <summary>The control, with the tab pages holding it brought to the front (a button on a hidden page does not
-    ''' click).</summary>
-    Private Shared Function OnItsPage(Of T As Control)(f As Form, name As String) As T
-        Dim c = AddIn.Ctl(Of T)(f, name)
-        Dim p As Control = c.Parent
-        While p IsNot Nothing
-            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
-            p = p.Parent
-        End While
-        Return c
-    End Function
-
     ''' <summary>The result condition (fx) with no group field ticked: the condition dialog offers the computed field
     ''' (Compute_Result1), not only the fields read before the empty group list.</summary>
     <Fact>
@@ -28,9 +16,9 @@ Partial Public Class ProfileTests
                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
                     AddIn.Ctl(Of TextBox)(f, "Txt_SelectedComputeCond").Text = "Amount * Amount"
-                    OnItsPage(Of Button)(f, "Btn_Add").PerformClick()
-                    OnItsPage(Of RadioButton)(f, "Rb_ResultCondition").Checked = True
-                    OnItsPage(Of Button)(f, "CmdFX")
+                    Investigate3Tests.Shown(Of Button)(f, "Btn_Add").PerformClick()
+                    Investigate3Tests.Shown(Of RadioButton)(f, "Rb_ResultCondition").Checked = True
+                    Investigate3Tests.Shown(Of Button)(f, "CmdFX")
                     Click(f, "CmdFX")
                 End Sub,
                 "FrmAnaliticalFilter",

@@ -69,7 +69,7 @@ Public Class Investigate3Tests
     End Sub
 
     ''' <summary>Brings the tab page holding the control to the front (a button on a hidden page does not click).</summary>
-    Private Shared Function Shown(Of T As Control)(f As Form, name As String) As T
+    Friend Shared Function Shown(Of T As Control)(f As Form, name As String) As T
         Dim c = AddIn.Ctl(Of T)(f, name)
         Dim p As Control = c.Parent
         While p IsNot Nothing

@@ -39,4 +39,13 @@ Partial Public Class Profile2Tests
         Assert.Empty(a.Messages)
         Assert.Equal({"IN-KA|IN|KA|100"}, DataRows(a.Excel.ActiveWorkbook.Worksheets("Sheet1_c")))
     End Sub
+
+    ''' <summary>Comma(,): the column is split on its commas (the lower-cased "comma" entry was not found by a
+    ''' case-sensitive search and the value was left whole).</summary>
+    <Fact>
+    Public Sub Mnu_SplitSheet_Delimiter_MultipleColumns_CommaSplitsOnCommas()
+        Dim a As New AddIn({"Code", "Amount"}, {"IN,KA", 100})
+        SplitMultiple(a, {"cb_Col1", "Code", "cbo_SplitValue1", "Comma(,)"})
+        Assert.Equal({"IN,KA|IN|KA|100"}, DataRows(a.Excel.ActiveWorkbook.Worksheets("Sheet1_c")))
+    End Sub
 End Class
