@@ -69,6 +69,7 @@ Partial Public Class Frm_Pattern
             Catch ex As Exception
             End Try
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -93,6 +94,10 @@ Partial Public Class Frm_Pattern
         ' holds a band count. For example, min 0, max 100 and increment 4 give 25. A fractional
         ' width is rounded when stored in the Long, so 0 to 100 in 3 bands gives 33.
         Record_count = Val(Val(txtResultMaxValue.Text) - Val(txtResultMinValue.Text)) / Val(txtResultIncrementValue.Text)
+        If Record_count = 0 AndAlso Val(txtResultMaxValue.Text) <> Val(txtResultMinValue.Text) Then
+            MessageBox.Show("The increment value is too large for the range.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Return
+        End If
 
         ' Both global lists are rebuilt from empty so each entry pairs with one grid row.
         gLowerBound.Clear()
@@ -127,12 +132,15 @@ Partial Public Class Frm_Pattern
                 myUpperBoundRowCounter = myRowIndex
                 i = i + 1
                 ' Once there are more rows than the requested band count, the previous row's upper
-                ' bound and its list entry are overwritten with the maximum.
+                ' bound and its list entry are overwritten with the maximum, the extra row is
+                ' removed and filling stops.
                 If i > (Val(txtResultIncrementValue.Text)) Then
                     dgIntervals.Rows(myUpperBoundRowCounter - 1).Cells(1).Value = myUpperBound
                     Dim lastElementIndex As Integer = gUpperBound.Count - 1
                     gUpperBound(lastElementIndex) = myUpperBound
-
+                    dgIntervals.Rows.RemoveAt(myRowIndex)
+                    myUpperBoundRowCounter = myRowIndex - 1
+                    Exit For
                 End If
 
 
@@ -201,43 +209,50 @@ Partial Public Class Frm_Pattern
                 ' Both queries share one connection. Each reader is closed before the next command
                 ' runs, because a connection allows only one open reader.
                 mycn.Open()
-                Dim mycmd As OleDbCommand
-                Dim myrd As OleDbDataReader
+                Try
+                    Dim mycmd As OleDbCommand
+                    Dim myrd As OleDbDataReader
 
 
-                mycmd = New OleDbCommand(qry, mycn)
-                mycmd.CommandType = CommandType.Text
-                myrd = mycmd.ExecuteReader
-                ' An aggregate returns one row. A NULL result becomes an empty string in the text
-                ' box.
-                While myrd.Read
+                    mycmd = New OleDbCommand(qry, mycn)
+                    mycmd.CommandType = CommandType.Text
+                    myrd = mycmd.ExecuteReader
+                    ' An aggregate returns one row. A NULL result becomes an empty string in the text
+                    ' box.
+                    While myrd.Read
 
 
-                    resultqry = myrd.Item(0).ToString
-                End While
-                myrd.Close()
+                        resultqry = myrd.Item(0).ToString
+                    End While
+                    myrd.Close()
 
 
-                txtResultMinValue.Text = resultqry
+                    txtResultMinValue.Text = resultqry
 
 
-                qry = "select max([" & ss.Replace("]", "]]") & "]) from [" & CStr(tabname).Replace("]", "]]") & "]"
+                    qry = "select max([" & ss.Replace("]", "]]") & "]) from [" & CStr(tabname).Replace("]", "]]") & "]"
 
 
-                mycmd = New OleDbCommand(qry, mycn)
-                mycmd.CommandType = CommandType.Text
-                myrd = mycmd.ExecuteReader
-                While myrd.Read
+                    mycmd = New OleDbCommand(qry, mycn)
+                    mycmd.CommandType = CommandType.Text
+                    myrd = mycmd.ExecuteReader
+                    While myrd.Read
 
-                    resultqry = myrd.Item(0).ToString
-                End While
-                myrd.Close()
-                mycn.Close()
+                        resultqry = myrd.Item(0).ToString
+                    End While
+                    myrd.Close()
+                    mycn.Close()
 
-                txtResultMaxValue.Text = resultqry
+                    txtResultMaxValue.Text = resultqry
+                Finally
+                    mycn.Close()
+                End Try
 
             End If
         Catch ex As Exception
+            txtResultMinValue.Text = ""
+            txtResultMaxValue.Text = ""
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub
@@ -281,7 +296,7 @@ Partial Public Class Frm_Pattern
 
     Private Sub txtResultIncrementValue_TextChanged(sender As Object, e As EventArgs) Handles txtResultIncrementValue.TextChanged
         ' Zero is refused because FillPrimary divides the range by this value.
-        If txtResultIncrementValue.Text = "0" Then
+        If txtResultIncrementValue.Text = "0" OrElse (IsNumeric(txtResultIncrementValue.Text) AndAlso Val(txtResultIncrementValue.Text) = 0) Then
             txtResultIncrementValue.Text = ""
         End If
 
