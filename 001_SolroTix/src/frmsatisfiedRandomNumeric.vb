@@ -241,36 +241,39 @@ Public Class frmsatisfiedRandomNumeric
             Cnn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
 
-        Cnn.Open()
+        Try
+            Cnn.Open()
 
-        sSelectionStatement = qryMin
-        CmdMin = New OleDbCommand(sSelectionStatement, Cnn) 'This initalizes the command object to which we pass the string and connection object we created
-        CmdMin.CommandType = CommandType.Text
-        RdrMin = CmdMin.ExecuteReader()
-        While RdrMin.Read()
-            ' The aggregate returns one row, so the loop keeps that single value. A DBNull result
-            ' from an empty table becomes an empty string.
-            resultqry = RdrMin(0).ToString 'Transfers the result to a global for use later
+            sSelectionStatement = qryMin
+            CmdMin = New OleDbCommand(sSelectionStatement, Cnn) 'This initalizes the command object to which we pass the string and connection object we created
+            CmdMin.CommandType = CommandType.Text
+            RdrMin = CmdMin.ExecuteReader()
+            While RdrMin.Read()
+                ' The aggregate returns one row, so the loop keeps that single value. A DBNull result
+                ' from an empty table becomes an empty string.
+                resultqry = RdrMin(0).ToString 'Transfers the result to a global for use later
 
-        End While
+            End While
 
-        RdrMin.Close()
-        txtResultMinValue.Text = resultqry
+            RdrMin.Close()
+            txtResultMinValue.Text = resultqry
 
-        ' resultqry, which held the minimum, is reused for the maximum; the minimum is already in
-        ' its text box.
-        Dim qryMax As String = "select max([" & firstFld & "]) from [" & tabname & "]"
-        sSelectionStatement = qryMax
-        Dim CmdMax As OleDb.OleDbCommand = New OleDb.OleDbCommand(sSelectionStatement, Cnn) 'This initalizes the command object to which we pass the string and connection object we created 
-        CmdMax.CommandType = CommandType.Text
-        Dim RdrMax As OleDb.OleDbDataReader = CmdMax.ExecuteReader()
-        While RdrMax.Read()
-            resultqry = RdrMax(0).ToString 'Transfers the result to a global for use later
+            ' resultqry, which held the minimum, is reused for the maximum; the minimum is already in
+            ' its text box.
+            Dim qryMax As String = "select max([" & firstFld & "]) from [" & tabname & "]"
+            sSelectionStatement = qryMax
+            Dim CmdMax As OleDb.OleDbCommand = New OleDb.OleDbCommand(sSelectionStatement, Cnn) 'This initalizes the command object to which we pass the string and connection object we created 
+            CmdMax.CommandType = CommandType.Text
+            Dim RdrMax As OleDb.OleDbDataReader = CmdMax.ExecuteReader()
+            While RdrMax.Read()
+                resultqry = RdrMax(0).ToString 'Transfers the result to a global for use later
 
-        End While
+            End While
 
-        RdrMax.Close()
-        Cnn.Close()
+            RdrMax.Close()
+        Finally
+            Cnn.Close()
+        End Try
 
         txtResultMaxValue.Text = resultqry
 
@@ -286,19 +289,19 @@ Public Class frmsatisfiedRandomNumeric
         Dim index1 As Integer
         Dim StartRow As Integer
         Dim stratacount As Integer
-        Dim minvalue As Integer
-        Dim maxvalue As Integer
+        Dim minvalue As Double
+        Dim maxvalue As Double
         Try
             index1 = 0
             dgIntervals.AllowUserToAddRows = True
             dgIntervals.Rows.Clear()
             ' CType throws on empty or non-numeric text, which lands in the Catch below; the Val
             ' calls that follow return 0 for such text instead of throwing.
-            minvalue = CType(txtResultMinValue.Text, Integer)
-            maxvalue = CType(txtResultMaxValue.Text, Integer)
+            minvalue = CType(txtResultMinValue.Text, Double)
+            maxvalue = CType(txtResultMaxValue.Text, Double)
 
-            Dim converted As Integer
-            Dim nextvalue1 As Integer
+            Dim converted As Double
+            Dim nextvalue1 As Double
             Dim nextvalue As Integer
 
             converted = Val(txtResultMinValue.Text)
@@ -313,10 +316,10 @@ Public Class frmsatisfiedRandomNumeric
                 index1 = dgIntervals.Rows.Add
                 StartRow = index1
                 stratacount = stratacount + 1
-                ' The check fires while adding the 100th band, so at most 99 bands are accepted.
+                ' The check fires while adding the 101st band, so at most 100 bands are accepted.
                 ' Example: min 0, max 1000, step 10 gives 101 bands and is rejected; step 11 gives
                 ' 91 and passes.
-                If stratacount >= 100 Then
+                If stratacount > 100 Then
                     dgIntervals.Rows.Clear()
                     MessageBox.Show("Stratification cannot be set for more than 100 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
@@ -356,15 +359,6 @@ Public Class frmsatisfiedRandomNumeric
 
         End Try
 
-        Try
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-
-        Catch ex As Exception
-
-        End Try
         EmptyGlobalVariables()
         STartProgressBar()
 
@@ -381,11 +375,13 @@ Public Class frmsatisfiedRandomNumeric
         ' A row count of zero is only possible while rows cannot be added, that is, in auto-fill
         ' mode before Fill has run.
         If dgIntervals.RowCount = 0 Then
+            EndProgressBar()
             MessageBox.Show("Please fill the Intervals", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
             Me.DialogResult = System.Windows.Forms.DialogResult.None
             Exit Sub
         ElseIf dgIntervals.RowCount = 1 And dgIntervals.Rows.Item(0).Cells(0).Value = Nothing Then
+            EndProgressBar()
             MessageBox.Show("Please fill the Intervals", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
             Me.DialogResult = System.Windows.Forms.DialogResult.None
@@ -405,6 +401,7 @@ Public Class frmsatisfiedRandomNumeric
                         If IsNumeric(.Rows(i).Cells(0).Value) = True Then
                             gLowerBound.Add(.Rows(i).Cells(0).Value)
                         Else
+                            EndProgressBar()
                             MessageBox.Show("Please enter numeric values for stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                             Me.DialogResult = System.Windows.Forms.DialogResult.None
@@ -414,6 +411,7 @@ Public Class frmsatisfiedRandomNumeric
                         If IsNumeric(.Rows(i).Cells(1).Value) = True Then
                             gUpperBound.Add(.Rows(i).Cells(1).Value)
                         Else
+                            EndProgressBar()
                             MessageBox.Show("Please enter numeric values for stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                             Me.DialogResult = System.Windows.Forms.DialogResult.None
@@ -474,6 +472,7 @@ Public Class frmsatisfiedRandomNumeric
                     ' Option Compare Text makes this comparison ignore case, so the stratify field
                     ' is refused as a group field whatever its case in the list.
                     If cboFieldToStratify.Text = lstGrpSelFlds.Items.Item(ixrx) Then
+                        EndProgressBar()
                         MessageBox.Show("Cannot Group by field " + cboFieldToStratify.Text + "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                         Me.DialogResult = System.Windows.Forms.DialogResult.None
@@ -482,6 +481,16 @@ Public Class frmsatisfiedRandomNumeric
 
                 End If
             Next
+
+            Try
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+
+            Catch ex As Exception
+
+            End Try
 
 
             ' An empty condition compares equal to Nothing in VB. Only the all-records option
