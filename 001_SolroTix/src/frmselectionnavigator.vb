@@ -74,10 +74,14 @@ Public Class FrmSelectionNavigator
 
         total_cols = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
 
-        ' total_cols is a count of used columns, not a column number. The offset total_cols - c
-        ' reaches column total_cols, which is the last used column only when the used range starts
-        ' in column A. With 6 used columns and c = 2, the offset is 4.
-        Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.Offset(0, total_cols - c)).Select()
+        Dim c_toSelect
+        ' total_cols is a count of used columns, not a column number, so the used range's first
+        ' column is added to reach the last used column. With 6 used columns starting in column A
+        ' and c = 2, the offset is 4. Right of the last used column the selection is kept.
+        c_toSelect = Globals.ThisAddIn.Application.ActiveSheet.usedrange.column + total_cols - 1 - c
+        If c_toSelect > 0 Then
+          Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.Offset(0, c_toSelect)).Select()
+        End If
 
       Catch ex As Exception
       End Try
@@ -129,11 +133,14 @@ Public Class FrmSelectionNavigator
         Dim total_rows
         total_rows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
         Dim r_toSelect
-        ' With 20 used rows and active row 5, r_toSelect is 15 and the selection reaches row 20.
-        ' As with columns, that is the last used row only when the used range starts in row 1.
-        r_toSelect = total_rows - r
+        ' With 20 used rows starting in row 1 and active row 5, r_toSelect is 15 and the selection
+        ' reaches row 20. The used range's first row is added, so the last used row is reached.
+        ' Below the last used row the selection is kept.
+        r_toSelect = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + total_rows - 1 - r
 
-        Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.Offset(r_toSelect, 0)).Select()
+        If r_toSelect > 0 Then
+          Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.Offset(r_toSelect, 0)).Select()
+        End If
       Catch ex As Exception
       End Try
       Call CellDetails()
@@ -150,15 +157,15 @@ Public Class FrmSelectionNavigator
 
       Ntotal_rows = Globals.ThisAddIn.Application.Selection.rows.count
       Ntotal_cols = Globals.ThisAddIn.Application.Selection.columns.count
-      r = Globals.ThisAddIn.Application.ActiveCell.Row 'Get Row
-      c = Globals.ThisAddIn.Application.ActiveCell.Column 'Get Column
+      r = Globals.ThisAddIn.Application.Selection.Row 'Get Row
+      c = Globals.ThisAddIn.Application.Selection.Column 'Get Column
       Nr = r
       Nc = c + 1 'Get c + 1
       Dim total_rows_sel
       Dim total_col_sel
 
-      ' The Reduce buttons rebuild the selection from the active cell, taken as the top-left
-      ' corner, plus the selection's size. ReduceLeft starts one column further right, so B2:D4 (r
+      ' The Reduce buttons rebuild the selection from its top-left corner plus the selection's
+      ' size. ReduceLeft starts one column further right, so B2:D4 (r
       ' = 2, c = 2, 3 by 3) becomes C2:D4.
       total_rows_sel = (Ntotal_rows + r) - 1
       total_col_sel = (Ntotal_cols + c) - 1
@@ -181,8 +188,8 @@ Public Class FrmSelectionNavigator
 
       Ntotal_rows = Globals.ThisAddIn.Application.Selection.rows.count
       Ntotal_cols = Globals.ThisAddIn.Application.Selection.columns.count
-      r = Globals.ThisAddIn.Application.ActiveCell.Row 'Get Row
-      c = Globals.ThisAddIn.Application.ActiveCell.Column 'Get Column
+      r = Globals.ThisAddIn.Application.Selection.Row 'Get Row
+      c = Globals.ThisAddIn.Application.Selection.Column 'Get Column
       Nr = r
       Nc = c
       Dim total_rows_sel
@@ -209,8 +216,8 @@ Public Class FrmSelectionNavigator
 
       Ntotal_rows = Globals.ThisAddIn.Application.Selection.rows.count
       Ntotal_cols = Globals.ThisAddIn.Application.Selection.columns.count
-      r = Globals.ThisAddIn.Application.ActiveCell.Row 'Get Row
-      c = Globals.ThisAddIn.Application.ActiveCell.Column 'Get Column
+      r = Globals.ThisAddIn.Application.Selection.Row 'Get Row
+      c = Globals.ThisAddIn.Application.Selection.Column 'Get Column
       ' Starting one row lower drops the top row: B2:D4 becomes B3:D4.
       Nr = r + 1 'get r + 1
       Nc = c
@@ -238,8 +245,8 @@ Public Class FrmSelectionNavigator
 
       Ntotal_rows = Globals.ThisAddIn.Application.Selection.rows.count
       Ntotal_cols = Globals.ThisAddIn.Application.Selection.columns.count
-      r = Globals.ThisAddIn.Application.ActiveCell.Row 'Get Row
-      c = Globals.ThisAddIn.Application.ActiveCell.Column 'Get Column
+      r = Globals.ThisAddIn.Application.Selection.Row 'Get Row
+      c = Globals.ThisAddIn.Application.Selection.Column 'Get Column
       Nr = r
       Nc = c
       Dim total_rows_sel
@@ -289,7 +296,7 @@ Public Class FrmSelectionNavigator
 
       r = Globals.ThisAddIn.Application.ActiveCell.Row
       c = Globals.ThisAddIn.Application.ActiveCell.Column
-      If Not (c = 0) Then
+      If Not (c = Globals.ThisAddIn.Application.ActiveSheet.Columns.Count) Then
         Globals.ThisAddIn.Application.Cells(r, c + 1).select
       End If
       Call CellDetails()
@@ -300,8 +307,7 @@ Public Class FrmSelectionNavigator
       Dim total_cols
 
       r = Globals.ThisAddIn.Application.ActiveCell.Row
-      total_cols = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
-      ' As in the Expand buttons, the count total_cols is used here as a column number.
+      total_cols = Globals.ThisAddIn.Application.ActiveSheet.usedrange.column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count - 1
       Globals.ThisAddIn.Application.Cells(r, total_cols).select
       Call CellDetails()
    End Sub
@@ -347,7 +353,7 @@ Public Class FrmSelectionNavigator
 
       r = Globals.ThisAddIn.Application.ActiveCell.Row
       c = Globals.ThisAddIn.Application.ActiveCell.Column
-      total_rows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+      total_rows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
       Globals.ThisAddIn.Application.Cells(total_rows, c).select
       Call CellDetails()
    End Sub
@@ -398,7 +404,7 @@ Public Class FrmSelectionNavigator
       r = Globals.ThisAddIn.Application.ActiveCell.Row
       total_cols = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
       c = Globals.ThisAddIn.Application.ActiveCell.Column
-      If Not (c = 0) Then
+      If Not (c = Globals.ThisAddIn.Application.ActiveSheet.Columns.Count) Then
         Sw = Convert.ToString(Globals.ThisAddIn.Application.Cells(r, c + 1).value)
         Globals.ThisAddIn.Application.Cells(r, c + 1).value = Convert.ToString(Globals.ThisAddIn.Application.ActiveCell.Value)
         Globals.ThisAddIn.Application.ActiveCell.Value = Sw
@@ -415,10 +421,9 @@ Public Class FrmSelectionNavigator
 
       r = Globals.ThisAddIn.Application.ActiveCell.Row
       c = Globals.ThisAddIn.Application.ActiveCell.Column
-      total_cols = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
+      total_cols = Globals.ThisAddIn.Application.ActiveSheet.usedrange.column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count - 1
       If Not (c = 0) Then
-        ' The target is this row's cell in column total_cols; the Expand buttons explain what that
-        ' count means.
+        ' The target is this row's cell in column total_cols, the last used column.
         Sw = Convert.ToString(Globals.ThisAddIn.Application.Cells(r, total_cols).value)
         Globals.ThisAddIn.Application.Cells(r, total_cols).value = Convert.ToString(Globals.ThisAddIn.Application.ActiveCell.Value)
         Globals.ThisAddIn.Application.ActiveCell.Value = Sw
@@ -481,7 +486,7 @@ Public Class FrmSelectionNavigator
 
     r = Globals.ThisAddIn.Application.ActiveCell.Row
     c = Globals.ThisAddIn.Application.ActiveCell.Column
-    total_rows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+    total_rows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
     Sw = Convert.ToString(Globals.ThisAddIn.Application.Cells(total_rows, c).value)
     Globals.ThisAddIn.Application.Cells(total_rows, c).value = Convert.ToString(Globals.ThisAddIn.Application.ActiveCell.Value)
     Globals.ThisAddIn.Application.ActiveCell.Value = Sw
@@ -527,6 +532,11 @@ Public Class FrmSelectionNavigator
    Private Sub Btn_Apply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Apply.Click
       ' A zero in any box is refused before the corners are computed. Or, unlike OrElse, evaluates
       ' all four conversions.
+      Dim n As Integer
+      If Not (Integer.TryParse(TextRow.Text, n) AndAlso Integer.TryParse(TextColumn.Text, n) AndAlso Integer.TryParse(TextRows.Text, n) AndAlso Integer.TryParse(TextColumns.Text, n)) Then
+        MessageBox.Show("Check the Range Values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Exit Sub
+      End If
       If CInt(TextRow.Text) = 0 Or CInt(TextColumn.Text) = 0 Or CInt(TextRows.Text) = 0 Or CInt(TextColumns.Text) = 0 Then
         MessageBox.Show("Check the Range Values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Exit Sub
