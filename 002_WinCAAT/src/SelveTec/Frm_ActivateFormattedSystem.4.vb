@@ -359,33 +359,38 @@ Partial Public Class Frm_ActivateFormattedSystem
 
                     ' The trailing "@" stops "eCAAT_BI.chm" and "eCAAT_TS.chm" from matching,
                     ' because "eCAAT.chm@" never occurs inside them.
-                    If LCase(Latest_Version.Item(i).contains("eCAAT.chm@")) Then
+                    If LCase(Latest_Version.Item(i).ToString).Contains("ecaat.chm@") Then
                         add_name_version = Latest_Version.Item(i).ToString.Split("@")
                         Exit For
                     End If
 
                 Next
 
-                ' If no row matched, add_name_version is Nothing and indexing it throws. The outer
-                ' Catch then also skips every module after this one.
-                Call Updating_of_Latest_Version_Number_In_registry("Java_e", "eChm", add_name_version(1))
+                ' If no row matched, add_name_version is Nothing and the version update is skipped.
+                ' The modules after this one are still processed.
+                If add_name_version IsNot Nothing Then
+                    Call Updating_of_Latest_Version_Number_In_registry("Java_e", "eChm", add_name_version(1))
+                End If
 
             End If
 
             If Java_T_Registry_Available = True Then
 
                 Call Downloading_Help_From_Server("TCAAT.chm")
+                add_name_version = Nothing
 
                 For i As Integer = 0 To Latest_Version.Count - 1
 
-                    If LCase(Latest_Version.Item(i).contains("TCAAT.chm")) Then
+                    If LCase(Latest_Version.Item(i).ToString).Contains("tcaat.chm") Then
                         add_name_version = Latest_Version.Item(i).ToString.Split("@")
                         Exit For
                     End If
 
                 Next
 
-                Call Updating_of_Latest_Version_Number_In_registry("Java_T", "TChm", add_name_version(1))
+                If add_name_version IsNot Nothing Then
+                    Call Updating_of_Latest_Version_Number_In_registry("Java_T", "TChm", add_name_version(1))
+                End If
 
             End If
 
@@ -396,17 +401,20 @@ Partial Public Class Frm_ActivateFormattedSystem
             If Java_IB_Registry_Available = True Then
 
                 Call Downloading_Help_From_Server("eCAAT_BI.chm")
+                add_name_version = Nothing
 
                 For i As Integer = 0 To Latest_Version.Count - 1
 
-                    If LCase(Latest_Version.Item(i).contains("eCAAT_BI.chm")) Then
+                    If LCase(Latest_Version.Item(i).ToString).Contains("ecaat_bi.chm") Then
                         add_name_version = Latest_Version.Item(i).ToString.Split("@")
                         Exit For
                     End If
 
                 Next
 
-                Call Updating_of_Latest_Version_Number_In_registry("Java_IB", "IBChm", add_name_version(1))
+                If add_name_version IsNot Nothing Then
+                    Call Updating_of_Latest_Version_Number_In_registry("Java_IB", "IBChm", add_name_version(1))
+                End If
 
             End If
 
@@ -414,17 +422,20 @@ Partial Public Class Frm_ActivateFormattedSystem
             If Java_ST_Registry_Available = True Then
 
                 Call Downloading_Help_From_Server("eCAAT_TS.chm")
+                add_name_version = Nothing
 
                 For i As Integer = 0 To Latest_Version.Count - 1
 
-                    If LCase(Latest_Version.Item(i).contains("eCAAT_TS.chm")) Then
+                    If LCase(Latest_Version.Item(i).ToString).Contains("ecaat_ts.chm") Then
                         add_name_version = Latest_Version.Item(i).ToString.Split("@")
                         Exit For
                     End If
 
                 Next
 
-                Call Updating_of_Latest_Version_Number_In_registry("Java_ST", "STChm", add_name_version(1))
+                If add_name_version IsNot Nothing Then
+                    Call Updating_of_Latest_Version_Number_In_registry("Java_ST", "STChm", add_name_version(1))
+                End If
 
             End If
 
@@ -467,6 +478,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         Try
             Dim writekey_Server_Version As Microsoft.Win32.RegistryKey
             writekey_Server_Version = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software", True)
+            writekey_Server_Version.Close()
             writekey_Server_Version = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & regkey_key_To_update & "", True)
 
             ' The version is encrypted with the same routine and password as the other stored
