@@ -305,38 +305,41 @@ Partial Public Class Frm_Activate_Demo_License
                     End If
                 Next
 
-                Updating_of_Latest_Version_Number_In_registry("Java_e", "eChm", Latest_Version(1))
+                If Latest_Version IsNot Nothing Then Updating_of_Latest_Version_Number_In_registry("Java_e", "eChm", Latest_Version(1))
             End If
 
             If Java_T_Registry_Available = True Then
                 Downloading_Help_From_Server("TCAAT.chm")
+                Latest_Version = Nothing
                 For Help_file_Available = 0 To Latest_build_version.Count - 1
                     If Latest_build_version(Help_file_Available).ToString.Contains("TCAAT.chm") = True Then
                         Latest_Version = Latest_build_version(Help_file_Available).ToString.Split("@")
                         Exit For
                     End If
                 Next
-                Updating_of_Latest_Version_Number_In_registry("Java_T", "TChm", Latest_Version(1))
+                If Latest_Version IsNot Nothing Then Updating_of_Latest_Version_Number_In_registry("Java_T", "TChm", Latest_Version(1))
             End If
             If Java_IB_Registry_Available = True Then
                 Downloading_Help_From_Server("eCAAT_BI.chm")
+                Latest_Version = Nothing
                 For Help_file_Available = 0 To Latest_build_version.Count - 1
                     If Latest_build_version(Help_file_Available).ToString.Contains("eCAAT_BI.chm") = True Then
                         Latest_Version = Latest_build_version(Help_file_Available).ToString.Split("@")
                         Exit For
                     End If
                 Next
-                Updating_of_Latest_Version_Number_In_registry("Java_IB", "IBChm", Latest_Version(1))
+                If Latest_Version IsNot Nothing Then Updating_of_Latest_Version_Number_In_registry("Java_IB", "IBChm", Latest_Version(1))
             End If
             If Java_ST_Registry_Available = True Then
                 Downloading_Help_From_Server("eCAAT_TS.chm")
+                Latest_Version = Nothing
                 For Help_file_Available = 0 To Latest_build_version.Count - 1
                     If Latest_build_version(Help_file_Available).ToString.Contains("eCAAT_TS.chm") = True Then
                         Latest_Version = Latest_build_version(Help_file_Available).ToString.Split("@")
                         Exit For
                     End If
                 Next
-                Updating_of_Latest_Version_Number_In_registry("Java_ST", "STChm", Latest_Version(1))
+                If Latest_Version IsNot Nothing Then Updating_of_Latest_Version_Number_In_registry("Java_ST", "STChm", Latest_Version(1))
             End If
         Catch ex As Exception
 
@@ -368,6 +371,7 @@ Partial Public Class Frm_Activate_Demo_License
     Private Sub Updating_of_Latest_Version_Number_In_registry(ByVal regkey_key_To_update As String, ByVal Key As String, ByVal version As String)
         Try
             Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software", True)
+            regkey.Close()
             regkey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & regkey_key_To_update, True)
             regkey.SetValue(Key, EncryptJustMeBoth(gWinPwd, version))
             regkey.Close()
