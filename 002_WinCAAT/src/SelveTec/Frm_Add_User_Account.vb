@@ -79,7 +79,7 @@ Public Class Frm_Add_User_Account
                 Dim processesSelvetec1 As Process() = Process.GetProcessesByName("EXCEL")
                 If processesSelvetec1.Length > 0 Then
                     For Each proc In processesSelvetec1
-                        proc.Kill()
+                        proc.CloseMainWindow()
                     Next
                 End If
             Catch ex As Exception
@@ -90,10 +90,10 @@ Public Class Frm_Add_User_Account
                 Try
                     If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Test_Data1.xlsx") Then
                         SavefromResources_BatFile((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\SelveTec.bat"), My.Resources.SelveTec)
-                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\SelveTec.bat", "-a")
+                        Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\SelveTec.bat", "-a")
                     Else
                         SavefromResources_BatFile((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\SelveTec.bat"), My.Resources.SelveTec)
-                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\SelveTec.bat", "")
+                        Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\SelveTec.bat", "")
                     End If
                 Catch ex As Exception
                 End Try
@@ -258,16 +258,17 @@ SerialNoKey_MST_GMS.Surrender_Status = 0 and SerialNoKey_MST_GMS.Archive_Status 
             Gstr_GUID = key.GetValue("GUID")
             Gstr_Passwordstatus = key.GetValue("WPPS")
             Gstr_passwordtype = key.GetValue("UType")
+            key.Close()
             'end of reading
             'Update value to the current user
             Dim Selveteckey As RegistryKey
-            Selveteckey = Registry.CurrentUser.OpenSubKey("Software", True)
-            Selveteckey = Selveteckey.CreateSubKey(SelvetecsubKey)
+            Selveteckey = Registry.CurrentUser.CreateSubKey("Software\" & SelvetecsubKey)
             Selveteckey.SetValue("UserSettings", "")
             Selveteckey.SetValue("operatingsystem", Gstr_operatingsystemSettings)
             Selveteckey.SetValue("GUID", Gstr_GUID)
             Selveteckey.SetValue("WPPS", Gstr_Passwordstatus)
             Selveteckey.SetValue("UType", Gstr_passwordtype)
+            Selveteckey.Close()
         Catch ex As Exception
 
         End Try
