@@ -468,7 +468,7 @@ Partial Public Class frmactivation
     End Sub
     Public Function SaveTextToFile(ByVal strData As String, ByVal FullPath As String, Optional ByVal ErrInfo As String = "") As Boolean
         Dim bAns As Boolean = False
-        Dim objReader As StreamWriter
+        Dim objReader As StreamWriter = Nothing
         Try
             objReader = New StreamWriter(FullPath)
             objReader.Write(strData)
@@ -476,6 +476,13 @@ Partial Public Class frmactivation
             bAns = True
         Catch Ex As Exception
             ErrInfo = Ex.Message
+        Finally
+            If objReader IsNot Nothing Then
+                Try
+                    objReader.Dispose()
+                Catch
+                End Try
+            End If
         End Try
 
         Return bAns
