@@ -16,6 +16,7 @@ Module Alternate_Server_Connections
                             cmd.ExecuteNonQuery()
                         End Using
                     Catch ex As Exception
+                        Throw
                     End Try
                 ElseIf Identity_Insert_status = True Then
 
@@ -29,16 +30,17 @@ Module Alternate_Server_Connections
 
                     End Try
 
+                    Dim queryError As Exception = Nothing
                     Try
                         Using cmd As New SqlCommand(Query, con)
                             cmd.ExecuteNonQuery()
                         End Using
                     Catch ex As Exception
-
+                        queryError = ex
                     End Try
 
-                    ' Every failure is swallowed, so OFF still runs even if ON or the query
-                    ' failed.
+                    ' A failure of ON or the query is held back so OFF still runs; a query
+                    ' failure is raised after OFF.
                     Try
                         Using cmd As New SqlCommand("SET Identity_Insert " + TableName + " OFF", con)
                             cmd.ExecuteNonQuery()
@@ -46,6 +48,10 @@ Module Alternate_Server_Connections
                     Catch ex As Exception
 
                     End Try
+
+                    If queryError IsNot Nothing Then
+                        Throw queryError
+                    End If
 
                 End If
 
