@@ -126,7 +126,7 @@ Partial Public Class Class_exe_Loading
                     Registry.CurrentUser.DeleteSubKey("Software\Microsoft\Office\Excel\Addins\eCAAT", True)
 
                     Try
-                        GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT")
+                        GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", Environment.UserDomainName & "\" & Environment.UserName)
                         DeleteDirectory(pfFolderPath & "\PRISAREX\eCAAT")
 
                     Catch ex As Exception
@@ -195,7 +195,7 @@ Partial Public Class Class_exe_Loading
     Public Shared Sub GiveFUllPermissionsToFolder(ByVal CurentPath As String, Optional ByVal DomainUser As String = "Everyone")
 
         Dim FOLDER_PATH As String = CurentPath
-        Dim USERNAME As String = "Everyone"
+        Dim USERNAME As String = DomainUser
         Dim dir As New DirectoryInfo(FOLDER_PATH)
 
 
@@ -240,6 +240,7 @@ Partial Public Class Class_exe_Loading
         Dim my_Reg_Version As String = Nothing
 
         If (key_regestry_path_eCAAT_2022 IsNot Nothing) Then
+            key_regestry_path_eCAAT_2022.Close()
 
             key_regestry_path_eCAAT_2021 = Registry.CurrentUser.OpenSubKey("Software\Microsoft\VSTA\Solutions", False)
 
@@ -248,17 +249,22 @@ Partial Public Class Class_exe_Loading
                 Dim installedEXE As String() = key_regestry_path_eCAAT_2021.GetSubKeyNames()
 
                 For Each keyName As String In installedEXE
-                    Dim key As RegistryKey = key_regestry_path_eCAAT_2021.OpenSubKey(keyName)
+                    Using key As RegistryKey = key_regestry_path_eCAAT_2021.OpenSubKey(keyName)
 
-                    Result_DIsplay_Version = TryCast(key.GetValue("ProductName"), String)
-                    If LCase(Result_DIsplay_Version) = LCase("eCAAT") Then
-                        Result_AppID_with_version = TryCast(key.GetValue("ApplicationID"), String)
-                        key_regestry_path_eCAAT_2021.Close()
-                        Exit For
-                    End If
+                        Result_DIsplay_Version = TryCast(key.GetValue("ProductName"), String)
+                        If LCase(Result_DIsplay_Version) = LCase("eCAAT") Then
+                            Result_AppID_with_version = TryCast(key.GetValue("ApplicationID"), String)
+                            Exit For
+                        End If
+                    End Using
 
 
                 Next
+                key_regestry_path_eCAAT_2021.Close()
+
+                If Result_AppID_with_version Is Nothing Then
+                    Return False
+                End If
             Else
                 Return False
             End If
@@ -672,6 +678,8 @@ Partial Public Class Class_exe_Loading
 
 
         Alternate_Server_Connections.Alternate_Connection_string = Nothing
+
+        Alternate_Server_Connections.Godaddy_Connection_Status = False
 
 
         '************ Checking For Godaddy connection String ********************
