@@ -19,11 +19,9 @@ Partial Public Class Class_exe_Loading
 
             If arg_1 = "Read_Registry_for_the_Day" Then
 
-                Dim Reg_Version As Integer = arg_2.Replace(".", "")
                 my_Reg_Display_Version = arg_2.ToString()
-                Dim myVersion_Version As Integer = myVersion.Replace(".", "")
 
-                If Reg_Version < myVersion_Version Then
+                If Compare_Version_Parts(arg_2, myVersion) < 0 Then
                     If MessageBox.Show("WinCAAT software has not installed correctly. Excel needs to close to complete installation." & vbCrLf & "Click YES to close Excel and open WinCAAT Troubleshooter" & vbCrLf & "or Click NO to update later", "WinCAAT", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                         Try
                             Dim excelProcesses As Process() = Process.GetProcessesByName("EXCEL")
@@ -61,6 +59,7 @@ Partial Public Class Class_exe_Loading
                     Dim keyf As Microsoft.Win32.RegistryKey
                     keyf = Registry.CurrentUser.OpenSubKey("Software\" & substf, True)
                     UPDS_Value = CStr(keyf.GetValue("UPDS", "0"))
+                    keyf.Close()
 
                     If UPDS_Value = "0" Then
                         ' No update ready
@@ -130,6 +129,7 @@ Partial Public Class Class_exe_Loading
                 Dim key As Microsoft.Win32.RegistryKey
                 key = Registry.CurrentUser.OpenSubKey("Software\" & subst, True)
                 WPPS_Value = CStr(key.GetValue("WPPS", "0"))
+                key.Close()
 
                 Try
                     Dim strFileName As String = pfFolderPath & "\PRISAREX\eCAAT\Regenerate.ini"
@@ -448,7 +448,8 @@ Partial Public Class Class_exe_Loading
                             Dim substf As String = "WinCAAT\Java"
                             Dim keyf As Microsoft.Win32.RegistryKey
                             keyf = Registry.CurrentUser.OpenSubKey("Software\" & substf, True)
-                            keyf.DeleteValue("UPDS")
+                            keyf.DeleteValue("UPDS", False)
+                            keyf.Close()
                         End If
                     Catch ex As Exception
                     End Try
@@ -488,7 +489,7 @@ Partial Public Class Class_exe_Loading
                                         Catch ex As Exception
                                         End Try
                                         SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                                        Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
                                     End If
 
                                 Else
@@ -584,14 +585,14 @@ Partial Public Class Class_exe_Loading
 
                 If arg_2 = "1" Then
                     Try
-                        Shell("cmd.exe /C C:\ProgramData\PRISAREX\eCAAT\WinCAAT_Enable_Disable_Software.bat -b", AppWinStyle.MinimizedFocus)
+                        Shell("cmd.exe /C """ & pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Enable_Disable_Software.bat"" -b", AppWinStyle.MinimizedFocus)
                     Catch ex As Exception
                     End Try
 
                 ElseIf arg_2 = "Nothing" Then
                     'Calling System command for Add-ins
                     SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                    Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                    Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
 
                 ElseIf arg_2 = "Remove_WinCAAT_From_Excel" Then
                     ''Here... This will remove the Addin from the Excel
@@ -622,7 +623,7 @@ Partial Public Class Class_exe_Loading
 
                                 SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", My.Resources.Dsbl_Rmv_WNS)
                                 If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat") Then
-                                    Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", "")
+                                    Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", "")
                                 End If
 
                             Else
@@ -631,11 +632,13 @@ Partial Public Class Class_exe_Loading
                         Else
                             SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", My.Resources.Dsbl_Rmv_WNS)
                             If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat") Then
-                                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", "")
+                                Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", "")
                             End If
                         End If
                         Call EndPrb()
                     Catch ex As Exception
+                        Call EndPrb()
+                        MessageBox.Show("WinCAAT could not be removed from Excel: " & ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
                 Else
                     System.Diagnostics.Process.Start("EXCEL.EXE", arg_2)
@@ -818,6 +821,17 @@ Partial Public Class Class_exe_Loading
 
         End Try
     End Sub
+
+    Private Shared Function Compare_Version_Parts(a As String, b As String) As Integer
+        Dim pa As String() = a.Split("."c)
+        Dim pb As String() = b.Split("."c)
+        For i As Integer = 0 To Math.Max(pa.Length, pb.Length) - 1
+            Dim va As Integer = If(i < pa.Length, CInt(pa(i)), 0)
+            Dim vb As Integer = If(i < pb.Length, CInt(pb(i)), 0)
+            If va <> vb Then Return va.CompareTo(vb)
+        Next
+        Return 0
+    End Function
 
 #End Region
 
