@@ -17,7 +17,9 @@ Public Class FrmUs
             PictureBox1.SizeMode = PictureBoxSizeMode.CenterImage
             ' The logo is optional: if the file is missing or unreadable the exception is
             ' swallowed and the picture box stays empty.
-            PictureBox1.Image = System.Drawing.Bitmap.FromFile(Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT\About_Images\DalleVex.png")
+            Using Logo_Image As System.Drawing.Image = System.Drawing.Bitmap.FromFile(Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT\About_Images\DalleVex.png")
+                PictureBox1.Image = New System.Drawing.Bitmap(Logo_Image)
+            End Using
         Catch ex As Exception
 
         End Try
@@ -300,6 +302,13 @@ Public Class FrmUs
 
     Private Sub FrmUs_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
+    End Sub
+
+    Private Sub FrmUs_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        If PictureBox1.Image IsNot Nothing Then
+            PictureBox1.Image.Dispose()
+            PictureBox1.Image = Nothing
+        End If
     End Sub
 End Class
 End Namespace
