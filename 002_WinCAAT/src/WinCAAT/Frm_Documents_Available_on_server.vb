@@ -258,10 +258,10 @@ Public Class Frm_Documents_Available_on_server
                 End If
             Next
 
-            ' Both sides are compared as text with the dots removed. If no setup row was found,
-            ' the server value stays Nothing, which VB compares as an empty string, so no row is
-            ' added. "27 MB" is a fixed label and is not measured.
-            If Using_version_of_wincAAT_on_Local_system < Using_version_of_wincAAT_on_Server Then
+            ' Both sides are compared as versions, component by component. If no setup row was
+            ' found, the server text is Nothing, the comparison throws into the catch, and no row
+            ' is added. "27 MB" is a fixed label and is not measured.
+            If New Version(myVersion) < New Version(Path.GetFileNameWithoutExtension(_Version_to_compare_with.Remove(0, 18))) Then
                 temp_Latest_updates_table.Rows.Add(Nothing, _Version_to_compare_with, "eCAAT Setup file (.exe)", myVersion, _Version_to_compare_with, "27 MB")
             End If
         Catch ex As Exception
@@ -774,7 +774,11 @@ Public Class Frm_Documents_Available_on_server
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         Try
-            If temp_Latest_updates_table.Rows.Count > 0 Then
+            If e.Error IsNot Nothing Then
+                If Navigating_from_Ribbon_Menu_Updates_Btn = True Then
+                    MessageBox.Show("Unable to check for updates. Please check the connection and try again.", "WinCAAT Update", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                End If
+            ElseIf temp_Latest_updates_table.Rows.Count > 0 Then
 
                 If MessageBox.Show("Lastest updates available. Would you like to download now?", "WinCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
 
