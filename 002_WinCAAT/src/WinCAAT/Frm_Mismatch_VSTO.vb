@@ -23,11 +23,11 @@ Public Class Frm_Mismatch_VSTO
             Dim batExitCode As String = Nothing
             If Environment.Is64BitOperatingSystem Then
                 Generate_Bat_Files("VSTO_64.bat")
-                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\VSTO_64.bat", "")
+                Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\VSTO_64.bat", "")
 
             Else
                 Generate_Bat_Files("VSTO_32.bat")
-                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\VSTO_32.bat", "")
+                Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\VSTO_32.bat", "")
 
             End If
 
@@ -63,7 +63,7 @@ ExitProcedure:
             Application.Exit()
             Me.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -104,7 +104,7 @@ ExitProcedure:
 
 
         Catch ex As Exception
-
+            Throw
         End Try
 
 
