@@ -67,12 +67,16 @@ Public Class Frm_Tally_Check
                 ' starts, so the message does not wait for it to finish.
                 Shell("""" & Txt_Selectedpath.Text & "\regodbc32.exe""")
                 MessageBox.Show("Bit architecture mismatch issue resolved,Open excel to perform T-CAAT functions", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Else
+                MessageBox.Show("32 bit File Not Found", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
 
         ElseIf My_Excel_Bit_architecture = 64 Then
             If System.IO.File.Exists(Txt_Selectedpath.Text & "\regodbc64.exe") = True Then
                 Shell("""" & Txt_Selectedpath.Text & "\regodbc64.exe""")
                 MessageBox.Show("Bit architecture mismatch issue resolved,Open excel to perform T-CAAT functions", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Else
+                MessageBox.Show("64 bit File Not Found", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Else
             ' Each tool has its own Try, so a failure launching the 32-bit tool still lets the
@@ -85,7 +89,7 @@ Public Class Frm_Tally_Check
                     MessageBox.Show("32 bit File Not Found", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             Try
                 If System.IO.File.Exists(Txt_Selectedpath.Text & "\regodbc64.exe") = True Then
@@ -95,7 +99,7 @@ Public Class Frm_Tally_Check
                     MessageBox.Show("64 bit File Not Found", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End If
 
@@ -109,7 +113,7 @@ Public Class Frm_Tally_Check
         Try
             If System.IO.File.Exists(Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT\T_CAAT_Troubleshooting_Guide.pdf") = True Then
                 Activation_Global_Variables.STartProgressBar()
-                Activation_Global_Variables.Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\T_CAAT_Troubleshooting_Guide.pdf", "")
+                Activation_Global_Variables.Wait_For_Process_to_Complete(Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT\T_CAAT_Troubleshooting_Guide.pdf", "")
                 Activation_Global_Variables.EndProgressBar()
             End If
         Catch ex As Exception
