@@ -171,9 +171,9 @@ Partial Public Class Frm_WinCAAT_EXE
                 eCAAT_Installed_in_user_account_or_Not = True
                 Update_Solutions_Box_Based_on_status("eCAAT_2_Excel", True)
 
-                key.Close()
-
             End If
+
+            key.Close()
 
             '//Checking for Load Behaviour
             Try
@@ -528,6 +528,8 @@ Partial Public Class Frm_WinCAAT_EXE
                         TabControl1.SelectedIndex = 0
                         All_Cases_Passed_Open_Normal_Window = True
 
+                        key.Close()
+
                     End If
 
                 End If
@@ -564,6 +566,9 @@ Partial Public Class Frm_WinCAAT_EXE
 
         EndPrb()
 
+        While Me.Controls.Count > 0
+            Me.Controls(0).Dispose()
+        End While
         Me.Controls.Clear()
         InitializeComponent()
 
