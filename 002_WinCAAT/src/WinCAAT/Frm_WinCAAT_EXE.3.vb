@@ -62,7 +62,7 @@ Partial Public Class Frm_WinCAAT_EXE
                     ' rebuilt to show the current state.
                     If License_exists_in_Registry = True And DotNet_Framework_status = True And Visual_Studio_tools_office = True And eCAAT_Installed_in_user_account_or_Not = True Then
                         Generate_Bat_Files("Opn_XL.bat")
-                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Opn_XL.bat", "")
+                        Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Opn_XL.bat", "")
                         EndPrb()
                         Me.Close()
                     Else
@@ -80,7 +80,8 @@ Partial Public Class Frm_WinCAAT_EXE
                     Enable_eCAAT_Module_with_Bat_Files()
                 End If
             Catch ex As Exception
-
+                EndPrb()
+                MessageBox.Show("The changes could not be applied." & vbNewLine & ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
 
@@ -172,6 +173,7 @@ Partial Public Class Frm_WinCAAT_EXE
                     ' activation; any other system stops here.
                     If serveros.Contains("Server") Or serveros.Contains("Virtual") Then
                     Else
+                        MessageBox.Show("Excel could not be closed." & vbNewLine & ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
                     End If
                 End Try
