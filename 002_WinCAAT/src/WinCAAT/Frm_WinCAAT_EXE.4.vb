@@ -23,7 +23,7 @@ Partial Public Class Frm_WinCAAT_EXE
 
                 If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Opn_XL.bat") = True Then
                     EndPrb()
-                    Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Opn_XL.bat", "")
+                    Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Opn_XL.bat", "")
                 End If
                 EndPrb()
                 Me.Close()
@@ -122,7 +122,7 @@ Partial Public Class Frm_WinCAAT_EXE
                             Next
                             Generate_Bat_Files("Dsbl_Rmv_WNS.bat")
                             If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat") = True Then
-                                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", "")
+                                Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", "")
                             End If
 
                         Else
@@ -131,13 +131,13 @@ Partial Public Class Frm_WinCAAT_EXE
                     Else
                         Generate_Bat_Files("Dsbl_Rmv_WNS.bat")
                         If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat") = True Then
-                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", "")
+                            Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", "")
                         End If
                     End If
                     EndPrb()
                     Me.Close()
                 Catch ex As Exception
-
+                    MessageBox.Show("The software could not be disabled: " & ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             Case Is = "Show_Enable_Disable_Form"
                 EndProgressBar()
@@ -152,18 +152,18 @@ Partial Public Class Frm_WinCAAT_EXE
                     ' rewritten from resources before running.
                     If Returned_Value_From_Custom_Tab = 2 Then
                         SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                        Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
                         GC.Collect()
                     ElseIf Returned_Value_From_Custom_Tab = 3 Then
                         SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", My.Resources.Dsbl_Rmv_WNS)
                         If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat") = True Then
-                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", "")
+                            Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", "")
                         End If
                     End If
                     EndPrb()
                     Me.Close()
                 Catch ex As Exception
-
+                    MessageBox.Show("The changes could not be applied: " & ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             Case Is = "RB_Uninstall_Win_Software"
                 ' The same bitness test is repeated before running, so the script that runs
@@ -185,11 +185,11 @@ Partial Public Class Frm_WinCAAT_EXE
                             Next
                             If Environment.Is64BitOperatingSystem = True Then
                                 If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat") = True Then
-                                    Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
+                                    Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
                                 End If
                             Else
                                 If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat") = True Then
-                                    Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
+                                    Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
                                 End If
                             End If
                             EndPrb()
@@ -202,18 +202,19 @@ Partial Public Class Frm_WinCAAT_EXE
                     Else
                         If Environment.Is64BitOperatingSystem = True Then
                             If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat") = True Then
-                                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
+                                Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
                             End If
                         Else
                             If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat") = True Then
-                                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
+                                Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
                             End If
                         End If
                         EndPrb()
                         Me.Close()
                     End If
                 Catch ex As Exception
-
+                    EndPrb()
+                    MessageBox.Show("The software could not be uninstalled: " & ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             Case Is = "Check_EXE_Load_Updates"
                 If My.Computer.Network.IsAvailable Then
@@ -346,11 +347,11 @@ Proceed_Suregnder_Uninstall_Process:
                                                     Next
                                                     If Environment.Is64BitOperatingSystem = True Then
                                                         If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat") = True Then
-                                                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
+                                                            Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
                                                         End If
                                                     Else
                                                         If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat") = True Then
-                                                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
+                                                            Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
                                                         End If
                                                     End If
                                                     EndPrb()
@@ -363,11 +364,11 @@ Proceed_Suregnder_Uninstall_Process:
                                             Else
                                                 If Environment.Is64BitOperatingSystem = True Then
                                                     If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat") = True Then
-                                                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
+                                                        Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
                                                     End If
                                                 Else
                                                     If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat") = True Then
-                                                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
+                                                        Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
                                                     End If
                                                 End If
                                                 EndPrb()
@@ -376,7 +377,8 @@ Proceed_Suregnder_Uninstall_Process:
 
 
                                         Catch ex As Exception
-
+                                            EndPrb()
+                                            MessageBox.Show("The software could not be uninstalled: " & ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                                         End Try
                                     End If
 
