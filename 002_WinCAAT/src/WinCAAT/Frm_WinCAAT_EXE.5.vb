@@ -35,11 +35,11 @@ Partial Public Class Frm_WinCAAT_EXE
                             Next
                             If Environment.Is64BitOperatingSystem = True Then
                                 If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat") Then
-                                    Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
+                                    Wait_For_Process_to_Complete(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
                                 End If
                             Else
                                 If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat") Then
-                                    Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
+                                    Wait_For_Process_to_Complete(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
                                 End If
                             End If
                             EndPrb()
@@ -50,17 +50,18 @@ Partial Public Class Frm_WinCAAT_EXE
                     Else
                         If Environment.Is64BitOperatingSystem = True Then
                             If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat") Then
-                                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
+                                Wait_For_Process_to_Complete(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
                             End If
                         Else
                             If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat") Then
-                                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
+                                Wait_For_Process_to_Complete(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
                             End If
                         End If
                         EndPrb()
                         Me.Close()
                     End If
                 Catch ex As Exception
+                    MessageBox.Show("The uninstall could not be completed: " + ex.Message, "WinCAAT Troubleshooter")
                 End Try
             End If
 
@@ -80,11 +81,11 @@ Partial Public Class Frm_WinCAAT_EXE
                         Next
                         If Environment.Is64BitOperatingSystem = True Then
                             If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat") Then
-                                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
+                                Wait_For_Process_to_Complete(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
                             End If
                         Else
                             If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat") Then
-                                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
+                                Wait_For_Process_to_Complete(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
                             End If
                         End If
                         EndPrb()
@@ -95,17 +96,18 @@ Partial Public Class Frm_WinCAAT_EXE
                 Else
                     If Environment.Is64BitOperatingSystem = True Then
                         If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat") Then
-                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
+                            Wait_For_Process_to_Complete(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_64.bat", "")
                         End If
                     Else
                         If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat") Then
-                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
+                            Wait_For_Process_to_Complete(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\UnI_WNS_32.bat", "")
                         End If
                     End If
                     EndPrb()
                     Me.Close()
                 End If
             Catch ex As Exception
+                MessageBox.Show("The uninstall could not be completed: " + ex.Message, "WinCAAT Troubleshooter")
             End Try
         End If
 
@@ -115,10 +117,10 @@ Partial Public Class Frm_WinCAAT_EXE
         Bat_File_name = "Ena_eS.bat"
         Generate_Bat_Files(Bat_File_name)
         If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\Ena_eS.bat") Then
-            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Ena_eS.bat", "")
+            Wait_For_Process_to_Complete(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\Ena_eS.bat", "")
             If DotNet_Framework_status And Visual_Studio_tools_office And eCAAT_Installed_in_user_account_or_Not And License_exists_in_Registry Then
                 Generate_Bat_Files("Opn_XL.bat")
-                Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Opn_XL.bat", "")
+                Wait_For_Process_to_Complete(pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\Opn_XL.bat", "")
                 EndProgressBar()
                 Application.Exit()
             Else
@@ -172,6 +174,7 @@ Partial Public Class Frm_WinCAAT_EXE
                         End If
                         updatekey.Close()
                     End If
+                    EndPrb()
                     Exit Sub
 
                 End If
@@ -223,9 +226,9 @@ Partial Public Class Frm_WinCAAT_EXE
             With Open_Excel.StartInfo
                 .UseShellExecute = True
                 .Verb = "runas"
+                .FileName = "Excel.exe"
             End With
-            Diagnostics.Process.Start("Excel.exe")
-            Open_Excel.WaitForExit()
+            Open_Excel.Start()
         Catch ex As Exception
         End Try
 
