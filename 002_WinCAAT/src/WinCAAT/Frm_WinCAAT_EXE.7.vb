@@ -546,6 +546,8 @@ Partial Public Class Frm_WinCAAT_EXE
             myProcess.WaitForExit()
         Catch ex As Exception
 
+        Finally
+            myProcess.Dispose()
         End Try
     End Sub
 
