@@ -23,12 +23,12 @@ Partial Public Class frmactivation
     End Function
 
     ''' <summary>
-    ''' Grants Everyone full control of the folder at CurentPath. The rule is inherited by every
+    ''' Grants DomainUser full control of the folder at CurentPath. The rule is inherited by every
     ''' subfolder and file below it.
     ''' </summary>
     Public Shared Sub GiveFUllPermissionsToFolder(ByVal CurentPath As String, Optional ByVal DomainUser As String = "Everyone")
         Dim FolderPath As String = CurentPath
-        Dim Account As String = "Everyone"
+        Dim Account As String = DomainUser
 
         Dim myDirectoryInfo As DirectoryInfo = New DirectoryInfo(FolderPath)
         Dim myDirectorySecurity As System.Security.AccessControl.DirectorySecurity
@@ -47,8 +47,8 @@ Partial Public Class frmactivation
             System.Security.AccessControl.PropagationFlags.None,
             System.Security.AccessControl.AccessControlType.Allow)
 
-        ' SetAccessRule then replaces any existing Allow rules for Everyone with this one, so
-        ' Everyone ends with a single full-control entry.
+        ' SetAccessRule then replaces any existing Allow rules for the account with this one, so
+        ' the account ends with a single full-control entry.
         myDirectorySecurity.AddAccessRule(myFileSystemAccessRule)
         myDirectorySecurity.SetAccessRule(myFileSystemAccessRule)
         ' Nothing changes on disk before this call. It throws if the caller may not change the
