@@ -97,7 +97,7 @@ Partial Public Class frmactivation
 
             For Each proc In myProcs
 
-                proc.Kill()
+                proc.CloseMainWindow()
 
             Next proc
 
@@ -129,11 +129,11 @@ Partial Public Class frmactivation
 
                     SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", My.Resources.Dsbl_Rmv_WNS)
                     If (File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat")) Then
-                        Wait_For_Process_to_Complete(("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat"), "")
+                        Wait_For_Process_to_Complete((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat"), "")
                     End If
 
                 Catch ex As Exception
-
+                    MessageBox.Show("The software could not be disabled: " & ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
             Else
@@ -141,15 +141,15 @@ Partial Public Class frmactivation
 
                     If (File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Test_Data1.xlsx")) Then
                         SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                        Wait_For_Process_to_Complete(("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat"), "-a")
+                        Wait_For_Process_to_Complete((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat"), "-a")
                     Else
                         SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                        Wait_For_Process_to_Complete(("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat"), "")
+                        Wait_For_Process_to_Complete((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat"), "")
                     End If
 
 
                 Catch ex As Exception
-
+                    MessageBox.Show("The software could not be added to Excel: " & ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
             End If
@@ -179,11 +179,11 @@ Partial Public Class frmactivation
 
                     SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", My.Resources.Dsbl_Rmv_WNS)
                     If (File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat")) Then
-                        Wait_For_Process_to_Complete(("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat"), "")
+                        Wait_For_Process_to_Complete((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat"), "")
                     End If
 
                 Catch ex As Exception
-
+                    MessageBox.Show("The software could not be disabled: " & ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
 
@@ -256,14 +256,14 @@ Partial Public Class frmactivation
 
                 Dim chek As Integer
                 For chek = 0 To arraylist_CHM.Count - 1
-                    If LCase(arraylist_CHM(chek).contains("eCAAT.chm@")) Then
+                    If LCase(arraylist_CHM(chek).ToString).Contains("ecaat.chm@") Then
                         tempsplits = arraylist_CHM(chek).ToString.Split("@")
                         Exit For
                     End If
 
                 Next
 
-                Updating_of_Latest_Version_Number_In_registry(("Java_e"), ("eChm"), tempsplits(1))
+                If tempsplits IsNot Nothing Then Updating_of_Latest_Version_Number_In_registry(("Java_e"), ("eChm"), tempsplits(1))
 
 
                 Download_Help_Count = Download_Help_Count + 1
@@ -311,7 +311,7 @@ Partial Public Class frmactivation
             End If
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
@@ -321,9 +321,11 @@ Partial Public Class frmactivation
             Dim rkCU As RegistryKey
             If UserType = "0" Then
                 rkCU = Registry.CurrentUser.OpenSubKey("Software", True)
+                rkCU.Close()
                 rkCU = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & regkey_key_To_update, True)
             ElseIf UserType = "1" Then
                 rkCU = Registry.LocalMachine.OpenSubKey("Software", True)
+                rkCU.Close()
                 rkCU = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & regkey_key_To_update, True)
             End If
             rkCU.SetValue((Key), (Encrypt(gWinPwd, version)))
