@@ -98,200 +98,211 @@ Partial Public Class Frm_TransposeSpecial
                 temp_GFunName = "TrendLine"
                 AddTo_TemplateLog(1)
             Else
-                Dim Jnt4 As New FrmNavigate
-                Dim FNavInst4 As FrmNavigate = Jnt4
-                If Svr_sCAAT_Active = True Then
-                    If Server_Connection.FrmResultsEarlyBinding() = True Then
-                        If cDs.Tables(0).Rows.Count = 0 Then
-                            EndPrb()
-                            MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit Sub
-                        End If
-                    Else
-                        MessageBox.Show(WINCER_Err_Msg, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        EndPrb()
-                        Exit Sub
-                    End If
-                ElseIf Svr_sCAAT_Active = False Then
-                    If GlobalVariable1.FrmResultsEarlyBinding() = True Then
-                        If cDs.Tables(0).Rows.Count = 0 Then
-                            EndPrb()
-                            MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit Sub
-                        End If
-                    Else
-                        MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        EndPrb()
-                        Exit Sub
-                    End If
-                End If
-
-                Dim dt_TillDate As New DataTable
-                dt_TillDate = cDs.Tables(0).Copy
-
-                cDs = New DataSet
-
-                Dim cnt_Filed As String = Nothing
-                Try
-                    Dim strArr() As String
-                    strArr = gReGroupBy.Split(",")
-                    cnt_Filed = "cnt_" & strArr(0).Replace("[", "").Replace("]", "")
-                Catch ex As Exception
-
-                End Try
-
-                processThread.Show("Extracting data...Please wait.")
-
-                Dim trendlinecnd As Integer
-                Try
-                    trendlinecnd = CType(txt_TrendCondtion.Text, Integer)
-                Catch ex As Exception
-
-                End Try
-
-
-                Dim dt_LoadAll As New DataTable
-                Try
-                    If Chk_Count_Occurrence.Checked = True Then
-                        dt_LoadAll = dt_TillDate.Select("[" & cnt_Filed & "]  > " & trendlinecnd & "").CopyToDataTable
-                    Else
-                        dt_LoadAll = dt_TillDate
-                    End If
-
-
-                Catch ex As Exception
-                    MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Globals.ThisAddIn.Application.ScreenUpdating = True
-                    Globals.ThisAddIn.Application.DisplayAlerts = True
-                    Exit Sub
-                End Try
-
-                cDs.Tables.Add(dt_LoadAll)
-
-                AddToAuditLog(cDs.Tables(0).Rows.Count)
-
-                Jnt4.DataGridView1.DoubleBuffered(True)
-                Jnt4.DataGridView1.DataSource = cDs.Tables(0)
-
-                Dim dtgr As DataSet = Extract_Result_from_CDs(Jnt4.DataGridView1)
-
-                cDs = New DataSet
-                cDs = dtgr.Copy
-                Jnt4.DataGridView1.DataSource = Nothing
-
-                FNavInst4.ExportToExcel()
-
-                Try
-
-                    Dim SheetName As Object ' READ ACTIVE SHEET NAME
-                    SheetName = Globals.ThisAddIn.Application.ActiveSheet.Name
-                    Dim rcount As Integer
-                    rcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
-                    Dim fold_Name As String = cb_BaseColumn.SelectedItem.ToString
-
-                    Dim cnt_Col As Integer = 0
-
-                    For itr As Integer = 0 To gCFDate.Count - 1
-
-                        Dim dTxt_Date As String = Nothing
-
-                        dTxt_Date = gCFDate(itr).ToString
-
-                        For i As Integer = 0 To gCFOrderFields.Count - 1
-
-                            If gCFOrderFields(i).ToString = dTxt_Date Then
-                                cnt_Col = i + 1
+                Using Jnt4 As New FrmNavigate
+                    Dim FNavInst4 As FrmNavigate = Jnt4
+                    If Svr_sCAAT_Active = True Then
+                        If Server_Connection.FrmResultsEarlyBinding() = True Then
+                            If cDs.Tables(0).Rows.Count = 0 Then
+                                EndPrb()
+                                MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Exit Sub
                             End If
+                        Else
+                            MessageBox.Show(WINCER_Err_Msg, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            EndPrb()
+                            Exit Sub
+                        End If
+                    ElseIf Svr_sCAAT_Active = False Then
+                        If GlobalVariable1.FrmResultsEarlyBinding() = True Then
+                            If cDs.Tables(0).Rows.Count = 0 Then
+                                EndPrb()
+                                MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Exit Sub
+                            End If
+                        Else
+                            MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            EndPrb()
+                            Exit Sub
+                        End If
+                    End If
 
-                        Next
+                    Dim dt_TillDate As New DataTable
+                    dt_TillDate = cDs.Tables(0).Copy
 
-                        Globals.ThisAddIn.Application.Cells.Find(dTxt_Date, Globals.ThisAddIn.Application.ActiveCell, Excel.XlFindLookIn.xlFormulas, Excel.XlLookAt.xlPart, Excel.XlSearchOrder.xlByRows, Excel.XlSearchDirection.xlNext, False, System.Reflection.Missing.Value, False).Select()
-                        Dim acAddress As String = Nothing
-                        acAddress = Globals.ThisAddIn.Application.Selection.Address
-                        acAddress = REMOVEALPHA(acAddress)
-                        Try
+                    cDs = New DataSet
 
-                            Globals.ThisAddIn.Application.ActiveSheet.Columns(acAddress & ":" & acAddress & "").Select
-                            Try
-                                Globals.ThisAddIn.Application.Selection.Replace(What:=".", Replacement:="/", LookAt:=Excel.XlLookAt.xlPart, _
-                    SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, _
-                    ReplaceFormat:=False)
-                            Catch ex As Exception
+                    Dim cnt_Filed As String = Nothing
+                    Try
+                        Dim strArr() As String
+                        strArr = gReGroupBy.Split(",")
+                        cnt_Filed = "cnt_" & strArr(0).Replace("[", "").Replace("]", "")
+                    Catch ex As Exception
 
-                            End Try
+                    End Try
 
-                            Globals.ThisAddIn.Application.Cells(1, 1).select()
-                            Globals.ThisAddIn.Application.Columns(acAddress & ":" & acAddress & "", System.Reflection.Missing.Value).EntireColumn.Select
-                            Globals.ThisAddIn.Application.Selection.NumberFormat = "m/d/yyyy"
-                        Catch ex As Exception
+                    processThread.Show("Extracting data...Please wait.")
 
-                        End Try
-
-                        For i As Integer = 2 To rcount
-                            Try
-
-                                If (Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Value.ToString Is Nothing) Or (Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Value.ToString Is DBNull.Value) Then
-
-                                Else
-                                    Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).FormulaR1C1 = "=DATEVALUE(""" & Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Value & """)"
-                                    Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Select()
-                                    Globals.ThisAddIn.Application.Selection.Copy()
-                                    Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Select()
-                                    Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteValues, Operation:=Excel.XlPasteSpecialOperation.xlPasteSpecialOperationNone, SkipBlanks:=False, Transpose:=False)
-                                    Globals.ThisAddIn.Application.CutCopyMode = False
+                    Dim trendlinecnd As Integer
+                    Try
+                        trendlinecnd = CType(txt_TrendCondtion.Text, Integer)
+                    Catch ex As Exception
+                        If Chk_Count_Occurrence.Checked = True Then
+                            EndPrb()
+                            MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Exit Sub
+                        End If
+                    End Try
 
 
-                                End If
-                            Catch ex As Exception
-                                Try
-                                    Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).value = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Value
-                                Catch ex2 As Exception
+                    Dim dt_LoadAll As New DataTable
+                    Try
+                        If Chk_Count_Occurrence.Checked = True Then
+                            dt_LoadAll = dt_TillDate.Select("[" & cnt_Filed & "]  > " & trendlinecnd & "").CopyToDataTable
+                        Else
+                            dt_LoadAll = dt_TillDate
+                        End If
 
-                                End Try
-                            End Try
-                        Next
-                        Try
-                            Globals.ThisAddIn.Application.Columns(acAddress & ":" & acAddress & "", System.Reflection.Missing.Value).entirecolumn.select()
-                            Globals.ThisAddIn.Application.Selection.NumberFormat = "m/d/yyyy"
-                        Catch ex As Exception
 
-                        End Try
-
-                    Next
-
-                Catch ex As Exception
-
-                End Try
-
-                EndPrb()
-
-                Try
-                    If TL_ExtractValue = "Empty" Then
-                        MessageBox.Show("No records available to generate trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Catch ex As Exception
+                        EndPrb()
+                        MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
-
                         Exit Sub
-                    End If
-                Catch ex As Exception
+                    End Try
 
-                End Try
-                processThread.Show("Adding trendline...Please wait.")
-                Try
-                    If Rb_DisplayForm.Checked Then
-                        addTrendlineNewlogic(cDs.Tables(0))
-                    Else
-                        AddTrendLine()
-                    End If
-                Catch ex As Exception
+                    cDs.Tables.Add(dt_LoadAll)
 
-                End Try
+                    AddToAuditLog(cDs.Tables(0).Rows.Count)
 
-                AdditionalOptions()
-                Date_Formatting()
-                EndPrb()
+                    Jnt4.DataGridView1.DoubleBuffered(True)
+                    Jnt4.DataGridView1.DataSource = cDs.Tables(0)
 
-                FNavInst4 = Nothing
+                    Dim dtgr As DataSet = Extract_Result_from_CDs(Jnt4.DataGridView1)
+
+                    cDs = New DataSet
+                    cDs = dtgr.Copy
+                    Jnt4.DataGridView1.DataSource = Nothing
+
+                    FNavInst4.ExportToExcel()
+
+                    Try
+
+                        Dim SheetName As Object ' READ ACTIVE SHEET NAME
+                        SheetName = Globals.ThisAddIn.Application.ActiveSheet.Name
+                        Dim rcount As Integer
+                        rcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                        Dim fold_Name As String = cb_BaseColumn.SelectedItem.ToString
+
+                        Dim cnt_Col As Integer = 0
+
+                        For itr As Integer = 0 To gCFDate.Count - 1
+
+                            Dim dTxt_Date As String = Nothing
+
+                            dTxt_Date = gCFDate(itr).ToString
+
+                            For i As Integer = 0 To gCFOrderFields.Count - 1
+
+                                If gCFOrderFields(i).ToString = dTxt_Date Then
+                                    cnt_Col = i + 1
+                                End If
+
+                            Next
+
+                            Dim fCell As Excel.Range = Globals.ThisAddIn.Application.Cells.Find(dTxt_Date, Globals.ThisAddIn.Application.ActiveCell, Excel.XlFindLookIn.xlFormulas, Excel.XlLookAt.xlPart, Excel.XlSearchOrder.xlByRows, Excel.XlSearchDirection.xlNext, False, System.Reflection.Missing.Value, False)
+                            If fCell Is Nothing Then Continue For
+                            fCell.Select()
+                            Dim acAddress As String = Nothing
+                            acAddress = Globals.ThisAddIn.Application.Selection.Address
+                            acAddress = REMOVEALPHA(acAddress)
+                            Try
+
+                                Globals.ThisAddIn.Application.ActiveSheet.Columns(acAddress & ":" & acAddress & "").Select
+                                Try
+                                    Globals.ThisAddIn.Application.Selection.Replace(What:=".", Replacement:="/", LookAt:=Excel.XlLookAt.xlPart, _
+                        SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, _
+                        ReplaceFormat:=False)
+                                Catch ex As Exception
+
+                                End Try
+
+                                Globals.ThisAddIn.Application.Cells(1, 1).select()
+                                Globals.ThisAddIn.Application.Columns(acAddress & ":" & acAddress & "", System.Reflection.Missing.Value).EntireColumn.Select
+                                Globals.ThisAddIn.Application.Selection.NumberFormat = "m/d/yyyy"
+                            Catch ex As Exception
+
+                            End Try
+
+                            For i As Integer = 2 To rcount
+                                Try
+
+                                    If (Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Value.ToString Is Nothing) Or (Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Value.ToString Is DBNull.Value) Then
+
+                                    Else
+                                        Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).FormulaR1C1 = "=DATEVALUE(""" & Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Value & """)"
+                                        Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Select()
+                                        Globals.ThisAddIn.Application.Selection.Copy()
+                                        Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Select()
+                                        Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteValues, Operation:=Excel.XlPasteSpecialOperation.xlPasteSpecialOperationNone, SkipBlanks:=False, Transpose:=False)
+                                        Globals.ThisAddIn.Application.CutCopyMode = False
+
+
+                                    End If
+                                Catch ex As Exception
+                                    Try
+                                        Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).value = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cnt_Col).Value
+                                    Catch ex2 As Exception
+
+                                    End Try
+                                End Try
+                            Next
+                            Try
+                                Globals.ThisAddIn.Application.Columns(acAddress & ":" & acAddress & "", System.Reflection.Missing.Value).entirecolumn.select()
+                                Globals.ThisAddIn.Application.Selection.NumberFormat = "m/d/yyyy"
+                            Catch ex As Exception
+
+                            End Try
+
+                        Next
+
+                    Catch ex As Exception
+
+                    End Try
+
+                    EndPrb()
+
+                    Try
+                        If TL_ExtractValue = "Empty" Then
+                            MessageBox.Show("No records available to generate trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+
+                            Exit Sub
+                        End If
+                    Catch ex As Exception
+
+                    End Try
+                    processThread.Show("Adding trendline...Please wait.")
+                    Try
+                        If Rb_DisplayForm.Checked Then
+                            addTrendlineNewlogic(cDs.Tables(0))
+                        Else
+                            AddTrendLine()
+                        End If
+                    Catch ex As Exception
+                        EndPrb()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    End Try
+
+                    AdditionalOptions()
+                    Date_Formatting()
+                    EndPrb()
+
+                    FNavInst4 = Nothing
+                End Using
 
             End If
 
