@@ -54,7 +54,7 @@ Public Class FrmAging_TwoFld
             Exit Sub
         End If
         For lower As Long = 0 To maxVal Step stepVal
-            If dgIntervals.Rows.Count >= 99 Then
+            If dgIntervals.Rows.Count > 100 Then
                 dgIntervals.Rows.Clear()
                 MessageBox.Show("Stratification cannot be set for more than 100 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub

@@ -229,14 +229,6 @@ Public Class FrmStratifiedRandomCharacter
         Catch ex As Exception
         End Try
 
-        Try
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
         ' Globals are emptied before any gRe value below is set, so an assignment moved above this
         ' line would be lost.
         EmptyGlobalVariables()
@@ -246,6 +238,7 @@ Public Class FrmStratifiedRandomCharacter
 
         Try
             If cboCharStratFieldToStrat.Text = Nothing Then
+                EndProgressBar()
                 MessageBox.Show("No Character Field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 ' Unlike the checks below, this branch also closes the dialog.
@@ -255,6 +248,7 @@ Public Class FrmStratifiedRandomCharacter
             End If
 
             If dgIntervals.RowCount = 0 Then
+                EndProgressBar()
                 MessageBox.Show("Please fill the Intervals", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Me.DialogResult() = Windows.Forms.DialogResult.None
@@ -264,6 +258,7 @@ Public Class FrmStratifiedRandomCharacter
             ' In free mode the grid's blank new-entry row counts as a row, so a single row with an
             ' empty first cell means nothing was typed.
             If dgIntervals.RowCount = 1 And dgIntervals.Rows(0).Cells(0).Value = Nothing Then
+                EndProgressBar()
                 MessageBox.Show("Please fill the Intervals", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Me.DialogResult() = Windows.Forms.DialogResult.None
@@ -320,6 +315,7 @@ Public Class FrmStratifiedRandomCharacter
                 If lstGrpSelFlds.GetItemChecked(i) Then
                     ' Option Compare Text makes this match ignore case.
                     If cboCharStratFieldToStrat.Text = lstGrpSelFlds.Items(i) Then
+                        EndProgressBar()
                         MessageBox.Show("Cannot Group by field " & cboCharStratFieldToStrat.Text & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                         Me.DialogResult() = Windows.Forms.DialogResult.None
@@ -327,6 +323,15 @@ Public Class FrmStratifiedRandomCharacter
                     End If
                 End If
             Next
+
+            Try
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+
+            End Try
 
             '**********************Conditions**************************
 

@@ -195,20 +195,6 @@ Public Class FrmStratifiedRandomDate
 
         Catch ex As Exception
         End Try
-        Try
-
-            ' When a saved template is being updated, its selected row is deleted before the new
-            ' settings are recorded.
-            If SavedTemplate_UpdateStatus = "True" Then
-
-                SavedTemplate_ModifiedStatus = "True"
-
-                GlobalVariable1.Delete_SavedTemplate_SelectedRow()
-
-            End If
-        Catch ex As Exception
-
-        End Try
 
 
         GlobalVariable1.EmptyGlobalVariables()
@@ -227,6 +213,7 @@ Public Class FrmStratifiedRandomDate
                 iRowCount = dgIntervals.Rows.Count - 1
                 For iCnt = 0 To iRowCount - 1
                     If dgIntervals.Rows(iCnt).Cells(2).Value = dgIntervals.Rows(iCnt).Cells(3).Value Then
+                        EndProgressBar()
                         MessageBox.Show("Please check the Intervals", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                         Me.DialogResult = Windows.Forms.DialogResult.None
@@ -238,11 +225,13 @@ Public Class FrmStratifiedRandomDate
             gLowerBound.Clear()
             gUpperBound.Clear()
             If dgIntervals.RowCount = 0 Then
+                EndProgressBar()
                 MessageBox.Show("Please fill the Intervals", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Exit Sub
             ElseIf dgIntervals.RowCount = 1 And dgIntervals.Rows(0).Cells(0).Value = Nothing Then
+                EndProgressBar()
                 MessageBox.Show("Please fill the Intervals", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Me.DialogResult = Windows.Forms.DialogResult.None
@@ -318,6 +307,7 @@ Public Class FrmStratifiedRandomDate
                     ' Option Compare Text makes this match case-insensitive, so a differently
                     ' cased name is still rejected.
                     If cboDateStratFieldToStrat.Text = lstGrpSelFlds.Items(iCnt) Then
+                        EndProgressBar()
                         MessageBox.Show("Cannot Group By Field " & gReFirstFld & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                         Me.DialogResult = Windows.Forms.DialogResult.None
@@ -325,6 +315,20 @@ Public Class FrmStratifiedRandomDate
                     End If
                 End If
             Next
+            Try
+
+                ' When a saved template is being updated, its selected row is deleted before the new
+                ' settings are recorded, once the checks above have passed.
+                If SavedTemplate_UpdateStatus = "True" Then
+
+                    SavedTemplate_ModifiedStatus = "True"
+
+                    GlobalVariable1.Delete_SavedTemplate_SelectedRow()
+
+                End If
+            Catch ex As Exception
+
+            End Try
             GlobalVariable1.AddGroupByFieldsPost(lstGrpSelFlds)
             GFName = "SRSDate"
             ALgReFirstFld = gReFirstFld

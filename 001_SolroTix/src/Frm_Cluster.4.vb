@@ -207,11 +207,15 @@ Partial Public Class Frm_Cluster
                 iRow = dgIntervals.Rows.Add
                 counter = counter + 1
                 ' Once more rows than requested have been added, the previous row's upper bound is
-                ' set to the maximum, both in the grid and in gUpperBound.
+                ' set to the maximum, both in the grid and in gUpperBound, the extra row is removed
+                ' and filling stops.
                 If counter > Val(txtResultIncrementValue.Text) Then
                     dgIntervals.Rows(iRow - 1).Cells(1).Value = iUpperBound
                     gSetUpperBound = (gUpperBound.Count - 1)
                     gUpperBound.Item(gSetUpperBound) = iUpperBound
+                    dgIntervals.Rows.RemoveAt(iRow)
+                    iRow = iRow - 1
+                    Exit For
                 End If
 
                 ' At 50 rows the grid is cleared and filling stops.

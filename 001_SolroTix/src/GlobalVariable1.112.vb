@@ -122,6 +122,8 @@ Partial Public Class GlobalVariable1
         ' Cleared first, so that when no probe succeeds the CRM string stays Nothing.
         CRM_Connection_String = Nothing
         Alternate_Server_Connections.Alternate_Connection_string = Nothing
+        Alternate_Server_Connections.Azure_Connection_Status = False
+        Alternate_Server_Connections.Godaddy_Connection_Status = False
 
         Try
             Dim login_getting_Query As String = Nothing
