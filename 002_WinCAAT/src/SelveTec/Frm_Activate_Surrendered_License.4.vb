@@ -273,7 +273,7 @@ Partial Public Class Frm_Activate_Surrendered_License
                     Downloading_Help_From_Server("eCAAT.chm")
                     Dim ArrayLength_New As Integer = total_SerialNumbers.Count - 1
                     For index As Integer = 0 To ArrayLength_New
-                        If LCase(total_SerialNumbers(index).contains("eCAAT.chm@")) Then
+                        If LCase(total_SerialNumbers(index).ToString).Contains("ecaat.chm@") Then
                             complete_string_array = total_SerialNumbers(index).ToString.Split("@")
                             Exit For
                         End If
@@ -285,9 +285,10 @@ Partial Public Class Frm_Activate_Surrendered_License
             ElseIf i = 1 And Chk_TCAAT.Checked = True Then '---------------------(TCAAT Help file Updating_Obj)
                 Try
                     Downloading_Help_From_Server("TCAAT.chm")
+                    complete_string_array = Nothing
                     Dim ArrayLength_New As Integer = total_SerialNumbers.Count - 1
                     For index As Integer = 0 To ArrayLength_New
-                        If LCase(total_SerialNumbers(index).contains("TCAAT.chm")) Then
+                        If LCase(total_SerialNumbers(index).ToString).Contains("tcaat.chm") Then
                             complete_string_array = total_SerialNumbers(index).ToString.Split("@")
                             Exit For
                         End If
@@ -305,9 +306,10 @@ Partial Public Class Frm_Activate_Surrendered_License
             ElseIf i = 3 And Chk_eCAATBI.Checked = True Then '---------------------(eCAAT BI Help file Updating_Obj)
                 Try
                     Downloading_Help_From_Server("eCAAT_BI.chm")
+                    complete_string_array = Nothing
                     Dim ArrayLength_New As Integer = total_SerialNumbers.Count - 1
                     For index As Integer = 0 To ArrayLength_New
-                        If LCase(total_SerialNumbers(index).contains("eCAAT_BI.chm")) Then
+                        If LCase(total_SerialNumbers(index).ToString).Contains("ecaat_bi.chm") Then
                             complete_string_array = total_SerialNumbers(index).ToString.Split("@")
                             Exit For
                         End If
@@ -319,9 +321,10 @@ Partial Public Class Frm_Activate_Surrendered_License
             ElseIf i = 4 And Chk_eCAATTS.Checked = True Then '---------------------(eCAAT TS Help file Updating_Obj)
                 Try
                     Downloading_Help_From_Server("eCAAT_TS.chm")
+                    complete_string_array = Nothing
                     Dim ArrayLength_New As Integer = total_SerialNumbers.Count - 1
                     For index As Integer = 0 To ArrayLength_New
-                        If LCase(total_SerialNumbers(index).contains("eCAAT_TS.chm")) Then
+                        If LCase(total_SerialNumbers(index).ToString).Contains("ecaat_ts.chm") Then
                             complete_string_array = total_SerialNumbers(index).ToString.Split("@")
                             Exit For
                         End If
@@ -359,6 +362,7 @@ Partial Public Class Frm_Activate_Surrendered_License
         Try
             Dim rkey As Microsoft.Win32.RegistryKey
             rkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software", True)
+            rkey.Close()
             rkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\" + "WinCAAT\" + regkey_key_To_update, True)
             rkey.SetValue(Key, EncryptJustMeBoth(gWinPwd, version))
             rkey.Close()

@@ -112,7 +112,7 @@ Partial Public Class Class_exe_Loading
                         End Try
                         Try
                             SavefromResources_BatFile(Activation_Global_Variables.pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                            Wait_For_Process_to_Complete(Activation_Global_Variables.pfFolderPath + "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
                         Catch ex As Exception
 
                         End Try

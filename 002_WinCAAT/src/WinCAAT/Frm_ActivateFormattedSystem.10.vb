@@ -255,13 +255,13 @@ Partial Public Class Frm_ActivateFormattedSystem
                 processThread.Close()
 
                 Try
-                    ' Every process named EXCEL is killed, not only ones this tool started. Any
+                    ' Every process named EXCEL is asked to close, not only ones this tool started. Any
                     ' error ends the loop and is ignored.
                     Dim Proc() As Process = Process.GetProcessesByName("EXCEL")
                     If Proc.Length > 0 Then
                         Dim pc As Process
                         For Each pc In Proc
-                            pc.Kill()
+                            pc.CloseMainWindow()
                         Next
                     End If
 
@@ -278,16 +278,14 @@ Partial Public Class Frm_ActivateFormattedSystem
 
                 If Chk_Open_Excel.Checked = True Then
                     Try
-                        ' The -a argument is passed only when the test data workbook exists. The
-                        ' batch is written under pfFolderPath but run from the fixed
-                        ' C:\ProgramData path, so both must name the same file.
+                        ' The -a argument is passed only when the test data workbook exists.
                         If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Test_Data1.xlsx") = True Then
                             SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "-a")
+                            Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "-a")
 
                         Else
                             SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                            Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
                         End If
                     Catch ex As Exception
 

@@ -324,13 +324,13 @@ Partial Public Class Frm_ActivateFormattedSystem
                     Call PRISAREX_PF.processThread.Close()
                     '********************Close excel Before starting
                     Try
-                        ' Every running EXCEL process is killed without a prompt, including
-                        ' instances unrelated to the add-in, so unsaved workbooks are lost.
+                        ' Every running EXCEL process is asked to close, including instances
+                        ' unrelated to the add-in; Excel offers to save unsaved workbooks.
                         Dim excelProcesses() As Process = Process.GetProcessesByName("EXCEL")
 
                         If excelProcesses.Length > 0 Then
                             For Each p As Process In excelProcesses
-                                p.Kill()
+                                p.CloseMainWindow()
                             Next
 
                         End If
@@ -344,15 +344,13 @@ Partial Public Class Frm_ActivateFormattedSystem
                     If Chk_Open_Excel.Checked = True Then
 
                         Try
-                            ' The batch file is written under pfFolderPath but run from a fixed
-                            ' C:\ProgramData path. The two agree only when pfFolderPath is
-                            ' C:\ProgramData. The test data file decides whether "-a" is passed.
+                            ' The test data file decides whether "-a" is passed.
                             If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Test_Data1.xlsx") Then
                                 Call SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                                Call Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "-a")
+                                Call Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "-a")
                             Else
                                 Call SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                                Call Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                                Call Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
                             End If
                         Catch ex As Exception
                         End Try

@@ -233,13 +233,13 @@ Partial Public Class Frm_Activate_Demo_License
                 processThread.Close()
                 Try
                     Dim aProcess As System.Diagnostics.Process()
-                    ' Ends every running process named EXCEL, not only ones this program started,
-                    ' before the success message and the optional workbook launch.
+                    ' Asks every running process named EXCEL to close (Excel offers to save), not only
+                    ' ones this program started, before the success message and the optional workbook launch.
                     aProcess = System.Diagnostics.Process.GetProcessesByName("EXCEL")
                     If aProcess.Length > 0 Then
                         Dim proc As System.Diagnostics.Process
                         For Each proc In aProcess
-                            proc.Kill()
+                            proc.CloseMainWindow()
                         Next
                     End If
                 Catch ex As Exception
@@ -250,15 +250,13 @@ Partial Public Class Frm_Activate_Demo_License
                 If Chk_Open_Excel.Checked = True Then
                     Try
                         ' The batch file runs with "-a" when the sample data file exists and with
-                        ' no argument otherwise. It is written under pfFolderPath but run from a
-                        ' fixed C:\ProgramData path, so the two match only when pfFolderPath is
-                        ' C:\ProgramData.
+                        ' no argument otherwise.
                         If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Test_Data1.xlsx") = True Then
                             Call Activation_Global_Variables.SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "-a")
+                            Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "-a")
                         Else
                             Call Activation_Global_Variables.SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                            Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                            Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
                         End If
                     Catch ex As Exception
 

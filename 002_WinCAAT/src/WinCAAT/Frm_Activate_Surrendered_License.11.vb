@@ -225,13 +225,13 @@ Partial Public Class Frm_Activate_Surrendered_License
         processThread.Close()
 
         Try
-            ' Every running Excel process is ended, whether or not Chk_Open_Excel is ticked, so
-            ' unsaved workbooks in any open Excel window are lost.
+            ' Every running Excel process is asked to close, whether or not Chk_Open_Excel is ticked;
+            ' Excel offers to save unsaved workbooks.
             Dim ram() As Process = Process.GetProcessesByName("EXCEL")
             If ram.Length > 0 Then
                 For Each p2 As Process In ram
 
-                    p2.Kill()
+                    p2.CloseMainWindow()
                 Next
 
             End If
@@ -245,12 +245,12 @@ Partial Public Class Frm_Activate_Surrendered_License
                 ' Checks for the presence of the file.
                 If IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Test_Data1.xlsx") Then
                     SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                    Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "-a")
+                    Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "-a")
 
 
                 Else
                     SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                    Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                    Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
 
 
                 End If

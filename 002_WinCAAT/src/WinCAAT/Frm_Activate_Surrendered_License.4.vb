@@ -235,7 +235,7 @@ Partial Public Class Frm_Activate_Surrendered_License
             Dim myProcesses As Process() = Process.GetProcessesByName("EXCEL")
             If myProcesses.Length > 0 Then
                 For Each myProcess As Process In myProcesses
-                    myProcess.Kill()
+                    myProcess.CloseMainWindow()
                 Next
             End If
         Catch ex As Exception
@@ -248,10 +248,10 @@ Partial Public Class Frm_Activate_Surrendered_License
 
                 If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Test_Data1.xlsx") Then
                     Call SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                    Call Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "-a")
+                    Call Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "-a")
                 Else
                     Call SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                    Call Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                    Call Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
                 End If
             Catch ex As Exception
             End Try

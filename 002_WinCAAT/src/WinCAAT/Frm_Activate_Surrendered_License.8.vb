@@ -307,18 +307,19 @@ Partial Public Class Frm_Activate_Surrendered_License
             C3 = registry.GetValue("GUID")
             C4 = registry.GetValue("WPPS")
             C5 = registry.GetValue("UType")
+            registry.Close()
 
 
             '*****************     Writing                               ****************************
 
             Dim registry_java As Microsoft.Win32.RegistryKey
-            registry_java = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
-            registry_java = registry_java.CreateSubKey(subKey)
+            registry_java = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\" & subKey)
             registry_java.SetValue("UserSettings", C1)
             registry_java.SetValue("operatingsystem", C2)
             registry_java.SetValue("GUID", C3)
             registry_java.SetValue("WPPS", C4)
             registry_java.SetValue("UType", C5)
+            registry_java.Close()
         Catch ex As Exception
 
         End Try

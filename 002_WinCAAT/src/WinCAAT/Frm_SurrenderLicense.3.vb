@@ -142,7 +142,7 @@ Partial Public Class Frm_SurrenderLicense
                 If Chk_Open_Excel.Checked = True Then 'Added on 22.Feb.2024
                     Try
                         SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                        Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
                     Catch ex As Exception
                     End Try
                 End If

@@ -350,7 +350,7 @@ Public Class Frm_UpgradePlans
                     Dim allProcesses() As Process = Process.GetProcessesByName("EXCEL")
                     If allProcesses.Length > 0 Then
                         For Each p As Process In allProcesses
-                            p.Kill()
+                            p.CloseMainWindow()
                         Next
                     End If
                 Catch ex As Exception
@@ -375,7 +375,7 @@ Public Class Frm_UpgradePlans
                 If Chk_Open_Excel.Checked Then
                     Try
                         SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
+                        Wait_For_Process_to_Complete(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
 
                     Catch ex As Exception
                     End Try
@@ -1588,13 +1588,14 @@ Public Class Frm_UpgradePlans
             G_U_I_D = Dim_Key.GetValue("GUID")
             Wpps = Dim_Key.GetValue("WPPS")
             UType = Dim_Key.GetValue("UType")
-            new_RegKey = Registry.CurrentUser.OpenSubKey("Software", True)
-            new_RegKey = new_RegKey.CreateSubKey(kstrRegSubKeyName)
+            Dim_Key.Close()
+            new_RegKey = Registry.CurrentUser.CreateSubKey("Software\" + kstrRegSubKeyName)
             new_RegKey.SetValue("UserSettings", user_Settings)
             new_RegKey.SetValue("operatingsystem", OS)
             new_RegKey.SetValue("GUID", G_U_I_D)
             new_RegKey.SetValue("WPPS", Wpps)
             new_RegKey.SetValue("UType", UType)
+            new_RegKey.Close()
         Catch ex As Exception
 
         End Try

@@ -1975,13 +1975,14 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
             Dim GUID As String = regKey1.GetValue("GUID")
             Dim WPPS As String = regKey1.GetValue("WPPS")
             Dim UType As String = regKey1.GetValue("UType")
-            regKey1 = Registry.CurrentUser.OpenSubKey("Software", True)
-            regKey1 = regKey1.CreateSubKey(MainSubID)
+            regKey1.Close()
+            regKey1 = Registry.CurrentUser.CreateSubKey("Software\" & MainSubID)
             regKey1.SetValue("UserSettings", UserSettings)
             regKey1.SetValue("operatingsystem", operatingsystem)
             regKey1.SetValue("GUID", GUID)
             regKey1.SetValue("WPPS", WPPS)
             regKey1.SetValue("UType", UType)
+            regKey1.Close()
         Catch ex As Exception
         End Try
     End Sub
