@@ -1352,6 +1352,24 @@ Public Class ProfileTests
         Next
     End Sub
 
+    ''' <summary>Four intervals over 10 to 100 (width 22) give four bands, the last closed at the maximum: no fifth
+    ''' band overlapping it.</summary>
+    <Fact>
+    Public Sub IntervalJobs_RangeNotDividedEvenly_GiveTheRequestedBandsOnly()
+        For Each job In {"Mnu_Pattern", "Mnu_Data_Cluster"}
+            Dim bands As List(Of String) = Nothing
+            Book10().Press(job, Answers(If(job = "Mnu_Pattern", "Frm_Pattern", "Frm_Cluster"),
+                                        Sub(f)
+                                            AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                            AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "4"
+                                            AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                            bands = Grid(f, "dgIntervals")
+                                            f.Close()
+                                        End Sub))
+            Assert.Equal({job & ": 10|31", "32|53", "54|75", "76|100"}, {job & ": " & bands(0)}.Concat(bands.Skip(1)))
+        Next
+    End Sub
+
     <Fact>
     Public Sub Mnu_ClassifyNew_WritesCountAndSumOfEachValueToASheet()
         Dim a = Book10()

@@ -465,6 +465,25 @@ Public Class SamplingTests
                       "Strata 2 >=500 to <= 999|5|50|3500|63.6363636363636"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>A fractional minimum and maximum stay the bands' ends (not rounded to whole numbers): every row is in a band.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_SatNumericB_FractionalMinAndMax_KeepEveryRowInABand()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"A", 11.5}, {"B", 25}, {"C", 40.4}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_SatNumericB", Then_("frmsatisfiedRandomNumeric",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "20"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Band, rows, share of the rows (%): 11.5 and 25 in the first band, 40.4 in the last.
+        Assert.Equal({"Strata 1 >=11.50 to <= 30.50|2|66.6666666666667", "Strata 2 >=31.50 to <= 40.4|1|33.3333333333333"},
+                     got.Select(Function(r) String.Join("|", r.Take(3))).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_Sampl_SatDateB_CountsAndSumsEachPeriodOfDays()
         Dim a = Book()

@@ -46,6 +46,14 @@ Public Class DispatchTests
         Assert.Equal({"Balloon: WinCAAT Software: License expired, Please click here to send the feedback about the product"}, s.Shown)
     End Sub
 
+    ''' <summary>An add-in newer than the program but with one-digit parts (25.12.1.1 after 25.05.27.01) needs no reinstall.</summary>
+    <Fact>
+    Public Sub DailyCheckOfANewerAddInAsksNoReinstall()
+        Dim s As New Session()
+        s.Dispatch("Read_Registry_for_the_Day", "25.12.1.1")
+        Assert.DoesNotContain(s.Shown, Function(m) m.Contains("has not installed correctly"))
+    End Sub
+
     ''' <summary>The scheduled verification falls back to the offline check, which removes a licence with no module.</summary>
     <Fact>
     Public Sub ScheduledVerificationFallsBackToTheOfflineCheck()
@@ -263,7 +271,7 @@ Public Class DispatchTests
         Assert.Equal({"WinCAAT: Access denied. WinCAAT software has been installed in single user mode"}, s.Shown)
     End Sub
 
-    ''' <summary>Enable/disable from Excel: the scripts are written from the resources, then handed to cmd.</summary>
+    ''' <summary>Enable/disable from Excel: the scripts are written from the resources, then handed to cmd; a failed removal is told.</summary>
     <Fact>
     Public Sub CustomizeTabsJobsWriteTheirScripts()
         Dim s As New Session()
@@ -272,17 +280,19 @@ Public Class DispatchTests
         Assert.Equal(Session.Resource("WinCAAT"), File.ReadAllText(Session.Folder & "\WNC_Files\WinCAAT.bat"))
         s.Dispatch("Frm_Customize_Tabs", "Remove_WinCAAT_From_Excel")
         Assert.Equal(Session.Resource("Dsbl_Rmv_WNS"), File.ReadAllText(Session.Folder & "\WNC_Files\Dsbl_Rmv_WNS.bat"))
-        Assert.Empty(s.Shown)
+        Assert.Equal(1, s.Shown.Count)
+        Assert.StartsWith("WinCAAT: WinCAAT could not be removed from Excel: ", s.Shown(0))
     End Sub
 
-    ''' <summary>Version mismatch: Run writes the uninstall script of the old add-in and hands it to cmd.</summary>
+    ''' <summary>Version mismatch: Run writes the uninstall script of the old add-in and hands it to cmd; a failed hand-over is told.</summary>
     <Fact>
     Public Sub MismatchTroubleshooterWritesTheVstoScript()
         Dim s As New Session()
         Directory.CreateDirectory(Session.Folder & "\WNC_Files")
         s.OnForm = Sub(f) Session.Click(f, "Btn_Run")
         s.Dispatch("MisMatch_Trouble_shooter")
-        Assert.Equal({"Frm_Mismatch_VSTO"}, s.Shown)
+        Assert.Equal(2, s.Shown.Count)
+        Assert.StartsWith(s.Forms(0).Text & ": ", s.Shown(1))
         Assert.Equal(Session.Resource("VSTO_64"), File.ReadAllText(Session.Folder & "\WNC_Files\VSTO_64.bat"))
     End Sub
 
@@ -308,6 +318,21 @@ Public Class DispatchTests
         Assert.Equal({"Frm_Tally_Check"}, s.Shown)
         Assert.Equal({"[Tally]", "Enable ODBC Server=Yes", "ServerPort=9000"}, File.ReadAllLines(tally & "/tally.ini"))
         Assert.IsType(Of FileNotFoundException)(Assert.Single(s.Errors))
+    End Sub
+
+    ''' <summary>Tally: Run with the ODBC tool of Excel's architecture missing says so.</summary>
+    <Fact>
+    Public Sub TallyJobTellsTheOdbcToolIsMissing()
+        Dim s As New Session()
+        Dim tally As String = Path.Combine(WinCAAT.pfFolderPath, "Tally")
+        Directory.CreateDirectory(tally)
+        File.WriteAllText(tally & "/tally.exe", "")
+        s.OnForm = Sub(f)
+                       Type(f, "Txt_Selectedpath", tally)
+                       Session.Click(f, "Btn_Run")
+                   End Sub
+        s.Dispatch("Tally_Bit_RegODBC_Issue", "64")
+        Assert.Equal({"Frm_Tally_Check", "WinCAAT: 64 bit File Not Found"}, s.Shown)
     End Sub
 
     ''' <summary>Update check from the ribbon: the newest versions come from the server; nothing is shown without it.</summary>

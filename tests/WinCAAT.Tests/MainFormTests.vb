@@ -113,6 +113,18 @@ Public Class MainFormTests
         Assert.False(Session.LicenceKeyExists)
     End Sub
 
+    ''' <summary>Another Office solution registered, none named eCAAT: the version check finds nothing to remove and the main form opens.</summary>
+    <Fact>
+    Public Sub OtherOfficeSolutionStillOpensTheMainForm()
+        Dim s As New Session()
+        Installed()
+        Using k As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Microsoft\VSTA\Solutions\Other")
+            k.SetValue("ProductName", "Other")
+        End Using
+        Start(s)
+        Assert.Equal({"Frm_WinCAAT_EXE"}, s.Shown)
+    End Sub
+
     ''' <summary>The add-in disabled in Excel: Run (OK) writes the enabling script and hands it to cmd.</summary>
     <Fact>
     Public Sub DisabledAddInIsEnabledByItsScript()
@@ -124,6 +136,7 @@ Public Class MainFormTests
                    End Sub
         Start(s)
         Assert.Equal(Session.Resource("Ena_eS"), File.ReadAllText(Session.Folder & "\WNC_Files\Ena_eS.bat"))
+        Assert.Contains(s.Shown, Function(m) m.StartsWith("WinCAAT: The changes could not be applied."))
         Assert.Empty(s.Errors)
     End Sub
 
@@ -152,6 +165,7 @@ Public Class MainFormTests
                    End Sub
         Start(s)
         Assert.Equal(Session.Resource("UnI_WNS_64"), File.ReadAllText(Session.Folder & "\WNC_Files\UnI_WNS_64.bat"))
+        Assert.Contains(s.Shown, Function(m) m.StartsWith("WinCAAT Troubleshooter: The uninstall could not be completed: "))
     End Sub
 
     ''' <summary>Escape presses Close (issue 16: the form's KeyDown), which the blocked server leaves disabled.</summary>
@@ -178,7 +192,8 @@ Public Class MainFormTests
         Dim s As New Session()
         Run(s, "RB_Open_Excel")
         Assert.Equal(Session.Resource("Opn_XL"), File.ReadAllText(Session.Folder & "\WNC_Files\Opn_XL.bat"))
-        Assert.IsType(Of Win32Exception)(Assert.Single(s.Errors))
+        ' The script is run from where it was written (Mono finds it but cannot run a .bat).
+        Assert.Equal("Access denied", Assert.IsType(Of Win32Exception)(Assert.Single(s.Errors)).Message)
     End Sub
 
     <Fact>
@@ -218,6 +233,7 @@ Public Class MainFormTests
         Dim s As New Session()
         Run(s, "RB_Remove_Win_Software")
         Assert.Equal(Session.Resource("Dsbl_Rmv_WNS"), File.ReadAllText(Session.Folder & "\WNC_Files\Dsbl_Rmv_WNS.bat"))
+        Assert.Contains(s.Shown, Function(m) m.StartsWith("WinCAAT: The software could not be disabled: "))
     End Sub
 
     ''' <summary>Enable/disable: the choice form shows no module (no licensed module in WPPS); saving none means disable, whose script runs.</summary>
@@ -228,6 +244,7 @@ Public Class MainFormTests
         Run(s, "Show_Enable_Disable_Form", other:=Sub(f) Session.Click(f, "Btn_Save"))
         Assert.Contains("Frm_Customize_Tabs", s.Shown)
         Assert.Equal(Session.Resource("Dsbl_Rmv_WNS"), File.ReadAllText(Session.Folder & "\WNC_Files\Dsbl_Rmv_WNS.bat"))
+        Assert.Contains(s.Shown, Function(m) m.StartsWith("WinCAAT: The changes could not be applied: "))
     End Sub
 
     <Fact>
@@ -235,6 +252,7 @@ Public Class MainFormTests
         Dim s As New Session()
         Run(s, "RB_Uninstall_Win_Software")
         Assert.Equal(Session.Resource("UnI_WNS_64"), File.ReadAllText(Session.Folder & "\WNC_Files\UnI_WNS_64.bat"))
+        Assert.Contains(s.Shown, Function(m) m.StartsWith("WinCAAT: The software could not be uninstalled: "))
     End Sub
 
     ''' <summary>Surrender and uninstall: demo keys cannot be surrendered, so with only a demo key it is refused.</summary>
