@@ -81,11 +81,10 @@ Partial Public Class FrmResultNew1
                     While RS.Read
                         ' AVG over an empty table, or a column with no non-NULL values, returns
                         ' NULL. Converting its empty string to Double throws, and the catch stops
-                        ' the whole run with the lists only partly filled.
+                        ' the whole run and clears the result lists.
                         avgxy = (RS(0).ToString)
-                        ' The mean and each deviation are rounded to one decimal, and each
-                        ' cross-product is rounded again. The squares are not rounded, so the
-                        ' result can differ slightly from an exact Pearson r.
+                        ' The mean and each deviation in this list are rounded to one decimal.
+                        ' The coefficient below recentres the paired values at full precision.
                         avgxy = Math.Round(avgxy, 1)
                     End While
                     RS.Close()
@@ -133,35 +132,32 @@ Partial Public Class FrmResultNew1
                         End While
                         RS.Close()
                         cmd.Cancel()
+                        xVal.Clear()
                         yVal.Clear()
-                        strQuery = "select [" & str2Variable & "]  from [" & Server_Connection.Svr_gReTblNo & "]"
+                        strQuery = "select [" & strvariable & "], [" & str2Variable & "]  from [" & Server_Connection.Svr_gReTblNo & "]"
                         cmd = New SqlCommand(strQuery, Con)
                         RS = cmd.ExecuteReader
                         While RS.Read
-                            If RS(0).ToString = vbNullString Then
-                                temp = Math.Round((0.0 - ex), 1)
-                                yVal.Add(temp)
-                            Else
-
-                                temp = Math.Round(((RS(0).ToString) - ex), 1)
-                                yVal.Add(temp)
+                            If RS(0).ToString <> vbNullString And RS(1).ToString <> vbNullString Then
+                                xVal.Add(CDbl(RS(0).ToString))
+                                yVal.Add(CDbl(RS(1).ToString))
                             End If
 
                         End While
                         RS.Close()
                         cmd.Cancel()
+                        CenterOnMean(xVal)
+                        CenterOnMean(yVal)
                         ' Assigning vbNullString to a Double yields 0. This resets the three
                         ' running sums for each new pair.
                         intvariable = vbNullString
                         stddiv = vbNullString
                         vary = vbNullString
-                        ' Rows are paired by position across two separate readers. Both reads must
-                        ' therefore return the table's rows in the same order and count. If xVal
-                        ' holds fewer items than yVal, xVal(k) throws and the catch ends all
-                        ' remaining pairs.
+                        ' Both values of a pair come from the same row of one reader, and rows
+                        ' where either value is NULL are skipped, so xVal and yVal match in count.
                         For k As Integer = 0 To yVal.Count - 1
                             Dim t As Double
-                            t = Math.Round((yVal(k).ToString * xVal(k).ToString), 1)
+                            t = (yVal(k).ToString * xVal(k).ToString)
 
                             intvariable = intvariable + t
 
@@ -187,6 +183,10 @@ Partial Public Class FrmResultNew1
             Catch ex2 As Exception
                 EndProgressBar()
                 Console.WriteLine(ex2.Message)
+                Xaxsis.Clear()
+                Yaxsis.Clear()
+                ResultList.Clear()
+                MsgBox(ex2.Message)
             End Try
             ' This is outside the Try, so it also runs after a caught failure. A failure in Open
             ' itself is not caught in this method.
@@ -279,29 +279,28 @@ Partial Public Class FrmResultNew1
                         End While
                         RS.Close()
                         cmd.Cancel()
+                        xVal.Clear()
                         yVal.Clear()
-                        strQuery = "select [" & str2Variable & "]  from [" & tabname & "]"
+                        strQuery = "select [" & strvariable & "], [" & str2Variable & "]  from [" & tabname & "]"
                         cmd = New OleDbCommand(strQuery, Con)
                         RS = cmd.ExecuteReader
                         While RS.Read
-                            If RS(0).ToString = vbNullString Then
-                                temp = Math.Round((0.0 - ex), 1)
-                                yVal.Add(temp)
-                            Else
-
-                                temp = Math.Round(((RS(0).ToString) - ex), 1)
-                                yVal.Add(temp)
+                            If RS(0).ToString <> vbNullString And RS(1).ToString <> vbNullString Then
+                                xVal.Add(CDbl(RS(0).ToString))
+                                yVal.Add(CDbl(RS(1).ToString))
                             End If
 
                         End While
                         RS.Close()
                         cmd.Cancel()
+                        CenterOnMean(xVal)
+                        CenterOnMean(yVal)
                         intvariable = vbNullString
                         stddiv = vbNullString
                         vary = vbNullString
                         For k As Integer = 0 To yVal.Count - 1
                             Dim t As Double
-                            t = Math.Round((yVal(k).ToString * xVal(k).ToString), 1)
+                            t = (yVal(k).ToString * xVal(k).ToString)
 
                             intvariable = intvariable + t
 
@@ -322,6 +321,10 @@ Partial Public Class FrmResultNew1
             Catch ex2 As Exception
                 EndProgressBar()
                 Console.WriteLine(ex2.Message)
+                Xaxsis.Clear()
+                Yaxsis.Clear()
+                ResultList.Clear()
+                MsgBox(ex2.Message)
             End Try
             Con.Close()
         End If
@@ -373,6 +376,7 @@ Partial Public Class FrmResultNew1
                 ResultList.Clear()
 
 
+                Try
                 ' Each value in Values adds one result, so duplicate values add duplicate results.
                 For i = 0 To Values.Count - 1
                     dd = Values(i).ToString
@@ -448,29 +452,28 @@ Partial Public Class FrmResultNew1
                     End While
                     RS.Close()
                     cmd.Cancel()
+                    xVal.Clear()
                     yVal.Clear()
-                    strQuery = "select [" & str2Variable & "]  from [" & Server_Connection.Svr_gReTblNo & "]  where " & gSelDBFormat & " " & dd
+                    strQuery = "select [" & strvariable & "], [" & str2Variable & "]  from [" & Server_Connection.Svr_gReTblNo & "]  where " & gSelDBFormat & " " & dd
                     cmd = New SqlCommand(strQuery, Con)
                     RS = cmd.ExecuteReader
                     While RS.Read
-                        If RS(0).ToString = vbNullString Then
-                            temp = Math.Round((0.0 - ex), 1)
-                            yVal.Add(temp)
-                        Else
-
-                            temp = Math.Round(((RS(0).ToString) - ex), 1)
-                            yVal.Add(temp)
+                        If RS(0).ToString <> vbNullString And RS(1).ToString <> vbNullString Then
+                            xVal.Add(CDbl(RS(0).ToString))
+                            yVal.Add(CDbl(RS(1).ToString))
                         End If
 
                     End While
                     RS.Close()
                     cmd.Cancel()
+                    CenterOnMean(xVal)
+                    CenterOnMean(yVal)
                     intvariable = vbNullString
                     stddiv = vbNullString
                     vary = vbNullString
                     For k As Integer = 0 To yVal.Count - 1
                         Dim t As Double
-                        t = Math.Round((yVal(k).ToString * xVal(k).ToString), 1)
+                        t = (yVal(k).ToString * xVal(k).ToString)
 
                         intvariable = intvariable + t
 
@@ -493,7 +496,9 @@ Partial Public Class FrmResultNew1
                     dd = dd.Replace("= ", "")
                     Xaxsis.Add(SelFlds_Corelation(1).ToString + "/" + dd)
                 Next
-                Con.Close()
+                Finally
+                    Con.Close()
+                End Try
             ElseIf Server_Connection.Svr_sCAAT_Active = False Then
 
                 Dim Con As New OleDbConnection
@@ -516,6 +521,7 @@ Partial Public Class FrmResultNew1
                 ResultList.Clear()
 
 
+                Try
                 For i = 0 To Values.Count - 1
                     dd = Values(i).ToString
                     If dd = vbNullString Then
@@ -584,29 +590,28 @@ Partial Public Class FrmResultNew1
                     End While
                     RS.Close()
                     cmd.Cancel()
+                    xVal.Clear()
                     yVal.Clear()
-                    strQuery = "select [" & str2Variable & "]  from [" & tabname & "]  where " & gSelDBFormat & " " & dd
+                    strQuery = "select [" & strvariable & "], [" & str2Variable & "]  from [" & tabname & "]  where " & gSelDBFormat & " " & dd
                     cmd = New OleDbCommand(strQuery, Con)
                     RS = cmd.ExecuteReader
                     While RS.Read
-                        If RS(0).ToString = vbNullString Then
-                            temp = Math.Round((0.0 - ex), 1)
-                            yVal.Add(temp)
-                        Else
-
-                            temp = Math.Round(((RS(0).ToString) - ex), 1)
-                            yVal.Add(temp)
+                        If RS(0).ToString <> vbNullString And RS(1).ToString <> vbNullString Then
+                            xVal.Add(CDbl(RS(0).ToString))
+                            yVal.Add(CDbl(RS(1).ToString))
                         End If
 
                     End While
                     RS.Close()
                     cmd.Cancel()
+                    CenterOnMean(xVal)
+                    CenterOnMean(yVal)
                     intvariable = vbNullString
                     stddiv = vbNullString
                     vary = vbNullString
                     For k As Integer = 0 To yVal.Count - 1
                         Dim t As Double
-                        t = Math.Round((yVal(k).ToString * xVal(k).ToString), 1)
+                        t = (yVal(k).ToString * xVal(k).ToString)
 
                         intvariable = intvariable + t
 
@@ -627,7 +632,9 @@ Partial Public Class FrmResultNew1
                     dd = dd.Replace("= ", "")
                     Xaxsis.Add(SelFlds_Corelation(1).ToString + "/" + dd)
                 Next
-                Con.Close()
+                Finally
+                    Con.Close()
+                End Try
             End If
 
             Rowlist.Clear()
@@ -635,8 +642,23 @@ Partial Public Class FrmResultNew1
                 Rowlist.Add(SelFlds_Corelation(i).ToString)
             Next
         Catch ex As Exception
-
+            Xaxsis.Clear()
+            Yaxsis.Clear()
+            ResultList.Clear()
+            Rowlist.Clear()
+            MsgBox(ex.Message)
         End Try
+    End Sub
+
+    Private Shared Sub CenterOnMean(ByVal vals As ArrayList)
+        Dim total As Double = 0
+        For Each v As Object In vals
+            total = total + CDbl(v)
+        Next
+        Dim mean As Double = total / vals.Count
+        For k As Integer = 0 To vals.Count - 1
+            vals(k) = CDbl(vals(k)) - mean
+        Next
     End Sub
 
 End Class
