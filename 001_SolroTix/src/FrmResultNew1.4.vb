@@ -7,7 +7,7 @@ Partial Public Class FrmResultNew1
     ''' <summary>
     ''' Plots actual values (Series1), the trend line, the reference series (series3) and an
     ''' optional forecast. It reads TrendList, SlopeVal, Intercept and the forecast lists, so Trend
-    ''' must run first. Any exception ends the setup silently and leaves the chart partly built.
+    ''' must run first. Any exception ends the setup with a message and leaves the chart partly built.
     ''' </summary>
     Private Sub ChartInitialize_Ref()
         Try
@@ -54,7 +54,7 @@ Partial Public Class FrmResultNew1
             Dim Markerval As Int16
 
 
-            For i = 0 To Xaxsis.Count - 1
+            For i = 0 To Yaxsis.Count - 1
                 x.Add(Xaxsis(i))
             Next
             For j = 0 To Yaxsis.Count - 1
@@ -100,14 +100,18 @@ Partial Public Class FrmResultNew1
             ' 1, 2, 3..., so the line matches the fit only when x runs 1 to n.
             Chart2.Series("TrendLine").Points.DataBindXY(x, ps)
             Ref.Clear()
-            ' A bad reference value ends only this loop. Ref keeps the rows read so far, and the
-            ' rest of the chart is still drawn.
+            ' A bad reference value plots as 0, like a blank one, and the rest of the chart is
+            ' still drawn.
             Try
                 For j = 0 To RefListTrend.Count - 1
                     If RefListTrend(j).ToString = Nothing Then
                         pointval = 0
                     Else
-                        pointval = RefListTrend(j).ToString()
+                        Try
+                            pointval = RefListTrend(j).ToString()
+                        Catch
+                            pointval = 0
+                        End Try
 
                         pointval = Math.Round(pointval, 0)
                     End If
@@ -169,8 +173,8 @@ Partial Public Class FrmResultNew1
                 Label9.Text = gReSecFld
             End If
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -185,12 +189,13 @@ Partial Public Class FrmResultNew1
         xxSum = 0
         yAxsisSum = 0
         xySum = 0
-        ' A non-numeric value throws here. The sums then hold only the rows before it, and the
-        ' slope is still computed from them.
+        ' A non-numeric value throws here. The sums then hold only the rows before it, the slope
+        ' is still computed from them, and a message shows the error. Only the x of a row read
+        ' counts: the trend and time series dialogs give Xaxsis one period more than rows.
         Try
             Dim rowIdx As Integer
             Dim i As Double
-            For rowIdx = 0 To Xaxsis.Count - 1
+            For rowIdx = 0 To Yaxsis.Count - 1
                 i = CDbl(Xaxsis(rowIdx))
                 xAxsisSum = Math.Round(xAxsisSum + i, 2)
                 i = CDbl(Xaxsis(rowIdx) * Xaxsis(rowIdx))
@@ -212,21 +217,24 @@ Partial Public Class FrmResultNew1
             Next
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
         Dim NumSlope As Double
         Dim NumIntercep As Double
 
         ' CountNo is used as n and must equal the number of rows. When all x are equal or n is
-        ' below 2, the denominator is 0, and Double division then gives Infinity or NaN rather
-        ' than an exception.
+        ' below 2, the denominator is 0, and the slope is then taken as 0.
         NumSlope = (CountNo * xySum) - (xAxsisSum * yAxsisSum)
         NumSlope = Math.Round(NumSlope, 2)
         NumIntercep = (CountNo * xxSum) - (xAxsisSum * xAxsisSum)
         NumIntercep = Math.Round(NumIntercep, 2)
         'Calculating SlopeVal of Trend Line
-        SlopeVal = (NumSlope / NumIntercep)
+        If NumIntercep = 0 Then
+            SlopeVal = 0
+        Else
+            SlopeVal = (NumSlope / NumIntercep)
+        End If
         SlopeVal = Math.Round(SlopeVal, 2)
 
         'Calculating Intercept of Trend Line
@@ -243,10 +251,10 @@ Partial Public Class FrmResultNew1
 
         For p As Long = 1 To CountNo - 1
             Dim m As Object = TrendList(p - 1)
-            ' Storing into an Integer rounds half to even before the next slope is added. Example
-            ' with slope 2.5 and intercept 10: 12.5, 15, 18, 20.
-            Dim KK As Integer = m + SlopeVal
-            KK = Convert.ToInt32(Math.Round(KK, 2))
+            ' Each value is rounded to 2 decimals before the next slope is added. Example
+            ' with slope 2.5 and intercept 10: 12.5, 15, 17.5, 20.
+            Dim KK As Double = m + SlopeVal
+            KK = Math.Round(KK, 2)
             TrendList.Add(KK)
         Next
 
@@ -265,24 +273,25 @@ Partial Public Class FrmResultNew1
     End Sub
 
     ''' <summary>
-    ''' Extends the slope from the last actual y, not from the trend line. Values are whole numbers
-    ''' because U is an Integer. Example with a last y of 40 and slope 2.5: 42, then 44 (42.5 and
-    ''' 44.5 both round to even).
+    ''' Extends the slope from the last actual y, not from the trend line. A blank last y counts as
+    ''' 0. Values after the first are rounded to 2 decimals. Example with a last y of 40 and slope
+    ''' 2.5: 42.5, then 45.
     ''' </summary>
     Private Sub ForeCast()
 
-        Dim U As Integer = 0
+        Dim U As Double = 0
         ForeCastXaxsis.Clear()
         ForeCastYaxsis.Clear()
-        Dim c As Integer = Xaxsis.Count - 1
+        Dim c As Integer = Yaxsis.Count - 1
         Dim LastRecord As Object = Xaxsis(c)
         Dim LastRecordY As Object = Yaxsis(c)
+        If LastRecordY.ToString = Nothing Then LastRecordY = 0
 
         U = LastRecordY + SlopeVal
         ForeCastYaxsis.Add(U)
         For I = 1 To MaxForecast - 1
             U = ForeCastYaxsis(I - 1)
-            U = CInt(Math.Round(U + SlopeVal, 2))
+            U = Math.Round(U + SlopeVal, 2)
             ForeCastYaxsis.Add(U)
         Next
 
@@ -329,7 +338,7 @@ Partial Public Class FrmResultNew1
             Dim pointval As Double
             x.Clear()
             y.Clear()
-            For i = 0 To Xaxsis.Count - 1
+            For i = 0 To Yaxsis.Count - 1
                 x.Add(Xaxsis(i))
             Next
 
@@ -413,8 +422,8 @@ Partial Public Class FrmResultNew1
 
             End If
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
