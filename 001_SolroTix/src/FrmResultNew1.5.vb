@@ -42,7 +42,7 @@ Partial Public Class FrmResultNew1
                     Dim val As String = Values(cnt).ToString
                     Dim Query As String = Nothing
 
-                    Dim scnReject As New SqlClient.SqlConnection(Svr_ConnectionString)
+                    Using scnReject As New SqlClient.SqlConnection(Svr_ConnectionString)
 
                     scnReject.Open()
                     val = val.Replace("'", "''")
@@ -56,7 +56,7 @@ Partial Public Class FrmResultNew1
 
 
                     ElseIf isDateField(gReGroupBy) Then
-                        Query = "select [" + gReFirstFld + "] from [" + Svr_gReTblNo + "] where format([" + gReGroupBy + "],""dd/mm/yyyy"")='" & val & "'"
+                        Query = "select [" + gReFirstFld + "] from [" + Svr_gReTblNo + "] where format([" + gReGroupBy + "],'dd/MM/yyyy')='" & val & "'"
 
                     ElseIf isNumericField(gReGroupBy) Then
                         numVal = CDbl(val)
@@ -139,8 +139,8 @@ Partial Public Class FrmResultNew1
                         For i = 1 To CountNo - 1
                             Dim Pos As Integer = TrendList.Count - 1
                             Dim FrQty As Object = TrendList(Pos)
-                            Dim sum As Integer = CInt(FrQty + SlopeVal)
-                            sum = Convert.ToInt32(Math.Round(sum, 2))
+                            Dim sum As Double = CDbl(FrQty + SlopeVal)
+                            sum = Math.Round(sum, 2)
                             TrendList.Add(sum)
                         Next
                     Catch ex As Exception
@@ -148,11 +148,12 @@ Partial Public Class FrmResultNew1
                     End Try
 
                     scnReject.Close()
+                    End Using
                 Next
 
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Svr_sCAAT_Active = False Then
             'CONNECTION STRING FOR THE EXCEL WORKBOOK
@@ -165,7 +166,7 @@ Partial Public Class FrmResultNew1
                     Dim Query As String = Nothing
 
 
-                    Dim scnReject As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                    Using scnReject As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
 
                     scnReject.Open()
                     val = val.Replace("'", "''")
@@ -264,8 +265,8 @@ Partial Public Class FrmResultNew1
                         For i = 1 To CountNo - 1
                             Dim Pos As Integer = TrendList.Count - 1
                             Dim FrQty As Object = TrendList(Pos)
-                            Dim sum As Integer = CInt(FrQty + SlopeVal)
-                            sum = Convert.ToInt32(Math.Round(sum, 2))
+                            Dim sum As Double = CDbl(FrQty + SlopeVal)
+                            sum = Math.Round(sum, 2)
                             TrendList.Add(sum)
                         Next
                     Catch ex As Exception
@@ -273,10 +274,11 @@ Partial Public Class FrmResultNew1
                     End Try
 
                     scnReject.Close()
+                    End Using
                 Next
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
 
         End If
@@ -319,7 +321,7 @@ Partial Public Class FrmResultNew1
             Dim Query As String = Nothing
 
 
-            Dim scnReject As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using scnReject As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
 
             scnReject.Open()
             val = val.Replace("'", "''")
@@ -370,6 +372,7 @@ Partial Public Class FrmResultNew1
                 Reader.Close()
                 CommandExample25_1.Cancel()
             End If
+            End Using
 
             'trendanalysis
             Trend()
@@ -384,7 +387,7 @@ Partial Public Class FrmResultNew1
             EndProgressBar()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
             EndProgressBar()
         End Try
         EndProgressBar()
