@@ -60,7 +60,7 @@ Public Class FrmRowView
                     End Try
                     ' Only the load path formats through CDate as "dd MMM yyyy", for example "15
                     ' Mar 2024". The navigation handlers show the 10-character text as it is.
-                    .Rows(i).Cells(1).Value = Format(CDate(yrno), "dd MMM yyyy")
+                    .Rows(i).Cells(1).Value = If(IsDate(yrno), Format(CDate(yrno), "dd MMM yyyy"), yrno)
                     .Rows(i).Cells(2).Value = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, i + 1).formula
                 Else
                     .Rows(i).Cells(1).Value = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, i + 1).Value
@@ -280,6 +280,10 @@ Public Class FrmRowView
     End Sub
 
     Private Sub PrevisiousRow_Click(sender As System.Object, e As System.EventArgs) Handles PrevisiousRow.Click
+        If r <= 1 Then
+            MessageBox.Show("You are already in the first row", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         r = r - 1
         With DataGridView2
             For k As Long = 0 To max_col - 1
@@ -329,9 +333,9 @@ Public Class FrmRowView
             Exit Sub
         Else
             r = CInt(TextGoto.Text)
-            ' When the requested row equals the used-range row count, r is set but the grid and
-            ' selection are not refreshed.
-            If r = objExcel.activeworkbook.ActiveSheet.UsedRange.Rows.Count Then
+            ' Rows beyond the used-range row count are refused above, so every accepted row
+            ' refreshes the grid and selection.
+            If r > objExcel.activeworkbook.ActiveSheet.UsedRange.Rows.Count Then
             Else
                 r = r
                 If gREeCAATDemo = True Then
@@ -511,6 +515,7 @@ Public Class FrmRowView
             EnableDisableMenuAfterExcelView()
         Catch ex As Exception
             EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         EndProgressBar()
         Globals.ThisAddIn.Application.DisplayAlerts = True
