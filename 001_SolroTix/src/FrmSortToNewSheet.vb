@@ -180,13 +180,14 @@ Public Class FrmSortToNewSheet
         Dim strSort As String = Nothing
         STartProgressBar()
         Dim I As Int32 = 0
-        ' Entries are added in gCFAllFields order, not in row order 1 to 11, so the row that
-        ' picked a field does not set its sort priority. A field picked in two rows is added
+        ' Entries are added from row 11 down to row 1, so after the Reverse below the row that
+        ' picked a field sets its sort priority. A field picked in two rows is added
         ' twice.
+        For row As Int32 = 11 To 1 Step -1
         For I = 0 To gCFAllFields.Count - 1
             Dim fldname As String = ReplaceChars(CboField1.Text)
             ' The match ignores case, both through LCase and through Option Compare Text.
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 1 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 ' Any order text without "Ascending", including no choice at all, gives Desc. A
                 ' row with a field but no order therefore sorts descending.
                 If (CboFilter1.Text.Contains("Ascending")) Then
@@ -196,7 +197,7 @@ Public Class FrmSortToNewSheet
                 End If
             End If
             fldname = ReplaceChars(CboField2.Text)
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 2 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 If (CboFilter2.Text.Contains("Ascending")) Then
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Asc")
                 Else
@@ -204,7 +205,7 @@ Public Class FrmSortToNewSheet
                 End If
             End If
             fldname = ReplaceChars(CboField3.Text)
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 3 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 If (CboFilter3.Text.Contains("Ascending")) Then
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Asc")
                 Else
@@ -212,7 +213,7 @@ Public Class FrmSortToNewSheet
                 End If
             End If
             fldname = ReplaceChars(CboField4.Text)
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 4 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 If (CboFilter4.Text.Contains("Ascending")) Then
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Asc")
                 Else
@@ -220,7 +221,7 @@ Public Class FrmSortToNewSheet
                 End If
             End If
             fldname = ReplaceChars(CboField5.Text)
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 5 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 If (CboFilter5.Text.Contains("Ascending")) Then
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Asc")
                 Else
@@ -228,7 +229,7 @@ Public Class FrmSortToNewSheet
                 End If
             End If
             fldname = ReplaceChars(CboField6.Text)
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 6 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 If (CboFilter6.Text.Contains("Ascending")) Then
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Asc")
                 Else
@@ -237,7 +238,7 @@ Public Class FrmSortToNewSheet
             End If
 
             fldname = ReplaceChars(CboField7.Text)
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 7 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 If (CboFilter7.Text.Contains("Ascending")) Then
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Asc")
                 Else
@@ -245,7 +246,7 @@ Public Class FrmSortToNewSheet
                 End If
             End If
             fldname = ReplaceChars(CboField8.Text)
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 8 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 If (CboFilter8.Text.Contains("Ascending")) Then
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Asc")
                 Else
@@ -253,7 +254,7 @@ Public Class FrmSortToNewSheet
                 End If
             End If
             fldname = ReplaceChars(CboField9.Text)
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 9 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 If (CboFilter9.Text.Contains("Ascending")) Then
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Asc")
                 Else
@@ -262,7 +263,7 @@ Public Class FrmSortToNewSheet
             End If
 
             fldname = ReplaceChars(CboField10.Text)
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 10 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 If (CboFilter10.Text.Contains("Ascending")) Then
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Asc")
                 Else
@@ -270,13 +271,14 @@ Public Class FrmSortToNewSheet
                 End If
             End If
             fldname = ReplaceChars(CboField11.Text)
-            If (LCase(fldname) = LCase(gCFAllFields(I))) Then
+            If row = 11 AndAlso (LCase(fldname) = LCase(gCFAllFields(I))) Then
                 If (CboFilter11.Text.Contains("Ascending")) Then
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Asc")
                 Else
                     mSortFields.Add("[" & gCFAllFields(I) & "]" & vbTab & "Desc")
                 End If
             End If
+        Next
         Next
         ' The dialog closes before the query runs. The progress bar started above stays up until
         ' EndProgressBar.
@@ -286,8 +288,8 @@ Public Class FrmSortToNewSheet
         ' does.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         If mSortFields.Count > 0 Then
-            ' After Reverse, the selected field that comes last in gCFAllFields becomes the first
-            ' ORDER BY key. For example, with gCFAllFields = A, B, C and rows picking A and C, the
+            ' After Reverse, the field picked in the lowest-numbered row becomes the first
+            ' ORDER BY key. For example, with row 1 picking C and row 2 picking A, the
             ' clause starts with [C] and then [A].
             mSortFields.Reverse()
             Dim fName As String
@@ -316,9 +318,11 @@ Public Class FrmSortToNewSheet
                 EndProgressBar()
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Me.Cursor = Cursors.Default
-                Console.WriteLine(ex.Message)
+                System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End Try
+        Else
+            EndProgressBar()
         End If
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
