@@ -22,27 +22,31 @@ Partial Public Class FrmStatifyCharacter
         Else
             svForeCastQuery_connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
-        svForeCastQuery_connection.Open()
-        Dim svForeCastQuery_command As New OleDbCommand(svForeCastQuery, svForeCastQuery_connection)
-        svForeCastQuery_command.CommandType = CommandType.Text
-        Dim svForeCastQuery_reader As OleDbDataReader = svForeCastQuery_command.ExecuteReader()
-        While svForeCastQuery_reader.Read
-            resultqry = svForeCastQuery_reader(0).ToString
-        End While
-        svForeCastQuery_reader.Close()
-        Minimum_Date = resultqry
+        Try
+            svForeCastQuery_connection.Open()
+            Dim svForeCastQuery_command As New OleDbCommand(svForeCastQuery, svForeCastQuery_connection)
+            svForeCastQuery_command.CommandType = CommandType.Text
+            Dim svForeCastQuery_reader As OleDbDataReader = svForeCastQuery_command.ExecuteReader()
+            While svForeCastQuery_reader.Read
+                resultqry = svForeCastQuery_reader(0).ToString
+            End While
+            svForeCastQuery_reader.Close()
+            Minimum_Date = resultqry
 
-        Dim maxdate As Object = "Select max([" & sender.Text & "]) From [" & tabname & "]"
-        Dim maxdate_connection As New OleDbCommand(maxdate, svForeCastQuery_connection)
-        maxdate_connection.CommandType = CommandType.Text
-        Dim maxdate_reader As OleDbDataReader = maxdate_connection.ExecuteReader()
-        While maxdate_reader.Read
-            resultqry = maxdate_reader(0).ToString
-        End While
-        maxdate_reader.Close()
-        Maximum_Date = resultqry
-
-        svForeCastQuery_connection.Close()
+            Dim maxdate As Object = "Select max([" & sender.Text & "]) From [" & tabname & "]"
+            Dim maxdate_connection As New OleDbCommand(maxdate, svForeCastQuery_connection)
+            maxdate_connection.CommandType = CommandType.Text
+            Dim maxdate_reader As OleDbDataReader = maxdate_connection.ExecuteReader()
+            While maxdate_reader.Read
+                resultqry = maxdate_reader(0).ToString
+            End While
+            maxdate_reader.Close()
+            Maximum_Date = resultqry
+        Catch ex As Exception
+            Exit Sub
+        Finally
+            svForeCastQuery_connection.Close()
+        End Try
         txtResultCharStratMinValue.Text = Minimum_Date
         txtResultCharStratMaxValue.Text = Maximum_Date
 
@@ -166,8 +170,8 @@ Partial Public Class FrmStatifyCharacter
                 End If
             Catch ex As Exception
             End Try
-            ' Alerts and screen updating stay off for the whole run and are turned back on at the
-            ' end or in the Catch.
+            ' Alerts and screen updating stay off for the whole run and are turned back on in the
+            ' Finally, whichever way the run ends.
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
             ' Globals are cleared before being rebuilt. Clearing gReActualcond means the total
@@ -234,7 +238,7 @@ Partial Public Class FrmStatifyCharacter
                             ' Whole-table totals for this field, used as percentage denominators.
                             ' The sum goes into ReFirstFld_filter_count and the row count into
                             ' ReFirstFld_filter_percentage, so each name holds the other's value.
-                            ' Any failure here leaves both Nothing.
+                            ' Any failure here leaves Null in the one not read.
                             Dim ReFirstFld_filter As Object = "select sum([" + getre.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
                             Dim ReFirstFld_filter_connection As OleDbConnection
                             If gREeCAATDemo Then
@@ -251,6 +255,7 @@ Partial Public Class FrmStatifyCharacter
                                 ReFirstFld_filter_percentage = ReFirstFld_filter_reader(1)
                             End While
                             ReFirstFld_filter_reader.Close()
+                            ReFirstFld_filter_connection.Close()
                             Try
                                 ' A zero total sum is replaced by 1, so the percentage-of-sum
                                 ' expression never divides by zero.
@@ -261,7 +266,9 @@ Partial Public Class FrmStatifyCharacter
 
                             End Try
                         Catch ex As Exception
-
+                            ' A failed or null total leaves the divisor as Null, so the percentage column is empty.
+                            If ReFirstFld_filter_count Is Nothing Then ReFirstFld_filter_count = "Null"
+                            If ReFirstFld_filter_percentage Is Nothing Then ReFirstFld_filter_percentage = "Null"
                         End Try
                         ' Cell 0 holds the field. Cells 1 to 6 are the Count, Sum, percentage,
                         ' Avg, Min and Max checkboxes, and percentage applies only together with
@@ -388,6 +395,9 @@ Partial Public Class FrmStatifyCharacter
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
+            Finally
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             End Try
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
