@@ -107,7 +107,7 @@ Partial Public Class FrmStatifyCharacter
                     ' gives a..e, f..j and so on.
                     Increment = Increment - 1
                 Catch ex As Exception
-
+                    Throw
                 End Try
                 ' Only the lowercase list supplies the row values. The uppercase list is checked
                 ' here for its count and nothing else.
