@@ -21,8 +21,13 @@ Partial Public Class FrmStatifyCharacter
             ResultShtName = "3D_CharacterStratify"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ' The fallback suffix is the current second, 0 to 59, e.g. "3D_CharacterStratify_7".
-            ResultShtName = "3D_CharacterStratify_" & Now.Second
+            ' The fallback suffix starts at the current second, 0 to 59, e.g. "3D_CharacterStratify_7",
+            ' and counts up past names the workbook already holds.
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("3D_CharacterStratify_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = "3D_CharacterStratify_" & Suffix
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
         ' Pasting everything first carries the source formatting across.
