@@ -6,8 +6,8 @@ Partial Public Class FrmStatifyCharacter
 	Inherits System.Windows.Forms.Form
 
 	Private Sub eLambda_3D_StratifyCharacter_Function()
-		' Alerts and screen updating stay off until the end or the Catch, so the sheet writes and
-		' Save calls run without prompts.
+		' Alerts and screen updating stay off until the Finally, so the sheet writes and Save calls
+		' run without prompts.
 		Globals.ThisAddIn.Application.DisplayAlerts = False
 		Globals.ThisAddIn.Application.ScreenUpdating = False
 		EmptyGlobalVariables()
@@ -74,13 +74,13 @@ Partial Public Class FrmStatifyCharacter
 					fieldname = fieldname.TrimStart("'")
 					Dim sum1, count1 As String
 					sum1 = Nothing : count1 = Nothing
+					Dim objconn As OleDbConnection = Nothing
 					Try
 						Dim vcmd
 						' Grand totals for the percentage denominators are read once here, from
 						' the current tabname and s, and are reused for every sheet in the loop
 						' below. gReActualcond was cleared above, so no row filter is applied.
 						vcmd = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-						Dim objconn As OleDbConnection
 						If gREeCAATDemo Then
 							objconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 						Else
@@ -108,7 +108,11 @@ Partial Public Class FrmStatifyCharacter
 
 						End Try
 					Catch ex As Exception
-
+						' A failed or null total leaves the divisor as Null, so the percentage column is empty.
+						If sum1 Is Nothing Then sum1 = "Null"
+						If count1 Is Nothing Then count1 = "Null"
+					Finally
+						If objconn IsNot Nothing Then objconn.Dispose()
 					End Try
 					If row.Cells(1).Value = True And row.Cells(3).Value = True Then
 						' isnull returns a boolean, never null, so this Count counts every row in
@@ -263,6 +267,9 @@ Partial Public Class FrmStatifyCharacter
 			Globals.ThisAddIn.Application.DisplayAlerts = True
 			Globals.ThisAddIn.Application.ScreenUpdating = True
 			Exit Sub
+		Finally
+			Globals.ThisAddIn.Application.DisplayAlerts = True
+			Globals.ThisAddIn.Application.ScreenUpdating = True
 		End Try
 		Me.Close()
 		EndProgressBar()
