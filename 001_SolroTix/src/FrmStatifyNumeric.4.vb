@@ -202,7 +202,7 @@ Partial Public Class FrmStatifyNumeric
 
         Try
 
-            Globals.ThisAddIn.Application.ActiveSheet.Columns("B:P").Selection.NumberFormat = "0"
+            Globals.ThisAddIn.Application.ActiveSheet.Columns("B:P").NumberFormat = "0"
         Catch ex As Exception
 
         End Try
