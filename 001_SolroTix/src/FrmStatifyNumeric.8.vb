@@ -53,13 +53,20 @@ Partial Public Class FrmStatifyNumeric
                 Next
             End If
             StrataCond = ""
+            Dim AFieldOffset As Integer = -4
+            For c As Integer = 1 To gCFOrderFields.Count
+                If Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, c).Value) = cboFieldToStratify.SelectedItem.ToString Then
+                    AFieldOffset = c - (gCFOrderFields.Count + 1)
+                    Exit For
+                End If
+            Next
             For i = 0 To gLowerBound.Count - 1
-                ' Builds nested Excel IFs in R1C1 form. RC[-4] is the cell four columns left of
-                ' the formula cell. Bounds are inclusive at both ends, and with overlapping ranges
-                ' the first match wins. Example: 0–100 and 101–500 give
+                ' Builds nested Excel IFs in R1C1 form. RC[n] is the chosen field's cell, n columns
+                ' from the formula cell. Bounds are inclusive at both ends, and with overlapping ranges
+                ' the first match wins. Example, with the field four columns left: 0–100 and 101–500 give
                 ' IF(AND(RC[-4]>=0,RC[-4]<=100),"Strata 1 >=0 to <=
                 ' 100",IF(AND(RC[-4]>=101,RC[-4]<=500),"Strata 2 >=101 to <= 500",...
-                StrataCond = StrataCond & "IF(AND(RC" & "[" & "-4]" & ">=" & gLowerBound(i) & ",RC" & "[" & "-4]" & "<=" & gUpperBound(i) & "),""Strata " & i + 1 & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & ""","
+                StrataCond = StrataCond & "IF(AND(RC" & "[" & AFieldOffset & "]" & ">=" & gLowerBound(i) & ",RC" & "[" & AFieldOffset & "]" & "<=" & gUpperBound(i) & "),""Strata " & i + 1 & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & ""","
                 StrataCond1 = StrataCond1 & ")"
             Next i
             ' Dropping the trailing comma leaves the innermost IF without an else branch, so a
@@ -68,7 +75,7 @@ Partial Public Class FrmStatifyNumeric
             ' StrataCond1 holds one closing parenthesis per range, closing each nested IF.
             StrataCond2 = "= " & StrataCond & StrataCond1
             SfieldName = Nothing
-            ' A failure here is swallowed, and SfieldName may stay Nothing.
+            ' A failure here is reported and stops the report.
             Try
                 ExtraColCount = ExtraColCount + 1
                 ' UsedRange.Rows.Count equals the last data row only when the used range starts at
@@ -95,6 +102,9 @@ Partial Public Class FrmStatifyNumeric
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
 
             Catch ex As Exception
+                EndProgressBar()
+                MessageBox.Show("Unable to add the strata column: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
             Ary_GrpByFld.Clear()
             Try
@@ -194,6 +204,7 @@ Partial Public Class FrmStatifyNumeric
                 EndProgressBar()
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
+                MessageBox.Show("Unable to create the pivot report: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         Catch ex As Exception
