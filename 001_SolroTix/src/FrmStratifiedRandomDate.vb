@@ -90,6 +90,7 @@ Public Class FrmStratifiedRandomDate
             OLCon = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
 
+        Try
         OLCon.Open()
 
         Dim Cmd As New OleDbCommand(QRY, OLCon)
@@ -126,6 +127,11 @@ Public Class FrmStratifiedRandomDate
         ' Resets the increment whenever the field changes. A later period-type change overrides
         ' it.
         txtResultIncVal.Text = 50
+        Catch ex As Exception
+            MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            OLCon.Dispose()
+        End Try
     End Sub
     Private Sub buttonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonCancel.Click
         Me.Close()
@@ -470,15 +476,15 @@ Public Class FrmStratifiedRandomDate
             temp = DateInterval.Day
 
             'Loop to create the Dynamic Table Load
-            While (dt <= dtMax)
+            While (dt < dtMax OrElse (count = 0 AndAlso dt = dtMax))
 
                 index = dgIntervals.Rows.Add()
 
                 i = index
                 count = count + 1
-                ' The row is added before this check, so at most 44 rows survive and the 45th
+                ' The row is added before this check, so at most 45 rows survive and the 46th
                 ' empties the grid. An increment of 0 never advances dt, so it always ends here.
-                If (count >= 45) Then
+                If (count > 45) Then
                     dgIntervals.Rows.Clear()
                     MessageBox.Show("Stratification cannot be set for more than 45 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
