@@ -29,12 +29,12 @@ Partial Public Class FrmStratifyAgingTwoFlds
             'Populate Pri_DateFld and Sec_DateFld Comboboxes with date fields
             Try
                 ' Primary and secondary pickers need two distinct date columns, so with fewer than
-                ' two the form is disposed before it is shown.
+                ' two the form is closed as soon as it is shown.
                 If gCFDate.Count < 2 Then
                     MessageBox.Show("Need two Date fields to perform this task.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                     Application.DoEvents()
-                    MyBase.Dispose()
-                    ' Return skips all later setup, including the group-by list, on the disposed
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+                    ' Return skips all later setup, including the group-by list, on the closing
                     ' form.
                     Return
                 End If
