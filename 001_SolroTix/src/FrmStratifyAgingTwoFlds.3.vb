@@ -36,7 +36,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
                 MessageBox.Show("Primary and Secondary fields are same", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 System.Windows.Forms.Application.DoEvents()
                 Me.Dispose()
-                Exit Sub
+                GoTo lbl1
             Else
                 'check for Minimum Value in txt_T_MinVal Field     
                 Dim errorString As String = WINCER_BLANK_CHECK_MODULO(Txt_TF_MinVal, 1, False)
@@ -48,7 +48,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
                     MessageBox.Show("Minumum Value " & errorString, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     System.Windows.Forms.Application.DoEvents()
                     Me.Dispose()
-                    Exit Sub
+                    GoTo lbl1
 
 
                 End If
@@ -62,7 +62,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
                     MessageBox.Show("Max Value " & errorString1, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     System.Windows.Forms.Application.DoEvents()
                     Me.Dispose()
-                    Exit Sub
+                    GoTo lbl1
 
 
                 End If
@@ -96,14 +96,14 @@ Partial Public Class FrmStratifyAgingTwoFlds
                     ErrorProvider1.SetError(dgIntervals1, "Please Provide Aging Intervals")
                     Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                     DialogResult = System.Windows.Forms.DialogResult.None
-                    Return
+                    GoTo lbl1
 
                 ElseIf dgIntervals1.RowCount = 1 And dgIntervals1.Rows(0).Cells(0).Value = Nothing Then
                     tabCtrlAnalysisAging.SelectedIndex = 0
                     ErrorProvider1.SetError(dgIntervals1, "Please Provide Aging Intervals")
                     Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                     DialogResult = System.Windows.Forms.DialogResult.None
-                    Return
+                    GoTo lbl1
 
                 Else
 
@@ -129,23 +129,31 @@ Partial Public Class FrmStratifyAgingTwoFlds
                                 ' which exists because both interval modes set AllowUserToAddRows
                                 ' to True.
                                 For counter = 0 To RowCnt - 2
-                                    ' A non-numeric bound stops the run, and DialogResult None
-                                    ' leaves the dialog open.
+                                    ' A non-numeric bound stops the run with an error on the grid and
+                                    ' the bound lists cleared; DialogResult None leaves the dialog open.
                                     If IsNumeric(.Rows(counter).Cells(0).Value) Then
                                         gLowerBound.Add(.Rows(counter).Cells(0).Value)
 
                                     Else
+                                        gLowerBound.Clear()
+                                        gUpperBound.Clear()
+                                        tabCtrlAnalysisAging.SelectedIndex = 0
+                                        ErrorProvider1.SetError(dgIntervals1, "Please Provide Aging Intervals")
                                         Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                                         DialogResult = System.Windows.Forms.DialogResult.None
-                                        Exit Sub
+                                        GoTo lbl1
                                     End If
                                     If IsNumeric(.Rows(counter).Cells(1).Value) Then
                                         gUpperBound.Add(.Rows(counter).Cells(1).Value)
 
                                     Else
+                                        gLowerBound.Clear()
+                                        gUpperBound.Clear()
+                                        tabCtrlAnalysisAging.SelectedIndex = 0
+                                        ErrorProvider1.SetError(dgIntervals1, "Please Provide Aging Intervals")
                                         Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                                         DialogResult = System.Windows.Forms.DialogResult.None
-                                        Exit Sub
+                                        GoTo lbl1
                                     End If
                                 Next
                             End With
@@ -228,7 +236,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
                             If cDs.Tables(0).Rows.Count = 0 Then
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Exit Sub
+                                GoTo lbl1
                             Else
                                 Load_to_Excel_Sheet()
                                 EmpCol()
@@ -237,7 +245,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
                         Else
                             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             EndProgressBar()
-                            Exit Sub
+                            GoTo lbl1
                         End If
                         AddToAuditLog(cDs.Tables(0).Rows.Count)
                         EndProgressBar()
