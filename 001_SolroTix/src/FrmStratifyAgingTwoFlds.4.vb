@@ -20,6 +20,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
 
         End If
 
+        Try
         CN_Aging.Open()
         Dim cmdAged As OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand(SqlAging, CN_Aging)
         cmdAged.CommandType = CommandType.Text
@@ -28,7 +29,10 @@ Partial Public Class FrmStratifyAgingTwoFlds
             AgingAryLst.Add(drAged.Item(0))
         End While
         drAged.Close()
-        CN_Aging.Close()
+        Finally
+            CN_Aging.Close()
+        End Try
+        If AgingAryLst.Count = 0 Then Exit Sub
         ' Ascending sort puts the smallest gap at index 0.
         AgingAryLst.Sort()
         Dim varmin As Object = AgingAryLst.Item(0)
