@@ -98,6 +98,7 @@ Public Class FrmTagRowsByColumn
             TextMinVal.Visible = False
             TextMaxVal.Visible = False
         Catch ex As Exception
+            MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -168,7 +169,7 @@ Public Class FrmTagRowsByColumn
             ' e.g. "3,5,7" matches 3, 5 or 7. Otherwise the condition item text sits between
             ' column and value, so each remaining CboCondition item must be a valid SQL comparison
             ' operator.
-            If FieldType = "Number" Then
+            If FieldType = "Number" Or FieldType = "Currency" Then
                 If P2 = "Contains" Then
                     res = " Select distinct [" & P1 & "] from [" & tabname & "] where [" & P1 & "] in (" & P3 & ")"
                 ElseIf P2 = "IsNull" Then
