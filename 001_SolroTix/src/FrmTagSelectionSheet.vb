@@ -22,6 +22,8 @@ Public Class FrmTagSelectionSheet
             ' All three restriction values are Nothing, so every table the provider lists is
             ' returned, not only sheets.
             objSchemaTbl = ObjOleDBConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object(2) {})
+            ObjOleDBConn.Close()
+            ObjOleDBConn.Dispose()
 
             For i As Integer = 0 To objSchemaTbl.Rows.Count - 1 Step 1
                 ListSheet.Items.Add(objSchemaTbl.Rows(i)("TABLE_NAME").ToString().Replace("$", ""))
@@ -33,14 +35,15 @@ Public Class FrmTagSelectionSheet
             Else
                 tabname = "'" & AVSheet & "$'"
             End If
-            ListSheet.Items.Remove(tabname)
+            ListSheet.Items.Remove(tabname.Replace("$", ""))
 
         Catch ex As Exception
-
+            MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
     Private Sub CopyOkay_Click(sender As Object, e As EventArgs) Handles CopyOkay.Click
         Dim usheet As String = ListSheet.SelectedItem
+        If usheet Is Nothing Then Exit Sub
         usheet = usheet.Replace("'", "")
         usheet = usheet.Replace("$", "")
         ' The dialog is disposed before the copy, so the chosen sheet is read into usheet first.
