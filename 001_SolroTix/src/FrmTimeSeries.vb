@@ -124,56 +124,59 @@ Public Class FrmTimeSeries
                 myDbCon = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             myDbCon.Open()
-            strSelect = "select count([" & gReFirstFld & "]) from [" & tabname & "]"
-            myExlCmd = New OleDb.OleDbCommand(strSelect, myDbCon)
-            myDTReader = myExlCmd.ExecuteReader()
-
-            Dim i As Integer
-
-            While myDTReader.Read
-                ' COUNT on a field skips nulls, so CountNo is the number of non-empty values.
-                CountNo = CLng(myDTReader(0).ToString)
-
-            End While
-
-            myDTReader.Close()
-
             Try
+                strSelect = "select count([" & gReFirstFld & "]) from [" & tabname & "]"
+                myExlCmd = New OleDb.OleDbCommand(strSelect, myDbCon)
+                myDTReader = myExlCmd.ExecuteReader()
+
+                Dim i As Integer
+
+                While myDTReader.Read
+                    ' COUNT on a field skips nulls, so CountNo is the number of non-empty values.
+                    CountNo = CLng(myDTReader(0).ToString)
+
+                End While
+
+                myDTReader.Close()
+
+                Try
+                    myExlCmd.Cancel()
+                Catch ex As Exception
+                    Console.WriteLine(ex.Message)
+                End Try
+
+                Xaxsis.Clear()
+                Yaxsis.Clear()
+                ' x-axis part
+                For i = 0 To gCFTotalRows
+                    ' The loop runs 0 to gCFTotalRows inclusive, so gCFTotalRows = 3 gives x values 1,
+                    ' 2, 3, 4.
+                    Xaxsis.Add(i + 1)
+                Next
+
+                Try
+                    myExlCmd.Cancel()
+                Catch ex As Exception
+                    Console.WriteLine(ex.Message)
+                End Try
+
+                strSelect = "select [" & gReFirstFld & "] from [" & tabname & "]"
+
+                myExlCmd = New OleDb.OleDbCommand(strSelect, myDbCon)
+
+                myDTReader = myExlCmd.ExecuteReader()
+
+                While myDTReader.Read()
+                    Yaxsis.Add(myDTReader(0).ToString)
+
+                End While
+
+                myDTReader.Close()
+
                 myExlCmd.Cancel()
-            Catch ex As Exception
-                Console.WriteLine(ex.Message)
+            Finally
+                myDbCon.Close()
             End Try
-
-            Xaxsis.Clear()
-            Yaxsis.Clear()
-            ' x-axis part
-            For i = 0 To gCFTotalRows
-                ' The loop runs 0 to gCFTotalRows inclusive, so gCFTotalRows = 3 gives x values 1,
-                ' 2, 3, 4.
-                Xaxsis.Add(i + 1)
-            Next
-
-            Try
-                myExlCmd.Cancel()
-            Catch ex As Exception
-                Console.WriteLine(ex.Message)
-            End Try
-
-            strSelect = "select [" & gReFirstFld & "] from [" & tabname & "]"
-
-            myExlCmd = New OleDb.OleDbCommand(strSelect, myDbCon)
-
-            myDTReader = myExlCmd.ExecuteReader()
-
-            While myDTReader.Read()
-                Yaxsis.Add(myDTReader(0).ToString)
-
-            End While
-
-            myDTReader.Close()
-
-            myExlCmd.Cancel()
-            myDbCon.Close()
 
             MaxForecast = 0
             MaxForecast = CInt(ForecastNum.Value)
@@ -210,6 +213,7 @@ Public Class FrmTimeSeries
             Dim sender1 As New FrmResultNew1
             sender1.ShowDialog()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -223,7 +227,7 @@ Public Class FrmTimeSeries
                 Dim mc As Integer = 0
                 rpc = CInt(0)
                 ' The forecast maximum comes from the checked units' counts and is capped at 10.
-                ' Example: counts 5, 12, 3 give 5; no checked units give 0. A count that cannot be
+                ' Example: counts 5, 12, 3 give 3; no checked units give 0. A count that cannot be
                 ' parsed leaves the maximum unchanged.
                 For i As Integer = 0 To Records.Count - 1 Step 1
                     If CInt(rpc) > Records(i) Then
@@ -240,6 +244,7 @@ Public Class FrmTimeSeries
                         rpc = CInt(Records(i))
                     End If
                 Next
+                mc = rpc
                 If mc > 10 Then
                     mc = 10
                 End If
