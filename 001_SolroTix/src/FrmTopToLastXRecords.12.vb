@@ -58,9 +58,9 @@ Partial Public Class FrmTopToLastXRecords
         ColumnCtr = REMOVEALPHA(ColumnCtr)
 
         Globals.ThisAddIn.Application.Range("A1").Select()
-        ' Only the first cell of the last row is selected, so the bold and fill below apply to
-        ' that one cell.
-        Globals.ThisAddIn.Application.Cells(RowCtr, 1).Select()
+        ' The last row is selected from column A to the last used column, so the bold and fill
+        ' below apply to the whole total row.
+        Globals.ThisAddIn.Application.Range("A" & RowCtr & ":" & ColumnCtr & RowCtr).Select()
 
 
         '3. Bold the row of column total
