@@ -146,6 +146,7 @@ Partial Public Class FrmTopToLastXRecords
                             If cDs.Tables(0).Rows.Count = 0 Then
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Exit Sub
                             Else
                                 .LoadClassify()
                                 .ExportToExcel()
@@ -154,6 +155,7 @@ Partial Public Class FrmTopToLastXRecords
                                 ElseIf gReIncrVal = "Bottom" Then
                                     Globals.ThisAddIn.Application.ActiveSheet.Name = ListOfSheetNames("BottomX_Records")
                                 End If
+                                frmNavigation.Dispose()
                                 Exit Sub
                             End If
                         ElseIf cDs.Tables(0).Rows.Count = 0 Then
