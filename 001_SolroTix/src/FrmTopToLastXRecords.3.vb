@@ -42,7 +42,7 @@ Partial Public Class FrmTopToLastXRecords
             Me.Cbo_GrpByFld.Items.Clear()
             Try
                 Cbo_GrpByFld.Items.Add("None")
-                For funccount As Integer = 0 To gCFAllFields.Count
+                For funccount As Integer = 0 To gCFAllFields.Count - 1
                     Cbo_GrpByFld.Items.Add(gCFAllFields(funccount))
                 Next
             Catch ex As Exception
@@ -78,9 +78,10 @@ Partial Public Class FrmTopToLastXRecords
                 End If
             End If
             ListBoxValues.Focus()
-            ' This assumes gCFOrderFields added at least one item. An empty list throws here, and
-            ' the outer Catch then skips the rest of the setup.
-            ListBoxValues.SelectedIndex = 0
+            ' The first entry is selected only when gCFOrderFields added at least one item.
+            If ListBoxValues.Items.Count > 0 Then
+                ListBoxValues.SelectedIndex = 0
+            End If
             Chk_LstSelFldSelAll.Checked = True
 
             ' Page 2 is removed before page 1 so that index 1 still points at the original second
@@ -109,7 +110,9 @@ Partial Public Class FrmTopToLastXRecords
             Else
                 Grp_NumFieldSort.Visible = False
                 Grp_PriFieldSort.Visible = False
-                RadioSummary.Checked = False
+                If Sampling_Status = False Then
+                    RadioSummary.Checked = False
+                End If
                 RadioDetails.Visible = True
                 Grp_TrendCondition.Visible = False
             End If
