@@ -141,7 +141,7 @@ Partial Public Class FrmTopToLastXRecords
                 ' rows' existing order.
                 Globals.ThisAddIn.Application.Worksheets(Currentshtname).Cells(1, 1).Select()
             Catch ex As Exception
-
+                Throw
             End Try
 
             Dim colValue As String = ""
@@ -347,6 +347,7 @@ Partial Public Class FrmTopToLastXRecords
             GlobalVariable1.EndPrb()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            MsgBox(ex.Message)
             Me.Close()
         End Try
 
