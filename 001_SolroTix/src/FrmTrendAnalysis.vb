@@ -104,59 +104,62 @@ Public Class FrmTrendAnalysis
                 Conn_demoData = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             Conn_demoData.Open()
+            Try
 
-            'Get Totoal number of records that Extracted Excel File contains
-            mStr = "select count(*) from [" & tabname & "]"
-            Dim cmdCountFirst As New OleDb.OleDbCommand(mStr, Conn_demoData)
-            Dim DrCountFirst As IDataReader = cmdCountFirst.ExecuteReader()
-            While DrCountFirst.Read()
-                CountNo = (DrCountFirst.Item(0).ToString())
-            End While
+                'Get Totoal number of records that Extracted Excel File contains
+                mStr = "select count(*) from [" & tabname & "]"
+                Dim cmdCountFirst As New OleDb.OleDbCommand(mStr, Conn_demoData)
+                Dim DrCountFirst As IDataReader = cmdCountFirst.ExecuteReader()
+                While DrCountFirst.Read()
+                    CountNo = (DrCountFirst.Item(0).ToString())
+                End While
 
-            DrCountFirst.Close()
-            cmdCountFirst.Cancel()
+                DrCountFirst.Close()
+                cmdCountFirst.Cancel()
 
-            Xaxsis.Clear()
-            Yaxsis.Clear()
+                Xaxsis.Clear()
+                Yaxsis.Clear()
 
-            ' X values run from 1 to gCFTotalRows + 1, one more than gCFTotalRows; for example, 4
-            ' gives 1 through 5. They are not taken from CountNo.
-            For p As Integer = 0 To gCFTotalRows
-                Xaxsis.Add(p + 1)
-            Next
+                ' X values run from 1 to gCFTotalRows + 1, one more than gCFTotalRows; for example, 4
+                ' gives 1 through 5. They are not taken from CountNo.
+                For p As Integer = 0 To gCFTotalRows
+                    Xaxsis.Add(p + 1)
+                Next
 
-            mStr = "select [" & gReFirstFld & "] from [" & tabname & "]"
-            Dim cmdCount As New OleDb.OleDbCommand(mStr, Conn_demoData)
-            Dim DrCount As IDataReader = cmdCount.ExecuteReader()
-            While DrCount.Read()
-
-                ' Values are stored as strings in reader order; a DBNull cell becomes an empty
-                ' string.
-                Yaxsis.Add(DrCount.Item(0).ToString())
-
-            End While
-
-            DrCount.Close()
-            cmdCount.Cancel()
-            MaxForecast = 0
-            ' Holds 0 unless the forecast spinner was raised.
-            MaxForecast = ForecastNum.Value
-            ' The reference column is read only when a reference field was picked.
-            If cborefernceFld.SelectedItem <> Nothing Then
-                gReSecFld = cborefernceFld.SelectedItem.ToString
-                RefListTrend.Clear()
-                mStr = "select [" & gReSecFld & "] from [" & tabname & "]"
-                cmdCount = New OleDb.OleDbCommand(mStr, Conn_demoData)
-                DrCount = cmdCount.ExecuteReader()
+                mStr = "select [" & gReFirstFld & "] from [" & tabname & "]"
+                Dim cmdCount As New OleDb.OleDbCommand(mStr, Conn_demoData)
+                Dim DrCount As IDataReader = cmdCount.ExecuteReader()
                 While DrCount.Read()
 
-                    RefListTrend.Add(DrCount.Item(0).ToString())
+                    ' Values are stored as strings in reader order; a DBNull cell becomes an empty
+                    ' string.
+                    Yaxsis.Add(DrCount.Item(0).ToString())
+
                 End While
 
                 DrCount.Close()
                 cmdCount.Cancel()
-            End If
-            Conn_demoData.Close()
+                MaxForecast = 0
+                ' Holds 0 unless the forecast spinner was raised.
+                MaxForecast = ForecastNum.Value
+                ' The reference column is read only when a reference field was picked.
+                If cborefernceFld.SelectedItem <> Nothing Then
+                    gReSecFld = cborefernceFld.SelectedItem.ToString
+                    RefListTrend.Clear()
+                    mStr = "select [" & gReSecFld & "] from [" & tabname & "]"
+                    cmdCount = New OleDb.OleDbCommand(mStr, Conn_demoData)
+                    DrCount = cmdCount.ExecuteReader()
+                    While DrCount.Read()
+
+                        RefListTrend.Add(DrCount.Item(0).ToString())
+                    End While
+
+                    DrCount.Close()
+                    cmdCount.Cancel()
+                End If
+            Finally
+                Conn_demoData.Close()
+            End Try
             If cbogrpbyFld.SelectedItem <> Nothing Then
                 gReGroupBy = cbogrpbyFld.SelectedItem.ToString
             End If
@@ -189,6 +192,7 @@ Public Class FrmTrendAnalysis
             Dim mForm As New FrmResultNew1
             mForm.ShowDialog()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -217,6 +221,7 @@ Public Class FrmTrendAnalysis
                     End If
 
                 Next
+                maxRecord2 = maxRecord
 
                 ' The forecast length is capped at 10, the designer maximum. Lowering Maximum
                 ' below the current Value pulls Value down with it.
