@@ -63,7 +63,7 @@ Public Class FrmWorkbookHistory
                               .PersistSecurityInfo = True, .UserID = If(Svr_Con_UName, ""), .Password = If(Svr_Con_Pwd, "")}).ConnectionString
                 End If
                 Dim conn As New SqlConnection(connstring)
-                ' There is no Catch here, so a failing database ends the load; Finally only
+                ' A failing database is skipped by the Catch; Finally only
                 ' disposes the connection.
                 Try
                     conn.Open()
@@ -134,7 +134,7 @@ Public Class FrmWorkbookHistory
 
                     ' Takes the later of the routine and table dates; if one query found nothing,
                     ' its variable is Nothing and the other date is used.
-                    If SP_Date > fn_Date Then
+                    If fn_Date = Nothing OrElse (SP_Date <> Nothing AndAlso CDate(SP_Date) > CDate(fn_Date)) Then
                         UpDateEdit_Date = SP_Date
                     Else
                         UpDateEdit_Date = fn_Date
@@ -148,6 +148,7 @@ Public Class FrmWorkbookHistory
                     DataGridView1.Rows(RowNo).Cells(2).Value = UpDateEdit_Date
                     DataGridView1.Rows(RowNo).Cells(3).Value = tb_Date
                     conn.Close()
+                Catch ex As Exception
                 Finally
                     If conn IsNot Nothing Then
                         conn.Dispose()
