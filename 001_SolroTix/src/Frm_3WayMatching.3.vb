@@ -31,7 +31,7 @@ Partial Public Class Frm_3WayMatching
         GlobalVariable1.cDs = New System.Data.DataSet
 
         ' The outer Try restores alerts and screen updating if an exception escapes every
-        ' inner handler.
+        ' inner handler, and its Finally on every Exit Sub.
         Try
             ' Any exception in these checks is swallowed, and the run carries on as if they
             ' had passed.
@@ -2616,6 +2616,10 @@ Partial Public Class Frm_3WayMatching
         Catch ex As Exception
             ' Only alerts and screen updating are restored here; the progress bar and cursor
             ' are left as they are.
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+        Finally
+            ' Every Exit Sub inside this Try also passes through here.
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
