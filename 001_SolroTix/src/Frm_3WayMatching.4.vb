@@ -59,8 +59,8 @@ Partial Public Class Frm_3WayMatching
                     Cbo_3WaySht.Items.Remove(SecFld)
                     Try
                         MySource1.AddRange(lst1.ToArray)
-                        'MySource is the custom source for the combobox
-                        Cbo_3WaySht.AutoCompleteCustomSource = MySource
+                        'MySource1 is the custom source for the combobox
+                        Cbo_3WaySht.AutoCompleteCustomSource = MySource1
                         Cbo_3WaySht.AutoCompleteMode = AutoCompleteMode.SuggestAppend
                         Cbo_3WaySht.AutoCompleteSource = AutoCompleteSource.CustomSource
                     Catch ex As Exception
@@ -106,6 +106,7 @@ Partial Public Class Frm_3WayMatching
                 End Try
                 'end get field
             ElseIf (Rb_FromMultipleWorkBook.Checked = True) Then
+                Dim SecSht As String = Nothing
                 Try
                     If Cbo_SecSht.SelectedItem.ToString = "--Please select worksheet--" Then Exit Sub
                     ' Alerts are off, so opening, copying and closing the source run without
@@ -131,6 +132,7 @@ Partial Public Class Frm_3WayMatching
                     End If
                     CopiedSheet = Globals.ThisAddIn.Application.ActiveSheet.Name
                     GlobalVariable1.ShtNo.Add(CopiedSheet)
+                    If SelSheet IsNot Nothing Then SecSht = CopiedSheet
 
 
                 Catch ex As Exception
@@ -142,16 +144,19 @@ Partial Public Class Frm_3WayMatching
                     Lst_SF_3_SecFld.Items.Clear()
                     Value3 = Cbo_SecSht.SelectedItem.ToString
                     SecFld = Cbo_SecSht.SelectedItem.ToString
+                    If SecSht IsNot Nothing Then SecFld = SecSht
                     GlobalVariable1.SecTable = SecFld
+                    ArySecondaryFldList.Clear()
                     Try
                         Dim col3, i3 As Object
-                        col3 = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count
-                        Validation2 = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Rows.Count
+                        col3 = Globals.ThisAddIn.Application.Worksheets(SecFld).UsedRange.Columns.Count
+                        Validation2 = Globals.ThisAddIn.Application.Worksheets(SecFld).UsedRange.Rows.Count
                         For i3 = 1 To col3
-                            If Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).cells(1, i3).value Is Nothing Then
+                            If Globals.ThisAddIn.Application.Worksheets(SecFld).cells(1, i3).value Is Nothing Then
                             Else
-                                Lst_SecFld.Items.Add(Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).cells(1, i3).value)
-                                Lst_SF_3_SecFld.Items.Add(Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).cells(1, i3).value)
+                                Lst_SecFld.Items.Add(Globals.ThisAddIn.Application.Worksheets(SecFld).cells(1, i3).value)
+                                Lst_SF_3_SecFld.Items.Add(Globals.ThisAddIn.Application.Worksheets(SecFld).cells(1, i3).value)
+                                ArySecondaryFldList.Add(Globals.ThisAddIn.Application.Worksheets(SecFld).cells(1, i3).value)
                             End If
                         Next
                     Catch ex As Exception
