@@ -51,6 +51,7 @@ Partial Public Class Frm_3WayMatching
                 End Try
 
             ElseIf Rb_FromAnotherWorkBook.Checked = True Then
+                Dim ThdSht As String = Nothing
                 Try
                     If Cbo_3WaySht.SelectedItem.ToString = "--Please select worksheet--" Then
                         Exit Sub
@@ -80,6 +81,7 @@ Partial Public Class Frm_3WayMatching
                         ' that clashes with an existing sheet name.
                         CopiedSheet = Globals.ThisAddIn.Application.ActiveSheet.Name
                         ShtNo.Add(CopiedSheet)
+                        If ShtName IsNot Nothing Then ThdSht = CopiedSheet
                     End If
                 Catch ex As Exception
 
@@ -92,14 +94,17 @@ Partial Public Class Frm_3WayMatching
                     Lst_SF_3_ThdFld.Items.Clear()
 
                     ThdFld = Cbo_3WaySht.SelectedItem.ToString
+                    If ThdSht IsNot Nothing Then ThdFld = ThdSht
                     ThdTable = ThdFld
+                    AryThirdFldList.Clear()
                     Try
-                        Dim col3 As Object = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count
-                        Validation3 = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Rows.Count
+                        Dim col3 As Object = Globals.ThisAddIn.Application.Worksheets(ThdFld).UsedRange.Columns.Count
+                        Validation3 = Globals.ThisAddIn.Application.Worksheets(ThdFld).UsedRange.Rows.Count
                         For k3 = 1 To col3
-                            If Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).Cells(1, k3).value Is Nothing = False Then
-                                Lst_3WayFld.Items.Add(Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).Cells(1, k3).value)
-                                Lst_SF_3_ThdFld.Items.Add(Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).Cells(1, k3).value)
+                            If Globals.ThisAddIn.Application.Worksheets(ThdFld).Cells(1, k3).value Is Nothing = False Then
+                                Lst_3WayFld.Items.Add(Globals.ThisAddIn.Application.Worksheets(ThdFld).Cells(1, k3).value)
+                                Lst_SF_3_ThdFld.Items.Add(Globals.ThisAddIn.Application.Worksheets(ThdFld).Cells(1, k3).value)
+                                AryThirdFldList.Add(Globals.ThisAddIn.Application.Worksheets(ThdFld).Cells(1, k3).value)
                             End If
                         Next
                     Catch ex As Exception
@@ -143,6 +148,9 @@ Partial Public Class Frm_3WayMatching
         If PrimDT = SecDT Then
             ' With AItem empty, Amount and Amt give "pf.[Amount] = sf.[Amt] AND ". Each link
             ' appends to the same string.
+            If InStr(AItem, "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "] AND ") > 0 Then
+                Exit Sub
+            End If
             AItem = AItem & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "] AND "
             For i = 0 To Lst_Condition.Items.Count - 1
                 Try
