@@ -29,10 +29,10 @@ Partial Public Class Frm_3WayMatching
                         Dim dtbl As New DataTable
                         Dim dts As New DataSet
                         Dim SecFld_List As String = Nothing
-                        ' Joins the selected fields with commas. For example, ID and Name give
-                        ' "ID,Name," and then "ID,Name" once the trailing comma is trimmed.
+                        ' Joins the selected fields, each in brackets, with commas. For example, ID and Name give
+                        ' "[ID],[Name]," and then "[ID],[Name]" once the trailing comma is trimmed.
                         For i = 0 To ArySecondaryFldList.Count - 1
-                            SecFld_List += ArySecondaryFldList.Item(i).ToString & ","
+                            SecFld_List += "[" & ArySecondaryFldList.Item(i).ToString & "],"
                         Next
                         SecFld_List = SecFld_List.TrimEnd(",")
                         ' HDR=YES makes the first row supply the column names, so fields are
@@ -44,7 +44,7 @@ Partial Public Class Frm_3WayMatching
                             ' Grouping by every selected field returns one row for each distinct
                             ' combination, which is how the duplicates are dropped. The "$" suffix
                             ' addresses the worksheet.
-                            Query = "Select " & SecFld_List & " FROM [" & Cbo_SecSht.SelectedItem.ToString & "$] Group By " & SecFld_List & ""
+                            Query = "Select " & SecFld_List & " FROM [" & SecFld & "$] Group By " & SecFld_List & ""
                             cmd = New OleDbCommand(Query, cn)
                             Dim da As New OleDbDataAdapter(cmd)
                             da.Fill(dtbl)
@@ -103,14 +103,14 @@ Partial Public Class Frm_3WayMatching
                         Dim dts As New DataSet
                         Dim ThdFld_List As String = Nothing
                         For i = 0 To AryThirdFldList.Count - 1
-                            ThdFld_List += AryThirdFldList.Item(i).ToString & ","
+                            ThdFld_List += "[" & AryThirdFldList.Item(i).ToString & "],"
                         Next
                         ThdFld_List = ThdFld_List.TrimEnd(",")
                         Using cn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                             cn.Open()
                             dtbl.Rows.Clear()
                             dtbl.Columns.Clear()
-                            Query = "Select " & ThdFld_List & " FROM [" & Cbo_3WaySht.SelectedItem.ToString & "$] Group By " & ThdFld_List & ""
+                            Query = "Select " & ThdFld_List & " FROM [" & ThdFld & "$] Group By " & ThdFld_List & ""
                             cmd = New OleDbCommand(Query, cn)
                             Dim da As New OleDbDataAdapter(cmd)
                             da.Fill(dtbl)
@@ -127,7 +127,7 @@ Partial Public Class Frm_3WayMatching
                                 End If
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
                                 Globals.ThisAddIn.Application.ScreenUpdating = False
-                                ShtName = Cbo_SecSht.SelectedItem.ToString & "_Unique"
+                                ShtName = Cbo_3WaySht.SelectedItem.ToString & "_Unique"
                                 .LoadClassify()
                                 .ExportToExcel()
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
@@ -147,6 +147,9 @@ Partial Public Class Frm_3WayMatching
                 End If
 
             Catch ex As Exception
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
         Catch ex As Exception
         End Try
@@ -168,9 +171,12 @@ Partial Public Class Frm_3WayMatching
             ArySample.Add(xs)
         Next
 
-        ' Only the primary and secondary labels are compared. Option Compare Text makes this
+        ' The secondary and third labels are both compared with the primary. Option Compare Text makes this
         ' comparison ignore case.
-        If Pf = Sf Then
+        If Pf = Sf AndAlso Pf = T3Wf Then
+            ' A link already in AItem is not added again.
+            If InStr(AItem, "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & _
+                    "pf.[" & Lst_PriFld.SelectedItem & "] = " & "tf.[" & Lst_3WayFld.SelectedItem & "]") > 0 Then Exit Sub
             ' For example, ID, CustID and RefID give "pf.[ID] = sf.[CustID] AND pf.[ID] =
             ' tf.[RefID]".
             AItem = AItem & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & _
@@ -224,8 +230,8 @@ Partial Public Class Frm_3WayMatching
     Private Function RelPriFlds(ByVal SelCol As String) As String
         Dim PriColName As String = Nothing
         Dim TypeName As String = Nothing
+        Dim cnn As OleDbConnection = Nothing
         Try
-            Dim cnn As OleDbConnection
             cnn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             cnn.Open()
             Dim dt As DataTable
@@ -237,6 +243,9 @@ Partial Public Class Frm_3WayMatching
             Dim r As Integer
             Dim i As Integer
             Dim CellValue As Object
+            For r = 0 To dt.Rows.Count - 1
+                If dt.Rows(r).Item("TABLE_NAME").ToString = tabname Then Exit For
+            Next
             For i = 0 To dtCol.Rows.Count() - 1
                 If dt.Rows(r).Item("TABLE_TYPE").ToString = "TABLE" Then
                     CellValue = dtCol.Rows(i).Item("DATA_TYPE")
@@ -271,7 +280,7 @@ Partial Public Class Frm_3WayMatching
             Next
             cnn.Close()
         Catch ex As Exception
-
+            If cnn IsNot Nothing Then cnn.Close()
         End Try
         Return PriColName
     End Function
