@@ -5,8 +5,8 @@ Partial Public Class Frm_3WayMatching
 
 
     ''' <summary>
-    ''' Returns "text", "Number", "Date" or "Currency" for SelCol in the sheet picked in Cbo_SecSht,
-    ''' or Nothing.
+    ''' Returns "text", "Number", "Date" or "Currency" for SelCol in the sheet picked in Cbo_SecSht
+    ''' (SecFld, the name of its copy when one was made), or Nothing.
     ''' </summary>
     Private Function RelSecFlds(ByVal SelCol As String) As String
         Dim Typ, DTyp As String
@@ -16,7 +16,7 @@ Partial Public Class Frm_3WayMatching
             ' With no sheet selected, Contains throws, the Catch takes it and the result stays
             ' Nothing.
             setabname = Nothing
-            setabname = Cbo_SecSht.SelectedItem
+            setabname = SecFld
             ' ACE names worksheets with a trailing $ and needs quotes around names with spaces, so
             ' "Sales" becomes Sales$ and "Q1 Sales" becomes 'Q1 Sales$'.
             If setabname.Contains(" ") Then
@@ -26,10 +26,10 @@ Partial Public Class Frm_3WayMatching
             End If
             ' HDR=YES makes the first sheet row supply the column names that SelCol is matched
             ' against.
-            Dim MyConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using MyConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             MyConn.Open()
             Dim MyData8 As System.Data.DataTable
-            MyData8 = MyConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+            MyData8 = MyConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, setabname})
             Dim MyData9 As System.Data.DataTable
             ' The restrictions are catalog, schema, table and column. Only the table slot is set,
             ' so every column of this sheet comes back.
@@ -37,6 +37,8 @@ Partial Public Class Frm_3WayMatching
             Dim j As Integer
             Dim h As New FrmJoinFiles
             Dim DataType
+            ' Only this sheet's columns are looked up: earlier calls leave other sheets' columns in the lists.
+            SecRelName.Clear() : SecRelType.Clear()
 
             For j = 0 To MyData9.Rows.Count - 1
                 If Not MyData8.Rows(0).Item("TABLE_TYPE").ToString = "TABLE" Then Continue For
@@ -67,13 +69,14 @@ Partial Public Class Frm_3WayMatching
                 End If
             Next
             MyConn.Close()
+            End Using
         Catch ex As Exception
         End Try
         ' Any failure also yields Nothing, so callers must allow for it.
         Return Typ
     End Function
     ''' <summary>
-    ''' Same steps as RelSecFlds, but it reads the sheet picked in Cbo_3WaySht.
+    ''' Same steps as RelSecFlds, but it reads the sheet picked in Cbo_3WaySht (ThdFld).
     ''' </summary>
     Private Function Rel3WayFlds(ByVal SelCol As String) As String
         Dim Typ, DTyp As String
@@ -81,21 +84,23 @@ Partial Public Class Frm_3WayMatching
         DTyp = Nothing
         Try
             setabname = Nothing
-            setabname = Cbo_3WaySht.SelectedItem
+            setabname = ThdFld
             If setabname.Contains(" ") Then
                 setabname = "'" & setabname & "$'"
             Else
                 setabname = setabname & "$"
             End If
-            Dim MyConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using MyConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             MyConn.Open()
             Dim MyData8 As System.Data.DataTable
-            MyData8 = MyConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+            MyData8 = MyConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, setabname})
             Dim MyData9 As System.Data.DataTable
             MyData9 = MyConn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
             Dim j As Integer
             Dim h As New FrmJoinFiles
             Dim DataType
+            ' Only this sheet's columns are looked up: earlier calls leave other sheets' columns in the lists.
+            SecRelName.Clear() : SecRelType.Clear()
 
             For j = 0 To MyData9.Rows.Count - 1
                 If Not MyData8.Rows(0).Item("TABLE_TYPE").ToString = "TABLE" Then Continue For
@@ -123,6 +128,7 @@ Partial Public Class Frm_3WayMatching
                 End If
             Next
             MyConn.Close()
+            End Using
         Catch ex As Exception
         End Try
         Return Typ
