@@ -19,6 +19,7 @@ Partial Public Class Frm_3WayMatching
         ' line just before the form closes.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         If DataGridView2.RowCount = 0 Then
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Exit Sub
         End If
         ' The Before argument is Missing and After is the current sheet, so the new sheet lands
