@@ -67,7 +67,7 @@ Partial Public Class Frm_ABCAnalysis
                         End If
                     End If
                 ElseIf (isNumericField(ss.GetValue(iv).ToString)) Then
-                    If (IsDBNull(CntValue) = True Or CntValue = Nothing) Then
+                    If (IsDBNull(CntValue) = True Or CntValue Is Nothing) Then
                         FldVal = FldVal & ss.GetValue(iv).ToString & " IS NULL"
                     Else
                         ' Only a value that is numeric and not held as a String goes in unquoted.
