@@ -376,7 +376,7 @@ Err_Proc:
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                 End If
                 DataGridView1.Columns(column.Index).DefaultCellStyle.Format = GlobalVariable1.gOptionsMainGrid_Numeric
-                column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
             ElseIf column.Tag = "S" Then
                 If GlobalVariable1.gOptionsMainGrid_StringAlignment = "16" Or GlobalVariable1.gOptionsMainGrid_StringAlignment = "Left" Then
@@ -392,7 +392,7 @@ Err_Proc:
                 ElseIf GlobalVariable1.gOptionsMainGrid_Case = "Lower Case" Then
 
                 End If
-                column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             ElseIf column.Tag = "D" Then
                 If GlobalVariable1.gOptionsMainGrid_DateAlignment.ToString = "16" Or GlobalVariable1.gOptionsMainGrid_DateAlignment.ToString = "Left" Then
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -410,7 +410,7 @@ Err_Proc:
                 Else
                     DataGridView1.Columns(column.Index).DefaultCellStyle.Format = GlobalVariable1.gOptionsMainGrid_Date
                 End If
-                column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             End If
 
         Next
