@@ -315,7 +315,7 @@ Partial Public Class FrmResultNew1
         Try
             ' Opens in append mode, so an existing file gains a new header and rows after its old
             ' content.
-            Dim objWriter As New System.IO.StreamWriter(strFilename, True)
+            Using objWriter As New System.IO.StreamWriter(strFilename, True)
             Dim ls As String
             ls = Nothing
             For colcount = 0 To DataGridView1.Columns.Count - 1
@@ -337,6 +337,7 @@ Partial Public Class FrmResultNew1
                 sTemp = ""
             Next
             Call objWriter.Close()
+            End Using
             MessageBox.Show("File Saved Successfully", "eCAAT", MessageBoxButtons.OK,
             MessageBoxIcon.Information)
         Catch ex As Exception
