@@ -76,23 +76,24 @@ Public Class FrmSequence
 
             Dim sSql As String
 
-            Dim Con As New OleDbConnection(ConString)
-            Con.Open()
+            Using Con As New OleDbConnection(ConString)
+                Con.Open()
 
-            ' Field and sheet names are bracketed so headers with spaces are accepted. tabname
-            ' carries the "$" sheet suffix, e.g. sheet "Sales" gives [Sales$].
-            sSql = "Select Min([" & gReFirstFld & "]) From [" & tabname & "]"
+                ' Field and sheet names are bracketed so headers with spaces are accepted. tabname
+                ' carries the "$" sheet suffix, e.g. sheet "Sales" gives [Sales$].
+                sSql = "Select Min([" & gReFirstFld & "]) From [" & tabname & "]"
 
-            Dim sAgeComm As New OleDbCommand(sSql, Con)
-            sAgeComm.CommandType = CommandType.Text
-            Dim sAgereader As OleDbDataReader
-            sAgereader = sAgeComm.ExecuteReader()
-            ' Min returns one row, so this loop runs once. When the column has no values, Min is
-            ' DBNull, its text is empty, and the conversion to Double throws into the outer Catch.
-            While sAgereader.Read
-                DamMin = sAgereader(0).ToString
-            End While
-            Con.Close()
+                Dim sAgeComm As New OleDbCommand(sSql, Con)
+                sAgeComm.CommandType = CommandType.Text
+                Dim sAgereader As OleDbDataReader
+                sAgereader = sAgeComm.ExecuteReader()
+                ' Min returns one row, so this loop runs once. When the column has no values, Min is
+                ' DBNull, its text is empty, and the conversion to Double throws into the outer Catch.
+                While sAgereader.Read
+                    DamMin = sAgereader(0).ToString
+                End While
+                Con.Close()
+            End Using
             gReMinVal = DamMin
 
             ' Under Option Compare Text, comparing with Nothing treats it as an empty string. So a
@@ -259,6 +260,8 @@ Public Class FrmSequence
             Call EndProgressBar()
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End Try
         ' Also reached through Exit Try on a harmonised sheet, so Excel's settings are always
@@ -616,19 +619,20 @@ Public Class FrmSequence
 
             Dim sSql As String
 
-            Dim Con As New OleDbConnection(ConString)
-            Con.Open()
+            Using Con As New OleDbConnection(ConString)
+                Con.Open()
 
-            sSql = "Select Min([" & gReFirstFld & "]) From [" & tabname & "]"
+                sSql = "Select Min([" & gReFirstFld & "]) From [" & tabname & "]"
 
-            Dim sAgeComm As New OleDbCommand(sSql, Con)
-            sAgeComm.CommandType = CommandType.Text
-            Dim sAgereader As OleDbDataReader
-            sAgereader = sAgeComm.ExecuteReader()
-            While sAgereader.Read
-                DamMin = sAgereader(0).ToString
-            End While
-            Con.Close()
+                Dim sAgeComm As New OleDbCommand(sSql, Con)
+                sAgeComm.CommandType = CommandType.Text
+                Dim sAgereader As OleDbDataReader
+                sAgereader = sAgeComm.ExecuteReader()
+                While sAgereader.Read
+                    DamMin = sAgereader(0).ToString
+                End While
+                Con.Close()
+            End Using
             gReMinVal = DamMin
 
             If Trim(txtCondition.Text) <> Nothing Then
@@ -805,6 +809,8 @@ SkipClipboard:
             Call EndProgressBar()
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End Try
         Globals.ThisAddIn.Application.DisplayAlerts = True
