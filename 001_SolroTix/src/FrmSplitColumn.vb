@@ -57,12 +57,14 @@ Public Class FrmSplitColumn
                     SplitCheckedListBox.Items.Add(ItrSelFields)
                 Next
             ElseIf Svr_sCAAT_Active = False Then
-                ' Walks the used columns of the active sheet and lists the row 1 value of each as
-                ' a column name.
+                ' Walks the used columns of the active sheet and lists the non-empty row 1 value
+                ' of each as a column name.
                 Dim RowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 For i = 1 To RowCount
                     Dim ColumnType = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value
-                    SplitCheckedListBox.Items.Add(ColumnType)
+                    If ColumnType IsNot Nothing Then
+                        SplitCheckedListBox.Items.Add(ColumnType)
+                    End If
                 Next
             End If
 
@@ -230,13 +232,6 @@ Public Class FrmSplitColumn
     'CLICK EVENT FOR THE OK BUTTON
 
     Private Sub OkayButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles OkayButton.Click
-        'To hide the alerts
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-
-
-        'To hide the worksheets
-        Globals.ThisAddIn.Application.ScreenUpdating = False
-
         ' Shared state is cleared before this run; gReFirstFld is reset again below before the
         ' select list is built.
         EmptyGlobalVariables()
@@ -255,6 +250,13 @@ Public Class FrmSplitColumn
             Else
             End If
         End If
+
+        'To hide the alerts
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+
+
+        'To hide the worksheets
+        Globals.ThisAddIn.Application.ScreenUpdating = False
 
         Try
 
@@ -311,7 +313,7 @@ Public Class FrmSplitColumn
                             ' For a numeric column the remainder is the rightmost len minus n
                             ' characters. That is the same part the text branch gives: for 123456
                             ' and n = 2 it is "3456".
-                            gReFirstFld = gReFirstFld & "Right([" & SplitCheckedListBox.SelectedItem.ToString & "],len([" & SplitCheckedListBox.SelectedItem.ToString & "])-" & nText & ")  as [Remainder_" & SplitCheckedListBox.SelectedItem.ToString & "],"
+                            gReFirstFld = gReFirstFld & " case when Len([" & SplitCheckedListBox.SelectedItem.ToString & "])>" & nText & " then Right([" & SplitCheckedListBox.SelectedItem.ToString & "],len([" & SplitCheckedListBox.SelectedItem.ToString & "])-" & nText & ") else '' end  as [Remainder_" & SplitCheckedListBox.SelectedItem.ToString & "],"
                         Else
                             ' nText is a String, but + with a number adds numerically before &
                             ' joins, so nText "3" puts 4 in the query. With "ABCDEF" and 3, the
@@ -342,12 +344,12 @@ Public Class FrmSplitColumn
                 End If
                 Dim nText As String = CStr(CInt(Val(TextRightColumnValue.Text)))
                 If Svr_sCAAT_Active = True Then
-                    ' On the server, numeric columns use Right and Left with len; other types use
+                    ' On the server, numeric columns use Right and a guarded Left; other types use
                     ' the guarded SUBSTRING below.
                     If ReCheckfieldType = "Number" Then
                         gReFirstFld = gReFirstFld & "Right([" & SplitCheckedListBox.SelectedItem.ToString & "]," & nText & ") as [Right_" & nText & "_" & SplitCheckedListBox.SelectedItem.ToString & "],"
                         If CBRemainderRightCol.Checked = True Then
-                            gReFirstFld = gReFirstFld & "Left([" & SplitCheckedListBox.SelectedItem.ToString & "],len([" & SplitCheckedListBox.SelectedItem.ToString & "])-" & nText & ")  as [Remainder_" & SplitCheckedListBox.SelectedItem.ToString & "],"
+                            gReFirstFld = gReFirstFld & " case when Len([" & SplitCheckedListBox.SelectedItem.ToString & "])>" & nText & " then Left([" & SplitCheckedListBox.SelectedItem.ToString & "],len([" & SplitCheckedListBox.SelectedItem.ToString & "])-" & nText & ") else '' end  as [Remainder_" & SplitCheckedListBox.SelectedItem.ToString & "],"
                         End If
                     Else
                         For i = 0 To ArySelCol.Count - 1
@@ -426,7 +428,7 @@ Public Class FrmSplitColumn
                     CheckSplitColumnYearWise.Enabled = False
                     CheckSplitDayColumn.Enabled = False
                     CheckSplitDOWColumn.Enabled = False
-                    CheckSplitDayColumn.Enabled = False
+                    CheckSplitMonthColumn.Enabled = False
 
                 End If
             ElseIf Svr_sCAAT_Active = False Then
@@ -447,7 +449,7 @@ Public Class FrmSplitColumn
                     CheckSplitColumnYearWise.Enabled = False
                     CheckSplitDayColumn.Enabled = False
                     CheckSplitDOWColumn.Enabled = False
-                    CheckSplitDayColumn.Enabled = False
+                    CheckSplitMonthColumn.Enabled = False
 
                 End If
 
@@ -514,7 +516,7 @@ Public Class FrmSplitColumn
             ' The name is taken before the export, because the export and the copy change which
             ' workbook is active.
             Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim ofrmquery As New FrmNavigate
+            Using ofrmquery As New FrmNavigate
             '' Call for progress bar
             GlobalVariable1.STartProgressBar()
             With ofrmquery
@@ -650,6 +652,7 @@ Public Class FrmSplitColumn
                 .ShowDialog()
                 .Dispose()
             End With
+            End Using
             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
 
         Catch ex As Exception
@@ -657,6 +660,9 @@ Public Class FrmSplitColumn
             Me.Close()
             MessageBox.Show(GlobalVariable1.WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         End Try
 
 
@@ -849,6 +855,7 @@ Public Class FrmSplitColumn
             PriColName.Add(rs(3))
             PriColType.Add(rs(5))
         End While
+        rs.Close()
 
         Dim Block
         For Block = 0 To PriColName.Count - 1
