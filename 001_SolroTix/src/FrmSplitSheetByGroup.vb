@@ -106,7 +106,7 @@ Public Class FrmsplitsheetbyGroup
                 Dim cond As String
                 cond = Nothing
                 If Not gReActualcond = Nothing Then
-                    cond = gReActualcond.Replace("AND", " WHERE ")
+                    cond = " WHERE " & txtCondition.Text
                 End If
 
                 Try
@@ -196,10 +196,10 @@ Public Class FrmsplitsheetbyGroup
                 Dim LastsheetIndex As Integer = 0
 
                 For sheetCount = 0 To myArray.Count - 1
+                    If sheetCount = myArray.Count - 1 Then
+                        LastsheetIndex = 1
+                    End If
                     If Not sheetCount = 0 Then
-                        If sheetCount = myArray.Count - 1 And Not countSplit.Contains(sheetCount) Then
-                            LastsheetIndex = 1
-                        End If
                         If countSplit.Contains(sheetCount) Then
                             IndexSheet_SplitSheet()
 
@@ -246,14 +246,14 @@ Public Class FrmsplitsheetbyGroup
                     ' Exporting Data Into Excel and formating excel :
 
                     If SpFldType = "text" Then
-                        If myArray.Item(sheetCount) = "" Then
+                        If System.Convert.ToString(myArray.Item(sheetCount)) = "" Then
 
                             x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & "[" & Field & "] is null " & gReActualcond & ""
                         Else
                             x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & "[" & Field & "]= '" & myArray.Item(sheetCount).ToString().Replace("'", "''") & "' " & gReActualcond & " "
                         End If
                     ElseIf SpFldType = "Number" Then
-                        If myArray.Item(sheetCount) = "" Then
+                        If System.Convert.ToString(myArray.Item(sheetCount)) = "" Then
                             x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & "[" & Field & "] is null " & gReActualcond & " "
                         Else
                             x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & "[" & Field & "]= " & NumericLiteral(myArray.Item(sheetCount)) & " " & gReActualcond & " "
@@ -261,10 +261,10 @@ Public Class FrmsplitsheetbyGroup
                     Else
                         Dim fillerValue = myArray.Item(sheetCount)
                         Dim datevalue As Date = CDate(fillerValue)
-                        If myArray.Item(sheetCount) = "" Then
-                            x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & Field & " is null " & gReActualcond & ""
+                        If System.Convert.ToString(myArray.Item(sheetCount)) = "" Then
+                            x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & "[" & Field & "] is null " & gReActualcond & ""
                         Else
-                            x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & Field & " = '" & datevalue.ToString("dd MMMM yyyy") & "' " & gReActualcond & " "
+                            x = "Select " & tablename & " from " & "[" & Svr_gReTblNo & "] where " & "[" & Field & "] = '" & datevalue.ToString("dd MMMM yyyy") & "' " & gReActualcond & " "
                         End If
                     End If
                     GFName = "SplitSheetByGroup"
@@ -274,6 +274,7 @@ Public Class FrmsplitsheetbyGroup
                     If myArray.Item(sheetCount) = Nothing Or Len(Trim(myArray.Item(sheetCount))) = 0 Then
 
                         Dim k = "Blank"
+                        SheetName = k
                         Do
                             Try
                                 SheetName = ListOfSheetNames(SheetName)
@@ -311,11 +312,10 @@ Public Class FrmsplitsheetbyGroup
 
                     StartProgressBar()
                     With FrmNgt
-                        If DrillDataSet.Tables(0).Rows.Count = 0 Then
-                            Exit Sub
+                        If Not DrillDataSet.Tables(0).Rows.Count = 0 Then
+                            'To Export In to Excel
+                            .sCAAT_Split_Table_Export_Data_From_DataSet(DrillDataSet, SheetName)
                         End If
-                        'To Export In to Excel
-                        .sCAAT_Split_Table_Export_Data_From_DataSet(DrillDataSet, SheetName)
 
                         .Dispose()
                     End With
@@ -400,11 +400,14 @@ Public Class FrmsplitsheetbyGroup
                     cmd = New OleDbCommand(x, VlCnn)
                     cmd.CommandType = CommandType.Text
                     Dim dr As OleDbDataReader
-                    dr = cmd.ExecuteReader()
-                    While dr.Read
-                        myArray.Add(dr(0).ToString)
-                    End While
-                    VlCnn.Close()
+                    Try
+                        dr = cmd.ExecuteReader()
+                        While dr.Read
+                            myArray.Add(dr(0).ToString)
+                        End While
+                    Finally
+                        VlCnn.Close()
+                    End Try
                     Dim SpFldType As String
                     SpFldType = CompPriFlds(field)
                     Dim counter As Integer
@@ -443,10 +446,10 @@ Public Class FrmsplitsheetbyGroup
                     Dim LastsheetIndex As Integer = 0
 
                     For sheetCount = 0 To myArray.Count - 1
+                        If sheetCount = myArray.Count - 1 Then
+                            LastsheetIndex = 1
+                        End If
                         If Not sheetCount = 0 Then
-                            If sheetCount = myArray.Count - 1 And Not countSplit.Contains(sheetCount) Then
-                                LastsheetIndex = 1
-                            End If
                             If countSplit.Contains(sheetCount) Then
                                 IndexSheet_SplitSheet()
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -495,10 +498,10 @@ Public Class FrmsplitsheetbyGroup
                             Dim fillerValue = myArray.Item(sheetCount)
                             If myArray.Item(sheetCount) = "" Then
 
-                                x = "Select * from [" & strTableName & "] where IsNull(" & field & ") " & gReActualcond & ""
+                                x = "Select * from [" & strTableName & "] where IsNull([" & field & "]) " & gReActualcond & ""
                             Else
 
-                                x = "Select * from [" & strTableName & "] where " & field & "=format('" & myArray.Item(sheetCount).ToString().Replace("'", "''") & "','mm/dd/yyyy') " & gReActualcond & ""
+                                x = "Select * from [" & strTableName & "] where [" & field & "]=format('" & myArray.Item(sheetCount).ToString().Replace("'", "''") & "','mm/dd/yyyy') " & gReActualcond & ""
                             End If
                         End If
                         GFName = "SplitSheetByGroup"
@@ -592,6 +595,8 @@ Public Class FrmsplitsheetbyGroup
     Private Function CompPriFlds(ByVal SelCol As String) As String
         Dim PrimColName As String = Nothing
         Dim Primcoltype As String = Nothing
+        PriColName.Clear()
+        PriColType.Clear()
         Dim con As OleDbConnection
 
         con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -625,7 +630,7 @@ Public Class FrmsplitsheetbyGroup
             TS = tempval = 6
             If TS Then
                 PriColName.Add(columns.Rows(i).Item("COLUMN_NAME").ToString())
-                PriColType.Add("Currency")
+                PriColType.Add("Number")
                 Continue For
             End If
         Next
@@ -1057,6 +1062,7 @@ Public Class FrmsplitsheetbyGroup
 
                         WINCER_PF.processThread.Show("Loading """ & eLambdaWSName & """ Results...Please Wait")
                         tabname = eLambdaWSName & "$"
+                        myArray.Clear()
                         Globals.ThisAddIn.Application.ScreenUpdating = False
                         If Not txtCondition.Text = Nothing Then
                             gReActualcond = " AND " & txtCondition.Text
@@ -1088,11 +1094,14 @@ Public Class FrmsplitsheetbyGroup
                         cmd = New OleDbCommand(x, VlCnn)
                         cmd.CommandType = CommandType.Text
                         Dim dr As OleDbDataReader
-                        dr = cmd.ExecuteReader()
-                        While dr.Read
-                            myArray.Add(dr(0).ToString)
-                        End While
-                        VlCnn.Close()
+                        Try
+                            dr = cmd.ExecuteReader()
+                            While dr.Read
+                                myArray.Add(dr(0).ToString)
+                            End While
+                        Finally
+                            VlCnn.Close()
+                        End Try
                         Dim SpFldType As String
                         SpFldType = CompPriFlds(field)
                         Dim counter As Integer
@@ -1128,11 +1137,10 @@ Public Class FrmsplitsheetbyGroup
                         Dim LastsheetIndex As Integer = 0
 
                         For sheetCount = 0 To myArray.Count - 1
+                            If sheetCount = myArray.Count - 1 Then
+                                LastsheetIndex = 1
+                            End If
                             If Not sheetCount = 0 Then
-
-                                If sheetCount = myArray.Count - 1 And Not countSplit.Contains(sheetCount) Then
-                                    LastsheetIndex = 1
-                                End If
 
                                 If countSplit.Contains(sheetCount) Then
                                     IndexSheet_SplitSheet()
@@ -1184,10 +1192,10 @@ Public Class FrmsplitsheetbyGroup
                                 Dim fillerValue = myArray.Item(sheetCount)
                                 If myArray.Item(sheetCount) = "" Then
 
-                                    x = "Select * from [" & strTableName & "] where IsNull(" & field & ") " & gReActualcond & ""
+                                    x = "Select * from [" & strTableName & "] where IsNull([" & field & "]) " & gReActualcond & ""
                                 Else
 
-                                    x = "Select * from [" & strTableName & "] where " & field & "=format('" & myArray.Item(sheetCount).ToString().Replace("'", "''") & "','mm/dd/yyyy') " & gReActualcond & ""
+                                    x = "Select * from [" & strTableName & "] where [" & field & "]=format('" & myArray.Item(sheetCount).ToString().Replace("'", "''") & "','mm/dd/yyyy') " & gReActualcond & ""
                                 End If
 
                             End If
