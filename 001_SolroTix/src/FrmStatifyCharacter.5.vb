@@ -115,7 +115,7 @@ Partial Public Class FrmStatifyCharacter
             Globals.ThisAddIn.Application.ActiveSheet.Columns("B:P").HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
 
             Try
-                Globals.ThisAddIn.Application.ActiveSheet.Columns("B:P").Selection.NumberFormat = "0"
+                Globals.ThisAddIn.Application.ActiveSheet.Columns("B:P").NumberFormat = "0"
             Catch ex As Exception
 
             End Try
