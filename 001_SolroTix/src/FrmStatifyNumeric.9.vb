@@ -11,8 +11,8 @@ Partial Public Class FrmStatifyNumeric
 
     Private Sub eLambda_3DStratifyNumeric_Function()
 
-        ' Alerts and screen updating stay off for the whole run and are turned back on only at the
-        ' two normal and error exits at the end.
+        ' Alerts and screen updating stay off for the whole run and are turned back on at every
+        ' exit.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
         EmptyGlobalVariables()
@@ -38,6 +38,8 @@ Partial Public Class FrmStatifyNumeric
                     Else
                         tabCtrlNumericStrat.SelectedIndex = 0
                         MessageBox.Show("Please enter numeric values for stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                     If IsNumeric(.Rows(rowIndex).Cells(1).Value) Then
@@ -45,6 +47,8 @@ Partial Public Class FrmStatifyNumeric
                     Else
                         tabCtrlNumericStrat.SelectedIndex = 0
                         MessageBox.Show("Please enter numeric values for stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                 Next
@@ -87,6 +91,7 @@ Partial Public Class FrmStatifyNumeric
                             field_count = (dbrd(1))
                         End While
                         dbrd.Close()
+                        oledbConn.Close()
                         Try
                             ' A zero sum total becomes "1" so the sum percentage never divides by
                             ' zero. If the total is empty, CDbl throws, the error is swallowed and
@@ -98,7 +103,9 @@ Partial Public Class FrmStatifyNumeric
 
                         End Try
                     Catch ex As Exception
-
+                        ' A failed or null total leaves the divisor as Null, so the percentage column is empty.
+                        If read_field_value Is Nothing Then read_field_value = "Null"
+                        If field_count Is Nothing Then field_count = "Null"
                     End Try
                     ' The grid columns are 1 count, 2 sum, 3 percentage, 4 average, 5 minimum and
                     ' 6 maximum. The percentage flag applies to both count and sum.
@@ -248,6 +255,9 @@ Partial Public Class FrmStatifyNumeric
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
         Me.Close()
         EndProgressBar()
