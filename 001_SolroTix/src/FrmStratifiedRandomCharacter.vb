@@ -82,6 +82,7 @@ Public Class FrmStratifiedRandomCharacter
         Else
             conNewMin = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
+        Try
         conNewMin.Open()
 
         cmdNewMin = New OleDbCommand(sqlqryminv, conNewMin)
@@ -118,13 +119,15 @@ Public Class FrmStratifiedRandomCharacter
         '**************************************************
         Dim FirstChar, LastChar As Char
 
-        ' An empty string equals Nothing in VB, so a null or empty minimum leaves FirstChar as
-        ' Chr(0), which maps to index 0.
+        ' An empty string equals Nothing in VB, so a null or empty minimum or maximum leaves
+        ' FirstChar or LastChar as Chr(0), which maps to index 0.
         If strNewConverter1 <> Nothing Then
             FirstChar = strNewConverter1.Substring(0, 1)
         End If
 
-        LastChar = strNewConverter2.Substring(0, 1)
+        If strNewConverter2 <> Nothing Then
+            LastChar = strNewConverter2.Substring(0, 1)
+        End If
 
         Dim StartP As Integer
         Dim EndP As Integer
@@ -140,11 +143,18 @@ Public Class FrmStratifiedRandomCharacter
         Try
             Dim incrmentV As Long
             ' Conversion to Long rounds half to even. For example, "a" to "z" gives (26 - 1) / 10
-            ' = 2.5, shown as 2, and "a" to "p" gives 1.5, also shown as 2.
+            ' = 2.5, shown as 2, and "a" to "p" gives 1.5, also shown as 2. Letters fewer than six
+            ' apart would give 0, so the increment is at least 1.
             incrmentV = Val(Val(EndP - StartP) / 10)
+            If incrmentV < 1 Then incrmentV = 1
             txtResultCharStratIncrementValue.Text = incrmentV
         Catch ex As Exception
 
+        End Try
+        Catch ex As Exception
+            MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            conNewMin.Dispose()
         End Try
 
     End Sub
@@ -746,7 +756,7 @@ Public Class FrmStratifiedRandomCharacter
                 J = txtResultCharStratIncrementValue.Text
                 J = J - 1
             Catch ex As Exception
-
+                Throw
             End Try
 
             If UAlphaLst.Count <> 0 Or LAlphaLst.Count <> 0 Then
