@@ -40,12 +40,13 @@ Partial Public Class FrmStratifyAgingTwoFlds
             AgingAryLst.Add(myReader(0))
         End While
         myReader.Close()
+        sqlConn.Close()
+        If AgingAryLst.Count = 0 Then Exit Sub
 
         Dim AgeMin As Object
         With AgingAryLst
             .Sort()
-            ' After sorting, index 0 is the lowest age. If no row has both dates, the list is
-            ' empty and Item(0) throws.
+            ' After sorting, index 0 is the lowest age.
             AgeMin = AgingAryLst.Item(0)
         End With
         Txt_TF_MinVal.Text = AgeMin
