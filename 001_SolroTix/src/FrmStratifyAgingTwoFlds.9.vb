@@ -22,6 +22,8 @@ Partial Public Class FrmStratifyAgingTwoFlds
                 MessageBox.Show("Primary and Secondary fields are same", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 System.Windows.Forms.Application.DoEvents()
                 Me.Dispose()
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                Globals.ThisAddIn.Application.DisplayAlerts = True
                 Exit Sub
             Else
                 EmptyGlobalVariables()
@@ -40,12 +42,16 @@ Partial Public Class FrmStratifyAgingTwoFlds
                     tabCtrlAnalysisAging.SelectedIndex = 0
                     ErrorProvider1.SetError(dgIntervals1, "Please Provide Aging Intervals")
                     Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
                     Me.DialogResult = System.Windows.Forms.DialogResult.None
                     Exit Sub
                 ElseIf dgIntervals1.RowCount = 1 And dgIntervals1.Rows(0).Cells(0).Value = Nothing Then
                     tabCtrlAnalysisAging.SelectedIndex = 0
                     ErrorProvider1.SetError(dgIntervals1, "Please Provide Aging Intervals")
                     Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
                     Me.DialogResult = System.Windows.Forms.DialogResult.None
                     Exit Sub
                 End If
@@ -57,10 +63,16 @@ Partial Public Class FrmStratifyAgingTwoFlds
                                 ' rows, rows 0 to 2 are used.
                                 For row As Integer = 0 To tot_rows - 2
                                     ' A non-numeric bound ends the run with the form left open,
-                                    ' and the bounds already added stay in the lists.
+                                    ' an error on the grid, and the bound lists cleared.
                                     If IsNumeric(.Rows(row).Cells(0).Value) Then
                                         gLowerBound.Add(.Rows(row).Cells(0).Value)
                                     Else
+                                        gLowerBound.Clear()
+                                        gUpperBound.Clear()
+                                        tabCtrlAnalysisAging.SelectedIndex = 0
+                                        ErrorProvider1.SetError(dgIntervals1, "Please Provide Aging Intervals")
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
                                         Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                                         Me.DialogResult = System.Windows.Forms.DialogResult.None
                                         Exit Sub
@@ -68,6 +80,12 @@ Partial Public Class FrmStratifyAgingTwoFlds
                                     If IsNumeric(.Rows(row).Cells(1).Value) Then
                                         gUpperBound.Add(.Rows(row).Cells(1).Value)
                                     Else
+                                        gLowerBound.Clear()
+                                        gUpperBound.Clear()
+                                        tabCtrlAnalysisAging.SelectedIndex = 0
+                                        ErrorProvider1.SetError(dgIntervals1, "Please Provide Aging Intervals")
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
                                         Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                                         Me.DialogResult = System.Windows.Forms.DialogResult.None
                                         Exit Sub
@@ -102,7 +120,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
                     'Store the variables for audit trail
                     EmptyAuditLogVariables()
 
-                    ALgReFirstFld = gReFirstFld
+                    ALgReFirstFld = "Compute_DateDiff"
                     ALgReSecFld = gReSecFld
                     ALgReMaxVal = gReMaxVal
                     ALgReMinVal = gReMinVal
@@ -175,8 +193,8 @@ Partial Public Class FrmStratifyAgingTwoFlds
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                             Catch ex As Exception
                             End Try
-                            ' Set only after ALgReFirstFld was copied, so the audit trail holds
-                            ' the value from before this assignment.
+                            ' Set for each sheet; the audit trail records this same field
+                            ' name.
                             gReFirstFld = "Compute_DateDiff"
                             gReSecFld = "COUNT(*) AS [Count_Compute_DateDiff]"
                             processThread.Show("Loading """ & MastSheet & """ Results...Please Wait")
@@ -202,6 +220,8 @@ Partial Public Class FrmStratifyAgingTwoFlds
                                 Else
                                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
                                     Exit Sub
                                 End If
                             End With
