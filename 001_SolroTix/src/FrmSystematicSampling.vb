@@ -234,6 +234,12 @@ Public Class FrmSystematicSampling
             End If
 
         Next i
+        If GlobalVariable1.gReMaxVal Is Nothing Then
+            MessageBox.Show("No fields selected to perform this task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+            Me.DialogResult = Windows.Forms.DialogResult.None
+            Exit Sub
+        End If
         GlobalVariable1.gReMaxVal = GlobalVariable1.gReMaxVal.TrimEnd(CChar(","))
 
         If (OptAll.Checked = True) And (Trim(txtCondition.Text) = Nothing) Then
