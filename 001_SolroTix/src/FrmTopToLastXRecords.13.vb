@@ -15,10 +15,8 @@ Partial Public Class FrmTopToLastXRecords
 #Region "Top To Last X Records"
     'Function for Top to last X records
     Private Sub eLambda_ToplastXRecords_Function()
-        ' Every Exit Sub before the Finish label leaves DisplayAlerts and ScreenUpdating off. Only
-        ' the Finish block and the end of the method turn them back on.
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
+        ' DisplayAlerts and ScreenUpdating go off only past the checks below, and every path after
+        ' that ends at the Finish label, which turns them back on.
         EmptyGlobalVariables()
         gReActualcond = Nothing
 
@@ -119,6 +117,8 @@ Partial Public Class FrmTopToLastXRecords
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Exit Sub
             End If
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            Globals.ThisAddIn.Application.ScreenUpdating = False
 
             'Retrives the values from the form fields
             'Gets the value selected in the listbox and assigns to gReFirstFld variable
@@ -317,9 +317,9 @@ Partial Public Class FrmTopToLastXRecords
                             Else '--------> Else -2
                                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                                 EndProgressBar()
-                                ' Leaving here stops all remaining sheets and skips the Finish
-                                ' restore.
-                                Exit Sub
+                                ' Only this sheet is skipped; the remaining sheets still run and
+                                ' the Finish restore is reached.
+                                GoTo next_tab
 
                             End If '----------------> End If-2
 
@@ -353,7 +353,7 @@ next_tab:
 
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-            Exit Sub
+            GoTo Finish
         End Try
 
 Finish:
