@@ -24,8 +24,6 @@ Partial Public Class FrmTopToLastXRecords
         End Try
         '5-Nov-2020
         ' on 04.07.2016
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
         Call EmptyGlobalVariables()
         gReActualcond = Nothing
 
@@ -139,6 +137,9 @@ Partial Public Class FrmTopToLastXRecords
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Exit Sub
             Else
+                ' Turned off only past every check above, so an early exit leaves Excel as it was.
+                Globals.ThisAddIn.Application.DisplayAlerts = False
+                Globals.ThisAddIn.Application.ScreenUpdating = False
                 Try
                     ' With both boxes checked the procedure runs twice, Top first and then Bottom.
                     If Chk_Top.Checked = True Then
