@@ -89,20 +89,23 @@ Partial Public Class FrmTopToLastXRecords
 
                     End If
                     connection.Open()
-                    Dim cmd As New OleDbCommand(Qry, connection)
+                    Try
+                        Dim cmd As New OleDbCommand(Qry, connection)
 
-                    cmd.CommandType = CommandType.Text
-                    Dim arReader As OleDbDataReader = cmd.ExecuteReader()
+                        cmd.CommandType = CommandType.Text
+                        Dim arReader As OleDbDataReader = cmd.ExecuteReader()
 
-                    While (arReader.Read())
+                        While (arReader.Read())
 
-                        ' A null group value shows as an empty entry.
-                        Chlb_GrpBy_Flds.Items.Add(arReader.Item(0).ToString)
+                            ' A null group value shows as an empty entry.
+                            Chlb_GrpBy_Flds.Items.Add(arReader.Item(0).ToString)
 
-                    End While
+                        End While
 
-                    arReader.Close()
-                    connection.Close()
+                        arReader.Close()
+                    Finally
+                        connection.Close()
+                    End Try
 
                 End If
 
