@@ -68,22 +68,22 @@ Partial Public Class FrmTopToLastXRecords
                         If CelValue = Nothing Then
                             If IsDate(CelValue1) Then
                                 If gReIncrVal = "Bottom" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"")   Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"") " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "   Order By " + gReFirstFld + " Desc"
                                 ElseIf gReIncrVal = "Top" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"")   Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"") " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "   Order By " + gReFirstFld + " Asc"
                                 End If
 
                             ElseIf IsNumeric(CelValue1) Then
                                 If gReIncrVal = "Bottom" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  " & gReFirstFld & "=" & NumericLiteral(CelValue1) & "   Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  " & gReFirstFld & "=" & NumericLiteral(CelValue1) & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "   Order By " + gReFirstFld + " Desc"
                                 ElseIf gReIncrVal = "Top" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and " & gReFirstFld & "=" & NumericLiteral(CelValue1) & "   Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and " & gReFirstFld & "=" & NumericLiteral(CelValue1) & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "   Order By " + gReFirstFld + " Asc"
                                 End If
                             Else
                                 If gReIncrVal = "Bottom" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  " & gReFirstFld & "='" & CelValue1Text & "'   Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  " & gReFirstFld & "='" & CelValue1Text & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "   Order By " + gReFirstFld + " Desc"
                                 ElseIf gReIncrVal = "Top" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and " & gReFirstFld & "='" & CelValue1Text & "'   Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and " & gReFirstFld & "='" & CelValue1Text & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "   Order By " + gReFirstFld + " Asc"
                                 End If
                             End If
                         Else
