@@ -323,13 +323,14 @@ Partial Public Class Frm_3WayMatching
             MyConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         MyConnection.Open()
+        Try
         Dim Sql As String = Nothing
         Dim MyCommand As New System.Data.OleDb.OleDbCommand
         ' ACE SQL has no COUNT(DISTINCT ...), so the distinct values are picked in a subquery and
         ' counted outside it. Excel sheets are addressed as "name$", and the brackets allow spaces
         ' in column and sheet names. A blank cell forms its own distinct row, so the values A, A,
         ' B and blank give 3.
-        Sql = "SELECT Count(*) As N From (SELECT DISTINCT([" & Lst_SecFld.SelectedItem & "]) From [" & Cbo_SecSht.SelectedItem.ToString & "$])"
+        Sql = "SELECT Count(*) As N From (SELECT DISTINCT([" & Lst_SecFld.SelectedItem & "]) From [" & SecFld & "$])"
         MyCommand = New System.Data.OleDb.OleDbCommand(Sql, MyConnection)
         Dim Reader As System.Data.OleDb.OleDbDataReader = MyCommand.ExecuteReader
         ' The query returns a single row, and the count is stored as text.
@@ -338,6 +339,9 @@ Partial Public Class Frm_3WayMatching
         End While
         Reader.Close()
         MyCommand.Cancel()
+        Finally
+            MyConnection.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -351,9 +355,10 @@ Partial Public Class Frm_3WayMatching
             MyConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         MyConnection.Open()
+        Try
         Dim Sql As String = Nothing
         Dim MyCommand As New System.Data.OleDb.OleDbCommand
-        Sql = "SELECT Count(*) As N From (SELECT DISTINCT([" & Lst_3WayFld.SelectedItem & "]) From [" & Cbo_3WaySht.SelectedItem.ToString & "$])"
+        Sql = "SELECT Count(*) As N From (SELECT DISTINCT([" & Lst_3WayFld.SelectedItem & "]) From [" & ThdFld & "$])"
         MyCommand = New System.Data.OleDb.OleDbCommand(Sql, MyConnection)
         Dim Reader As System.Data.OleDb.OleDbDataReader = MyCommand.ExecuteReader
         While Reader.Read
@@ -361,6 +366,9 @@ Partial Public Class Frm_3WayMatching
         End While
         Reader.Close()
         MyCommand.Cancel()
+        Finally
+            MyConnection.Dispose()
+        End Try
     End Sub
 
     Private Sub Lst_SF_3_PriFld_SelectAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Lst_SF_3_PriFld_SelectAll.CheckedChanged
@@ -409,14 +417,14 @@ Partial Public Class Frm_3WayMatching
                         ' Cp removes the Cp entry added above rather than being listed.
                         If Cp = xFname Then
                             Chk_MultipleWb.Items.Remove(xFname)
-                        Else
+                        ElseIf xFname <> "" Then
                             Chk_MultipleWb.Items.Add(xFname)
                         End If
                         Do While xFname <> ""
                             xFname = Dir()
                             If Cp = xFname Then
                                 Chk_MultipleWb.Items.Remove(xFname)
-                            Else
+                            ElseIf xFname <> "" Then
                                 Chk_MultipleWb.Items.Add(xFname)
                             End If
                         Loop
@@ -457,14 +465,14 @@ Partial Public Class Frm_3WayMatching
 
                         If Cp = xFname Then
                             Chk_MultipleWb1.Items.Remove(xFname)
-                        Else
+                        ElseIf xFname <> "" Then
                             Chk_MultipleWb1.Items.Add(xFname)
                         End If
                         Do While xFname <> ""
                             xFname = Dir()
                             If Cp = xFname Then
                                 Chk_MultipleWb1.Items.Remove(xFname)
-                            Else
+                            ElseIf xFname <> "" Then
                                 Chk_MultipleWb1.Items.Add(xFname)
                             End If
                         Loop
