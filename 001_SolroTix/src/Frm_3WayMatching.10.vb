@@ -51,6 +51,7 @@ Partial Public Class Frm_3WayMatching
 
 
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         End Try
     End Sub
     ''' <summary>
@@ -90,6 +91,7 @@ Partial Public Class Frm_3WayMatching
             End If
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         End Try
 
     End Sub
