@@ -344,6 +344,7 @@ Partial Public Class Frm_ABCAnalysis
                                     TemDT1 = TemDT
                                 End If
                             Catch ex As Exception
+                                EndPrb()
                                 MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Globals.ThisAddIn.Application.ScreenUpdating = True
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -397,7 +398,10 @@ Partial Public Class Frm_ABCAnalysis
                                     TemDT1 = TemDT
                                 End If
                             Catch ex As Exception
+                                EndPrb()
                                 MessageBox.Show("Please select a valid constion for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
                                 Exit Sub
                             End Try
 
@@ -443,7 +447,10 @@ Partial Public Class Frm_ABCAnalysis
                                     TemDT1 = TemDT
                                 End If
                             Catch ex As Exception
+                                EndPrb()
                                 MessageBox.Show("Please select a valid constion for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
                                 Exit Sub
                             End Try
 
@@ -490,7 +497,10 @@ Partial Public Class Frm_ABCAnalysis
                                     TemDT1 = TemDT
                                 End If
                             Catch ex As Exception
+                                EndPrb()
                                 MessageBox.Show("Please select a valid constion for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
                                 Exit Sub
                             End Try
 
@@ -616,8 +626,8 @@ Partial Public Class Frm_ABCAnalysis
                     Else
                         If Svr_sCAAT_Active = False Then
                             ' The audit entry records the row count of the first result table. If
-                            ' that table is missing, the outer Catch skips the entry and the form
-                            ' stays open.
+                            ' that table is missing, the outer Catch shows the error, skips the entry
+                            ' and the form stays open.
                             AddToAuditLog(cDs.Tables(0).Rows.Count)
                         Else
                         End If
@@ -628,6 +638,7 @@ Partial Public Class Frm_ABCAnalysis
                 Me.Close()
             Catch ex As Exception
                 EndPrb()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             EndPrb()
         End If
