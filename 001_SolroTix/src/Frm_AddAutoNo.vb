@@ -7,6 +7,7 @@ Public Class Frm_AddAutoNo
     Dim Vchsdt As New DataTable
     Dim vchNo As New DataTable
     Dim TransId As New DataTable
+    Dim GroupLoadFailed As Boolean = False
 
     Private Sub Frm_AddAutoNo_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         If eCAAT_BI_SelectState = True Then
@@ -101,19 +102,19 @@ Public Class Frm_AddAutoNo
         StartProgressBar()
         GFName = "Add Auto Column"
         CheckAvailableVoucherTypesAndGetLastVchNumber()
-        AutoNumberVouchers()
+        If Not GroupLoadFailed Then AutoNumberVouchers()
         Dim oExcelSheetSrcName As String = Nothing
         Try
             'CHECK ADD COLUMN IN FORM
-            If Rb_ResultForm.Checked = True Then
+            If Rb_ResultForm.Checked = True And Not GroupLoadFailed Then
                 ' The query names the sheet as [Name$], the table form used for Excel data
                 ' sources. Saving first puts the inserted column into the stored workbook.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Dim AggColumn As String = Nothing
                 For I As Integer = 0 To gCFOrderFields.Count - 1
-                    AggColumn = AggColumn & gCFOrderFields(I) & ","
+                    AggColumn = AggColumn & "[" & gCFOrderFields(I) & "],"
                 Next
-                AggColumn = AggColumn & Trim(Txt_ColName.Text)
+                AggColumn = AggColumn & "[" & Trim(Txt_ColName.Text) & "]"
                 oExcelSheetSrcName = Globals.ThisAddIn.Application.ActiveSheet.Name & "$"
                 Dim SQLString As String = Nothing
                 SQLString = "Select " & AggColumn & " From [" & oExcelSheetSrcName & "]"
@@ -127,12 +128,12 @@ Public Class Frm_AddAutoNo
                             If cDs.Tables(0).Rows.Count = 0 Then
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Exit Sub
+                                Exit Try
                             End If
                         Else
                             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             EndProgressBar()
-                            Exit Sub
+                            Exit Try
                         End If
                         EndProgressBar()
                         'ADD AUDIT LOG STATEMENT
@@ -189,7 +190,7 @@ Public Class Frm_AddAutoNo
             Dim SrcFileName As String = Nothing
             SrcFileName = Globals.ThisAddIn.Application.ActiveSheet.Name
             gReFirstFld = SrcFileName & "$"
-            gREQryStr = "SELECT Distinct [" & Cbo_AutoNoCol.SelectedItem & "] as " & Cbo_AutoNoCol.SelectedItem & " FROM [" & gReFirstFld & "] Group By [" & Cbo_AutoNoCol.SelectedItem & "]"
+            gREQryStr = "SELECT Distinct [" & Cbo_AutoNoCol.SelectedItem & "] as [" & Cbo_AutoNoCol.SelectedItem & "] FROM [" & gReFirstFld & "] Group By [" & Cbo_AutoNoCol.SelectedItem & "]"
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
             SrcDs = FillDataset(gREQryStr, CommandType.Text, Nothing)
             Vchsdt = SrcDs.Tables(0)
@@ -202,6 +203,8 @@ Public Class Frm_AddAutoNo
                 Vchsdt.Rows(I).Item(1) = 0
             Next
         Catch ex As Exception
+            GroupLoadFailed = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub
