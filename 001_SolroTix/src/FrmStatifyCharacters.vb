@@ -63,9 +63,14 @@ Partial Public Class FrmStatifyCharacter
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
                 'Sometimes the sheet is not created but by the above step ActiveSheet.Name = PSheetName shows the error.
-                PSheetName = PSheetName & "_" & Now.Second
-                ' Renaming fails when the name is already taken, so the current second is
-                ' appended, e.g. "PT_3D_Character_42".
+                ' Renaming fails when the name is already taken, so a suffix is appended that
+                ' starts at the current second and counts up until the name is unused, e.g.
+                ' "PT_3D_Character_42".
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = PSheetName & "_" & Suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
             Globals.ThisAddIn.Application.Application.DisplayAlerts = True

@@ -24,7 +24,7 @@ Partial Public Class FrmStatifyNumeric
             End Try
 
             ' Alerts and screen redraws stay off while results are written. They are turned back
-            ' on at the end and in the Catch.
+            ' on at every exit.
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
@@ -57,6 +57,8 @@ Partial Public Class FrmStatifyNumeric
                             'MessageBox Message: to show the Native Query User only with numeric values can be entered by the User
                             tabCtrlNumericStrat.SelectedIndex = 0 'When User enters wrong Numeric value, the tabpage will come to Original Rangeset Creation
                             MessageBox.Show("Please enter numeric values for stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) 'To give information to the User 'Don't Touch
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
                         If IsNumeric(.Rows(i).Cells(1).Value) Then
@@ -65,6 +67,8 @@ Partial Public Class FrmStatifyNumeric
                             'MessageBox Message: to show the Native Query User only with numeric values can be entered by the User
                             tabCtrlNumericStrat.SelectedIndex = 0 'When User enters wrong Numeric value, the tabpage will come to Original Rangeset Creation
                             MessageBox.Show("Please enter numeric values for stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) 'To give information to the User 'Don't Touch
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
                     Next
@@ -108,6 +112,7 @@ Partial Public Class FrmStatifyNumeric
                                 strAgeCount = otreader(1)
                             End While
                             otreader.Close()
+                            otcdn.Close()
                             Try
                                 ' The total sum is pasted into the SQL as a divisor, so a zero
                                 ' total is replaced by 1. The percentage column then equals the
@@ -118,6 +123,9 @@ Partial Public Class FrmStatifyNumeric
                             Catch ex As Exception
                             End Try
                         Catch ex As Exception
+                            ' A failed or null total leaves the divisor as Null, so the percentage column is empty.
+                            If strAgeSum Is Nothing Then strAgeSum = "Null"
+                            If strAgeCount Is Nothing Then strAgeCount = "Null"
                         End Try
 
                         ' Cell 1 is the Count flag, 2 is Sum, 3 adds a percentage column to
@@ -241,6 +249,9 @@ Partial Public Class FrmStatifyNumeric
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
+            Finally
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             End Try
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
