@@ -1451,6 +1451,10 @@ Partial Public Class Frm_CompareNColumn
 			Globals.ThisAddIn.Application.DisplayAlerts = True
 			Globals.ThisAddIn.Application.ScreenUpdating = True
 		Catch ex As Exception
+		Finally
+			' Every Return and Exit Sub inside this Try also passes through here.
+			Globals.ThisAddIn.Application.DisplayAlerts = True
+			Globals.ThisAddIn.Application.ScreenUpdating = True
 		End Try
 		' Final restore for every path that reaches the end of the method, including errors
 		' swallowed by the outer Catch.

@@ -2488,6 +2488,10 @@ Partial Public Class Frm_CompareNColumnFourFiles
         ' Last restore, reached only if the restore code above itself throws.
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+    Finally
+        ' Every Return inside this Try also passes through here.
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
     End Try
     End Sub
 

@@ -1941,6 +1941,10 @@ Partial Public Class Frm_CompareNColumnMultiple
             ' STartProgressBar.
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+        Finally
+            ' Every Return inside this Try also passes through here.
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
 
     End Sub
