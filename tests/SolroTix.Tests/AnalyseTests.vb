@@ -587,6 +587,29 @@ Partial Public Class AnalyseTests
         Assert.Equal({"4", Nothing}, {CStr(ws.Cells(5, 1).Value), CStr(ws.Cells(6, 1).Value)})
     End Sub
 
+    ''' <summary>Trend Analysis from Search and Run (the older dialog and the result window): sales 1, 2, 2, 3 fit 0.6 * t +
+    ''' 0.5, so the fit values step by 0.6 from 1.1, and no error is shown.</summary>
+    <Fact>
+    Public Sub TrendAnalysisFromSearch_FitsAFractionalSlopeOverTheRowsRead()
+        Dim a As New AddIn({"Month", "Sales"}, {"Jan", 1}, {"Feb", 2}, {"Mar", 2}, {"Apr", 3})
+        Dim fit As New List(Of String)
+        Dim model As String = Nothing
+        Dim messages = a.RunFromSearch("Trend Analysis", Sub(f)
+                                                             If f.Name = "FrmTrendAnalysis" Then
+                                                                 AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                             Else
+                                                                 For Each r As DataGridViewRow In AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows
+                                                                     fit.Add(CStr(r.Cells(2).Value))
+                                                                 Next
+                                                                 model = AddIn.Ctl(Of Label)(f, "Label7").Text
+                                                                 f.Close()
+                                                             End If
+                                                         End Sub)
+        Assert.Empty(messages)
+        Assert.Equal({"1.1", "1.7", "2.3", "2.9"}, fit.ToArray())
+        Assert.Equal("0.6 * t + 0.5", model)
+    End Sub
+
     <Fact>
     Public Sub Mnu_TimeSeries_SplitsTheSalesIntoSeasonAndTrendAndForecastsASeason()
         Dim a As New AddIn({"Quarter", "Sales"}, {"Q1", 10}, {"Q2", 20}, {"Q3", 30}, {"Q4", 40}, {"Q1", 14}, {"Q2", 24}, {"Q3", 34}, {"Q4", 44})

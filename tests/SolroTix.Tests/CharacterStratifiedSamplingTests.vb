@@ -46,4 +46,26 @@ Partial Public Class SamplingTests
         Assert.StartsWith("Strata 2 n OR z|1|33.33", String.Join("|", got(1)))
         Assert.EndsWith("|10|6.25", String.Join("|", got(1)))
     End Sub
+
+    ''' <summary>Parties from Acme to Core, first letters two apart: the increment offered is at least 1, so Fill lays one
+    ''' band a letter.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_SatCharacterB_FirstLettersCloseTogether_FillsABandALetter()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50}, {"Core", 25}))
+        Dim increment As String = Nothing
+        Dim bands As New List(Of String)
+        a.Press("Mnu_Sampl_SatCharacterB", OnlyTo("FrmStratifiedRandomCharacter",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat").SelectedItem = "Party"
+                    increment = AddIn.Ctl(Of TextBox)(f, "txtResultCharStratIncrementValue").Text
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows
+                        If Not row.IsNewRow Then bands.Add(row.Cells(0).Value & "-" & row.Cells(1).Value)
+                    Next
+                    f.Close()
+                End Sub))
+        Assert.Equal("1", increment)
+        Assert.Equal(26, bands.Count)
+        Assert.Equal({"a-a", "b-b", "z-z"}, {bands(0), bands(1), bands(25)})
+    End Sub
 End Class

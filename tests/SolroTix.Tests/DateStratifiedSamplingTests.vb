@@ -54,4 +54,26 @@ Partial Public Class SamplingTests
                       "Strata 2 >=07 January 2024 - <= 10 January 2024|4|40|0.16|40"},
                      got.Select(Function(r) String.Join("|", r.Select(Function(c) If(IsNumeric(c), Math.Round(CDbl(c), 2).ToString(Globalization.CultureInfo.InvariantCulture), c)))).ToArray())
     End Sub
+
+    ''' <summary>Days from 1 to 9 January by 4, a range of whole increments: Fill lays 1-5 and 6-9 January and no third
+    ''' band that starts after the last date.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_SatDateB_RangeOfWholeIncrements_FillsNoBandPastTheLastDate()
+        Dim a = Book()
+        Dim bands As New List(Of String)
+        a.Press("Mnu_Sampl_SatDateB", OnlyTo("FrmStratifiedRandomDate",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboDateStratFieldToStrat").SelectedItem = "Posted"
+                    AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").SelectedItem = "Days"
+                    AddIn.Ctl(Of DateTimePicker)(f, "DateStratMinVal").Value = #2024-01-01#
+                    AddIn.Ctl(Of DateTimePicker)(f, "DateStratMaxVal").Value = #2024-01-09#
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncVal").Text = "4"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows
+                        If Not row.IsNewRow Then bands.Add(row.Cells(0).Value & " - " & row.Cells(1).Value)
+                    Next
+                    f.Close()
+                End Sub))
+        Assert.Equal({"01 January 2024 - 05 January 2024", "06 January 2024 - 09 January 2024"}, bands.ToArray())
+    End Sub
 End Class

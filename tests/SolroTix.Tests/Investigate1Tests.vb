@@ -175,6 +175,16 @@ Public Class Investigate1Tests
                       "Strata 3 >=60 To <=89|||65|65", "Grand Total|7|10|135|152"}, Enumerable.Range(1, 5).Select(Function(r) Row(ws, r, 5)).ToArray())
     End Sub
 
+    ''' <summary>Run from Search and Run, which gives Excel nothing back itself, with the same field as primary and
+    ''' secondary date (as the dialog opens): the job refuses it and turns Excel's alerts and screen updating back on.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyAgingTwoFlds_FromSearchAndRun_SameFieldTwice_TurnsAlertsBackOn()
+        Dim a As New AddIn({"Party", "Amount", "InvDate", "DueDate"}, {"Acme", 100, #1/15/2024#, #1/25/2024#},
+                           {"Beta", 250, #2/10/2024#, #3/26/2024#})
+        Dim messages = a.RunFromSearch("Stratify Aging", Sub(f) Click(f, "buttonOK"))
+        Assert.Equal({"Primary and Secondary fields are same"}, messages.ToArray())
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
 
     Private Shared Sub Pick(combo As ComboBox, text As String)
         combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
@@ -510,6 +520,25 @@ Public Class Investigate1Tests
     <Fact>
     Public Sub Mnu_StratifyNumeric_WithATextStratum_AsksForNumbers()
         Assert.Equal({"Please enter numeric values for stratums"}, StratifyNumeric(True).Messages.ToArray())
+    End Sub
+
+    ''' <summary>From Search and Run, whose dispatcher (unlike the ribbon button) does not turn them back on after the
+    ''' dialog, a text stratum ends the job with Excel's alerts and screen updating on again.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_StratifyNumeric_WithATextStratum_TurnsAlertsBackOn()
+        Dim a As New AddIn(Mixed)
+        Dim messages = a.RunFromSearch("Stratify Numeric", Sub(f)
+                                                               Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify"), "Amount")
+                                                               Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
+                                                               AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                                                               AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "1000"
+                                                               AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                                                               AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                                               AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows(0).Cells(0).Value = "low"
+                                                               Click(f, "buttonOk")
+                                                           End Sub, "Analysis")
+        Assert.Equal({"Please enter numeric values for stratums"}, messages.ToArray())
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
     End Sub
 
     Private Shared Function StratifyAging(intervals As String, ByRef grid As String()) As AddIn

@@ -983,6 +983,58 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme|North|100|Acme|120|Acme|ok", "Acme|South|50|Acme|120|Acme|ok"}, found.ToArray())
     End Sub
 
+    ''' <summary>The link button pressed twice on the same three fields adds the condition once, and the match still runs.</summary>
+    <Fact>
+    Public Sub Mnu_3WayMatching_LinkPressedTwice_KeepsOneCondition()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim third = wb.Worksheets.Add(After:=wb.Worksheets(2))
+        third.Name = "Third"
+        For Each rc In {({1, 1, "Party"}), ({1, 2, "Note"}), ({2, 1, "Acme"}), ({2, 2, "ok"}), ({3, 1, "Gamma"}), ({3, 2, "late"})}
+            third.Cells(rc(0), rc(1)).Value = rc(2)
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.YesAnswers = 1 ' the second and third sheets have unique values
+        Dim found As New List(Of String), condition As String = Nothing
+        Dim res = ResultGrid(found, 7)
+        a.Press("Mnu_3WayMatching",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Rates")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Third")
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_PriFld").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_SecFld").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_3WayFld").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+                                                    AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+                                                    condition = String.Join(";", AddIn.Ctl(Of ListBox)(f, "Lst_Condition").Items.Cast(Of Object))
+                                                    AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
+                                                    Click(f, "cmdOK")
+                                                End Sub))), res, res, res, res)
+        Assert.Equal("pf.[Party] = sf.[Party] AND pf.[Party] = tf.[Party]", condition)
+        Assert.Equal({"Acme|North|100|Acme|120|Acme|ok", "Acme|South|50|Acme|120|Acme|ok"}, found.ToArray())
+    End Sub
+
+    ''' <summary>OK with no option ticked: the refusal leaves the dialog open, with Excel's screen updating and alerts on again.</summary>
+    <Fact>
+    Public Sub Mnu_3WayMatching_NoOptionTicked_RefusedWithExcelUpdatingAgain()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120})
+        a.YesAnswers = 1 ' the second and third sheets have unique values
+        Dim open As Boolean, updating As Boolean, alerts As Boolean
+        a.Press("Mnu_3WayMatching",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                    open = Not f.IsDisposed AndAlso f.Visible
+                                                    updating = CBool(a.Excel.ScreenUpdating)
+                                                    alerts = CBool(a.Excel.DisplayAlerts)
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub))))
+        Assert.Contains("Select at least one option", a.Messages)
+        Assert.True(open, "dialog open")
+        Assert.True(updating, "screen updating")
+        Assert.True(alerts, "alerts")
+    End Sub
+
     ''' <summary>The key is Party in the first sheet and Name in the second and third: the second sheet's Delta is in neither other sheet.</summary>
     <Fact>
     Public Sub Mnu_3WayMatching_OnlyInSecondSheet_ComparesEachSheetOnItsOwnKey()

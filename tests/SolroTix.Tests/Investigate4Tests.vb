@@ -78,6 +78,37 @@ Public Class Investigate4Tests
                       "Grand Total|2|2|290|1|1|100|2|2|1060|5|"}, {1, 2, 5}.Select(Function(r) Row(ws, r, 12)).ToArray())
     End Sub
 
+    ''' <summary>From Search and Run, whose dispatcher (unlike the ribbon button) does not turn them back on after the
+    ''' dialog, OK with no intervals asks for them and leaves Excel's alerts and screen updating on.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_StratifyCharacter_WithNoIntervals_TurnsAlertsBackOn()
+        Dim a As New AddIn(Mixed)
+        Dim messages = a.RunFromSearch("Stratify Character", Sub(f)
+                                                                 Pick(AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat"), "Party")
+                                                                 Pick(AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToTotal"), "Amount")
+                                                                 Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
+                                                                 Click(f, "buttonOk")
+                                                             End Sub, "Analysis")
+        Assert.Equal({"Please fill the Intervals"}, messages.ToArray())
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
+    ''' <summary>An increment that is not a number fills no strata and asks for a valid one.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyCharacter_WithATextIncrement_AsksForAValidOne()
+        Dim a As New AddIn(Mixed)
+        Dim strata = -1
+        Press(a, "Mnu_StratifyCharacter", Sub(f)
+                                              Pick(AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat"), "Party")
+                                              AddIn.Ctl(Of TextBox)(f, "txtResultCharStratIncrementValue").Text = "two"
+                                              AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                              strata = AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Count
+                                              f.Close()
+                                          End Sub)
+        Assert.Equal({"Please provide valid interval value"}, a.Messages.ToArray())
+        Assert.Equal(0, strata)
+    End Sub
+
     ''' <summary>Five rows of 2024, two in the first quarter and one in each other.</summary>
     Private Shared Function Quarters() As AddIn
         Return New AddIn({"Party", "Amount", "InvDate"}, {"Acme", 100, New Date(2024, 1, 5)}, {"Bolt", 250, New Date(2024, 2, 10)},

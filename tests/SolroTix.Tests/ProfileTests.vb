@@ -575,6 +575,27 @@ Public Class ProfileTests
         Assert.Equal({"Please select primary field to perform this function"}, a.Messages)
     End Sub
 
+    ''' <summary>A new column name with a space, shown on the result form: the query names it in brackets.</summary>
+    <Fact>
+    Public Sub Mnu_AddAuto_No_ColumnNameWithASpace_ShowsTheNumbers()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_AddAuto_No",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimaryField").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AutoNoCol").SelectedItem = "Region"
+                    AddIn.Ctl(Of TextBox)(f, "Txt_ColName").Text = "Auto No"
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Party|Region|Amount|Auto No", "Acme|North|100|AutoNo - 1", "Bolt|North|10|AutoNo - 2", "Acme|North|5|AutoNo - 3",
+                      "Bolt|South|50|AutoNo - 1", "Acme|South|25|AutoNo - 2"}, grid)
+    End Sub
+
     <Fact>
     Public Sub Mnu_SplitColumn_SplitsLeftCharactersIntoNewColumn()
         Dim a As New AddIn(Rows())

@@ -27,4 +27,28 @@ Partial Public Class ProfileTests
         Assert.True(top IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
         Assert.Equal({"Acme|North|100", "Bolt|North|50", "Cyan|South|40", "Dyne|South|30"}, top)
     End Sub
+
+    ''' <summary>Top and Bottom both ticked under a condition no row meets: each run says so, and no result form opens.</summary>
+    <Fact>
+    Public Sub Mnu_TopToLastXRecords_TopAndBottomWithNoRows_OpensNoResult()
+        Dim a = Book10()
+        Dim opened = False
+        a.Press("Mnu_TopToLastXRecords", Answers(
+                "FrmTopToLastXRecords",
+                Sub(f)
+                    AddIn.Ctl(Of ListBox)(f, "ListBoxValues").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "TxtRecords").Text = "2"
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Top").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Bottom").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Amount] > 1000"
+                    Click(f, "buttonOK")
+                End Sub,
+                "FrmNavigate",
+                Sub(f)
+                    opened = True
+                    f.Close()
+                End Sub))
+        Assert.Equal({"No Records Found", "No Records Found"}, a.Messages)
+        Assert.False(opened)
+    End Sub
 End Class
