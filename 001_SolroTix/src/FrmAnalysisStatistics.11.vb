@@ -100,9 +100,9 @@ Partial Public Class FrmAnalysisStatistics
                     ' The format string only affects cells whose value is numeric. The rule is
                     ' kept per column, so each numeric column carries its own copy of the option.
                     DataGridViewNumStat.Columns(dc.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                    ' Numeric columns always end right-aligned, whatever the alignment option
-                    ' chose above.
-                    dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' Numeric columns default to right-aligned only when the alignment option left
+                    ' NotSet.
+                    If dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
                 ElseIf dc.Tag = "S" Then
                     'Alineacion
@@ -124,9 +124,9 @@ Partial Public Class FrmAnalysisStatistics
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     Else
                     End If
-                    ' Text columns always end left-aligned, whatever the string alignment option
-                    ' chose above.
-                    dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    ' Text columns default to left-aligned only when the string alignment option
+                    ' left NotSet.
+                    If dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ElseIf dc.Tag = "D" Then
 
                     'Alineacion
@@ -151,9 +151,9 @@ Partial Public Class FrmAnalysisStatistics
                     Else
                         DataGridViewNumStat.Columns(dc.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
-                    ' Date columns always end right-aligned, whatever the date alignment option
-                    ' chose above.
-                    dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' Date columns default to right-aligned only when the date alignment option
+                    ' left NotSet.
+                    If dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
         Catch
@@ -252,7 +252,7 @@ Partial Public Class FrmAnalysisStatistics
                         dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                     End If
                     DataGridViewDateStat.Columns(dc.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                    dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    If dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
                 ElseIf dc.Tag = "S" Then
                     'Alineacion
@@ -272,7 +272,7 @@ Partial Public Class FrmAnalysisStatistics
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     Else
                     End If
-                    dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    If dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ElseIf dc.Tag = "D" Then
 
                     'Alineacion
@@ -296,7 +296,7 @@ Partial Public Class FrmAnalysisStatistics
                     Else
                         DataGridViewDateStat.Columns(dc.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
-                    dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    If dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
         Catch

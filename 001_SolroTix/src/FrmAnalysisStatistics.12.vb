@@ -88,9 +88,9 @@ Partial Public Class FrmAnalysisStatistics
                     End If
                     Me.DataGridViewCharStat.Columns(DataGridViewColumn1.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
 
-                    ' This runs after the option-based choice, so numeric columns always end
-                    ' right-aligned.
-                    DataGridViewColumn1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' This runs after the option-based choice: numeric columns default to
+                    ' right-aligned only when it left NotSet.
+                    If DataGridViewColumn1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then DataGridViewColumn1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 ElseIf DataGridViewColumn1.Tag = "S" Then
                     If gOptionsMainGrid_StringAlignment = "16" = True Or gOptionsMainGrid_StringAlignment = "Left" = True Then
                         'Left
@@ -108,9 +108,9 @@ Partial Public Class FrmAnalysisStatistics
                     If gOptionsMainGrid_Case = "Upper Case" = True Then
                     ElseIf gOptionsMainGrid_Case = "Lower Case" = True Then
                     End If
-                    ' This runs after the option-based choice, so text columns always end
-                    ' left-aligned.
-                    DataGridViewColumn1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    ' This runs after the option-based choice: text columns default to
+                    ' left-aligned only when it left NotSet.
+                    If DataGridViewColumn1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then DataGridViewColumn1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ElseIf DataGridViewColumn1.Tag = "D" Then
                     If gOptionsMainGrid_DateAlignment.ToString = "16" = True Or gOptionsMainGrid_DateAlignment.ToString = "Left" = True Then
                         'Left
@@ -133,9 +133,9 @@ Partial Public Class FrmAnalysisStatistics
                         Me.DataGridViewCharStat.Columns(DataGridViewColumn1.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
 
-                    ' This runs after the option-based choice, so date columns always end
-                    ' right-aligned.
-                    DataGridViewColumn1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' This runs after the option-based choice: date columns default to
+                    ' right-aligned only when it left NotSet.
+                    If DataGridViewColumn1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then DataGridViewColumn1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
 

@@ -227,9 +227,9 @@ Public Class FrmDrillDownResult
                     DG.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                 End If
                 DataGridView1.Columns(DG.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                ' Whatever alignment the option above chose, numeric columns always end up
-                ' right-aligned.
-                DG.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                ' Numeric columns default to right-aligned only when the option above left the
+                ' alignment NotSet.
+                If DG.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then DG.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
             ElseIf DG.Tag = "S" Then
                 If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
@@ -247,8 +247,8 @@ Public Class FrmDrillDownResult
                         ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                         End If
                 End Select
-                ' String columns always end up left-aligned, overriding the option above.
-                DG.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                ' String columns default to left-aligned only when the option above left NotSet.
+                If DG.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then DG.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
             ElseIf DG.Tag = "D" Then
                 'View date format
@@ -267,9 +267,9 @@ Public Class FrmDrillDownResult
                 Else
                     DataGridView1.Columns(DG.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                 End If
-                ' Date columns always end up right-aligned with "MM/dd/yyyy" here, overriding the
-                ' option above. Load then applies its own date format.
-                DG.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                ' Date columns default to right-aligned only when the option above left NotSet.
+                ' They show as "MM/dd/yyyy" here. Load then applies its own date format.
+                If DG.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then DG.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 DG.DefaultCellStyle.Format = "MM/dd/yyyy"
 
             End If

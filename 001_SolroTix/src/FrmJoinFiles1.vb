@@ -1297,7 +1297,7 @@ Public Class FrmJoinFiles1
                         columnX.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                     End If
                     DataGridView2.Columns(columnX.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                    columnX.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    If columnX.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then columnX.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 ElseIf columnX.Tag = "S" Then
                     If gOptionsMainGrid_StringAlignment = CStr(DataGridViewContentAlignment.MiddleLeft) Or
                         gOptionsMainGrid_StringAlignment = "Left" Then
@@ -1314,7 +1314,7 @@ Public Class FrmJoinFiles1
                     If gOptionsMainGrid_Case = "Upper Case" Then
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     End If
-                    columnX.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    If columnX.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then columnX.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ElseIf columnX.Tag = "D" Then
                     If gOptionsMainGrid_DateAlignment.ToString = CStr(DataGridViewContentAlignment.MiddleLeft) Or
                         gOptionsMainGrid_DateAlignment.ToString = "Left" Then
@@ -1334,7 +1334,7 @@ Public Class FrmJoinFiles1
                     Else
                         DataGridView2.Columns(columnX.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
-                    columnX.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    If columnX.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then columnX.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
         Catch

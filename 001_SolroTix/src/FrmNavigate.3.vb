@@ -104,8 +104,8 @@ Partial Public Class FrmNavigate
                     End If
                     'j94
                     DataGridView1.Columns(Column.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                    ' Numeric columns always end right-aligned, whatever the option.
-                    Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' Numeric columns are right-aligned only when the option left NotSet.
+                    If Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 ElseIf Column.Tag = "S" Then
                     If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
                         Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -122,8 +122,8 @@ Partial Public Class FrmNavigate
                     If gOptionsMainGrid_Case = "Upper Case" Then
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     End If
-                    ' String columns always end left-aligned.
-                    Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    ' String columns are left-aligned only when the option left NotSet.
+                    If Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 ElseIf Column.Tag = "D" Then
 
@@ -143,8 +143,8 @@ Partial Public Class FrmNavigate
                     Else
                         DataGridView1.Columns(Column.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
-                    ' Date columns always end right-aligned.
-                    Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' Date columns are right-aligned only when the option left NotSet.
+                    If Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then Column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
                 End If
 

@@ -118,9 +118,9 @@ Partial Public Class Frm_CompareFiles
 
                     DataGridView2.Columns(column.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
 
-                    ' This replaces the alignment chosen above, so numeric columns always end up
-                    ' right-aligned; only their format comes from the preference.
-                    column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' Right alignment is only the default when the option above left NotSet; the
+                    ' format comes from the preference.
+                    If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
                 ElseIf column.Tag = "S" Then   ' s = string
                     If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
@@ -138,7 +138,7 @@ Partial Public Class Frm_CompareFiles
                     If gOptionsMainGrid_Case = "Upper Case" Then
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     End If
-                    column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 ElseIf column.Tag = "D" Then
                     If gOptionsMainGrid_DateAlignment.ToString() = "16" Or gOptionsMainGrid_DateAlignment.ToString() = "Left" Then
@@ -158,7 +158,7 @@ Partial Public Class Frm_CompareFiles
                     Else
                         DataGridView2.Columns(column.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
-                    column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
         Catch ex As Exception

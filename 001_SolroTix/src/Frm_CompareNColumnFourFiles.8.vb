@@ -106,9 +106,9 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         gridColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                     End If
                     DataGridView2.Columns.Item(gridColumn.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                    ' This sets the final alignment for numeric columns: whatever the option
-                    ' branch above chose is replaced with MiddleRight.
-                    gridColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' This sets the default alignment for numeric columns: MiddleRight, only when the
+                    ' option branch above left NotSet.
+                    If gridColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then gridColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
                 ElseIf gridColumn.Tag = "S" Then
                     '////////////// For textorientation in gridview
@@ -127,9 +127,9 @@ Partial Public Class Frm_CompareNColumnFourFiles
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     End If
 
-                    ' Text columns always end up MiddleLeft; the option branch above is replaced
-                    ' here.
-                    gridColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    ' Text columns default to MiddleLeft only when the option branch above left
+                    ' NotSet.
+                    If gridColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then gridColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ElseIf gridColumn.Tag = "D" Then
                     '////////////// For textorientation in gridview
 
@@ -157,8 +157,8 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         DataGridView2.Columns.Item(gridColumn.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
 
-                    ' Date columns always end up MiddleRight, replacing the option branch above.
-                    gridColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' Date columns default to MiddleRight only when the option branch above left NotSet.
+                    If gridColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then gridColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
         Catch

@@ -105,9 +105,9 @@ Partial Public Class Frm_CompareNColumnMultiple
                         dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                     End If
                     DataGridView2.Columns(dgColumn.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                    ' This final assignment decides the alignment, so numeric columns end up
-                    ' right-aligned whatever the option above chose.
-                    dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' This final assignment is only a default: numeric columns end up right-aligned
+                    ' when the option above left NotSet.
+                    If dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
                 ElseIf dgColumn.Tag = "S" Then
                     If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
@@ -122,9 +122,9 @@ Partial Public Class Frm_CompareNColumnMultiple
                     If gOptionsMainGrid_Case = "Upper Case" Then
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     End If
-                    ' This final assignment leaves string columns left-aligned whatever the string
-                    ' alignment option chose.
-                    dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    ' This final assignment leaves string columns left-aligned only when the string
+                    ' alignment option left NotSet.
+                    If dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ElseIf dgColumn.Tag = "D" Then
                     If gOptionsMainGrid_DateAlignment.ToString() = "16" Or gOptionsMainGrid_DateAlignment.ToString() = "Left" Then
                         dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -142,9 +142,9 @@ Partial Public Class Frm_CompareNColumnMultiple
                     Else
                         DataGridView2.Columns(dgColumn.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
-                    ' This final assignment leaves date columns right-aligned whatever the date
-                    ' alignment option chose.
-                    dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' This final assignment leaves date columns right-aligned only when the date
+                    ' alignment option left NotSet.
+                    If dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then dgColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
 

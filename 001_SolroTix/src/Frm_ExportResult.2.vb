@@ -162,9 +162,9 @@ Partial Public Class Frm_ExportResult
                     End If
                     DataGridView2.Columns(column.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
 
-                    ' This replaces the alignment chosen above, so numeric columns always end up
-                    ' right-aligned.
-                    column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' Numeric columns default to right-aligned only when the option above left the
+                    ' alignment NotSet.
+                    If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 ElseIf column.Tag = "S" Then
                     If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -179,9 +179,9 @@ Partial Public Class Frm_ExportResult
                     If gOptionsMainGrid_Case = "Upper Case" Then
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     End If
-                    ' This replaces the option alignment, so string columns always end up
-                    ' left-aligned.
-                    column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    ' String columns default to left-aligned only when the option left the
+                    ' alignment NotSet.
+                    If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
                 ElseIf column.Tag = "D" Then
                     If gOptionsMainGrid_DateAlignment.ToString = "16" Or gOptionsMainGrid_DateAlignment.ToString = "Left" Then
@@ -201,9 +201,9 @@ Partial Public Class Frm_ExportResult
                         DataGridView2.Columns(column.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
 
-                    ' This replaces the alignment chosen above, so date columns always end up
-                    ' right-aligned.
-                    column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' Date columns default to right-aligned only when the option above left the
+                    ' alignment NotSet.
+                    If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
         Catch ex As Exception
