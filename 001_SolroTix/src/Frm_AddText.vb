@@ -129,11 +129,9 @@ Public Class Frm_AddText
     ''' <summary>
     ''' Validates the inputs and builds the final text, including any delimiter. It then rewrites
     ''' each non-empty target cell with screen updating off and closes the dialog. Any exception
-    ''' during the rewrite is swallowed, and cells already written keep their new values.
+    ''' during the rewrite is reported in a message, and cells already written keep their new values.
     ''' </summary>
     Private Sub Btn_OK_Click(sender As System.Object, e As System.EventArgs) Handles Btn_OK.Click
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
         If Rb_SelectedFields.Checked = True Then
             If Chk_SelectFlds.CheckedItems.Count = 0 Then
                 MessageBox.Show("Please select atleast field to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -149,8 +147,8 @@ Public Class Frm_AddText
                 Exit Sub
             End If
         End If
-        ' Only emptiness is checked here. The text is trimmed at each later use, so leading and
-        ' trailing spaces never reach the cells.
+        ' Only emptiness is checked here. The text is trimmed once before any delimiter is added,
+        ' so its own leading and trailing spaces never reach the cells.
         If Txt_TextToAdd.Text = "" Then
             MessageBox.Show("Please enter Text to Add", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
@@ -169,6 +167,12 @@ Public Class Frm_AddText
                 Exit Sub
             End If
         End If
+
+        If Chk_AddDelimiters.Checked = True AndAlso Cbo_AddDelimiters.SelectedItem Is Nothing Then
+            MessageBox.Show("Please select delimiter", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        Txt_TextToAdd.Text = Trim(Txt_TextToAdd.Text)
 
         If Chk_AddDelimiters.Checked = True Then
             Dim delimit As String
@@ -204,6 +208,8 @@ Public Class Frm_AddText
 
         ' The progress bar starts only after every check has passed and the delimiter has been
         ' applied.
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
         STartProgressBar()
         Try
             If Rb_SelectedFields.Checked = True Then
@@ -237,9 +243,9 @@ Public Class Frm_AddText
                                 ' Before first character and After last character always put one
                                 ' space between the added text and the cell value. The position
                                 ' and character-class modes insert with no separator.
-                                UpdateVal = Trim(Txt_TextToAdd.Text) & " " & SelectedCellVal
+                                UpdateVal = Txt_TextToAdd.Text & " " & SelectedCellVal
                             ElseIf Rb_AfterLastLetter.Checked = True Then
-                                UpdateVal = SelectedCellVal & " " & Trim(Txt_TextToAdd.Text)
+                                UpdateVal = SelectedCellVal & " " & Txt_TextToAdd.Text
                             ElseIf Rb_SpecifiedPostion.Checked = True Then
                                 ' The specified position is a 0-based index into the cell text.
                                 ' The box allows one character (MaxLength 1), so the position is 0
@@ -247,7 +253,7 @@ Public Class Frm_AddText
                                 ' position beyond the length of the value makes Insert throw. The
                                 ' outer Catch then ends the run, and cells already written keep
                                 ' their new text.
-                                UpdateVal = SelectedCellVal.Insert(Trim(Txt_SpecifiedPosition.Text), Trim(Txt_TextToAdd.Text))
+                                UpdateVal = SelectedCellVal.Insert(Trim(Txt_SpecifiedPosition.Text), Txt_TextToAdd.Text)
                             ElseIf Rb_OnlyAddTo.Checked = True Then
                                 If (Cbo_OnlyAddTo.SelectedItem = "Before uppercase") Then
                                     Dim aStrText As String = SelectedCellVal
@@ -281,9 +287,9 @@ Public Class Frm_AddText
                                             ' puts the text just before that character.
                                             updatepos = updatepos - 1
                                             Dim updatedStr As String = SelectedCellVal
-                                            updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                            updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                             SelectedCellVal = updatedStr
-                                            m = m + Trim(Txt_TextToAdd.Text).Length
+                                            m = m + Txt_TextToAdd.Text.Length
                                         Next
                                     Catch nulleX As Exception
                                     End Try
@@ -311,9 +317,9 @@ Public Class Frm_AddText
                                             ' then at 3+1, giving "AxbCx".
                                             updatepos = updatepos
                                             Dim updatedStr As String = SelectedCellVal
-                                            updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                            updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                             SelectedCellVal = updatedStr
-                                            m = m + Trim(Txt_TextToAdd.Text).Length
+                                            m = m + Txt_TextToAdd.Text.Length
                                         Next
                                     Catch nulleX As Exception
                                     End Try
@@ -340,9 +346,9 @@ Public Class Frm_AddText
                                             ' "xaB".
                                             updatepos = updatepos - 1
                                             Dim updatedStr As String = SelectedCellVal
-                                            updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                            updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                             SelectedCellVal = updatedStr
-                                            m = m + Trim(Txt_TextToAdd.Text).Length
+                                            m = m + Txt_TextToAdd.Text.Length
                                         Next
                                     Catch nulleX As Exception
                                     End Try
@@ -366,9 +372,9 @@ Public Class Frm_AddText
                                             Dim updatepos As Int32 = arrindex(ij)
                                             updatepos = updatepos
                                             Dim updatedStr As String = SelectedCellVal
-                                            updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                            updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                             SelectedCellVal = updatedStr
-                                            m = m + Trim(Txt_TextToAdd.Text).Length
+                                            m = m + Txt_TextToAdd.Text.Length
                                         Next
                                     Catch nulleX As Exception
                                     End Try
@@ -394,9 +400,9 @@ Public Class Frm_AddText
                                             ' inserts at 1 and then at 3+1, giving "A-1B-2".
                                             updatepos = updatepos - 1
                                             Dim updatedStr As String = SelectedCellVal
-                                            updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                            updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                             SelectedCellVal = updatedStr
-                                            m = m + Trim(Txt_TextToAdd.Text).Length
+                                            m = m + Txt_TextToAdd.Text.Length
                                         Next
                                     Catch nulleX As Exception
                                     End Try
@@ -420,9 +426,9 @@ Public Class Frm_AddText
                                             Dim updatepos As Int32 = arrindex(ij)
                                             updatepos = updatepos
                                             Dim updatedStr As String = SelectedCellVal
-                                            updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                            updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                             SelectedCellVal = updatedStr
-                                            m = m + Trim(Txt_TextToAdd.Text).Length
+                                            m = m + Txt_TextToAdd.Text.Length
                                         Next
                                     Catch nulleX As Exception
                                     End Try
@@ -437,15 +443,15 @@ Public Class Frm_AddText
                 ' Cells come from the live Excel selection at the moment OK is pressed. Each cell
                 ' is read and written one at a time.
                 For Each SelectedCell As Microsoft.Office.Interop.Excel.Range In Globals.ThisAddIn.Application.Selection
-                    If SelectedCell.Value <> "" Then
+                    If Convert.ToString(SelectedCell.Value) <> "" Then
                         If Rb_BeforeFirstLetter.Checked = True Then
-                            SelectedCell.Value = Trim(Txt_TextToAdd.Text) & " " & SelectedCell.Value
+                            SelectedCell.Value = Txt_TextToAdd.Text & " " & SelectedCell.Value
                         ElseIf Rb_AfterLastLetter.Checked = True Then
-                            SelectedCell.Value = SelectedCell.Value & " " & Trim(Txt_TextToAdd.Text)
+                            SelectedCell.Value = SelectedCell.Value & " " & Txt_TextToAdd.Text
                         ElseIf Rb_SpecifiedPostion.Checked = True Then
                             Dim UpdateVal As String
                             UpdateVal = SelectedCell.Value
-                            UpdateVal = UpdateVal.Insert(Trim(Txt_SpecifiedPosition.Text), Trim(Txt_TextToAdd.Text))
+                            UpdateVal = UpdateVal.Insert(Trim(Txt_SpecifiedPosition.Text), Txt_TextToAdd.Text)
                             SelectedCell.Value = UpdateVal
                         ElseIf Rb_OnlyAddTo.Checked = True Then
                             If (Cbo_OnlyAddTo.SelectedItem = "Before uppercase") Then
@@ -472,9 +478,9 @@ Public Class Frm_AddText
                                         updatepos = updatepos - 1
                                         Dim updatedStr As String
                                         updatedStr = SelectedCell.Value
-                                        updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                        updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                         SelectedCell.Value = updatedStr
-                                        m = m + Trim(Txt_TextToAdd.Text).Length
+                                        m = m + Txt_TextToAdd.Text.Length
                                     Next
                                 Catch ex As Exception
                                     SelectedCell.Value = SelectedCell.Value
@@ -500,9 +506,9 @@ Public Class Frm_AddText
                                         updatepos = updatepos
                                         Dim updatedStr As String
                                         updatedStr = SelectedCell.Value
-                                        updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                        updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                         SelectedCell.Value = updatedStr
-                                        m = m + Trim(Txt_TextToAdd.Text).Length
+                                        m = m + Txt_TextToAdd.Text.Length
                                     Next
                                 Catch ex As Exception
                                     SelectedCell.Value = SelectedCell.Value
@@ -527,9 +533,9 @@ Public Class Frm_AddText
                                         updatepos = updatepos - 1
                                         Dim updatedStr As String
                                         updatedStr = SelectedCell.Value
-                                        updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                        updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                         SelectedCell.Value = updatedStr
-                                        m = m + Trim(Txt_TextToAdd.Text).Length
+                                        m = m + Txt_TextToAdd.Text.Length
                                     Next
                                 Catch ex As Exception
                                     SelectedCell.Value = SelectedCell.Value
@@ -554,9 +560,9 @@ Public Class Frm_AddText
                                         updatepos = updatepos
                                         Dim updatedStr As String
                                         updatedStr = SelectedCell.Value
-                                        updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                        updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                         SelectedCell.Value = updatedStr
-                                        m = m + Trim(Txt_TextToAdd.Text).Length
+                                        m = m + Txt_TextToAdd.Text.Length
                                     Next
                                 Catch ex As Exception
                                     SelectedCell.Value = SelectedCell.Value
@@ -581,9 +587,9 @@ Public Class Frm_AddText
                                         updatepos = updatepos - 1
                                         Dim updatedStr As String
                                         updatedStr = SelectedCell.Value
-                                        updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                        updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                         SelectedCell.Value = updatedStr
-                                        m = m + Trim(Txt_TextToAdd.Text).Length
+                                        m = m + Txt_TextToAdd.Text.Length
                                     Next
                                 Catch ex As Exception
                                     SelectedCell.Value = SelectedCell.Value
@@ -608,9 +614,9 @@ Public Class Frm_AddText
                                         updatepos = updatepos
                                         Dim updatedStr As String
                                         updatedStr = SelectedCell.Value
-                                        updatedStr = updatedStr.Insert(updatepos + m, Trim(Txt_TextToAdd.Text))
+                                        updatedStr = updatedStr.Insert(updatepos + m, Txt_TextToAdd.Text)
                                         SelectedCell.Value = updatedStr
-                                        m = m + Trim(Txt_TextToAdd.Text).Length
+                                        m = m + Txt_TextToAdd.Text.Length
                                     Next
                                 Catch ex As Exception
                                     SelectedCell.Value = SelectedCell.Value
@@ -621,7 +627,8 @@ Public Class Frm_AddText
                 Next
             End If
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' Runs after the Try, so the progress bar ends and the dialog closes even when the rewrite
@@ -629,7 +636,7 @@ Public Class Frm_AddText
         EndProgressBar()
         Me.Close()
         ' Alerts and screen updating are switched back on after the dialog closes, undoing the
-        ' settings made at the start of OK.
+        ' settings made before the rewrite.
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
