@@ -42,25 +42,24 @@ Partial Public Class Frm_Add_Remarks
 
         Globals.ThisAddIn.Application.Range(Addr3 & "2").Select()
 
-        ' Each condition yields TRUE when blank, or FALSE followed by its value. For example, with
-        ' FldName 2, "A" and a blank give "FALSEATRUE". Remove_Unwanted_Char turns that into " AND
-        ' A", and RemoveLeading_Spaces then leaves "A".
+        ' Each condition yields nothing when blank, or " AND " followed by its value. For example, with
+        ' FldName 2, "A" and a blank give " AND A", and RemoveLeading_Spaces then leaves "A".
         If FldName = 1 Then
-            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(ISBLANK(RC[1]),RC[1])"
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1])"
         ElseIf FldName = 2 Then
-            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2])"
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2])"
         ElseIf FldName = 3 Then
-            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3])"
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3])"
         ElseIf FldName = 4 Then
-            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3],ISBLANK(RC[4]),RC[4])"
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4])"
         ElseIf FldName = 5 Then
-            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3],ISBLANK(RC[4]),RC[4],ISBLANK(RC[5]),RC[5])"
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4],IF(ISBLANK(RC[5]),"""","" AND ""),RC[5])"
         ElseIf FldName = 6 Then
-            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3],ISBLANK(RC[4]),RC[4],ISBLANK(RC[5]),RC[5],ISBLANK(RC[6]),RC[6])"
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4],IF(ISBLANK(RC[5]),"""","" AND ""),RC[5],IF(ISBLANK(RC[6]),"""","" AND ""),RC[6])"
         ElseIf FldName = 7 Then
-            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3],ISBLANK(RC[4]),RC[4],ISBLANK(RC[5]),RC[5],ISBLANK(RC[6]),RC[6],ISBLANK(RC[7]),RC[7])"
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4],IF(ISBLANK(RC[5]),"""","" AND ""),RC[5],IF(ISBLANK(RC[6]),"""","" AND ""),RC[6],IF(ISBLANK(RC[7]),"""","" AND ""),RC[7])"
         ElseIf FldName = 8 Then
-            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3],ISBLANK(RC[4]),RC[4],ISBLANK(RC[5]),RC[5],ISBLANK(RC[6]),RC[6],ISBLANK(RC[7]),RC[7],ISBLANK(RC[8]),RC[8])"
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4],IF(ISBLANK(RC[5]),"""","" AND ""),RC[5],IF(ISBLANK(RC[6]),"""","" AND ""),RC[6],IF(ISBLANK(RC[7]),"""","" AND ""),RC[7],IF(ISBLANK(RC[8]),"""","" AND ""),RC[8])"
         End If
 
         ' RowCount is a count of used rows but is treated as the last row number. That only holds
@@ -215,7 +214,7 @@ Partial Public Class Frm_Add_Remarks
 
             ' Replace acts on the cell values here, so it must run after Concatenate has pasted
             ' values over the formulas.
-            Globals.ThisAddIn.Application.Selection.Replace(What:="TRUE", Replacement:="", LookAt:=XlLookAt.xlPart, SearchOrder:=XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+            Globals.ThisAddIn.Application.Selection.Replace(What:="TRUE", Replacement:="", LookAt:=XlLookAt.xlWhole, SearchOrder:=XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
 
         Catch ex As Exception
 
@@ -223,7 +222,7 @@ Partial Public Class Frm_Add_Remarks
 
         Try
 
-            Globals.ThisAddIn.Application.Selection.Replace(What:="FALSE", Replacement:=" AND ", LookAt:=XlLookAt.xlPart, SearchOrder:=XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+            Globals.ThisAddIn.Application.Selection.Replace(What:="FALSE", Replacement:=" AND ", LookAt:=XlLookAt.xlWhole, SearchOrder:=XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
 
         Catch ex As Exception
 
