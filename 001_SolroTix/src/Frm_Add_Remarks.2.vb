@@ -41,7 +41,7 @@ Partial Public Class Frm_Add_Remarks
         pzStrSQL = "SELECT distinct top 1000 * " & _
                        "FROM [" & Replace(tabname, "]", "]]") & "]"
 
-        ' Any failure while loading sample rows is swallowed here, so the form still opens and
+        ' Any failure while loading sample rows is reported here, so the form still opens and
         ' pzdt keeps whatever it held before.
         Try
 
@@ -60,6 +60,7 @@ Partial Public Class Frm_Add_Remarks
                 pzda.Fill(pzdt)
             End If
         Catch ex As Exception
+            MessageBox.Show("Sample data could not be loaded: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
         ' Each comma-separated filter string becomes an array of names, one per element.
@@ -226,7 +227,7 @@ Partial Public Class Frm_Add_Remarks
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show("Operator or value list could not be filled: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub
