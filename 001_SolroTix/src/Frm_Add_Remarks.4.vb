@@ -102,6 +102,11 @@ Partial Public Class Frm_Add_Remarks
                                     conditiontext.Add(StringFilterVal(ReplaceChars(CboField1.Text), CboValue1.Text, CboFilter1.Text))
                                     Condition_Single.Add("[" & ReplaceChars(CboField1.Text) & "]")
                                     Condition_Single1.Add("[" & ReplaceChars(CboField1.Text) & "]")
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue1.Text = Nothing
+                                    CboValue1.Focus()
+                                    Exit Sub
                                 End If
                             Else
                                 ' A hidden value box means no typed date is read. Today is passed
@@ -218,6 +223,11 @@ Partial Public Class Frm_Add_Remarks
                                     Catch ex As Exception
                                     End Try
                                     Condition_Single1.Add("[" & ReplaceChars(CboField2.Text) & "]")
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue2.Text = Nothing
+                                    CboValue2.Focus()
+                                    Exit Sub
                                 End If
                             Else
                                 ' As in row 1, a hidden value box makes Today the date passed to
@@ -332,6 +342,11 @@ Partial Public Class Frm_Add_Remarks
                                     Catch ex As Exception
                                     End Try
                                     Condition_Single1.Add("[" & ReplaceChars(CboField3.Text) & "]")
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue3.Text = Nothing
+                                    CboValue3.Focus()
+                                    Exit Sub
                                 End If
                             Else
                                 ' A hidden value box means Today is used as the date.
@@ -444,6 +459,11 @@ Partial Public Class Frm_Add_Remarks
                                     Catch ex As Exception
                                     End Try
                                     Condition_Single1.Add("[" & ReplaceChars(CboField4.Text) & "]")
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue4.Text = Nothing
+                                    CboValue4.Focus()
+                                    Exit Sub
                                 End If
                             Else
                                 ' A hidden value box means Today is used as the date.
@@ -487,7 +507,7 @@ Partial Public Class Frm_Add_Remarks
                     If CboFilter5.Text <> Nothing Then
                         If CboField5.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue5.Text) Then
-                                conditiontext.Add("[" & ReplaceChars(CboField5.Text) & " ]" & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text)
+                                conditiontext.Add("[" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text)
                                 Try
                                     If Condition_Single.Contains("[" & ReplaceChars(CboField5.Text) & "]") Then
                                     Else
@@ -555,6 +575,11 @@ Partial Public Class Frm_Add_Remarks
                                     Catch ex As Exception
                                     End Try
                                     Condition_Single1.Add("[" & ReplaceChars(CboField5.Text) & "]")
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue5.Text = Nothing
+                                    CboValue5.Focus()
+                                    Exit Sub
                                 End If
                             Else
                                 ' A hidden value box means Today is used as the date.
@@ -667,6 +692,11 @@ Partial Public Class Frm_Add_Remarks
                                     Catch ex As Exception
                                     End Try
                                     Condition_Single1.Add("[" & ReplaceChars(CboField6.Text) & "]")
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue6.Text = Nothing
+                                    CboValue6.Focus()
+                                    Exit Sub
                                 End If
                             Else
                                 ' A hidden value box means Today is used as the date.
@@ -710,7 +740,7 @@ Partial Public Class Frm_Add_Remarks
                     If CboFilter7.Text <> Nothing Then
                         If CboField7.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue7.Text) Then
-                                conditiontext.Add("[" & ReplaceChars(CboField7.Text) & " ] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text)
+                                conditiontext.Add("[" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text)
                                 Try
                                     If Condition_Single.Contains("[" & ReplaceChars(CboField7.Text) & "]") Then
                                     Else
@@ -778,6 +808,11 @@ Partial Public Class Frm_Add_Remarks
                                     Catch ex As Exception
                                     End Try
                                     Condition_Single1.Add("[" & ReplaceChars(CboField7.Text) & "]")
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue7.Text = Nothing
+                                    CboValue7.Focus()
+                                    Exit Sub
                                 End If
                             Else
                                 ' A hidden value box means Today is used as the date.
@@ -822,7 +857,7 @@ Partial Public Class Frm_Add_Remarks
                     If CboFilter8.Text <> Nothing Then
                         If CboField8.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue8.Text) Then
-                                conditiontext.Add("[" & ReplaceChars(CboField8.Text) & " ] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text)
+                                conditiontext.Add("[" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text)
                                 Try
                                     If Condition_Single.Contains("[" & ReplaceChars(CboField8.Text) & "]") Then
                                     Else
@@ -890,6 +925,11 @@ Partial Public Class Frm_Add_Remarks
                                     Catch ex As Exception
                                     End Try
                                     Condition_Single1.Add("[" & ReplaceChars(CboField8.Text) & "]")
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue8.Text = Nothing
+                                    CboValue8.Focus()
+                                    Exit Sub
                                 End If
                             Else
                                 ' A hidden value box means Today is used as the date.
