@@ -153,6 +153,8 @@ Partial Public Class Frm_Add_Remarks
                         If .DataGridView1.RowCount = 0 Then
                             EndPrb()
                             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
 
@@ -302,6 +304,8 @@ Partial Public Class Frm_Add_Remarks
                         If .DataGridView1.RowCount = 0 Then
                             EndPrb()
                             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
 
