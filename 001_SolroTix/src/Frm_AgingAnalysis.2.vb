@@ -45,7 +45,7 @@ Partial Public Class Frm_AgingAnalysis
                 ' still filled.
                 If gCFNum.Count = 0 And gCFMoney.Count = 0 Then
                     MessageBox.Show("No Numeric fields are available to perform this task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Exit Sub
+                    Exit Try
                 Else
                     CboAgNumFlds.Items.Clear()
                     CboAgNumFlds.Items.Add("None")
