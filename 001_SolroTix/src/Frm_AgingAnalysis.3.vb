@@ -52,10 +52,9 @@ Partial Public Class Frm_AgingAnalysis
             End If
         End If
         Try
-            ' If either combo has no selection, ToString throws and the Catch swallows it, so
-            ' validation continues. Or evaluates both sides, so neither check short-circuits the
-            ' other.
-            If CboAgNumFlds.SelectedItem.ToString = "None" Or cmbAgFld.SelectedItem.ToString = "None" Then
+            ' A combo with no selection is treated like "None". OrElse stops at the first true
+            ' test, so ToString is never called on a missing selection.
+            If CboAgNumFlds.SelectedItem Is Nothing OrElse cmbAgFld.SelectedItem Is Nothing OrElse CboAgNumFlds.SelectedItem.ToString = "None" OrElse cmbAgFld.SelectedItem.ToString = "None" Then
                 System.Windows.Forms.MessageBox.Show("Please select fields to Perform Aging Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Show()
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
@@ -378,10 +377,10 @@ Partial Public Class Frm_AgingAnalysis
                         NewWorkBook.Activate()
                     End If
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
-                ' This runs even when the copy or save failed, because the Catch above swallows
-                ' that failure. The progress bar ends and alerts and screen updating are restored.
+                ' This runs even when the copy or save failed, because the Catch above only
+                ' reports that failure. The progress bar ends and alerts and screen updating are restored.
                 EndProgressBar()
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -395,6 +394,8 @@ Partial Public Class Frm_AgingAnalysis
             ' Any other error closes the dialog, ends the progress bar and shows the shared error
             ' message.
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
 
             Me.Close()
             EndProgressBar()
