@@ -49,8 +49,10 @@ Partial Public Class Frm_AgingAnalysis
         AgingDate.Text = strQry1
         ' Day boundaries crossed between earliest and latest date, e.g. 1 January to 31 March of a
         ' non-leap year gives 89; this becomes the auto-fill maximum.
-        intDiff = DateDiff(DateInterval.Day, CDate(strQry), CDate(strQry1))
-        txtResultMaxValue.Text = intDiff
+        If IsDate(strQry) AndAlso IsDate(strQry1) Then
+            intDiff = DateDiff(DateInterval.Day, CDate(strQry), CDate(strQry1))
+            txtResultMaxValue.Text = intDiff
+        End If
     End Sub
 
     Private Sub buttonAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles buttonAdd.Click
@@ -64,7 +66,7 @@ Partial Public Class Frm_AgingAnalysis
 
         ' An empty list gets the typed text added here, so the duplicate search below finds it and
         ' only clears the box, and the first value is not added twice.
-        If cboAgingInt.Items.Count = 0 Then
+        If cboAgingInt.Items.Count = 0 AndAlso cboAgingInt.Text <> "" Then
             cboAgingInt.Items.Add(cboAgingInt.Text)
         End If
         Dim boolvar As Boolean
@@ -241,7 +243,7 @@ Partial Public Class Frm_AgingAnalysis
                 stratumCount = stratumCount + 1
 
                 ' If the Result Value is decimal then decimal presentation will enable otherwise normal col will create.
-                If stratumCount < 100 Then
+                If stratumCount <= 100 Then
                     With dgIntervals
                         .Rows(rowno).Cells(0).Value = IIf(InStr(i, ".") > 0, Format(i, "###################0.00"), i)
                         gLowerBound.Add(.Rows(rowno).Cells(0).Value)
