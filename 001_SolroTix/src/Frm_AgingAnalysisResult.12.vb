@@ -267,9 +267,8 @@ Partial Public Class Frm_AgingAnalysisResult
 
                 ' Share of records as a percentage of DataGridView10, which holds all records: 25
                 ' rows of 200 gives 12.5. Double division by zero does not throw, so the Catch is
-                ' not reached. With an empty DataGridView10 the cell gets NaN (0 of 0) or Infinity
-                ' instead.
-                Dim a3 As Double = ((CDbl(a1) * 100) / CDbl(a2))
+                ' not reached. With an empty DataGridView10 the cell gets 0 instead.
+                Dim a3 As Double = If(a2 = 0, 0.0, ((CDbl(a1) * 100) / CDbl(a2)))
                 DataGridView11.Rows(0).Cells(2).Value = Math.Round(a3, 2)
 
             Catch ex As Exception
@@ -283,9 +282,8 @@ Partial Public Class Frm_AgingAnalysisResult
 
                 ' The share of the amount uses the rounded totals, not the raw sums: 2499.6 of
                 ' 10000.4 becomes 2500 * 100 / 10000 = 25. A bucket with a negative total gets a
-                ' negative share. A total for all records that rounds to 0 gives Infinity or NaN
-                ' without an exception.
-                Dim b3 As Double = ((CDbl(b1) * 100) / CDbl(b2))
+                ' negative share. A total for all records that rounds to 0 gives a share of 0.
+                Dim b3 As Double = If(b2 = 0, 0.0, ((CDbl(b1) * 100) / CDbl(b2)))
                 DataGridView11.Rows(0).Cells(4).Value = Math.Round(b3, 2)
             Catch ex As Exception
 
@@ -301,7 +299,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 a1 = DataGridView2.RowCount
                 a2 = DataGridView10.RowCount
 
-                Dim a3 As Double = ((CDbl(a1) * 100) / CDbl(a2))
+                Dim a3 As Double = If(a2 = 0, 0.0, ((CDbl(a1) * 100) / CDbl(a2)))
                 DataGridView11.Rows(1).Cells(2).Value = Math.Round(a3, 2)
 
             Catch ex As Exception
@@ -313,7 +311,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 b1 = Math.Round(gb1)
                 b2 = Math.Round(gj1)
 
-                Dim b3 As Double = ((CDbl(b1) * 100) / CDbl(b2))
+                Dim b3 As Double = If(b2 = 0, 0.0, ((CDbl(b1) * 100) / CDbl(b2)))
                 DataGridView11.Rows(1).Cells(4).Value = Math.Round(b3, 2)
             Catch ex As Exception
 
@@ -329,7 +327,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 a1 = DataGridView3.RowCount
                 a2 = DataGridView10.RowCount
 
-                Dim a3 As Double = ((CDbl(a1) * 100) / CDbl(a2))
+                Dim a3 As Double = If(a2 = 0, 0.0, ((CDbl(a1) * 100) / CDbl(a2)))
                 DataGridView11.Rows(2).Cells(2).Value = Math.Round(a3, 2)
 
             Catch ex As Exception
@@ -341,7 +339,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 b1 = Math.Round(gc1)
                 b2 = Math.Round(gj1)
 
-                Dim b3 As Double = ((CDbl(b1) * 100) / CDbl(b2))
+                Dim b3 As Double = If(b2 = 0, 0.0, ((CDbl(b1) * 100) / CDbl(b2)))
                 DataGridView11.Rows(2).Cells(4).Value = Math.Round(b3, 2)
             Catch ex As Exception
 
@@ -357,7 +355,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 a1 = DataGridView4.RowCount
                 a2 = DataGridView10.RowCount
 
-                Dim a3 As Double = ((CDbl(a1) * 100) / CDbl(a2))
+                Dim a3 As Double = If(a2 = 0, 0.0, ((CDbl(a1) * 100) / CDbl(a2)))
                 DataGridView11.Rows(3).Cells(2).Value = Math.Round(a3, 2)
 
             Catch ex As Exception
@@ -369,7 +367,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 b1 = Math.Round(gd1)
                 b2 = Math.Round(gj1)
 
-                Dim b3 As Double = ((CDbl(b1) * 100) / CDbl(b2))
+                Dim b3 As Double = If(b2 = 0, 0.0, ((CDbl(b1) * 100) / CDbl(b2)))
                 DataGridView11.Rows(3).Cells(4).Value = Math.Round(b3, 2)
             Catch ex As Exception
 
@@ -385,7 +383,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 a1 = DataGridView5.RowCount
                 a2 = DataGridView10.RowCount
 
-                Dim a3 As Double = ((CDbl(a1) * 100) / CDbl(a2))
+                Dim a3 As Double = If(a2 = 0, 0.0, ((CDbl(a1) * 100) / CDbl(a2)))
                 DataGridView11.Rows(4).Cells(2).Value = Math.Round(a3, 2)
 
             Catch ex As Exception
@@ -397,7 +395,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 b1 = Math.Round(ge1)
                 b2 = Math.Round(gj1)
 
-                Dim b3 As Double = ((CDbl(b1) * 100) / CDbl(b2))
+                Dim b3 As Double = If(b2 = 0, 0.0, ((CDbl(b1) * 100) / CDbl(b2)))
                 DataGridView11.Rows(4).Cells(4).Value = Math.Round(b3, 2)
             Catch ex As Exception
 
@@ -413,7 +411,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 a1 = DataGridView6.RowCount
                 a2 = DataGridView10.RowCount
 
-                Dim a3 As Double = ((CDbl(a1) * 100) / CDbl(a2))
+                Dim a3 As Double = If(a2 = 0, 0.0, ((CDbl(a1) * 100) / CDbl(a2)))
                 DataGridView11.Rows(5).Cells(2).Value = Math.Round(a3, 2)
 
             Catch ex As Exception
@@ -425,7 +423,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 b1 = Math.Round(gf1)
                 b2 = Math.Round(gj1)
 
-                Dim b3 As Double = ((CDbl(b1) * 100) / CDbl(b2))
+                Dim b3 As Double = If(b2 = 0, 0.0, ((CDbl(b1) * 100) / CDbl(b2)))
                 DataGridView11.Rows(5).Cells(4).Value = Math.Round(b3, 2)
             Catch ex As Exception
 
@@ -441,7 +439,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 a1 = DataGridView7.RowCount
                 a2 = DataGridView10.RowCount
 
-                Dim a3 As Double = ((CDbl(a1) * 100) / CDbl(a2))
+                Dim a3 As Double = If(a2 = 0, 0.0, ((CDbl(a1) * 100) / CDbl(a2)))
                 DataGridView11.Rows(6).Cells(2).Value = Math.Round(a3, 2)
 
             Catch ex As Exception
@@ -453,7 +451,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 b1 = Math.Round(gg1)
                 b2 = Math.Round(gj1)
 
-                Dim b3 As Double = ((CDbl(b1) * 100) / CDbl(b2))
+                Dim b3 As Double = If(b2 = 0, 0.0, ((CDbl(b1) * 100) / CDbl(b2)))
                 DataGridView11.Rows(6).Cells(4).Value = Math.Round(b3, 2)
             Catch ex As Exception
 
@@ -469,7 +467,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 a1 = DataGridView8.RowCount
                 a2 = DataGridView10.RowCount
 
-                Dim a3 As Double = ((CDbl(a1) * 100) / CDbl(a2))
+                Dim a3 As Double = If(a2 = 0, 0.0, ((CDbl(a1) * 100) / CDbl(a2)))
                 DataGridView11.Rows(7).Cells(2).Value = Math.Round(a3, 2)
 
             Catch ex As Exception
@@ -481,7 +479,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 b1 = Math.Round(gh1)
                 b2 = Math.Round(gj1)
 
-                Dim b3 As Double = ((CDbl(b1) * 100) / CDbl(b2))
+                Dim b3 As Double = If(b2 = 0, 0.0, ((CDbl(b1) * 100) / CDbl(b2)))
                 DataGridView11.Rows(7).Cells(4).Value = Math.Round(b3, 2)
             Catch ex As Exception
 
@@ -497,7 +495,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 a1 = DataGridView9.RowCount
                 a2 = DataGridView10.RowCount
 
-                Dim a3 As Double = ((CDbl(a1) * 100) / CDbl(a2))
+                Dim a3 As Double = If(a2 = 0, 0.0, ((CDbl(a1) * 100) / CDbl(a2)))
                 DataGridView11.Rows(8).Cells(2).Value = Math.Round(a3, 2)
 
             Catch ex As Exception
@@ -509,7 +507,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 b1 = Math.Round(gi1)
                 b2 = Math.Round(gj1)
 
-                Dim b3 As Double = ((CDbl(b1) * 100) / CDbl(b2))
+                Dim b3 As Double = If(b2 = 0, 0.0, ((CDbl(b1) * 100) / CDbl(b2)))
                 DataGridView11.Rows(8).Cells(4).Value = Math.Round(b3, 2)
             Catch ex As Exception
 
@@ -517,7 +515,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
             DataGridView11.Rows.Add()
             ' The All row divides DataGridView10's count and gj1 by themselves. Its shares are
-            ' therefore 100 whenever the values are nonzero, and NaN when DataGridView10 is empty
+            ' therefore 100 whenever the values are nonzero, and 0 when DataGridView10 is empty
             ' or gj1 rounds to 0.
             DataGridView11.Rows(9).Cells(0).Value = "AgingRule-All"
             DataGridView11.Rows(9).Cells(1).Value = DataGridView10.RowCount
@@ -528,7 +526,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 a1 = DataGridView10.RowCount
                 a2 = DataGridView10.RowCount
 
-                Dim a3 As Double = ((CDbl(a1) * 100) / CDbl(a2))
+                Dim a3 As Double = If(a2 = 0, 0.0, ((CDbl(a1) * 100) / CDbl(a2)))
                 DataGridView11.Rows(9).Cells(2).Value = Math.Round(a3, 2)
 
             Catch ex As Exception
@@ -540,7 +538,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 b1 = Math.Round(gj1)
                 b2 = Math.Round(gj1)
 
-                Dim b3 As Double = ((CDbl(b1) * 100) / CDbl(b2))
+                Dim b3 As Double = If(b2 = 0, 0.0, ((CDbl(b1) * 100) / CDbl(b2)))
                 DataGridView11.Rows(9).Cells(4).Value = Math.Round(b3, 2)
             Catch ex As Exception
 
@@ -553,8 +551,8 @@ Partial Public Class Frm_AgingAnalysisResult
             DataGridView11.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
             Dim dtNoRecordVchMist_CAT As DataTable = New DataTable()
-            ' Every column is typed String, so counts, totals and shares are saved as text, and
-            ' NaN is saved as "NaN". Columns are named after the header texts. Two equal header
+            ' Every column is typed String, so counts, totals and shares are saved as text.
+            ' Columns are named after the header texts. Two equal header
             ' texts make Columns.Add throw, which ends the method through the outer Catch before
             ' the table is added to AS_cDs.
             For c As Integer = 0 To CInt(DataGridView11.ColumnCount - 1)
@@ -579,8 +577,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 For h As Integer = 0 To CInt(DataGridView11.Rows.Count - 1)
                     ' A row is hidden only when its count, both shares and its amount are all
                     ' zero. A bucket with rows whose amounts cancel out still has a nonzero count,
-                    ' so it stays visible. A NaN share never equals 0, so every row stays visible
-                    ' when DataGridView10 is empty.
+                    ' so it stays visible. When DataGridView10 is empty, every share is 0.
                     If (DataGridView11.Rows(h).Cells(1).Value = 0) And (DataGridView11.Rows(h).Cells(2).Value = 0.0) And (DataGridView11.Rows(h).Cells(3).Value = 0.0) And (DataGridView11.Rows(h).Cells(4).Value = 0.0) Then
                         DataGridView11.Rows(h).Visible = False
                     End If
