@@ -19,8 +19,8 @@ Partial Public Class Frm_AgingAnalysisResult
         ' matches. SelectedItem.ToString is evaluated outside every Try block, so an item must be
         ' selected before this method runs. Each ElseIf reads the selection again.
         If Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-All" Then
-            ' The empty Catch swallows any failure in this branch without a message. The steps
-            ' after the failing line are skipped, so Chart1 can be left partly built.
+            ' The Catch reports any failure in this branch in a message box. The steps after the
+            ' failing line are skipped, so Chart1 can be left partly built.
             Try
                 ' Each call assigns a new Chart to Chart1. The charts of earlier calls are taken out
                 ' of Panel2 just before it is parented.
@@ -115,13 +115,13 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart1.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-1" Then
-            ' The empty Catch below hides a failure here just as in the first branch, leaving
-            ' Chart2 partly built.
+            ' The Catch below reports a failure here just as in the first branch, though Chart2
+            ' can still be left partly built.
             Try
                 ' Rule N is stored in field Chart(N+1) and bound to AN_cDs, so this tab,
                 ' AgingRule-1, fills Chart2 from A1_cDs. The field number and the rule number
@@ -185,8 +185,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart2.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-2" Then
