@@ -34,10 +34,10 @@ Partial Public Class Frm_AgingAnalysisResult
         ' leaves this handler. The = comparisons follow Option Compare Text, so "agingrule-all"
         ' matches as well. A tab name not listed in this chain rebinds nothing.
         If Cbo_LoadTab.SelectedItem.ToString = "AgingRule-All" Then
-            ' Every exception raised in this block is swallowed without a message. The block stops
-            ' at the failing step, so the chart can be left partly updated. For example, the X
-            ' member may be changed while Y, the legend and the sort keep their old state. The
-            ' same applies to every tab block below.
+            ' Every exception raised in this block is shown in a message. The block stops at the
+            ' failing step, so the chart can be left partly updated. For example, the X member may
+            ' be changed while Y, the legend and the sort keep their old state. The same applies
+            ' to every tab block below.
             Try
                 ' This handler never sets the series ChartType. The chart type name only decides
                 ' whether the two members are rebound, and every Case binds the same way. A name
@@ -111,7 +111,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 End Select
                 ' The String "true" is converted to Boolean at run time. The conversion ignores
                 ' case, so "True" and "TRUE" also give True. Any other text throws
-                ' InvalidCastException. The empty Catch below hides that exception, and the
+                ' InvalidCastException. The Catch below reports that exception, and the
                 ' indexing and sort steps then never run.
                 Me.Chart1.Series("Series1").IsVisibleInLegend = "true"
                 ' This must stay before the Sort call on the next line. With indexing on, the axis
@@ -120,8 +120,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 ' numbers along the axis.
                 Me.Chart1.Series("Series1").IsXValueIndexed = True 'hide num in the series lower left
                 Me.Chart1.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-1" Then
             ' Same steps as the AgingRule-All block, applied to Chart2 for "AgingRule-1". Any
@@ -193,7 +193,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 ' The sort depends on IsXValueIndexed being set on the line above, as in the first
                 ' block.
                 Me.Chart2.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-2" Then
             ' Chart3 serves "AgingRule-2". The chart number stays one above the rule number.
@@ -258,7 +259,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 Me.Chart3.Series("Series1").IsXValueIndexed = True 'hide num in the series lower left
                 ' The sort depends on IsXValueIndexed being set on the line above.
                 Me.Chart3.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-3" Then
             ' Chart4 serves "AgingRule-3".
@@ -323,7 +325,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 Me.Chart4.Series("Series1").IsXValueIndexed = True 'hide num in the series lower left
                 ' The sort depends on IsXValueIndexed being set on the line above.
                 Me.Chart4.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-4" Then
             ' Chart5 serves "AgingRule-4".
@@ -388,7 +391,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 Me.Chart5.Series("Series1").IsXValueIndexed = True 'hide num in the series lower left
                 ' The sort depends on IsXValueIndexed being set on the line above.
                 Me.Chart5.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-5" Then
             ' Chart6 serves "AgingRule-5".
@@ -453,7 +457,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 Me.Chart6.Series("Series1").IsXValueIndexed = True 'hide num in the series lower left
                 ' The sort depends on IsXValueIndexed being set on the line above.
                 Me.Chart6.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-6" Then
             ' Chart7 serves "AgingRule-6".
@@ -518,7 +523,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 Me.Chart7.Series("Series1").IsXValueIndexed = True 'hide num in the series lower left
                 ' The sort depends on IsXValueIndexed being set on the line above.
                 Me.Chart7.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-7" Then
             ' Chart8 serves "AgingRule-7".
@@ -583,7 +589,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 Me.Chart8.Series("Series1").IsXValueIndexed = True 'hide num in the series lower left
                 ' The sort depends on IsXValueIndexed being set on the line above.
                 Me.Chart8.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-8" Then
             ' Chart9 serves "AgingRule-8".
@@ -648,7 +655,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 Me.Chart9.Series("Series1").IsXValueIndexed = True 'hide num in the series lower left
                 ' The sort depends on IsXValueIndexed being set on the line above.
                 Me.Chart9.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-9" Then
             ' Chart10 serves "AgingRule-9". This is the last rule tab. A tenth rule would need its
@@ -714,7 +722,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 Me.Chart10.Series("Series1").IsXValueIndexed = True 'hide num in the series lower left
                 ' The sort depends on IsXValueIndexed being set on the line above.
                 Me.Chart10.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             ' Chart11 serves "Statistics" and shares CboXAxis, CboYAxis and lstChartType with the
@@ -784,7 +793,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 ' The sort on the statistics chart is also ascending by the first Y value and
                 ' depends on the indexing set on the line above.
                 Me.Chart11.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
     End Sub
