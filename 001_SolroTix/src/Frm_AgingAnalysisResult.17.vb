@@ -10,7 +10,8 @@ Partial Public Class Frm_AgingAnalysisResult
     ''' CboXAxis and CboYAxis. It then shows the series in the legend, places points by index and
     ''' sorts them by ascending Y. Each tab branch does the same steps on a different chart, so a
     ''' change to one branch must be copied to all eleven. Once the handler finishes, Timer1 and
-    ''' Timer2 are started, unless it returned early because both axes named the same column.
+    ''' Timer2 are started, unless it returned early because both axes named the same column or
+    ''' the rebinding failed.
     ''' </summary>
     Private Sub CboYAxis_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles CboYAxis.SelectedIndexChanged
 
@@ -21,9 +22,9 @@ Partial Public Class Frm_AgingAnalysisResult
         ' and the handler goes straight to starting the timers.
         If Cbo_LoadTab.SelectedItem.ToString = "AgingRule-All" Then
 
-            ' Any exception raised between here and End Try is caught and dropped without a
-            ' message. The chart then keeps whatever members were assigned before the failing
-            ' line, and the handler carries on to start Timer1 and Timer2.
+            ' Any exception raised between here and End Try is caught and its message shown.
+            ' The chart then keeps whatever members were assigned before the failing line, and
+            ' the handler returns without starting Timer1 and Timer2.
             Try
                 ' The two picks are compared as text, and under Option Compare Text the check
                 ' ignores case. Column names that differ only in case therefore count as the same
@@ -122,7 +123,9 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
@@ -130,8 +133,8 @@ Partial Public Class Frm_AgingAnalysisResult
 
             ' The "AgingRule-1" tab drives Chart2, not Chart1. Each rule tab maps to the chart
             ' numbered one higher, because Chart1 belongs to "AgingRule-All". The same-axis check,
-            ' the early Return that skips the timers, and the silent Catch all work as in the
-            ' first branch.
+            ' the early Return that skips the timers, and the Catch that reports the error and
+            ' skips the timers all work as in the first branch.
             Try
                 If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
 
@@ -209,7 +212,9 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
@@ -291,7 +296,9 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
@@ -371,7 +378,9 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
@@ -451,7 +460,9 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
@@ -531,7 +542,9 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
@@ -611,7 +624,9 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart7.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
@@ -691,7 +706,9 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart8.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
@@ -771,7 +788,9 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart9.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
@@ -852,7 +871,9 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart10.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
@@ -934,15 +955,17 @@ Partial Public Class Frm_AgingAnalysisResult
                 ''For Sorting Control Display
                 Chart11.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return
 
             End Try
 
         End If
 
         ' This point is reached after every branch that did not return early. That includes a tab
-        ' text that matched no branch, and a branch whose Try failed and was caught. Only the
-        ' same-axis Return keeps Timer1 and Timer2 from being started here.
+        ' text that matched no branch. The same-axis Return and the Return in each Catch keep
+        ' Timer1 and Timer2 from being started here.
         Timer1.Start()
         Timer2.Start()
 
