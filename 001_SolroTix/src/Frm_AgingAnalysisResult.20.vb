@@ -6,11 +6,12 @@ Partial Public Class Frm_AgingAnalysisResult
     ''' <summary>
     ''' Picks one chart by the text of the selected combo item and turns on range selection, zooming
     ''' and scrolling in its "Default" chart area. "AgingRule-All" maps to Chart1, "AgingRule-N" to
-    ''' Chart(N+1), and "Statistics" to Chart11. Any other text changes nothing. An item must be
-    ''' selected, because with none SelectedItem is Nothing and the ToString call throws. Each click
+    ''' Chart(N+1), and "Statistics" to Chart11. Any other text changes nothing. With no item
+    ''' selected, SelectedItem is Nothing and the click changes nothing. Each click
     ''' only sets these properties again, so repeated clicks leave the chart in the same state.
     ''' </summary>
     Private Sub CmdMagnify_Click(sender As Object, e As EventArgs) Handles CmdMagnify.Click
+        If Cbo_LoadTab.SelectedItem Is Nothing Then Exit Sub
         '===================AGGREGATION (AGING RULE - ALL)==========================
         If Cbo_LoadTab.SelectedItem.ToString = "AgingRule-All" Then
             ' Cursors and zooming in the chart control work on 2D chart areas, so 3D is turned off
@@ -302,8 +303,8 @@ Partial Public Class Frm_AgingAnalysisResult
 
     ''' <summary>
     ''' Runs the steps in a fixed order: export to the sheet, load global values, open the chart
-    ''' picker, then save. An exception in any of the first three steps ends the handler quietly, so
-    ''' later steps are skipped and the user sees no message.
+    ''' picker, then save. An exception in any of the first three steps ends the handler with a
+    ''' message, so later steps are skipped.
     ''' </summary>
     Private Sub Btn_Excel_Chart_Click(sender As Object, e As EventArgs) Handles Btn_Excel_Chart.Click
         Try
@@ -324,6 +325,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
             End Try
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
