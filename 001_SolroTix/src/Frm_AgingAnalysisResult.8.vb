@@ -49,11 +49,11 @@ Partial Public Class Frm_AgingAnalysisResult
             Count3 = Count3.Trim()
 
 
-            Count5 = TabControl1.TabPages(3).Text
-            Count5 = System.Text.RegularExpressions.Regex.Replace(Count5, "[^\d]", " ")
-            Count5 = Count5.Trim()
+            Count4 = TabControl1.TabPages(3).Text
+            Count4 = System.Text.RegularExpressions.Regex.Replace(Count4, "[^\d]", " ")
+            Count4 = Count4.Trim()
 
-            Count5 = TabControl1.TabPages(5).Text
+            Count5 = TabControl1.TabPages(4).Text
             Count5 = System.Text.RegularExpressions.Regex.Replace(Count5, "[^\d]", " ")
             Count5 = Count5.Trim()
 
@@ -90,8 +90,8 @@ Partial Public Class Frm_AgingAnalysisResult
         ' count sees an empty result, not the previous drill-down.
         DrillDataSet.Clear()
         Dim int_res As Integer
-        ' Stays 0 when the fill or the Tables(0) lookup throws. That sends the flow to the
-        ' no-records path.
+        ' Stays 0 until the row count is read. When the fill or the Tables(0) lookup throws,
+        ' the error is shown and the method returns.
         int_res = 0
         Try
             If Svr_sCAAT_Active = False Then
@@ -99,9 +99,11 @@ Partial Public Class Frm_AgingAnalysisResult
             End If
             int_res = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
-        ' This is set on every call, whether or not the result form opens.
+        ' This is set on every call that reads the row count, whether or not the result form opens.
         ResultFormName = "Pattern Analysis"
 
         If int_res >= 1 Then
