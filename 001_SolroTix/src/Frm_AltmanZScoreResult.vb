@@ -9,6 +9,8 @@ Public Class Frm_AltmanZScoreResult
 
     Protected Sub AddReportDAta()
 
+        dtReport.Reset()
+
         ' A DataTable gives an empty column name a default name such as Column1, so these six
         ' columns are distinct.
         dtReport.Columns.Add("")
@@ -21,9 +23,9 @@ Public Class Frm_AltmanZScoreResult
         ' These six rows repeat the texts and values of the interpretation labels on the form.
         ' Keep both in step.
         dtReport.Rows.Add("Financially sound if greater than", "", "", "2.99", "2.9", "2.6")
-        dtReport.Rows.Add("Caution required if between", "", "", "2.77 - 2.99", "", "")
+        dtReport.Rows.Add("Caution required if between", "", "", "2.7 - 2.99", "", "")
         dtReport.Rows.Add("Likely to go bankrupt within 2 years if between", "", "", "1.8 - 2.7", "", "")
-        dtReport.Rows.Add("Likelihood of bankruptcy is high if below", "", "", "1.88", "1.23", "1.1")
+        dtReport.Rows.Add("Likelihood of bankruptcy is high if below", "", "", "1.8", "1.23", "1.1")
         dtReport.Rows.Add("Average for nonbankrupt companies", "", "", "5.02", "4.14", "7.7")
         dtReport.Rows.Add("Average for bankrupt companies", "", "", "-0.29", "0.15", "4.06")
 
@@ -58,9 +60,14 @@ Public Class Frm_AltmanZScoreResult
             Try
                 Globals.ThisAddIn.Application.ActiveSheet.Name = "Altman_Z_Score_Result"
             Catch ex As Exception
-                ' Renaming fails if a sheet with this name already exists, so the current second
-                ' (0–59) is appended, giving names like "Altman_Z_Score_Result37".
-                Globals.ThisAddIn.Application.ActiveSheet.Name = "Altman_Z_Score_Result" & Now.Second
+                ' Renaming fails if a sheet with this name already exists, so a number starting at
+                ' the current second is appended and raised until the name is unused, giving names
+                ' like "Altman_Z_Score_Result37".
+                Dim n As Integer = Now.Second
+                Do While SheetExists("Altman_Z_Score_Result" & n)
+                    n += 1
+                Loop
+                Globals.ThisAddIn.Application.ActiveSheet.Name = "Altman_Z_Score_Result" & n
             End Try
 
             Globals.ThisAddIn.Application.ActiveSheet.Cells.Select()
@@ -164,6 +171,10 @@ Public Class Frm_AltmanZScoreResult
             MessageBox.Show("Results generated in excel.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
         Catch ex As Exception
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            GlobalVariable1.EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
