@@ -1247,7 +1247,7 @@ Partial Class Frm_AnalysisStatistics_Validate
         '
         'Btn_QuickTip
         '
-        Me.Btn_QuickTip.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Btn_QuickTip.DialogResult = System.Windows.Forms.DialogResult.None
         Me.Btn_QuickTip.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Btn_QuickTip.ImeMode = System.Windows.Forms.ImeMode.NoControl
         Me.Btn_QuickTip.Location = New System.Drawing.Point(442, 4)
