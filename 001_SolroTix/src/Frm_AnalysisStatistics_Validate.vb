@@ -47,6 +47,7 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             ' matched.
             LoadDefaultOptions()
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
