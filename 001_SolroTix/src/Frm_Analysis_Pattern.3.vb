@@ -31,11 +31,15 @@ Partial Public Class Frm_Analysis_Pattern
                 ' whitespace-only location fails the check.
                 If Trim(Txt_ExistingLocation.Text) = Nothing Then
                     MessageBox.Show("Please select location to save workbook", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
 
                     Exit Sub
                 End If
                 If Trim(Txt_TempName.Text) = Nothing Then
                     MessageBox.Show("Please enter workbook name", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
 
                     Exit Sub
                 End If
@@ -88,8 +92,10 @@ Partial Public Class Frm_Analysis_Pattern
         '29 Nov added trendline condtion:end
 
 
-        If dgIntervals.Rows.Count = 0 And dgIntervals1.Rows.Count = 0 Then
+        If dgIntervals.Rows.Count <= 1 And dgIntervals1.Rows.Count <= 1 Then
             MessageBox.Show("Please fill the intervals to Perform Cluster Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Show()
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Exit Sub
@@ -100,6 +106,8 @@ Partial Public Class Frm_Analysis_Pattern
         ' below.
         If Cbo_AnalysisFld.SelectedItem = "None" Then
             MessageBox.Show("Please select analysis field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Show()
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Exit Sub
@@ -107,6 +115,8 @@ Partial Public Class Frm_Analysis_Pattern
 
         If cboAnalysisField.SelectedItem.ToString = "None" Then
             MessageBox.Show("Please select primary field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Show()
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Exit Sub
@@ -115,6 +125,8 @@ Partial Public Class Frm_Analysis_Pattern
 
         If Cbo_SummaryField.SelectedItem.ToString = "None" Then
             MessageBox.Show("Please select secondary field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Show()
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Exit Sub
@@ -167,6 +179,8 @@ Partial Public Class Frm_Analysis_Pattern
             ' already hold the new picks. Option Compare Text makes the match case-insensitive.
             If cboAnalysisField.SelectedItem.ToString = Cbo_SummaryField.SelectedItem.ToString Then
                 MessageBox.Show("Both Analysis and Summary field should not be same", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
 
             End If
@@ -186,6 +200,8 @@ Partial Public Class Frm_Analysis_Pattern
 
                 If gRESelFld_ToDis.Count = 0 Then
                     MessageBox.Show("Please select a Field from Select Fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Me.Show()
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     Exit Sub
@@ -485,10 +501,11 @@ Partial Public Class Frm_Analysis_Pattern
 
                     StartPrB()
                     Dim Count_Occurrence As String = "Count_PS"
-                    ' The text is converted to Integer here, outside the branch Try blocks. Blank
-                    ' or non-numeric text throws, and the catch near the end of this block runs
-                    ' EndPrb without drawing a trendline.
-                    Dim GlobalCondition As Integer = txt_TrendCondtion.Text
+                    ' The text is converted to Integer here, outside the branch Try blocks, only
+                    ' when the count occurrence box is checked. Blank or non-numeric text then
+                    ' throws, and the catch near the end of this block runs EndPrb without
+                    ' drawing a trendline.
+                    Dim GlobalCondition As Integer = If(Chk_Count_Occurrence.Checked, CInt(txt_TrendCondtion.Text), 0)
                     If Data_Pattern = "Patterns-1" Then
                         objform113.DataGridView1.DataSource = Nothing
 
@@ -511,6 +528,7 @@ Partial Public Class Frm_Analysis_Pattern
                                 dt2 = dt
                             End If
                         Catch ex As Exception
+                            EndPrb()
                             MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -578,6 +596,7 @@ Partial Public Class Frm_Analysis_Pattern
 
                             End If
                         Catch ex As Exception
+                            EndPrb()
                             MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -633,6 +652,7 @@ Partial Public Class Frm_Analysis_Pattern
                                 dt2 = dt
                             End If
                         Catch ex As Exception
+                            EndPrb()
                             MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -688,6 +708,7 @@ Partial Public Class Frm_Analysis_Pattern
                                 dt2 = dt
                             End If
                         Catch ex As Exception
+                            EndPrb()
                             MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -744,6 +765,7 @@ Partial Public Class Frm_Analysis_Pattern
                                 dt2 = dt
                             End If
                         Catch ex As Exception
+                            EndPrb()
                             MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -800,6 +822,7 @@ Partial Public Class Frm_Analysis_Pattern
                                 dt2 = dt
                             End If
                         Catch ex As Exception
+                            EndPrb()
                             MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -854,6 +877,7 @@ Partial Public Class Frm_Analysis_Pattern
                                 dt2 = dt
                             End If
                         Catch ex As Exception
+                            EndPrb()
                             MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -909,6 +933,7 @@ Partial Public Class Frm_Analysis_Pattern
                                 dt2 = dt
                             End If
                         Catch ex As Exception
+                            EndPrb()
                             MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -964,6 +989,7 @@ Partial Public Class Frm_Analysis_Pattern
                                 dt2 = dt
                             End If
                         Catch ex As Exception
+                            EndPrb()
                             MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -1019,6 +1045,7 @@ Partial Public Class Frm_Analysis_Pattern
                                 dt2 = dt
                             End If
                         Catch ex As Exception
+                            EndPrb()
                             MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -1208,6 +1235,8 @@ Partial Public Class Frm_Analysis_Pattern
                                 Globals.ThisAddIn.Application.Workbooks(WB_File).Activate()
                             End If
                         Catch ex As Exception
+                            EndProgressBar()
+                            MessageBox.Show("Unable to save workbook. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
 
                         EndProgressBar()
@@ -1220,9 +1249,9 @@ Partial Public Class Frm_Analysis_Pattern
 
 
                     End If
-                    ' The audit log is written only when the server connection is inactive, and it
-                    ' records the row count of cDs.Tables(0).
-                    If Server_Connection.Svr_sCAAT_Active = False Then
+                    ' The audit log is written here only when the server connection is inactive and
+                    ' BG_TrendLine_Status is "Yes", and it records the row count of cDs.Tables(0).
+                    If Server_Connection.Svr_sCAAT_Active = False And BG_TrendLine_Status = "Yes" Then
                         AddToAuditLog(cDs.Tables(0).Rows.Count)
                     End If
 
