@@ -10,7 +10,7 @@ Partial Public Class Frm_Analysis_Pattern
     ''' Sorts the active sheet so equal keys sit in adjacent rows, then writes one row per run of
     ''' equal keys to a new sheet: the key or keys first, then that run's trend-column values across
     ''' the row. It then draws those values as sparklines or a chart. Any error ends the run
-    ''' quietly, restores the Excel settings and closes the form.
+    ''' quietly (a failed sort says so first), restores the Excel settings and closes the form.
     ''' </summary>
     Protected Sub AddTrendLine()
         Try
@@ -221,7 +221,12 @@ Partial Public Class Frm_Analysis_Pattern
 
                 Globals.ThisAddIn.Application.Worksheets(ActiveSheetName).Cells(1, 1).Select()
             Catch ex As Exception
-
+                ' Unsorted rows would split equal keys into several trend rows, so the user is told,
+                ' the run stops here and the trend sheet is left active for the caller's AdditionalOptions.
+                GlobalVariable1.EndPrb()
+                MessageBox.Show("Unable to sort the data for the trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.Worksheets(TrendLineSheetName).Activate()
+                Throw
             End Try
 
             Dim MyTrendLineAnalysis As String = ""
