@@ -15,6 +15,7 @@ Partial Public Class Frm_Analysis_Pattern
         ' Screen updating stays off through the many Select calls and is turned back on at the
         ' end.
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
 
         ' The new first row becomes the header, and existing data moves down one row.
         Globals.ThisAddIn.Application.Rows("1:1").Select
@@ -101,8 +102,8 @@ Partial Public Class Frm_Analysis_Pattern
 
         End Try
 
-        ' This runs outside any Try. An exception here leaves DisplayAlerts and ScreenUpdating
-        ' off.
+        ' This runs outside the inner Try blocks. An exception here still restores DisplayAlerts
+        ' and ScreenUpdating in the Finally below.
         Globals.ThisAddIn.Application.Selection.Font.Bold = True
         With Globals.ThisAddIn.Application.Selection
             .HorizontalAlignment = Constants.xlCenter
@@ -160,7 +161,9 @@ Partial Public Class Frm_Analysis_Pattern
 
                 ' The template row is copied down through the last row, with offsets staying
                 ' relative to each row.
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & intNumOfRows & ""))
+                If intNumOfRows > 2 Then
+                    Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & intNumOfRows & ""))
+                End If
                 Globals.ThisAddIn.Application.Range("B2:G" & intNumOfRows & "").Select
 
                 Try
@@ -174,7 +177,7 @@ Partial Public Class Frm_Analysis_Pattern
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
 
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 Globals.ThisAddIn.Application.Range("A1").Select
@@ -213,7 +216,9 @@ Partial Public Class Frm_Analysis_Pattern
 
                 Globals.ThisAddIn.Application.Range("C2:H2").Select
 
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & intNumOfRows & ""))
+                If intNumOfRows > 2 Then
+                    Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & intNumOfRows & ""))
+                End If
                 Globals.ThisAddIn.Application.Range("C2:H" & intNumOfRows & "").Select
 
                 Try
@@ -225,7 +230,7 @@ Partial Public Class Frm_Analysis_Pattern
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
 
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 Globals.ThisAddIn.Application.Cells(1, 1).Select
@@ -249,7 +254,8 @@ Partial Public Class Frm_Analysis_Pattern
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
+            Exit Sub
         End Try
 
 
@@ -372,9 +378,11 @@ Partial Public Class Frm_Analysis_Pattern
         Globals.ThisAddIn.Application.Range("A1").Select
         ' Both settings are application-wide and must be restored, or Excel stays silent and
         ' frozen for the user.
+        Finally
         Globals.ThisAddIn.Application.DisplayAlerts = True
 
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
 
     End Sub
 
