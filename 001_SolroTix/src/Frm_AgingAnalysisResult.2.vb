@@ -95,7 +95,6 @@ Partial Public Class Frm_AgingAnalysisResult
                     dcom = New OleDbCommand
                     dcom.Connection = cnn
                     dcom.CommandText = sSql1
-                    Dim reader1 = dcom.ExecuteReader
                     Dim da1 As New OleDbDataAdapter(sSql1, cnn)
                     da1.Fill(Ds)
                     dcom.Cancel()
