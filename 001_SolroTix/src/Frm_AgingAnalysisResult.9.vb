@@ -19,14 +19,14 @@ Partial Public Class Frm_AgingAnalysisResult
             Dim SelCond As String = Nothing
             ' SelCond starts as Nothing, and Nothing + string gives the string. Fields A and B
             ' give "[A],[B]". With no fields, SelCond stays Nothing, TrimEnd throws, and the Catch
-            ' below drops the click silently.
+            ' below shows the error message.
             For i As Integer = 0 To gRESelFld_ToDis.Count - 1
                 SelCond = SelCond + "[" & gRESelFld_ToDis.Item(i).ToString & "],"
             Next
             SelCond = SelCond.TrimEnd(",")
 
             ' The row comes from CurrentCell, not e.RowIndex. Cell 0 holds the group value and
-            ' cell 1 the date. With no current cell, the exception is swallowed.
+            ' cell 1 the date. With no current cell, the exception is shown by the Catch below.
             CelValue = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(0).Value
             CelValue1 = Nothing
             CelValue1 = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value
@@ -55,6 +55,7 @@ Partial Public Class Frm_AgingAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -96,6 +97,7 @@ Partial Public Class Frm_AgingAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -140,6 +142,7 @@ Partial Public Class Frm_AgingAnalysisResult
             DrillDownResult(QryStr)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -163,8 +166,8 @@ Partial Public Class Frm_AgingAnalysisResult
         End If
         ' Falls back to the user's culture with thousands separators. Under de-DE, "1.234,5"
         ' becomes 1234.5 and is returned as "1234.5". Nothing, DBNull or non-numeric text ends up
-        ' as "" or unparsable text and throws FormatException. The calling handler catches it and
-        ' no drill-down opens.
+        ' as "" or unparsable text and throws FormatException. The calling handler catches and
+        ' shows it, and no drill-down opens.
         number = Double.Parse(text, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture)
         If Double.IsNaN(number) OrElse Double.IsInfinity(number) Then
             Throw New FormatException()
