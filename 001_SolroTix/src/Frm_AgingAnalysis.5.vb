@@ -51,9 +51,10 @@ Partial Public Class Frm_AgingAnalysis
 
         End If
         Try
-            ' "None" is the placeholder item for no field chosen. Under Option Compare Text this
-            ' and the other string tests in this method ignore case.
-            If CboAgNumFlds.SelectedItem.ToString = "None" Or cmbAgFld.SelectedItem.ToString = "None" Then
+            ' "None" is the placeholder item for no field chosen, and a combo with no selection is
+            ' treated the same. Under Option Compare Text this and the other string tests in this
+            ' method ignore case.
+            If CboAgNumFlds.SelectedItem Is Nothing OrElse cmbAgFld.SelectedItem Is Nothing OrElse CboAgNumFlds.SelectedItem.ToString = "None" OrElse cmbAgFld.SelectedItem.ToString = "None" Then
                 System.Windows.Forms.MessageBox.Show("Please select fields to Perform Aging Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ' Keeps the form visible so the user can pick the fields.
                 Me.Show()
@@ -301,8 +302,8 @@ Partial Public Class Frm_AgingAnalysis
                                 GlobalVariable1.AryClassifyFld.Clear()
                                 GlobalVariable1.AryClassifyDel.Clear()
                                 ' With alerts off, the sheet deletes and saves below don't prompt.
-                                ' Alerts and screen updating are turned back on only at the end of
-                                ' a run that completes normally.
+                                ' Alerts and screen updating are turned back on at the end of the
+                                ' run, whether it completes or fails.
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
                                 Globals.ThisAddIn.Application.ScreenUpdating = False
                                 frm.ExportToExcel()
@@ -418,9 +419,10 @@ Partial Public Class Frm_AgingAnalysis
                                         NewWorkBook.Activate()
                                     End If
                                 Catch ex As Exception
-
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             End If
+                            frm.Dispose()
                         End If
 
                         ' Runs for every sheet, even one that was skipped or shown in the result
@@ -441,6 +443,8 @@ Partial Public Class Frm_AgingAnalysis
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Me.Close()
                 GlobalVariable1.EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 MessageBox.Show(GlobalVariable1.WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Exit Sub
