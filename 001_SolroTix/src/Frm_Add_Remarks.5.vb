@@ -44,17 +44,17 @@ Partial Public Class Frm_Add_Remarks
                         ' Option Compare Text. A field whose text holds none of the four markers
                         ' adds nothing to either list and shows no message.
                         If CboField1.Text.Contains(" (N)") Then
-                            ' IsNumeric accepts the text as typed. That same text, not a converted
-                            ' number, is placed unquoted into both expressions.
+                            ' IsNumeric accepts the text as typed. The number it reads is written
+                            ' in invariant form, unquoted, into both expressions.
                             If IsNumeric(CboValue1.Text) Then
                                 ' Switch(condition,'remark') yields the remark for records meeting
                                 ' the condition and Null for the rest. Single quotes in the remark
                                 ' are doubled so it stays one SQL string literal. For example, a
                                 ' remark of don't becomes 'don''t'.
-                                mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & ",'" & Txt_Remark1.Text.Replace("'", "''") & "')"
+                                mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark1.Text.Replace("'", "''") & "')"
                                 ' Cond holds the same condition as the Switch, without the remark,
                                 ' so the query can select the records the remark applies to.
-                                Cond = "[" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & ""
+                                Cond = "[" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             ElseIf CboValue1.Text Is Nothing Or CboValue1.Text Is Nothing Or Len(CboValue1.Text) = 0 Then
                                 ' An empty value is not rejected for this field type. The field,
@@ -117,6 +117,11 @@ Partial Public Class Frm_Add_Remarks
                                 ElseIf CboValue1.Text Is Nothing Or CboValue1.Text Is Nothing Or Len(CboValue1.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField1.Text), CboValue1.Text, CboFilter1.Text) & ",'" & Txt_Remark1.Text.Replace("'", "''") & "')"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField1.Text), CboValue1.Text, CboFilter1.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue1.Text = Nothing
+                                    CboValue1.Focus()
+                                    GoTo PG_EXIT
                                 End If
                             ElseIf CboValue1.Visible = False Then
                                 ' When the value box is hidden, the filter takes no typed date,
@@ -124,7 +129,7 @@ Partial Public Class Frm_Add_Remarks
                                 mulcond = "Switch([" & DateFilterFieldName(ReplaceChars(CboField1.Text), CboFilter1.Text, Today) & ",'" & Txt_Remark1.Text.Replace("'", "''") & "')"
                                 Cond = "[" & DateFilterFieldName(ReplaceChars(CboField1.Text), CboFilter1.Text, Today) & ""
                             Else
-                                ' This message is reached only when the filter text matches none
+                                ' This branch is reached only when the filter text matches none
                                 ' of the listed comparisons and the value box is visible.
                                 MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 CboValue1.Text = Nothing
@@ -157,8 +162,8 @@ Partial Public Class Frm_Add_Remarks
 
                         If CboField2.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue2.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & ",'" & Txt_Remark2.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark2.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             ElseIf CboValue2.Text Is Nothing Or CboValue2.Text Is Nothing Or Len(CboValue2.Text) = 0 Then
                                 mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField2.Text), CboValue2.Text, CboFilter2.Text) & ",'" & Txt_Remark2.Text.Replace("'", "''") & "')"
@@ -211,6 +216,11 @@ Partial Public Class Frm_Add_Remarks
                                 ElseIf CboValue2.Text Is Nothing Or CboValue2.Text Is Nothing Or Len(CboValue2.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField2.Text), CboValue2.Text, CboFilter2.Text) & ",'" & Txt_Remark2.Text.Replace("'", "''") & "')"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField2.Text), CboValue2.Text, CboFilter2.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue2.Text = Nothing
+                                    CboValue2.Focus()
+                                    GoTo PG_EXIT
                                 End If
                             ElseIf CboValue2.Visible = False Then
                                 mulcond = "Switch([" & DateFilterFieldName(ReplaceChars(CboField2.Text), CboFilter2.Text, Today) & ",'" & Txt_Remark2.Text.Replace("'", "''") & "')"
@@ -256,8 +266,8 @@ Partial Public Class Frm_Add_Remarks
 
                         If CboField3.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue3.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & ",'" & Txt_Remark3.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark3.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             ElseIf CboValue3.Text Is Nothing Or CboValue3.Text Is Nothing Or Len(CboValue3.Text) = 0 Then
                                 mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField3.Text), CboValue3.Text, CboFilter3.Text) & ",'" & Txt_Remark3.Text.Replace("'", "''") & "')"
@@ -308,6 +318,11 @@ Partial Public Class Frm_Add_Remarks
                                 ElseIf CboValue3.Text Is Nothing Or CboValue3.Text Is Nothing Or Len(CboValue3.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField3.Text), CboValue3.Text, CboFilter3.Text) & ",'" & Txt_Remark3.Text.Replace("'", "''") & "')"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField3.Text), CboValue3.Text, CboFilter3.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue3.Text = Nothing
+                                    CboValue3.Focus()
+                                    GoTo PG_EXIT
                                 End If
                             ElseIf CboValue3.Visible = False Then
                                 mulcond = "Switch([" & DateFilterFieldName(ReplaceChars(CboField3.Text), CboFilter3.Text, Today) & ",'" & Txt_Remark3.Text.Replace("'", "''") & "')"
@@ -352,8 +367,8 @@ Partial Public Class Frm_Add_Remarks
 
                         If CboField4.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue4.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & ",'" & Txt_Remark4.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark4.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             ElseIf CboValue4.Text Is Nothing Or CboValue4.Text Is Nothing Or Len(CboValue4.Text) = 0 Then
                                 mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField4.Text), CboValue4.Text, CboFilter4.Text) & ",'" & Txt_Remark4.Text.Replace("'", "''") & "')"
@@ -403,6 +418,11 @@ Partial Public Class Frm_Add_Remarks
                                 ElseIf CboValue4.Text Is Nothing Or CboValue4.Text Is Nothing Or Len(CboValue4.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField4.Text), CboValue4.Text, CboFilter4.Text) & ",'" & Txt_Remark4.Text.Replace("'", "''") & "')"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField4.Text), CboValue4.Text, CboFilter4.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue4.Text = Nothing
+                                    CboValue4.Focus()
+                                    GoTo PG_EXIT
                                 End If
                             ElseIf CboValue4.Visible = False Then
                                 mulcond = "Switch([" & DateFilterFieldName(ReplaceChars(CboField4.Text), CboFilter4.Text, Today) & ",'" & Txt_Remark4.Text.Replace("'", "''") & "')"
@@ -445,8 +465,8 @@ Partial Public Class Frm_Add_Remarks
 
                         If CboField5.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue5.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ",'" & Txt_Remark5.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark5.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             ElseIf CboValue5.Text Is Nothing Or CboValue5.Text Is Nothing Or Len(CboValue5.Text) = 0 Then
                                 mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField5.Text), CboValue5.Text, CboFilter5.Text) & ",'" & Txt_Remark5.Text.Replace("'", "''") & "')"
@@ -496,6 +516,11 @@ Partial Public Class Frm_Add_Remarks
                                 ElseIf CboValue5.Text Is Nothing Or CboValue5.Text Is Nothing Or Len(CboValue5.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField5.Text), CboValue5.Text, CboFilter5.Text) & ",'" & Txt_Remark5.Text.Replace("'", "''") & "')"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField5.Text), CboValue5.Text, CboFilter5.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue5.Text = Nothing
+                                    CboValue5.Focus()
+                                    GoTo PG_EXIT
                                 End If
                             ElseIf CboValue5.Visible = False Then
                                 mulcond = "Switch([" & DateFilterFieldName(ReplaceChars(CboField5.Text), CboFilter5.Text, Today) & ",'" & Txt_Remark5.Text.Replace("'", "''") & "')"
@@ -541,8 +566,8 @@ Partial Public Class Frm_Add_Remarks
 
                         If CboField6.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue6.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & ",'" & Txt_Remark6.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark6.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             ElseIf CboValue6.Text Is Nothing Or CboValue6.Text Is Nothing Or Len(CboValue6.Text) = 0 Then
                                 mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField6.Text), CboValue6.Text, CboFilter6.Text) & ",'" & Txt_Remark6.Text.Replace("'", "''") & "')"
@@ -593,6 +618,11 @@ Partial Public Class Frm_Add_Remarks
                                 ElseIf CboValue6.Text Is Nothing Or CboValue6.Text Is Nothing Or Len(CboValue6.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField6.Text), CboValue6.Text, CboFilter6.Text) & ",'" & Txt_Remark6.Text.Replace("'", "''") & "')"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField6.Text), CboValue6.Text, CboFilter6.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue6.Text = Nothing
+                                    CboValue6.Focus()
+                                    GoTo PG_EXIT
                                 End If
                             ElseIf CboValue6.Visible = False Then
                                 mulcond = "Switch([" & DateFilterFieldName(ReplaceChars(CboField6.Text), CboFilter6.Text, Today) & ",'" & Txt_Remark6.Text.Replace("'", "''") & "')"
@@ -637,8 +667,8 @@ Partial Public Class Frm_Add_Remarks
 
                         If CboField7.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue7.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & ",'" & Txt_Remark7.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark7.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             ElseIf CboValue7.Text Is Nothing Or CboValue7.Text Is Nothing Or Len(CboValue7.Text) = 0 Then
                                 mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField7.Text), CboValue7.Text, CboFilter7.Text) & ",'" & Txt_Remark7.Text.Replace("'", "''") & "')"
@@ -688,6 +718,11 @@ Partial Public Class Frm_Add_Remarks
                                 ElseIf CboValue7.Text Is Nothing Or CboValue7.Text Is Nothing Or Len(CboValue7.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField7.Text), CboValue7.Text, CboFilter7.Text) & ",'" & Txt_Remark7.Text.Replace("'", "''") & "')"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField7.Text), CboValue7.Text, CboFilter7.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue7.Text = Nothing
+                                    CboValue7.Focus()
+                                    GoTo PG_EXIT
                                 End If
                             ElseIf CboValue7.Visible = False Then
                                 mulcond = "Switch([" & DateFilterFieldName(ReplaceChars(CboField7.Text), CboFilter7.Text, Today) & ",'" & Txt_Remark7.Text.Replace("'", "''") & "')"
@@ -732,8 +767,8 @@ Partial Public Class Frm_Add_Remarks
 
                         If CboField8.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue8.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & ",'" & Txt_Remark8.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark8.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             ElseIf CboValue8.Text Is Nothing Or CboValue8.Text Is Nothing Or Len(CboValue8.Text) = 0 Then
                                 mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField8.Text), CboValue8.Text, CboFilter8.Text) & ",'" & Txt_Remark8.Text.Replace("'", "''") & "')"
@@ -783,6 +818,11 @@ Partial Public Class Frm_Add_Remarks
                                 ElseIf CboValue8.Text Is Nothing Or CboValue8.Text Is Nothing Or Len(CboValue8.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField8.Text), CboValue8.Text, CboFilter8.Text) & ",'" & Txt_Remark8.Text.Replace("'", "''") & "')"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField8.Text), CboValue8.Text, CboFilter8.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue8.Text = Nothing
+                                    CboValue8.Focus()
+                                    GoTo PG_EXIT
                                 End If
                             ElseIf CboValue8.Visible = False Then
                                 mulcond = "Switch([" & DateFilterFieldName(ReplaceChars(CboField8.Text), CboFilter8.Text, Today) & ",'" & Txt_Remark8.Text.Replace("'", "''") & "')"
