@@ -286,14 +286,12 @@ Partial Public Class Frm_Add_Remarks
                                     GetResult.DataGridView1.DataSource = cDs.Tables(0)
 
                                 End If
-                                ' The first sheet with no matching rows ends the whole run. Later
-                                ' sheets and workbooks are not processed, and opened workbooks
-                                ' stay open.
+                                ' A sheet with no matching rows is reported and skipped. Later
+                                ' sheets and workbooks are still processed.
                                 If GetResult.DataGridView1.RowCount = 0 Then
                                     EndPrb()
 
                                     MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
                                 Else
                                     If Svr_sCAAT_Active = False Then
 
@@ -445,7 +443,6 @@ Partial Public Class Frm_Add_Remarks
                                     EndPrb()
 
                                     MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
                                 Else
                                     ' The grid is modal, so each sheet's result must be closed
                                     ' before the next sheet runs.
