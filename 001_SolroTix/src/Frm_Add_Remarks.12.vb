@@ -140,6 +140,8 @@ Partial Public Class Frm_Add_Remarks
         End If
         If FrmMyFrm.DataGridView1.RowCount = 0 Then
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            FrmMyFrm.Dispose()
+            objnew.Dispose()
             Exit Sub
         End If
 
@@ -263,6 +265,7 @@ Partial Public Class Frm_Add_Remarks
         Me.Close()
         FrmMyFrm.Hide()
         FrmMyFrm.Dispose()
+        objnew.Dispose()
         FrmClose = Nothing
         Cursor = Cursors.Default
     End Sub
