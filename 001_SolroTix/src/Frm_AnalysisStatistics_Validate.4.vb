@@ -13,7 +13,7 @@ Partial Public Class Frm_AnalysisStatistics_Validate
         ' Controls lists only direct children, so a check box inside another container within
         ' GroupBox2 is not reached. Controls that are not check boxes are skipped.
         Dim newControl As System.Windows.Forms.CheckBox = Nothing
-        If cb_NSelectAll.Checked = True Then
+        If cb_DDays.Checked = True Then
 
             For Each c As Object In GroupBox2.Controls
 
@@ -108,7 +108,7 @@ Partial Public Class Frm_AnalysisStatistics_Validate
     ''' </summary>
     Private Sub cb_CStartingWith_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb_CStartingWith.Click
         Dim newControl As System.Windows.Forms.CheckBox = Nothing
-        If cb_NSelectAll.Checked = True Then
+        If cb_CStartingWith.Checked = True Then
 
             For Each c As Object In GroupBox4.Controls
 
@@ -565,7 +565,7 @@ Partial Public Class Frm_AnalysisStatistics_Validate
                     Exit For
                 End If
             Next
-            If j = Clb_Fields.Items.Count Then Chk_SelectAll.Checked = True Else Chk_SelectAll.Checked = False
+            If j = Clb_Fields.Items.Count + 1 Then Chk_SelectAll.Checked = True Else Chk_SelectAll.Checked = False
         Catch ex As Exception
         End Try
     End Sub
