@@ -213,12 +213,12 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
 
     ''' <summary>
     ''' The target boxes are the CheckBox children of GroupBox3, and their state follows
-    ''' cb_NSelectAll.
+    ''' cb_DMonths.
     ''' </summary>
     Private Sub cb_DMonths_Click(sender As Object, e As EventArgs) Handles cb_DMonths.Click
         Dim check_box As CheckBox = Nothing
         Dim chk_CB As Control
-        If cb_NSelectAll.Checked Then
+        If cb_DMonths.Checked Then
             For Each chk_CB In GroupBox3.Controls
                 If TypeOf chk_CB Is CheckBox Then
                     check_box = CType(chk_CB, CheckBox)
@@ -284,6 +284,7 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
             cb_NRange.Checked = True
             cb_NVariance.Checked = True
             Chk_InconsistentFormaula.Checked = True
+            CheckNumStatus_SelectAll()
         Else
             cb_NAveragePositive.Checked = False
             cb_NAverageNegetive.Checked = False
@@ -337,6 +338,7 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
             cb_dSaturday.Checked = True
             cb_DSunday.Checked = True
             Chk_InconsistentDate.Checked = True
+            CheckDateStatus_SelectAll()
         Else
             cb_DNoRecords.Checked = False
             cb_DNullValues.Checked = False
@@ -425,6 +427,7 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
             cb_CStartX.Checked = True
             cb_CStartY.Checked = True
             cb_CStartZ.Checked = True
+            CheckCharStatus_SelectAll()
         Else
             cb_CNoOfRows.Checked = False
             cb_CNullValues.Checked = False
