@@ -111,9 +111,11 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
             End Try
         ElseIf Chk_Numeric.Checked = False Then
             Try
-                ' Unchecking the type clears only the first field. Other checked items stay
-                ' checked and are still collected when the statistics are built.
-                Clb_Fields.SetItemChecked(0, False)
+                ' Unchecking the type clears every checked field, so none is collected when the
+                ' statistics are built.
+                For i As Integer = 0 To Clb_Fields.Items.Count - 1
+                    Clb_Fields.SetItemChecked(i, False)
+                Next
             Catch ex As Exception
             End Try
         End If
@@ -145,10 +147,11 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
 
             End Try
         ElseIf Chk_DateFld.Checked = False Then
-            ' Only the first date field is unchecked; any other checked date fields are still
-            ' collected.
+            ' Every checked date field is unchecked, so none is collected.
             Try
-                Clb_DateFields.SetItemChecked(0, False)
+                For i As Integer = 0 To Clb_DateFields.Items.Count - 1
+                    Clb_DateFields.SetItemChecked(i, False)
+                Next
             Catch ex As Exception
 
             End Try
@@ -182,10 +185,11 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
 
             End Try
         ElseIf Chk_CharacterFld.Checked = False Then
-            ' Only the first character field is unchecked; any other checked character fields are
-            ' still collected.
+            ' Every checked character field is unchecked, so none is collected.
             Try
-                Clb_CharFields.SetItemChecked(0, False)
+                For i As Integer = 0 To Clb_CharFields.Items.Count - 1
+                    Clb_CharFields.SetItemChecked(i, False)
+                Next
             Catch ex As Exception
 
             End Try
@@ -196,7 +200,7 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
     ''' Builds the column-statistics run from the dialog. It records the chosen column types,
     ''' collects the checked fields and the checked option captions into the shared lists, then
     ''' produces results for each requested sheet of each listed workbook. Any exception inside the
-    ''' main Try ends the run silently and goes straight to closing the form.
+    ''' main Try ends the run with a message and then closes the form.
     ''' </summary>
     Private Sub eLambda_ColumnStatistics_Function()
 
@@ -565,6 +569,8 @@ LopOPbigen:
             Next
 
         Catch ex As Exception
+            Call EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' The form is closed before the progress bar ends and before alerts and screen updating
         ' are restored. These closing steps run on every path except the empty-selection exit.
