@@ -100,7 +100,6 @@ Partial Public Class Frm_AgingAnalysisResult
                 End If
 
                 Dim olecmd As OleDb.OleDbCommand
-                Dim Reader1 As OleDb.OleDbDataReader
                 Dim oledbDA As OleDb.OleDbDataAdapter
 
                 oledbConn.Open()
@@ -108,7 +107,6 @@ Partial Public Class Frm_AgingAnalysisResult
                     olecmd = New OleDb.OleDbCommand
                     olecmd.Connection = oledbConn
                     olecmd.CommandText = AccessCmd
-                    Reader1 = olecmd.ExecuteReader()
                     oledbDA = New OleDb.OleDbDataAdapter(AccessCmd, oledbConn)
                     oledbDA.Fill(Ds)
                     olecmd.Cancel()
