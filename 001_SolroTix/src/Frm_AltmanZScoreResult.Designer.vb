@@ -786,7 +786,7 @@ Partial Class Frm_AltmanZScoreResult
         Me.Label44.Name = "Label44"
         Me.Label44.Size = New System.Drawing.Size(28, 13)
         Me.Label44.TabIndex = 9
-        Me.Label44.Text = "1.88"
+        Me.Label44.Text = "1.8"
         Me.Label44.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'Label43
@@ -808,7 +808,7 @@ Partial Class Frm_AltmanZScoreResult
         Me.Label42.Name = "Label42"
         Me.Label42.Size = New System.Drawing.Size(58, 13)
         Me.Label42.TabIndex = 7
-        Me.Label42.Text = "2.77 - 2.99"
+        Me.Label42.Text = "2.7 - 2.99"
         Me.Label42.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'Label41
