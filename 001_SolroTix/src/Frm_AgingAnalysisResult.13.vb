@@ -198,7 +198,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Chart3.Series.Clear()
                 Chart3.ChartAreas.Clear()
                 ' If A2_cDs has no first table, this line throws before the chart is parented, and
-                ' the empty Catch leaves the panel unchanged.
+                ' the Catch reports it and the panel stays unchanged.
                 Chart3.DataSource = GlobalVariable1.A2_cDs.Tables(0).DefaultView
                 RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = Me.SplitContainer1.Panel2
@@ -248,8 +248,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart3.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-3" Then
@@ -309,8 +309,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart4.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-4" Then
             Try
@@ -369,8 +369,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart5.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-5" Then
@@ -430,8 +430,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart6.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-6" Then
@@ -491,8 +491,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart7.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-7" Then
@@ -552,8 +552,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart8.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-8" Then
@@ -613,8 +613,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart9.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-9" Then
@@ -674,8 +674,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart10.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
@@ -740,8 +740,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart11.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
 
