@@ -39,11 +39,11 @@ Partial Public Class Frm_AgingAnalysisResult
             For i = 0 To gRESelFld_ToDis.Count - 1
                 FCol = FCol & "[" & gRESelFld_ToDis(i).ToString & "],"
             Next
-            ' With no selected fields FCol stays Nothing, so TrimEnd throws and the empty catch
-            ' ends the handler with no message.
+            ' With no selected fields FCol stays Nothing, so TrimEnd throws and the catch
+            ' ends the handler with its message.
             FCol = FCol.TrimEnd(","c)
             ' Cell 0 holds the group value and cell 1 the date, both read from the row of
-            ' CurrentCell. If no cell is current, the exception ends the handler silently.
+            ' CurrentCell. If no cell is current, the catch shows the exception.
             CelValue = DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(0).Value
             CelValue1 = Nothing
             CelValue1 = DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value
@@ -71,6 +71,7 @@ Partial Public Class Frm_AgingAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -113,6 +114,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -155,6 +157,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -13,7 +13,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
     ''' <summary>
     ''' Throws ArgumentException for non-numeric input instead of emitting it unquoted. Callers'
-    ''' empty Catch blocks then skip the drill-down.
+    ''' Catch blocks then show it and skip the drill-down.
     ''' </summary>
     Private Shared Function SqlNumber(value As Object) As String
         If Not IsNumeric(value) Then Throw New ArgumentException("Value is not numeric.")
@@ -42,8 +42,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 FirstFld = FirstFld & "[" & gRESelFld_ToDis(j).ToString & "],"
             Next
 
-            ' With no selected fields FirstFld is still Nothing, so TrimEnd throws and the empty
-            ' Catch ends the handler without a query.
+            ' With no selected fields FirstFld is still Nothing, so TrimEnd throws and the
+            ' Catch shows it and ends the handler without a query.
             FirstFld = FirstFld.TrimEnd(",")
 
             ' The row is taken from CurrentCell, not e.RowIndex. Column 0 holds the group value
@@ -78,9 +78,10 @@ Partial Public Class Frm_AgingAnalysisResult
                 End If
             End If
 
-            ' Any failure in building or running the query is swallowed with no message.
+            ' Any failure in building or running the query is shown in a message.
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -124,6 +125,7 @@ Partial Public Class Frm_AgingAnalysisResult
             DrillDownResult(QryStr)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -167,6 +169,7 @@ Partial Public Class Frm_AgingAnalysisResult
             DrillDownResult(QryStr)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

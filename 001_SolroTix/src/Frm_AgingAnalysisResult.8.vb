@@ -373,7 +373,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
