@@ -89,8 +89,8 @@ Partial Public Class Frm_Add_Remarks
                             ' there is no empty-value fallback, so an empty value also shows the
                             ' message.
                             If IsNumeric(CboValue1.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField1.Text) & " " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & ",'" & Txt_Remark1.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField1.Text) & " " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark1.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -187,8 +187,8 @@ Partial Public Class Frm_Add_Remarks
 
                         ElseIf CboField2.Text.Contains(" (C)") Then
                             If IsNumeric(CboValue2.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField2.Text) & " " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & ",'" & Txt_Remark2.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField2.Text) & " " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark2.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -290,8 +290,8 @@ Partial Public Class Frm_Add_Remarks
 
                         ElseIf CboField3.Text.Contains(" (C)") Then
                             If IsNumeric(CboValue3.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField3.Text) & " " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & ",'" & Txt_Remark3.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField3.Text) & " " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark3.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -390,8 +390,8 @@ Partial Public Class Frm_Add_Remarks
 
                         ElseIf CboField4.Text.Contains(" (C)") Then
                             If IsNumeric(CboValue4.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField4.Text) & " " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & ",'" & Txt_Remark4.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField4.Text) & " " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark4.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -488,8 +488,8 @@ Partial Public Class Frm_Add_Remarks
 
                         ElseIf CboField5.Text.Contains(" (C)") Then
                             If IsNumeric(CboValue5.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField5.Text) & " " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ",'" & Txt_Remark5.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField5.Text) & " " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark5.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -589,8 +589,8 @@ Partial Public Class Frm_Add_Remarks
 
                         ElseIf CboField6.Text.Contains(" (C)") Then
                             If IsNumeric(CboValue6.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField6.Text) & " " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & ",'" & Txt_Remark6.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField6.Text) & " " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark6.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -690,8 +690,8 @@ Partial Public Class Frm_Add_Remarks
 
                         ElseIf CboField7.Text.Contains(" (C)") Then
                             If IsNumeric(CboValue7.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField7.Text) & " " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & ",'" & Txt_Remark7.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField7.Text) & " " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark7.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -790,8 +790,8 @@ Partial Public Class Frm_Add_Remarks
 
                         ElseIf CboField8.Text.Contains(" (C)") Then
                             If IsNumeric(CboValue8.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField8.Text) & " " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & ",'" & Txt_Remark8.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField8.Text) & " " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",'" & Txt_Remark8.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
 
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
