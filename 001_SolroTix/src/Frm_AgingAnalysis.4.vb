@@ -43,10 +43,10 @@ Partial Public Class Frm_AgingAnalysis
             DataExecution(s, "select max([" & Replace(CStr(sender.text), "]", "]]") & "]) from [" & Replace(tabname, "]", "]]") & "]")
             strQry1 = resultqry
         End If
-        txtAgMin.Text = strQry
-        txtAgMax.Text = strQry1
+        If IsDate(strQry) Then txtAgMin.Value = CDate(strQry)
+        If IsDate(strQry1) Then txtAgMax.Value = CDate(strQry1)
         ' The aging date defaults to the latest date in the field.
-        AgingDate.Text = strQry1
+        If IsDate(strQry1) Then AgingDate.Value = CDate(strQry1)
         ' Day boundaries crossed between earliest and latest date, e.g. 1 January to 31 March of a
         ' non-leap year gives 89; this becomes the auto-fill maximum.
         If IsDate(strQry) AndAlso IsDate(strQry1) Then
