@@ -184,34 +184,34 @@ Partial Public Class Frm_Compute4Conditions
 
         Globals.ThisAddIn.Application.Range(Addr3 + "2").Select()
 
-        ' Each field adds a TRUE/FALSE blank flag before its value so records whose values only
-        ' run together differently stay distinct. For example, with FldName = 2, "AB" and "" give
-        ' FALSEABTRUE, while "A" and "B" give FALSEAFALSEB. A FldName outside 1 to 8 writes no
-        ' formula.
+        ' Each field adds " AND " before its value, or nothing when blank, so records whose values
+        ' only run together differently stay distinct. For example, with FldName = 2, "AB" and ""
+        ' give " AND AB", while "A" and "B" give " AND A AND B". A FldName outside 1 to 8 writes
+        ' no formula.
         If FldName = 1 Then
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 _
-              = "=CONCATENATE(ISBLANK(RC[1]),RC[1])"
+              = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1])"
         ElseIf FldName = 2 Then
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 _
-              = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2])"
+              = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2])"
         ElseIf FldName = 3 Then
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 _
-              = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3])"
+              = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3])"
         ElseIf FldName = 4 Then
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 _
-              = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3],ISBLANK(RC[4]),RC[4])"
+              = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4])"
         ElseIf FldName = 5 Then
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 _
-              = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3],ISBLANK(RC[4]),RC[4],ISBLANK(RC[5]),RC[5])"
+              = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4],IF(ISBLANK(RC[5]),"""","" AND ""),RC[5])"
         ElseIf FldName = 6 Then
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 _
-              = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3],ISBLANK(RC[4]),RC[4],ISBLANK(RC[5]),RC[5],ISBLANK(RC[6]),RC[6])"
+              = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4],IF(ISBLANK(RC[5]),"""","" AND ""),RC[5],IF(ISBLANK(RC[6]),"""","" AND ""),RC[6])"
         ElseIf FldName = 7 Then
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 _
-              = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3],ISBLANK(RC[4]),RC[4],ISBLANK(RC[5]),RC[5],ISBLANK(RC[6]),RC[6],ISBLANK(RC[7]),RC[7])"
+              = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4],IF(ISBLANK(RC[5]),"""","" AND ""),RC[5],IF(ISBLANK(RC[6]),"""","" AND ""),RC[6],IF(ISBLANK(RC[7]),"""","" AND ""),RC[7])"
         ElseIf FldName = 8 Then
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 _
-              = "=CONCATENATE(ISBLANK(RC[1]),RC[1],ISBLANK(RC[2]),RC[2],ISBLANK(RC[3]),RC[3],ISBLANK(RC[4]),RC[4],ISBLANK(RC[5]),RC[5],ISBLANK(RC[6]),RC[6],ISBLANK(RC[7]),RC[7],ISBLANK(RC[8]),RC[8])"
+              = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4],IF(ISBLANK(RC[5]),"""","" AND ""),RC[5],IF(ISBLANK(RC[6]),"""","" AND ""),RC[6],IF(ISBLANK(RC[7]),"""","" AND ""),RC[7],IF(ISBLANK(RC[8]),"""","" AND ""),RC[8])"
         End If
 
         Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range(Addr3 + "2" + ":" + Addr3 & RowCount & ""))

@@ -72,8 +72,8 @@ NextCells:
 
 
     ''' <summary>
-    ''' TRUE is blanked before FALSE becomes " AND ", and xlPart also matches these words inside
-    ''' longer text, not case-sensitive.
+    ''' TRUE is blanked before FALSE becomes " AND ", and xlWhole matches only cells whose whole
+    ''' value is one of these words, not case-sensitive.
     ''' </summary>
     Private Sub Remove_Unwanted_Char()
         ' DisplayAlerts stays off after this method returns.
@@ -81,14 +81,14 @@ NextCells:
         Globals.ThisAddIn.Application.Range(Addr3 & "2:" & Addr3 & RowCount).Select()
 
         Try
-            Globals.ThisAddIn.Application.Selection.Replace(What:="TRUE", Replacement:="", LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+            Globals.ThisAddIn.Application.Selection.Replace(What:="TRUE", Replacement:="", LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
         Catch ex As Exception
 
         End Try
 
         ' Each Replace has its own Try, so a failure in the first still lets the second run.
         Try
-            Globals.ThisAddIn.Application.Selection.Replace(What:="FALSE", Replacement:=" AND ", LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+            Globals.ThisAddIn.Application.Selection.Replace(What:="FALSE", Replacement:=" AND ", LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
         Catch ex As Exception
 
         End Try
