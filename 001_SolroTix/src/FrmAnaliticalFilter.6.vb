@@ -32,10 +32,10 @@ Partial Public Class FrmAnaliticalFilter
                         If CboField1.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue1.Text) Then
                                 ' Numeric field names are wrapped in square brackets, and the
-                                ' value is inserted exactly as typed after IsNumeric accepts it.
+                                ' number IsNumeric accepts is inserted in invariant form.
                                 ' For example, field "Amount (N)", operator mapped to ">" and
                                 ' value 500 give "[<name>] > 500 " followed by the row's joiner.
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField1.Text) + "] " & NumericFilterVal(CboFilter1.Text) & " " & Me.CboValue1.Text + " " & getRadioVal(1) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField1.Text) + "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(Me.CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(1) + " "
                             Else
                                 ' For a numeric field, an empty value is not an error. The row is
                                 ' passed to StringFilterVal with the empty value, so only
@@ -119,7 +119,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter2.Text <> Nothing Then
                         If CboField2.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue2.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField2.Text) + "] " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text + " " & getRadioVal(2) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField2.Text) + "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(2) + " "
                             Else
                                 ' Same rule as row 1: an empty value goes to StringFilterVal, and
                                 ' other non-numeric text is rejected.
@@ -179,7 +179,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter3.Text <> Nothing Then
                         If CboField3.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue3.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField3.Text) + "] " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text + " " & getRadioVal(3) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField3.Text) + "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(3) + " "
                             Else
                                 If CboValue3.Text Is Nothing Or CboValue3.Text Is Nothing Or Len(CboValue3.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField3.Text), CboValue3.Text, CboFilter3.Text) + " " & getRadioVal(3) + " "
@@ -233,7 +233,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter4.Text <> Nothing Then
                         If CboField4.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue4.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField4.Text) + "] " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text + " " & getRadioVal(4) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField4.Text) + "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(4) + " "
                             Else
                                 If CboValue4.Text Is Nothing Or CboValue4.Text Is Nothing Or Len(CboValue4.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField4.Text), CboValue4.Text, CboFilter4.Text) + " " & getRadioVal(4) + " "
@@ -287,7 +287,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter5.Text <> Nothing Then
                         If CboField5.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue5.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField5.Text) + "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text + " " & getRadioVal(5) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField5.Text) + "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(5) + " "
                             Else
                                 If CboValue5.Text Is Nothing Or CboValue5.Text Is Nothing Or Len(CboValue5.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField5.Text), CboValue5.Text, CboFilter5.Text) + " " & getRadioVal(5) + " "
@@ -343,7 +343,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter6.Text <> Nothing Then
                         If CboField6.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue6.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField6.Text) + "] " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text + " " & getRadioVal(6) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField6.Text) + "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(6) + " "
                             Else
                                 If CboValue6.Text Is Nothing Or CboValue6.Text Is Nothing Or Len(CboValue6.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField6.Text), CboValue6.Text, CboFilter6.Text) + " " & getRadioVal(6) + " "
@@ -397,7 +397,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter7.Text <> Nothing Then
                         If CboField7.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue7.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField7.Text) + "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text + " " & getRadioVal(7) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField7.Text) + "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(7) + " "
                             Else
                                 If CboValue7.Text Is Nothing Or CboValue7.Text Is Nothing Or Len(CboValue7.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField7.Text), CboValue7.Text, CboFilter7.Text) + " " & getRadioVal(7) + " "
@@ -451,7 +451,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter8.Text <> Nothing Then
                         If CboField8.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue8.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField8.Text) + "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text + " " & getRadioVal(8) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField8.Text) + "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(8) + " "
                             Else
                                 If CboValue8.Text Is Nothing Or CboValue8.Text Is Nothing Or Len(CboValue8.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField8.Text), CboValue8.Text, CboFilter8.Text) + " " & getRadioVal(8) + " "
@@ -505,7 +505,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter9.Text <> Nothing Then
                         If CboField9.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue9.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField9.Text) + "] " & NumericFilterVal(CboFilter9.Text) & " " & CboValue9.Text + " " & getRadioVal(9) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField9.Text) + "] " & NumericFilterVal(CboFilter9.Text) & " " & CDbl(CboValue9.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(9) + " "
                             Else
                                 If CboValue9.Text Is Nothing Or CboValue9.Text Is Nothing Or Len(CboValue9.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField9.Text), CboValue9.Text, CboFilter9.Text) + " " & getRadioVal(9) + " "
@@ -559,7 +559,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter10.Text <> Nothing Then
                         If CboField10.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue10.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField10.Text) + "] " & NumericFilterVal(CboFilter10.Text) & " " & CboValue10.Text + " " & getRadioVal(10) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField10.Text) + "] " & NumericFilterVal(CboFilter10.Text) & " " & CDbl(CboValue10.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(10) + " "
                             Else
                                 If CboValue10.Text Is Nothing Or CboValue10.Text Is Nothing Or Len(CboValue10.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField10.Text), CboValue10.Text, CboFilter10.Text) + " " & getRadioVal(10) + " "
@@ -614,7 +614,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter11.Text <> Nothing Then
                         If CboField11.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue11.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField11.Text) + "] " & NumericFilterVal(CboFilter11.Text) & " " & CboValue11.Text + " " & getRadioVal(11) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField11.Text) + "] " & NumericFilterVal(CboFilter11.Text) & " " & CDbl(CboValue11.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) + " " & getRadioVal(11) + " "
                             Else
                                 If CboValue11.Text Is Nothing Or CboValue11.Text Is Nothing Or Len(CboValue11.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField11.Text), CboValue11.Text, CboFilter11.Text) + " " & getRadioVal(11) + " "

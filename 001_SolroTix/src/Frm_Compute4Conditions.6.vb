@@ -57,9 +57,9 @@ Partial Public Class Frm_Compute4Conditions
                         ' functions such as InStr. The tag must appear exactly as " (N)", leading
                         ' space included, or the row falls through to the other type tests.
                         If CboField1.Text.Contains(" (N)") = True Then
-                            ' Only this box is tested with IsNumeric, and its text is inserted
-                            ' into the expression exactly as typed. The between upper bound and
-                            ' the multiplier go through Val instead and are never rejected.
+                            ' Only this box is tested with IsNumeric, and the number it reads is
+                            ' inserted into the expression in invariant form. The between upper
+                            ' bound and the multiplier go through Val instead and are never rejected.
                             If (IsNumeric(CboValue1.Text)) Then
                                 If CboFilter1.Text.Contains("between") = True Then
                                     ' Any operator text that contains "=" anywhere returns the
@@ -71,22 +71,22 @@ Partial Public Class Frm_Compute4Conditions
                                         ' With a lower value of 100, an upper box of "500" yields
                                         ' "100 And 500", "500abc" yields the same, and a blank
                                         ' upper box yields "100 And 0".
-                                        mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & " And " & Val(Cbo_BW_Value1.Text) & "," & QuoteText(Txt_Remark1.Text) & ")"
+                                        mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value1.Text) & "," & QuoteText(Txt_Remark1.Text) & ")"
                                     Else
                                         ' The remark is read with Val here, not quoted. For a
                                         ' field rendered as F, a remark of "1.5" gives "([F] *
                                         ' 1.5)", while a word such as "High" gives "([F] * 0)".
-                                        mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & " And " & Val(Cbo_BW_Value1.Text) & ",([" & ReplaceChars(CboField1.Text) & "] * " & Val(Txt_Remark1.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value1.Text) & ",([" & ReplaceChars(CboField1.Text) & "] * " & Val(Txt_Remark1.Text) & "))"
                                     End If
                                 Else
                                     If Cbo_Operator1.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & "," & QuoteText(Txt_Remark1.Text) & ")"
+                                        mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark1.Text) & ")"
                                         ' Cond holds only the comparison, with no Switch wrapper,
                                         ' so it can be used as a plain row filter. mulcond holds
                                         ' the same test plus the value to return.
-                                        Cond = "[" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & ""
+                                        Cond = "[" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & ",([" & ReplaceChars(CboField1.Text) & "] * " & Val(Txt_Remark1.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",([" & ReplaceChars(CboField1.Text) & "] * " & Val(Txt_Remark1.Text) & "))"
                                     End If
                                 End If
                             Else
@@ -187,19 +187,19 @@ Partial Public Class Frm_Compute4Conditions
                         If CboField2.Text.Contains(" (N)") = True Then
                             If (IsNumeric(CboValue2.Text)) Then
                                 ' A between filter adds " And" plus the upper bound read through
-                                ' Val right after the typed lower value.
+                                ' Val right after the lower value.
                                 If CboFilter2.Text.Contains("between") = True Then
                                     If Cbo_Operator2.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & " And " & Val(Cbo_BW_Value2.Text) & "," & QuoteText(Txt_Remark2.Text) & ")"
+                                        mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value2.Text) & "," & QuoteText(Txt_Remark2.Text) & ")"
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & " And " & Val(Cbo_BW_Value2.Text) & ",([" & ReplaceChars(CboField2.Text) & "] * " & Val(Txt_Remark2.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value2.Text) & ",([" & ReplaceChars(CboField2.Text) & "] * " & Val(Txt_Remark2.Text) & "))"
                                     End If
                                 Else
                                     If Cbo_Operator2.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & "," & QuoteText(Txt_Remark2.Text) & ")"
-                                        Cond = "[" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & ""
+                                        mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark2.Text) & ")"
+                                        Cond = "[" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & ",([" & ReplaceChars(CboField2.Text) & "] * " & Val(Txt_Remark2.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",([" & ReplaceChars(CboField2.Text) & "] * " & Val(Txt_Remark2.Text) & "))"
                                     End If
                                 End If
                             Else
@@ -300,16 +300,16 @@ Partial Public Class Frm_Compute4Conditions
                             If (IsNumeric(CboValue3.Text)) Then
                                 If CboFilter3.Text.Contains("between") = True Then
                                     If Cbo_Operator3.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & " And " & Val(Cbo_BW_Value3.Text) & "," & QuoteText(Txt_Remark3.Text) & ")"
+                                        mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value3.Text) & "," & QuoteText(Txt_Remark3.Text) & ")"
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & " And " & Val(Cbo_BW_Value3.Text) & ",([" & ReplaceChars(CboField3.Text) & "] * " & Val(Txt_Remark3.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value3.Text) & ",([" & ReplaceChars(CboField3.Text) & "] * " & Val(Txt_Remark3.Text) & "))"
                                     End If
                                 Else
                                     If Cbo_Operator3.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & "," & QuoteText(Txt_Remark3.Text) & ")"
-                                        Cond = "[" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & ""
+                                        mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark3.Text) & ")"
+                                        Cond = "[" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & ",([" & ReplaceChars(CboField3.Text) & "] * " & Val(Txt_Remark3.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",([" & ReplaceChars(CboField3.Text) & "] * " & Val(Txt_Remark3.Text) & "))"
                                     End If
                                 End If
                             Else
@@ -398,16 +398,16 @@ Partial Public Class Frm_Compute4Conditions
                             If (IsNumeric(CboValue4.Text)) Then
                                 If CboFilter4.Text.Contains("between") = True Then
                                     If Cbo_Operator4.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & " And " & Val(Cbo_BW_Value4.Text) & "," & QuoteText(Txt_Remark4.Text) & ")"
+                                        mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value4.Text) & "," & QuoteText(Txt_Remark4.Text) & ")"
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & " And " & Val(Cbo_BW_Value4.Text) & ",([" & ReplaceChars(CboField4.Text) & "] * " & Val(Txt_Remark4.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value4.Text) & ",([" & ReplaceChars(CboField4.Text) & "] * " & Val(Txt_Remark4.Text) & "))"
                                     End If
                                 Else
                                     If Cbo_Operator4.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & "," & QuoteText(Txt_Remark4.Text) & ")"
-                                        Cond = "[" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & ""
+                                        mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark4.Text) & ")"
+                                        Cond = "[" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & ",([" & ReplaceChars(CboField4.Text) & "] * " & Val(Txt_Remark4.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",([" & ReplaceChars(CboField4.Text) & "] * " & Val(Txt_Remark4.Text) & "))"
                                     End If
                                 End If
                             Else
@@ -494,16 +494,16 @@ Partial Public Class Frm_Compute4Conditions
                             If (IsNumeric(CboValue5.Text)) Then
                                 If CboFilter5.Text.Contains("between") = True Then
                                     If Cbo_Operator5.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & " And " & Val(Cbo_BW_Value5.Text) & "," & QuoteText(Txt_Remark5.Text) & ")"
+                                        mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value5.Text) & "," & QuoteText(Txt_Remark5.Text) & ")"
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & " And " & Val(Cbo_BW_Value5.Text) & ",([" & ReplaceChars(CboField5.Text) & "] * " & Val(Txt_Remark5.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value5.Text) & ",([" & ReplaceChars(CboField5.Text) & "] * " & Val(Txt_Remark5.Text) & "))"
                                     End If
                                 Else
                                     If Cbo_Operator5.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & "," & QuoteText(Txt_Remark5.Text) & ")"
-                                        Cond = "[" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ""
+                                        mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark5.Text) & ")"
+                                        Cond = "[" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ",([" & ReplaceChars(CboField5.Text) & "] * " & Val(Txt_Remark5.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",([" & ReplaceChars(CboField5.Text) & "] * " & Val(Txt_Remark5.Text) & "))"
                                     End If
                                 End If
                             Else
@@ -590,16 +590,16 @@ Partial Public Class Frm_Compute4Conditions
                             If (IsNumeric(CboValue6.Text)) Then
                                 If CboFilter6.Text.Contains("between") = True Then
                                     If Cbo_Operator6.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & " And " & Val(Cbo_BW_Value6.Text) & "," & QuoteText(Txt_Remark6.Text) & ")"
+                                        mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value6.Text) & "," & QuoteText(Txt_Remark6.Text) & ")"
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & " And " & Val(Cbo_BW_Value6.Text) & ",([" & ReplaceChars(CboField6.Text) & "] * " & Val(Txt_Remark6.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value6.Text) & ",([" & ReplaceChars(CboField6.Text) & "] * " & Val(Txt_Remark6.Text) & "))"
                                     End If
                                 Else
                                     If Cbo_Operator6.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & "," & QuoteText(Txt_Remark6.Text) & ")"
-                                        Cond = "[" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & ""
+                                        mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark6.Text) & ")"
+                                        Cond = "[" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & ",([" & ReplaceChars(CboField6.Text) & "] * " & Val(Txt_Remark6.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",([" & ReplaceChars(CboField6.Text) & "] * " & Val(Txt_Remark6.Text) & "))"
                                     End If
                                 End If
                             Else
@@ -687,16 +687,16 @@ Partial Public Class Frm_Compute4Conditions
                             If (IsNumeric(CboValue7.Text)) Then
                                 If CboFilter7.Text.Contains("between") = True Then
                                     If Cbo_Operator7.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & " And " & Val(Cbo_BW_Value7.Text) & "," & QuoteText(Txt_Remark7.Text) & ")"
+                                        mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value7.Text) & "," & QuoteText(Txt_Remark7.Text) & ")"
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & " And " & Val(Cbo_BW_Value7.Text) & ",([" & ReplaceChars(CboField7.Text) & "] * " & Val(Txt_Remark7.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value7.Text) & ",([" & ReplaceChars(CboField7.Text) & "] * " & Val(Txt_Remark7.Text) & "))"
                                     End If
                                 Else
                                     If Cbo_Operator7.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & "," & QuoteText(Txt_Remark7.Text) & ")"
-                                        Cond = "[" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & ""
+                                        mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark7.Text) & ")"
+                                        Cond = "[" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & ",([" & ReplaceChars(CboField7.Text) & "] * " & Val(Txt_Remark7.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",([" & ReplaceChars(CboField7.Text) & "] * " & Val(Txt_Remark7.Text) & "))"
                                     End If
                                 End If
                             Else
@@ -783,16 +783,16 @@ Partial Public Class Frm_Compute4Conditions
                             If (IsNumeric(CboValue8.Text)) Then
                                 If CboFilter8.Text.Contains("between") = True Then
                                     If Cbo_Operator8.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & " And " & Val(Cbo_BW_Value8.Text) & "," & QuoteText(Txt_Remark8.Text) & ")"
+                                        mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value8.Text) & "," & QuoteText(Txt_Remark8.Text) & ")"
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & " And " & Val(Cbo_BW_Value8.Text) & ",([" & ReplaceChars(CboField8.Text) & "] * " & Val(Txt_Remark8.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & " And " & Val(Cbo_BW_Value8.Text) & ",([" & ReplaceChars(CboField8.Text) & "] * " & Val(Txt_Remark8.Text) & "))"
                                     End If
                                 Else
                                     If Cbo_Operator8.Text.Contains("=") = True Then
-                                        mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & "," & QuoteText(Txt_Remark8.Text) & ")"
-                                        Cond = "[" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & ""
+                                        mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark8.Text) & ")"
+                                        Cond = "[" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                                     Else
-                                        mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & ",([" & ReplaceChars(CboField8.Text) & "] * " & Val(Txt_Remark8.Text) & "))"
+                                        mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ",([" & ReplaceChars(CboField8.Text) & "] * " & Val(Txt_Remark8.Text) & "))"
                                     End If
                                 End If
                             Else
