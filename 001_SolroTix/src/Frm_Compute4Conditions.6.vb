@@ -122,8 +122,8 @@ Partial Public Class Frm_Compute4Conditions
                             If (IsNumeric(CboValue1.Text)) Then
                                 ' In this branch the remark is always quoted; a character field
                                 ' never takes the multiply form, whatever the operator box holds.
-                                mulcond = "Switch([" & ReplaceChars(CboField1.Text) & " " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & "," & QuoteText(Txt_Remark1.Text) & ")"
-                                Cond = "[" & ReplaceChars(CboField1.Text) & " " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark1.Text) & ")"
+                                Cond = "[" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CDbl(CboValue1.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 CboValue1.Text = Nothing
@@ -230,8 +230,8 @@ Partial Public Class Frm_Compute4Conditions
                             ' As in row 1, a character field in row 2 must still hold a numeric
                             ' value.
                             If (IsNumeric(CboValue2.Text)) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField2.Text) & " " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & "," & QuoteText(Txt_Remark2.Text) & ")"
-                                Cond = "[" & ReplaceChars(CboField2.Text) & " " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark2.Text) & ")"
+                                Cond = "[" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CDbl(CboValue2.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 CboValue2.Text = Nothing
@@ -334,8 +334,8 @@ Partial Public Class Frm_Compute4Conditions
                             Condition_multiple.Add(Cond)
                         ElseIf CboField3.Text.Contains(" (C)") = True Then
                             If (IsNumeric(CboValue3.Text)) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField3.Text) & " " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & "," & QuoteText(Txt_Remark3.Text) & ")"
-                                Cond = "[" & ReplaceChars(CboField3.Text) & " " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark3.Text) & ")"
+                                Cond = "[" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CDbl(CboValue3.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 CboValue3.Text = Nothing
@@ -431,8 +431,8 @@ Partial Public Class Frm_Compute4Conditions
                             Condition_multiple.Add(Cond)
                         ElseIf CboField4.Text.Contains(" (C)") = True Then
                             If (IsNumeric(CboValue4.Text)) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField4.Text) & " " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & "," & QuoteText(Txt_Remark4.Text) & ")"
-                                Cond = "[" & ReplaceChars(CboField4.Text) & " " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark4.Text) & ")"
+                                Cond = "[" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CDbl(CboValue4.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 CboValue4.Text = Nothing
@@ -527,8 +527,8 @@ Partial Public Class Frm_Compute4Conditions
                             Condition_multiple.Add(Cond)
                         ElseIf CboField5.Text.Contains(" (C)") = True Then
                             If (IsNumeric(CboValue5.Text)) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField5.Text) & " " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & "," & QuoteText(Txt_Remark5.Text) & ")"
-                                Cond = "[" & ReplaceChars(CboField5.Text) & " " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark5.Text) & ")"
+                                Cond = "[" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CDbl(CboValue5.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 CboValue5.Text = Nothing
@@ -623,8 +623,8 @@ Partial Public Class Frm_Compute4Conditions
                             Condition_multiple.Add(Cond)
                         ElseIf CboField6.Text.Contains(" (C)") = True Then
                             If (IsNumeric(CboValue6.Text)) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField6.Text) & " " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & "," & QuoteText(Txt_Remark6.Text) & ")"
-                                Cond = "[" & ReplaceChars(CboField6.Text) & " " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark6.Text) & ")"
+                                Cond = "[" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CDbl(CboValue6.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 CboValue6.Text = Nothing
@@ -720,8 +720,8 @@ Partial Public Class Frm_Compute4Conditions
                             Condition_multiple.Add(Cond)
                         ElseIf CboField7.Text.Contains(" (C)") = True Then
                             If (IsNumeric(CboValue7.Text)) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField7.Text) & " " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & "," & QuoteText(Txt_Remark7.Text) & ")"
-                                Cond = "[" & ReplaceChars(CboField7.Text) & " " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark7.Text) & ")"
+                                Cond = "[" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CDbl(CboValue7.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 CboValue7.Text = Nothing
@@ -816,8 +816,8 @@ Partial Public Class Frm_Compute4Conditions
                             Condition_multiple.Add(Cond)
                         ElseIf CboField8.Text.Contains(" (C)") = True Then
                             If (IsNumeric(CboValue8.Text)) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField8.Text) & " " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & "," & QuoteText(Txt_Remark8.Text) & ")"
-                                Cond = "[" & ReplaceChars(CboField8.Text) & " " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & "," & QuoteText(Txt_Remark8.Text) & ")"
+                                Cond = "[" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CDbl(CboValue8.Text).ToString("R", System.Globalization.CultureInfo.InvariantCulture) & ""
                             Else
                                 MessageBox.Show("Please enter numeric values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 CboValue8.Text = Nothing
