@@ -20,7 +20,7 @@ Partial Public Class Frm_CharAnalysis
         'Last Modified 10-July-2007
         Try
             'Check if fields selected for Character Analysis
-            If cboCharStratFieldToTotal.SelectedItem.ToString = "None" Or cboCharStratFieldToStrat.SelectedItem.ToString = "None" Then
+            If cboCharStratFieldToTotal.SelectedItem Is Nothing OrElse cboCharStratFieldToStrat.SelectedItem Is Nothing OrElse cboCharStratFieldToTotal.SelectedItem.ToString = "None" OrElse cboCharStratFieldToStrat.SelectedItem.ToString = "None" Then
                 ' Option Compare Text makes the "None" test case-insensitive.
                 MessageBox.Show("Please select fields to Perform Character Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Show()

@@ -41,10 +41,9 @@ Partial Public Class Frm_DateAnalysis
 
 
             Try
-                ' "None" is the unselected placeholder. If a list has no selection at all,
-                ' ToString on Nothing throws, the empty Catch swallows it, and processing
-                ' continues.
-                If cboDateStratFieldToStrat.SelectedItem.ToString = "None" Or cboDateStratFieldToTotal.SelectedItem.ToString = "None" Then
+                ' "None" is the unselected placeholder. A list with no selection at all is
+                ' treated the same, and OrElse stops before ToString is called on Nothing.
+                If cboDateStratFieldToStrat.SelectedItem Is Nothing OrElse cboDateStratFieldToTotal.SelectedItem Is Nothing OrElse cboDateStratFieldToStrat.SelectedItem.ToString = "None" OrElse cboDateStratFieldToTotal.SelectedItem.ToString = "None" Then
                     MessageBox.Show(("Please select fields to Perform Date Analysis."), ("eCAAT"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.Show()
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault

@@ -41,10 +41,10 @@ Partial Public Class Frm_DateAnalysis
         End If
 
         Try
-            ' Or evaluates both sides. If either combo has no selection, SelectedItem is Nothing,
-            ' ToString throws, and the empty Catch lets the run continue past this check. Option
-            ' Compare Text makes "None" match in any letter case.
-            If cboDateStratFieldToStrat.SelectedItem.ToString = "None" Or cboDateStratFieldToTotal.SelectedItem.ToString = "None" Then
+            ' A combo with no selection is treated like "None". OrElse stops at the first true
+            ' test, so ToString is never called on Nothing. Option Compare Text makes "None"
+            ' match in any letter case.
+            If cboDateStratFieldToStrat.SelectedItem Is Nothing OrElse cboDateStratFieldToTotal.SelectedItem Is Nothing OrElse cboDateStratFieldToStrat.SelectedItem.ToString = "None" OrElse cboDateStratFieldToTotal.SelectedItem.ToString = "None" Then
                 MessageBox.Show("Please select fields to Perform Date Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Show()
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
@@ -323,7 +323,7 @@ Partial Public Class Frm_DateAnalysis
                         AryClassifyDel.Clear()
 
                         ' Alerts and screen updating stay off for all remaining sheets and are
-                        ' restored only at the end of the method.
+                        ' restored at the end of the method, whether the run completes or fails.
                         Globals.ThisAddIn.Application.DisplayAlerts = False
                         Globals.ThisAddIn.Application.ScreenUpdating = False
                         Res.ExportToExcel()
@@ -456,6 +456,8 @@ Nextws:
             Me.Close()
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             Exit Sub

@@ -23,9 +23,8 @@ Partial Public Class Frm_NumericAnalysis
         EmptyGlobalVariables()
         Try
             ' Option Compare Text makes this comparison case-insensitive, so "none" also counts as
-            ' no field. Any exception here, such as a combo with no selected item, is swallowed
-            ' and execution carries on.
-            If cboFieldToStratify.SelectedItem.ToString = "None" Or cboFieldToTotal.SelectedItem.ToString = "None" Then
+            ' no field. A combo with no selected item counts as no field too.
+            If cboFieldToStratify.SelectedItem Is Nothing OrElse cboFieldToTotal.SelectedItem Is Nothing OrElse cboFieldToStratify.SelectedItem.ToString = "None" OrElse cboFieldToTotal.SelectedItem.ToString = "None" Then
                 MessageBox.Show("Please select fields to Perform Numeric Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Show()
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault

@@ -104,10 +104,10 @@ Partial Public Class Frm_PercAnalysis
         End Try
 
         Try
-            ' Or evaluates all three SelectedItem calls, so if any combo has no selection the
-            ' exception skips this whole check. The "None" test stops the run only in Summary
+            ' A combo with no selection is treated like "None", and OrElse stops before ToString
+            ' is called on Nothing. The "None" test stops the run only in Summary
             ' mode; Details mode goes on with a "None" field.
-            If cboAnalysisField.SelectedItem.ToString = "None" Or Cbo_SummaryField.SelectedItem.ToString = "None" Or Cbo_AnalysisFld.SelectedItem.ToString = "None" Then
+            If cboAnalysisField.SelectedItem Is Nothing OrElse Cbo_SummaryField.SelectedItem Is Nothing OrElse Cbo_AnalysisFld.SelectedItem Is Nothing OrElse cboAnalysisField.SelectedItem.ToString = "None" OrElse Cbo_SummaryField.SelectedItem.ToString = "None" OrElse Cbo_AnalysisFld.SelectedItem.ToString = "None" Then
                 If Rb_Summary.Checked Then
                     MessageBox.Show("Please Select fields to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub

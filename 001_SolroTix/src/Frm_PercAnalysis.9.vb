@@ -81,9 +81,9 @@ Partial Public Class Frm_PercAnalysis
         Catch ex As Exception
         End Try
         Try
-            ' The check only blocks a Summary run. If any of the three combos has no selection,
-            ' the exception is caught and the check is skipped.
-            If cboAnalysisField.SelectedItem.ToString = "None" Or Cbo_SummaryField.SelectedItem.ToString = "None" Or Cbo_AnalysisFld.SelectedItem.ToString = "None" Then
+            ' The check only blocks a Summary run. A combo with no selection is treated like
+            ' "None".
+            If cboAnalysisField.SelectedItem Is Nothing OrElse Cbo_SummaryField.SelectedItem Is Nothing OrElse Cbo_AnalysisFld.SelectedItem Is Nothing OrElse cboAnalysisField.SelectedItem.ToString = "None" OrElse Cbo_SummaryField.SelectedItem.ToString = "None" OrElse Cbo_AnalysisFld.SelectedItem.ToString = "None" Then
                 If Rb_Summary.Checked = True Then
                     WinForms.MessageBox.Show("Please Select fields to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
