@@ -57,7 +57,7 @@ Public Class FrmStaDate
         End If
         Dim lower As Date = dtpFrom.Value.Date
         While lower <= dtpTo.Value.Date
-            If dgIntervals.Rows.Count >= 99 Then
+            If dgIntervals.Rows.Count > 100 Then
                 dgIntervals.Rows.Clear()
                 MessageBox.Show("Stratification cannot be set for more than 100 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub

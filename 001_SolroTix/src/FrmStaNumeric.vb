@@ -52,7 +52,7 @@ Public Class FrmStaNumeric
         End If
         Dim lower As Double = minVal
         While lower <= maxVal
-            If dgIntervals.Rows.Count >= 99 Then
+            If dgIntervals.Rows.Count > 100 Then
                 dgIntervals.Rows.Clear()
                 MessageBox.Show("Stratification cannot be set for more than 100 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
