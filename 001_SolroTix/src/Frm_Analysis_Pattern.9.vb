@@ -44,11 +44,15 @@ Partial Public Class Frm_Analysis_Pattern
                 ' box fails this check.
                 If (Trim(Txt_ExistingLocation.Text) = Nothing) Then
                     MessageBox.Show("Please select location to save workbook", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
 
                 If (Trim(Txt_TempName.Text) = Nothing) Then
                     MessageBox.Show("Please enter workbook name", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
             End If
@@ -96,9 +100,12 @@ Partial Public Class Frm_Analysis_Pattern
             End If
         End If
 
-        ' At least one interval grid must have rows; if both are empty the run stops here.
-        If dgIntervals.Rows.Count = 0 And dgIntervals1.Rows.Count = 0 Then
+        ' At least one interval grid must have rows besides its new-entry row; if both are empty
+        ' the run stops here.
+        If dgIntervals.Rows.Count <= 1 And dgIntervals1.Rows.Count <= 1 Then
             MessageBox.Show("Please fill the intervals to Perform Cluster Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Show()
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Exit Sub
@@ -106,6 +113,8 @@ Partial Public Class Frm_Analysis_Pattern
 
         If Cbo_AnalysisFld.SelectedItem = "None" Then
             MessageBox.Show("Please select analysis field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Show()
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Exit Sub
@@ -113,6 +122,8 @@ Partial Public Class Frm_Analysis_Pattern
 
         If cboAnalysisField.SelectedItem.ToString = "None" Then
             MessageBox.Show("Please select primary field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Show()
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Exit Sub
@@ -120,6 +131,8 @@ Partial Public Class Frm_Analysis_Pattern
 
         If Cbo_SummaryField.SelectedItem.ToString = "None" Then
             MessageBox.Show("Please select secondary field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Show()
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Exit Sub
@@ -162,6 +175,8 @@ Partial Public Class Frm_Analysis_Pattern
             ' case count as the same.
             If cboAnalysisField.SelectedItem.ToString = Cbo_SummaryField.SelectedItem.ToString Then
                 MessageBox.Show("Both Analysis and Summary field should not be same", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
 
@@ -174,6 +189,8 @@ Partial Public Class Frm_Analysis_Pattern
                 Next
                 If gRESelFld_ToDis.Count = 0 Then
                     MessageBox.Show("Please select a Field from Select Fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Me.Show()
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     Exit Sub
@@ -547,6 +564,8 @@ Partial Public Class Frm_Analysis_Pattern
                                     Globals.ThisAddIn.Application.Workbooks(New_WorkbookName).Activate()
                                 End If
                             Catch ex As Exception
+                                EndProgressBar()
+                                MessageBox.Show("Unable to save workbook. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End Try
                         End If
 Nextstep:

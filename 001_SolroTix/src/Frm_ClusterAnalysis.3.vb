@@ -89,9 +89,9 @@ Partial Public Class Frm_ClusterAnalysis
                 End If
             End If
             Dim error_msg As String
-            ' The message shows only when both interval grids have no rows at all; one grid with
-            ' rows is enough to continue.
-            If (dgIntervals.Rows.Count = 0) And (dgIntervals1.Rows.Count = 0) Then
+            ' The message shows only when both interval grids have no rows besides their new-entry
+            ' row; one grid with a filled row is enough to continue.
+            If (dgIntervals.Rows.Count <= 1) And (dgIntervals1.Rows.Count <= 1) Then
                 error_msg = "Please fill the intervals to Perform Cluster Analysis."
                 MessageBox.Show(error_msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Show()
@@ -424,11 +424,10 @@ Partial Public Class Frm_ClusterAnalysis
                             ' tests.
                             Dim TrCondition As String = "Count_PS"
 
-                            ' The text converts implicitly to Integer, and this runs even when the
-                            ' count filter is off. The box must therefore hold a number, or the
-                            ' conversion throws and the outer Catch ends the run. Decimals round,
-                            ' so "2.6" becomes 3.
-                            Dim Tl_Condtion As Integer = txt_TrendCondtion.Text
+                            ' The text is converted to Integer only when the count filter is on.
+                            ' The box must then hold a number, or the conversion throws and the
+                            ' outer Catch ends the run. Decimals round, so "2.6" becomes 3.
+                            Dim Tl_Condtion As Integer = If(Chk_Count_Occurrence.Checked, CInt(txt_TrendCondtion.Text), 0)
 
                             If Data_Cluster = "Clusters-1" Then
                                 TrendLine_Resultsheet.DataGridView1.DataSource = Nothing
@@ -1130,7 +1129,8 @@ Partial Public Class Frm_ClusterAnalysis
                                         Globals.ThisAddIn.Application.Workbooks(filen).Activate()
                                     End If
                                 Catch ex As Exception
-
+                                    EndProgressBar()
+                                    MessageBox.Show("Unable to save workbook. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                                 EndProgressBar()
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -1140,8 +1140,9 @@ Partial Public Class Frm_ClusterAnalysis
                             End If
 
                             ' Only the result-form path reaches this line; the trendline path goes
-                            ' straight to the check below.
-                            If Not SVR_sCAAT_Active Then
+                            ' straight to the check below. It logs here only when
+                            ' BG_TrendLine_Status is "Yes"; otherwise the check below logs.
+                            If Not SVR_sCAAT_Active And BG_TrendLine_Status = "Yes" Then
                                 AddToAuditLog(cDs.Tables(0).Rows.Count)
                             End If
                         End If

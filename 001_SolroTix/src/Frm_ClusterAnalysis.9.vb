@@ -82,7 +82,7 @@ Partial Public Class Frm_ClusterAnalysis
             End If
         End If
 
-        If dgIntervals.Rows.Count = 0 And dgIntervals1.Rows.Count = 0 Then
+        If dgIntervals.Rows.Count <= 1 And dgIntervals1.Rows.Count <= 1 Then
             MessageBox.Show("Please fill the intervals to Perform Cluster Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Show()
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
