@@ -331,10 +331,11 @@ Partial Public Class Frm_Cluster
                             _Frm_ClusterResult.Cluster_TrendLine()
                             StartPrB()
                             Dim CountTrend As String = "Count_PS"
-                            ' The text is converted to Integer implicitly. Empty or non-numeric
-                            ' text throws here, and the Catch near the end of the method ends the
-                            ' run without a message. A decimal entry is rounded, so 4.6 becomes 5.
-                            Dim CountVal As Integer = txt_TrendCondtion.Text
+                            ' The text is converted to Integer only when the count filter is on.
+                            ' Empty or non-numeric text then throws here, and the Catch near the
+                            ' end of the method ends the run without a message. A decimal entry is
+                            ' rounded, so 4.6 becomes 5.
+                            Dim CountVal As Integer = If(Chk_Count_Occurrence.Checked, CInt(txt_TrendCondtion.Text), 0)
 
                             ' The ten branches below differ only in the data set and grid they
                             ' use. Clusters-1 to Clusters-9 use C1_cDs to C9_cDs with

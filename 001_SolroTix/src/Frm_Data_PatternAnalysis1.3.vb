@@ -383,9 +383,9 @@ Partial Public Class Frm_Data_PatternAnalysis1
                 myFrm.Quadrant_TrendLine() ' Load event
                 StartPrB()
                 Dim Cntname As String = "Count_PS"
-                ' The text is converted to Integer implicitly. It is the threshold for the count
-                ' filter below.
-                Dim Cnt As Integer = txt_TrendCondtion.Text
+                ' The text is converted to Integer only when the count filter is on. It is the
+                ' threshold for the count filter below.
+                Dim Cnt As Integer = If(Chk_Count_Occurrence.Checked, CInt(txt_TrendCondtion.Text), 0)
                 ' Only the first flag set to "True" is handled, and the code above sets at most
                 ' one. If the combo text matched none of the choices, no branch runs.
                 If Pub_Quadrant1 = "True" Then
