@@ -86,7 +86,8 @@ Public Class Frm_BeneishMScore_result
             ' This call is paired with GlobalVariable1.EndPrb further down.
             Call GlobalVariable1.StartPrB()
 
-            ' Screen updating and alerts stay off until the success path restores them below.
+            ' Screen updating and alerts stay off until the success path or the Catch restores
+            ' them below.
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Globals.ThisAddIn.Application.DisplayAlerts = False
 
@@ -100,9 +101,13 @@ Public Class Frm_BeneishMScore_result
 
             Catch ex As Exception
 
-                ' The fallback adds the current second (0 to 59), for example
-                ' "Beneish_M_Score_Result37".
-                Globals.ThisAddIn.Application.ActiveSheet.Name = "Beneish_M_Score_Result" & Now.Second
+                ' The fallback adds a number starting at the current second and raised until the
+                ' name is unused, for example "Beneish_M_Score_Result37".
+                Dim n As Integer = Now.Second
+                Do While SheetExists("Beneish_M_Score_Result" & n)
+                    n += 1
+                Loop
+                Globals.ThisAddIn.Application.ActiveSheet.Name = "Beneish_M_Score_Result" & n
             End Try
             Globals.ThisAddIn.Application.ActiveSheet.Cells.Select()
 
@@ -133,7 +138,7 @@ Public Class Frm_BeneishMScore_result
             Used_Row_Count = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
 
             ' DGV_Input.DataSource must already hold a DataTable. Any other value makes DirectCast
-            ' throw, and the outer Catch then ends the export with no message.
+            ' throw, and the outer Catch then ends the export and shows the error.
             Dim tbl1 As DataTable = DirectCast(DGV_Input.DataSource, DataTable)
             Dim co As Integer = 0
             Dim row_ As Integer = Used_Row_Count - 1
@@ -274,7 +279,10 @@ Public Class Frm_BeneishMScore_result
             Me.Close()
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Call GlobalVariable1.EndPrb()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
