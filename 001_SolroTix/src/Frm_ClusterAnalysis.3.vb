@@ -19,9 +19,9 @@ Partial Public Class Frm_ClusterAnalysis
             eLambda_Classifier_Cluster_Function()
         Else
 
-            ' Alerts and screen redraw stay off for the whole run. The trendline exits and the
-            ' workbook export turn both back on before returning, and the normal path turns them
-            ' back on at the end.
+            ' Alerts and screen redraw stay off for the whole run. The refused inputs, the
+            ' trendline exits and the workbook export turn both back on before returning, and the
+            ' normal path turns them back on at the end.
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
@@ -33,11 +33,15 @@ Partial Public Class Frm_ClusterAnalysis
                         Dim error_msg1 As String
                         error_msg1 = "Please select location to save workbook"
                         MessageBox.Show(error_msg1, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Return
                     ElseIf Trim(Txt_TempName.Text) = Nothing Then
                         Dim error_msg1 As String
                         error_msg1 = "Please enter workbook name"
                         MessageBox.Show(error_msg1, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Return
                     End If
                 End If
@@ -152,6 +156,8 @@ Partial Public Class Frm_ClusterAnalysis
                     ' shows and the run stops.
                     If cboAnalysisField.SelectedItem.ToString() = Cbo_SummaryField.SelectedItem.ToString() Then
                         MessageBox.Show("Both Analysis and Summary field should not be same", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Return
                     End If
 
@@ -167,6 +173,8 @@ Partial Public Class Frm_ClusterAnalysis
                             MessageBox.Show("Please select a Field from Select Fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Show()
                             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Return
                         End If
                     Catch ex As Exception
