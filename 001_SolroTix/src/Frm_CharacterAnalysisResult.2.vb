@@ -126,10 +126,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                     cmd = New OleDbCommand()
                     cmd.Connection = cn
                     cmd.CommandText = sqlstring
-                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
                     adp = New OleDbDataAdapter(sqlstring, cn)
-                    ' The same query runs once more for each Fill, after the ExecuteReader above. Ds
-                    ' feeds the grid and dt; Ds1 gets its own rows.
+                    ' The same query runs once for each Fill. Ds feeds the grid and dt; Ds1 gets its
+                    ' own rows.
                     adp.Fill(Ds)
                     adp.Fill(Ds1)
                     cmd.Cancel()
@@ -192,7 +191,6 @@ Partial Public Class Frm_CharacterAnalysisResult
                     cmd = New OleDbCommand()
                     cmd.Connection = cn
                     cmd.CommandText = sqlstring
-                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
                     adp = New OleDbDataAdapter(sqlstring, cn)
                     adp.Fill(Ds)
                     adp.Fill(Ds2)
@@ -250,7 +248,6 @@ Partial Public Class Frm_CharacterAnalysisResult
                     cmd = New OleDbCommand()
                     cmd.Connection = cn
                     cmd.CommandText = sqlstring
-                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
                     adp = New OleDbDataAdapter(sqlstring, cn)
                     adp.Fill(Ds)
                     adp.Fill(Ds3)
@@ -311,7 +308,6 @@ Partial Public Class Frm_CharacterAnalysisResult
                     cmd = New OleDbCommand()
                     cmd.Connection = cn
                     cmd.CommandText = sqlstring
-                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
                     adp = New OleDbDataAdapter(sqlstring, cn)
                     adp.Fill(Ds)
                     adp.Fill(Ds4)
@@ -371,7 +367,6 @@ Partial Public Class Frm_CharacterAnalysisResult
                     cmd = New OleDbCommand()
                     cmd.Connection = cn
                     cmd.CommandText = sqlstring
-                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
                     adp = New OleDbDataAdapter(sqlstring, cn)
                     adp.Fill(Ds)
                     adp.Fill(Ds5)
@@ -431,7 +426,6 @@ Partial Public Class Frm_CharacterAnalysisResult
                     cmd = New OleDbCommand()
                     cmd.Connection = cn
                     cmd.CommandText = sqlstring
-                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
                     adp = New OleDbDataAdapter(sqlstring, cn)
                     adp.Fill(Ds)
                     adp.Fill(Ds6)
@@ -491,7 +485,6 @@ Partial Public Class Frm_CharacterAnalysisResult
                     cmd = New OleDbCommand()
                     cmd.Connection = cn
                     cmd.CommandText = sqlstring
-                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
                     adp = New OleDbDataAdapter(sqlstring, cn)
                     adp.Fill(Ds)
                     adp.Fill(Ds7)
@@ -551,7 +544,6 @@ Partial Public Class Frm_CharacterAnalysisResult
                     cmd = New OleDbCommand()
                     cmd.Connection = cn
                     cmd.CommandText = sqlstring
-                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
                     adp = New OleDbDataAdapter(sqlstring, cn)
                     adp.Fill(Ds)
                     adp.Fill(Ds8)
@@ -615,7 +607,6 @@ Partial Public Class Frm_CharacterAnalysisResult
                     cmd = New OleDbCommand()
                     cmd.Connection = cn
                     cmd.CommandText = sqlstring
-                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
                     adp = New OleDbDataAdapter(sqlstring, cn)
                     adp.Fill(Ds)
                     adp.Fill(Ds9)

@@ -58,7 +58,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     Private Sub DrillDownResult(ByVal DrilQuery As String)
         Dim RetRow As Integer
         ' Clearing first keeps an earlier result from being counted. If the query throws or
-        ' returns no table, RetRow stays 0 and no dialog opens.
+        ' returns no table, the error is shown and no dialog opens.
         DrillDataSet.Clear()
         RetRow = 0
         Try
@@ -67,7 +67,8 @@ Partial Public Class Frm_CharacterAnalysisResult
             End If
             RetRow = DrillDataSet.Tables(0).Rows.Count()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         ResultFormName = "Pattern Analysis"

@@ -51,11 +51,11 @@ Partial Public Class Frm_ClusterAnalysisResult
             Count3 = System.Text.RegularExpressions.Regex.Replace(Count3, "[^\d]", " ")
             Count3 = Count3.Trim()
 
-            Count5 = TabControl1.TabPages(3).Text
-            Count5 = System.Text.RegularExpressions.Regex.Replace(Count5, "[^\d]", " ")
-            Count5 = Count5.Trim()
+            Count4 = TabControl1.TabPages(3).Text
+            Count4 = System.Text.RegularExpressions.Regex.Replace(Count4, "[^\d]", " ")
+            Count4 = Count4.Trim()
 
-            Count5 = TabControl1.TabPages(5).Text
+            Count5 = TabControl1.TabPages(4).Text
             Count5 = System.Text.RegularExpressions.Regex.Replace(Count5, "[^\d]", " ")
             Count5 = Count5.Trim()
 

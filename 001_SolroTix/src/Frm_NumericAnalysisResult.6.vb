@@ -59,11 +59,13 @@ Partial Public Class Frm_NumericAnalysisResult
             If Svr_sCAAT_Active = False Then
                 DrillDataSet = FillDataset(DrilQuery, CommandType.Text, Nothing)
             End If
-            ' If the fill fails or the data set has no table, DrillRecs stays 0 and the user gets
-            ' the "no records" message.
+            ' If the fill fails or the data set has no table, the user gets the error message
+            ' and the method returns.
             DrillRecs = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
             'it may be the database is still in use
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         ResultFormName = "Pattern Analysis"
         If DrillRecs >= 1 Then

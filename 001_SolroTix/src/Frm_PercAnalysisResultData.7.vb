@@ -103,7 +103,7 @@ Partial Public Class Frm_PercAnalysisResultData
     ''' Otherwise it shows a message.
     ''' </summary>
     Private Sub DrillDownResult(ByVal DrilQuery As String)
-        ' Clearing first means that if the query is skipped or fails, the row count below reads
+        ' Clearing first means that if the query is skipped, the row count below reads
         ' the emptied tables and gives 0. A fill from an earlier drill-down is never shown in
         ' place of this one.
         DrillDataSet.Clear()
@@ -115,10 +115,11 @@ Partial Public Class Frm_PercAnalysisResultData
             If Svr_sCAAT_Active = False Then
                 DrillDataSet = FillDataset(DrilQuery, CommandType.Text, Nothing)
             End If
-            ' If the dataset has no tables, Item(0) throws. The Catch then leaves DataCount at 0.
+            ' If the dataset has no tables, Item(0) throws. The Catch then shows it and returns.
             DataCount = DrillDataSet.Tables.Item(0).Rows.Count
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         ' Set before the count check, so it changes even when no dialog opens.
         ResultFormName = "Pattern Analysis"

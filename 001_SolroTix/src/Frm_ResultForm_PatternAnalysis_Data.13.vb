@@ -15,10 +15,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             If Svr_sCAAT_Active = False Then
                 GlobalVariable1.DrillDataSet = FillDataset(DrilQuery, CommandType.Text, Nothing)
             End If
-            ' A dataset with no tables throws here. The exception is swallowed and recCount stays
-            ' 0, which is treated as "no records".
+            ' A dataset with no tables throws here. The Catch shows the error and returns.
             recCount = GlobalVariable1.DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         GlobalVariable1.ResultFormName = "Pattern Analysis"
         If recCount >= 1 Then
