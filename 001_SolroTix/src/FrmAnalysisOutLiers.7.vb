@@ -27,6 +27,7 @@ Partial Public Class FrmAnalysisOutLiers
         ' Alerts and screen updating are turned back on only at the end of this method.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
 
         ' A new row 1 holds the titles, so the first data row becomes row 2.
         Globals.ThisAddIn.Application.Rows("1:1").Select
@@ -249,7 +250,8 @@ Partial Public Class FrmAnalysisOutLiers
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         Try
             If gReGroupBy = "" Then
@@ -327,8 +329,10 @@ Partial Public Class FrmAnalysisOutLiers
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit
 
         Globals.ThisAddIn.Application.Range("A1").Select
+        Finally
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
 
     End Sub
 End Class

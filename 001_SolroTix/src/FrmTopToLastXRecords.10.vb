@@ -52,6 +52,7 @@ Partial Public Class FrmTopToLastXRecords
         Globals.ThisAddIn.Application.DisplayAlerts = False
         'turn off screen updating
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
         ' The new row 1 holds the headers, pushing the existing data down one row.
         Globals.ThisAddIn.Application.Rows("1:1").Select()
         Globals.ThisAddIn.Application.Selection.Insert(Shift:=Excel.XlDirection.xlDown, _
@@ -173,7 +174,7 @@ Partial Public Class FrmTopToLastXRecords
                     Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteValues, Operation:=Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
                 Catch ex As Exception
-
+                    Throw
                 End Try
                 Globals.ThisAddIn.Application.Range("A1").Select()
                 Try
@@ -189,7 +190,8 @@ Partial Public Class FrmTopToLastXRecords
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         'Delete specific Options from Additional options
@@ -257,10 +259,12 @@ Partial Public Class FrmTopToLastXRecords
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         'AutoFit columns
         Globals.ThisAddIn.Application.Range("A1").Select()
+        Finally
         Globals.ThisAddIn.Application.DisplayAlerts = True
 
         'turn on screen updating
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
     Private Sub rb_SparkLine_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rb_SparkLine.CheckedChanged

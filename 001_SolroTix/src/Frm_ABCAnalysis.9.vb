@@ -151,7 +151,7 @@ Partial Public Class Frm_ABCAnalysis
                     ' This clears the copy marquee so the clipboard range is not left active.
                     Globals.ThisAddIn.Application.Application.CutCopyMode = 0
                 Catch ex As Exception
-
+                    Throw
                 End Try
                 Globals.ThisAddIn.Application.Range("A1").Select()
                 Try
@@ -189,7 +189,7 @@ Partial Public Class Frm_ABCAnalysis
                     Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Microsoft.Office.Interop.Excel.XlPasteType.xlPasteValues, Operation:=Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                     Globals.ThisAddIn.Application.Application.CutCopyMode = 0
                 Catch ex As Exception
-
+                    Throw
                 End Try
                 Globals.ThisAddIn.Application.Cells(1, 1).Select()
                 Try
@@ -204,7 +204,8 @@ Partial Public Class Frm_ABCAnalysis
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         Try

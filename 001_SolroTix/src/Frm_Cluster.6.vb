@@ -62,18 +62,19 @@ Partial Public Class Frm_Cluster
     End Sub
 
     Private Sub AdditionalOptions()
-        ' Both settings stay off until the end of the method. An exception outside the Try blocks
-        ' leaves them off.
+        ' Both settings stay off until the end of the method. The Finally there turns them back
+        ' on even after an exception.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
         'Insert a new row at the top of the spreadsheet
         Globals.ThisAddIn.Application.Rows("1:1").Select()
         ' The new header row pushes the data down, so the per-row formulas begin at row 2.
         Globals.ThisAddIn.Application.Selection.Insert(Shift:=Excel.XlDirection.xlDown, _
         CopyOrigin:=Excel.XlInsertFormatOrigin.xlFormatFromLeftOrAbove)
         Dim strs As String = Nothing
-        ' An item must be selected. With none, this throws outside any Try, after the new row is
-        ' inserted and with alerts and screen updating still off.
+        ' An item must be selected. With none, this throws after the new row is inserted. The
+        ' Finally below still turns alerts and screen updating back on.
         strs = Lst_AnalysisFld.SelectedItem.ToString
         Try
             'Insert field headers
@@ -157,7 +158,9 @@ Partial Public Class Frm_Cluster
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
 
             Globals.ThisAddIn.Application.Range("B2:G2").Select()
-            Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & lvid & ""))
+            If lvid > 2 Then
+                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & lvid & ""))
+            End If
 
             Globals.ThisAddIn.Application.Range("B2:G" & lvid & "").Select()
 
@@ -172,7 +175,7 @@ Partial Public Class Frm_Cluster
                     Operation:=Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                 Globals.ThisAddIn.Application.Application.CutCopyMode = False
             Catch ex As Exception
-
+                Throw
             End Try
 
             Globals.ThisAddIn.Application.Range("A1").Select()
@@ -190,7 +193,8 @@ Partial Public Class Frm_Cluster
             End Try
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
         Try
             ' Columns are deleted from G back to B. Deleting a left column first would shift the
@@ -237,8 +241,10 @@ Partial Public Class Frm_Cluster
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
 
+        Finally
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
     ''' <summary>

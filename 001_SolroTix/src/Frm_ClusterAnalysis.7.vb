@@ -10,6 +10,7 @@ Partial Public Class Frm_ClusterAnalysis
         ' are turned back on at the end of the method.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
         ' The new row 1 pushes the existing data down, so the headers sit above it and the first
         ' data row is row 2.
         Globals.ThisAddIn.Application.Rows("1:1").Select()
@@ -125,7 +126,9 @@ Partial Public Class Frm_ClusterAnalysis
                 Globals.ThisAddIn.Application.Range("B2:G2").Select()
                 ' AutoFill copies the row 2 formulas down to row x. The relative R1C1 offsets keep
                 ' each row reading its own data.
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & x & ""))
+                If x > 2 Then
+                    Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & x & ""))
+                End If
                 Globals.ThisAddIn.Application.Range("B2:G" & x & "").Select()
                 Try
                     ' Pasting as values removes the dependence on the data columns and on each
@@ -137,6 +140,7 @@ Partial Public Class Frm_ClusterAnalysis
                     ' This clears the copy marquee left by Copy.
                     Globals.ThisAddIn.Application.Application.CutCopyMode = CType(0, Excel.XlCutCopyMode)
                 Catch ex As Exception
+                    Throw
                 End Try
                 Globals.ThisAddIn.Application.Range("A1").Select()
                 Try
@@ -164,7 +168,9 @@ Partial Public Class Frm_ClusterAnalysis
                 Globals.ThisAddIn.Application.Range("H2").Select()
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
                 Globals.ThisAddIn.Application.Range("C2:H2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & x & ""))
+                If x > 2 Then
+                    Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & x & ""))
+                End If
                 Globals.ThisAddIn.Application.Range("C2:H" & x & "").Select()
                 Try
                     Globals.ThisAddIn.Application.Selection.Copy()
@@ -172,6 +178,7 @@ Partial Public Class Frm_ClusterAnalysis
                     Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteValues, Operation:=Microsoft.Office.Interop.Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                     Globals.ThisAddIn.Application.Application.CutCopyMode = CType(0, Excel.XlCutCopyMode)
                 Catch ex As Exception
+                    Throw
                 End Try
                 Globals.ThisAddIn.Application.Cells(1, 1).Select()
                 Try
@@ -184,6 +191,8 @@ Partial Public Class Frm_ClusterAnalysis
                 End Try
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
         Try
             If GlobalVariable1.gReGroupBy = "" Then
@@ -254,7 +263,9 @@ Partial Public Class Frm_ClusterAnalysis
         ' Autofit runs after the deletes and replacements, so widths match the final content.
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
+        Finally
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 End Class

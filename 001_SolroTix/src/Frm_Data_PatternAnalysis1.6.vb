@@ -78,6 +78,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
         ' Both settings are turned back on at the end of this method.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
         ' The new row 1 holds the headers, so data and formulas start at row 2.
         Globals.ThisAddIn.Application.Rows("1:1").Select
         Globals.ThisAddIn.Application.Selection.Insert(Shift:=XlDirection.xlDown,
@@ -185,7 +186,9 @@ Partial Public Class Frm_Data_PatternAnalysis1
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
 
             Globals.ThisAddIn.Application.Range("B2:G2").Select
-            Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & RowCntr & ""))
+            If RowCntr > 2 Then
+                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & RowCntr & ""))
+            End If
             Globals.ThisAddIn.Application.Range("B2:G" & RowCntr & "").Select
             Try
                 ' Pasting values in place freezes the results, so the column deletes and the
@@ -195,7 +198,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                 Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=XlPasteType.xlPasteValues, Operation:=Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                 Globals.ThisAddIn.Application.Application.CutCopyMode = False
             Catch ex As Exception
-
+                Throw
             End Try
             Globals.ThisAddIn.Application.Range("A1").Select
             Try
@@ -209,6 +212,8 @@ Partial Public Class Frm_Data_PatternAnalysis1
             Catch ex As Exception
             End Try
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
 
         Try
@@ -255,8 +260,10 @@ Partial Public Class Frm_Data_PatternAnalysis1
         Globals.ThisAddIn.Application.Cells(1, 1).select
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit
         Globals.ThisAddIn.Application.Range("A1").Select
+        Finally
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
     Private Sub rb_SparkLine_CheckedChanged(sender As Object, e As EventArgs) Handles rb_SparkLine.CheckedChanged

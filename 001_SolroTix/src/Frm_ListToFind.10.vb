@@ -13,10 +13,11 @@ Partial Public Class Frm_ListToFind
     ''' in C:H.
     ''' </summary>
     Private Sub AdditionalOptions()
-        ' Alerts and screen updating are set back on only by the last two lines. An exception
-        ' outside the Try blocks leaves them off.
+        ' Alerts and screen updating are set back on only by the last two lines, in a Finally,
+        ' so an exception does not leave them off.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
         ' The new top row holds the headers. Existing data moves down, so it starts at row 2,
         ' where the formulas start.
         Globals.ThisAddIn.Application.Rows("1:1").Select()
@@ -152,10 +153,12 @@ Partial Public Class Frm_ListToFind
                 ' 1.5. A minimum of 0 yields #DIV/0!, which is replaced further down.
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
                 Globals.ThisAddIn.Application.Range("B2:G2").Select()
-                ' AutoFill keeps the relative offsets, so each row reads only its own cells. If
-                ' gLastRow is below 2, the destination excludes the source, the call throws, and
-                ' the rest of this Try is skipped.
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & gLastRow & ""))
+                ' AutoFill keeps the relative offsets, so each row reads only its own cells. With
+                ' one data row there is nothing to fill, and Excel refuses a fill onto the source
+                ' range itself.
+                If gLastRow > 2 Then
+                    Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & gLastRow & ""))
+                End If
                 Globals.ThisAddIn.Application.Range("B2:G" & gLastRow & "").Select()
                 Try
                     Globals.ThisAddIn.Application.Selection.Copy()
@@ -166,6 +169,7 @@ Partial Public Class Frm_ListToFind
                     Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteValues, Operation:=Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
                 Catch ex As Exception
+                    Throw
                 End Try
                 Globals.ThisAddIn.Application.Range("A1").Select()
                 Try
@@ -194,7 +198,9 @@ Partial Public Class Frm_ListToFind
                 Globals.ThisAddIn.Application.Range("H2").Select()
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
                 Globals.ThisAddIn.Application.Range("C2:H2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & gLastRow & ""))
+                If gLastRow > 2 Then
+                    Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & gLastRow & ""))
+                End If
                 Globals.ThisAddIn.Application.Range("C2:H" & gLastRow & "").Select()
                 Try
                     Globals.ThisAddIn.Application.Selection.Copy()
@@ -202,6 +208,7 @@ Partial Public Class Frm_ListToFind
                     Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteValues, Operation:=Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
                 Catch ex As Exception
+                    Throw
                 End Try
                 Globals.ThisAddIn.Application.Cells(1, 1).Select()
                 Try
@@ -222,6 +229,7 @@ Partial Public Class Frm_ListToFind
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
         Try
             If gReGroupBy = "" Then
@@ -291,7 +299,9 @@ Partial Public Class Frm_ListToFind
         ' Widths are fitted after the deletions so they match the final columns.
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
+        Finally
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 End Class

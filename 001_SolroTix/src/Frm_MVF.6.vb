@@ -49,6 +49,7 @@ Partial Public Class Frm_MVF
     Private Sub AdditionalOptions()
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
         ' The row is inserted before the columns so that the headers land in row 1 and data stays
         ' from row 2 down. The six column inserts then push the original data from B to H.
         Globals.ThisAddIn.Application.Rows("1:1").Select()
@@ -155,6 +156,7 @@ Partial Public Class Frm_MVF
                 ' Clears the copy marquee left by Copy.
                 Globals.ThisAddIn.Application.Application.CutCopyMode = False
             Catch ex As Exception
+                Throw
             End Try
             Globals.ThisAddIn.Application.Range("A1").Select()
             Try
@@ -168,6 +170,8 @@ Partial Public Class Frm_MVF
             Catch ex As Exception
             End Try
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         Try
             ' Columns are deleted from G back to B so that the letters of columns still to be
@@ -214,8 +218,10 @@ Partial Public Class Frm_MVF
         Globals.ThisAddIn.Application.Cells(1, 1).Select()
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
+        Finally
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
 End Class

@@ -166,6 +166,7 @@ Partial Public Class Frm_ParatoAnalysis
                            .Selection.PasteSpecial(Paste:=Microsoft.Office.Interop.Excel.XlPasteType.xlPasteValues, Operation:=Microsoft.Office.Interop.Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                            .Application.CutCopyMode = False
                        Catch ex As Exception
+                           Throw
                        End Try
                        .Range("A1").Select()
                        ''Format Number & FOrmat Cell
@@ -209,6 +210,7 @@ Partial Public Class Frm_ParatoAnalysis
                                .Selection.PasteSpecial(Paste:=Microsoft.Office.Interop.Excel.XlPasteType.xlPasteValues, Operation:=Microsoft.Office.Interop.Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                                .Application.CutCopyMode = False
                            Catch ex As Exception
+                               Throw
                            End Try
                            .Cells(1, 1).Select()
                            ''Format Number & FOrmat Cell
@@ -225,6 +227,8 @@ Partial Public Class Frm_ParatoAnalysis
                    End If
 
                Catch ex As Exception
+                   MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                   Exit Sub
                End Try
 
                Try

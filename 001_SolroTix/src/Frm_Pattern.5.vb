@@ -164,7 +164,7 @@ Partial Public Class Frm_Pattern
                     :=False, Transpose:=False)
                 Globals.ThisAddIn.Application.Application.CutCopyMode = False
             Catch ex As Exception
-
+                Throw
             End Try
             Globals.ThisAddIn.Application.Range("A1").Select()
 
@@ -181,7 +181,8 @@ Partial Public Class Frm_Pattern
             End Try
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         Try
             ' The columns are deleted from G back to B. A deletion only shifts columns to its

@@ -169,7 +169,7 @@ Partial Public Class Frm_PatternAnalysis
                 If lastrow > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & lastrow & ""))
 
                 Globals.ThisAddIn.Application.Range("B2:G" & lastrow & "").Select()
-                ' A failed copy or paste is ignored, leaving the formulas in place.
+                ' A failed copy or paste stops the method with a message, before any deletion.
                 Try
                     'copy the range
                     Globals.ThisAddIn.Application.Selection.Copy() : Globals.ThisAddIn.Application.Range("B2").Select()
@@ -180,6 +180,7 @@ Partial Public Class Frm_PatternAnalysis
                                                     Transpose:=False)
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False 'paste special (values) & deselect rows
                 Catch ex As Exception
+                    Throw
                 End Try
 
 
@@ -224,6 +225,7 @@ Partial Public Class Frm_PatternAnalysis
                                                     Transpose:=False)
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False 'paste special (values) & deselect rows
                 Catch ex As Exception
+                    Throw
                 End Try
 
                 ' Cells(1, 1) is A1, selected so the column selections below start from a single
@@ -240,6 +242,8 @@ Partial Public Class Frm_PatternAnalysis
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
 

@@ -233,7 +233,7 @@ Partial Public Class Frm_PatternAnalysis1
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
 
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 'Default focus back to Cell "A1"
@@ -297,7 +297,7 @@ Partial Public Class Frm_PatternAnalysis1
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
 
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 'Default focus back to Cell "A1"
@@ -320,6 +320,8 @@ Partial Public Class Frm_PatternAnalysis1
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         Try

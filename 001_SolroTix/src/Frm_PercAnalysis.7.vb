@@ -18,6 +18,7 @@ Partial Public Class Frm_PercAnalysis
         'insert a row
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
 
         ' A new row 1 is inserted so the headers never overwrite existing cells. Everything from
         ' the old row 1 moves down and becomes row 2, where the formulas start.
@@ -189,6 +190,7 @@ Partial Public Class Frm_PercAnalysis
                     ' the sheet.
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
                 Catch ex As Exception
+                    Throw
                 End Try
 
 
@@ -238,6 +240,7 @@ Partial Public Class Frm_PercAnalysis
                                                                          Transpose:=False)
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
                 Catch ex As Exception
+                    Throw
                 End Try
 
                 Globals.ThisAddIn.Application.Cells(1, 1).Select()
@@ -253,6 +256,8 @@ Partial Public Class Frm_PercAnalysis
 
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
+            Exit Sub
         End Try
 
         Try
@@ -347,11 +352,12 @@ Partial Public Class Frm_PercAnalysis
         'auto fit the columns
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
-        ' Alerts and screen updating are turned back on only here, after all the steps above have
-        ' run.
+        ' Alerts and screen updating are turned back on here even when a step above fails.
+        Finally
         Globals.ThisAddIn.Application.DisplayAlerts = True
 
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
 End Class

@@ -145,7 +145,9 @@ Partial Public Class Frm_PercentileAnalysisData
             Globals.ThisAddIn.Application.Range("B2:G2").Select()
             ' jj is the used-range row count. It equals the last data row only when the used range
             ' begins at row 1.
-            Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & jj & ""))
+            If jj > 2 Then
+                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & jj & ""))
+            End If
             Globals.ThisAddIn.Application.Range("B2:G" & jj & "").Select()
 
             Try
@@ -156,7 +158,7 @@ Partial Public Class Frm_PercentileAnalysisData
                 Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=XlPasteType.xlPasteValues, Operation:=XlPasteSpecialOperation.xlNone, SkipBlanks:=False, Transpose:=False)
                 Globals.ThisAddIn.Application.Application.CutCopyMode = CType(False, Microsoft.Office.Interop.Excel.XlCutCopyMode)
             Catch ex As Exception
-
+                Throw
             End Try
             Globals.ThisAddIn.Application.Range("A1").Select()
             Try
@@ -175,7 +177,8 @@ Partial Public Class Frm_PercentileAnalysisData
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         Try
 

@@ -125,6 +125,7 @@ Partial Public Class Frm_RSF
                 Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteValues, Operation:=Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                 Globals.ThisAddIn.Application.Application.CutCopyMode = False
             Catch ex As Exception
+                Throw
             End Try
             Globals.ThisAddIn.Application.Range("A1").Select()
             Try
@@ -137,6 +138,8 @@ Partial Public Class Frm_RSF
             Catch ex As Exception
             End Try
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
         Try
             ' Unwanted columns are deleted from G back to B, so each letter still names its

@@ -16,8 +16,9 @@ Partial Class Frm_TransposeSpecial
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
 
-        ' Each Catch swallows its error. A failure silently skips the rest of that block, and
-        ' the next block runs on whatever layout is left.
+        ' Each Catch swallows its error, except the one around the statistics formulas and their
+        ' values paste, which stops the method with a message. Otherwise a failure silently skips
+        ' the rest of that block, and the next block runs on whatever layout is left.
         Try
             Globals.ThisAddIn.Application.Columns("B:B").ColumnWidth = 25
         Catch ex As Exception
@@ -181,7 +182,7 @@ Partial Class Frm_TransposeSpecial
 
                     Globals.ThisAddIn.Application.CutCopyMode = False
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 Globals.ThisAddIn.Application.Range("A1").Select()
@@ -231,7 +232,7 @@ Partial Class Frm_TransposeSpecial
 
                     Globals.ThisAddIn.Application.CutCopyMode = False
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 Globals.ThisAddIn.Application.Cells(1, 1).Select()
@@ -249,7 +250,8 @@ Partial Class Frm_TransposeSpecial
                 End Try
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         Try
