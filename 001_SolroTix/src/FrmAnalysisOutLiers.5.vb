@@ -140,7 +140,9 @@ Partial Public Class FrmAnalysisOutLiers
                 End If
                 Globals.ThisAddIn.Application.Worksheets(strSheetName).Cells(1, 1).Select()
             Catch ex As Exception
-
+                ' Unsorted rows would split the groups, so the outer Catch tells the user and ends the run.
+                Globals.ThisAddIn.Application.Worksheets(SearchSheetname).Activate()
+                Throw
             End Try
 
             Dim SearchValue As String = ""

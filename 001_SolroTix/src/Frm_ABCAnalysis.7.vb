@@ -180,6 +180,11 @@ Partial Public Class Frm_ABCAnalysis
                 ' keys.
                 Globals.ThisAddIn.Application.Worksheets(osheet).Cells(1, 1).Select()
             Catch ex As Exception
+                ' Unsorted rows would split the groups, so the user is told and the outer Catch ends the run.
+                GlobalVariable1.EndPrb()
+                MessageBox.Show("Unable to sort the data for the trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.Worksheets(strNewsheet).Activate()
+                Throw
             End Try
             Dim ColOrign As String = ""
             Dim rowCollection As New List(Of Integer)()

@@ -120,7 +120,11 @@ Partial Public Class Frm_Cluster
                 End If
                 Globals.ThisAddIn.Application.Worksheets(TempActiveSheetnamex).Cells(1, 1).Select()
             Catch ex As Exception
-
+                ' Unsorted rows would split the groups, so the user is told and the outer Catch ends the run.
+                EndPrb()
+                MessageBox.Show("Unable to sort the data for the trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.Worksheets(TempSheetName).Activate()
+                Throw
             End Try
 
 

@@ -159,7 +159,11 @@ Partial Public Class Frm_ClusterAnalysis
                 End If
                 Globals.ThisAddIn.Application.Worksheets(currSheet).Cells(1, 1).Select()
             Catch ex As Exception
-
+                ' Unsorted rows would split the groups, so the user is told and the outer Catch ends the run.
+                EndPrb()
+                MessageBox.Show("Unable to sort the data for the trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.Worksheets(gNewSheetName).Activate()
+                Throw
             End Try
 
             Dim PrvercntGroup As String = ""

@@ -140,6 +140,11 @@ Partial Public Class Frm_Data_PatternAnalysis1
                 End If
                 Globals.ThisAddIn.Application.Worksheets(ActWorksheet).Cells(1, 1).Select()
             Catch ex As Exception
+                ' Unsorted rows would split the groups, so the user is told and the outer Catch ends the run.
+                EndPrb()
+                MessageBox.Show("Unable to sort the data for the trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.Worksheets(SheetName).Activate()
+                Throw
             End Try
 
             Dim GrpIntially As String = ""

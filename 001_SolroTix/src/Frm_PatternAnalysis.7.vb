@@ -186,11 +186,12 @@ Partial Public Class Frm_PatternAnalysis
                         .Apply()
                     End With
                 End If
-                ' Any sort error is swallowed, and grouping then runs on the rows in their current
-                ' order.
+                ' A sort error leaves the trend sheet active and ends the run in the outer catch,
+                ' which tells the user, since unsorted rows would split the runs.
                 Globals.ThisAddIn.Application.Worksheets(strCurWorSheet).Cells(1, 1).Select()
             Catch ex As Exception
-
+                Globals.ThisAddIn.Application.Worksheets(strNewSheet).Activate()
+                Throw
             End Try
 
 

@@ -187,7 +187,11 @@ Partial Public Class Frm_PatternAnalysis1
                 End If
                 Globals.ThisAddIn.Application.Worksheets(sSheet).Cells(1, 1).Select()
             Catch ex As Exception
-
+                ' Unsorted rows would split the groups, so the user is told and the outer Catch ends the run.
+                GlobalVariable1.EndPrb()
+                MessageBox.Show("Unable to sort the data for the trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.Worksheets(trlnSheet).Activate()
+                Throw
             End Try
 
             Dim prevAggrval As String = ""

@@ -111,7 +111,11 @@ Partial Public Class Frm_PercentileAnalysisData
                 End If
                 Globals.ThisAddIn.Application.Worksheets(strSheetName).Cells(1, 1).Select()
             Catch ex As Exception
-
+                ' Unsorted rows would split the groups, so the user is told and the outer Catch ends the run.
+                GlobalVariable1.EndPrb()
+                MessageBox.Show("Unable to sort the data for the trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.Worksheets(str_newTrendSheetName).Activate()
+                Throw
             End Try
             Dim strPrevTrendValue As String = ""
             Dim intxreplaceColumnValue As List(Of Integer) = New List(Of Integer)

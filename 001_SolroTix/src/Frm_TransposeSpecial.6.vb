@@ -206,6 +206,9 @@ Partial Public Class Frm_TransposeSpecial
                 End If
                 Globals.ThisAddIn.Application.Worksheets(sh1).Cells(1, 1).Select()
             Catch ex As Exception
+                ' Unsorted rows would split the groups, so the outer Catch tells the user and ends the run.
+                Globals.ThisAddIn.Application.Worksheets(SheetName).Activate()
+                Throw
             End Try
             Dim ColLetAddress As String = ""
             Dim FieldList As New List(Of Integer)
