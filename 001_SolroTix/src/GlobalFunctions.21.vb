@@ -230,6 +230,7 @@ Partial Public Class GlobalFunctions
             Obj_Frm_RemovePhantomLink.ShowDialog()
         Catch ex As Exception
         End Try
+        ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
 
     Public Shared Sub MergeUnMergeCells()
@@ -282,6 +283,7 @@ Partial Public Class GlobalFunctions
             Obj_Frm_NumerToWords.ShowDialog()
         Catch ex As Exception
         End Try
+        ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
 
     Public Shared Sub ConvertFormula()
@@ -321,6 +323,7 @@ Partial Public Class GlobalFunctions
             Obj_Frm_AddText.ShowDialog()
         Catch ex As Exception
         End Try
+        ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
 
     Public Shared Sub ChangeSignValues()
