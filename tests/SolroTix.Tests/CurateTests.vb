@@ -536,6 +536,50 @@ Public Class CurateTests
         Assert.Equal({"Ab1 c-d Z", "  Ee  f  Z", "G#h9 Z", "Ij Z"}, Col(a, 1))
     End Sub
 
+    ''' <summary>Space chosen as delimiter, text put at position 0: the space follows the text in each cell.</summary>
+    <Fact>
+    Public Sub Mnu_AddText_SpaceDelimiter_ReachesTheCells()
+        Dim a = Book()
+        Press(a, "Mnu_AddText", Sub(f)
+                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                    AddIn.Ctl(Of TextBox)(f, "Txt_TextToAdd").Text = "ID"
+                                    AddIn.Ctl(Of RadioButton)(f, "Rb_SpecifiedPostion").Checked = True
+                                    AddIn.Ctl(Of TextBox)(f, "Txt_SpecifiedPosition").Text = "0"
+                                    AddIn.Ctl(Of CheckBox)(f, "Chk_AddDelimiters").Checked = True
+                                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AddDelimiters").SelectedItem = "Space"
+                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                    If Not f.IsDisposed Then f.Close()
+                                End Sub)
+        Assert.Equal({"ID Ab1 c-d", "ID   Ee  f ", "ID G#h9", "ID Ij"}, Col(a, 1))
+    End Sub
+
+    ''' <summary>Add Delimiter ticked with no delimiter chosen: asked for one, the column is left as it was.</summary>
+    <Fact>
+    Public Sub Mnu_AddText_DelimiterTickedNoneChosen_AsksForDelimiter()
+        Dim a = Book()
+        Press(a, "Mnu_AddText", Sub(f)
+                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                    AddIn.Ctl(Of TextBox)(f, "Txt_TextToAdd").Text = "ID"
+                                    AddIn.Ctl(Of CheckBox)(f, "Chk_AddDelimiters").Checked = True
+                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                    If Not f.IsDisposed Then f.Close()
+                                End Sub)
+        Assert.Equal({"Please select delimiter"}, a.Messages)
+        Assert.Equal({"Ab1 c-d", "  Ee  f ", "G#h9", "Ij"}, Col(a, 1))
+    End Sub
+
+    ''' <summary>From Search and Run: OK with nothing ticked, then the dialog closed by its window button.</summary>
+    <Fact>
+    Public Sub SearchAndRun_AddText_ClosedAfterPleaseSelect_TurnsAlertsBackOn()
+        Dim a = Book()
+        a.RunFromSearch("Add Text", Sub(f)
+                                        If f.GetType().Name.StartsWith("Frm_Search") Then Return
+                                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                        f.Close()
+                                    End Sub)
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
     <Fact>
     Public Sub Mnu_NumerToWords_WritesAmountInWordsInNewColumn()
         Dim a = Book()

@@ -186,6 +186,27 @@ Public Class Investigate1Tests
         Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
     End Sub
 
+    ''' <summary>Aging Analysis to this workbook with statistics, in bands of 1000 days and more that no invoice is old
+    ''' enough for: the statistics sheet gives every share as 0, not NaN (0 of 0 records).</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_AgingAnalysis_WithNoRecordInAnyBand_WritesSharesOfZero()
+        Dim a As New AddIn(Mixed)
+        a.RunFromSearch("Aging", Sub(f)
+                                     If Not TypeOf f Is SolroTix.Frm_AgingAnalysis Then f.Close() : Return
+                                     Dim amounts = AddIn.Ctl(Of ComboBox)(f, "CboAgNumFlds")
+                                     Pick(amounts, "Amount")
+                                     AddIn.Ctl(Of DateTimePicker)(f, "AgingDate").Value = New Date(2024, 3, 31)
+                                     AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "1000"
+                                     AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "2000"
+                                     AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                                     AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                     AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = True
+                                     AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' its location dialog closed: this workbook
+                                     Click(f, "buttonOK")
+                                 End Sub, "Analysis")
+        Assert.Equal("AgingRule-1|0|0|0|0", Row(a.Excel.ActiveWorkbook.Worksheets("Statistics"), 2, 5))
+    End Sub
+
     Private Shared Sub Pick(combo As ComboBox, text As String)
         combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
     End Sub

@@ -1465,6 +1465,26 @@ Public Class Investigate2Tests
         Assert.Equal("4.45 3.60 5.05", scores)
     End Sub
 
+    ''' <summary>The exported legend's bands meet: caution from 2.7 (where "within 2 years" ends) and a high likelihood below
+    ''' 1.8 (where it starts), no gap at 2.7-2.77 and no overlap at 1.8-1.88.</summary>
+    <Fact>
+    Public Sub Mnu_Altman_ZScore_ExportWritesALegendWhoseBandsMeet()
+        Dim a = Book()
+        a.Press("Mnu_Altman_ZScore",
+                Sub(f)
+                    For Each n In {"txt_Netsales", "txt_OperatingIncome", "txt_CurrentAssets", "txt_TotalAssets", "txt_currentLiabilities",
+                                   "txt_TotalLiabilities", "txt_retainedEarnings", "txt_MarketValue", "txt_BookValue"}
+                        AddIn.Ctl(Of TextBox)(f, n).Text = "100"
+                    Next
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f) Click(f, "Btn_Export"))
+        Dim ws = SheetNamed(a, "Altman_Z_Score_Result")
+        Dim legend = Enumerable.Range(1, 40).Where(Function(r) CStr(ws.Cells(r, 1).Value) Like "*if*").Select(Function(r) CStr(ws.Cells(r, 1).Value) & "|" & CStr(ws.Cells(r, 4).Value))
+        Assert.Equal({"Financially sound if greater than|2.99", "Caution required if between|2.7 - 2.99",
+                      "Likely to go bankrupt within 2 years if between|1.8 - 2.7", "Likelihood of bankruptcy is high if below|1.8"}, legend)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Altman_ZScore_AnEmptyFieldKeepsTheFormOpen()
         Dim err As String = Nothing, stillOpen As Boolean

@@ -1444,6 +1444,76 @@ Public Class ProfileTests
         Assert.Equal(100.0, CDbl(ws.Cells(11, 2).Value))
     End Sub
 
+    ''' <summary>A remark holding the word "false" is written as typed, not taken for the blank marker.</summary>
+    <Fact>
+    Public Sub Mnu_Add_Remarks_RemarkWithTheWordFalse_IsWrittenAsTyped()
+        Dim a = Book10()
+        a.Press("Mnu_Add_Remarks", Answers(
+                "Frm_Add_Remarks",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Manual").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "CboField1").SelectedItem = "Party (S)"
+                    AddIn.Ctl(Of ComboBox)(f, "CboFilter1").SelectedItem = "equals"
+                    AddIn.Ctl(Of ComboBox)(f, "CboValue1").Text = "Dyne"
+                    AddIn.Ctl(Of TextBox)(f, "Txt_Remark1").Text = "False entry"
+                    Click(f, "Btn_OK")
+                End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("AddRemarks")
+        Assert.Equal("False entry", CStr(ws.Cells(9, 4).Value))
+    End Sub
+
+    ''' <summary>As eLambda runs it on two sheets: Sheet1 has no row meeting the condition, Sheet2's row still gets its remark.</summary>
+    <Fact>
+    Public Sub Mnu_Add_Remarks_ViaELambda_SheetWithNoMatch_DoesNotStopTheNextSheet()
+        Dim a = Book10()
+        Dim ws2 = a.Excel.ActiveWorkbook.Worksheets.Add(After:=a.Excel.ActiveWorkbook.Worksheets(1))
+        ws2.Name = "Sheet2"
+        Dim data = {New Object() {"Party", "Amount", "Booked"}, New Object() {"Zed", 5, #2024-07-01#}}
+        For r = 0 To 1
+            For c = 0 To 2
+                ws2.Cells(r + 1, c + 1).Value = data(r)(c)
+            Next
+        Next
+        a.Excel.ActiveWorkbook.Save()
+        a.Excel.ActiveWorkbook.Worksheets("Sheet1").Activate()
+        a.Press("Mnu_Add_Remarks", Answers(
+                "Frm_Add_Remarks",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet2")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Manual").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_OnlyRemarks").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "CboField1").SelectedItem = "Party (S)"
+                    AddIn.Ctl(Of ComboBox)(f, "CboFilter1").SelectedItem = "equals"
+                    AddIn.Ctl(Of ComboBox)(f, "CboValue1").Text = "Zed"
+                    AddIn.Ctl(Of TextBox)(f, "Txt_Remark1").Text = "Key"
+                    Click(f, "Btn_OK")
+                End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("AddRemarks")
+        Assert.Equal("Zed:Key", CStr(ws.Cells(2, 1).Value) & ":" & Trim(CStr(ws.Cells(2, 4).Value)))
+    End Sub
+
+    ''' <summary>A number typed with a thousands separator is compared as that number.</summary>
+    <Fact>
+    Public Sub Mnu_Add_Remarks_NumberWithThousandsSeparator_IsComparedAsThatNumber()
+        Dim a = Book10()
+        a.Press("Mnu_Add_Remarks", Answers(
+                "Frm_Add_Remarks",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Manual").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "CboField1").SelectedItem = "Amount (N)"
+                    AddIn.Ctl(Of ComboBox)(f, "CboFilter1").SelectedItem = "less than"
+                    AddIn.Ctl(Of ComboBox)(f, "CboValue1").Text = "1,000"
+                    AddIn.Ctl(Of TextBox)(f, "Txt_Remark1").Text = "Small"
+                    Click(f, "Btn_OK")
+                End Sub))
+        Assert.Empty(a.Messages)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("AddRemarks")
+        Assert.Equal(Enumerable.Repeat("Small", 10), Enumerable.Range(2, 10).Select(Function(r) Trim(CStr(ws.Cells(r, 4).Value))))
+    End Sub
+
     ''' <summary>Add Remarks asks first for the load mode, then for a filled condition.</summary>
     <Fact>
     Public Sub Mnu_Add_Remarks_Incomplete_SaysWhatIsMissing()

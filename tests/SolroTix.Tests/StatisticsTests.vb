@@ -236,6 +236,27 @@ Public Class StatisticsTests
         Assert.Contains("Date_Statistics", a.Excel.ActiveWorkbook.Worksheets.Cast(Of Object).Select(Function(w) CStr(w.Name)))
     End Sub
 
+    ''' <summary>Unticking the number type unticks every number field, so none of them gets statistics.</summary>
+    <Fact>
+    Public Sub Statistics_NumberTypeUnticked_LeavesNoNumberFieldTicked()
+        Dim a As New AddIn({"Party", "Amount", "Tax", "Booked"}, {"Acme", 10, 1, #2024-01-05#}, {"Bolt", -4, 2, #2024-02-05#})
+        Dim until = Date.Now.AddSeconds(3)
+        While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Dim num As List(Of String) = Nothing
+        a.Press("Mnu_Statistics", Answers(
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields"), "Tax")
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Numeric").Checked = False
+                    Check(f, "Chk_DateFld")
+                    Click(f, "btn_Ok")
+                End Sub,
+                WhenLoaded(Sub(f) num = GridRows(f, "DataGridViewNumStat"))))
+        Assert.Equal({"STATISTICS"}, num)
+    End Sub
+
     ''' <summary>With only the date type ticked, the result opens on the date tab; the number grid gets no statistics.</summary>
     <Fact>
     Public Sub Statistics_OnlyDatesTicked_OpensOnTheDateTabWithNoNumberStatistics()

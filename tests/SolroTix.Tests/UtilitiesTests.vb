@@ -513,6 +513,25 @@ Public Class UtilitiesTests
         Assert.Equal({"Pattern-1: C 1.2|B|1|1|20|8|160 C 1.1|A|2|2|40|5|130", "Pattern-2: C 2.1|C|1|1|80|2|160 C 2.2|D|2|2|150|16|1230"}, tabs)
     End Sub
 
+    ''' <summary>"Classifier: Pattern" with free intervals and both grids left empty (each holds only its new-entry row) is
+    ''' refused with the fill-the-intervals message, and Excel's alerts and screen updating are back on.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierPattern_EmptyFreeIntervalsAreRefusedWithExcelRestored()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8})
+        Dim excelOn As Boolean
+        Dim messages = a.RunFromSearch("Classifier: Pattern",
+            Sub(f)
+                If f.Name = "Frm_Analysis_Pattern" Then
+                    AddIn.Ctl(Of RadioButton)(f, "radioFreeInterval").PerformClick()
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    excelOn = CBool(a.Excel.DisplayAlerts) AndAlso CBool(a.Excel.ScreenUpdating)
+                End If
+                f.Close()
+            End Sub)
+        Assert.Equal({"Please fill the intervals to Perform Cluster Analysis."}, messages)
+        Assert.True(excelOn)
+    End Sub
+
     <Fact>
     Public Sub Mnu_OneClick_RunsTheChosenAIFeatureOnTheSheet()
         Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {Nothing, Nothing, Nothing}, {"Bolt", "South", 250})
