@@ -19,8 +19,8 @@ Partial Public Class Frm_AgingAnalysisResult
         ' matches. SelectedItem.ToString is evaluated outside every Try block, so an item must be
         ' selected before this method runs. Each ElseIf reads the selection again.
         If Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-All" Then
-            ' The empty Catch swallows any failure in this branch without a message. The steps
-            ' after the failing line are skipped, so Chart1 can be left partly built.
+            ' The Catch reports any failure in this branch in a message box. The steps after the
+            ' failing line are skipped, so Chart1 can be left partly built.
             Try
                 ' Each call assigns a new Chart to Chart1. The charts of earlier calls are taken out
                 ' of Panel2 just before it is parented.
@@ -115,13 +115,13 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart1.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-1" Then
-            ' The empty Catch below hides a failure here just as in the first branch, leaving
-            ' Chart2 partly built.
+            ' The Catch below reports a failure here just as in the first branch, though Chart2
+            ' can still be left partly built.
             Try
                 ' Rule N is stored in field Chart(N+1) and bound to AN_cDs, so this tab,
                 ' AgingRule-1, fills Chart2 from A1_cDs. The field number and the rule number
@@ -185,8 +185,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart2.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-2" Then
@@ -198,7 +198,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Chart3.Series.Clear()
                 Chart3.ChartAreas.Clear()
                 ' If A2_cDs has no first table, this line throws before the chart is parented, and
-                ' the empty Catch leaves the panel unchanged.
+                ' the Catch reports it and the panel stays unchanged.
                 Chart3.DataSource = GlobalVariable1.A2_cDs.Tables(0).DefaultView
                 RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = Me.SplitContainer1.Panel2
@@ -248,8 +248,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart3.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-3" Then
@@ -309,8 +309,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart4.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-4" Then
             Try
@@ -369,8 +369,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart5.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-5" Then
@@ -430,8 +430,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart6.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-6" Then
@@ -491,8 +491,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart7.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-7" Then
@@ -552,8 +552,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart8.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-8" Then
@@ -613,8 +613,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart9.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "AgingRule-9" Then
@@ -674,8 +674,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart10.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Me.Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
@@ -740,8 +740,8 @@ Partial Public Class Frm_AgingAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart11.Titles.Add(title1)
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
 

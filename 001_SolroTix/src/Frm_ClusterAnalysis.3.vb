@@ -19,9 +19,9 @@ Partial Public Class Frm_ClusterAnalysis
             eLambda_Classifier_Cluster_Function()
         Else
 
-            ' Alerts and screen redraw stay off for the whole run. The trendline exits and the
-            ' workbook export turn both back on before returning, and the normal path turns them
-            ' back on at the end.
+            ' Alerts and screen redraw stay off for the whole run. The refused inputs, the
+            ' trendline exits and the workbook export turn both back on before returning, and the
+            ' normal path turns them back on at the end.
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
@@ -33,11 +33,15 @@ Partial Public Class Frm_ClusterAnalysis
                         Dim error_msg1 As String
                         error_msg1 = "Please select location to save workbook"
                         MessageBox.Show(error_msg1, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Return
                     ElseIf Trim(Txt_TempName.Text) = Nothing Then
                         Dim error_msg1 As String
                         error_msg1 = "Please enter workbook name"
                         MessageBox.Show(error_msg1, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Return
                     End If
                 End If
@@ -89,9 +93,9 @@ Partial Public Class Frm_ClusterAnalysis
                 End If
             End If
             Dim error_msg As String
-            ' The message shows only when both interval grids have no rows at all; one grid with
-            ' rows is enough to continue.
-            If (dgIntervals.Rows.Count = 0) And (dgIntervals1.Rows.Count = 0) Then
+            ' The message shows only when both interval grids have no rows besides their new-entry
+            ' row; one grid with a filled row is enough to continue.
+            If (dgIntervals.Rows.Count <= 1) And (dgIntervals1.Rows.Count <= 1) Then
                 error_msg = "Please fill the intervals to Perform Cluster Analysis."
                 MessageBox.Show(error_msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Show()
@@ -152,6 +156,8 @@ Partial Public Class Frm_ClusterAnalysis
                     ' shows and the run stops.
                     If cboAnalysisField.SelectedItem.ToString() = Cbo_SummaryField.SelectedItem.ToString() Then
                         MessageBox.Show("Both Analysis and Summary field should not be same", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Return
                     End If
 
@@ -167,6 +173,8 @@ Partial Public Class Frm_ClusterAnalysis
                             MessageBox.Show("Please select a Field from Select Fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Show()
                             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Return
                         End If
                     Catch ex As Exception
@@ -424,11 +432,10 @@ Partial Public Class Frm_ClusterAnalysis
                             ' tests.
                             Dim TrCondition As String = "Count_PS"
 
-                            ' The text converts implicitly to Integer, and this runs even when the
-                            ' count filter is off. The box must therefore hold a number, or the
-                            ' conversion throws and the outer Catch ends the run. Decimals round,
-                            ' so "2.6" becomes 3.
-                            Dim Tl_Condtion As Integer = txt_TrendCondtion.Text
+                            ' The text is converted to Integer only when the count filter is on.
+                            ' The box must then hold a number, or the conversion throws and the
+                            ' outer Catch ends the run. Decimals round, so "2.6" becomes 3.
+                            Dim Tl_Condtion As Integer = If(Chk_Count_Occurrence.Checked, CInt(txt_TrendCondtion.Text), 0)
 
                             If Data_Cluster = "Clusters-1" Then
                                 TrendLine_Resultsheet.DataGridView1.DataSource = Nothing
@@ -1130,7 +1137,8 @@ Partial Public Class Frm_ClusterAnalysis
                                         Globals.ThisAddIn.Application.Workbooks(filen).Activate()
                                     End If
                                 Catch ex As Exception
-
+                                    EndProgressBar()
+                                    MessageBox.Show("Unable to save workbook. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                                 EndProgressBar()
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -1140,8 +1148,9 @@ Partial Public Class Frm_ClusterAnalysis
                             End If
 
                             ' Only the result-form path reaches this line; the trendline path goes
-                            ' straight to the check below.
-                            If Not SVR_sCAAT_Active Then
+                            ' straight to the check below. It logs here only when
+                            ' BG_TrendLine_Status is "Yes"; otherwise the check below logs.
+                            If Not SVR_sCAAT_Active And BG_TrendLine_Status = "Yes" Then
                                 AddToAuditLog(cDs.Tables(0).Rows.Count)
                             End If
                         End If
