@@ -772,7 +772,7 @@ Partial Class Frm_Analysis_Pattern_Result
         TableLayoutPanel2.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 129F))
         TableLayoutPanel2.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 171F))
         TableLayoutPanel2.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 141F))
-        TableLayoutPanel2.Controls.Add(Btn_Sampling, 0, 0)
+        TableLayoutPanel2.Controls.Add(Btn_Sampling, 1, 0)
         TableLayoutPanel2.Controls.Add(Btn_Cancel, 5, 0)
         TableLayoutPanel2.Controls.Add(Btn_Export, 4, 0)
         TableLayoutPanel2.Controls.Add(Btn_Extract, 0, 0)
