@@ -44,9 +44,10 @@ Partial Public Class Frm_AppendFiles
                 Dim strAddress As String = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Address
                 Dim strArr() As String
                 ' A multi-cell used range gives an address like "$A$1:$F$20", so element 1 is its
-                ' bottom-right corner. A single-cell range has no ":", so this fails and the outer
-                ' Catch ends the merge.
+                ' bottom-right corner. A single-cell range has no ":", so that one cell is used as
+                ' the corner.
                 strArr = strAddress.Split(":")
+                If strArr.Length = 1 Then strArr = New String() {strArr(0), strArr(0)}
 
                 strArr(1) = strArr(1).Replace("$", "")
                 ' Only the first sheet brings its header row. Later sheets start at row 2 so their
