@@ -157,7 +157,7 @@ Partial Public Class Frm_AppendFiles
                         ' HDR=YES makes the first row of each sheet the column names, and
                         ' "[Name$]" addresses a whole worksheet. The provider reads the file on
                         ' disk, so unsaved edits in the open workbook are not seen.
-                        Dim Connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                        Using Connection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         Dim cmd As OleDbCommand = Nothing
                         Dim da As OleDbDataAdapter = Nothing
                         Connection.Open()
@@ -186,8 +186,11 @@ Partial Public Class Frm_AppendFiles
                         Next
 
                         Connection.Close()
+                        End Using
 
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
                     End Try
 
                     ' The condition sits between FROM and GROUP BY, so it filters rows before
@@ -403,7 +406,7 @@ Partial Public Class Frm_AppendFiles
                     Try
 
                         s = sPath
-                        Dim Connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                        Using Connection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         Dim cmd As OleDbCommand = Nothing
                         Dim da As OleDbDataAdapter = Nothing
                         Connection.Open()
@@ -425,12 +428,14 @@ Partial Public Class Frm_AppendFiles
                         Next
 
                         Connection.Close()
+                        End Using
 
                     Catch ex As Exception
-
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
                     End Try
 
-                    gREQryStr = "Select [" & gReGroupBy & "], " & GrupStr & " from [Consolidate] a group by a.[" & gReGroupBy & "]"
+                    gREQryStr = "Select [" & gReGroupBy & "], " & GrupStr & " from [Consolidate] a " & gReActualcond & " group by a.[" & gReGroupBy & "]"
 
                     'Form Result Creation of the table
                     GFName = "Consolidate Report"
