@@ -40,7 +40,22 @@ Partial Public Class Frm_AppendFiles
         Catch ex As Exception
             ' Excel rejects a duplicate sheet name, so the current minute is appended: at 14:07
             ' the name is "Consolidate_Result_7".
-            Globals.ThisAddIn.Application.ActiveSheet.Name = "Consolidate_Result_" & Now.Minute
+            ' If that name is also taken, a counter is added: "Consolidate_Result_7_2".
+            Dim baseName As String = "Consolidate_Result_" & Now.Minute
+            Dim newName As String = baseName
+            Dim nameCount As Integer = 1
+            Dim nameTaken As Boolean = True
+            While nameTaken
+                nameTaken = False
+                For Each sh As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
+                    If sh.Name = newName Then nameTaken = True
+                Next
+                If nameTaken Then
+                    nameCount = nameCount + 1
+                    newName = baseName & "_" & nameCount
+                End If
+            End While
+            Globals.ThisAddIn.Application.ActiveSheet.Name = newName
         End Try
         Dim Grdcol As Integer
         Dim Grdrow As Integer
