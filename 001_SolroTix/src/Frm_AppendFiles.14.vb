@@ -27,6 +27,7 @@ Partial Public Class Frm_AppendFiles
 
         If OBJFRM2.DataGridView1.RowCount = 0 Then
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            OBJFRM2.Dispose()
         Else
 
             Dim objsheet As Object
@@ -42,7 +43,19 @@ Partial Public Class Frm_AppendFiles
                 ' Excel rejects a sheet name already in the workbook, so the current minute (0 to
                 ' 59) is appended, e.g. "Mul_Consolidate_Result_7".
                 sheetname = "Mul_Consolidate_Result_" & Now.Minute
-                Globals.ThisAddIn.Application.ActiveSheet.Name = sheetname
+                Try
+                    Globals.ThisAddIn.Application.ActiveSheet.Name = sheetname
+                Catch
+                    sheetname = Globals.ThisAddIn.Application.ActiveSheet.Name
+                    For n As Integer = 1 To Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "Mul_Consolidate_Result_" & Now.Minute & "_" & n
+                            sheetname = Globals.ThisAddIn.Application.ActiveSheet.Name
+                            Exit For
+                        Catch
+                        End Try
+                    Next
+                End Try
             End Try
 
             AryConLstWorkSheets.Add(sheetname)
