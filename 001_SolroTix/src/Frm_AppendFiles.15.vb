@@ -15,11 +15,13 @@ Partial Public Class Frm_AppendFiles
             If (Chk_SigleAppendFile.Checked = True) Then
                 ' A new dialog is built each time and shown modally, so this handler does not
                 ' return until it is closed.
-                Dim Frm_AppendFiles_Consolidate As New Frm_AppendFiles_Consolidate
-                Frm_AppendFiles_Consolidate.ShowDialog()
+                Using Frm_AppendFiles_Consolidate As New Frm_AppendFiles_Consolidate
+                    Frm_AppendFiles_Consolidate.ShowDialog()
+                End Using
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
         End Try
     End Sub
@@ -34,6 +36,7 @@ Partial Public Class Frm_AppendFiles
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
         End Try
     End Sub
