@@ -71,7 +71,7 @@ Partial Public Class Frm_AppendFiles
                     ' "InvDate1". The header loop further down renames them back, so both places
                     ' must use the same suffix.
                     gReSecFld = gReSecFld + "Format([" & PriFileFldOrder(j) & "],'dd/MMM/yyyy') As " & val & "1,"
-                    gReFirstFld = gReFirstFld + "a.Format([" & PriFileFldOrder(j) & "],'dd/MMM/yyyy') As " & val & "1,"
+                    gReFirstFld = gReFirstFld + "Format(a.[" & PriFileFldOrder(j) & "],'dd/MMM/yyyy') As " & val & "1,"
                 Else
                     gReSecFld = gReSecFld + "[" & PriFileFldOrder(j) & "],"
                     gReFirstFld = gReFirstFld + "a.[" & PriFileFldOrder(j) & "],"
@@ -88,7 +88,7 @@ Partial Public Class Frm_AppendFiles
             Catch ex As Exception
             End Try
             Try
-                gReSecFld = gReSecFld.Replace("sc_no,", vbNullString)
+                gReSecFld = ("," & gReSecFld & ",").Replace(",[sc_no],", ",").Trim(","c)
             Catch ex As Exception
             End Try
 
