@@ -70,6 +70,9 @@ Partial Public Class Frm_AppendFiles
                         ' DialogResult None keeps the dialog open. The sub exits before any sheet
                         ' is touched.
                         DialogResult = Windows.Forms.DialogResult.None
+                        Call EndProgressBar()
+                        GlobalVariable1.AryLstWorksheets.Clear()
+                        GlobalVariable1.AryDelWorksheets.Clear()
                         Exit Sub
                     End If
 
@@ -86,7 +89,7 @@ Partial Public Class Frm_AppendFiles
                     gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)
                     gReFirstFld = gReFirstFld.Substring(0, gReFirstFld.Length - 1)
 
-                    gReSecFld = gReSecFld.Replace("sc_no,", Nothing)
+                    gReSecFld = gReSecFld.Replace("[sc_no],", Nothing)
 
                     ' The condition text and the From/To boxes are concatenated unchanged, so they
                     ' must already be valid condition syntax. With condition "Amount > 0", From 10
@@ -149,7 +152,7 @@ Partial Public Class Frm_AppendFiles
                             Next
                         End If
                     Catch ex As Exception
-
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
                     End Try
 
                     Try
@@ -277,8 +280,7 @@ Partial Public Class Frm_AppendFiles
                 Dim sNewFolder As String
                 ' Workbooks.Add makes the new workbook active. It is saved as folder + "\" + name
                 ' + ".xlsx", and xlOpenXMLWorkbook matches that extension. ChDir changes the
-                ' process current directory. If saving fails, the later lookups by WorkbookName
-                ' fail inside their own Try blocks.
+                ' process current directory. If saving fails, the sub stops with a message.
                 Globals.ThisAddIn.Application.Workbooks.Add() 'Creating a new workbook'
                 sNewFolder = Txt_FolderPath.Text + "\" 'Path of workbook'
                 WorkbookName = Txt_WorkBookName.Text & ".xlsx" 'Name of workbook'
@@ -286,7 +288,10 @@ Partial Public Class Frm_AppendFiles
                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(sNewFolder + WorkbookName, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange) 'Save Current Active workbook'
 
             Catch ex As Exception
-
+                Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                Call EndProgressBar()
+                MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
             AryWorkbook.Clear()
 
@@ -335,7 +340,10 @@ Partial Public Class Frm_AppendFiles
                                     MessageBoxIcon.Information)
 
                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                        Globals.ThisAddIn.Application.Workbooks.Item(WorkbookName).Close(False)
+                        File.Delete(Txt_FolderPath.Text + "\" + WorkbookName)
                         DialogResult = Windows.Forms.DialogResult.None
+                        Call EndProgressBar()
                         Exit Sub
                     End If
 
@@ -346,7 +354,7 @@ Partial Public Class Frm_AppendFiles
                     gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)
                     gReFirstFld = gReFirstFld.Substring(0, gReFirstFld.Length - 1)
 
-                    gReSecFld = gReSecFld.Replace("sc_no,", Nothing)
+                    gReSecFld = gReSecFld.Replace("[sc_no],", Nothing)
                     '------------------------------------------ To filter the results for diff ranges -----------------------------------
                     If OptAll.Checked = True And Trim(txtCondition.Text) = Nothing Then
                         gReCondtoDisp = Nothing
@@ -534,8 +542,8 @@ Partial Public Class Frm_AppendFiles
 
 
                 ' Sheets listed in AryDelWorksheets are removed from Cp. Afterwards the new
-                ' workbook is activated and sheet gReMaxVal is selected. An exception here leaves
-                ' DisplayAlerts off.
+                ' workbook is activated and sheet gReMaxVal is selected. An exception here turns
+                ' DisplayAlerts back on.
                 For i As Integer = 0 To GlobalVariable1.AryDelWorksheets.Count - 1
                     Dim NameofWorkSheet As String = Nothing
                     NameofWorkSheet = GlobalVariable1.AryDelWorksheets(i).ToString
@@ -546,7 +554,7 @@ Partial Public Class Frm_AppendFiles
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(GlobalVariable1.gReMaxVal).Select()
                 Globals.ThisAddIn.Application.DisplayAlerts = True
             Catch ex As Exception
-
+                Globals.ThisAddIn.Application.DisplayAlerts = True
             End Try
 
             GlobalVariable1.AryLstWorksheets.Clear()
@@ -582,7 +590,7 @@ Partial Public Class Frm_AppendFiles
                     ' Sheets are walked from last to first so that deleting one does not shift the
                     ' index of sheets still to be visited. Any sheet whose name contains "Append"
                     ' (case-sensitive) is removed. "$" and "'" are stripped first, and the
-                    ' stripped name is used for the lookup.
+                    ' stripped name is used only for the match; the sheet is removed by index.
                     For m = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count To 1 Step -1
                         Dim workshtName As String = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(m).Name
                         workshtName = workshtName.Replace("$", "")
@@ -590,7 +598,7 @@ Partial Public Class Frm_AppendFiles
 
                         If workshtName.Contains("Append") Then
                             Globals.ThisAddIn.Application.DisplayAlerts = False
-                            Globals.ThisAddIn.Application.Sheets(workshtName).Delete()
+                            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(m).Delete()
                             Globals.ThisAddIn.Application.DisplayAlerts = True
                         End If
 
@@ -604,7 +612,7 @@ Partial Public Class Frm_AppendFiles
             ' The run ends with the workbook named WorkbookName active.
             Globals.ThisAddIn.Application.Workbooks.Item(WorkbookName).Activate()
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         End Try
 
         Try
