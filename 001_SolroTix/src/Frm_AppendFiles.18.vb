@@ -47,6 +47,7 @@ Partial Public Class Frm_AppendFiles
             ' Captured before the export, which can change the active sheet; this name is used
             ' later to delete the sheet and rename the results.
             Dim TmpSheetName As String = Globals.ThisAddIn.Application.ActiveSheet.Name
+            Dim Exported As Boolean = False
             Try
                 ' The sheet name becomes a bracketed table with a "$" suffix and the condition is
                 ' appended, e.g. "Data" gives "Select * From [Data$] " followed by gReActualcond.
@@ -66,6 +67,7 @@ Partial Public Class Frm_AppendFiles
                             Globals.ThisAddIn.Application.ScreenUpdating = False
                             FResults.LoadClassify()
                             FResults.ExportToExcel()
+                            Exported = True
                         End If
                     End If
                 End With
@@ -80,8 +82,10 @@ Partial Public Class Frm_AppendFiles
                     ' Part match, case-insensitive: a cell counts if it contains the sheet name
                     ' anywhere. Only the first match after the active cell is highlighted for each
                     ' name.
-                    Globals.ThisAddIn.Application.Selection.Find(What:=ST_Nm, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlPart _
-                        , SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Dim FoundCell As Object = Globals.ThisAddIn.Application.Selection.Find(What:=ST_Nm, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlPart _
+                        , SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                    If FoundCell Is Nothing Then Continue For
+                    FoundCell.Select()
                     Dim Rng_Addrs = Globals.ThisAddIn.Application.Selection.Address
                     With Globals.ThisAddIn.Application.Selection.Interior
                         .Pattern = Excel.Constants.xlSolid
@@ -97,14 +101,17 @@ Partial Public Class Frm_AppendFiles
             End Try
             ' The delete must come before the rename, because sheet names must be unique within a
             ' workbook. The results sheet then takes the old name.
-            Globals.ThisAddIn.Application.Sheets(TmpSheetName).Delete()
-            Globals.ThisAddIn.Application.ActiveSheet.Name = TmpSheetName
+            If Exported Then
+                Globals.ThisAddIn.Application.Sheets(TmpSheetName).Delete()
+                Globals.ThisAddIn.Application.ActiveSheet.Name = TmpSheetName
+            End If
             Globals.ThisAddIn.Application.Cells(1, 1).Select()
             EndProgressBar()
         Catch ex As Exception
-
+            EndProgressBar()
+            MsgBox(ex.Message)
         End Try
-        ' Reached even after a failure, since the exceptions above are caught and ignored.
+        ' Reached even after a failure, since the exceptions above are caught.
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
