@@ -36,6 +36,7 @@ Partial Public Class Frm_AppendFiles
         Dim clmshéma As New DataTable
         Dim clmshéma1 As New DataTable
         OleDbConn.Open()
+        Try
         tb1 = OleDbConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         setabname = cboAppendSecondaryFile.SelectedItem
 
@@ -138,7 +139,9 @@ Partial Public Class Frm_AppendFiles
             OleDbConn.Close()
             Exit Sub
         End If
-        OleDbConn.Close()
+        Finally
+            OleDbConn.Close()
+        End Try
     End Sub
 
     Private Sub cboAppendPrimaryFile_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAppendPrimaryFile.SelectedIndexChanged
@@ -147,6 +150,7 @@ Partial Public Class Frm_AppendFiles
             ' The primary sheet is taken out of the matched list before the remaining names are
             ' added to the append list.
             AppendFiles_MatchedShtName.Remove(cboAppendPrimaryFile.SelectedItem.ToString)
+            ChkLB_AppendFiles.Items.Clear()
 
             For i As Integer = 0 To AppendFiles_MatchedShtName.Count - 1
                 Dim AppendFiles_temp As String = AppendFiles_MatchedShtName(i).ToString
@@ -184,6 +188,7 @@ Partial Public Class Frm_AppendFiles
                 Dim clmshéma As New DataTable
                 Dim clmshéma1 As New DataTable
                 OleDbConn.Open()
+                Try
 
                 'Creating Tables Schema
                 Dim PriCount, SecCount As Integer
@@ -234,7 +239,9 @@ Partial Public Class Frm_AppendFiles
                         End Select
                     End If
                 Next
-                OleDbConn.Close()
+                Finally
+                    OleDbConn.Close()
+                End Try
                 For i As Integer = 0 To PriLst.Count - 1
                     lstRelationAppendFiles.Items.Add(PriLst(i))
                 Next
@@ -275,7 +282,7 @@ Partial Public Class Frm_AppendFiles
                     Exit Sub
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End If
     End Sub
