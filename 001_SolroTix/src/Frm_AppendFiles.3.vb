@@ -21,9 +21,10 @@ Partial Public Class Frm_AppendFiles
                 SecFileFldOrder.Clear()
                 ' Any error on one sheet, including opening the workbook, skips that sheet
                 ' silently.
+                Dim xcon As OleDbConnection = Nothing
                 Try
                     'Going through the total columns in that sheet
-                    For wsMainCurrentRow = 1 To Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(sheetIndex).ToString).UsedRange.Columns.Count
+                    For wsMainCurrentRow = 1 To Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(sheetIndex).ToString).UsedRange.Columns.Count + Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(sheetIndex).ToString).UsedRange.Column - 1
                         ' Empty header cells are left out of the header order.
                         If Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(sheetIndex).ToString).Cells(1, wsMainCurrentRow).value IsNot Nothing Then
                             SecFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(sheetIndex).ToString).Cells(1, wsMainCurrentRow).value)
@@ -33,7 +34,7 @@ Partial Public Class Frm_AppendFiles
                     PriLst.Clear()
                     Seclst.Clear()
 
-                    Dim xcon As New OleDbConnection
+                    xcon = New OleDbConnection
                     Dim xtabschema As New DataTable
                     Dim xtabcol As New DataTable
                     Dim xtabcol_Second As New DataTable
@@ -142,6 +143,8 @@ Partial Public Class Frm_AppendFiles
                     End If
                     xcon.Close()
                 Catch ex As Exception
+                Finally
+                    If xcon IsNot Nothing Then xcon.Close()
                 End Try
             Next
         Catch ex As Exception
@@ -166,9 +169,9 @@ Partial Public Class Frm_AppendFiles
                     ' A file whose name equals Cp is kept out of the list.
                     If Cp = xFname Then
                         Chlb_MultipleWorkbook.Items.Remove(xFname)
-                    Else
-                        ' The first name is added without the extension check applied to later
-                        ' files.
+                    ElseIf xFname.ToLower().Contains(".xls") Then
+                        ' The first name is added only when it passes the same extension check
+                        ' applied to later files.
                         Chlb_MultipleWorkbook.Items.Add(xFname)
                     End If
 
@@ -202,6 +205,8 @@ Partial Public Class Frm_AppendFiles
 
 
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
