@@ -73,7 +73,7 @@ Partial Public Class Frm_AppendFiles
                 GlobalVariable1.tabname = GlobalVariable1.tabname & "$"
             End If
 
-            ds = oconex.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object(2) {})
+            ds = oconex.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, GlobalVariable1.tabname, "TABLE"})
             ' The restriction order is catalog, schema, table, column, so only the columns of the
             ' chosen sheet are returned.
             DS_Ext = oconex.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, GlobalVariable1.tabname, Nothing})
@@ -81,7 +81,7 @@ Partial Public Class Frm_AppendFiles
             count = DS_Ext.Rows.Count
 
             For fld As Integer = 0 To DS_Ext.Rows.Count - 1
-                If ds.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+                If ds.Rows.Count > 0 Then
 
                     Dim type = DS_Ext.Rows(fld)("DATA_TYPE")
 
@@ -138,7 +138,7 @@ Partial Public Class Frm_AppendFiles
             Fetch_Matching_Sheets_And_Load_in_CheckBox2()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
