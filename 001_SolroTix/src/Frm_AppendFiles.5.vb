@@ -29,11 +29,11 @@ Partial Public Class Frm_AppendFiles
                 ' only that sheet and the loop moves on to the next item. Lists already added to
                 ' for that sheet before the failure keep their entries.
                 Try
-                    ' The column count comes from UsedRange, but the loop below always reads from
-                    ' column 1 up to that count. For a blank sheet UsedRange is A1 alone, so one
+                    ' The column count comes from UsedRange, and the loop below reads from
+                    ' column 1 up to the last used column. For a blank sheet UsedRange is A1 alone, so one
                     ' cell is read and the header list stays empty.
                     Dim shtcount = Globals.ThisAddIn.Application.Worksheets(Cbo_SecondaryFile.Items(g).ToString).UsedRange.Columns.Count
-                    For hd = 1 To shtcount
+                    For hd = 1 To shtcount + Globals.ThisAddIn.Application.Worksheets(Cbo_SecondaryFile.Items(g).ToString).UsedRange.Column - 1
                         ' Blank header cells are skipped and their positions are not kept.
                         ' Example: a UsedRange four columns wide with A1 "ID", B1 "Amt", C1 empty
                         ' and D1 "Date" gives the list ID, Amt, Date and a count of 3.
@@ -107,8 +107,8 @@ GoToNextIteration:
             ' A failed select or copy is swallowed here, after the lists and the checked list box
             ' have already been filled, so the list box can show sheets that were never copied.
             Try
-                ' Only counts 1 through 30 are handled. With 0 or more than 30 names no case
-                ' matches, and nothing is selected or copied, with no error raised. This method
+                ' Counts 1 through 30 are written out one by one, and larger counts share the last
+                ' case. With 0 names no case matches, and nothing is selected or copied, with no error raised. This method
                 ' adds to Ary_CopiedSheets but never clears it, so the count includes whatever the
                 ' list held before this call. Each case passes every entry of Ary_CopiedSheets as
                 ' one array in list order, and only the array length differs between cases.
@@ -492,6 +492,14 @@ GoToNextIteration:
             Ary_CopiedSheets(20), Ary_CopiedSheets(21), Ary_CopiedSheets(22), Ary_CopiedSheets(23),
             Ary_CopiedSheets(24), Ary_CopiedSheets(25), Ary_CopiedSheets(26), Ary_CopiedSheets(27),
             Ary_CopiedSheets(28), Ary_CopiedSheets(29)}).Copy(After:=Globals.ThisAddIn.Application.Workbooks(Cp).Worksheets(AVSheet))
+                    Case Is > 30
+                        Dim shtNames(Ary_CopiedSheets.Count - 1) As String
+                        For n = 0 To Ary_CopiedSheets.Count - 1
+                            shtNames(n) = Ary_CopiedSheets(n).ToString
+                        Next
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(shtNames).Select()
+                        Globals.ThisAddIn.Application.Sheets(Ary_CopiedSheets(0)).Activate()
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(shtNames).Copy(After:=Globals.ThisAddIn.Application.Workbooks(Cp).Worksheets(AVSheet))
                 End Select
             Catch ex As Exception
             End Try
