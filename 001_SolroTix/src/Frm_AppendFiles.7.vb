@@ -20,6 +20,10 @@ Partial Public Class Frm_AppendFiles
             End If
         Next
         Dim Pri_IndexValue As Integer = Chlb_MultipleWorkbook.SelectedIndex
+        If Pri_WorkBookName Is Nothing Then
+            EndProgressBar()
+            Return
+        End If
 
         'Sheet matching happens for primary and secondary, so update the message accordingly 
         processThread.Show("Fetch matching sheets from " & Pri_WorkBookName.Replace(".xlsx", "") & "...Please Wait")
@@ -62,6 +66,7 @@ Partial Public Class Frm_AppendFiles
 
             Catch ex As Exception
                 EndProgressBar()
+                Return
             End Try
 
             Cbo_SecondaryFile.Items.Clear()
@@ -231,10 +236,12 @@ Partial Public Class Frm_AppendFiles
 
         cmd = New OleDbCommand(function_str, con)
         Dim da As New OleDbDataAdapter(cmd)
-        da.Fill(dt)
-
-        cmd.Cancel()
-        con.Close()
+        Try
+            da.Fill(dt)
+        Finally
+            cmd.Cancel()
+            con.Close()
+        End Try
 
         Dim n As New FrmNavigate
         With n
@@ -357,10 +364,12 @@ Partial Public Class Frm_AppendFiles
 
         cmd = New OleDbCommand(function_str, con)
         Dim da As New OleDbDataAdapter(cmd)
-        da.Fill(dt)
-
-        cmd.Cancel()
-        con.Close()
+        Try
+            da.Fill(dt)
+        Finally
+            cmd.Cancel()
+            con.Close()
+        End Try
 
         Dim n As New FrmNavigate
         With n
