@@ -32,7 +32,7 @@ Partial Public Class Frm_AppendFiles : Inherits System.Windows.Forms.Form
         End Try
 
         ' The sheet name goes in as a literal column, so every row carries the sheet it came from.
-        strSQL = "Select '" & WrkSheet & "' As WorkSheetName," & gReSecFld & " FROM [" & tabname & "]"
+        strSQL = "Select '" & WrkSheet & "' As WorkSheetName," & gReSecFld & " FROM [" & tabname & "] " & gReActualcond
         GFName = "AppendFiles"
 
         Dim OleDbConnection1 As New OleDbConnection
@@ -57,7 +57,7 @@ Partial Public Class Frm_AppendFiles : Inherits System.Windows.Forms.Form
         'Multiple Sheets in multiple files
         For i = 0 To Mul_AppendSecTblList.Count - 1
             WrkSheet = Nothing
-            WrkSheet = Mul_AppendSecTblList(i).ToString().TrimEnd("$"c)
+            WrkSheet = Mul_AppendSecTblList(i).ToString().Replace("'", "").TrimEnd("$"c)
             strSQL = strSQL & "Select '" & WrkSheet & "' As WorkSheetName," & gReSecFld & " FROM [" & Mul_AppendSecTblList(i).ToString & "] " & gReActualcond & " Union All "
         Next
         ' Strips the trailing " Union All " left by the loop. Each TrimEnd removes every trailing
@@ -77,9 +77,12 @@ Partial Public Class Frm_AppendFiles : Inherits System.Windows.Forms.Form
         OleDbCommand1 = New OleDbCommand(strSQL, OleDbConnection1)
         Dim OleDbAdapter1 As New OleDbDataAdapter(OleDbCommand1)
 
-        OleDbAdapter1.Fill(dt)
-        OleDbCommand1.Cancel()
-        OleDbConnection1.Close()
+        Try
+            OleDbAdapter1.Fill(dt)
+            OleDbCommand1.Cancel()
+        Finally
+            OleDbConnection1.Close()
+        End Try
 
         Dim F_Nav As FrmNavigate = New FrmNavigate
         With F_Nav
