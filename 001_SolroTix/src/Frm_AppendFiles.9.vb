@@ -20,8 +20,8 @@ Partial Public Class Frm_AppendFiles
         ' earlier run would be highlighted again.
         Ary_SelectedCells.Clear()
 
-        ' Every exception in here is caught and dropped, so a non-numeric skip count or a missing
-        ' sheet stops the run midway with no message.
+        ' An exception reaching the outer Catch, such as a non-numeric skip count or a missing
+        ' sheet, stops the run midway and its message is shown to the user.
         Try
             ' The new sheet goes right after the AVSheet sheet and becomes active, which the
             ' rename below relies on.
@@ -55,8 +55,9 @@ Partial Public Class Frm_AppendFiles
 
                 ' UsedRange.Address reads like "$A$1:$F$20". The part after the colon, with "$"
                 ' removed, is the bottom-right corner "F20". A one-cell used range has no colon,
-                ' so indexing element 1 throws and the outer Catch ends the run.
+                ' so its address is used as both corners.
                 Dim Range_Availb As String = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Address
+                If Not Range_Availb.Contains(":") Then Range_Availb = Range_Availb & ":" & Range_Availb
                 Dim Array_Range_Availb As String() = Range_Availb.Split(":")
                 Array_Range_Availb(1) = Array_Range_Availb(1).Replace("$", "")
 
@@ -298,7 +299,7 @@ Partial Public Class Frm_AppendFiles
             Globals.ThisAddIn.Application.ActiveSheet.Range("A1").Select()
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
