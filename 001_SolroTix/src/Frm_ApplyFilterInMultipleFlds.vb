@@ -66,6 +66,8 @@ Public Class Frm_ApplyFilterInMultipleFlds
         Globals.ThisAddIn.Application.ScreenUpdating = False
         If Chk_SelectFlds.CheckedItems.Count = 0 Then
             MessageBox.Show("Please select atleast one field to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         Else
             STartProgressBar()
             Try
@@ -90,6 +92,14 @@ Public Class Frm_ApplyFilterInMultipleFlds
                     mCnt = mCnt + 1
                     myarr.Add("-")
                 End If
+                If Chk_Other.Checked Then
+                    For Each itm As String In Lst_EnteredText.Lines
+                        If itm <> "" Then
+                            mCnt = mCnt + 1
+                            myarr.Add(itm)
+                        End If
+                    Next
+                End If
                 ' Each ticked value adds one to mCnt, and the minus one turns that count into the
                 ' upper bound VB expects. For example, Blank and "-" give mCnt 2, so criteria1(1)
                 ' holds two items. With nothing ticked, mCnt is -1 and the array is empty.
@@ -101,20 +111,25 @@ Public Class Frm_ApplyFilterInMultipleFlds
                     Next
                     Globals.ThisAddIn.Application.Range("A1").Select()
                     Globals.ThisAddIn.Application.Selection.AutoFilter()
-                    For iCtr = 0 To gCFNum.Count - 1
-                        ' AutoFilter field numbers are 1-based within myRange, so iCtr 0 filters
-                        ' the range's second column, iCtr 1 its third, and so on.
-                        FieldNo = iCtr + 2
-                        ' With xlFilterValues and an array, a row stays visible if it matches any
-                        ' of the listed values.
-                        Globals.ThisAddIn.Application.ActiveSheet.Range(myRange).AutoFilter(Field:=FieldNo, Criteria1:=criteria1, Operator:=Excel.XlAutoFilterOperator.xlFilterValues)
+                    For Each fld As Object In Chk_SelectFlds.CheckedItems
+                        ' AutoFilter field numbers are 1-based within myRange, so each ticked field
+                        ' is located by its header in the range's first row.
+                        Dim hdr As Excel.Range = Globals.ThisAddIn.Application.ActiveSheet.Range(myRange).Rows(1).Find(What:=fld.ToString, LookIn:=Excel.XlFindLookIn.xlValues, LookAt:=Excel.XlLookAt.xlWhole)
+                        If hdr IsNot Nothing Then
+                            FieldNo = hdr.Column - Globals.ThisAddIn.Application.ActiveSheet.Range(myRange).Column + 1
+                            ' With xlFilterValues and an array, a row stays visible if it matches any
+                            ' of the listed values.
+                            Globals.ThisAddIn.Application.ActiveSheet.Range(myRange).AutoFilter(Field:=FieldNo, Criteria1:=criteria1, Operator:=Excel.XlAutoFilterOperator.xlFilterValues)
+                        End If
                         Globals.ThisAddIn.Application.Cells(1, 1).Select()
                     Next
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
-            ' Exceptions above are swallowed, so this point is reached even when filtering fails.
+            ' Exceptions above are reported to the user, and this point is still reached when filtering fails.
             EndProgressBar()
             Me.Close()
             Globals.ThisAddIn.Application.DisplayAlerts = True
