@@ -9,6 +9,7 @@ Public Class Frm_AssignmentModifyView
     Public type As Integer = Nothing
     Private dt As New DataTable
     Private OldassignNAme As String = Nothing
+    Private OldCompanyName As String = Nothing
     Private Sub Frm_AssignmentModifyView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoadAssignmentNames()
         ' Type 2 opens the form read-only; any other value leaves every field editable and the
@@ -43,6 +44,7 @@ Public Class Frm_AssignmentModifyView
                         ' query still runs with it.
                         iAssignId = dr(0)
                         txt_CompanyName.Text = dr(1).ToString
+                        OldCompanyName = dr(1).ToString
                         txt_AssignmentName.Text = dr(2).ToString
                         OldassignNAme = dr(2).ToString
                         txt_Client.Text = dr(3).ToString
@@ -76,7 +78,8 @@ Public Class Frm_AssignmentModifyView
 
             OledbConn.Close()
         Catch ex As Exception
-
+            OledbConn.Close()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -88,9 +91,9 @@ Public Class Frm_AssignmentModifyView
         Try
             ' Option Compare Text makes this comparison ignore case, so a name whose only change
             ' is letter case skips the duplicate lookup.
-            If OldassignNAme = txt_AssignmentName.Text Then
-                ' Returns the function's default value, False, so keeping the loaded name never
-                ' counts as a duplicate.
+            If OldassignNAme = txt_AssignmentName.Text And OldCompanyName = txt_CompanyName.Text Then
+                ' Returns the function's default value, False, so keeping the loaded name and
+                ' company never counts as a duplicate.
                 Return AssignmentNameExists
             Else
                 AssignmentNameExists = False
@@ -122,9 +125,9 @@ Public Class Frm_AssignmentModifyView
                 Return AssignmentNameExists
             End If
         Catch ex As Exception
-            ' On failure this returns whatever was set so far, normally False, so the save goes
-            ' ahead.
-            Return AssignmentNameExists
+            ' On failure the connection is closed and the error is passed to the caller.
+            OledbConn.Close()
+            Throw
         End Try
     End Function
 
@@ -168,7 +171,9 @@ Public Class Frm_AssignmentModifyView
                     For Each row As DataGridViewRow In dgv_AssignmentTeam.Rows
                         If Not row.IsNewRow Then
                             If (row.Cells("TeamMember").Value Is Nothing Or _
-                                row.Cells("Role").Value Is Nothing) Then
+                                row.Cells("Role").Value Is Nothing Or _
+                                IsDBNull(row.Cells("TeamMember").Value) Or _
+                                IsDBNull(row.Cells("Role").Value)) Then
 
                                 MessageBox.Show("Cell cannot be empty.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
@@ -191,18 +196,21 @@ Public Class Frm_AssignmentModifyView
                     Dim StartDate As Date = dtp_StartDate.Value
                     Dim EndDate As Date = dtp_EndDate.Value
                     ' OleDb binds parameters by position, not name, so the AddWithValue calls must
-                    ' follow the order of the placeholders. The dates are inserted as text in the
-                    ' current culture's date format.
-                    Qry = "Update [Assignment_Details] set [company_name] = @Company,[Assignment_Name] = @AssignmentName,[Client_Name] = @Client,[Assignment_Objective] = @Objective,[Start_Date] = '" & StartDate.Date & "',[End_Date] = '" & EndDate.Date & "' where [Assign_ID] = " & AssignId & ""
+                    ' follow the order of the placeholders. The dates are passed as date
+                    ' parameters.
+                    Qry = "Update [Assignment_Details] set [company_name] = @Company,[Assignment_Name] = @AssignmentName,[Client_Name] = @Client,[Assignment_Objective] = @Objective,[Start_Date] = @StartDate,[End_Date] = @EndDate where [Assign_ID] = " & AssignId & ""
                     OledbCmd = New OleDb.OleDbCommand(Qry, OledbConn)
                     OledbCmd.Parameters.AddWithValue("@Company", txt_CompanyName.Text)
                     OledbCmd.Parameters.AddWithValue("@AssignmentName", txt_AssignmentName.Text)
                     OledbCmd.Parameters.AddWithValue("@Client", txt_Client.Text)
                     OledbCmd.Parameters.AddWithValue("@Objective", txt_AssignmentObjective.Text)
+                    OledbCmd.Parameters.Add("@StartDate", OleDbType.Date).Value = StartDate.Date
+                    OledbCmd.Parameters.Add("@EndDate", OleDbType.Date).Value = EndDate.Date
                     OledbCmd.ExecuteNonQuery()
                     OledbCmd.Cancel()
                 Catch ex As Exception
                     OledbCmd.Cancel()
+                    Throw
                 End Try
                 Dim iAssignTeamId As Integer = 0
                 Dim ExistingIds As New ArrayList
@@ -230,7 +238,7 @@ Public Class Frm_AssignmentModifyView
 
                     Next
                 Catch ex As Exception
-
+                    Throw
                 End Try
                 If dgv_AssignmentTeam.Rows.Count <> 1 Then
                     For Each row As DataGridViewRow In dgv_AssignmentTeam.Rows
@@ -290,13 +298,14 @@ Public Class Frm_AssignmentModifyView
                 MessageBox.Show("Assignment already exists.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            ' The connection is closed here only on the success path; the duplicate-name path
-            ' returns before it was opened.
+            ' The connection is closed here on the success path and in the Catch below on
+            ' failure; the duplicate-name path returns before it was opened.
             OledbConn.Close()
             MessageBox.Show("Assignment Details Updated", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
         Catch ex As Exception
-
+            OledbConn.Close()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
