@@ -175,8 +175,8 @@ Partial Public Class Frm_AuthenticationCheck
         If pColType = SColType Then
             If pColType = "Number" Then
             ElseIf pColType = "text" Then
-                CboString.Enabled = True
-                CboString.Visible = True
+                CboString1.Enabled = True
+                CboString1.Visible = True
             ElseIf pColType = "Date" Then
 
             End If
@@ -226,8 +226,6 @@ Partial Public Class Frm_AuthenticationCheck
 
         Dim arCriteria As Object
 
-        lstAuthMatchingFlds.Items.Clear()
-
         If lstAuthSecFlds.SelectedItem Is Nothing Then
             MessageBox.Show("Select matching secondary field first", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             DialogResult = Windows.Forms.DialogResult.None
@@ -268,8 +266,6 @@ Partial Public Class Frm_AuthenticationCheck
     Private Sub CboString1_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CboString1.SelectedValueChanged
 
         Dim arCriteria As Object
-
-        lstAuthMatchingFlds1.Items.Clear()
 
         If lstAuthSecFlds1.SelectedItem Is Nothing Then
             MessageBox.Show("Select matching secondary field first", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
