@@ -188,6 +188,7 @@ Partial Public Class Frm_AuthenticationCheck
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    .Dispose()
                                     Exit Sub
                                 Else
                                     ' The export path exits before AddToAuditLog and the grid
@@ -203,6 +204,7 @@ Partial Public Class Frm_AuthenticationCheck
                                         ' end of the method.
                                         Globals.ThisAddIn.Application.DisplayAlerts = True
                                         Globals.ThisAddIn.Application.ScreenUpdating = True
+                                        .Dispose()
                                         Exit Sub
 
                                     End If
@@ -211,6 +213,7 @@ Partial Public Class Frm_AuthenticationCheck
                             Else
                                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 EndProgressBar()
+                                .Dispose()
                                 Exit Sub
                             End If
 
@@ -414,7 +417,10 @@ Partial Public Class Frm_AuthenticationCheck
             Globals.ThisAddIn.Application.ScreenUpdating = True
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+            MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub
