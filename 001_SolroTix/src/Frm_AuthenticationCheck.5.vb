@@ -52,8 +52,6 @@ Partial Public Class Frm_AuthenticationCheck
         End If
     End Sub
     Private Sub CboInteger_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboInteger.SelectedIndexChanged
-        ' The list is cleared before each add, so it holds at most one condition at a time.
-        lstAuthMatchingNumFlds.Items.Clear()
         If lstAuthSecNumFlds.SelectedItem Is Nothing Then
             MessageBox.Show("Select matching secondary field first", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             DialogResult = Windows.Forms.DialogResult.None
@@ -89,7 +87,6 @@ Partial Public Class Frm_AuthenticationCheck
         End If
     End Sub
     Private Sub CboInteger1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboInteger1.SelectedIndexChanged
-        lstAuthMatchingNumFlds1.Items.Clear()
         If lstAuthSecNumFlds1.SelectedItem Is Nothing Then
             MessageBox.Show("Select matching secondary field first", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             DialogResult = Windows.Forms.DialogResult.None
@@ -169,7 +166,7 @@ Partial Public Class Frm_AuthenticationCheck
                     ' comparison case-insensitive.
                     If Cp = xFname Then
                         Cbo_MultipleWorkbook.Items.Remove(xFname)
-                    Else
+                    ElseIf xFname.ToLower().Contains(".xls") Then
                         Cbo_MultipleWorkbook.Items.Add(xFname)
                     End If
                     While xFname <> ""
@@ -200,6 +197,7 @@ Partial Public Class Frm_AuthenticationCheck
                 Exit Sub
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' The list was cleared, so moving from -1 to 0 raises
         ' Cbo_MultipleWorkbook_SelectedIndexChanged with the placeholder selected.
@@ -207,8 +205,13 @@ Partial Public Class Frm_AuthenticationCheck
     End Sub
     Private Sub Cbo_MultipleWorkbook_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Cbo_MultipleWorkbook.SelectedIndexChanged
         STartProgressBar()
+        If Cbo_MultipleWorkbook.SelectedIndex <= 0 Then
+            EndProgressBar()
+            Exit Sub
+        End If
         Wrkbk = Cbo_MultipleWorkbook.SelectedItem.ToString
         Dim selIndex As Integer = Cbo_MultipleWorkbook.SelectedIndex
+        Dim cnn As New System.Data.OleDb.OleDbConnection
         Try
             Mul_PriFileFldOrder.Clear()
             EmptyGlobalVariables()
@@ -222,17 +225,16 @@ Partial Public Class Frm_AuthenticationCheck
                 Dim rw As Object
                 ' Header names are read from row 1. Blank cells are skipped, so
                 ' Mul_PriFileFldOrder keeps the sheet's column order with the gaps removed.
-                rvalue = Globals.ThisAddIn.Application.Worksheets(CboAuthPriFile1.SelectedItem.ToString).UsedRange.Columns.Count
+                rvalue = Globals.ThisAddIn.Application.Workbooks(System.IO.Path.GetFileName(s)).Worksheets(CboAuthPriFile1.SelectedItem.ToString).UsedRange.Columns.Count
                 For rw = 1 To rvalue Step 1
-                    If Globals.ThisAddIn.Application.Worksheets(CboAuthPriFile1.SelectedItem.ToString).Cells(1, rw).value IsNot Nothing Then
-                        Mul_PriFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(CboAuthPriFile1.SelectedItem.ToString).Cells(1, rw).value)
+                    If Globals.ThisAddIn.Application.Workbooks(System.IO.Path.GetFileName(s)).Worksheets(CboAuthPriFile1.SelectedItem.ToString).Cells(1, rw).value IsNot Nothing Then
+                        Mul_PriFileFldOrder.Add(Globals.ThisAddIn.Application.Workbooks(System.IO.Path.GetFileName(s)).Worksheets(CboAuthPriFile1.SelectedItem.ToString).Cells(1, rw).value)
                     End If
                 Next
             Catch ex As Exception
             End Try
             Mul_PriLst.Clear()
             Mul_Seclst.Clear()
-            Dim cnn As New System.Data.OleDb.OleDbConnection
             Dim dt As New DataTable
             Dim dtCol As New DataTable
             Dim dtSchema As New DataTable
@@ -254,6 +256,8 @@ Partial Public Class Frm_AuthenticationCheck
                 ' from it.
                 Sec_WorkBook_Path = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Throw
             End Try
             ' Sheet tables are named "Name$" by the OLE DB provider. Names with spaces, leading
             ' digits or symbols appear quoted, so "Sales 2020" becomes "'Sales 2020$'" and "Data"
@@ -271,6 +275,9 @@ Partial Public Class Frm_AuthenticationCheck
                 tabname = tabname + "$"
             End If
             dt = cnn.GetOleDbSchemaTable(Data.OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+            For Each tr As DataRow In dt.Rows
+                If tr("TABLE_NAME").ToString.Replace("$", "").Replace("'", "") = CboAuthPriFile1.SelectedItem.ToString Then tabname = tr("TABLE_NAME").ToString
+            Next
             ' The restriction order is catalog, schema, table, column, so only the primary sheet's
             ' columns are returned.
             dtCol = cnn.GetOleDbSchemaTable(Data.OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
@@ -319,6 +326,8 @@ Partial Public Class Frm_AuthenticationCheck
             Globals.ThisAddIn.Application.DisplayAlerts = False
             EndProgressBar()
         Catch ex As Exception
+            cnn.Close()
+            EndProgressBar()
         End Try
     End Sub
 End Class
