@@ -19,6 +19,8 @@ Partial Public Class Frm_AuthenticationCheck
                 End If
             End If
         Catch ex As Exception
+            Cbo_MultipleWorkbook.Items.Clear()
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 #End Region
