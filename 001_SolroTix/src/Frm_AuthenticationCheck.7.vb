@@ -164,6 +164,7 @@ Partial Public Class Frm_AuthenticationCheck
                         ' lines read. The = comparison is case-insensitive under Option Compare
                         ' Text.
                         If file_fullpath = Cp Then Else Globals.ThisAddIn.Application.Workbooks.Open(eLambda_Filepath & file_fullpath)
+                        Try
 
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -203,8 +204,7 @@ Partial Public Class Frm_AuthenticationCheck
 
                                 With obj
                                     ' On failure, Exit Sub stops all remaining sheets and
-                                    ' workbooks. It also skips closing opened workbooks and
-                                    ' restoring alerts and screen updating at the end.
+                                    ' workbooks.
                                     If FrmResultsEarlyBinding() = True Then
                                         If cDs.Tables(0).Rows.Count = 0 Then
                                             EndProgressBar()
@@ -225,6 +225,8 @@ Partial Public Class Frm_AuthenticationCheck
                                     Else
                                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         EndProgressBar()
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
                                         Exit Sub
                                     End If
                                 End With
@@ -232,10 +234,11 @@ Partial Public Class Frm_AuthenticationCheck
                                 EndProgressBar()
                             End If
                         Next
+                        Finally
                         ' The workbook that was already open is left open. Only workbooks opened
                         ' above are closed, by name.
-                        If file_fullpath = Cp Then Continue For
-                        Globals.ThisAddIn.Application.Workbooks(file_fullpath).Close()
+                        If file_fullpath <> Cp Then Globals.ThisAddIn.Application.Workbooks(file_fullpath).Close()
+                        End Try
                     Next
 
                 Catch ex As Exception
