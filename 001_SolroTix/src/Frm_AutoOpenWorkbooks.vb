@@ -124,6 +124,7 @@ Public Class Frm_AutoOpenWorkbooks
                 Txt_AutoOpenLocation.Text = AutoOpenLocation
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -149,14 +150,18 @@ Public Class Frm_AutoOpenWorkbooks
                             Dim sheetName As String = Ary_AutoOpenSelectedSheet(i).ToString
                             Globals.ThisAddIn.Application.Sheets(sheetName).Activate()
                         End If
+                        ' Saving keeps the activated sheet as the one shown when the workbook next
+                        ' opens.
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+                        Globals.ThisAddIn.Application.Workbooks(openfilename).Close()
                     End If
-                    ' Saving keeps the activated sheet as the one shown when the workbook next
-                    ' opens.
-                    Globals.ThisAddIn.Application.ActiveWorkbook.Save()
-                    Globals.ThisAddIn.Application.Workbooks(openfilename).Close()
                 Next
             Catch ex As Exception
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                Globals.ThisAddIn.Application.DisplayAlerts = True
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
             ' Setting the folder here, after every workbook was saved, makes Excel open them at
             ' its next start.
