@@ -15,9 +15,9 @@ Public Class Frm_AutoOpen_SpecificSheet
     End Sub
 
     Private Sub buttonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonOK.Click
-        ' The shared list is matched to the workbooks only by count, so OK stays blocked until the
-        ' number of added sheets equals the number of listed workbooks.
-        If Ary_AutoOpenSelectedSheet.Count = Cbo_SelectWorkbook.Items.Count Then
+        ' The shared list is matched to the workbooks only by count, so with the named-sheet option OK
+        ' stays blocked until the number of added sheets equals the number of listed workbooks.
+        If Rb_FirstSheetAsDefault.Checked = True OrElse Ary_AutoOpenSelectedSheet.Count = Cbo_SelectWorkbook.Items.Count Then
         Else
             Dim aa As Integer = Cbo_SelectWorkbook.Items.Count - Ary_AutoOpenSelectedSheet.Count
             MessageBox.Show("Still " & aa & " workbook sheets are not specified", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -41,6 +41,10 @@ Public Class Frm_AutoOpen_SpecificSheet
     End Sub
 
     Private Sub Btn_NextWB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_NextWB.Click
+        If Cbo_SelectedSheet.SelectedIndex <= 0 Then
+            MessageBox.Show("Please select worksheet", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         Ary_AutoOpenSelectedSheet.Add(Cbo_SelectedSheet.SelectedItem.ToString)
         ' For example, 5 workbooks with 3 sheets added leaves 2 still to specify.
         Dim zCount As Integer = Cbo_SelectWorkbook.Items.Count - Ary_AutoOpenSelectedSheet.Count
@@ -86,7 +90,7 @@ Public Class Frm_AutoOpen_SpecificSheet
             Dim dbs As IEnumerable(Of String) = System.IO.Directory.GetFiles(AutoOpen_SelectedPath, "*.xls", SearchOption.TopDirectoryOnly).Select(Function(nm) Path.GetFileName(nm))
             For Each s As String In dbs
                 ' Names starting with "~$" are the lock files Excel keeps beside open workbooks.
-                If s.StartsWith("~$") Then
+                If s.StartsWith("~$") OrElse Cbo_SelectWorkbook.Items.Contains(s) Then
                 Else
                     Try
                         Cbo_SelectWorkbook.Items.Add(s)
@@ -127,7 +131,9 @@ Public Class Frm_AutoOpen_SpecificSheet
             CType(Globals.ThisAddIn.Application.Workbooks.Item(ActiveSheetName), _Workbook).Close()
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
         EndProgressBar()
     End Sub
