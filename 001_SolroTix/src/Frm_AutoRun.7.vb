@@ -9,17 +9,21 @@ Partial Public Class Frm_AutoRun
         If CType(tabDataTopLast, TabControl).SelectedTab.Name = "Rerun" Then
             Try
                 LoadResultsInformation()
+                ' Set inside the Try so the button is shown only when the results load.
+                Btn_Rerun.Visible = True
             Catch ex As Exception
-
+                Btn_Rerun.Visible = False
+                MessageBox.Show(ex.Message)
             End Try
-            ' Set outside the Try so the button is shown even when loading the results throws.
-            Btn_Rerun.Visible = True
         ElseIf CType(tabDataTopLast, TabControl).SelectedTab.Name = "AutoRun" Then
             Try
+                ' Cleared first so the reload starts from an empty grid.
+                Dgv_Sch_AutoRun.Rows.Clear()
+                LoadResultsInformation_AutoRun()
                 ' disable view of columns content GetScheduledTask
                 Dgv_Sch_AutoRun.Columns(4).Visible = False
                 ' Fixed indexes hide the internal schedule columns, leaving column 18 visible. If
-                ' the grid has fewer columns, the exception skips the clear and the reload below.
+                ' the grid has fewer columns, the exception skips the date format below.
                 Dgv_Sch_AutoRun.Columns(5).Visible = False
                 Dgv_Sch_AutoRun.Columns(6).Visible = False
                 Dgv_Sch_AutoRun.Columns(7).Visible = False
@@ -37,14 +41,11 @@ Partial Public Class Frm_AutoRun
                 Dgv_Sch_AutoRun.Columns(20).Visible = False
                 Dgv_Sch_AutoRun.Columns(21).Visible = False
 
-                ' Cleared first so the reload starts from an empty grid.
-                Dgv_Sch_AutoRun.Rows.Clear()
-                LoadResultsInformation_AutoRun()
                 ' Formats DateTime cells as a two-digit day, full month name and four-digit year
                 ' joined by hyphens.
                 Dgv_Sch_AutoRun.Columns(3).DefaultCellStyle.Format = "dd'-'MMMM'-'yyyy"
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
             Btn_Rerun.Visible = False
 
@@ -55,7 +56,7 @@ Partial Public Class Frm_AutoRun
                 LoadResultsInformation_Parameters()
                 DGV_RerunParameters.Columns(3).DefaultCellStyle.Format = "dd'-'MMMM'-'yyyy"
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
             Btn_Rerun.Visible = False
         ElseIf CType(tabDataTopLast, TabControl).SelectedTab.Name = "UsageStatistics" Then
@@ -64,7 +65,7 @@ Partial Public Class Frm_AutoRun
                     LoadResultsInformation_UsageStat()
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
             Btn_Rerun.Visible = False
             End If
