@@ -67,21 +67,26 @@ Partial Public Class Frm_BackDatedTrans
             OpenFileDialog1.FileName = ""
             ' Define new ExcelPath
             Me.txt_WorkbookPath.Text = PDFPath
+            Dim WBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
+            Dim WasOpen As Boolean = False
             ' If opening or reading fails, the list keeps any names added before the failure, and
             ' no sheet is selected.
             Try
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 ' Open Workbook and fill ComboBox.
-                Globals.ThisAddIn.Application.Workbooks.Open(PDFPath)
-                ' Workbooks.Open makes the opened file the active workbook, so ActiveWorkbook here
-                ' is the browsed file.
-                For Each WSheet In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets
+                For Each OpenBook As Microsoft.Office.Interop.Excel.Workbook In Globals.ThisAddIn.Application.Workbooks
+                    If String.Equals(OpenBook.FullName, PDFPath, StringComparison.OrdinalIgnoreCase) Then WBook = OpenBook
+                Next
+                WasOpen = WBook IsNot Nothing
+                If Not WasOpen Then WBook = Globals.ThisAddIn.Application.Workbooks.Open(PDFPath)
+                ' The sheet names are read from the browsed file's workbook.
+                For Each WSheet In WBook.Worksheets
                     cb_SelectWorksheet.Items.Add(WSheet.Name)
                 Next
-                ' The workbook is opened only to read its sheet names. It is closed at once, and
-                ' because alerts are off, no save prompt is shown.
-                Globals.ThisAddIn.Application.ActiveWorkbook.Close()
+                ' A workbook opened here only to read its sheet names is closed at once without
+                ' saving. A workbook that was already open is left open.
+                If Not WasOpen Then WBook.Close(False)
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.ScreenUpdating = False
 
@@ -89,6 +94,8 @@ Partial Public Class Frm_BackDatedTrans
                 Me.cb_SelectWorksheet.SelectedIndex = 0
 
             Catch ex As Exception
+                If WBook IsNot Nothing AndAlso Not WasOpen Then WBook.Close(False)
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         Else
             ' If Cancel. Reset to use the Current Workbook.
