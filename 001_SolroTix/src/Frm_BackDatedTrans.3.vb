@@ -29,6 +29,7 @@ Partial Public Class Frm_BackDatedTrans
             Me.txt_WorkbookPath.Text = ""
 
             Output = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+            If Globals.ThisAddIn.Application.ActiveWorkbook.Path = "" Then Exit Sub
             ' Any failure ends header reading silently and keeps the headers read so far.
             Try
                 Dim LastRow3 = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(Me.cb_SelectWorksheet.SelectedItem.ToString()).UsedRange.Columns.Count
@@ -68,8 +69,8 @@ Partial Public Class Frm_BackDatedTrans
             Catch ex As Exception
 
             End Try
-            Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.ScreenUpdating = False
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End If
 
 
@@ -145,7 +146,7 @@ Partial Public Class Frm_BackDatedTrans
         ' needs at least one.
         Me.cb_SelectPrimaryField.SelectedIndex = 0
         Me.cb_SelectDateField.SelectedIndex = 0
-        Me.cb_SelectGapField.SelectedIndex = 0
+        If Me.cb_SelectGapField.Items.Count > 0 Then Me.cb_SelectGapField.SelectedIndex = 0
     End Sub
 
 
