@@ -139,7 +139,7 @@ Partial Public Class Frm_BackDatedTrans
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Globals.ThisAddIn.Application.DisplayAlerts = False
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -218,22 +218,25 @@ Partial Public Class Frm_BackDatedTrans
             ' The brackets let column and sheet names contain spaces.
             Dim SQL As String = "select min([" & cb_SelectGapField.SelectedItem.ToString & "]),max([" & cb_SelectGapField.SelectedItem.ToString & "]) from [" & tabname & "]"
             Dim con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-            Dim odpm As OleDbDataReader
-            Dim cmd As OleDbCommand
-            con.Open()
-            cmd = New OleDbCommand(SQL, con)
-            cmd.CommandType = CommandType.Text
-            odpm = cmd.ExecuteReader()
-            ' The aggregate query returns exactly one row. If the column holds no values, both
-            ' items are DBNull and the assignment to String throws. The outer Catch then ends the
-            ' routine without a message.
-            While odpm.Read = True
-                MinVal = odpm.Item(0)
-                MaxVal = odpm.Item(1)
-            End While
-            odpm.Close()
-            cmd.Cancel()
-            con.Close()
+            Dim odpm As OleDbDataReader = Nothing
+            Dim cmd As OleDbCommand = Nothing
+            Try
+                con.Open()
+                cmd = New OleDbCommand(SQL, con)
+                cmd.CommandType = CommandType.Text
+                odpm = cmd.ExecuteReader()
+                ' The aggregate query returns exactly one row. If the column holds no values, both
+                ' items are DBNull and the assignment to String throws. The outer Catch then reports
+                ' the error.
+                While odpm.Read = True
+                    MinVal = odpm.Item(0)
+                    MaxVal = odpm.Item(1)
+                End While
+            Finally
+                If odpm IsNot Nothing Then odpm.Close()
+                If cmd IsNot Nothing Then cmd.Cancel()
+                con.Close()
+            End Try
             ' Kept bracketed so it can be placed directly into later SQL.
             gReFirstFld = "[" & cb_SelectGapField.SelectedItem.ToString & "]"
             gReSecFld = "1"
@@ -269,7 +272,8 @@ Partial Public Class Frm_BackDatedTrans
 
             End Try
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
