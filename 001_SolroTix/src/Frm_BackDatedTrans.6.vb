@@ -46,8 +46,8 @@ Partial Public Class Frm_BackDatedTrans
         Dim SecAttr As String = Nothing
         Dim chararray As Char()
         ' The chosen field's column is found by its row 1 header, and the value in row 2 is the
-        ' only sample for the pattern. If no header matches, SecAttr stays Nothing and the method
-        ' ends in the Catch without any message.
+        ' only sample for the pattern. If no header matches or the sample is empty, SecAttr stays
+        ' Nothing and the method shows a message and ends.
         For i As Integer = 0 To gCFOrderFields.Count - 1
             If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i + 1).Value = cb_SelectGapField.SelectedItem.ToString Then
                 SecAttr = CStr(Globals.ThisAddIn.Application.ActiveSheet.Cells(2, i + 1).Value)
@@ -55,6 +55,11 @@ Partial Public Class Frm_BackDatedTrans
             End If
         Next
 
+        If SecAttr Is Nothing Then
+            EndProgressBar()
+            MessageBox.Show("No value found for the selected field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         chararray = SecAttr.ToString()
         ' This builds a pattern with one letter per character of the sample value. A letter gives
         ' C, a digit gives N, and anything else also gives C. For example, "AB12-3" gives
@@ -109,7 +114,8 @@ Partial Public Class Frm_BackDatedTrans
             End With
             ' =======================================================
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -163,7 +169,9 @@ Partial Public Class Frm_BackDatedTrans
             EndProgressBar()
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -180,13 +188,14 @@ Partial Public Class Frm_BackDatedTrans
 
         ' First Create a BackdateEntries Table
         ' For Back Dated and Duplicate Entries
+        Dim MSTName As String = Nothing
 
         Try
             Dim TName As String = cb_SelectWorksheet.SelectedItem.ToString
             ' The sheet name without "$" plus "_BD" names the working table, so "Sales" gives
             ' "Sales_BD". Dropping it first lets SELECT INTO create it again, even when an earlier
             ' run stopped before the drop at the end.
-            Dim MSTName As String = TName.Replace("$", "") & "_BD"
+            MSTName = TName.Replace("$", "") & "_BD"
             ' Add some more fields to the list depends on the fields selected by the user
 
             Dim PrimFld As String = cb_SelectPrimaryField.SelectedItem.ToString
@@ -440,7 +449,11 @@ Partial Public Class Frm_BackDatedTrans
             End Using
             DropIfExists(MSTName)
         Catch ex As Exception
-
+            EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            If MSTName IsNot Nothing Then
+                DropIfExists(MSTName)
+            End If
         End Try
     End Sub
 #End Region
