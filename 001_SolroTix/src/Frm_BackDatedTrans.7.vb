@@ -29,8 +29,10 @@ Partial Public Class Frm_BackDatedTrans
 
             ' Moving to the end and back makes RecordCount cover every row, and the copy below
             ' then starts from the first record.
-            recordset.MoveLast()
-            recordset.MoveFirst()
+            If Not (recordset.BOF And recordset.EOF) Then
+                recordset.MoveLast()
+                recordset.MoveFirst()
+            End If
             For x = 1 To numfields
                 ' Recordset fields are numbered from 0 and worksheet columns from 1.
                 Globals.ThisAddIn.Application.ActiveSheet.Cells(1, x).Value = recordset.Fields(x - 1).Name
@@ -170,6 +172,7 @@ Partial Public Class Frm_BackDatedTrans
         MyConnection = New OleDbConnection()
         MyConnection.ConnectionString = ("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         MyConnection.Open()
+        Try
         Dim StrSql As String = Nothing
 
         StrSql = Nothing
@@ -222,8 +225,8 @@ Partial Public Class Frm_BackDatedTrans
                     & "[gRESelFld_ToDis],[gLowerBound],[gUpperBound],[Template_FuncName],[Template_Type],[Template_Heading],[T_ID],[AID],[Test_ID]) " _
                     & "VALUES    (" _
                     & Temp_ID & "," _
-                    & "?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,'" _
-                    & temp_Insert_Template_Datatable.Rows(valut).Item("TaskDate") & "'" & "," _
+                    & "?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?," _
+                    & If(IsDBNull(temp_Insert_Template_Datatable.Rows(valut).Item("TaskDate")), "Null", "#" & CDate(temp_Insert_Template_Datatable.Rows(valut).Item("TaskDate")).ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "#") & "," _
                     & "?,?,?,?,?,?,?,?,?,?,?" & ")"
 
             Using cmd = New OleDbCommand(StrSql)
@@ -238,7 +241,10 @@ Partial Public Class Frm_BackDatedTrans
                 End Using
             End Using
         Next
-        MyConnection.Close()
+        Finally
+            If DataReader IsNot Nothing Then DataReader.Close()
+            MyConnection.Close()
+        End Try
 
     End Sub
 
