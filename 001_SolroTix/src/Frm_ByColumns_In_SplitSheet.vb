@@ -67,6 +67,7 @@ Public Class Frm_ByColumns_In_SplitSheet
                 End While
                 FName.Close()
             Catch Ex As Exception
+                MessageBox.Show(Ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             End Try
         ElseIf Svr_sCAAT_Active = False Then
@@ -83,6 +84,7 @@ Public Class Frm_ByColumns_In_SplitSheet
                     End If
                 Next j
             Catch Ex As Exception
+                MessageBox.Show(Ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             End Try
         End If
@@ -182,6 +184,7 @@ Public Class Frm_ByColumns_In_SplitSheet
                 Exit Sub
             End If
         End If
+        ErrorProvider1.Clear()
 
         Try
             If Trim(Txt_CommonColName1.Text) = "" Then
