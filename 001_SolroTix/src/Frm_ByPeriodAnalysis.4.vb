@@ -18,6 +18,7 @@ Partial Public Class Frm_ByPeriodAnalysis
         ' Excel redraws and prompts are suppressed while the result sheet is built and renamed.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
 
         Try
             If dgIntervals.RowCount = 0 Then
@@ -28,6 +29,10 @@ Partial Public Class Frm_ByPeriodAnalysis
         End Try
 
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        If cmbAgFld.SelectedItem Is Nothing Then
+            MessageBox.Show("Please Select Aging Field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         Ary_AddPeriod.Add(cmbAgFld.SelectedItem.ToString)
 
         Try
@@ -168,11 +173,15 @@ Partial Public Class Frm_ByPeriodAnalysis
             Catch ex As Exception
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 EndProgressBar()
-                MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End Try
 
         Catch ex As Exception
+        End Try
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         End Try
 
     End Sub
@@ -217,7 +226,7 @@ Partial Public Class Frm_ByPeriodAnalysis
                     Org_SheetName = NewShtname
                 Catch ex As Exception
                     ' Adds the current second (0 to 59), for example "Period_Analysis_37". If that
-                    ' name is also taken, the outer handler ends the load silently.
+                    ' name is also taken, the outer handler ends the load and passes the error on.
                     NewShtname = "Period_Analysis" & "_" & Now.Second
 
                     Globals.ThisAddIn.Application.ActiveSheet.Name = NewShtname
@@ -310,6 +319,7 @@ Partial Public Class Frm_ByPeriodAnalysis
 
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
