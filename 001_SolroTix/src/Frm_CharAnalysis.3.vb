@@ -14,7 +14,7 @@ Partial Public Class Frm_CharAnalysis
 			EmptyGlobalVariables()
 			gReActualcond = Nothing
 			Try
-				If cboCharStratFieldToTotal.SelectedItem.ToString() = "None" Or cboCharStratFieldToStrat.SelectedItem.ToString() = "None" Then
+				If cboCharStratFieldToTotal.SelectedItem Is Nothing OrElse cboCharStratFieldToTotal.SelectedItem.ToString() = "None" OrElse cboCharStratFieldToStrat.SelectedItem.ToString() = "None" Then
 					MessageBox.Show("Please select fields to Perform Character Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 					Show()
 					Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
@@ -300,6 +300,7 @@ Partial Public Class Frm_CharAnalysis
 
 								End If
 							Catch ex As Exception
+								MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 							End Try
 							EndProgressBar()
 							Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -313,6 +314,8 @@ Partial Public Class Frm_CharAnalysis
 					End If
 				End If
 			Catch
+				Globals.ThisAddIn.Application.DisplayAlerts = True
+				Globals.ThisAddIn.Application.ScreenUpdating = True
 				Me.Close()
 				Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
 				EndProgressBar()
