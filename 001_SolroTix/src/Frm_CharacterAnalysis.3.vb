@@ -147,6 +147,8 @@ Partial Public Class Frm_CharacterAnalysis
         End If
         Dim IntRowCnt As Integer, IntColCnt As Integer, strSheetName As String
         If oFrm2.DataGridView1.RowCount = 0 Then
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             Dim sheet1 As Object
