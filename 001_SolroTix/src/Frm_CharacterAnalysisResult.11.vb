@@ -20,7 +20,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ColStr = ColStr & "[" & gRESelFld_ToDis(i).ToString & "],"
             Next
             ' Drops the trailing comma, so fields A and B give "[A],[B]". If gRESelFld_ToDis is
-            ' empty, ColStr is still Nothing and this call throws, which the Catch swallows.
+            ' empty, ColStr is still Nothing and this call throws, which the Catch reports.
             ColStr = ColStr.TrimEnd(",")
             ' Cell 0 holds the group-by value and cell 1 the first-field value; the query below
             ' matches them against gReGroupBy and gReFirstFld in that order.
@@ -54,12 +54,12 @@ Partial Public Class Frm_CharacterAnalysisResult
                 End If
             End If
 
-            ' Any failure while building or running the query is swallowed, so the double-click
-            ' silently does nothing.
+            ' Any failure while building or running the query is shown to the user and no
+            ' drill-down is opened.
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -102,7 +102,7 @@ Partial Public Class Frm_CharacterAnalysisResult
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -145,17 +145,17 @@ Partial Public Class Frm_CharacterAnalysisResult
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
     ''' <summary>
     ''' Returns the value's text unquoted for numeric columns. A null, empty or non-numeric value
-    ''' throws FormatException, which the calling handler swallows, so no drill-down query runs.
+    ''' throws FormatException, which the calling handler reports, so no drill-down query runs.
     ''' </summary>
     Private Function NumericLiteral(value As Object) As String
-        Dim text As String = Convert.ToString(value)
-        If Not IsNumeric(text) Then Throw New FormatException()
+        Dim text As String = Convert.ToString(value, System.Globalization.CultureInfo.InvariantCulture)
+        If Not IsNumeric(value) Then Throw New FormatException()
         Return text
     End Function
 
@@ -185,7 +185,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Btn_Extract.Visible = False
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
