@@ -20,8 +20,9 @@ Partial Public Class Frm_AppendFiles
                 ' only.
                 Mul_SecFileFldOrder.Clear()
 
+                Dim connection1 As New OleDbConnection
                 Try
-                    Dim ColCOunt1 As Object = Globals.ThisAddIn.Application.Worksheets.Item(Cbo_SecondaryFile.Items.Item(cnt).ToString).UsedRange.Columns.Count
+                    Dim ColCOunt1 As Object = Globals.ThisAddIn.Application.Worksheets.Item(Cbo_SecondaryFile.Items.Item(cnt).ToString).UsedRange.Columns.Count + Globals.ThisAddIn.Application.Worksheets.Item(Cbo_SecondaryFile.Items.Item(cnt).ToString).UsedRange.Column - 1
 
                     For i As Object = 1 To ColCOunt1
                         ' Blank heading cells are left out of the order list.
@@ -36,7 +37,6 @@ Partial Public Class Frm_AppendFiles
                     Mul_PriLst.Clear()
                     Mul_Seclst.Clear()
 
-                    Dim connection1 As New OleDbConnection
                     Dim dtCol As New DataTable
                     Dim ColTbl1 As New DataTable
                     Dim ColTbl2 As New DataTable
@@ -151,6 +151,8 @@ Partial Public Class Frm_AppendFiles
                     End If
 Line1:
                 Catch ex As Exception
+                Finally
+                    connection1.Close()
                 End Try
             Next
         Catch ex As Exception
@@ -165,7 +167,7 @@ Line1:
         Try
             Dim Row As Long
             StartPrB()
-            Row = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.Count
+            Row = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.Count - 1
             ' Walks bottom-up so deleting a row does not shift rows still to be checked.
             For I = Row To 1 Step -1
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.rows(I)) = 0 Then
@@ -181,6 +183,7 @@ Line1:
             EndPrb()
         Catch ex As Exception
             ' The progress display is closed on failure too.
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             EndPrb()
         End Try
     End Sub
@@ -197,14 +200,15 @@ Line1:
                 Exit Sub
             End If
 
+            Dim intIndex As Integer = ChkLB_AppendFiles.SelectedIndex
             ' Swaps with the item above by inserting a copy of it below the selection, then
             ' removing the original.
             ChkLB_AppendFiles.Items.Insert(ChkLB_AppendFiles.SelectedIndex + 1, ChkLB_AppendFiles.Items(ChkLB_AppendFiles.SelectedIndex - 1))
             ChkLB_AppendFiles.Items.RemoveAt(ChkLB_AppendFiles.SelectedIndex - 1)
 
-            ChkLB_AppendFiles.SetItemChecked(ChkLB_AppendFiles.SelectedIndex + 1, True)
+            ChkLB_AppendFiles.SetItemChecked(intIndex, True)
 
-            ChkLB_AppendFiles.SelectedIndex = ChkLB_AppendFiles.SelectedIndex + 1
+            ChkLB_AppendFiles.SelectedIndex = intIndex - 1
 
         Catch ex As Exception
         End Try
@@ -216,13 +220,14 @@ Line1:
                 Exit Sub
             End If
 
+            Dim intIndex As Integer = ChkLB_AppendFiles.SelectedIndex
             ChkLB_AppendFiles.Items.Insert(ChkLB_AppendFiles.SelectedIndex, _
                 ChkLB_AppendFiles.Items(ChkLB_AppendFiles.SelectedIndex + 1))
-            ChkLB_AppendFiles.Items.RemoveAt(ChkLB_AppendFiles.SelectedIndex + 1)
+            ChkLB_AppendFiles.Items.RemoveAt(intIndex + 2)
 
-            ChkLB_AppendFiles.SetItemChecked(ChkLB_AppendFiles.SelectedIndex - 1, True)
+            ChkLB_AppendFiles.SetItemChecked(intIndex, True)
 
-            ChkLB_AppendFiles.SelectedIndex = ChkLB_AppendFiles.SelectedIndex - 1
+            ChkLB_AppendFiles.SelectedIndex = intIndex + 1
 
         Catch ex As Exception
         End Try
@@ -294,12 +299,13 @@ Line1:
                 Exit Sub
             End If
 
+            Dim intIndex As Integer = Chlb_WorkshtList.SelectedIndex
             Chlb_WorkshtList.Items.Insert(Chlb_WorkshtList.SelectedIndex + 1, Chlb_WorkshtList.Items(Chlb_WorkshtList.SelectedIndex - 1))
             Chlb_WorkshtList.Items.RemoveAt(Chlb_WorkshtList.SelectedIndex - 1)
 
-            Chlb_WorkshtList.SetItemChecked(Chlb_WorkshtList.SelectedIndex + 1, True)
+            Chlb_WorkshtList.SetItemChecked(intIndex, True)
 
-            Chlb_WorkshtList.SelectedIndex = Chlb_WorkshtList.SelectedIndex + 1
+            Chlb_WorkshtList.SelectedIndex = intIndex - 1
 
         Catch ex As Exception
         End Try
@@ -311,11 +317,12 @@ Line1:
             If Chlb_WorkshtList.SelectedItem = Chlb_WorkshtList.Items(intLastIndex) Then
                 Exit Sub
             End If
+            Dim intIndex As Integer = Chlb_WorkshtList.SelectedIndex
             Chlb_WorkshtList.Items.Insert(Chlb_WorkshtList.SelectedIndex, Chlb_WorkshtList.Items(Chlb_WorkshtList.SelectedIndex + 1))
-            Chlb_WorkshtList.Items.RemoveAt(Chlb_WorkshtList.SelectedIndex + 1)
+            Chlb_WorkshtList.Items.RemoveAt(intIndex + 2)
 
-            Chlb_WorkshtList.SetItemChecked(Chlb_WorkshtList.SelectedIndex - 1, True)
-            Chlb_WorkshtList.SelectedIndex = Chlb_WorkshtList.SelectedIndex - 1
+            Chlb_WorkshtList.SetItemChecked(intIndex, True)
+            Chlb_WorkshtList.SelectedIndex = intIndex + 1
 
         Catch ex As Exception
         End Try
