@@ -62,7 +62,7 @@ Public Class Frm_AppendFiles_Consolidate
     End Sub
 
     Private Sub buttonOK_Click(sender As Object, e As EventArgs) Handles buttonOK.Click
-        ConsolidateAppendStr = Cbo_GroupByFld.SelectedItem.ToString
+        If Cbo_GroupByFld.SelectedItem IsNot Nothing Then ConsolidateAppendStr = Cbo_GroupByFld.SelectedItem.ToString
 
         ConsolidateAppendNum.Clear()
 
