@@ -72,7 +72,7 @@ Public Class Frm_AppendNonMatchingColumns
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Try
                 Dim SheetName As String = cb_PrimaryFile.SelectedItem.ToString()
-                Dim LastColumn As Object = Globals.ThisAddIn.Application.Worksheets(SheetName).UsedRange.Columns.Count
+                Dim LastColumn As Object = Globals.ThisAddIn.Application.Worksheets(SheetName).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(SheetName).UsedRange.Columns.Count - 1
                 For co As Object = 1 To LastColumn
                     If Globals.ThisAddIn.Application.Worksheets(SheetName).Cells(1, co).value IsNot Nothing Then
                         ' Blank header cells are skipped, so positions in this list do not match
@@ -87,12 +87,12 @@ Public Class Frm_AppendNonMatchingColumns
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Globals.ThisAddIn.Application.DisplayAlerts = True
             End Try
-            If cb_SecondaryFile.SelectedItem = "----------Select Secondary File----------" Then Exit Sub
+            If cb_SecondaryFile.SelectedItem = "--Select Secondary File--" Then Exit Sub
             Try
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Dim SheetName As String = cb_SecondaryFile.SelectedItem.ToString()
-                Dim LastColumn As Object = Globals.ThisAddIn.Application.Worksheets(SheetName).UsedRange.Columns.Count
+                Dim LastColumn As Object = Globals.ThisAddIn.Application.Worksheets(SheetName).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(SheetName).UsedRange.Columns.Count - 1
                 For co As Object = 1 To LastColumn
                     If Globals.ThisAddIn.Application.Worksheets(SheetName).Cells(1, co).value IsNot Nothing Then
                         SecondaryFields.Add(Globals.ThisAddIn.Application.Worksheets(SheetName).Cells(1, co).value)
@@ -152,7 +152,7 @@ Public Class Frm_AppendNonMatchingColumns
                 Globals.ThisAddIn.Application.DisplayAlerts = False
 
                 Dim SheetName As String = cb_SecondaryFile.SelectedItem.ToString()
-                Dim LastColumn As Object = Globals.ThisAddIn.Application.Worksheets(SheetName).UsedRange.Columns.Count
+                Dim LastColumn As Object = Globals.ThisAddIn.Application.Worksheets(SheetName).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(SheetName).UsedRange.Columns.Count - 1
                 For co As Object = 1 To LastColumn
                     If Globals.ThisAddIn.Application.Worksheets(SheetName).Cells(1, co).value IsNot Nothing Then
                         SecondaryFields.Add(Globals.ThisAddIn.Application.Worksheets(SheetName).Cells(1, co).value)
@@ -517,6 +517,7 @@ Public Class Frm_AppendNonMatchingColumns
                     Next
                     gRePriFirstFld = gRePriFirstFld.Substring(0, gRePriFirstFld.Length - 1)
                     gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)
+                    gReFirstFld = gReFirstFld.TrimEnd(","c)
                     GFName = "AppendFiles"
                     gReMinVal = gRePriFirstFld
                     gReMaxVal = "4"
