@@ -413,11 +413,15 @@ Public Class Frm_Arrange
                                                 If cDs.Tables(0).Rows.Count = 0 Then
                                                     EndProgressBar()
                                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                                    Globals.ThisAddIn.Application.ScreenUpdating = True
                                                     Exit Sub
                                                 End If
                                             Else
                                                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 EndProgressBar()
+                                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                                Globals.ThisAddIn.Application.ScreenUpdating = True
                                                 Exit Sub
                                             End If
                                             EndProgressBar()
@@ -515,6 +519,7 @@ Public Class Frm_Arrange
             ErrorProvider1.SetError(cbo_InputValue, "Please specify the Input value")
             Exit Sub
         Else
+            Dim SrcFld As String = cbo_InputValue.SelectedItem.ToString
             StartPrB()
             For j = 0 To eLambda_WorkbookNames.Count - 1
                 Dim wbToActivate As String = eLambda_WorkbookNames(j).ToString
@@ -541,6 +546,8 @@ Public Class Frm_Arrange
                         ' the end of the loop.
                         GoTo SkipIfSheetDoesnotExist
                     End If
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(sheetName).Activate()
+                    cbo_InputValue.SelectedItem = SrcFld
                     Try
                         If Rb_SoundEx_Ignore.Checked = True Or Rb_SoundEx_Others.Checked = True Then
                             Try
@@ -556,6 +563,19 @@ Public Class Frm_Arrange
                                 ' then renamed with "_Dup".
                                 Globals.ThisAddIn.Application.Selection.Insert(Shift:=Excel.XlDirection.xlToRight)
                                 Globals.ThisAddIn.Application.CutCopyMode = False
+                                Globals.ThisAddIn.Application.ActiveSheet.Columns("" & x & ":" & x & "").Select()
+                                If Rb_SoundEx_Ignore.Checked = True Then
+                                    For i = 0 To Chlb_IgnoreText.CheckedItems.Count - 1
+                                        Globals.ThisAddIn.Application.Selection.Replace(What:="" & Chlb_IgnoreText.CheckedItems(i).ToString() & "", Replacement:="", LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+                                    Next
+                                Else
+                                    For Each word As String In Txt_Others.Text.Split(New Char() {","})
+                                        Try
+                                            Globals.ThisAddIn.Application.Selection.Replace(What:="" & word & "", Replacement:="", LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+                                        Catch ex As Exception
+                                        End Try
+                                    Next
+                                End If
                                 Globals.ThisAddIn.Application.ActiveSheet.Range("" & x & "1").Select
                                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = cbo_InputValue.SelectedItem.ToString & "_Dup"
                                 NewColName = cbo_InputValue.SelectedItem.ToString & "_Dup"
@@ -565,12 +585,14 @@ Public Class Frm_Arrange
                             End Try
 
                             Try
-                                ' Each processed sheet adds another "_Dup" entry to both the combo
-                                ' and gCFOrderFields.
-                                cbo_InputValue.Items.Add(NewColName)
-                                Dim LastIndex = cbo_InputValue.Items.Count - 1
+                                ' The "_Dup" entry is added once to both the combo and
+                                ' gCFOrderFields, at the source field's position.
+                                If gCFOrderFields.Contains(NewColName) = False Then
+                                    cbo_InputValue.Items.Insert(cbo_InputValue.Items.IndexOf(SrcFld), NewColName)
+                                    gCFOrderFields.Insert(gCFOrderFields.IndexOf(SrcFld), NewColName)
+                                End If
+                                Dim LastIndex = cbo_InputValue.Items.IndexOf(NewColName)
                                 cbo_InputValue.SelectedIndex = LastIndex
-                                gCFOrderFields.Add(NewColName)
                             Catch ex As Exception
 
                             End Try
@@ -698,8 +720,10 @@ Public Class Frm_Arrange
                                 ' are still processed.
                                 Me.Close()
                                 If Chk_Duplicates.Checked = True Then
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                                     Try
                                         gRESelFld_ToDis = New ArrayList
+                                        gReIncrVal = Nothing
                                         For i = 0 To gCFOrderFields.Count - 1
                                             gReIncrVal = gReIncrVal & gCFOrderFields(i).ToString & ","
                                         Next
@@ -756,6 +780,8 @@ Public Class Frm_Arrange
                                                 EndProgressBar()
                                                 ' Exiting here ends the whole run, and the remaining
                                                 ' sheets and workbooks are not processed.
+                                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                                Globals.ThisAddIn.Application.ScreenUpdating = True
                                                 Exit Sub
                                             End If
                                         End With
