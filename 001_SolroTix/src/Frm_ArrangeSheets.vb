@@ -111,10 +111,14 @@ Public Class Frm_ArrangeSheets
             Try
                 Globals.ThisAddIn.Application.Application.ScreenUpdating = False
                 Dim lWkCnt As Integer = Globals.ThisAddIn.Application.Worksheets.Count
-                ' With a single worksheet this returns early: nothing is saved, no index sheet is
-                ' built, and the dialog stays open.
+                ' With a single worksheet there is nothing to sort: nothing is saved, the dialog
+                ' closes, and the index sheet is built if requested.
                 If lWkCnt = 1 Then
                     WINCER_PF.processThread.Close()
+                    Me.Close()
+                    If Chk_IndexSheet.Checked = True Then
+                        IndexSheets()
+                    End If
                     Globals.ThisAddIn.Application.ScreenUpdating = True
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Exit Sub
