@@ -135,13 +135,16 @@ Partial Public Class Frm_AuthenticationCheck
             dbtab = dbconn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New [Object]() {Nothing, Nothing, Nothing})
             setabname = CboAuthSecFile.SelectedItem
             ' This restores the schema form of the name. "Sales Data" becomes "'Sales Data$'" and
-            ' "Ledger" becomes "Ledger$". A wrong form returns no columns, which leaves both lists
-            ' empty.
+            ' "Ledger" becomes "Ledger$"; a name the schema quotes otherwise (a hyphen, a leading
+            ' digit) is taken from the schema's own table name.
             If setabname.Contains(" ") Then
                 setabname = "'" & setabname & "$'"
             Else
                 setabname = setabname & "$"
             End If
+            For Each tr As DataRow In dbtab.Rows
+                If tr("TABLE_NAME").ToString.Replace("$", "").Replace("'", "") = CboAuthSecFile.SelectedItem.ToString Then setabname = tr("TABLE_NAME").ToString
+            Next
             dbtabsch = dbconn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New [Object]() {Nothing, Nothing, setabname, Nothing})
             For i As Integer = 0 To dbtabsch.Rows.Count - 1
                 If dbtab.Rows(rcounts)("TABLE_TYPE").ToString = "TABLE" Then
@@ -202,7 +205,9 @@ Partial Public Class Frm_AuthenticationCheck
     Private Sub CboAuthSecFile1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CboAuthSecFile1.SelectedIndexChanged
         Try
             SecFile = CboAuthSecFile1.SelectedItem.ToString
-            Globals.ThisAddIn.Application.Workbooks(Wrkbk).Activate()
+            ' Open also activates Wrkbk when it is still open, and reopens it after an earlier pick
+            ' closed it below.
+            Globals.ThisAddIn.Application.Workbooks.Open(xDirect & Wrkbk)
 
             Dim i As Integer = 1
 
@@ -241,6 +246,9 @@ Partial Public Class Frm_AuthenticationCheck
             Else
                 setabname = setabname & "$"
             End If
+            For Each tr As DataRow In dbtab.Rows
+                If tr("TABLE_NAME").ToString.Replace("$", "").Replace("'", "") = CboAuthSecFile1.SelectedItem.ToString Then setabname = tr("TABLE_NAME").ToString
+            Next
             dbtabsch = dbconn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New [Object]() {Nothing, Nothing, setabname, Nothing})
             For i As Integer = 0 To dbtabsch.Rows.Count - 1
                 If dbtab.Rows(rcounts)("TABLE_TYPE").ToString = "TABLE" Then
