@@ -162,9 +162,9 @@ Public Class Frm_BlankwithInvisibleSpace
 
                 If Me.Chk_Blank.Checked = True Then
                     Globals.ThisAddIn.Application.ActiveSheet.UsedRange.select()
-                    ' SpecialCells raises an error when the range has no blank cells. The outer
-                    ' Catch then ends the run, and any colouring already done by the spaces pass
-                    ' stays on the sheet.
+                    ' SpecialCells raises an error when the range has no blank cells. That is
+                    ' caught here, so the run and the filter below still go on.
+                    Try
                     Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks).Select()
                     With Globals.ThisAddIn.Application.Selection.Interior
                         .Pattern = XlPattern.xlPatternSolid
@@ -176,11 +176,22 @@ Public Class Frm_BlankwithInvisibleSpace
                         .TintAndShade = 0
                         .PatternTintAndShade = 0
                     End With
+                    Catch ex As Exception
+                    End Try
+                End If
+
+                If Me.Chk_SelectFilter.Checked = True Then
+                    Dim filterw As Integer = Globals.ThisAddIn.Application.WorksheetFunction.Match(Me.Cbo_FilterOn.SelectedItem.ToString, Globals.ThisAddIn.Application.ActiveSheet.Rows(1), 0)
+                    Globals.ThisAddIn.Application.Cells(1, filterw).Select()
+                    Globals.ThisAddIn.Application.Selection.AutoFilter()
+                    Call Globals.ThisAddIn.Application.ActiveSheet.Range("$A$1:$XFD$1048576").AutoFilter(Field:=filterw, Criteria1:=RGB(R, G, B), Operator:=XlAutoFilterOperator.xlFilterCellColor)
                 End If
 
             ElseIf Me.Rb_SelectColumn.Checked = True Then
                 If Me.chkl_NumericCols.CheckedItems.Count = 0 Then
                     Call EndProgressBar()
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
                     System.Windows.Forms.MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
@@ -290,7 +301,8 @@ Public Class Frm_BlankwithInvisibleSpace
                                 Stext = Nothing
 
                                 ' As in the whole-sheet case, a column with no blank cells in rows
-                                ' 2..row raises here. Control then goes to the outer Catch.
+                                ' 2..row raises here. It is caught so the other columns still run.
+                                Try
                                 Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks).Select()
                                 With Globals.ThisAddIn.Application.Selection.Interior
                                     .Pattern = XlPattern.xlPatternSolid
@@ -302,6 +314,8 @@ Public Class Frm_BlankwithInvisibleSpace
                                     .TintAndShade = 0
                                     .PatternTintAndShade = 0
                                 End With
+                                Catch ex As Exception
+                                End Try
                             End With
                         End With
                     Next
@@ -468,7 +482,7 @@ Public Class Frm_BlankwithInvisibleSpace
 
     ''' <summary>
     ''' Batch version of the OK handler, run for each listed workbook and each listed sheet found in
-    ''' it. The sheet name is only checked for presence and used for the progress text and tabname.
+    ''' it. The sheet name is checked for presence, activated and used for the progress text and tabname.
     ''' The colouring itself acts on the active sheet.
     ''' </summary>
     Private Sub eLambda_CellWithSpaces_Function()
@@ -511,6 +525,7 @@ Public Class Frm_BlankwithInvisibleSpace
                         GoTo NextSheet
                     End If
                     Call WINCER_PF.processThread.Show("Loading """ & WorksheetFound & """ Results...Please Wait")
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(WorksheetFound).Activate()
                     tabname = WorksheetFound & "$"
                     If Me.Rb_EntireWorksheet.Checked = True Then
                         Dim temp As String = Nothing
@@ -540,6 +555,7 @@ Public Class Frm_BlankwithInvisibleSpace
 
                         If Me.Chk_Blank.Checked = True Then
                             Globals.ThisAddIn.Application.ActiveSheet.UsedRange.select()
+                            Try
                             Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks).Select()
                             With Globals.ThisAddIn.Application.Selection.Interior
                                 .Pattern = XlPattern.xlPatternSolid
@@ -551,11 +567,22 @@ Public Class Frm_BlankwithInvisibleSpace
                                 .TintAndShade = 0
                                 .PatternTintAndShade = 0
                             End With
+                            Catch ex As Exception
+                            End Try
+                        End If
+
+                        If Me.Chk_SelectFilter.Checked = True Then
+                            Dim filterw As Integer = Globals.ThisAddIn.Application.WorksheetFunction.Match(Me.Cbo_FilterOn.SelectedItem.ToString, Globals.ThisAddIn.Application.ActiveSheet.Rows(1), 0)
+                            Globals.ThisAddIn.Application.Cells(1, filterw).Select()
+                            Globals.ThisAddIn.Application.Selection.AutoFilter()
+                            Call Globals.ThisAddIn.Application.ActiveSheet.Range("$A$1:$XFD$1048576").AutoFilter(Field:=filterw, Criteria1:=RGB(R, G, B), Operator:=XlAutoFilterOperator.xlFilterCellColor)
                         End If
 
                     ElseIf Me.Rb_SelectColumn.Checked = True Then
                         If Me.chkl_NumericCols.CheckedItems.Count = 0 Then
                             Call EndProgressBar()
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
                             System.Windows.Forms.MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         End If
@@ -642,6 +669,7 @@ Public Class Frm_BlankwithInvisibleSpace
                                         Dim Stext As String
                                         Stext = Nothing
 
+                                        Try
                                         Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks).Select()
                                         With Globals.ThisAddIn.Application.Selection.Interior
                                             .Pattern = XlPattern.xlPatternSolid
@@ -653,6 +681,8 @@ Public Class Frm_BlankwithInvisibleSpace
                                             .TintAndShade = 0
                                             .PatternTintAndShade = 0
                                         End With
+                                        Catch ex As Exception
+                                        End Try
                                     End With
                                 End With
                             Next
