@@ -46,6 +46,12 @@ Partial Public Class Frm_BackDatedTrans
             MessageBox.Show("Please select the field for which the gap has to be found.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
+        ' Template mode needs a display field. This is checked here, before the saved template row
+        ' is removed and before alerts and screen updating are switched off.
+        If eCTemp = "Yes" And Lst_SelInputFld.CheckedItems.Count = 0 Then
+            MessageBox.Show("Please select a Field from Select Fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         Try
             ' When an existing saved template is being edited, its row is removed once the checks
             ' above have passed, so it can be recorded again. Any failure here is ignored so the
@@ -70,12 +76,16 @@ Partial Public Class Frm_BackDatedTrans
             Else
                 pathname = txt_WorkbookPath.Text
                 Try
-                    ' A failed open is ignored, so the later steps then act on whichever workbook
-                    ' is active.
+                    ' If the chosen workbook is not the active one after a failure here, the run
+                    ' stops with a message.
                     Globals.ThisAddIn.Application.Workbooks.Open(pathname, IgnoreReadOnlyRecommended:=True)
                     Globals.ThisAddIn.Application.Workbooks(Path.GetFileNameWithoutExtension(pathname)).Activate()
                 Catch ex As Exception
-
+                    If Globals.ThisAddIn.Application.ActiveWorkbook Is Nothing OrElse Globals.ThisAddIn.Application.ActiveWorkbook.FullName <> pathname Then
+                        GlobalVariable1.EndPrb()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Throw
+                    End If
                 End Try
             End If
             workSheetName = cb_SelectWorksheet.SelectedItem.ToString
