@@ -126,12 +126,13 @@ Partial Public Class Frm_BackDatedTrans
 
 
                                     Catch ex As Exception
+                                        ' The run stops if the chosen workbook is not the active one.
+                                        If Globals.ThisAddIn.Application.ActiveWorkbook Is Nothing OrElse Globals.ThisAddIn.Application.ActiveWorkbook.FullName <> pathname Then Throw
                                     End Try
                                 End If
                                 Dim wsheet As String
-                                ' If nothing is selected, ToString throws and the outer Catch
-                                ' closes the form.
-                                wsheet = cb_SelectWorksheet.SelectedItem.ToString
+                                ' The sheet handled is the one matched above.
+                                wsheet = Item2
                                 Dim primaryfield As String
                                 primaryfield = cb_SelectPrimaryField.SelectedItem.ToString
                                 Dim datefield As String
@@ -260,33 +261,36 @@ Partial Public Class Frm_BackDatedTrans
                                     strRange = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Address
                                 Else
 
-                                    ' Without the sorted-data option, the sort key is column A and
-                                    ' the range is the single cell A1.
+                                    ' Without the sorted-data option these values are not used: the
+                                    ' sort below is skipped.
                                     postn = "A"
                                     strRange = "A1:A1"
 
                                 End If
-                                ' Earlier sort keys on this sheet are cleared so they do not stack
-                                ' with the new one.
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(wsheet).Sort.SortFields.Clear()
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(wsheet).Sort.SortFields.Add(Key:=Globals.ThisAddIn.Application.ActiveSheet.Range(postn & ":" & postn), _
-                                 SortOn:=XlSortOn.xlSortOnValues, Order:=XlSortOrder.xlAscending, DataOption:= _
-                                 XlSortDataOption.xlSortNormal)
-                                With Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(wsheet).Sort
-                                    ' UsedRange.Address returns absolute references, so the "$"
-                                    ' signs are stripped before it is used as a range.
-                                    .SetRange(Globals.ThisAddIn.Application.ActiveSheet.Range(strRange.Replace("$", "")))
-                                    ' Row 1 is treated as a header and stays in place.
-                                    .Header = XlYesNoGuess.xlYes
-                                    .MatchCase = False
-                                    .Orientation = ExcelApp.Constants.xlBoth
+                                ' The original data is neither sorted nor changed here.
+                                If rb_SortedData.Checked = True Then
+                                    ' Earlier sort keys on this sheet are cleared so they do not stack
+                                    ' with the new one.
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(wsheet).Sort.SortFields.Clear()
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(wsheet).Sort.SortFields.Add(Key:=Globals.ThisAddIn.Application.ActiveSheet.Range(postn & ":" & postn), _
+                                     SortOn:=XlSortOn.xlSortOnValues, Order:=XlSortOrder.xlAscending, DataOption:= _
+                                     XlSortDataOption.xlSortNormal)
+                                    With Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(wsheet).Sort
+                                        ' UsedRange.Address returns absolute references, so the "$"
+                                        ' signs are stripped before it is used as a range.
+                                        .SetRange(Globals.ThisAddIn.Application.ActiveSheet.Range(strRange.Replace("$", "")))
+                                        ' Row 1 is treated as a header and stays in place.
+                                        .Header = XlYesNoGuess.xlYes
+                                        .MatchCase = False
+                                        .Orientation = ExcelApp.Constants.xlBoth
 
-                                    .SortMethod = XlSortMethod.xlPinYin
-                                    .Apply()
-                                End With
-                                ' This removes the last used column. After the sorted-data path,
-                                ' that is the helper column added above.
-                                Globals.ThisAddIn.Application.ActiveSheet.Columns(Globals.ThisAddIn.Application.ActiveSheet.USedRange.Columns.COunt).Entirecolumn.Delete
+                                        .SortMethod = XlSortMethod.xlPinYin
+                                        .Apply()
+                                    End With
+                                    ' This removes the last used column, which is the helper column
+                                    ' added above.
+                                    Globals.ThisAddIn.Application.ActiveSheet.Columns(Globals.ThisAddIn.Application.ActiveSheet.USedRange.Columns.COunt).Entirecolumn.Delete
+                                End If
                                 ' The sorted sheet is saved and closed before the file is
                                 ' reopened. Alerts are off, so neither step prompts the user.
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
@@ -329,10 +333,11 @@ Partial Public Class Frm_BackDatedTrans
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                     Catch ex As Exception
                         ' On any error, the progress dialog ends, Excel's settings are restored
-                        ' and the form closes. No message is shown to the user.
+                        ' and the form closes after the error is shown to the user.
                         EndPrb()
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Me.Close()
                     End Try
 
