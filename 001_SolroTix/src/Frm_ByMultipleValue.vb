@@ -182,7 +182,7 @@ Nextvtr:
                         WhereValCondToAdd &= "("
 
                         For strCnt = 0 To GlobalVariable1.gCFOrderFields.Count - 1
-                            WhereValCondToAdd &= "lower([" & GlobalVariable1.gCFAllFields(strCnt) & "]) like '%" & strstr & "%' or "
+                            WhereValCondToAdd &= "lower([" & GlobalVariable1.gCFOrderFields(strCnt) & "]) like '%" & strstr & "%' or "
                         Next
                         WhereValCondToAdd = WhereValCondToAdd.TrimEnd(" ")
                         ' Together with the two trims around it, this strips the trailing " or "
