@@ -407,6 +407,7 @@ Partial Public Class Frm_CharAnalysis
                                 NewWorkBook.Activate()
                             End If
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         End Try
 
                     End If
@@ -423,6 +424,8 @@ LoopEnd:
         Catch ex As Exception
             ' On any error in the main block, the dialog closes, the progress bar ends and
             ' PRISAREX_Err_Msg is shown.
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Close()
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
 
