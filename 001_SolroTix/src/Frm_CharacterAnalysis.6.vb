@@ -215,9 +215,8 @@ Partial Public Class Frm_CharacterAnalysis
                                                                 Dim num As Integer = 0
 
                                                                 num = AryClassifyFld.Count
-                                                                ' Only one or two classify sheets are copied; any
-                                                                ' other count copies nothing, and SaveAs then
-                                                                ' applies to whatever workbook is active.
+                                                                ' Only one or two classify sheets are copied; with any
+                                                                ' other count nothing is copied or saved.
                                                                 Select Case num
                                                                     Case 1
 
@@ -233,7 +232,8 @@ Partial Public Class Frm_CharacterAnalysis
                                                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld.Item(0)).Activate()
                                                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld.Item(0), AryClassifyFld.Item(1)}).Copy()
 
-
+                                                                    Case Else
+                                                                        Exit Try
                                                                 End Select
 
                                                                 ChDir(WBfp)
@@ -288,9 +288,9 @@ Partial Public Class Frm_CharacterAnalysis
                                         Else
                                             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                             EndProgressBar()
-                                            ' This Exit Sub returns before DisplayAlerts and
-                                            ' ScreenUpdating are set back at the end of the
-                                            ' method.
+                                            ' An earlier sheet may have turned these off.
+                                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                                            Globals.ThisAddIn.Application.ScreenUpdating = True
                                             Exit Sub
                                         End If
 
