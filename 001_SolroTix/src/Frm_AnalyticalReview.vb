@@ -338,7 +338,7 @@ SkipDelete:
                                 Try
                                     ' The sparkline is added to whichever sheet is active at this
                                     ' point.
-                                    If Chk_Sparklines.Checked = True Then
+                                    If Chk_Sparklines.Checked = True AndAlso Chk_Sparklines.Enabled = True Then
 
 
                                         Add_SparkLine()
@@ -555,6 +555,7 @@ SkipDelete:
                     Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+                Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 Dim eListWorkBook As New ArrayList
                 Try
                     For Each x In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets
@@ -641,8 +642,6 @@ SkipDelete:
 
                                                         Globals.ThisAddIn.Application.Sheets(ShNmD).Delete()
                                                     Next
-
-                                                    Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                                 End If
                                             Catch ex As Exception
 
@@ -655,6 +654,8 @@ SkipDelete:
 
                                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
                                     ' An error from the results step ends the whole batch, so the
                                     ' remaining sheets and workbooks are not processed.
                                     Exit Sub
@@ -667,9 +668,8 @@ SkipDelete:
                         End With
                     End If
                     EndProgressBar()
-                    ' This saves whichever workbook is active, which is the new workbook if a
-                    ' New_WB export just ran. It runs for every queued sheet name, including ones
-                    ' that were skipped.
+                    ' This saves the active workbook, the queued one: a New_WB export leaves it
+                    ' active. It runs for every queued sheet name, including ones that were skipped.
                     Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Next
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
