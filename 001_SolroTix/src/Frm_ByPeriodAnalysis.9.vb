@@ -138,7 +138,10 @@ Partial Public Class Frm_ByPeriodAnalysis
                         Cond2()
                     End If
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End Try
 
