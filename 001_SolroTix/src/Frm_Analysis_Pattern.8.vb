@@ -165,13 +165,16 @@ Partial Public Class Frm_Analysis_Pattern
         End If
     End Sub
 
+    ' The field that each combo's earlier choice took out of the extra display fields.
+    Private str_RemovedAnalysisFld, str_RemovedBandFld, str_RemovedSummaryFld As String
+
     Private Sub Cbo_AnalysisFld_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Cbo_AnalysisFld.SelectedIndexChanged
         Dim str_SelectedItm As String = Nothing
-        ' Drops the analysis field from the extra fields so it is not listed twice. Remove does
-        ' nothing if the item is absent, and a field removed for an earlier selection is not added
-        ' back.
+        ' Drops the analysis field from the extra fields so it is not listed twice. Nothing is
+        ' removed if the item is absent, and a field removed for an earlier selection is added
+        ' back at the end of the list.
         str_SelectedItm = Cbo_AnalysisFld.SelectedItem.ToString
-        Chk_AddFieldsToDisplay.Items.Remove(str_SelectedItm)
+        GlobalVariable1.SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedAnalysisFld, str_SelectedItm)
     End Sub
 
 End Class

@@ -172,6 +172,21 @@ Partial Public Class GlobalVariable1
         Next i
     End Sub
 
+    ''' <summary>
+    ''' Takes the field chosen in a combo out of the extra display fields, so it is not listed twice,
+    ''' and puts back the field that the combo's earlier choice took out (kept in Removed).
+    ''' </summary>
+    Public Shared Sub SwapDisplayField(ByVal ChkListBox As CheckedListBox, ByRef Removed As String, ByVal Selected As String)
+        If Removed IsNot Nothing AndAlso Not ChkListBox.Items.Contains(Removed) Then
+            ChkListBox.Items.Add(Removed)
+        End If
+        Removed = Nothing
+        If ChkListBox.Items.Contains(Selected) Then
+            ChkListBox.Items.Remove(Selected)
+            Removed = Selected
+        End If
+    End Sub
+
     Public Shared Sub CreateHelpFile()
         ' All three help setups share HelpProvider1, so each call replaces it and only the last
         ' help file stays active.
