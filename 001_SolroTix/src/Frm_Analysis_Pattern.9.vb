@@ -446,6 +446,7 @@ Partial Public Class Frm_Analysis_Pattern
                             Frm_Result.ShowDialog()
                         ElseIf Result_Form = "ExcelSheet" Then
                             STartProgressBar()
+                            Try
                             Frm_Result.Load_Event_Code()
                             ' Keeps the source workbook's name so it can be activated again after
                             ' the copy makes the new workbook active.
@@ -459,10 +460,9 @@ Partial Public Class Frm_Analysis_Pattern
                             Globals.ThisAddIn.Application.ScreenUpdating = False
                             Frm_Result.ExportToExcel()
 
-                            Try
                                 If WB_Status = "New" Then
                                     Dim Cur_Path As String = WB_Location & "\"
-                                    Dim New_WorkbookName As String = WB_Name & ".xlsx"
+                                    Dim New_WorkbookName As String = SheetName & "_" & (sheetnames + 1) & "_" & WB_Name & ".xlsx"
                                     ' Original path 
 
                                     Dim TotalTabs As Integer = 0
@@ -559,15 +559,15 @@ Partial Public Class Frm_Analysis_Pattern
                                         ' without asking for confirmation.
                                         Globals.ThisAddIn.Application.Sheets(Actual_deletewb).Delete
                                     Next
-                                    ' From here on the new workbook is active, so the Save calls
-                                    ' after Nextstep save it rather than the source.
-                                    Globals.ThisAddIn.Application.Workbooks(New_WorkbookName).Activate()
+                                    ' The source stays active, so later sheets export into it and
+                                    ' the Save calls after Nextstep save the source.
                                 End If
                             Catch ex As Exception
                                 EndProgressBar()
                                 MessageBox.Show("Unable to save workbook. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End Try
                         End If
+                        Frm_Result.Dispose()
 Nextstep:
                         EndProgressBar()
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
