@@ -233,8 +233,9 @@ Partial Public Class Frm_Analysis_Pattern
         Dim strText As String = Nothing
         strText = cboAnalysisField.SelectedItem.ToString
         ' The chosen band field is removed from the extra display fields so it is not listed
-        ' twice. This runs outside the Try, so an empty selection throws from the handler.
-        Chk_AddFieldsToDisplay.Items.Remove(strText)
+        ' twice, and the one its earlier choice removed is put back. This runs outside the Try,
+        ' so an empty selection throws from the handler.
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedBandFld, strText)
         Try
             If cboAnalysisField.SelectedItem = "None" Then
                 Exit Sub
@@ -357,7 +358,7 @@ Partial Public Class Frm_Analysis_Pattern
     Private Sub Cbo_SummaryField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_SummaryField.SelectedIndexChanged
         Dim strText As String = Nothing
         strText = Cbo_SummaryField.SelectedItem.ToString
-        Chk_AddFieldsToDisplay.Items.Remove(strText)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedSummaryFld, strText)
         Try
             If Cbo_SummaryField.SelectedItem = "None" Then
                 Exit Sub
