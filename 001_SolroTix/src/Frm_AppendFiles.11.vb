@@ -261,8 +261,8 @@ Partial Public Class Frm_AppendFiles
             gCFAllPriField = gCFAllPriField.TrimEnd(CChar(","))
 
             'Here inserting all secondary files to consolidate table.
+            Dim OleCnn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             Try
-                Dim OleCnn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 Dim OleCmd As OleDbCommand = Nothing
                 Dim sSql As String
                 Dim OleDA As OleDbDataAdapter = Nothing
@@ -289,6 +289,8 @@ Partial Public Class Frm_AppendFiles
                 Next
                 OleCnn.Close()
             Catch ex As Exception
+            Finally
+                OleCnn.Close()
             End Try
 
 

@@ -15,7 +15,7 @@ Partial Public Class Frm_AppendFiles
             Dim Lastcoulmn
             ' Only non-empty row-1 cells are kept, so blank header cells are skipped. Any Excel
             ' error is swallowed and leaves the order list partial or empty.
-            Lastcoulmn = Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.SelectedItem.ToString).UsedRange.Columns.Count
+            Lastcoulmn = Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.SelectedItem.ToString).UsedRange.Columns.Count + Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.SelectedItem.ToString).UsedRange.Column - 1
             For i As Object = 1 To Lastcoulmn
                 If Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.SelectedItem.ToString).Cells(1, i).value IsNot Nothing Then
                     SecFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.SelectedItem.ToString).Cells(1, i).value)
@@ -166,7 +166,7 @@ Partial Public Class Frm_AppendFiles
                 gCFNum.Clear() : gCFDate.Clear() : gCFMoney.Clear() : gCFStr.Clear() : gCFAllFields.Clear()
                 Try
                     Dim lastColumn
-                    lastColumn = Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count
+                    lastColumn = Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count + Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Column - 1
                     For i As Object = 1 To lastColumn
                         If Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).Cells(1, i).value IsNot Nothing Then
                             PriFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).Cells(1, i).value)

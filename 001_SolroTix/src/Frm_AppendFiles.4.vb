@@ -24,7 +24,7 @@ Partial Public Class Frm_AppendFiles
                 ' This reads the header row straight from the worksheet and keeps the sheet's
                 ' column order. Empty header cells are skipped. If it fails, the order list stays
                 ' as far as it got and the schema read still runs.
-                Dim Preview_rowCount As Object = Globals.ThisAddIn.Application.Worksheets(Cbo_PrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count
+                Dim Preview_rowCount As Object = Globals.ThisAddIn.Application.Worksheets(Cbo_PrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count + Globals.ThisAddIn.Application.Worksheets(Cbo_PrimaryFile.SelectedItem.ToString).UsedRange.Column - 1
 
                 For PrevCnt As Object = 1 To Preview_rowCount Step 1
 
@@ -54,7 +54,7 @@ Partial Public Class Frm_AppendFiles
             ' below returns the header labels, not A, B, C.
             oconex = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             oconex.Open()
-
+            Try
 
             GlobalVariable1.tabname = Cbo_PrimaryFile.SelectedItem.ToString
 
@@ -110,7 +110,9 @@ Partial Public Class Frm_AppendFiles
                 End If
 
             Next
-            oconex.Close()
+            Finally
+                oconex.Close()
+            End Try
 
 
             For row As Integer = 0 To Mul_PriLst.Count - 1

@@ -37,7 +37,7 @@ Partial Public Class Frm_AppendFiles
             EmptyGlobalVariables()
 
             Try
-                ColumnCount = Globals.ThisAddIn.Application.Worksheets(Cbo_PrimaryFile.SelectedItem.ToString()).UsedRange.Columns.Count
+                ColumnCount = Globals.ThisAddIn.Application.Worksheets(Cbo_PrimaryFile.SelectedItem.ToString()).UsedRange.Columns.Count + Globals.ThisAddIn.Application.Worksheets(Cbo_PrimaryFile.SelectedItem.ToString()).UsedRange.Column - 1
 
                 ' Only non-empty row-1 cells are kept, so Mul_PriFileFldOrder holds the primary
                 ' sheet's headers in column order, skipping blanks.
