@@ -29,6 +29,7 @@ Partial Public Class Frm_AppendFiles
         Dim misValue As Object
         If frmglobal.DataGridView1.RowCount = 0 Then
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            frmglobal.Dispose()
             Exit Sub
         End If
         Dim Sheet1 As Object
