@@ -372,11 +372,13 @@ Partial Public Class Frm_AuthenticationCheck
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    .Dispose()
                                     Exit Sub
                                 End If
                             Else
                                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 EndProgressBar()
+                                .Dispose()
                                 Exit Sub
                             End If
 

@@ -214,8 +214,8 @@ Partial Public Class Frm_AuthenticationCheck
                                             ' option is chosen. The other tab always exports.
                                             If Rb_ExcelSheet.Checked = True Then
                                                 ' Alerts and screen updating stay off during export.
-                                                ' They are turned back on only when the method
-                                                ' reaches its end normally.
+                                                ' They are turned back on when the method reaches
+                                                ' its end or a later query fails.
                                                 Globals.ThisAddIn.Application.DisplayAlerts = False
                                                 Globals.ThisAddIn.Application.ScreenUpdating = False
                                                 obj.LoadClassify()
@@ -366,6 +366,7 @@ Partial Public Class Frm_AuthenticationCheck
                         Dim file_fullpath As String = eLambda_WorkbookNames.Item(e).ToString
 
                         If file_fullpath = Cp Then Else Globals.ThisAddIn.Application.Workbooks.Open(eLambda_Filepath & file_fullpath)
+                        Try
 
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -407,6 +408,8 @@ Partial Public Class Frm_AuthenticationCheck
                                     Else
                                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         EndProgressBar()
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
                                         Exit Sub
                                     End If
                                 End With
@@ -414,8 +417,9 @@ Partial Public Class Frm_AuthenticationCheck
                                 EndProgressBar()
                             End If
                         Next
-                        If file_fullpath = Cp Then Continue For
-                        Globals.ThisAddIn.Application.Workbooks(file_fullpath).Close()
+                        Finally
+                        If file_fullpath <> Cp Then Globals.ThisAddIn.Application.Workbooks(file_fullpath).Close()
+                        End Try
                     Next
 
                 Catch ex As Exception
