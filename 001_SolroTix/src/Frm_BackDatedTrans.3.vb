@@ -53,6 +53,11 @@ Partial Public Class Frm_BackDatedTrans
             ' flicker.
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
+            ' A workbook that is already open (it may hold unsaved edits) is left open below.
+            Dim WasOpen As Boolean = False
+            For Each OpenBook In Globals.ThisAddIn.Application.Workbooks
+                If OpenBook.FullName = Output Then WasOpen = True
+            Next
             Globals.ThisAddIn.Application.Workbooks.Open(Output)
             Try
                 ' Application.Worksheets refers to the active workbook, which is the one just
@@ -65,7 +70,7 @@ Partial Public Class Frm_BackDatedTrans
                         Me.orderFields.Add(Brr4$)
                     End If
                 Next
-                Globals.ThisAddIn.Application.Workbooks(System.IO.Path.GetFileNameWithoutExtension(Output)).Close()
+                If Not WasOpen Then Globals.ThisAddIn.Application.Workbooks(System.IO.Path.GetFileNameWithoutExtension(Output)).Close()
             Catch ex As Exception
 
             End Try
