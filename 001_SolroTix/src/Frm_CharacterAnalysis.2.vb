@@ -322,7 +322,7 @@ Partial Public Class Frm_CharacterAnalysis
                                                 ' in a new workbook and activates it, so SaveAs
                                                 ' below acts on that copy. Only one or two sheet
                                                 ' names are handled; with any other count nothing is
-                                                ' copied here.
+                                                ' copied or saved.
                                                 Select Case iCount
 
                                                     Case 1
@@ -337,6 +337,8 @@ Partial Public Class Frm_CharacterAnalysis
                                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Copy()
 
+                                                    Case Else
+                                                        Exit Try
                                                 End Select
 
                                                 ' Location and name are joined without a separator,
@@ -485,6 +487,8 @@ Partial Public Class Frm_CharacterAnalysis
                                                     Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Copy()
 
+                                                Case Else
+                                                    Exit Try
                                             End Select
 
                                             ChDir(WBLocation)

@@ -15,7 +15,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     ''' Formats a cell value as a SQL numeric literal in the invariant culture, so the decimal
     ''' separator is always "." whatever the user's locale; 1234.5 stays "1234.5" rather than
     ''' "1234,5". Anything non-numeric, including Nothing or an empty string, throws
-    ''' FormatException, which the calling handler swallows, so no drill-down opens.
+    ''' FormatException, which the calling handler reports, so no drill-down opens.
     ''' </summary>
     Private Shared Function ToSqlNumber_10(value As Object) As String
         If TypeOf value Is Double OrElse TypeOf value Is Single Then
@@ -35,7 +35,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     ''' <summary>
     ''' Opens the detail records behind the double-clicked grouped row. Cell 0 holds the value
     ''' compared with gReGroupBy and cell 1 the value compared with gReFirstFld. Any exception, such
-    ''' as having no current cell, ends the handler with no message.
+    ''' as having no current cell, ends the handler with its message.
     ''' </summary>
     Private Sub DataGridView5_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView5.CellDoubleClick
         If e.RowIndex < 0 Then Exit Sub
@@ -93,7 +93,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 DrillDownResult(QryStr)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -142,7 +142,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 DrillDownResult(QryStr)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -192,7 +192,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 DrillDownResult(QryStr)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

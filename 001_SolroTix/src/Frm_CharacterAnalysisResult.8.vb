@@ -270,7 +270,7 @@ Partial Public Class Frm_CharacterAnalysisResult
             Dim fld1 As String
             fld1 = Nothing
             ' Builds the select list, e.g. Amount and Date give "[Amount],[Date]". An empty list
-            ' leaves fld1 Nothing, so TrimEnd throws and the handler ends without a query.
+            ' leaves fld1 Nothing, so TrimEnd throws and the handler shows the error without a query.
             For i = 0 To gRESelFld_ToDis.Count - 1
                 fld1 = fld1 & "[" & gRESelFld_ToDis.Item(i).ToString & "],"
             Next
@@ -307,7 +307,7 @@ Partial Public Class Frm_CharacterAnalysisResult
 
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

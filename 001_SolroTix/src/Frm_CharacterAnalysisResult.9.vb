@@ -53,17 +53,18 @@ Partial Public Class Frm_CharacterAnalysisResult
             End If
             If Not Server_Connection.Svr_sCAAT_Active Then
                 If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld.Replace("[", "").Replace("]", "")) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & GlobalVariable1.CelValue & " and " & GlobalVariable1.gReFirstFld & " = " & GlobalVariable1.CelValue1 & "  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & ToSqlNumber(GlobalVariable1.CelValue) & " and " & GlobalVariable1.gReFirstFld & " = " & ToSqlNumber(GlobalVariable1.CelValue1) & "  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 ElseIf Not GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld.Replace("[", "").Replace("]", "")) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & GlobalVariable1.CelValue & " and " & GlobalVariable1.gReFirstFld & " = '" & Replace(GlobalVariable1.CelValue1 & "", "'", "''") & "'  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & ToSqlNumber(GlobalVariable1.CelValue) & " and " & GlobalVariable1.gReFirstFld & " = '" & Replace(GlobalVariable1.CelValue1 & "", "'", "''") & "'  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 ElseIf GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld.Replace("[", "").Replace("]", "")) And Not GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = '" & Replace(GlobalVariable1.CelValue & "", "'", "''") & "' and " & GlobalVariable1.gReFirstFld & " = " & GlobalVariable1.CelValue1 & "   " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = '" & Replace(GlobalVariable1.CelValue & "", "'", "''") & "' and " & GlobalVariable1.gReFirstFld & " = " & ToSqlNumber(GlobalVariable1.CelValue1) & "   " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 Else
                     QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = '" & Replace(GlobalVariable1.CelValue & "", "'", "''") & "' and " & GlobalVariable1.gReFirstFld & " = '" & Replace(GlobalVariable1.CelValue1 & "", "'", "''") & "'   " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 End If
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -88,17 +89,18 @@ Partial Public Class Frm_CharacterAnalysisResult
             End If
             If Not Server_Connection.Svr_sCAAT_Active Then
                 If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld.Replace("[", "").Replace("]", "")) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & GlobalVariable1.CelValue & " and " & GlobalVariable1.gReFirstFld & " = " & GlobalVariable1.CelValue1 & "  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & ToSqlNumber(GlobalVariable1.CelValue) & " and " & GlobalVariable1.gReFirstFld & " = " & ToSqlNumber(GlobalVariable1.CelValue1) & "  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 ElseIf Not GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld.Replace("[", "").Replace("]", "")) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & GlobalVariable1.CelValue & " and " & GlobalVariable1.gReFirstFld & " = '" & Replace(GlobalVariable1.CelValue1 & "", "'", "''") & "'  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & ToSqlNumber(GlobalVariable1.CelValue) & " and " & GlobalVariable1.gReFirstFld & " = '" & Replace(GlobalVariable1.CelValue1 & "", "'", "''") & "'  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 ElseIf GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld.Replace("[", "").Replace("]", "")) And Not GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = '" & Replace(GlobalVariable1.CelValue & "", "'", "''") & "' and " & GlobalVariable1.gReFirstFld & " = " & GlobalVariable1.CelValue1 & "   " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = '" & Replace(GlobalVariable1.CelValue & "", "'", "''") & "' and " & GlobalVariable1.gReFirstFld & " = " & ToSqlNumber(GlobalVariable1.CelValue1) & "   " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 Else
                     QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = '" & Replace(GlobalVariable1.CelValue & "", "'", "''") & "' and " & GlobalVariable1.gReFirstFld & " = '" & Replace(GlobalVariable1.CelValue1 & "", "'", "''") & "'   " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 End If
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -123,17 +125,18 @@ Partial Public Class Frm_CharacterAnalysisResult
             End If
             If Not Server_Connection.Svr_sCAAT_Active Then
                 If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld.Replace("[", "").Replace("]", "")) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & GlobalVariable1.CelValue & " and " & GlobalVariable1.gReFirstFld & " = " & GlobalVariable1.CelValue1 & "  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & ToSqlNumber(GlobalVariable1.CelValue) & " and " & GlobalVariable1.gReFirstFld & " = " & ToSqlNumber(GlobalVariable1.CelValue1) & "  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 ElseIf Not GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld.Replace("[", "").Replace("]", "")) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & GlobalVariable1.CelValue & " and " & GlobalVariable1.gReFirstFld & " = '" & Replace(GlobalVariable1.CelValue1 & "", "'", "''") & "'  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = " & ToSqlNumber(GlobalVariable1.CelValue) & " and " & GlobalVariable1.gReFirstFld & " = '" & Replace(GlobalVariable1.CelValue1 & "", "'", "''") & "'  " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 ElseIf GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld.Replace("[", "").Replace("]", "")) And Not GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = '" & Replace(GlobalVariable1.CelValue & "", "'", "''") & "' and " & GlobalVariable1.gReFirstFld & " = " & GlobalVariable1.CelValue1 & "   " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
+                    QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = '" & Replace(GlobalVariable1.CelValue & "", "'", "''") & "' and " & GlobalVariable1.gReFirstFld & " = " & ToSqlNumber(GlobalVariable1.CelValue1) & "   " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 Else
                     QryStr = "Select " & d & "  From [" & GlobalVariable1.tabname & "] where   " & GlobalVariable1.gReGroupBy & " = '" & Replace(GlobalVariable1.CelValue & "", "'", "''") & "' and " & GlobalVariable1.gReFirstFld & " = '" & Replace(GlobalVariable1.CelValue1 & "", "'", "''") & "'   " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
                 End If
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
