@@ -163,13 +163,15 @@ Partial Public Class AnalyseTests
         Assert.Equal({"Acme|North|100", "Beta|South|50", "Gamma|East|50"}, ResultRows(a, 3))
     End Sub
 
-    ''' <summary>As eLambda runs it over two listed sheets to a new workbook: each sheet's result is saved in a workbook of its own.</summary>
+    ''' <summary>As eLambda runs it over two listed sheets to a new workbook: each sheet's result is saved in a workbook
+    ''' of its own, which holds that sheet's result rows only.</summary>
     <Fact>
     Public Sub Mnu_DuplicateRemove_ViaELambda_ToANewWorkbook_SavesEachListedSheetsResult()
         Dim a As New AddIn(Parties)
         Dim wb = a.Excel.ActiveWorkbook
         wb.Worksheets("Sheet1").Copy(After:=wb.Worksheets(1))
         wb.Worksheets(2).Name = "Sheet2"
+        wb.Worksheets("Sheet2").Range("A2").Value = "Delta"
         wb.Worksheets("Sheet1").Activate()
         wb.Save()
         Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "rd_" & Guid.NewGuid().ToString("N"))
@@ -193,6 +195,33 @@ Partial Public Class AnalyseTests
             SolroTix.GlobalVariable1.eLambda_Status = "False"
         End Try
         Assert.Equal({"Sheet1_1_RDOut.xlsx", "Sheet2_1_RDOut.xlsx"}, IO.Directory.GetFiles(folder).Select(Function(p) IO.Path.GetFileName(p)).OrderBy(Function(n) n))
+        ' Each saved workbook's sheets with their rows below the header, as the open workbook of that name holds them
+        ' and as the file holds them.
+        Dim saved = Function(n As String)
+                        Dim l As New List(Of String)
+                        For Each ws In a.Excel.Workbooks(n).Worksheets
+                            Dim r = 2
+                            While CStr(ws.Cells(r, 1).Value) <> ""
+                                l.Add(ws.Name & ": " & String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value))))
+                                r += 1
+                            End While
+                        Next
+                        Return String.Join(", ", l)
+                    End Function
+        Dim disk = Function(n As String)
+                       Dim l As New List(Of String)
+                       Using x As New ClosedXML.Excel.XLWorkbook(IO.Path.Combine(folder, n))
+                           For Each ws In x.Worksheets
+                               For Each row In ws.RowsUsed().Skip(1)
+                                   l.Add(ws.Name & ": " & String.Join("|", Enumerable.Range(1, 3).Select(Function(c) row.Cell(c).GetFormattedString())))
+                               Next
+                           Next
+                       End Using
+                       Return String.Join(", ", l)
+                   End Function
+        Dim one = "RemoveDuplicates: Acme|North|100, RemoveDuplicates: Beta|South|50, RemoveDuplicates: Gamma|East|50"
+        Dim two = "RemoveDuplicates: Acme|North|70, RemoveDuplicates: Beta|South|50, RemoveDuplicates: Delta|North|100, RemoveDuplicates: Gamma|East|50"
+        Assert.Equal({one, two, one, two}, {saved("Sheet1_1_RDOut.xlsx"), saved("Sheet2_1_RDOut.xlsx"), disk("Sheet1_1_RDOut.xlsx"), disk("Sheet2_1_RDOut.xlsx")})
     End Sub
 
     <Fact>

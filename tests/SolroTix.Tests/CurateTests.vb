@@ -678,6 +678,57 @@ Public Class CurateTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_HighlightBlankwithInvisibleSpace_ColumnWithoutBlanks_StillColoursTheNextColumn()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {"Beta", Nothing}, {"Gamma", 3})
+        Press(a, "Mnu_HighlightBlankwithInvisibleSpace", Sub(f)
+                                                             AddIn.Ctl(Of RadioButton)(f, "Rb_SelectColumn").Checked = True
+                                                             AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "chkl_NumericCols"), "Party", "Amount")
+                                                             AddIn.Ctl(Of CheckBox)(f, "Chk_Spaces").Checked = False
+                                                             AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                             If Not f.IsDisposed Then f.Close()
+                                                         End Sub)
+        Assert.NotEqual(CDbl(a.Sheet.Cells(2, 2).Interior.Color), CDbl(a.Sheet.Cells(3, 2).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightBlankwithInvisibleSpace_WholeSheetColourFilter_HidesUncolouredRows()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {"Beta", Nothing}, {"Gamma", 3})
+        Press(a, "Mnu_HighlightBlankwithInvisibleSpace", Sub(f)
+                                                             AddIn.Ctl(Of CheckBox)(f, "Chk_SelectFilter").Checked = True
+                                                             AddIn.Ctl(Of ComboBox)(f, "Cbo_FilterOn").SelectedItem = "Amount"
+                                                             AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                             If Not f.IsDisposed Then f.Close()
+                                                         End Sub)
+        Assert.Equal({True, False, True}, {2, 3, 4}.Select(Function(r) CBool(a.Sheet.Rows(r).Hidden)).ToArray())
+    End Sub
+
+    ''' <summary>As eLambda runs it: each listed sheet gets its own blank cells coloured.</summary>
+    <Fact>
+    Public Sub Mnu_HighlightBlankwithInvisibleSpace_ViaELambda_ColoursEachListedSheet()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {Nothing, 2})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim rs = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        rs.Name = "Rates"
+        rs.Cells(1, 1).Value = "Party"
+        rs.Cells(1, 2).Value = "Amount"
+        rs.Cells(2, 1).Value = "Beta"
+        rs.Cells(3, 1).Value = "Gamma"
+        rs.Cells(3, 2).Value = 5
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Press(a, "Mnu_HighlightBlankwithInvisibleSpace", Sub(f)
+                                                             SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                             SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
+                                                             SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                                                             SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Rates")
+                                                             AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                             If Not f.IsDisposed Then f.Close()
+                                                         End Sub)
+        Dim ws = wb.Worksheets("Rates")
+        Assert.NotEqual(CDbl(ws.Cells(3, 2).Interior.Color), CDbl(ws.Cells(2, 2).Interior.Color))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_Inconsistent_Data_Format_ColoursCellsUnlikeFirst()
         Dim a As New AddIn({"Code", "Amount"}, {"AB12", 1}, {"CD34", 2}, {"E5F6", 3})
         Press(a, "Mnu_Inconsistent_Data_Format", Sub(f)

@@ -661,6 +661,66 @@ Public Class Investigate2Tests
                      Enumerable.Range(2, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 4).Select(Function(c) CStr(res.Cells(r, c).Value)))).ToArray())
     End Sub
 
+    ''' <summary>Up pressed twice on the lower of two ticked sheets: the sheet climbs to the top and stays there, so its
+    ''' rows are appended first.</summary>
+    <Fact>
+    Public Sub Mnu_Appand_UpTwiceAppendsTheRaisedSheetFirst()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim z = wb.Worksheets.Add(After:=wb.Worksheets("Rates"))
+        z.Name = "Zeta"
+        z.Range("A1:C2").Value = New Object(,) {{"Party", "Region", "Amount"}, {"Omega", "West", 30}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim none = ResultGrid(New List(Of String))
+        a.Press("Mnu_Appand",
+                Dialog("Frm_AppendFiles", Sub(f)
+                                              Dim lst = AddIn.Ctl(Of CheckedListBox)(f, "ChkLB_AppendFiles")
+                                              AddIn.Tick(lst, "Rates", "Zeta")
+                                              lst.SelectedItem = "Zeta"
+                                              AddIn.Ctl(Of Button)(f, "Btn_Up").PerformClick()
+                                              AddIn.Ctl(Of Button)(f, "Btn_Up").PerformClick()
+                                              Click(f, "buttonOK")
+                                          End Sub), none, none, none)
+        Dim res = SheetNamed(a, "AppendFiles")
+        Assert.Equal({"Sheet1|Gamma", "Zeta|Omega", "Rates|Delta", "|"},
+                     Enumerable.Range(5, 4).Select(Function(r) res.Cells(r, 1).Value & "|" & res.Cells(r, 2).Value).ToArray())
+    End Sub
+
+    ''' <summary>A record condition no appended row meets: the user's sheets keep their names and rows.</summary>
+    <Fact>
+    Public Sub Mnu_Appand_ConditionMeetingNoRow_KeepsTheUsersSheets()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        Dim none = ResultGrid(New List(Of String))
+        a.Press("Mnu_Appand",
+                Dialog("Frm_AppendFiles", Sub(f)
+                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "ChkLB_AppendFiles"), "Rates")
+                                              AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Amount > 1000"
+                                              Click(f, "buttonOK")
+                                          End Sub), none, none, none)
+        Dim wb = a.Excel.ActiveWorkbook
+        Assert.Equal({"Acme|100", "Beta|200", "Acme|50", "Gamma|75"},
+                     Enumerable.Range(2, 4).Select(Function(r) wb.Worksheets("Sheet1").Cells(r, 1).Value & "|" & wb.Worksheets("Sheet1").Cells(r, 3).Value).ToArray())
+        Assert.Equal("Delta|Acme", wb.Worksheets("Rates").Cells(2, 1).Value & "|" & wb.Worksheets("Rates").Cells(3, 1).Value)
+    End Sub
+
+    ''' <summary>A record condition with no sheet ticked: the job asks for a sheet, and the user's sheet keeps its rows (the
+    ''' condition step replaced it with the rows meeting the condition).</summary>
+    <Fact>
+    Public Sub Mnu_Appand_NothingTickedWithACondition_KeepsTheUsersSheet()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        Dim none = ResultGrid(New List(Of String))
+        a.Press("Mnu_Appand",
+                Dialog("Frm_AppendFiles", Sub(f)
+                                              AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Amount > 60"
+                                              Click(f, "buttonOK")
+                                          End Sub), none, none, none)
+        Assert.Contains("Please select at least one secondary file to Append Files", a.Messages)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1")
+        Assert.Equal({"Acme|North|100", "Beta|South|200", "Acme|South|50", "Gamma|North|75", "||"},
+                     Enumerable.Range(2, 5).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_UnmatchedColumn_AppendsWithTheColumnsOfBothSheets()
         Dim a = TwoSheets({"Party", "Amount", "Note"}, {"Delta", 10, "late"}, {"Acme", 20, "ok"})
@@ -677,6 +737,27 @@ Public Class Investigate2Tests
         Dim rows = Enumerable.Range(1, 8).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) Trim(CStr(ws.Cells(r, c).Value))))).ToArray()
         Assert.Equal({"WorkSheetName|Party|Amount|Region|Note", "Sheet1|Acme|100|North|", "Sheet1|Beta|200|South|", "Sheet1|Acme|50|South|",
                       "Sheet1|Gamma|75|North|", "Rates|Delta|10||late", "Rates|Acme|20||ok", "||||"}, rows)
+    End Sub
+
+    ''' <summary>A secondary sheet whose table starts in column B: its last column is read and appended too.</summary>
+    <Fact>
+    Public Sub Mnu_UnmatchedColumn_SecondaryFromColumnB_AppendsItsLastColumn()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim sec = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        sec.Name = "Rates"
+        sec.Range("B1:D3").Value = New Object(,) {{"Party", "Amount", "Note"}, {"Delta", 10, "late"}, {"Acme", 20, "ok"}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_UnmatchedColumn",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecondaryFile"), "Rates")
+                                                    AddIn.Ctl(Of CheckBox)(f, "chk_allCols").Checked = True
+                                                    Click(f, "btn_Ok")
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
+        Dim ws = SheetNamed(a, "AllPrimary&Secondary")
+        Assert.Equal({"WorkSheetName|Party|Amount|Region|Note", "Rates|Delta|10||late", "Rates|Acme|20||ok"},
+                     {1, 6, 7}.Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) Trim(CStr(ws.Cells(r, c).Value))))).ToArray())
     End Sub
 
     <Fact>
@@ -883,6 +964,34 @@ Public Class Investigate2Tests
         Assert.Equal({"VchNo", "3", "5", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(extracted.Cells(r, 1).Value) & "").ToArray())
     End Sub
 
+    ''' <summary>As eLambda runs it on the original (unsorted) data: no helper column is added, so the sheet keeps
+    ''' its last column (Amount) and the entries are still marked.</summary>
+    <Fact>
+    Public Sub Mnu_Back_Dated_Trans_ViaELambda_OriginalData_KeepsTheSheetsLastColumn()
+        Dim a As New AddIn({"VchNo", "Dated", "Amount"}, {1, #1/1/2024#, 10}, {2, #1/5/2024#, 20}, {3, #1/3/2024#, 30})
+        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+        Try
+            a.Press("Mnu_Back_Dated_Trans",
+                    Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SelectPrimaryField"), "VchNo")
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SelectDateField"), "Dated")
+                                                        AddIn.Ctl(Of CheckBox)(f, "chk_DispBackDated").Checked = True
+                                                        AddIn.Ctl(Of CheckBox)(f, "chk_AddComments").Checked = True
+                                                        AddIn.Ctl(Of RadioButton)(f, "rb_OriginalData").Checked = True
+                                                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "VchNo", "Dated", "Amount")
+                                                        Click(f, "btn_OK")
+                                                    End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1")
+        Assert.Equal({"Amount", "10", "20", "30"}, Enumerable.Range(1, 4).Select(Function(r) CStr(ws.Cells(r, 3).Value) & "").ToArray())
+        Dim marked = SheetNamed(a, "Sheet1_BD_C")
+        Assert.Equal({"BackDatedEntries", "", "", "Y"}, Enumerable.Range(1, 4).Select(Function(r) CStr(marked.Cells(r, 4).Value) & "").ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_Consolidate_CountsAndSumsEachValueOverTheSheets()
         Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
@@ -950,6 +1059,31 @@ Public Class Investigate2Tests
                                                 End Sub))), res, res, res, res)
         ' Party equal and Amount <> Paid: Beta 200 / 150, Acme 50 / 100 (Acme 100 / 100 and Gamma 75 / 75 tally)
         Assert.Equal({"Beta|South|200|Beta|150", "Acme|South|50|Acme|100"}, found.ToArray())
+    End Sub
+
+    ''' <summary>Two character and two numeric conditions: all four are kept and joined with AND.</summary>
+    <Fact>
+    Public Sub Mnu_Authentication_KeepsEveryConditionAdded()
+        Dim a = TwoSheets({"Party", "Region", "Paid"}, {"Acme", "North", 100}, {"Beta", "South", 150}, {"Acme", "South", 60}, {"Gamma", "West", 75})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 6)
+        a.Press("Mnu_Authentication",
+                Dialog("Frm_AuthenticationCheck", Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboAuthSecFile"), "Rates")
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthPriFlds").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthSecFlds").SelectedItem = "Party"
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboString"), "Equals")
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthPriFlds").SelectedItem = "Region"
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthSecFlds").SelectedItem = "Region"
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboString"), "Not Equals")
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthNumPriFlds").SelectedItem = "Amount"
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthSecNumFlds").SelectedItem = "Paid"
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboInteger"), "<>")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboInteger"), ">=")
+                                                    Click(f, "buttonOK")
+                                                End Sub))), res, res, res, res)
+        ' same Party, other Region, Amount <> Paid and Amount >= Paid: only Acme North 100 / Acme South 60
+        Assert.Equal({"Acme|North|100|Acme|South|60"}, found.ToArray())
     End Sub
 
     <Fact>

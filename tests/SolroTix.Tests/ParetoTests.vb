@@ -71,6 +71,27 @@ Partial Public Class Investigate3Tests
     End Sub
 
 
+    ' The analysis field first chosen (Region) and then changed to Party is offered again as a field to display: ticked,
+    ' it is shown beside each party of the split.
+    <Fact>
+    Public Sub Mnu_ParetoAnalysis_AnalysisFieldChosenThenChanged_CanBeDisplayed()
+        Dim lines As New List(Of String)
+        Dim a = Run({New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 500}, New Object() {"Bolt", "South", 300},
+                     New Object() {"Core", "North", 100}, New Object() {"Dyne", "South", 60}, New Object() {"Eon", "North", 40}},
+                    "Mnu_ParetoAnalysis",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Region")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Amount")
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_AddFieldsToDisplay"), "Region")
+                        Click(f, "Btn_OK")
+                    End Sub, ReadGrid(lines))
+        Assert.True(lines.Count > 0, String.Join("|", a.Messages))
+        Assert.Equal({"Party|Count_Party|Percentage_Party|Sum_Amount|Percentage_Amount|Region|CumulativeTotal|CumulativePercentage",
+                      "Acme|1|20|500|50|North|500|50", "Bolt|1|20|300|30|South|800|80"}, lines)
+    End Sub
+
+
     ' A sum field with a fractional total (460.5) under a culture with a decimal comma: the total goes into the
     ' percentage query as 460.5, so the run gives its tables (250, 100.5, 60 reach 80 %; 40 and 10 remain).
     <Fact>

@@ -51,6 +51,32 @@ Public Class Profile2Tests
         Assert.Equal({"enlist|40|tsnlie", "listen|10|tsnlie", "silent|20|tsnlie"}, grid.Skip(1).OrderBy(Function(s) s))
     End Sub
 
+    ''' <summary>As eLambda runs Arrange over Sheet1 and Sheet2: each listed sheet gets its own key column.</summary>
+    <Fact>
+    Public Sub Mnu_Arrange_ViaELambda_WritesTheKeyIntoEachListedSheet()
+        Dim a As New AddIn({"Party", "Amount"}, {"listen", 10}, {"silent", 20})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim two = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        two.Name = "Sheet2"
+        two.Range("A1:B3").Value = New Object(,) {{"Party", "Amount"}, {"enlist", 30}, {"Other", 40}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1", "Sheet2"}
+        Try
+            a.Press("Mnu_Arrange",
+                    Sub(f)
+                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                        AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Party"
+                        Click(f, "btn_OK")
+                    End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.Equal({"Arrange", "tsnlie", "tsnlie"}, Column(a, 3, wb.Worksheets("Sheet1")))
+        Assert.Equal({"Arrange", "tsnlie", "trheO"}, Column(a, 3, wb.Worksheets("Sheet2")))
+    End Sub
+
     <Fact>
     Public Sub Mnu_Near_MarksRowsWhoseEditDistanceEqualsInterval()
         Dim a As New AddIn({"Name1", "Name2"}, {"Acme", "Acne"}, {"Bolt", "Bolt"}, {"Nova", "Zeta"}, {"S0LD", "5OLT"})

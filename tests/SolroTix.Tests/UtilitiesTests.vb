@@ -97,6 +97,22 @@ Public Class UtilitiesTests
         Assert.Equal({"IndexSheet", "Accounts", "Bank", "Cash"}, Enumerable.Range(1, 4).Select(Function(i) CStr(wb.Worksheets(i).Name)).ToArray())
     End Sub
 
+    ''' <summary>Alphabetic order on a workbook of one worksheet: there is nothing to sort, and the ticked index sheet is
+    ''' still built.</summary>
+    <Fact>
+    Public Sub Mnu_ArrangeSheets_OnOneSheet_StillBuildsTheIndexSheet()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        a.Press("Mnu_ArrangeSheets", Sub(f)
+                                         AddIn.Ctl(Of RadioButton)(f, "Rb_Alphabetic").Checked = True
+                                         AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                         If f.Visible Then f.Close()
+                                     End Sub)
+        Dim names = Enumerable.Range(1, wb.Worksheets.Count).Select(Function(i) CStr(wb.Worksheets(i).Name)).ToArray()
+        Assert.Contains("IndexSheet", names)
+        Assert.Equal("Sheet1", CStr(wb.Worksheets("IndexSheet").Cells(2, 1).Value))
+    End Sub
+
     <Fact>
     Public Sub Mnu_HideUnhideSheets_HidesTheTickedSheet()
         Dim a = Book()
@@ -513,6 +529,62 @@ Public Class UtilitiesTests
         Assert.Equal({"Pattern-1: C 1.2|B|1|1|20|8|160 C 1.1|A|2|2|40|5|130", "Pattern-2: C 2.1|C|1|1|80|2|160 C 2.2|D|2|2|150|16|1230"}, tabs)
     End Sub
 
+    ''' <summary>"Classifier: Pattern" as eLambda runs it over two listed sheets to a new workbook: each sheet's pattern
+    ''' tabs are saved in a workbook of its own, and the analysis field first chosen and then changed is offered again
+    ''' as a field to display.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierPattern_ViaELambda_ToANewWorkbook_SavesEachListedSheetsResult()
+        Dim a As New AddIn({"Party", "Region", "Amount", "Qty"}, {"A", "N", 10, 1}, {"A", "N", 30, 4}, {"B", "S", 20, 8}, {"C", "S", 80, 2}, {"D", "E", 90, 9})
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets("Sheet1").Copy(After:=wb.Worksheets(1))
+        wb.Worksheets(2).Name = "Sheet2"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "pa_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1", "Sheet2"}
+        Dim offered As Boolean
+        ' The sheet option opens a folder dialog: it is cancelled, and the location is typed.
+        Dim folders As New Timer With {.Interval = 200}
+        AddHandler folders.Tick, Sub()
+                                     For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "DialogForm").ToList()
+                                         d.Close()
+                                     Next
+                                 End Sub
+        folders.Start()
+        Try
+            a.RunFromSearch("Classifier: Pattern",
+                Sub(f)
+                    If f.Name = "Frm_Analysis_Pattern" Then
+                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Region"
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                        offered = AddIn.Ctl(Of CheckedListBox)(f, "Chk_AddFieldsToDisplay").Items.Contains("Region")
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                        AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "2"
+                        AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                        AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = folder
+                        AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = "PAOut"
+                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    End If
+                    If f.Visible Then f.Close()
+                End Sub)
+        Finally
+            folders.Stop()
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.True(offered)
+        Assert.Equal({"Sheet1_1_PAOut.xlsx", "Sheet2_1_PAOut.xlsx"}, IO.Directory.GetFiles(folder).Select(Function(p) IO.Path.GetFileName(p)).OrderBy(Function(n) n))
+        For Each n In {"Sheet1_1_PAOut.xlsx", "Sheet2_1_PAOut.xlsx"}
+            Using saved As New ClosedXML.Excel.XLWorkbook(IO.Path.Combine(folder, n))
+                Assert.Equal({"Pattern-1", "Pattern-2"}, saved.Worksheets.Select(Function(s) s.Name).Where(Function(s) s.StartsWith("Pattern")).ToArray())
+            End Using
+        Next
+    End Sub
+
     ''' <summary>"Classifier: Pattern" with free intervals and both grids left empty (each holds only its new-entry row) is
     ''' refused with the fill-the-intervals message, and Excel's alerts and screen updating are back on.</summary>
     <Fact>
@@ -530,6 +602,36 @@ Public Class UtilitiesTests
             End Sub)
         Assert.Equal({"Please fill the intervals to Perform Cluster Analysis."}, messages)
         Assert.True(excelOn)
+    End Sub
+
+    ''' <summary>"Classifier: Pattern" with a yes/no field (TRUE/FALSE cells) added to display: its grid column is a
+    ''' checkbox column, and the result form still loads each pattern's tab.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierPattern_WithAYesNoFieldToDisplay_ShowsEachPattern()
+        Dim a As New AddIn({"Party", "Amount", "Qty", "Paid"}, {"A", 10, 1, True}, {"A", 30, 4, True}, {"B", 20, 8, False}, {"C", 80, 2, False}, {"D", 90, 9, True})
+        Dim tabs As New List(Of String)
+        Dim messages = a.RunFromSearch("Classifier: Pattern",
+            Sub(f)
+                If f.Name = "Frm_Analysis_Pattern" Then
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_AddFieldsToDisplay"), "Paid")
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "2"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    If f.Visible Then f.Close() ' a refused input leaves the dialog open
+                Else
+                    For Each t As TabPage In AddIn.Ctl(Of TabControl)(f, "TabControl1").TabPages
+                        tabs.Add(t.Text & ": " & GridText(f, t.Controls.OfType(Of DataGridView)().Single().Name))
+                    Next
+                    f.Close()
+                End If
+            End Sub)
+        Assert.True(tabs.Count > 0, "no result form; messages: " & String.Join(" / ", messages))
+        ' C_Identifier|Party|Count_PriFld|Count_SecFld|Sum_Pri_Fld|Sum_Sec_Fld|Product_Pri_Sec_Fld|Paid.
+        Assert.Equal({"Pattern-1: C 1.2|B|1|1|20|8|160|False C 1.1|A|2|2|40|5|130|True",
+                      "Pattern-2: C 2.1|C|1|1|80|2|160|False C 2.2|D|1|1|90|9|810|True"}, tabs)
     End Sub
 
     <Fact>
