@@ -716,6 +716,7 @@ Public Class Frm_Similar
         StartPrB()
         gReFirstFld = cbo_Value1.Text
         gReSecFld = cbo_Value2.Text
+        Dim SrcFld As Object = cbo_Value2.SelectedItem
 
         For Ind As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim wbnames = eLambda_WorkbookNames(Ind).ToString
@@ -743,6 +744,8 @@ Public Class Frm_Similar
                 Else
                     GoTo lbl
                 End If
+                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(wsname).Activate()
+                cbo_Value2.SelectedItem = SrcFld
 
                 Try
                     If Rb_SoundEx_Ignore.Checked = True Or Rb_SoundEx_Others.Checked = True Then
@@ -762,6 +765,19 @@ Public Class Frm_Similar
                             ' gets "_Dup" rather than "_Copy".
                             Globals.ThisAddIn.Application.Selection.Insert(Shift:=Microsoft.Office.Interop.Excel.XlDirection.xlToRight)
                             Globals.ThisAddIn.Application.CutCopyMode = False
+                            Globals.ThisAddIn.Application.ActiveSheet.Columns(RNGEND & ":" & RNGEND).Select()
+                            If Rb_SoundEx_Ignore.Checked = True Then
+                                For k As Integer = 0 To Chlb_IgnoreText.CheckedItems.Count - 1
+                                    Globals.ThisAddIn.Application.Selection.Replace(What:=Chlb_IgnoreText.CheckedItems(k).ToString, Replacement:="", LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+                                Next
+                            Else
+                                For Each Token As String In Txt_Others.Text.Split(","c)
+                                    Try
+                                        Globals.ThisAddIn.Application.Selection.Replace(What:=Token, Replacement:="", LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+                                    Catch ex As Exception
+                                    End Try
+                                Next
+                            End If
                             Globals.ThisAddIn.Application.ActiveSheet.Range(RNGEND & "1").Select()
                             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = cbo_Value2.SelectedItem.ToString & "_Dup"
                             NewColName = cbo_Value2.SelectedItem.ToString & "_Dup"
@@ -770,16 +786,18 @@ Public Class Frm_Similar
                         Catch ex As Exception
                         End Try
                         Try
-                            ' The copy sits at the source's column, so it is listed at the source's position.
+                            ' The copy sits at the source's column, so it is listed at the source's position,
+                            ' once for all sheets.
                             Dim srcPos As Integer = gCFOrderFields.IndexOf(cbo_Value2.SelectedItem.ToString)
-                            cbo_Value2.Items.Add(NewColName)
-                            Dim count As Integer = cbo_Value2.Items.Count - 1
-                            cbo_Value2.SelectedIndex = count
-                            If srcPos >= 0 Then
-                                gCFOrderFields.Insert(srcPos, NewColName)
-                            Else
-                                gCFOrderFields.Add(NewColName)
+                            If gCFOrderFields.Contains(NewColName) = False Then
+                                cbo_Value2.Items.Add(NewColName)
+                                If srcPos >= 0 Then
+                                    gCFOrderFields.Insert(srcPos, NewColName)
+                                Else
+                                    gCFOrderFields.Add(NewColName)
+                                End If
                             End If
+                            cbo_Value2.SelectedIndex = cbo_Value2.Items.IndexOf(NewColName)
                         Catch ex As Exception
                         End Try
                     End If
