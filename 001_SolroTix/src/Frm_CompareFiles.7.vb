@@ -194,7 +194,7 @@ Partial Public Class Frm_CompareFiles
                     ' of the choice list.
                     If Cp = xFname Then
                         Chlb_MultipleWorkbook.Items.Remove(xFname)
-                    Else
+                    ElseIf xFname.ToLower().Contains(".xls") Then
                         Chlb_MultipleWorkbook.Items.Add(xFname)
                     End If
                     ' At the end of the listing Dir returns an empty name, which fails the

@@ -56,7 +56,7 @@ Partial Public Class Frm_Consolidate
                     ' kept out of the list.
                     If Cp = xFname Then
                         Chlb_MultipleWorkbook.Items.Remove(xFname)
-                    Else
+                    ElseIf xFname.ToLower().Contains(".xls") Then
                         Chlb_MultipleWorkbook.Items.Add(xFname)
                     End If
                     Do Until xFname = ""
