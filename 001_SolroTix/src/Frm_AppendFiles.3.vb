@@ -263,7 +263,9 @@ Partial Public Class Frm_AppendFiles
         Else
             AppendFiles_ActiveWorkbook()
         End If
-        If Condition <> Nothing Then
+        ' An append that stopped early (e.g. nothing ticked) leaves the dialog shown with
+        ' DialogResult None, and no sheet was appended to filter.
+        If Condition <> Nothing AndAlso Not (Visible AndAlso DialogResult = DialogResult.None) Then
             gReCondtoDisp = CondToDisplay
             gReActualcond = Condition
             AppendFilesWithCondition()
