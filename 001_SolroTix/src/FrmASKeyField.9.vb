@@ -615,9 +615,6 @@ Partial Public Class FrmASKeyField
                                                             Globals.ThisAddIn.Application.DisplayAlerts = False
                                                             Globals.ThisAddIn.Application.Sheets(delete).Delete()
                                                         Next
-                                                        ' The new workbook is reactivated by its given name
-                                                        ' after the deletions.
-                                                        Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                                     End If
                                                 Catch ex As Exception
 
@@ -894,7 +891,6 @@ Skip:
                                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                                     Globals.ThisAddIn.Application.Sheets(delete).Delete()
                                                 Next
-                                                Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                             End If
                                         Catch ex As Exception
 

@@ -1113,7 +1113,6 @@ Gotolabel:
                                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                                     Globals.ThisAddIn.Application.Sheets(sheets).Delete()
                                                 Next
-                                                Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                             End If
 
                                         Catch ex As Exception

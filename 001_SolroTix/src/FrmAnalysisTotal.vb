@@ -605,7 +605,6 @@ Public Class FrmAnalysisTotal
                               Globals.ThisAddIn.Application.DisplayAlerts = False
                               Globals.ThisAddIn.Application.Sheets(FldnamesDel).Delete()
                             Next
-                            Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                           End If
                         Catch ex As Exception
                         End Try

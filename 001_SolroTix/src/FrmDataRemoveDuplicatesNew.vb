@@ -741,7 +741,6 @@ RestoreExcel:
                                                 Globals.ThisAddIn.Application.DisplayAlerts = False
                                                 Globals.ThisAddIn.Application.Sheets(ClsSheetDel).Delete()
                                             Next ctrDel
-                                            Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                         End If
                                     Catch ex As Exception
                                     End Try
@@ -758,8 +757,8 @@ RestoreExcel:
                 End With
 NextSheet:
                 EndProgressBar()
-                ' Save acts on the active workbook, which after the New_WB branch is the newly
-                ' saved copy.
+                ' Save acts on the active workbook: the New_WB branch leaves Cp active, so later
+                ' sheets export into it.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 I_Array_Sheet = I_Array_Sheet + 1
             Loop

@@ -973,7 +973,6 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
                                             Globals.ThisAddIn.Application.Sheets(TableNo).Delete()
                                         Next
 
-                                        Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                     End If
                                 Catch ex As Exception
 

@@ -798,7 +798,6 @@ ylp:
                                                         Globals.ThisAddIn.Application.Sheets(DFld).Delete()
                                                     Next
 
-                                                    Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
 
                                                 End If
 
@@ -827,7 +826,7 @@ rfn:
                     End If
                     EndProgressBar()
                     ' Saves after each listed sheet and again after each workbook. With New_WB the
-                    ' active workbook here can be the results workbook activated above.
+                    ' source stays active, so later sheets export into it.
                     Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Next
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()

@@ -744,7 +744,6 @@ linkmethod:
                                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                                     Globals.ThisAddIn.Application.Sheets(sn).Delete()
                                                 Next
-                                                Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                             End If
                                         Catch ex As Exception
 
@@ -759,8 +758,8 @@ linkmethod:
                     End Try
 SkipSheets:
                     EndProgressBar()
-                    ' Saves whatever workbook is active, which after a New_WB export is the new
-                    ' workbook.
+                    ' Saves whatever workbook is active; a New_WB export leaves the source active,
+                    ' so later sheets export into it.
                     Globals.ThisAddIn.Application.ActiveWorkbook.Save()
 
                 Next

@@ -699,7 +699,6 @@ NoResultsFound:
                                                         Globals.ThisAddIn.Application.DisplayAlerts = False
                                                         Globals.ThisAddIn.Application.Sheets(DelFld).Delete()
                                                     Next
-                                                    Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                                 End If
                                             Catch ex As Exception
 

@@ -775,7 +775,6 @@ Public Class FrmSequence
                                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                                     Globals.ThisAddIn.Application.Sheets(DeCellValue).Delete()
                                                 Next
-                                                Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                             End If
                                         Catch ex As Exception
 
@@ -795,8 +794,8 @@ Public Class FrmSequence
                     End If
 SkipClipboard:
                     Call EndProgressBar()
-                    ' After a new-workbook export, the active workbook is the exported file, so
-                    ' that file is the one saved.
+                    ' After a new-workbook export the source stays active, so later sheets export
+                    ' into it and it is the one saved.
                     Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Next
 

@@ -403,8 +403,8 @@ Partial Public Class Frm_AgingAnalysis
                                         ChDir(lstring_WBLocation)
                                         Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(lstring_WBLocation & lstring_WBName, Excel.XlFileFormat.xlOpenXMLWorkbook)
                                         ' Go back to the source workbook to remove the sheets
-                                        ' listed in AryClassifyDel, then return to the new
-                                        ' workbook.
+                                        ' listed in AryClassifyDel; it stays active, so later
+                                        ' sheets export into it.
                                         Globals.ThisAddIn.Application.Workbooks(Wb_Name).Activate()
                                         For k As Integer = 0 To GlobalVariable1.AryClassifyDel.Count - 1
                                             Dim lobjString_WsName As String = Nothing
@@ -416,7 +416,6 @@ Partial Public Class Frm_AgingAnalysis
                                             ' activated.
                                             Globals.ThisAddIn.Application.Sheets(lobjString_WsName).Delete()
                                         Next
-                                        NewWorkBook.Activate()
                                     End If
                                 Catch ex As Exception
                                     MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -429,8 +428,7 @@ Partial Public Class Frm_AgingAnalysis
                         ' form. The active workbook is saved after each sheet and again after each
                         ' workbook.
                         GlobalVariable1.EndProgressBar()
-                        ' After a New_WB export, the active workbook here is the new copy rather
-                        ' than the source.
+                        ' After a New_WB export, the active workbook here is the source again.
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                     Next
 

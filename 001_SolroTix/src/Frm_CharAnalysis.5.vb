@@ -402,9 +402,6 @@ Partial Public Class Frm_CharAnalysis
                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                     Globals.ThisAddIn.Application.Sheets(delsht).Delete()
                                 Next
-                                ' Reactivating the new workbook makes the Save after
-                                ' LoopEnd apply to it.
-                                NewWorkBook.Activate()
                             End If
                         Catch ex As Exception
                             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -605,7 +605,9 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                                         Try
                                                             ' After the copy, the result sheets listed in
                                                             ' AryClassifyDel are deleted from the workbook just
-                                                            ' processed, and the new workbook is activated again.
+                                                            ' processed, and (not in an eLambda run, where later
+                                                            ' sheets export into the source) the new workbook is
+                                                            ' activated again.
                                                             ' DisplayAlerts is False so Excel does not ask to
                                                             ' confirm each delete.
                                                             If ExcelSheetLoc_NewWB = "New_WB" Then
@@ -616,7 +618,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                                                     Globals.ThisAddIn.Application.Sheets(DelShName).Delete()
                                                                 Next
-                                                                Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
+                                                                If eLambda_Status <> "True" Then Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                                             End If
                                                         Catch ex As Exception
 

@@ -432,17 +432,14 @@ Partial Public Class Frm_Cluster
                                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                                     Globals.ThisAddIn.Application.Sheets(delSheet).Delete()
                                                 Next
-                                                ' Leaves the saved workbook active for the Save
-                                                ' calls that follow.
-                                                Globals.ThisAddIn.Application.Workbooks(newWbName).Activate()
                                             End If
                                         Catch ex As Exception
                                         End Try
                                     End If
                                 End If
                                 ' This runs for every listed worksheet name, matched or not. When
-                                ' a new workbook was saved, ActiveWorkbook here is that new
-                                ' workbook.
+                                ' a new workbook was saved, ActiveWorkbook here is the source, so
+                                ' later sheets export into it.
                                 GlobalVariable1.EndProgressBar()
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                             Next

@@ -531,7 +531,6 @@ CountOnly:
                                                             Globals.ThisAddIn.Application.DisplayAlerts = False
                                                             Globals.ThisAddIn.Application.Sheets(sheetname_del).Delete()
                                                         Next
-                                                        Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                                     End If
                                                 Catch ex As Exception
                                                 End Try
@@ -548,8 +547,8 @@ CountOnly:
                         End If
 ExitLoop:
                         EndProgressBar()
-                        ' This saves whichever workbook is active now; after a New_WB export that
-                        ' is the newly saved workbook.
+                        ' This saves whichever workbook is active now; a New_WB export leaves the
+                        ' source active, so later sheets export into it.
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
 
                     Next

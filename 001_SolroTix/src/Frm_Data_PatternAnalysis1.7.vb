@@ -463,7 +463,6 @@ Partial Public Class Frm_Data_PatternAnalysis1
                                         .Application.DisplayAlerts = False
                                         .Application.Sheets(DelName).Delete()
                                     Next
-                                    NewWorkBook.Activate()
                                 End With
                             End If
                         Catch ex As Exception
@@ -473,7 +472,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                 End If
                 ' This runs for every listed sheet, even one that was not found. Save targets
                 ' whichever workbook is active at this point, which after a new-workbook export is
-                ' the saved copy.
+                ' the source, so later sheets export into it.
                 EndProgressBar()
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Next k

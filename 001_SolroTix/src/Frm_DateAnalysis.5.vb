@@ -427,11 +427,8 @@ Partial Public Class Frm_DateAnalysis
                                     Globals.ThisAddIn.Application.Sheets(sh_Name).Delete()
                                 Next
 
-                                ' Leaves the new workbook active. The Save at the end of this
-                                ' sheet's pass goes to it, and for any later sheet in the same
-                                ' pass ActiveWorkbook is this new workbook, not the one whose
-                                ' sheet names were read above.
-                                NewWorkBook.Activate()
+                                ' The source stays active, so the Save at the end of this pass
+                                ' goes to it and later sheets export into it.
                             End If
 
                         Catch ex As Exception

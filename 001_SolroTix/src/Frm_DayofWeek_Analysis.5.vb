@@ -448,7 +448,6 @@ Partial Public Class Frm_DayofWeek_Analysis
                                         Globals.ThisAddIn.Application.Sheets(Str_tabdel).Delete()
 
                                     Next
-                                    Globals.ThisAddIn.Application.Workbooks(WB_Name_New).Activate()
 
                                 End If
 

@@ -360,9 +360,7 @@ Partial Public Class Frm_MIS_3D
 
                         Next
 
-                        ' NewFileName is the name the copy was saved under, so this leaves the new
-                        ' workbook active for the Save below.
-                        Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
+                        ' The source stays active, so later sheets export into it.
 
                     End If
 
@@ -371,8 +369,7 @@ Partial Public Class Frm_MIS_3D
                 End Try
 nextone:
                 EndProgressBar()
-                ' This saves whichever workbook is active at this point. In new-workbook mode that
-                ' is the saved copy; otherwise it is the source workbook.
+                ' This saves whichever workbook is active at this point, the source workbook.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Next
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()

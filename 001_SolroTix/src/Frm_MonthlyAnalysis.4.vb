@@ -466,8 +466,6 @@ Partial Public Class Frm_MonthlyAnalysis
 
                                     Next
 
-                                    NewWorkBook.Activate()
-
                                 End If
                             Catch ex As Exception
                                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -484,10 +484,8 @@ Partial Public Class Frm_Pattern
                                         Globals.ThisAddIn.Application.DisplayAlerts = False
                                         Globals.ThisAddIn.Application.Sheets(sh_name).Delete()
                                     Next
-                                    ' After this activation the new workbook is the active one, so
-                                    ' the Save calls that follow save the new workbook, not the
-                                    ' source.
-                                    NewWorkBook.Activate()
+                                    ' The source stays active, so later sheets export into it and
+                                    ' the Save calls that follow save it.
                                 End If
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -496,8 +494,8 @@ Partial Public Class Frm_Pattern
                         objFrm_Pattern_Result.Dispose()
 NextSheet:
                         Call EndProgressBar()
-                        ' Saves whichever workbook is active at this moment. That is the new
-                        ' workbook when one was created, otherwise the processed workbook.
+                        ' Saves whichever workbook is active at this moment, the processed
+                        ' workbook.
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                     Next
                     Globals.ThisAddIn.Application.ActiveWorkbook.Save()

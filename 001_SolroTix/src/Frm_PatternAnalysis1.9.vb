@@ -521,9 +521,6 @@ Partial Public Class Frm_PatternAnalysis1
                                         Globals.ThisAddIn.Application.DisplayAlerts = False
                                         Globals.ThisAddIn.Application.Sheets(SheetName).Delete()
                                     Next
-                                    ' Workbooks are looked up by file name including the
-                                    ' extension, which is why NewFile carries ".xlsx" here.
-                                    Globals.ThisAddIn.Application.Workbooks(NewFile).Activate()
                                 End If
                             Catch ex As Exception
                             End Try
@@ -533,9 +530,8 @@ Partial Public Class Frm_PatternAnalysis1
                 End If
 
                 EndProgressBar()
-                ' When a new workbook was created, the active workbook at this point is the new
-                ' file, because it was activated just above. Otherwise the source workbook is
-                ' saved after each selected sheet.
+                ' The source workbook stays active, also when a new workbook was created, so it
+                ' is saved after each selected sheet and later sheets export into it.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Next
 

@@ -446,9 +446,8 @@ Partial Public Class Frm_QuarterlyAnalysis
                                         Globals.ThisAddIn.Application.DisplayAlerts = False
                                         Globals.ThisAddIn.Application.Sheets(TmpNewWB_DelSheet).Delete()
                                     Next
-                                    ' The saved copy stays active, so the Save calls below write
-                                    ' to it and not to the source workbook.
-                                    NewWorkBook.Activate()
+                                    ' The source stays active, so later sheets export into it and
+                                    ' the Save calls below write to it.
                                 End If
                             Catch ex As Exception
                                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)

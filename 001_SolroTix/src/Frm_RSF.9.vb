@@ -428,7 +428,6 @@ Partial Public Class Frm_RSF
                                         Globals.ThisAddIn.Application.Sheets(SeletSheetName).Delete()
 
                                     Next
-                                    Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                 End If
                             Catch ex As Exception
 

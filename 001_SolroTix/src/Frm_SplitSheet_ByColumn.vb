@@ -1361,7 +1361,6 @@ SaveWorkbook:
                             Globals.ThisAddIn.Application.Sheets(SName).Delete()
                             Globals.ThisAddIn.Application.DisplayAlerts = True
                         Next
-                        Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                     End If
                 Catch ex As Exception
 

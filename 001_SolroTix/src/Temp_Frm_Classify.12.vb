@@ -635,7 +635,7 @@ ClassifyCompleted:
                                                             Globals.ThisAddIn.Application.DisplayAlerts = False
                                                             Globals.ThisAddIn.Application.Sheets(strSheetOrg).Delete()
                                                         Next
-                                                        Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
+                                                        If eLambda_Status <> "True" Then Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                                                     End If
                                                 Catch ex As Exception
                                                     EndProgressBar()
