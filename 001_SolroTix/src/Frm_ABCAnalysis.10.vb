@@ -144,12 +144,13 @@ Partial Public Class Frm_ABCAnalysis
             UnSelectAll(Chk_AddFieldsToDisplay)
         End If
     End Sub
+    Private str_RemovedSecondaryFld As String
     Private Sub Cbo_SecondaryField_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbo_SecondaryField.SelectedIndexChanged
         Dim selFld As String
         selFld = Nothing
         selFld = Cbo_SecondaryField.SelectedItem.ToString
         ' Removes the secondary field from the extra display list so it is not listed twice.
-        Chk_AddFieldsToDisplay.Items.Remove(selFld)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedSecondaryFld, selFld)
     End Sub
 
     Private Sub Chk_GrowthFactor_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_GrowthFactor.CheckedChanged

@@ -45,13 +45,14 @@ Partial Public Class Frm_ClusterAnalysis
         End If
     End Sub
 
+    Private str_RemovedPrimaryFld As String
     Private Sub cboAnalysisField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAnalysisField.SelectedIndexChanged
         Dim FileName, fld As String
         FileName = Nothing
         FileName = cboAnalysisField.SelectedItem.ToString
         ' The chosen analysis field is removed from the extra display fields so it cannot be
         ' listed twice. This happens before the "None" check, so "None" is removed too if present.
-        Chk_AddFieldsToDisplay.Items.Remove(FileName)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedPrimaryFld, FileName)
         Try
 
             ' Option Compare Text makes this comparison case-insensitive.
@@ -360,13 +361,14 @@ Partial Public Class Frm_ClusterAnalysis
             UnSelectAll(Lst_SelInputFld)
         End If
     End Sub
+    Private str_RemovedSummaryFld As String
     Private Sub Cbo_SummaryField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_SummaryField.SelectedIndexChanged
         Dim FileName, fld As String
         FileName = Nothing
         FileName = Cbo_SummaryField.SelectedItem.ToString
         ' The summary field is likewise removed from the display choices. Its min/max feed the
         ' secondary boxes used by FillSecondary.
-        Chk_AddFieldsToDisplay.Items.Remove(FileName)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedSummaryFld, FileName)
         Try
 
             If Cbo_SummaryField.SelectedItem = "None" Then

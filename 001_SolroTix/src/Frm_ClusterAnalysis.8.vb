@@ -65,6 +65,7 @@ Partial Public Class Frm_ClusterAnalysis
         End If
     End Sub
 
+    Private str_RemovedAnalysisFld As String
     Private Sub Cbo_AnalysisFld_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_AnalysisFld.SelectedIndexChanged
 
         Dim aAnalysisFld As String = Nothing
@@ -73,7 +74,7 @@ Partial Public Class Frm_ClusterAnalysis
 
         ' The field chosen for grouping is taken out of the extra display fields so it cannot be
         ' picked twice; if it is not in the list, nothing changes.
-        Chk_AddFieldsToDisplay.Items.Remove(aAnalysisFld)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedAnalysisFld, aAnalysisFld)
 
     End Sub
 

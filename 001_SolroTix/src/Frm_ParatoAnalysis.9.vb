@@ -142,13 +142,14 @@ Partial Public Class Frm_ParatoAnalysis
         TipFrm.ShowDialog()
         TipFrm.Dispose()
     End Sub
+    Private str_RemovedSecondaryFld As String
     Private Sub Cbo_SecondaryFld_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_SecondaryFld.SelectedIndexChanged
         Dim AnaFld As String = Nothing
 
         ' Removes the chosen secondary field from the extra display list so it is not offered
-        ' twice. It is not put back when the selection changes.
+        ' twice, and puts back the one its earlier choice removed.
         AnaFld = Cbo_SecondaryFld.SelectedItem.ToString
-        Chk_AddFieldsToDisplay.Items.Remove(AnaFld)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedSecondaryFld, AnaFld)
     End Sub
     Private Sub Chk_AddFldsSelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_AddFldsSelectAll.CheckedChanged
         If Chk_AddFldsSelectAll.Checked = True Then

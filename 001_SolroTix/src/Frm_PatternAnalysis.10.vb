@@ -161,26 +161,29 @@ Partial Public Class Frm_PatternAnalysis
 
     End Sub
 
+    Private str_RemovedAnalysisFld As String
     ''' <summary>
-    ''' A field picked here is taken out of the display list. Picking a different field later does
-    ''' not put it back.
+    ''' A field picked here is taken out of the display list. Picking a different field later puts
+    ''' it back.
     ''' </summary>
     Private Sub Cbo_AnalysisFld_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_AnalysisFld.SelectedIndexChanged
         Dim ItemToRemove As String = Nothing
         ItemToRemove = Cbo_AnalysisFld.SelectedItem.ToString
-        Chk_AddFieldsToDisplay.Items.Remove(ItemToRemove)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedAnalysisFld, ItemToRemove)
     End Sub
 
+    Private str_RemovedPrimaryFld As String
     Private Sub cboAnalysisField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAnalysisField.SelectedIndexChanged
         Dim ItemToRemove As String = Nothing
         ItemToRemove = cboAnalysisField.SelectedItem.ToString
-        Chk_AddFieldsToDisplay.Items.Remove(ItemToRemove)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedPrimaryFld, ItemToRemove)
     End Sub
 
+    Private str_RemovedSummaryFld As String
     Private Sub Cbo_SummaryField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_SummaryField.SelectedIndexChanged
         Dim ItemToRemove As String = Nothing
         ItemToRemove = Cbo_SummaryField.SelectedItem.ToString
-        Chk_AddFieldsToDisplay.Items.Remove(ItemToRemove)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedSummaryFld, ItemToRemove)
     End Sub
 
     Private Sub Chk_GrowthFactor_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_GrowthFactor.CheckedChanged

@@ -67,23 +67,25 @@ Partial Public Class Frm_PercAnalysis
             UnSelectAll(Chk_AddFieldsToDisplay)
         End If
     End Sub
+    Private str_RemovedAnalysisFld As String
     Private Sub Cbo_AnalysisFld_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Cbo_AnalysisFld.SelectedIndexChanged
         Dim selectedItem As String = Nothing
         selectedItem = Cbo_AnalysisFld.SelectedItem.ToString
-        ' Remove does nothing if the field is not in the list, so choosing a field that was
-        ' already removed is harmless. Removed fields are not put back here when the selection
-        ' changes.
-        Chk_AddFieldsToDisplay.Items.Remove(selectedItem)
+        ' Nothing is removed if the field is not in the list, so choosing a field that was
+        ' already removed is harmless. The field this combo's earlier choice removed is put back.
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedAnalysisFld, selectedItem)
     End Sub
+    Private str_RemovedPrimaryFld As String
     Private Sub cboAnalysisField_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cboAnalysisField.SelectedIndexChanged
         Dim selectedItem As String = Nothing
         selectedItem = cboAnalysisField.SelectedItem.ToString
-        Chk_AddFieldsToDisplay.Items.Remove(selectedItem)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedPrimaryFld, selectedItem)
     End Sub
+    Private str_RemovedSummaryFld As String
     Private Sub Cbo_SummaryField_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles Cbo_SummaryField.SelectedIndexChanged
         Dim selectedItem As String = Nothing
         selectedItem = Cbo_SummaryField.SelectedItem.ToString
-        Chk_AddFieldsToDisplay.Items.Remove(selectedItem)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedSummaryFld, selectedItem)
     End Sub
 
 End Class

@@ -4,6 +4,7 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Partial Public Class Frm_ABCAnalysis
     Inherits System.Windows.Forms.Form
 
+    Private str_RemovedSummaryFld As String
     Private Sub Cbo_SummaryField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_SummaryField.SelectedIndexChanged
 
         ErrorProvider1.Clear()
@@ -19,8 +20,9 @@ Partial Public Class Frm_ABCAnalysis
                 Rb_Summary.Enabled = False
                 Rb_Details.Checked = False
                 Rb_Summary.Checked = False
-                ' Leaving here skips the sampling override and the removal from
-                ' Chk_AddFieldsToDisplay below.
+                ' Leaving here skips the sampling override and the swap below, so the field this
+                ' combo took out of Chk_AddFieldsToDisplay is put back here.
+                SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedSummaryFld, Cbo_SummaryField.SelectedItem.ToString)
                 Exit Sub
             End If
 
@@ -63,11 +65,12 @@ Partial Public Class Frm_ABCAnalysis
         CBO_Str = Nothing
         If Cbo_SummaryField.SelectedItem IsNot Nothing Then CBO_Str = Cbo_SummaryField.SelectedItem.ToString
 
-        ' Keeps the chosen field out of the extra display list. Remove does nothing if the item is
-        ' absent, and no handler here puts a removed field back when the selection changes.
-        If CBO_Str IsNot Nothing Then Chk_AddFieldsToDisplay.Items.Remove(CBO_Str)
+        ' Keeps the chosen field out of the extra display list and puts back the one this combo's
+        ' earlier choice took out. Nothing is removed if the item is absent.
+        If CBO_Str IsNot Nothing Then SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedSummaryFld, CBO_Str)
 
     End Sub
+    Private str_RemovedPrimaryFld As String
     ''' <summary>
     ''' Same rules as the summary handler, with the error shown on this combo.
     ''' </summary>
@@ -82,6 +85,7 @@ Partial Public Class Frm_ABCAnalysis
                 Rb_Summary.Enabled = False
                 Rb_Details.Checked = False
                 Rb_Summary.Checked = False
+                SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedPrimaryFld, cboAnalysisField.SelectedItem.ToString)
                 Exit Sub
             End If
 
@@ -119,7 +123,7 @@ Partial Public Class Frm_ABCAnalysis
         Dev_Str = Nothing
         If cboAnalysisField.SelectedItem IsNot Nothing Then Dev_Str = cboAnalysisField.SelectedItem.ToString
 
-        If Dev_Str IsNot Nothing Then Chk_AddFieldsToDisplay.Items.Remove(Dev_Str)
+        If Dev_Str IsNot Nothing Then SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedPrimaryFld, Dev_Str)
     End Sub
     Private Sub CmdFX_Click_1(sender As Object, e As EventArgs) Handles CmdFX.Click
         Dim frmAnaliticalFilter As New FrmAnaliticalFilter

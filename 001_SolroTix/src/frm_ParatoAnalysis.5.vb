@@ -6,6 +6,7 @@ Imports Microsoft.Office.Interop
 Partial Public Class Frm_ParatoAnalysis
     Inherits System.Windows.Forms.Form
 
+    Private str_RemovedSummaryFld As String
     Private Sub Cbo_SummaryField_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbo_SummaryField.SelectedIndexChanged
         ErrorProvider1.Clear()
         Try
@@ -14,6 +15,7 @@ Partial Public Class Frm_ParatoAnalysis
                 Rb_Summary.Enabled = False
                 Rb_Details.Checked = False
                 Rb_Summary.Checked = False
+                SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedSummaryFld, Cbo_SummaryField.SelectedItem.ToString)
                 Exit Sub
             ElseIf cboAnalysisField.SelectedItem.ToString = Cbo_SummaryField.SelectedItem.ToString Then
                 ErrorProvider1.SetError(Cbo_SummaryField, "Both Analysis and Summary field should not be same")
@@ -42,11 +44,12 @@ Partial Public Class Frm_ParatoAnalysis
         Dim ComboVal As String = Nothing
         If Cbo_SummaryField.SelectedItem IsNot Nothing Then
         ComboVal = Cbo_SummaryField.SelectedItem.ToString
-        Chk_AddFieldsToDisplay.Items.Remove(ComboVal)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedSummaryFld, ComboVal)
         End If
 
 
     End Sub
+    Private str_RemovedPrimaryFld As String
     Private Sub cboAnalysisField_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboAnalysisField.SelectedIndexChanged
         ErrorProvider1.Clear()
         Try
@@ -55,6 +58,7 @@ Partial Public Class Frm_ParatoAnalysis
                 Rb_Summary.Enabled = False
                 Rb_Details.Checked = False
                 Rb_Summary.Checked = False
+                SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedPrimaryFld, cboAnalysisField.SelectedItem.ToString)
                 Exit Sub
             ElseIf cboAnalysisField.SelectedItem.ToString = Cbo_SummaryField.SelectedItem.ToString Then
                 ErrorProvider1.SetError(cboAnalysisField, "Both Analysis and Summary field should not be same")
@@ -83,7 +87,7 @@ Partial Public Class Frm_ParatoAnalysis
         Dim ComboVal As String = Nothing
         If cboAnalysisField.SelectedItem IsNot Nothing Then
         ComboVal = cboAnalysisField.SelectedItem.ToString
-        Chk_AddFieldsToDisplay.Items.Remove(ComboVal)
+        SwapDisplayField(Chk_AddFieldsToDisplay, str_RemovedPrimaryFld, ComboVal)
         End If
 
 
