@@ -315,7 +315,7 @@ Partial Class Frm_Analysis_Pattern_Result
             ' data above.
             For Each col As Object In DataGridView1.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
+                Dim colDGTxt1 As DataGridViewColumn
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
@@ -824,10 +824,9 @@ Partial Class Frm_Analysis_Pattern_Result
             ' were removed above.
             For Each col As Object In DataGridView1.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
-                ' This assignment converts late-bound, so every column must be a
-                ' DataGridViewTextBoxColumn. Any other column type throws InvalidCastException,
-                ' which is not caught here.
+                Dim colDGTxt1 As DataGridViewColumn
+                ' This assignment converts late-bound to DataGridViewColumn, which every grid
+                ' column type derives from, so text box and checkbox columns both convert.
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
@@ -851,7 +850,7 @@ Partial Class Frm_Analysis_Pattern_Result
             Next
             For Each col As Object In DataGridView2.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
+                Dim colDGTxt1 As DataGridViewColumn
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
@@ -875,7 +874,7 @@ Partial Class Frm_Analysis_Pattern_Result
             Next
             For Each col As Object In DataGridView3.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
+                Dim colDGTxt1 As DataGridViewColumn
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
@@ -899,7 +898,7 @@ Partial Class Frm_Analysis_Pattern_Result
             Next
             For Each col As Object In DataGridView4.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
+                Dim colDGTxt1 As DataGridViewColumn
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
@@ -923,7 +922,7 @@ Partial Class Frm_Analysis_Pattern_Result
             Next
             For Each col As Object In DataGridView5.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
+                Dim colDGTxt1 As DataGridViewColumn
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
@@ -947,7 +946,7 @@ Partial Class Frm_Analysis_Pattern_Result
             Next
             For Each col As Object In DataGridView6.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
+                Dim colDGTxt1 As DataGridViewColumn
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
@@ -971,7 +970,7 @@ Partial Class Frm_Analysis_Pattern_Result
             Next
             For Each col As Object In DataGridView7.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
+                Dim colDGTxt1 As DataGridViewColumn
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
@@ -995,7 +994,7 @@ Partial Class Frm_Analysis_Pattern_Result
             Next
             For Each col As Object In DataGridView8.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
+                Dim colDGTxt1 As DataGridViewColumn
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
@@ -1019,7 +1018,7 @@ Partial Class Frm_Analysis_Pattern_Result
             Next
             For Each col As Object In DataGridView9.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
+                Dim colDGTxt1 As DataGridViewColumn
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
@@ -1043,7 +1042,7 @@ Partial Class Frm_Analysis_Pattern_Result
             Next
             For Each col As Object In DataGridView10.Columns
                 Dim s11 As String
-                Dim colDGTxt1 As DataGridViewTextBoxColumn
+                Dim colDGTxt1 As DataGridViewColumn
                 colDGTxt1 = col
                 s11 = colDGTxt1.ValueType.FullName
                 Select Case s11
