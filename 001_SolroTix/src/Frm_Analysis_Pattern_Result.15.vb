@@ -229,7 +229,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                 TabControl1.TabPages.RemoveAt(1)
             Catch ex As Exception
             End Try
-            For Each column As DataGridViewTextBoxColumn In DataGridView1.Columns
+            For Each column As DataGridViewColumn In DataGridView1.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then
@@ -544,7 +544,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             End Try
 
             UpDateMyStatus()
-            For Each column As DataGridViewTextBoxColumn In DataGridView1.Columns
+            For Each column As DataGridViewColumn In DataGridView1.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then
@@ -564,7 +564,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
                 End If
             Next
-            For Each column As DataGridViewTextBoxColumn In DataGridView2.Columns
+            For Each column As DataGridViewColumn In DataGridView2.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then
@@ -584,7 +584,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
                 End If
             Next
-            For Each column As DataGridViewTextBoxColumn In DataGridView3.Columns
+            For Each column As DataGridViewColumn In DataGridView3.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then
@@ -604,7 +604,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
                 End If
             Next
-            For Each column As DataGridViewTextBoxColumn In DataGridView4.Columns
+            For Each column As DataGridViewColumn In DataGridView4.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then
@@ -624,7 +624,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
                 End If
             Next
-            For Each column As DataGridViewTextBoxColumn In DataGridView5.Columns
+            For Each column As DataGridViewColumn In DataGridView5.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then
@@ -644,7 +644,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
                 End If
             Next
-            For Each column As DataGridViewTextBoxColumn In DataGridView6.Columns
+            For Each column As DataGridViewColumn In DataGridView6.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then
@@ -664,7 +664,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
                 End If
             Next
-            For Each column As DataGridViewTextBoxColumn In DataGridView7.Columns
+            For Each column As DataGridViewColumn In DataGridView7.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then
@@ -684,7 +684,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
                 End If
             Next
-            For Each column As DataGridViewTextBoxColumn In DataGridView8.Columns
+            For Each column As DataGridViewColumn In DataGridView8.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then
@@ -704,7 +704,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
                 End If
             Next
-            For Each column As DataGridViewTextBoxColumn In DataGridView9.Columns
+            For Each column As DataGridViewColumn In DataGridView9.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then
@@ -724,7 +724,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
                 End If
             Next
-            For Each column As DataGridViewTextBoxColumn In DataGridView10.Columns
+            For Each column As DataGridViewColumn In DataGridView10.Columns
                 Dim datatype As String = column.ValueType.FullName
 
                 If datatype = "S" OrElse datatype = "System.String" OrElse datatype = "System.Boolean" OrElse datatype = "System.Byte" OrElse datatype = "System.Char" Then

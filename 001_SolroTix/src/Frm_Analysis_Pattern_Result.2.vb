@@ -215,7 +215,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Catch ex As Exception
             End Try
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView1.Columns
+                For Each column As DataGridViewColumn In DataGridView1.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
@@ -534,7 +534,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             End Try
             UpDateMyStatus()
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView1.Columns
+                For Each column As DataGridViewColumn In DataGridView1.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
@@ -558,7 +558,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Finally
             End Try
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView2.Columns
+                For Each column As DataGridViewColumn In DataGridView2.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
@@ -582,7 +582,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Finally
             End Try
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView3.Columns
+                For Each column As DataGridViewColumn In DataGridView3.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
@@ -606,7 +606,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Finally
             End Try
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView4.Columns
+                For Each column As DataGridViewColumn In DataGridView4.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
@@ -630,7 +630,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Finally
             End Try
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView5.Columns
+                For Each column As DataGridViewColumn In DataGridView5.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
@@ -654,7 +654,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Finally
             End Try
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView6.Columns
+                For Each column As DataGridViewColumn In DataGridView6.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
@@ -678,7 +678,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Finally
             End Try
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView7.Columns
+                For Each column As DataGridViewColumn In DataGridView7.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
@@ -702,7 +702,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Finally
             End Try
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView8.Columns
+                For Each column As DataGridViewColumn In DataGridView8.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
@@ -726,7 +726,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Finally
             End Try
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView9.Columns
+                For Each column As DataGridViewColumn In DataGridView9.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
@@ -750,7 +750,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Finally
             End Try
             Try
-                For Each column As DataGridViewTextBoxColumn In DataGridView10.Columns
+                For Each column As DataGridViewColumn In DataGridView10.Columns
                     Select Case column.ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             column.tag = "S"
