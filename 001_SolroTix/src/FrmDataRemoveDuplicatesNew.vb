@@ -656,6 +656,7 @@ RestoreExcel:
                 Continue Do
             End Try
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+            Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
             Dim WorksheetNames As New ArrayList
             Try

@@ -254,7 +254,7 @@ Partial Public Class Frm_MIS_3D
                     ' Only 1 to 16 names are handled; with no names nothing is copied or saved.
                     If Rb_NewWorkbook.Checked Then
                         Dim FilePath As String = Txt_ExistingLocation.Text + "\"
-                        NewFileName = Txt_TempName.Text + ".xlsx"
+                        NewFileName = mysheet & "_" & (j + 1) & "_" & Txt_TempName.Text + ".xlsx"
                         Dim shtcount As Integer = 0
                         shtcount = Ary_NewSheets.Count
 
@@ -328,10 +328,9 @@ Partial Public Class Frm_MIS_3D
                         ' change.
                         ChDir(FilePath)
                         ' Excel does not prompt here because DisplayAlerts is off, so an existing
-                        ' file at this path is overwritten. This step runs once for every
-                        ' processed sheet with the same path and name, so each pass replaces the
-                        ' previous file. The xlOpenXMLWorkbook format matches the ".xlsx"
-                        ' extension added above.
+                        ' file at this path is overwritten. Each processed sheet gets a name of
+                        ' its own, after the sheet and the workbook's place in the list. The
+                        ' xlOpenXMLWorkbook format matches the ".xlsx" extension added above.
                         If shtcount > 0 Then Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(FilePath & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False, AccessMode:=Excel.XlSaveAsAccessMode.xlNoChange)
                     End If
 

@@ -1305,7 +1305,7 @@ SaveWorkbook:
                 Try
                     If Rb_NewWorkbook.Checked = True Then
                         Dim sPath As String = Txt_ExistingLocation.Text + "\"
-                        NewFileName = Txt_TempName.Text + ".xlsx"
+                        NewFileName = shname & "_" & (NoSh + 1) & "_" & Txt_TempName.Text + ".xlsx"
                         Dim nos As Integer = 0
                         nos = AryClassifyFld.Count
                         Select Case nos
