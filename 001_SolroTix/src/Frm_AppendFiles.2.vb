@@ -15,7 +15,7 @@ Partial Public Class Frm_AppendFiles
             Dim Lastcoulmn
             ' Only non-empty row-1 cells are kept, so blank header cells are skipped. Any Excel
             ' error is swallowed and leaves the order list partial or empty.
-            Lastcoulmn = Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.SelectedItem.ToString).UsedRange.Columns.Count
+            Lastcoulmn = Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.SelectedItem.ToString).UsedRange.Columns.Count + Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.SelectedItem.ToString).UsedRange.Column - 1
             For i As Object = 1 To Lastcoulmn
                 If Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.SelectedItem.ToString).Cells(1, i).value IsNot Nothing Then
                     SecFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.SelectedItem.ToString).Cells(1, i).value)
@@ -36,6 +36,7 @@ Partial Public Class Frm_AppendFiles
         Dim clmshéma As New DataTable
         Dim clmshéma1 As New DataTable
         OleDbConn.Open()
+        Try
         tb1 = OleDbConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         setabname = cboAppendSecondaryFile.SelectedItem
 
@@ -138,7 +139,9 @@ Partial Public Class Frm_AppendFiles
             OleDbConn.Close()
             Exit Sub
         End If
-        OleDbConn.Close()
+        Finally
+            OleDbConn.Close()
+        End Try
     End Sub
 
     Private Sub cboAppendPrimaryFile_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAppendPrimaryFile.SelectedIndexChanged
@@ -147,6 +150,7 @@ Partial Public Class Frm_AppendFiles
             ' The primary sheet is taken out of the matched list before the remaining names are
             ' added to the append list.
             AppendFiles_MatchedShtName.Remove(cboAppendPrimaryFile.SelectedItem.ToString)
+            ChkLB_AppendFiles.Items.Clear()
 
             For i As Integer = 0 To AppendFiles_MatchedShtName.Count - 1
                 Dim AppendFiles_temp As String = AppendFiles_MatchedShtName(i).ToString
@@ -162,7 +166,7 @@ Partial Public Class Frm_AppendFiles
                 gCFNum.Clear() : gCFDate.Clear() : gCFMoney.Clear() : gCFStr.Clear() : gCFAllFields.Clear()
                 Try
                     Dim lastColumn
-                    lastColumn = Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count
+                    lastColumn = Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count + Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Column - 1
                     For i As Object = 1 To lastColumn
                         If Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).Cells(1, i).value IsNot Nothing Then
                             PriFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).Cells(1, i).value)
@@ -184,6 +188,7 @@ Partial Public Class Frm_AppendFiles
                 Dim clmshéma As New DataTable
                 Dim clmshéma1 As New DataTable
                 OleDbConn.Open()
+                Try
 
                 'Creating Tables Schema
                 Dim PriCount, SecCount As Integer
@@ -234,7 +239,9 @@ Partial Public Class Frm_AppendFiles
                         End Select
                     End If
                 Next
-                OleDbConn.Close()
+                Finally
+                    OleDbConn.Close()
+                End Try
                 For i As Integer = 0 To PriLst.Count - 1
                     lstRelationAppendFiles.Items.Add(PriLst(i))
                 Next
@@ -275,7 +282,7 @@ Partial Public Class Frm_AppendFiles
                     Exit Sub
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End If
     End Sub

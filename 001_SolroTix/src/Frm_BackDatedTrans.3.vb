@@ -29,6 +29,7 @@ Partial Public Class Frm_BackDatedTrans
             Me.txt_WorkbookPath.Text = ""
 
             Output = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+            If Globals.ThisAddIn.Application.ActiveWorkbook.Path = "" Then Exit Sub
             ' Any failure ends header reading silently and keeps the headers read so far.
             Try
                 Dim LastRow3 = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(Me.cb_SelectWorksheet.SelectedItem.ToString()).UsedRange.Columns.Count
@@ -52,6 +53,11 @@ Partial Public Class Frm_BackDatedTrans
             ' flicker.
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
+            ' A workbook that is already open (it may hold unsaved edits) is left open below.
+            Dim WasOpen As Boolean = False
+            For Each OpenBook In Globals.ThisAddIn.Application.Workbooks
+                If OpenBook.FullName = Output Then WasOpen = True
+            Next
             Globals.ThisAddIn.Application.Workbooks.Open(Output)
             Try
                 ' Application.Worksheets refers to the active workbook, which is the one just
@@ -64,12 +70,12 @@ Partial Public Class Frm_BackDatedTrans
                         Me.orderFields.Add(Brr4$)
                     End If
                 Next
-                Globals.ThisAddIn.Application.Workbooks(System.IO.Path.GetFileNameWithoutExtension(Output)).Close()
+                If Not WasOpen Then Globals.ThisAddIn.Application.Workbooks(System.IO.Path.GetFileNameWithoutExtension(Output)).Close()
             Catch ex As Exception
 
             End Try
-            Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.ScreenUpdating = False
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End If
 
 
@@ -145,7 +151,7 @@ Partial Public Class Frm_BackDatedTrans
         ' needs at least one.
         Me.cb_SelectPrimaryField.SelectedIndex = 0
         Me.cb_SelectDateField.SelectedIndex = 0
-        Me.cb_SelectGapField.SelectedIndex = 0
+        If Me.cb_SelectGapField.Items.Count > 0 Then Me.cb_SelectGapField.SelectedIndex = 0
     End Sub
 
 

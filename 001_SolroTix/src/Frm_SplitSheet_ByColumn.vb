@@ -1305,7 +1305,7 @@ SaveWorkbook:
                 Try
                     If Rb_NewWorkbook.Checked = True Then
                         Dim sPath As String = Txt_ExistingLocation.Text + "\"
-                        NewFileName = Txt_TempName.Text + ".xlsx"
+                        NewFileName = shname & "_" & (NoSh + 1) & "_" & Txt_TempName.Text + ".xlsx"
                         Dim nos As Integer = 0
                         nos = AryClassifyFld.Count
                         Select Case nos
@@ -1361,7 +1361,6 @@ SaveWorkbook:
                             Globals.ThisAddIn.Application.Sheets(SName).Delete()
                             Globals.ThisAddIn.Application.DisplayAlerts = True
                         Next
-                        Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                     End If
                 Catch ex As Exception
 
