@@ -26,7 +26,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     ''' table in CharS_cDs and hides rows whose four figures are all zero. Rows are written by index
     ''' 0 to 9, so the summary grid must hold no rows beforehand. A second call overwrites rows 0 to
     ''' 9 and appends ten more rows that are never filled. Any error not caught by an inner Try is
-    ''' swallowed by the outer one, which can leave the summary partly filled.
+    ''' reported by the outer one in a message box, which can leave the summary partly filled.
     ''' </summary>
     Private Sub StatisticsTab()
         Dim StatType As String = Nothing
@@ -331,10 +331,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 VarCWCharstat_1 = Me.DataGridView1.RowCount
                 VarCWCharstat_2 = Me.DataGridView10.RowCount
                 ' Share of records against the overall grid. For example, 37 of 250 rows gives
-                ' 3700 / 250 = 14.8. Dividing a Double by zero does not throw, so this Try does
-                ' not catch an empty overall grid. In that case 0 / 0 gives NaN, a non-zero count
-                ' over 0 gives Infinity, and that value is written to the cell.
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                ' 3700 / 250 = 14.8. Dividing a Double by zero does not throw, so an empty
+                ' overall grid is checked first and gives a share of 0.
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(0).Cells(2).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -348,7 +347,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' number, so 2.5 becomes 2.
                 VarCWCharstat_1 = Round(Total_Amt1)
                 VarCWCharstat_2 = Round(total_Amt10)
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(0).Cells(4).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -363,7 +362,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Me.DataGridView2.RowCount
                 VarCWCharstat_2 = Me.DataGridView10.RowCount
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(1).Cells(2).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -373,7 +372,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Round(Total_Amt2)
                 VarCWCharstat_2 = Round(total_Amt10)
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(1).Cells(4).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -389,7 +388,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Me.DataGridView3.RowCount
                 VarCWCharstat_2 = Me.DataGridView10.RowCount
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(2).Cells(2).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -399,7 +398,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Round(Total_Amt3)
                 VarCWCharstat_2 = Round(total_Amt10)
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(2).Cells(4).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -414,7 +413,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Me.DataGridView4.RowCount
                 VarCWCharstat_2 = Me.DataGridView10.RowCount
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(3).Cells(2).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -424,7 +423,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Round(Total_Amt4)
                 VarCWCharstat_2 = Round(total_Amt10)
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(3).Cells(4).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -439,7 +438,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Me.DataGridView5.RowCount
                 VarCWCharstat_2 = Me.DataGridView10.RowCount
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(4).Cells(2).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -449,7 +448,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Round(Total_Amt5)
                 VarCWCharstat_2 = Round(total_Amt10)
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(4).Cells(4).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -464,7 +463,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Me.DataGridView6.RowCount
                 VarCWCharstat_2 = Me.DataGridView10.RowCount
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(5).Cells(2).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -474,7 +473,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Round(Total_Amt6)
                 VarCWCharstat_2 = Round(total_Amt10)
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(5).Cells(4).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -489,7 +488,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Me.DataGridView7.RowCount
                 VarCWCharstat_2 = Me.DataGridView10.RowCount
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(6).Cells(2).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -499,7 +498,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Round(Total_Amt7)
                 VarCWCharstat_2 = Round(total_Amt10)
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(6).Cells(4).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -515,7 +514,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Me.DataGridView8.RowCount
                 VarCWCharstat_2 = Me.DataGridView10.RowCount
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(7).Cells(2).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -525,7 +524,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Round(Total_Amt8)
                 VarCWCharstat_2 = Round(total_Amt10)
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(7).Cells(4).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -541,7 +540,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Me.DataGridView9.RowCount
                 VarCWCharstat_2 = Me.DataGridView10.RowCount
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(8).Cells(2).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -551,7 +550,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Round(Total_Amt9)
                 VarCWCharstat_2 = Round(total_Amt10)
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(8).Cells(4).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -559,7 +558,7 @@ Partial Public Class Frm_CharacterAnalysisResult
 
             DataGridView11.Rows.Add()
             ' The overall row divides each figure by itself, so both shares read 100 unless the
-            ' overall count or amount is 0, which gives NaN.
+            ' overall count or amount is 0, which gives 0.
             DataGridView11.Rows.Item(9).Cells(0).Value = "CharStrata-All"
             DataGridView11.Rows.Item(9).Cells(1).Value = Me.DataGridView10.RowCount
             DataGridView11.Rows.Item(9).Cells(3).Value = Round(total_Amt10)
@@ -568,7 +567,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Me.DataGridView10.RowCount
                 VarCWCharstat_2 = Me.DataGridView10.RowCount
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(9).Cells(2).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -578,7 +577,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim VarCWCharstat_1, VarCWCharstat_2, vrCWCharstat_3 As Double
                 VarCWCharstat_1 = Round(total_Amt10)
                 VarCWCharstat_2 = Round(total_Amt10)
-                vrCWCharstat_3 = ((VarCWCharstat_1 * 100) / VarCWCharstat_2)
+                vrCWCharstat_3 = If(VarCWCharstat_2 = 0, 0, ((VarCWCharstat_1 * 100) / VarCWCharstat_2))
                 DataGridView11.Rows.Item(9).Cells(4).Value = Round(vrCWCharstat_3, 2)
             Catch ex As Exception
 
@@ -592,7 +591,7 @@ Partial Public Class Frm_CharacterAnalysisResult
             DataGridView11.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             Dim dt9 As New DataTable
             ' Column names come from the header texts, so two columns with the same header text
-            ' make Columns.Add throw. The outer Try swallows that, and the table is neither stored
+            ' make Columns.Add throw. The outer Try reports that, and the table is neither stored
             ' nor are empty rows hidden.
             For i As Integer = 0 To DataGridView11.ColumnCount - 1
                 ' Every column is typed String, so the figures are stored as text rather than as
@@ -616,8 +615,7 @@ Partial Public Class Frm_CharacterAnalysisResult
             Try
                 ' And, not AndAlso, is used, so all four cells are compared on every row. A
                 ' stratum with no rows shows 0, 0, 0, 0 and is hidden. If the overall count or
-                ' amount is 0, though, its share is NaN, which never equals 0, so the row stays
-                ' visible.
+                ' amount is 0, its share is written as 0 and is compared like any other.
                 For j As Integer = 0 To DataGridView11.Rows.Count - 1
                     If DataGridView11.Rows(j).Cells(1).Value = 0 And DataGridView11.Rows(j).Cells(2).Value = 0.0 And DataGridView11.Rows(j).Cells(3).Value = 0.0 And DataGridView11.Rows(j).Cells(4).Value = 0.0 Then
                         DataGridView11.Rows(j).Visible = False
@@ -628,7 +626,7 @@ Partial Public Class Frm_CharacterAnalysisResult
             End Try
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
