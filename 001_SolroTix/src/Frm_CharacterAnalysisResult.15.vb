@@ -21,10 +21,10 @@ Partial Public Class Frm_CharacterAnalysisResult
         ' example "CharStrata-4" is Chart5), and "Statistics" is Chart11. Tab text that matches
         ' none of the eleven names falls through every branch and nothing changes.
         If Cbo_LoadTab.SelectedItem.ToString() = "CharStrata-All" Then
-            ' One Try with an empty Catch covers everything from the first Series lookup to the
-            ' sort. If a step throws, for example because no series is named "Series1" or the Y
-            ' item cannot be cast to String, the later steps are skipped silently. The chart then
-            ' keeps whatever the earlier lines already set.
+            ' One Try covers everything from the first Series lookup to the sort, and its Catch
+            ' shows the error. If a step throws, for example because no series is named "Series1"
+            ' or the Y item cannot be cast to String, the later steps are skipped and the error
+            ' message is shown. The chart then keeps whatever the earlier lines already set.
             Try
                 ' Under Option Compare Text this match also ignores case. Every Case assigns the
                 ' same X and Y members, so the chart type only decides whether the binding
@@ -39,7 +39,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         ' A single column name gives each point one Y value, which is the value
                         ' the later sort on "Y" compares. CType of Nothing gives Nothing. An item
                         ' with no String conversion throws InvalidCastException, which the Catch
-                        ' below absorbs.
+                        ' below reports.
                         Chart1.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                     Case "Cylinder"
                         Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem
@@ -106,10 +106,10 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' its point.
                 Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "CharStrata-1" Then
-            ' "CharStrata-1" drives Chart2, one number higher than the tab suffix. The empty Catch
+            ' "CharStrata-1" drives Chart2, one number higher than the tab suffix. The Catch
             ' below applies to this chart alone, so a failure here leaves Chart1 and the rest
             ' untouched.
             Try
@@ -177,11 +177,11 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' failure in any earlier line of this Try means this sort never runs.
                 Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "CharStrata-2" Then
             ' "CharStrata-2" drives Chart3. A failed Series lookup or cast stops this chart's
-            ' update silently and leaves its earlier members in place.
+            ' update, shows the error and leaves its earlier members in place.
             Try
                 ' Matched without regard to case. The eighteen cases differ only in name, not in
                 ' what they assign.
@@ -247,10 +247,10 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' 4.
                 Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "CharStrata-3" Then
-            ' "CharStrata-3" drives Chart4. Only this chart is touched, and the empty Catch hides
+            ' "CharStrata-3" drives Chart4. Only this chart is touched, and the Catch reports
             ' any failure from the steps below.
             Try
                 ' An unlisted chart type leaves Chart4's members as they were, while legend,
@@ -317,7 +317,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' held when this line ran.
                 Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "CharStrata-4" Then
             ' "CharStrata-4" drives Chart5. The tab suffix plus one gives the chart number for
@@ -387,11 +387,11 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' set to be placed by index.
                 Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "CharStrata-5" Then
-            ' "CharStrata-5" drives Chart6. Failures end this Try quietly and leave the later
-            ' steps for Chart6 undone.
+            ' "CharStrata-5" drives Chart6. Failures end this Try with an error message and leave
+            ' the later steps for Chart6 undone.
             Try
                 ' Compared ignoring case. All cases assign alike, so adding a new type only needs
                 ' the same two lines.
@@ -456,7 +456,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' Smallest Y first, with each X label kept with its point.
                 Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "CharStrata-6" Then
             ' "CharStrata-6" drives Chart7, and no other chart is changed by this branch.
@@ -524,11 +524,11 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' Reorders Chart7's points by ascending Y, for example 9, 6, 8 becomes 6, 8, 9.
                 Chart7.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "CharStrata-7" Then
-            ' "CharStrata-7" drives Chart8. Errors from the lookup or casts are swallowed by the
-            ' empty Catch.
+            ' "CharStrata-7" drives Chart8. Errors from the lookup or casts are reported by the
+            ' Catch.
             Try
                 ' Identical assignments in every case. Only the presence of the type name in the
                 ' list matters.
@@ -594,7 +594,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' reflect them.
                 Chart8.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "CharStrata-8" Then
             ' "CharStrata-8" drives Chart9. The whole update for this chart stops at the first
@@ -663,7 +663,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' Ascending by the one Y value each point carries.
                 Chart9.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "CharStrata-9" Then
             ' "CharStrata-9" drives Chart10, the last stratum chart. It follows the same
@@ -733,7 +733,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' Chart10.
                 Chart10.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Statistics" Then
             ' "Statistics" drives Chart11. It is matched by name ignoring case and, like the
@@ -803,7 +803,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' 10.
                 Chart11.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         End If
 
