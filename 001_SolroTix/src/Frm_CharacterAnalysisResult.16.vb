@@ -26,8 +26,8 @@ Partial Public Class Frm_CharacterAnalysisResult
         ' whenever this event fires.
         If Cbo_LoadTab.SelectedItem.ToString = "CharStrata-All" Then
             ' Inside the Try, an empty selection in either axis box or a chart without a "Series1"
-            ' series throws. The empty Catch drops it without a message, and execution goes on to
-            ' start the timers.
+            ' series throws. The Catch shows its message and leaves the handler without starting
+            ' the timers.
             Try
                 ' Also compared without regard to case, so two column names differing only in case
                 ' count as the same axis.
@@ -115,8 +115,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 ' example, Y values 30, 10, 20 are drawn as 10, 20, 30.
                 Chart1.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-1" Then
             ' "CharStrata-1" is drawn on Chart2. This block repeats the Chart1 steps with the same
@@ -190,8 +191,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Chart2.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-2" Then
             ' "CharStrata-2" is drawn on Chart3.
@@ -263,8 +265,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Chart3.Series("Series1").IsXValueIndexed = True
                 Chart3.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-3" Then
 
@@ -338,8 +341,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Chart4.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-4" Then
 
@@ -411,8 +415,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Chart5.Series("Series1").IsVisibleInLegend = "true"
                 Chart5.Series("Series1").IsXValueIndexed = True
                 Chart5.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-5" Then
 
@@ -486,8 +491,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Chart6.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-6" Then
 
@@ -560,8 +566,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Chart7.Series("Series1").IsXValueIndexed = True
                 Chart7.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-7" Then
@@ -636,8 +643,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Chart8.Series("Series1").IsXValueIndexed = True
                 Chart8.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-8" Then
@@ -711,8 +719,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Chart9.Series("Series1").IsXValueIndexed = True
                 Chart9.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-9" Then
@@ -787,8 +796,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Chart10.Series("Series1").IsXValueIndexed = True
                 Chart10.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
@@ -861,14 +871,15 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Chart11.Series("Series1").IsXValueIndexed = True
                 Chart11.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         End If
 
-        ' Reached after every branch except the same-column exit. That includes a failed binding
-        ' and a tab name that matched no branch. Calling Start on a Windows Forms timer that is
+        ' Reached after every branch except the same-column exit and a failed binding. That
+        ' includes a tab name that matched no branch. Calling Start on a Windows Forms timer that is
         ' already running leaves it running.
         Timer1.Start()
         Timer2.Start()
