@@ -264,9 +264,9 @@ Partial Public Class Frm_CharacterAnalysisResult
 
     '******************************************************************************************************
     Private Sub Btn_Excel_Chart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Excel_Chart.Click
-        ' Exports the results, shows the chart form, then saves the workbook, in that order. Any
-        ' failure in these steps is caught and dropped with no message, so the user sees nothing
-        ' when the export fails.
+        ' Exports the results, shows the chart form, then saves the workbook, in that order. A
+        ' failure while filling the sheet, loading the variables or showing the chart form is
+        ' caught and its message is shown to the user.
         Try
             Load_to_Excel_Sheet()
             ' Runs after the sheet is filled and before the chart form opens.
@@ -285,7 +285,7 @@ Partial Public Class Frm_CharacterAnalysisResult
             End Try
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
