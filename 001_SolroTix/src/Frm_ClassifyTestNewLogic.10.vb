@@ -14,12 +14,13 @@ Partial Public Class Frm_ClassifyTestNewLogic
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Copies the rows of cDs.Tables(0) into a new worksheet through a hidden navigation grid and
-    ''' the clipboard, then formats it. Any exception anywhere is swallowed, so a failure part-way
-    ''' leaves a partly built sheet with no message.
+    ''' the clipboard, then formats it. A failure part-way is reported with a message, and the
+    ''' partly built sheet is left in place.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet()
+        Dim f_Navigate As FrmNavigate = Nothing
         Try
-            Dim f_Navigate As New FrmNavigate
+            f_Navigate = New FrmNavigate
             With f_Navigate
 
                 ' An empty table never becomes the grid's source, so RowCount stays 0 and the
@@ -180,7 +181,11 @@ Partial Public Class Frm_ClassifyTestNewLogic
             End With
 
         Catch ex As Exception
-
+            Cursor = Cursors.Default
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            If f_Navigate IsNot Nothing Then f_Navigate.Dispose()
         End Try
     End Sub
 End Class
