@@ -46,11 +46,12 @@ Partial Public Class Frm_ClassifyTestNewLogic
 
     ''' <summary>
     ''' Writes GlobalVariable1.cDs.Tables(0) into a new formatted worksheet by copying it through a
-    ''' hidden grid and the clipboard. Any error is swallowed by the outer Catch, with no message.
+    ''' hidden grid and the clipboard. Any error is caught by the outer Catch and shown in a message.
     ''' </summary>
     Private Sub DetailedClassify()
+        Dim NextForm As FrmNavigate = Nothing
         Try
-            Dim NextForm As New FrmNavigate
+            NextForm = New FrmNavigate
             Dim ofrm8 As FrmNavigate = NextForm
             Dim shetNames As String
             Dim objExcels, objWk As Object
@@ -227,6 +228,9 @@ Partial Public Class Frm_ClassifyTestNewLogic
                 Cursor = Cursors.Default
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If NextForm IsNot Nothing Then NextForm.Dispose()
         End Try
     End Sub
 
