@@ -121,9 +121,9 @@ Partial Public Class Frm_ClassifyTestNewLogic
         End Try
         ' This runs even when adding failed, so the builder is always reset. Both lists are
         ' refilled from the fields checked in lvSelFlds.
-        Txt_SelectedComputeCond.Text = ""
         ListBox1.Items.Clear()
         ListBox2.Items.Clear()
+        Txt_SelectedComputeCond.Text = ""
         Cbo_ComputeCond.SelectedIndex = 0
         For j = 0 To lvSelFlds.CheckedItems.Count - 1
             ListBox1.Items.Add(lvSelFlds.CheckedItems.Item(j).ToString)
