@@ -194,10 +194,10 @@ Partial Public Class Frm_ClassifyTestNewLogic
                 Globals.ThisAddIn.Application.Worksheets(sheetName).Cells(1, 1).Select()
 
             Catch ex As Exception
-
+                Throw
             End Try
             ' Groups are runs of equal adjacent key values, so this relies on the sort above; a
-            ' failed sort is ignored and runs are taken as the rows lie. lstRowLineNum holds the
+            ' failed sort ends the run through the outer catch. lstRowLineNum holds the
             ' rows of the current run, and cnt is the output row on the new sheet. E.g. keys in
             ' rows 2-4 equal and row 5 different: at i = 4 the trend cells of rows 2-4 are copied
             ' and pasted as three cells across one row.
@@ -558,7 +558,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
             Catch ex As Exception
             End Try
             ' The outer catch repeats this restore, so any failure also ends with the dialog
-            ' closed and no message shown.
+            ' closed after its message is shown.
             EndPrb()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -567,6 +567,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
             EndPrb()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            System.Windows.Forms.MessageBox.Show(ex.Message)
             Me.Close()
         End Try
     End Sub
