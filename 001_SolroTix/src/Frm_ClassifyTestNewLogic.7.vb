@@ -83,12 +83,15 @@ Partial Public Class Frm_ClassifyTestNewLogic
             If eLambda_Status = "True" Then
             Else
                 ' ItemCheck fires before the new state is applied, so CheckedItems.Count here is
-                ' the count before this click, not after it.
-                If cboAnalysisClassifyClassification.CheckedItems.Count = 1 Then
+                ' the count before this click; this click's change is added to it.
+                Dim checkedCount As Integer = cboAnalysisClassifyClassification.CheckedItems.Count
+                If e.CurrentValue = CheckState.Checked Then checkedCount -= 1
+                If e.NewValue = CheckState.Checked Then checkedCount += 1
+                If checkedCount = 1 Then
                     Rb_ResultForm.Checked = True
                     Grp_ResultOption.Enabled = True
                 Else
-                    If cboAnalysisClassifyClassification.CheckedItems.Count > 1 Then
+                    If checkedCount > 1 Then
                         Rb_ResultForm.Checked = False
                         Grp_ResultOption.Enabled = False
                     Else
@@ -103,9 +106,9 @@ Partial Public Class Frm_ClassifyTestNewLogic
 
         If TrendLineStatus Then
             If e.NewValue = CheckState.Checked Then ' allow only one check box 
-                For x As Integer = 0 To lstGrpSelFlds.Items.Count - 1
+                For x As Integer = 0 To cboAnalysisClassifyClassification.Items.Count - 1
                     If x <> e.Index Then
-                        lstGrpSelFlds.SetItemChecked(x, False)
+                        cboAnalysisClassifyClassification.SetItemChecked(x, False)
                     End If
                 Next
             End If
@@ -114,9 +117,9 @@ Partial Public Class Frm_ClassifyTestNewLogic
     Private Sub lvSelFlds_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles lvSelFlds.ItemCheck
         If TrendLineStatus Then
             If e.NewValue = CheckState.Checked Then ' allow only one check box 
-                For x As Integer = 0 To lstGrpSelFlds.Items.Count - 1
+                For x As Integer = 0 To lvSelFlds.Items.Count - 1
                     If x <> e.Index Then
-                        lstGrpSelFlds.SetItemChecked(x, False)
+                        lvSelFlds.SetItemChecked(x, False)
                     End If
                 Next
             End If
