@@ -79,7 +79,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
                 If rb_ResultsSummary.Checked = True Then
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = cb_SummaryCol.SelectedItem.ToString
                 Else
-                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = gReFirstFld
+                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = gReFirstFld.Replace("[", "").Replace("]", "")
                 End If
 
                 Globals.ThisAddIn.Application.Range("C1").Select()
@@ -168,7 +168,9 @@ Partial Public Class Frm_ClassifyTestNewLogic
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
 
                 Globals.ThisAddIn.Application.Range("B2:G2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & iRow & ""))
+                If iRow > 2 Then
+                    Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & iRow & ""))
+                End If
 
                 Globals.ThisAddIn.Application.Range("B2:G" & iRow & "").Select()
 
@@ -225,7 +227,9 @@ Partial Public Class Frm_ClassifyTestNewLogic
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
 
                 Globals.ThisAddIn.Application.Range("C2:H2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & iRow & ""))
+                If iRow > 2 Then
+                    Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & iRow & ""))
+                End If
 
                 Globals.ThisAddIn.Application.Range("C2:H" & iRow & "").Select()
 
@@ -252,7 +256,10 @@ Partial Public Class Frm_ClassifyTestNewLogic
                 End Try
             End If
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            System.Windows.Forms.MessageBox.Show("The statistics could not be calculated: " & ex.Message)
+            Exit Sub
         End Try
 
 
