@@ -95,6 +95,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
             Else
                 Dim FrmExcelSheetLocation = New Frm_ExcelSheet_Location
                 FrmExcelSheetLocation.ShowDialog()
+                FrmExcelSheetLocation.Dispose()
             End If
             ' The index sheet option is shown only for worksheet output.
             Chk_IndexSheet.Visible = True
