@@ -29,7 +29,7 @@ Public Class Frm_ClearRocrds_Rerun
                 Dim QryDt As String
                 QryDt = "Delete * FROM [ReRunMst]"
 
-                Dim DB As OleDbConnection
+                Dim DB As OleDbConnection = Nothing
                 Dim SqlCmd As OleDbCommand = New OleDbCommand
 
                 Try
@@ -44,7 +44,9 @@ Public Class Frm_ClearRocrds_Rerun
                     ' The dialog closes only after the delete succeeds; on an error it stays open.
                     Me.Close()
                 Catch ex As Exception
-                    Console.WriteLine(ex.Message)
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Finally
+                    If DB IsNot Nothing Then DB.Dispose()
                 End Try
             ElseIf (Rb_SpecificRecords.Checked = True) Then
 
@@ -54,7 +56,7 @@ Public Class Frm_ClearRocrds_Rerun
                 ' parameter must be added first.
                 QryStr = "Delete * From [ReRunMst] Where DateValue([TaskDate]) BETWEEN ? AND ?"
 
-                Dim DB1 As OleDbConnection
+                Dim DB1 As OleDbConnection = Nothing
                 Dim SqlCmd As OleDbCommand = New OleDbCommand
                 Try
                     DB1 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
@@ -70,7 +72,9 @@ Public Class Frm_ClearRocrds_Rerun
                     MessageBox.Show("Re-Run Tasks And Audit Log Cleared Successfully", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Me.Close()
                 Catch ex As Exception
-                    Console.WriteLine(ex.Message)
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Finally
+                    If DB1 IsNot Nothing Then DB1.Dispose()
                 End Try
 
             End If
