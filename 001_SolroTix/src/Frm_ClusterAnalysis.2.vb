@@ -10,9 +10,11 @@ Partial Public Class Frm_ClusterAnalysis
     ''' </summary>
     Private Sub Frm_ClusterAnalysis_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        ' Excel has no active workbook when none is open, so this throws before any control is set
-        ' up.
-        Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        ' Excel has no active workbook when none is open, so the name is read only when one is
+        ' active.
+        If Globals.ThisAddIn.Application.ActiveWorkbook IsNot Nothing Then
+            Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        End If
 
         ' Option Compare Text makes this comparison ignore case, so "true" or "TRUE" also selects
         ' sheet output.
