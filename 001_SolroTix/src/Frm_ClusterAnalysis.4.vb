@@ -48,6 +48,7 @@ Partial Public Class Frm_ClusterAnalysis
     Private str_RemovedPrimaryFld As String
     Private Sub cboAnalysisField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAnalysisField.SelectedIndexChanged
         Dim FileName, fld As String
+        Dim conObj As OleDb.OleDbConnection = Nothing
         FileName = Nothing
         FileName = cboAnalysisField.SelectedItem.ToString
         ' The chosen analysis field is removed from the extra display fields so it cannot be
@@ -70,7 +71,6 @@ Partial Public Class Frm_ClusterAnalysis
                 ' Min
                 Dim colName As String = "select min([" & fld & "]) from [" & tabname & "]"
 
-                Dim conObj As OleDb.OleDbConnection
 
                 ' In demo mode the min/max come from the bundled Access database instead of the
                 ' workbook path in s.
@@ -93,8 +93,7 @@ Partial Public Class Frm_ClusterAnalysis
                 dataReader.Close()
 
                 ' The minimum box is filled before the maximum query runs. A failure in the
-                ' maximum query, which is swallowed below, leaves a new minimum next to the
-                ' previous maximum.
+                ' maximum query clears both boxes below.
                 txtResultMinValue.Text = resultqry
                 ' Max
                 colName = "select max([" & fld & "]) from [" & tabname & "]"
@@ -114,7 +113,11 @@ Partial Public Class Frm_ClusterAnalysis
             End If
 
         Catch ex As Exception
-
+            txtResultMinValue.Text = ""
+            txtResultMaxValue.Text = ""
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            If conObj IsNot Nothing Then conObj.Close()
         End Try
     End Sub
 
@@ -364,6 +367,7 @@ Partial Public Class Frm_ClusterAnalysis
     Private str_RemovedSummaryFld As String
     Private Sub Cbo_SummaryField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_SummaryField.SelectedIndexChanged
         Dim FileName, fld As String
+        Dim conObj As OleDb.OleDbConnection = Nothing
         FileName = Nothing
         FileName = Cbo_SummaryField.SelectedItem.ToString
         ' The summary field is likewise removed from the display choices. Its min/max feed the
@@ -375,14 +379,13 @@ Partial Public Class Frm_ClusterAnalysis
                 Exit Sub
             End If
 
-            dgIntervals.Rows.Clear()
+            dgIntervals1.Rows.Clear()
             fld = Cbo_SummaryField.SelectedItem.ToString
 
             If Server_Connection.Svr_sCAAT_Active = False Then
 
                 ' Min
                 Dim colName As String = "select min([" & fld & "]) from [" & tabname & "]"
-                Dim conObj As OleDb.OleDbConnection
                 If gREeCAATDemo = True Then
                     conObj = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";" & "Jet OLEDB:Database Password=" & ";")
                 Else
@@ -414,7 +417,11 @@ Partial Public Class Frm_ClusterAnalysis
             End If
 
         Catch ex As Exception
-
+            txtResultMinValue1.Text = ""
+            txtResultMaxValue1.Text = ""
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            If conObj IsNot Nothing Then conObj.Close()
         End Try
     End Sub
 
