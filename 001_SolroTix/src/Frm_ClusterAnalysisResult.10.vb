@@ -30,6 +30,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 
 
                 If Svr_sCAAT_Active = False Then
+                    QryStr = Nothing
                     If gCFClusterOptions = "Details" Then
 
                         CelValue1 = DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value
@@ -78,77 +79,77 @@ Partial Public Class Frm_ClusterAnalysisResult
 
                         ElseIf CelValue = "C " & P_Re1 & " - " & P_Re2 & "" Then
 
-                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") and (" & gReSecFld _
+                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") and ((" & gReSecFld _
                                                     & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 _
                                                     & ") Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 _
                                                     & ") or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 _
                                                     & ") or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 _
-                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")"
+                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & "))"
                         ElseIf CelValue = "C " & P_Re3 & " - " & P_Re4 & "" Then
 
-                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") and (" & gReSecFld _
+                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") and ((" & gReSecFld _
                                                     & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 _
                                                     & ") Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 _
                                                     & ") or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 _
                                                     & ") or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 _
-                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")"
+                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & "))"
                         ElseIf CelValue = "C " & P_Re5 & " - " & P_Re6 & "" Then
 
-                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") and (" & gReSecFld _
+                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") and ((" & gReSecFld _
                                                     & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 _
                                                     & ") Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 _
                                                     & ") or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 _
                                                     & ") or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 _
-                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")"
+                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & "))"
                         ElseIf CelValue = "C " & P_Re7 & " - " & P_Re8 & "" Then
 
-                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") and (" & gReSecFld _
+                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") and ((" & gReSecFld _
                                                     & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 _
                                                     & ") Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 _
                                                     & ") or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 _
                                                     & ") or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 _
-                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")"
+                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & "))"
                         ElseIf CelValue = "C " & P_Re9 & " - " & P_Re10 & "" Then
 
-                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") and (" & gReSecFld _
+                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") and ((" & gReSecFld _
                                                     & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 _
                                                     & ") Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 _
                                                     & ") or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 _
                                                     & ") or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 _
-                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")"
+                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & "))"
                         ElseIf CelValue = "C " & P_Re11 & " - " & P_Re12 & "" Then
 
-                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") and (" & gReSecFld _
+                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") and ((" & gReSecFld _
                                                     & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 _
                                                     & ") Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 _
                                                     & ") or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 _
                                                     & ") or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 _
-                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")"
+                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & "))"
                         ElseIf CelValue = "C " & P_Re13 & " - " & P_Re14 & "" Then
 
-                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") and (" & gReSecFld _
+                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") and ((" & gReSecFld _
                                                     & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 _
                                                     & ") Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 _
                                                     & ") or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 _
                                                     & ") or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 _
-                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")"
+                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & "))"
                         ElseIf CelValue = "C " & P_Re15 & " - " & P_Re16 & "" Then
 
-                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") and (" & gReSecFld _
+                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") and ((" & gReSecFld _
                                                     & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 _
                                                     & ") Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 _
                                                     & ") or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 _
                                                     & ") or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 _
-                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")"
+                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & "))"
 
                         ElseIf CelValue = "C " & P_Re17 & " - " & P_Re18 & "" Then
 
-                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") and (" & gReSecFld _
+                            QryStr = "Select " & ColList & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") and ((" & gReSecFld _
                                                     & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 _
                                                     & ") Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 _
                                                     & ") or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 _
                                                     & ") or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 _
-                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")"
+                                                    & ") or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & "))"
                         End If
                     Else
 
@@ -356,11 +357,12 @@ Partial Public Class Frm_ClusterAnalysisResult
 
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
+            If Svr_sCAAT_Active = False AndAlso String.IsNullOrEmpty(QryStr) Then Exit Sub
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
