@@ -360,11 +360,11 @@ Partial Class Frm_ClusterAnalysisResult
                         & "As Sum_Pri_Fld,Sum (" & gReSecFld & ") " _
                         & "As Sum_Sec_Fld " _
                         & "from [" & tabname & "] " _
-                        & "where (" & gReFirstFld & " between " & P_Re1 & " AND " & P_Re2 & ") and (" & gReSecFld & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 & ") " _
+                        & "where (" & gReFirstFld & " between " & P_Re1 & " AND " & P_Re2 & ") and ((" & gReSecFld & " between " & S_Re1 & " and " & S_Re2 & ") or (" & gReSecFld & " between " & S_Re3 & " and " & S_Re4 & ") " _
                         & "Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 & ") " _
                         & "or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 & ") " _
                         & "or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 & ") " _
-                        & "or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")" _
+                        & "or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & "))" _
                         & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Union All "
 
                 End If
