@@ -36,8 +36,8 @@ Partial Public Class Frm_CharacterAnalysisResult
 
                 ' Declared without a type, so this is Object. It first holds the raw cell value
                 ' and later holds strings, and every comparison goes through ToString. If no tab
-                ' name matches, it stays Nothing. Once the loop runs, its first comparison then
-                ' calls ToString on Nothing, which throws to the outer Catch.
+                ' name matches, it stays Nothing, and its ToString in the label text below then
+                ' throws to the outer Catch.
                 Dim decimal_max_value = Nothing
 
                 Try
