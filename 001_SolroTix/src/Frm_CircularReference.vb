@@ -38,10 +38,14 @@ Public Class Frm_CircularReference
             Dim intcount As Integer
             For intcount = 0 To Me.Chlb_SelectWorksheets.CheckedItems.Count - 1
                 Dim SheetNames As String = Chlb_SelectWorksheets.CheckedItems(intcount).ToString
-                ' The scan below reads ActiveSheet, so each checked sheet is selected first; the
-                ' user's active sheet changes as a result.
-                Globals.ThisAddIn.Application.Sheets(SheetNames).Select()
-                For Each Cel As Object In Globals.ThisAddIn.Application.ActiveSheet.UsedRange
+                ' The scan below reads the checked sheet itself. Each checked sheet is also
+                ' selected where Excel allows it (not when hidden); the user's active sheet
+                ' changes as a result.
+                Try
+                    Globals.ThisAddIn.Application.Sheets(SheetNames).Select()
+                Catch ex As Exception
+                End Try
+                For Each Cel As Object In Globals.ThisAddIn.Application.Sheets(SheetNames).UsedRange
                     If (Microsoft.VisualBasic.Left(Cel.Formula, 1) = "=") Then
                         Dim strCellAddress As String = Nothing
                         Dim strFormula As String = Nothing
