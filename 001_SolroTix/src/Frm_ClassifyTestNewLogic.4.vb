@@ -82,6 +82,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
         End Try
         Dim FrmanaFilter As New FrmAnaliticalFilter
         FrmanaFilter.ShowDialog()
+        FrmanaFilter.Dispose()
         txtCondition.Text = gSoAPAnalyticalFilter
     End Sub
 
