@@ -423,11 +423,12 @@ Public Class FrmNewAuditLog
             Str = Str.TrimEnd(","c)
             Str = " ActualTblName In (" & Str & ")"
         End If
+        Dim Cn As OleDbConnection = Nothing
         Try
             ' Answering No deletes nothing, but the grid below is still reloaded.
             If MessageBox.Show("Are Your Sure You Want to Clear The Audit Log?", ApplicationName, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
 
-                Dim Cn As New OleDbConnection
+                Cn = New OleDbConnection
                 Cn.ConnectionString = GetConnectionStringAudit
                 Cn.Open()
                 Dim s3 As String, Rerun_cmd As OleDbCommand, rs1 As System.Data.IDataReader
@@ -438,11 +439,14 @@ Public Class FrmNewAuditLog
                 ' Runs the delete. The returned value is not used further.
                 rs1 = Rerun_cmd.ExecuteScalar()
 
-                ' This message shows only when the delete raised no exception. Failures are caught
-                ' with no message.
+                ' This message shows only when the delete raised no exception. A failure shows
+                ' its own message.
                 MessageBox.Show("Selected Audit Log Successfully Deleted", ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, ApplicationName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If Cn IsNot Nothing Then Cn.Dispose()
         End Try
 
         ' Reloads the grid for the checked radio so deleted rows disappear. It runs after both Yes
