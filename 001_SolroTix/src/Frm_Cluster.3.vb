@@ -17,8 +17,7 @@ Partial Public Class Frm_Cluster
         Else
 
             ' Alerts and screen updating are switched off before validation. They are restored at
-            ' the end of the run, on the Excel-sheet return, and before each trendline early
-            ' return.
+            ' the end of the run and before every early return.
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
             ' Reset on every run, and only the trendline branch sets a real cluster name, so a
@@ -35,10 +34,14 @@ Partial Public Class Frm_Cluster
                 If ExcelSheetLoc_NewWB = "New_WB" Then
                     If ExcelSheetLoc_WBLocation = Nothing Then
                         MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                     If ExcelSheetLoc_WBName = Nothing Then
                         MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                 End If
@@ -71,6 +74,8 @@ Partial Public Class Frm_Cluster
                     If TrendLineStatus = True Then
                         If Lst_AnalysisFld.SelectedItem = Nothing Then
                             MessageBox.Show("Please select any one of group by field to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
                     End If
@@ -105,10 +110,14 @@ Partial Public Class Frm_Cluster
                 MessageBox.Show("Please fill the intervals to Perform Cluster Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Show()
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             ElseIf cboAnalysisField.SelectedItem = "None" Then
                 MessageBox.Show("Please select fields to Perform Cluster Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Show()
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             Else
                 Try
 
@@ -156,6 +165,8 @@ Partial Public Class Frm_Cluster
                             MessageBox.Show("Please select a Field from Select Fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Me.Show()
                             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
 
@@ -1006,6 +1017,8 @@ Partial Public Class Frm_Cluster
                                         NewWorkBook.Activate()
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show("The result workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                 End Try
                                 ' The Excel-sheet path returns here, so the audit log entry
                                 ' further down is written only for the result-form path.
