@@ -41,7 +41,8 @@ Partial Public Class Frm_Cluster
 
     Private Sub cboAnalysisField_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAnalysisField.SelectedIndexChanged
 
-        ' Any failure is swallowed, and the min/max boxes keep their previous text.
+        ' Any failure is swallowed and empties the min/max boxes, so no bands are filled from
+        ' the previous field's range.
         Try
             ' "None" is the placeholder choice, so no min/max query is run for it.
             If cboAnalysisField.SelectedItem = "None" Then
@@ -65,35 +66,41 @@ Partial Public Class Frm_Cluster
 
                     End If
                     consmall.Open()
-                    Dim cmd_consmall As New OleDb.OleDbCommand(dbconn, consmall)
-                    cmd_consmall.CommandType = CommandType.Text
-                    Dim myreader1 As OleDb.OleDbDataReader = cmd_consmall.ExecuteReader()
-                    ' The aggregate returns a single row. On an empty table it is DBNull, which
-                    ' leaves the box empty.
-                    While myreader1.Read
-                        resultqry = myreader1.Item(0).ToString()
-                    End While
-                    myreader1.Close()
+                    Try
+                        Dim cmd_consmall As New OleDb.OleDbCommand(dbconn, consmall)
+                        cmd_consmall.CommandType = CommandType.Text
+                        Dim myreader1 As OleDb.OleDbDataReader = cmd_consmall.ExecuteReader()
+                        ' The aggregate returns a single row. On an empty table it is DBNull, which
+                        ' leaves the box empty.
+                        While myreader1.Read
+                            resultqry = myreader1.Item(0).ToString()
+                        End While
+                        myreader1.Close()
 
-                    txtResultMinValue.Text = resultqry
+                        txtResultMinValue.Text = resultqry
 
 
-                    ' resultqry is reused, so the minimum must be copied to its box before this
-                    ' second query runs.
-                    Dim dbconn_max As String = "select max([" & Replace(gSelectedFld, "]", "]]") & "]) from [" & Replace(tabname, "]", "]]") & "]"
-                    Dim cmd_consmall_max As New OleDb.OleDbCommand(dbconn_max, consmall)
-                    cmd_consmall_max.CommandType = CommandType.Text
+                        ' resultqry is reused, so the minimum must be copied to its box before this
+                        ' second query runs.
+                        Dim dbconn_max As String = "select max([" & Replace(gSelectedFld, "]", "]]") & "]) from [" & Replace(tabname, "]", "]]") & "]"
+                        Dim cmd_consmall_max As New OleDb.OleDbCommand(dbconn_max, consmall)
+                        cmd_consmall_max.CommandType = CommandType.Text
 
-                    Dim myreader2 As OleDb.OleDbDataReader = cmd_consmall_max.ExecuteReader()
-                    While myreader2.Read
-                        resultqry = myreader2.Item(0).ToString()
-                    End While
-                    myreader2.Close()
-                    consmall.Close()
-                    txtResultMaxValue.Text = resultqry
+                        Dim myreader2 As OleDb.OleDbDataReader = cmd_consmall_max.ExecuteReader()
+                        While myreader2.Read
+                            resultqry = myreader2.Item(0).ToString()
+                        End While
+                        myreader2.Close()
+                        consmall.Close()
+                        txtResultMaxValue.Text = resultqry
+                    Finally
+                        consmall.Close()
+                    End Try
                 End If
             End If
         Catch ex As Exception
+            txtResultMinValue.Text = ""
+            txtResultMaxValue.Text = ""
         End Try
     End Sub
 
@@ -103,6 +110,7 @@ Partial Public Class Frm_Cluster
 
             FillPrimary()
         Catch ex As Exception
+            MessageBox.Show("Please enter the increment value.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         ' Each "Clusters-N" choice above the band count is removed, so the trend line can only
         ' refer to bands that exist. Removing an item that is not in the list does nothing. Counts
@@ -314,6 +322,7 @@ Partial Public Class Frm_Cluster
         Dim frm As New FrmAnaliticalFilter()
         frm.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        frm.Dispose()
     End Sub
 
     Private Sub Chk_SelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_SelectAll.Click
