@@ -28,7 +28,7 @@ Partial Public Class Frm_Cluster
     ''' </summary>
     Private Sub eLambda_ClassificationCluster_Function()
         ' Alerts and screen updating are turned off while the run changes sheets and workbooks.
-        ' They are turned back on at the end of the main path.
+        ' They are turned back on at the end of the main path and before every early return.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
         GlobalVariable1.Data_Cluster = "NUll"
@@ -46,10 +46,14 @@ Partial Public Class Frm_Cluster
                 ' string, so both an unset and a blank location stop here.
                 If GlobalVariable1.ExcelSheetLoc_WBLocation = Nothing Then
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Return
                 End If
                 If GlobalVariable1.ExcelSheetLoc_WBName = Nothing Then
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Return
                 End If
             End If
@@ -80,6 +84,8 @@ Partial Public Class Frm_Cluster
                 If GlobalVariable1.TrendLineStatus Then
                     If Lst_AnalysisFld.SelectedItem = Nothing Then
                         MessageBox.Show("Please select any one of group by field to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Return
                     End If
                 End If
@@ -113,6 +119,8 @@ Partial Public Class Frm_Cluster
             ' The form stays visible so the user can correct the input.
             MyBase.Show()
             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         Else
             ' Option Compare Text makes every = comparison on strings in this file
             ' case-insensitive, including "None", "New_WB", "ResultForm" and "Yes".
@@ -120,6 +128,8 @@ Partial Public Class Frm_Cluster
                 MessageBox.Show("Please select fields to Perform Cluster Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 MyBase.Show()
                 Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             Else
                 Try
                     GlobalVariable1.Perc_Quadrant = "PercFreeIntervals"
@@ -159,6 +169,8 @@ Partial Public Class Frm_Cluster
                             MessageBox.Show("Please select a Field from Select Fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                             MyBase.Show()
                             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Return
                         End If
                     Catch ex As Exception
@@ -434,6 +446,8 @@ Partial Public Class Frm_Cluster
                                                 Next
                                             End If
                                         Catch ex As Exception
+                                            GlobalVariable1.EndProgressBar()
+                                            MessageBox.Show("The result workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                         End Try
                                     End If
                                 End If
