@@ -169,7 +169,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
             End If
         End If
 
-        Dim strFaccbo As String = Nothing
+        Dim strFaccbo As String = ""
         Dim Fields As String = lstAuthSecNumFlds.SelectedItem.ToString()
 
 
@@ -404,6 +404,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
             ' names added so far.
             DispTests = New Frm_Classify_DisplayFields()
             DispTests.ShowDialog()
+            DispTests.Dispose()
         End If
     End Sub
 
