@@ -851,7 +851,8 @@ Partial Public Class Frm_Data_PatternAnalysis1
                             NewWorkBook.Activate()
                         End If
                     Catch ex As Exception
-
+                        EndProgressBar()
+                        MessageBox.Show("The result workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     End Try
                     ' The sheet export ends the handler here, after closing the progress bar and
                     ' restoring Excel's display. The audit log below is written only on the

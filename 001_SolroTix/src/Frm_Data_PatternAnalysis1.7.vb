@@ -466,6 +466,8 @@ Partial Public Class Frm_Data_PatternAnalysis1
                                 End With
                             End If
                         Catch ex As Exception
+                            EndProgressBar()
+                            MessageBox.Show("The result workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         End Try
                     End If
                     ReForm.Dispose()
