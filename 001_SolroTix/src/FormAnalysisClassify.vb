@@ -433,6 +433,7 @@ Public Class FormAnalysisClassify
         ' The filter is read from gSoAPAnalyticalFilter after the modal dialog closes, whatever
         ' button ended it.
         Me.txtCondition.Text = gSoAPAnalyticalFilter
+        objfrmfilter.Dispose()
     End Sub
 
     Private Sub cmdHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHelp.Click

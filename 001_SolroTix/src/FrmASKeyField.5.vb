@@ -51,6 +51,7 @@ Partial Public Class FrmASKeyField
         FrmFilter.ShowDialog()
         ' The filter is read from the global only after the modal dialog closes.
         txtCondition.Text = gSoAPAnalyticalFilter
+        FrmFilter.Dispose()
     End Sub
 
     Private Sub optAll_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles OptAll.CheckedChanged

@@ -600,6 +600,7 @@ Public Class FrmAnaKeyfieldSatisfication
         Dim frmAF As New FrmAnaliticalFilter
         frmAF.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        frmAF.Dispose()
     End Sub
 
     Private Sub optAll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptAll.CheckedChanged

@@ -36,6 +36,7 @@ Public Class FrmAnalysisCount
         Dim objFilter As New FrmAnaliticalFilter()
         objFilter.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        objFilter.Dispose()
     End Sub
 
     Private Sub buttonCancel_Click(sender As Object, e As EventArgs) Handles buttonCancel.Click

@@ -462,6 +462,7 @@ Gotolabel:
         ' The condition built in the filter dialog is read from gSoAPAnalyticalFilter after the
         ' dialog closes.
         txtCondition.Text = gSoAPAnalyticalFilter
+        frmFil.Dispose()
     End Sub
 
     Private Sub optAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptAll.CheckedChanged

@@ -25,6 +25,7 @@ Partial Public Class FrmAnalysisOutLiers
         Dim Frm As New FrmAnaliticalFilter
         Frm.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        Frm.Dispose()
     End Sub
 
     Private Sub optAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptAll.CheckedChanged

@@ -350,6 +350,7 @@ Public Class FrmAnalysisTotal
     mExpressn.ShowDialog()
     ' The condition box takes whatever the filter builder left in gSoAPAnalyticalFilter.
     txtCondition.Text = gSoAPAnalyticalFilter
+    mExpressn.Dispose()
   End Sub
 
   Private Sub optAll_CheckedChanged(sender As Object, e As EventArgs) Handles OptAll.CheckedChanged

@@ -99,6 +99,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
 		' The filter comes back through the shared gSoAPAnalyticalFilter after the dialog closes,
 		' whichever way it was closed.
 		txtCondition.Text = gSoAPAnalyticalFilter
+		objFrmDataAnalyseNew.Dispose()
 	End Sub
 
 	Private Sub ChkSelectAll_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles ChkSelectAll.CheckedChanged

@@ -104,6 +104,7 @@ Public Class FrmDataIdentifyUniquesNew
         ' The filter text is read from gSoAPAnalyticalFilter whether or not the filter dialog was
         ' cancelled.
         txtCondition.Text = gSoAPAnalyticalFilter
+        f.Dispose()
     End Sub
 
     ''' <summary>

@@ -450,6 +450,7 @@ RestoreExcel:
         pfrm.ShowDialog()
         ' The filter is read back from gSoAPAnalyticalFilter however the filter dialog was closed.
         txtCondition.Text = gSoAPAnalyticalFilter
+        pfrm.Dispose()
     End Sub
 
     Private Sub ChkSelectAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ChkSelectAll.CheckedChanged

@@ -291,6 +291,7 @@ Public Class FrmDateDifference
         frmAnaFilter = New FrmAnaliticalFilter
         frmAnaFilter.ShowDialog()
         Me.txtCondition.Text = GlobalVariable1.gSoAPAnalyticalFilter
+        frmAnaFilter.Dispose()
     End Sub
 
     Private Sub buttonCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles buttonCancel.Click

@@ -508,6 +508,7 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
         Dim FilterForm As FrmAnaliticalFilter = New FrmAnaliticalFilter
         FilterForm.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        FilterForm.Dispose()
     End Sub
     Private Sub ChkSelectAll_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChkSelectAll.CheckedChanged
         If ChkSelectAll.Checked Then

@@ -54,6 +54,7 @@ Partial Public Class FrmJoinFiles
         ' after the user has finished there.
         FormAnalyticsFilter.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        FormAnalyticsFilter.Dispose()
     End Sub
 
 

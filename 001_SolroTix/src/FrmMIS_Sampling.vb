@@ -103,6 +103,7 @@ Public Class FrmMIS_Sampling
         Dim DisplayAnalysis As New FrmAnaliticalFilter
         DisplayAnalysis.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        DisplayAnalysis.Dispose()
     End Sub
 
     Private Sub optAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptAll.CheckedChanged

@@ -383,6 +383,7 @@ Public Class FrmSequence
         Dim newFrm As New FrmAnaliticalFilter()
         newFrm.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        newFrm.Dispose()
     End Sub
 
     ''' <summary>

@@ -69,6 +69,7 @@ Public Class FrmSplitSheetByDate
         Dim objform As New FrmAnaliticalFilter
         objform.ShowDialog()
         txtCondition.Text = GlobalVariable1.gSoAPAnalyticalFilter
+        objform.Dispose()
     End Sub
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
 

@@ -674,6 +674,7 @@ Public Class FrmsplitsheetbyGroup
         Dim FrmAdvFilter As New FrmAnaliticalFilter
         FrmAdvFilter.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        FrmAdvFilter.Dispose()
 
     End Sub
     Private Sub UpdatePBar()

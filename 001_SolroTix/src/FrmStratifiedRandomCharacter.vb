@@ -459,6 +459,7 @@ Public Class FrmStratifiedRandomCharacter
         ' The box is replaced with the global once the filter dialog closes, whatever result that
         ' dialog returned.
         txtCondition.Text = gSoAPAnalyticalFilter
+        FAF.Dispose()
     End Sub
 
     Private Sub radioFreeIntervals_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles radioFreeIntervals.CheckedChanged

@@ -621,6 +621,7 @@ Public Class FrmStratifiedRandomDate
         Dim msg = New FrmAnaliticalFilter ' "Analytical Filter"
         msg.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        msg.Dispose()
 
     End Sub
 

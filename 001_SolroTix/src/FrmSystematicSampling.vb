@@ -498,6 +498,7 @@ tahi:
         Dim objAuditselect As New FrmAnaliticalFilter
         objAuditselect.ShowDialog()
         txtCondition.Text = GlobalVariable1.gSoAPAnalyticalFilter
+        objAuditselect.Dispose()
     End Sub
 
     Private Sub ChkSelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles ChkSelectAll.CheckedChanged

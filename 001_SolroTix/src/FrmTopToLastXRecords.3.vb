@@ -194,6 +194,7 @@ Partial Public Class FrmTopToLastXRecords
         ' This reads gSoAPAnalyticalFilter after the dialog closes, whatever the dialog result
         ' was.
         txtCondition.Text = gSoAPAnalyticalFilter
+        frm.Dispose()
     End Sub
 
     ''' <summary>

@@ -159,6 +159,7 @@ Partial Public Class Frm_AgingAnalysis
         ' The filter text is read from gSoAPAnalyticalFilter after the dialog closes, however it
         ' was closed.
         txtCondition.Text = gSoAPAnalyticalFilter
+        FAGE.Dispose()
     End Sub
 
     Private Sub OptAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptAll.CheckedChanged

@@ -409,6 +409,7 @@ Partial Public Class Frm_Analysis_Pattern
         ' The filter form returns its expression through gSoAPAnalyticalFilter once its dialog
         ' closes.
         txtCondition.Text = gSoAPAnalyticalFilter
+        AnalyticalFilter_Frm.Dispose()
     End Sub
     Private Sub Chk_SelectAll_Click(sender As Object, e As EventArgs) Handles Chk_SelectAll.Click
         Try

@@ -422,6 +422,7 @@ SkipDelete:
         ' The condition text is overwritten with the global on every return from the dialog,
         ' whichever way it was closed.
         txtCondition.Text = gSoAPAnalyticalFilter
+        Frm.Dispose()
     End Sub
 
     Private Sub Rb_ExcelSheet_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Rb_ExcelSheet.CheckedChanged

@@ -292,5 +292,6 @@ Partial Public Class Frm_AppendFiles
         Dim FormAnalyticsFilter As New FrmAnaliticalFilter
         FormAnalyticsFilter.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        FormAnalyticsFilter.Dispose()
     End Sub
 End Class

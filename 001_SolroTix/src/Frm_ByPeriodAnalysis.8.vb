@@ -234,6 +234,7 @@ Partial Public Class Frm_ByPeriodAnalysis
         frmFilterData.ShowDialog()
 
         txtCondition.Text = GlobalVariable1.gSoAPAnalyticalFilter
+        frmFilterData.Dispose()
 
 
     End Sub

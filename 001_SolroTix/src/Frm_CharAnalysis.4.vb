@@ -122,6 +122,7 @@ Partial Public Class Frm_CharAnalysis
         ' The filter is read from the shared global after the modal dialog closes, so whatever
         ' value it holds is shown.
         txtCondition.Text = gSoAPAnalyticalFilter
+        frm.Dispose()
     End Sub
 #End Region
 #Region "OPTION BUTTONS"

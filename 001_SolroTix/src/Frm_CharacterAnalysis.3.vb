@@ -135,6 +135,7 @@ Partial Public Class Frm_CharacterAnalysis
         oFrmAnaliticalFilter.ShowDialog()
         ' The condition is copied back however the dialog was closed.
         txtCondition.Text = gSoAPAnalyticalFilter
+        oFrmAnaliticalFilter.Dispose()
     End Sub
 
     Private Sub Load_To_Excel()

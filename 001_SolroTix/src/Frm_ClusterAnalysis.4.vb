@@ -451,6 +451,7 @@ Partial Public Class Frm_ClusterAnalysis
         ' ShowDialog blocks until the filter form closes, so the condition is read only after the
         ' user finishes there.
         txtCondition.Text = gSoAPAnalyticalFilter
+        Frm.Dispose()
     End Sub
 
     ''' <summary>

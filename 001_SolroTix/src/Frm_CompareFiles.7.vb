@@ -141,6 +141,7 @@ Partial Public Class Frm_CompareFiles
         FX.ShowDialog()
         ' The filter is read back once the dialog closes, whatever button closed it.
         Me.txtCondition.Text = gSoAPAnalyticalFilter
+        FX.Dispose()
     End Sub
 #End Region
 

@@ -134,6 +134,7 @@ Partial Public Class Frm_CompareMultipleSheets
         ' The filter dialog leaves its condition in GlobalVariable1.gSoAPAnalyticalFilter, which
         ' is read only after the dialog closes.
         txtCondition.Text = GlobalVariable1.gSoAPAnalyticalFilter
+        FrmAnalFilter.Dispose()
     End Sub
 
     Private Sub Opt_Count_CheckedChanged(sender As Object, e As EventArgs) Handles Opt_Count.CheckedChanged

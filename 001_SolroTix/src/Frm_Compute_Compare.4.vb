@@ -75,6 +75,7 @@ Partial Public Class Frm_Compute_Compare
         FuncForm = New FrmAnaliticalFilter
         FuncForm.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        FuncForm.Dispose()
 
     End Sub
     Private Sub cmdHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdHelp.Click

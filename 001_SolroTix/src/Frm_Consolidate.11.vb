@@ -307,6 +307,7 @@ one:
         ' ShowDialog blocks, so this reads whatever the filter dialog left in the global once it
         ' closes.
         txtCondition.Text = gSoAPAnalyticalFilter
+        frm9.Dispose()
     End Sub
 
 End Class

@@ -111,6 +111,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
         Filter.ShowDialog()
         ' ShowDialog blocks, so the global holds the filter built in that dialog.
         txtCondition.Text = gSoAPAnalyticalFilter
+        Filter.Dispose()
     End Sub
 
 

@@ -252,6 +252,7 @@ Partial Public Class Frm_DateAnalysis
 
         ' The filter dialog is modal, so the shared filter text is read only after it closes.
         Me.txtCondition.Text = gSoAPAnalyticalFilter
+        FrmAnl.Dispose()
 
     End Sub
 

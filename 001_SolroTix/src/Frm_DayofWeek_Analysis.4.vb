@@ -74,6 +74,7 @@ Partial Public Class Frm_DayofWeek_Analysis
         ' ShowDialog blocks, so gSoAPAnalyticalFilter is read only after the filter dialog closes.
         frm.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        frm.Dispose()
     End Sub
 
     ''' <summary>

@@ -31,6 +31,7 @@ Partial Public Class Frm_ExtractColumns
             ' ShowDialog blocks until the condition dialog closes, so the filter is read only
             ' after the user has set it.
             txtCondition.Text = GlobalVariable1.gSoAPAnalyticalFilter
+            fcc.Dispose()
             ' Closes the active workbook, which is expected to be the file opened above. With
             ' DisplayAlerts off, no save prompt appears.
             Globals.ThisAddIn.Application.ActiveWorkbook.Close()
@@ -44,6 +45,7 @@ Partial Public Class Frm_ExtractColumns
             Dim fc As New Frm_ExtractCol_Condition
             fc.ShowDialog()
             txtCondition.Text = GlobalVariable1.gSoAPAnalyticalFilter
+            fc.Dispose()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
         End If

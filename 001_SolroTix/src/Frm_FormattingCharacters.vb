@@ -712,6 +712,7 @@ RestoreAlerts:
         Fm.ShowDialog()
         ' gSoAPAnalyticalFilter is read after the modal dialog closes.
         txtCondition.Text = gSoAPAnalyticalFilter
+        Fm.Dispose()
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click

@@ -442,6 +442,7 @@ Public Class Frm_Mask
         ' The condition box is replaced by whatever the filter form leaves in
         ' gSoAPAnalyticalFilter.
         txtCondition.Text = gSoAPAnalyticalFilter
+        frm.Dispose()
 
 
     End Sub

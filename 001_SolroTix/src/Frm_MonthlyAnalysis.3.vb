@@ -117,6 +117,7 @@ Partial Public Class Frm_MonthlyAnalysis
         f.ShowDialog()
         ' The condition is read from gSoAPAnalyticalFilter once the filter dialog closes.
         txtCondition.Text = gSoAPAnalyticalFilter
+        f.Dispose()
     End Sub
 
     Private Sub lstSelFlds_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lstSelFlds.SelectedIndexChanged, lstSelFlds.Click, ChkSelectAll.Click

@@ -81,6 +81,7 @@ Partial Public Class Frm_NumberAnalysis
         ' ShowDialog blocks until the filter form closes, so the shared gSoAPAnalyticalFilter is
         ' read only after the user has finished with it.
         txtCondition.Text = gSoAPAnalyticalFilter
+        AFF.Dispose()
     End Sub
 
     Private Sub NumericUpDownBegin_TextChanged(sender As Object, e As EventArgs) Handles NumericUpDownBegin.TextChanged

@@ -239,6 +239,7 @@ Partial Public Class Frm_NumericAnalysis
         Frm.ShowDialog()
         ' The dialog is modal, so the filter global has been set by the time it is read here.
         txtCondition.Text = gSoAPAnalyticalFilter
+        Frm.Dispose()
 
     End Sub
 

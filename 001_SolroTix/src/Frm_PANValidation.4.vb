@@ -120,6 +120,7 @@ Partial Public Class Frm_PANValidation
         ' ShowDialog blocks, so the global filter text is read only after the filter dialog
         ' closes.
         txtCondition.Text = gSoAPAnalyticalFilter
+        frm.Dispose()
     End Sub
 
     Private Sub NonNumeric()

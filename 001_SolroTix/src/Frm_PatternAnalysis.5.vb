@@ -85,6 +85,7 @@ Partial Public Class Frm_PatternAnalysis
         ' The dialog result is not checked. The condition takes whatever gSoAPAnalyticalFilter
         ' holds when the filter form closes, however it was closed.
         txtCondition.Text = gSoAPAnalyticalFilter
+        FX.Dispose()
     End Sub
 
 #End Region

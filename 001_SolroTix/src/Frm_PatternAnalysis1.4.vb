@@ -155,6 +155,7 @@ Partial Public Class Frm_PatternAnalysis1
         ' closed.
         frm.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        frm.Dispose()
     End Sub
 
 

@@ -55,6 +55,7 @@ Partial Public Class Frm_PercAnalysis
         ' shared gSoAPAnalyticalFilter whatever the dialog result was, because the result is not
         ' checked.
         txtCondition.Text = gSoAPAnalyticalFilter
+        NewFrm.Dispose()
     End Sub
     Private Sub Rb_Default_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_Default.CheckedChanged
         Try

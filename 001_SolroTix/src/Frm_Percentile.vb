@@ -559,6 +559,7 @@ Public Class Frm_Percentile
         Dim FrmAnaliticalFilter As New FrmAnaliticalFilter
         FrmAnaliticalFilter.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        FrmAnaliticalFilter.Dispose()
     End Sub
 
     Private Sub Rb_Default_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_Default.CheckedChanged

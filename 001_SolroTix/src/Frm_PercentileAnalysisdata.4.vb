@@ -63,6 +63,7 @@ Partial Public Class Frm_PercentileAnalysisData
         ' The filter dialog is modal and hands its result back through gSoAPAnalyticalFilter. The
         ' global is copied whatever way that dialog was closed.
         txtCondition.Text = gSoAPAnalyticalFilter
+        FrmGetAnalysisFields.Dispose()
 
     End Sub
 

@@ -105,6 +105,7 @@ Partial Public Class Frm_QuarterlyAnalysis
         FrmX.ShowDialog()
         ' The condition is whatever the filter dialog left in gSoAPAnalyticalFilter.
         txtCondition.Text = gSoAPAnalyticalFilter
+        FrmX.Dispose()
     End Sub
 
     ''' <summary>

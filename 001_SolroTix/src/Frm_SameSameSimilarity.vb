@@ -30,6 +30,7 @@ Public Class Frm_SameSameSimilarity
         Dim objFilter As New FrmAnaliticalFilter()
         objFilter.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        objFilter.Dispose()
     End Sub
 
     Private Sub buttonCancel_Click(sender As Object, e As EventArgs) Handles buttonCancel.Click

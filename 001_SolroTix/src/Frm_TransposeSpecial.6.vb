@@ -632,6 +632,7 @@ Partial Public Class Frm_TransposeSpecial
         Dim objFrmAnaliticalFilter As New FrmAnaliticalFilter()
         objFrmAnaliticalFilter.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        objFrmAnaliticalFilter.Dispose()
     End Sub
     Private Sub optAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptAll.CheckedChanged
         txtFrom.Enabled = False

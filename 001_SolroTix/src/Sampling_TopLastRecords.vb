@@ -134,6 +134,7 @@ Public Class Sampling_TopLastRecords
         Dim ObjAdd As New FrmAnaliticalFilter
         ObjAdd.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        ObjAdd.Dispose()
     End Sub
 
     'Ok Button Click Event:

@@ -608,6 +608,7 @@ L0:
         Dim editCondition As New FrmAnaliticalFilter()
         editCondition.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        editCondition.Dispose()
     End Sub
 
 

@@ -130,6 +130,7 @@ Partial Public Class Frm_ABCAnalysis
         ' ShowDialog blocks, so the global is read only after the filter form closes.
         frmAnaliticalFilter.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        frmAnaliticalFilter.Dispose()
     End Sub
     Private Sub Chk_LstSelFldSelAll_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_LstSelFldSelAll.CheckedChanged
         If Chk_LstSelFldSelAll.Checked = True Then

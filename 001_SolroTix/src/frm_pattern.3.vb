@@ -325,6 +325,7 @@ Partial Public Class Frm_Pattern
         ' The filter dialog leaves its result in a shared global, which is read after the modal
         ' window closes.
         txtCondition.Text = gSoAPAnalyticalFilter
+        f.Dispose()
 
     End Sub
 

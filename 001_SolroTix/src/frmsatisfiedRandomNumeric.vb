@@ -186,6 +186,7 @@ Public Class frmsatisfiedRandomNumeric
         ' The shared filter text is read after the dialog closes and replaces whatever was in the
         ' condition box.
         txtCondition.Text = gSoAPAnalyticalFilter
+        objFrmAnaliticalFilter.Dispose()
 
     End Sub
     Private Sub dgIntervals_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgIntervals.CellContentClick
