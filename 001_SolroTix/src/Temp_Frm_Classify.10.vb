@@ -310,6 +310,7 @@ Partial Public Class Temp_Frm_Classify
             End Try
             Dim Ofm As New Frm_Classify_DisplayFields
             Ofm.ShowDialog()
+            Ofm.Dispose()
         End If
     End Sub
 

@@ -61,6 +61,7 @@ Partial Public Class Temp_Frm_Classify
 
         Dim FrmAnaliticalFilter As New FrmAnaliticalFilter
         FrmAnaliticalFilter.ShowDialog()
+        FrmAnaliticalFilter.Dispose()
         txtCondition.Text = gSoAPAnalyticalFilter
     End Sub
 

@@ -68,14 +68,17 @@ Partial Public Class Temp_Frm_Classify
         If GlobalVariable1.eLambda_Status = "True" Then
         Else
             Try
-                ' ItemCheck fires before the new state is applied, so this count reflects the
-                ' checked items before the current click.
-                If cboAnalysisClassifyClassification.CheckedItems.Count = 1 Then
+                ' ItemCheck fires before the new state is applied, so this click's change is
+                ' added to the count of the checked items before it.
+                Dim checkedCount As Integer = cboAnalysisClassifyClassification.CheckedItems.Count
+                If e.CurrentValue = CheckState.Checked Then checkedCount -= 1
+                If e.NewValue = CheckState.Checked Then checkedCount += 1
+                If checkedCount = 1 Then
                     Rb_ResultForm.Checked = True
                     Grp_ResultOption.Enabled = True
                     Chk_IndexSheet.Visible = False
                     Chk_IndexSheet.Checked = False
-                ElseIf cboAnalysisClassifyClassification.CheckedItems.Count > 1 Then
+                ElseIf checkedCount > 1 Then
                     ' With more than one classification field, the form result and its options are
                     ' turned off, and the index sheet is shown and forced on.
                     Rb_ResultForm.Checked = False
