@@ -9,8 +9,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
     ''' <summary>
     ''' Builds a detail query for the group and period of the chosen row in DataGridView5 and passes
-    ''' it to DrillDownResult. It does nothing for detail-period reports, and all errors are
-    ''' swallowed without a message.
+    ''' it to DrillDownResult. It does nothing for detail-period reports, and any error ends it with
+    ''' the error's message.
     ''' </summary>
     Private Sub DataGridView5_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView5.CellDoubleClick
         If e.RowIndex < 0 Then Exit Sub
@@ -36,8 +36,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Next
 
             ' Removes the comma left after the last bracketed name. If gRESelFld_ToDis is empty,
-            ' SelFldfrmDis is still Nothing, TrimEnd throws, and the Catch below ends the handler
-            ' silently.
+            ' SelFldfrmDis is still Nothing, TrimEnd throws, and the Catch below shows the error.
             SelFldfrmDis = SelFldfrmDis.TrimEnd(",")
             ' Cell 0 holds the group value and cell 1 the period value. The row comes from
             ' e.RowIndex, which the first line of this handler has checked.
@@ -80,7 +79,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -134,7 +133,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -188,7 +187,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -196,7 +195,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
     ''' Reads the value with the current culture and writes it with the invariant one, so the query
     ''' always gets a dot decimal separator and no group separators. Example: the text "1.234,5"
     ''' under de-DE becomes 1234.5. A DBNull cell makes Convert.ToDecimal throw, which the caller's
-    ''' Catch swallows, so no drill-down opens.
+    ''' Catch shows, so no drill-down opens.
     ''' </summary>
     Private Function NumericLiteral(value As Object) As String
         Return Convert.ToDecimal(value, System.Globalization.CultureInfo.CurrentCulture).ToString(System.Globalization.CultureInfo.InvariantCulture)

@@ -23,7 +23,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
         Try
             Dim SlctAcdfld As String = Nothing
             ' Builds the select list, e.g. fields A and B give "[A],[B]". An empty list leaves
-            ' Nothing, TrimEnd then throws, and the handler ends the drill-down silently.
+            ' Nothing, TrimEnd then throws, and the handler shows the error without a drill-down.
             For i As Integer = 0 To gRESelFld_ToDis.Count - 1
 
                 SlctAcdfld = SlctAcdfld & "[" & gRESelFld_ToDis.Item(i).ToString & "]" & ","
@@ -57,7 +57,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

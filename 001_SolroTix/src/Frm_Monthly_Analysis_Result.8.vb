@@ -108,8 +108,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
     ''' <summary>
     ''' Parses with the current culture but writes with the invariant culture, so the SQL text
     ''' always has "." as the decimal separator. Under a comma-decimal culture, "1234,5" becomes
-    ''' 1234.5. Text that is not a number throws, and the caller's Catch then ends the drill-down
-    ''' without a message.
+    ''' 1234.5. Text that is not a number throws, and the caller's Catch then shows the error
+    ''' without a drill-down.
     ''' </summary>
     Private Shared Function ToNumericLiteral(ByVal value As Object) As String
         Return Convert.ToDecimal(value, System.Globalization.CultureInfo.CurrentCulture).ToString(System.Globalization.CultureInfo.InvariantCulture)
@@ -352,7 +352,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 T_Qry = T_Qry + "[" & gRESelFld_ToDis(i).ToString & "]" + ","
             Next
             ' If gRESelFld_ToDis is empty, T_Qry is still Nothing and this call throws; the outer
-            ' Catch ends the handler with no drill-down.
+            ' Catch shows the error with no drill-down.
             T_Qry = T_Qry.TrimEnd(","c)
             ' Drill-down reads the group value from column 0 and the date value from column 1 of
             ' the row holding the current cell. Double-clicking any cell in the row gives the same
@@ -388,6 +388,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -11,7 +11,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
     ''' <summary>
     ''' Builds the detail query for the double-clicked summary row and passes it to DrillDownResult.
-    ''' Any exception, including the FormatException from NumericSqlValue, ends the handler with no
+    ''' Any exception, including the FormatException from NumericSqlValue, ends the handler with its
     ''' message.
     ''' </summary>
     Private Sub DataGridView2_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
@@ -32,7 +32,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Dim ColumnsSelect As String = Nothing
             ' Example: fields Amount and Vendor give "[Amount],[Vendor]," and, after TrimEnd,
             ' "[Amount],[Vendor]". With no fields ColumnsSelect stays Nothing, and TrimEnd then
-            ' throws, which ends the handler.
+            ' throws, which ends the handler with the error.
             For ii As Integer = 0 To gRESelFld_ToDis.Count - 1
                 ColumnsSelect = ColumnsSelect & "[" & gRESelFld_ToDis(ii).ToString & "],"
             Next
@@ -75,7 +75,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -124,7 +124,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -173,7 +173,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

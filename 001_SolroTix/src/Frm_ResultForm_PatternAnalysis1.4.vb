@@ -205,7 +205,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class

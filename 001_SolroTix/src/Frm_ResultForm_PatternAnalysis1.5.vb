@@ -29,7 +29,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
             FldSelect = Nothing
             ' Builds a bracketed column list, so names with spaces still work. For example, fields
             ' A and B give "[A],[B]," and TrimEnd removes the last comma. With no fields selected,
-            ' FldSelect stays Nothing, TrimEnd throws, and the catch ends the handler without
+            ' FldSelect stays Nothing, TrimEnd throws, and the catch shows the error without
             ' running a query.
             For i As Integer = 0 To gRESelFld_ToDis.Count - 1
                 FldSelect = FldSelect + "[" + gRESelFld_ToDis(i).ToString() + "]" + ","
@@ -107,11 +107,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                 End If
             End If
 
-            ' Any failure while building or running the query is swallowed, so the double-click
-            ' then has no visible effect.
+            ' Any failure while building or running the query is shown as an error, and no
+            ' drill-down opens.
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -201,7 +201,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

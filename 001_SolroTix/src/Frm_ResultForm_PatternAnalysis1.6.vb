@@ -98,12 +98,12 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
             End If
 
 
-            ' Any failure while building or running the drill-down is swallowed, so no drill-down
-            ' appears.
+            ' Any failure while building or running the drill-down is shown as an error, and no
+            ' drill-down appears.
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub

@@ -143,7 +143,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 

@@ -63,7 +63,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -957,7 +957,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -1009,7 +1009,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -1061,7 +1061,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

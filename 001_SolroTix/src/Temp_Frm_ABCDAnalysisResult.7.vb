@@ -180,8 +180,8 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
 
     ''' <summary>
     ''' Builds a query for the source records behind the double-clicked row and passes it to
-    ''' DrillDownResult. Any failure, including an empty field list or no current cell, is swallowed
-    ''' and nothing opens.
+    ''' DrillDownResult. Any failure, including an empty field list or no current cell, is shown as
+    ''' an error and nothing opens.
     ''' </summary>
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
         If e.RowIndex < 0 Then Exit Sub
@@ -261,6 +261,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -277,7 +278,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
             Return number.ToString(CultureInfo.InvariantCulture)
         End If
         ' Values outside the Decimal range, such as 1E+30, fall back to round-trip Double text.
-        ' Non-numeric values throw here, and the caller's Catch then skips the drill-down.
+        ' Non-numeric values throw here, and the caller's Catch then shows the error.
         Return Convert.ToDouble(value).ToString("R", CultureInfo.InvariantCulture)
     End Function
 

@@ -8,7 +8,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
     ''' <summary>
     ''' Checks that the cell text parses as a Double in the current culture, then returns the
     ''' number in invariant form, with a period as decimal separator. For example, " 1500.25 " gives "1500.25".
-    ''' Text that does not parse throws FormatException, which the calling handler's Catch swallows.
+    ''' Text that does not parse throws FormatException, which the calling handler's Catch shows.
     ''' </summary>
     Private Function NumericLiteral(value As Object) As String
         Dim s As String = Convert.ToString(value).Trim()
@@ -22,7 +22,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
     ''' <summary>
     ''' The query keeps the active filter: the first WHERE in gReActualcond, in any case, becomes " and
     ''' ", so the filter is ANDed after the key condition. An empty filter adds nothing. Any
-    ''' exception below is swallowed and no drill-down opens.
+    ''' exception below is shown as an error and no drill-down opens.
     ''' </summary>
     Private Sub DataGridView2_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
         If e.RowIndex < 0 Then Exit Sub
@@ -42,7 +42,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 SqlStr = SqlStr & "[" & gRESelFld_ToDis(i).ToString & "],"
             Next
             ' This removes the trailing comma. If gRESelFld_ToDis is empty, SqlStr stays Nothing,
-            ' TrimEnd throws, and nothing opens.
+            ' TrimEnd throws, and the error is shown.
             SqlStr = SqlStr.TrimEnd(",")
             ' The key is taken from the current cell's row, not from e.RowIndex. Column 0 holds
             ' the first key field.
@@ -97,6 +97,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
             ' This is reached only when every step above succeeded.
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -160,6 +161,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class

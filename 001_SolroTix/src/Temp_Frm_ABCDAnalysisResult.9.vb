@@ -74,11 +74,11 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 End If
             End If
-            ' Any error while building the query is swallowed, and no drill-down opens.
+            ' Any error while building the query is shown, and no drill-down opens.
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-            Exit Sub
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>

@@ -801,7 +801,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -852,7 +852,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
