@@ -390,20 +390,19 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim dgn1 As Double = DataGridView1.RowCount
                     Dim dg10 As Double = DataGridView10.RowCount
                     ' Count share as a percentage of all records. For example, 25 of 200 rows
-                    ' gives 12.5. Because this is Double division, an empty DataGridView10 gives
-                    ' Infinity or NaN instead of an exception, so the Catch does not run.
-                    Dim dgp1 = (dgn1 * 100) / dg10
+                    ' gives 12.5. Because this is Double division, which does not throw, an empty
+                    ' DataGridView10 is checked first and gives 0.
+                    Dim dgp1 = If(dg10 = 0, 0, (dgn1 * 100) / dg10)
                     .Rows(0).Cells(2).Value = Math.Round(dgp1, 2)
                 Catch exp As Exception
                 End Try
 
                 Try
                     ' Both totals are rounded before dividing. For example, totals 1234.6 and
-                    ' 5000.4 become 1235 * 100 / 5000 = 24.7. A zero overall total gives Infinity
-                    ' or NaN, not an exception.
+                    ' 5000.4 become 1235 * 100 / 5000 = 24.7. A zero overall total gives 0.
                     Dim dgn1 = Math.Round(dg1_Fld)
                     Dim rsn1 = Math.Round(dg10_Fld)
-                    Dim dgp1 = dgn1 * 100 / rsn1
+                    Dim dgp1 = If(rsn1 = 0, 0, dgn1 * 100 / rsn1)
                     .Rows(0).Cells(4).Value = Math.Round(dgp1, 2)
                 Catch exp As Exception
                 End Try
@@ -416,7 +415,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn2 As Double = DataGridView2.RowCount
                     Dim dg10 As Double = DataGridView10.RowCount
-                    Dim dgp2 = (dgn2 * 100) / dg10
+                    Dim dgp2 = If(dg10 = 0, 0, (dgn2 * 100) / dg10)
                     .Rows(1).Cells(2).Value = Math.Round(dgp2, 2)
                 Catch exp As Exception
                 End Try
@@ -424,7 +423,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn2 = Math.Round(dg2_Fld)
                     Dim rsn2 = Math.Round(dg10_Fld)
-                    Dim dgp2 = dgn2 * 100 / rsn2
+                    Dim dgp2 = If(rsn2 = 0, 0, dgn2 * 100 / rsn2)
                     .Rows(1).Cells(4).Value = Math.Round(dgp2, 2)
                 Catch exp As Exception
                 End Try
@@ -437,7 +436,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn3 As Double = DataGridView3.RowCount
                     Dim dg10 As Double = DataGridView10.RowCount
-                    Dim dgp3 = (dgn3 * 100) / dg10
+                    Dim dgp3 = If(dg10 = 0, 0, (dgn3 * 100) / dg10)
                     .Rows(2).Cells(2).Value = Math.Round(dgp3, 2)
                 Catch exp As Exception
                 End Try
@@ -445,7 +444,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn3 = Math.Round(dg3_Fld)
                     Dim rsn3 = Math.Round(dg10_Fld)
-                    Dim dgp3 = dgn3 * 100 / rsn3
+                    Dim dgp3 = If(rsn3 = 0, 0, dgn3 * 100 / rsn3)
                     .Rows(2).Cells(4).Value = Math.Round(dgp3, 2)
                 Catch exp As Exception
                 End Try
@@ -456,7 +455,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn4 As Double = DataGridView4.RowCount
                     Dim dg10 As Double = DataGridView10.RowCount
-                    Dim dgp4 = (dgn4 * 100) / dg10
+                    Dim dgp4 = If(dg10 = 0, 0, (dgn4 * 100) / dg10)
                     .Rows(3).Cells(2).Value = Math.Round(dgp4, 2)
                 Catch exp As Exception
                 End Try
@@ -464,7 +463,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn4 = Math.Round(dg4_Fld)
                     Dim rsn4 = Math.Round(dg10_Fld)
-                    Dim dgp4 = dgn4 * 100 / rsn4
+                    Dim dgp4 = If(rsn4 = 0, 0, dgn4 * 100 / rsn4)
                     .Rows(3).Cells(4).Value = Math.Round(dgp4, 2)
                 Catch exp As Exception
                 End Try
@@ -477,7 +476,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn5 As Double = DataGridView5.RowCount
                     Dim dg10 As Double = DataGridView10.RowCount
-                    Dim dgp5 = (dgn5 * 100) / dg10
+                    Dim dgp5 = If(dg10 = 0, 0, (dgn5 * 100) / dg10)
                     .Rows(4).Cells(2).Value = Math.Round(dgp5, 2)
                 Catch exp As Exception
                 End Try
@@ -485,7 +484,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn5 = Math.Round(dg5_Fld)
                     Dim rsn5 = Math.Round(dg10_Fld)
-                    Dim dgp5 = dgn5 * 100 / rsn5
+                    Dim dgp5 = If(rsn5 = 0, 0, dgn5 * 100 / rsn5)
                     .Rows(4).Cells(4).Value = Math.Round(dgp5, 2)
                 Catch exp As Exception
                 End Try
@@ -498,7 +497,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn6 As Double = DataGridView6.RowCount
                     Dim dg10 As Double = DataGridView10.RowCount
-                    Dim dgp6 = (dgn6 * 100) / dg10
+                    Dim dgp6 = If(dg10 = 0, 0, (dgn6 * 100) / dg10)
                     .Rows(5).Cells(2).Value = Math.Round(dgp6, 2)
                 Catch exp As Exception
                 End Try
@@ -506,7 +505,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn6 = Math.Round(dg6_Fld)
                     Dim rsn6 = Math.Round(dg10_Fld)
-                    Dim dgp6 = dgn6 * 100 / rsn6
+                    Dim dgp6 = If(rsn6 = 0, 0, dgn6 * 100 / rsn6)
                     .Rows(5).Cells(4).Value = Math.Round(dgp6, 2)
                 Catch exp As Exception
                 End Try
@@ -519,7 +518,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn7 As Double = DataGridView7.RowCount
                     Dim dg10 As Double = DataGridView10.RowCount
-                    Dim dgp7 = (dgn7 * 100) / dg10
+                    Dim dgp7 = If(dg10 = 0, 0, (dgn7 * 100) / dg10)
                     .Rows(6).Cells(2).Value = Math.Round(dgp7, 2)
                 Catch exp As Exception
                 End Try
@@ -527,7 +526,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn7 = Math.Round(dg7_Fld)
                     Dim rsn7 = Math.Round(dg10_Fld)
-                    Dim dgp7 = dgn7 * 100 / rsn7
+                    Dim dgp7 = If(rsn7 = 0, 0, dgn7 * 100 / rsn7)
                     .Rows(6).Cells(4).Value = Math.Round(dgp7, 2)
                 Catch exp As Exception
                 End Try
@@ -539,7 +538,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn8 As Double = DataGridView8.RowCount
                     Dim dg10 As Double = DataGridView10.RowCount
-                    Dim dgp8 = (dgn8 * 100) / dg10
+                    Dim dgp8 = If(dg10 = 0, 0, (dgn8 * 100) / dg10)
                     .Rows(7).Cells(2).Value = Math.Round(dgp8, 2)
                 Catch exp As Exception
                 End Try
@@ -547,7 +546,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn8 = Math.Round(dg8_Fld)
                     Dim rsn8 = Math.Round(dg10_Fld)
-                    Dim dgp8 = dgn8 * 100 / rsn8
+                    Dim dgp8 = If(rsn8 = 0, 0, dgn8 * 100 / rsn8)
                     .Rows(7).Cells(4).Value = Math.Round(dgp8, 2)
                 Catch exp As Exception
                 End Try
@@ -559,7 +558,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn9 As Double = DataGridView9.RowCount
                     Dim dg10 As Double = DataGridView10.RowCount
-                    Dim dgp9 = (dgn9 * 100) / dg10
+                    Dim dgp9 = If(dg10 = 0, 0, (dgn9 * 100) / dg10)
                     .Rows(8).Cells(2).Value = Math.Round(dgp9, 2)
                 Catch exp As Exception
                 End Try
@@ -567,7 +566,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn9 = Math.Round(dg9_Fld)
                     Dim rsn9 = Math.Round(dg10_Fld)
-                    Dim dgp9 = dgn9 * 100 / rsn9
+                    Dim dgp9 = If(rsn9 = 0, 0, dgn9 * 100 / rsn9)
                     .Rows(8).Cells(4).Value = Math.Round(dgp9, 2)
                 Catch exp As Exception
                 End Try
@@ -575,13 +574,13 @@ Partial Public Class Frm_ClusterAnalysisResult
                 .Rows.Add()
                 .Rows(9).Cells(0).Value = "Cluster-All"
                 ' The Cluster-All row divides each figure by itself. The shares are 100 when the
-                ' count or total is nonzero and NaN when it is zero.
+                ' count or total is nonzero and 0 when it is zero.
                 .Rows(9).Cells(1).Value = DataGridView10.RowCount
                 .Rows(9).Cells(3).Value = Math.Round(dg10_Fld)
                 Try
                     Dim dgn10 As Double = DataGridView10.RowCount
                     Dim dg10 As Double = DataGridView10.RowCount
-                    Dim dgp10 = (dgn10 * 100) / dg10
+                    Dim dgp10 = If(dg10 = 0, 0, (dgn10 * 100) / dg10)
                     .Rows(9).Cells(2).Value = Math.Round(dgp10, 2)
                 Catch exp As Exception
                 End Try
@@ -589,7 +588,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Try
                     Dim dgn10 = Math.Round(dg10_Fld)
                     Dim rsn10 = Math.Round(dg10_Fld)
-                    Dim dgp10 = dgn10 * 100 / rsn10
+                    Dim dgp10 = If(rsn10 = 0, 0, dgn10 * 100 / rsn10)
                     .Rows(9).Cells(4).Value = Math.Round(dgp10, 2)
                 Catch exp As Exception
                 End Try
@@ -643,9 +642,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 For i As Integer = 0 To DataGridView11.Rows.Count - 1
                     ' This uses And, not AndAlso, so all four cells are read even when the first
                     ' test is false. A Nothing cell compares equal to 0. A cluster with no records
-                    ' and a nonzero overall total has 0 in every column, so its row is hidden. A
-                    ' NaN share never equals 0, so when all grids are empty the Cluster-All row
-                    ' stays visible.
+                    ' has 0 in every column, so its row is hidden, and so is the Cluster-All row
+                    ' when all grids are empty.
                     If DataGridView11.Rows(i).Cells(1).Value = 0 And
                         DataGridView11.Rows(i).Cells(2).Value = 0.0 And
                         DataGridView11.Rows(i).Cells(3).Value = 0.0 And

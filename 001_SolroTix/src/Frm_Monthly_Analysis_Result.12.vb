@@ -379,10 +379,9 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 mNumJan = DataGridView1.RowCount
                 mNumAll = DataGridView13.RowCount
                 ' Count share is the month's row count over the year grid's row count. For example
-                ' 30 of 120 rows gives 25. With Double operands a zero year count gives NaN or
-                ' Infinity rather than an exception, so the catch does not fire and that value is
-                ' written.
-                mPerJan = mNumJan * 100 / mNumAll
+                ' 30 of 120 rows gives 25. With Double operands a zero year count would not throw,
+                ' so it is checked first and gives 0.
+                mPerJan = If(mNumAll = 0, 0, mNumJan * 100 / mNumAll)
                 DataGridView14.Rows(0).Cells(2).Value = Math.Round(mPerJan, 2)
             Catch ex As Exception
 
@@ -397,8 +396,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' 25.01.
                 mNumSumJan = Math.Round(mSumJan)
                 mNumSumAll = Math.Round(mSumAll)
-                ' A rounded year sum of 0 gives NaN or Infinity here, not an exception.
-                mPerSumJan = mNumSumJan * 100 / mNumSumAll
+                ' A rounded year sum of 0 gives 0 here.
+                mPerSumJan = If(mNumSumAll = 0, 0, mNumSumJan * 100 / mNumSumAll)
                 DataGridView14.Rows(0).Cells(4).Value = Math.Round(mPerSumJan, 2)
             Catch ex As Exception
 
@@ -416,7 +415,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumFeb = DataGridView2.RowCount
                 mNumAll2 = DataGridView13.RowCount
-                mPerFeb = mNumFeb * 100 / mNumAll2
+                mPerFeb = If(mNumAll2 = 0, 0, mNumFeb * 100 / mNumAll2)
                 DataGridView14.Rows(1).Cells(2).Value = Math.Round(mPerFeb, 2)
             Catch ex As Exception
 
@@ -428,7 +427,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumFeb = Math.Round(mSumFeb)
                 mNumSumAll2 = Math.Round(mSumAll)
-                mPerSumFeb = mNumSumFeb * 100 / mNumSumAll2
+                mPerSumFeb = If(mNumSumAll2 = 0, 0, mNumSumFeb * 100 / mNumSumAll2)
                 DataGridView14.Rows(1).Cells(4).Value = Math.Round(mPerSumFeb, 2)
             Catch ex As Exception
 
@@ -445,7 +444,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumMar = DataGridView3.RowCount
                 mNumAll3 = DataGridView13.RowCount
-                mPerMar = mNumMar * 100 / mNumAll3
+                mPerMar = If(mNumAll3 = 0, 0, mNumMar * 100 / mNumAll3)
                 DataGridView14.Rows(2).Cells(2).Value = Math.Round(mPerMar, 2)
             Catch ex As Exception
 
@@ -457,7 +456,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumMar = Math.Round(mSumMar)
                 mNumSumAll3 = Math.Round(mSumAll)
-                mPerSumMar = mNumSumMar * 100 / mNumSumAll3
+                mPerSumMar = If(mNumSumAll3 = 0, 0, mNumSumMar * 100 / mNumSumAll3)
                 DataGridView14.Rows(2).Cells(4).Value = Math.Round(mPerSumMar, 2)
             Catch ex As Exception
 
@@ -474,7 +473,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumApr = DataGridView4.RowCount
                 mNumAll4 = DataGridView13.RowCount
-                mPerApr = mNumApr * 100 / mNumAll4
+                mPerApr = If(mNumAll4 = 0, 0, mNumApr * 100 / mNumAll4)
                 DataGridView14.Rows(3).Cells(2).Value = Math.Round(mPerApr, 2)
             Catch ex As Exception
 
@@ -486,7 +485,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumApr = Math.Round(mSumApr)
                 mNumSumAll4 = Math.Round(mSumAll)
-                mPerSumApr = mNumSumApr * 100 / mNumSumAll4
+                mPerSumApr = If(mNumSumAll4 = 0, 0, mNumSumApr * 100 / mNumSumAll4)
                 DataGridView14.Rows(3).Cells(4).Value = Math.Round(mPerSumApr, 2)
             Catch ex As Exception
 
@@ -503,7 +502,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumMay = DataGridView5.RowCount
                 mNumAll5 = DataGridView13.RowCount
-                mPerMay = mNumMay * 100 / mNumAll5
+                mPerMay = If(mNumAll5 = 0, 0, mNumMay * 100 / mNumAll5)
                 DataGridView14.Rows(4).Cells(2).Value = Math.Round(mPerMay, 2)
             Catch ex As Exception
 
@@ -515,7 +514,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumMay = Math.Round(mSumMay)
                 mNumSumAll5 = Math.Round(mSumAll)
-                mPerSumMay = mNumSumMay * 100 / mNumSumAll5
+                mPerSumMay = If(mNumSumAll5 = 0, 0, mNumSumMay * 100 / mNumSumAll5)
                 DataGridView14.Rows(4).Cells(4).Value = Math.Round(mPerSumMay, 2)
             Catch ex As Exception
 
@@ -533,7 +532,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumJun = DataGridView6.RowCount
                 mNumAll6 = DataGridView13.RowCount
-                mPerJun = mNumJun * 100 / mNumAll6
+                mPerJun = If(mNumAll6 = 0, 0, mNumJun * 100 / mNumAll6)
                 DataGridView14.Rows(5).Cells(2).Value = Math.Round(mPerJun, 2)
             Catch ex As Exception
 
@@ -545,7 +544,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumJun = Math.Round(mSumJun)
                 mNumSumAll6 = Math.Round(mSumAll)
-                mPerSumJun = mNumSumJun * 100 / mNumSumAll6
+                mPerSumJun = If(mNumSumAll6 = 0, 0, mNumSumJun * 100 / mNumSumAll6)
                 DataGridView14.Rows(5).Cells(4).Value = Math.Round(mPerSumJun, 2)
             Catch ex As Exception
 
@@ -563,7 +562,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumJul = DataGridView7.RowCount
                 mNumAll7 = DataGridView13.RowCount
-                mPerJul = mNumJul * 100 / mNumAll7
+                mPerJul = If(mNumAll7 = 0, 0, mNumJul * 100 / mNumAll7)
                 DataGridView14.Rows(6).Cells(2).Value = Math.Round(mPerJul, 2)
             Catch ex As Exception
 
@@ -575,7 +574,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumJul = Math.Round(mSumJul)
                 mNumSumAll7 = Math.Round(mSumAll)
-                mPerSumJul = mNumSumJul * 100 / mNumSumAll7
+                mPerSumJul = If(mNumSumAll7 = 0, 0, mNumSumJul * 100 / mNumSumAll7)
                 DataGridView14.Rows(6).Cells(4).Value = Math.Round(mPerSumJul, 2)
             Catch ex As Exception
 
@@ -593,7 +592,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumAug = DataGridView8.RowCount
                 mNumAll8 = DataGridView13.RowCount
-                mPerAug = mNumAug * 100 / mNumAll8
+                mPerAug = If(mNumAll8 = 0, 0, mNumAug * 100 / mNumAll8)
                 DataGridView14.Rows(7).Cells(2).Value = Math.Round(mPerAug, 2)
             Catch ex As Exception
 
@@ -605,7 +604,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumAug = Math.Round(mSumAug)
                 mNumSumAll8 = Math.Round(mSumAll)
-                mPerSumJAug = mNumSumAug * 100 / mNumSumAll8
+                mPerSumJAug = If(mNumSumAll8 = 0, 0, mNumSumAug * 100 / mNumSumAll8)
                 DataGridView14.Rows(7).Cells(4).Value = Math.Round(mPerSumJAug, 2)
             Catch ex As Exception
 
@@ -623,7 +622,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSep = DataGridView9.RowCount
                 mNumAll9 = DataGridView13.RowCount
-                mPerSep = mNumSep * 100 / mNumAll9
+                mPerSep = If(mNumAll9 = 0, 0, mNumSep * 100 / mNumAll9)
                 DataGridView14.Rows(8).Cells(2).Value = Math.Round(mPerSep, 2)
             Catch ex As Exception
 
@@ -635,7 +634,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumSep = Math.Round(mSumSep)
                 mNumSumAll9 = Math.Round(mSumAll)
-                mPerSumJSep = mNumSumSep * 100 / mNumSumAll9
+                mPerSumJSep = If(mNumSumAll9 = 0, 0, mNumSumSep * 100 / mNumSumAll9)
                 DataGridView14.Rows(8).Cells(4).Value = Math.Round(mPerSumJSep, 2)
             Catch ex As Exception
 
@@ -653,7 +652,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumOct = DataGridView10.RowCount
                 mNumAll10 = DataGridView13.RowCount
-                mPerOct = mNumOct * 100 / mNumAll10
+                mPerOct = If(mNumAll10 = 0, 0, mNumOct * 100 / mNumAll10)
                 DataGridView14.Rows(9).Cells(2).Value = Math.Round(mPerOct, 2)
             Catch ex As Exception
 
@@ -665,7 +664,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumOct = Math.Round(mSumOct)
                 mNumSumAll10 = Math.Round(mSumAll)
-                mPerSumJOct = mNumSumOct * 100 / mNumSumAll10
+                mPerSumJOct = If(mNumSumAll10 = 0, 0, mNumSumOct * 100 / mNumSumAll10)
                 DataGridView14.Rows(9).Cells(4).Value = Math.Round(mPerSumJOct, 2)
             Catch ex As Exception
 
@@ -685,7 +684,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumNov = DataGridView11.RowCount
                 mNumAll11 = DataGridView13.RowCount
-                mPerNov = mNumNov * 100 / mNumAll11
+                mPerNov = If(mNumAll11 = 0, 0, mNumNov * 100 / mNumAll11)
                 DataGridView14.Rows(10).Cells(2).Value = Math.Round(mPerNov, 2)
             Catch ex As Exception
 
@@ -697,7 +696,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumNov = Math.Round(mSumNov)
                 mNumSumAll11 = Math.Round(mSumAll)
-                mPerSumJNov = mNumSumNov * 100 / mNumSumAll11
+                mPerSumJNov = If(mNumSumAll11 = 0, 0, mNumSumNov * 100 / mNumSumAll11)
                 DataGridView14.Rows(10).Cells(4).Value = Math.Round(mPerSumJNov, 2)
             Catch ex As Exception
 
@@ -716,7 +715,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumDec = DataGridView12.RowCount
                 mNumAll12 = DataGridView13.RowCount
-                mPerDec = mNumDec * 100 / mNumAll12
+                mPerDec = If(mNumAll12 = 0, 0, mNumDec * 100 / mNumAll12)
                 DataGridView14.Rows(11).Cells(2).Value = Math.Round(mPerDec, 2)
             Catch ex As Exception
 
@@ -728,7 +727,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumDec = Math.Round(mSumDec)
                 mNumSumAll12 = Math.Round(mSumAll)
-                mPerSumDec = mNumSumDec * 100 / mNumSumAll12
+                mPerSumDec = If(mNumSumAll12 = 0, 0, mNumSumDec * 100 / mNumSumAll12)
                 DataGridView14.Rows(11).Cells(4).Value = Math.Round(mPerSumDec, 2)
             Catch ex As Exception
 
@@ -750,8 +749,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumA = DataGridView13.RowCount
                 mNumAallA = DataGridView13.RowCount
-                ' When DataGridView13 has no rows this is 0 * 100 / 0, which is NaN.
-                mPerA = mNumA * 100 / mNumAallA
+                ' When DataGridView13 has no rows this is 0.
+                mPerA = If(mNumAallA = 0, 0, mNumA * 100 / mNumAallA)
                 DataGridView14.Rows(12).Cells(2).Value = Math.Round(mPerA, 2)
             Catch ex As Exception
 
@@ -763,7 +762,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 mNumSumA = Math.Round(mSumAll)
                 mNumSumAllA = Math.Round(mSumAll)
-                mPerSumA = mNumSumA * 100 / mNumSumAllA
+                mPerSumA = If(mNumSumAllA = 0, 0, mNumSumA * 100 / mNumSumAllA)
                 DataGridView14.Rows(12).Cells(4).Value = Math.Round(mPerSumA, 2)
             Catch ex As Exception
 
@@ -801,9 +800,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' the report table.
                 For i As Integer = 0 To DataGridView14.Rows.Count - 1
                     ' A row is hidden only when all four values equal zero. "And" evaluates every
-                    ' comparison. A NaN share is not equal to 0, so when the year total is zero
-                    ' the affected rows stay visible. Any exception here stops hiding the
-                    ' remaining rows but keeps the table.
+                    ' comparison. Any exception here stops hiding the remaining rows but keeps the
+                    ' table.
                     If DataGridView14.Rows(i).Cells(1).Value = 0 And DataGridView14.Rows(i).Cells(2).Value = 0.0 And DataGridView14.Rows(i).Cells(3).Value = 0.0 And DataGridView14.Rows(i).Cells(4).Value = 0.0 Then
                         DataGridView14.Rows(i).Visible = False
                     End If

@@ -331,10 +331,9 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim a As Double = DataGridView1.RowCount
                 Dim b As Double = DataGridView10.RowCount
-                ' Same rule as the amount share: if DataGridView10 has no rows, this yields NaN or
-                ' Infinity instead of an exception. Example: 25 stratum rows of 200 total rows
-                ' gives 12.5.
-                Dim Tot_avg = (a * 100) / b
+                ' Same rule as the amount share: if DataGridView10 has no rows, the share is 0.
+                ' Example: 25 stratum rows of 200 total rows gives 12.5.
+                Dim Tot_avg = If(b = 0, 0, (a * 100) / b)
                 DataGridView11.Rows(0).Cells(2).Value = Math.Round(Tot_avg, 2)
 
             Catch ex As Exception
@@ -346,10 +345,9 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' values would give about 24.69.
                 Dim sta_To As Double = Math.Round(Stratum_Total_1_All)
                 Dim Tot_All_R As Double = Math.Round(Tot_Records_ALL)
-                ' Double division does not throw on a zero divisor. If the rounded grand total is
-                ' 0, the share becomes NaN or Infinity and is stored rather than caught. A NaN
-                ' share never equals 0, so that row is never hidden.
-                Dim a = (sta_To * 100) / Tot_All_R
+                ' Double division does not throw on a zero divisor, so a rounded grand total of 0
+                ' is checked first and gives a share of 0.
+                Dim a = If(Tot_All_R = 0, 0, (sta_To * 100) / Tot_All_R)
                 DataGridView11.Rows(0).Cells(4).Value = Math.Round(a, 2)
 
             Catch ex As Exception
@@ -364,7 +362,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim a As Double = DataGridView2.RowCount
                 Dim b As Double = DataGridView10.RowCount
-                Dim Tot_avg = (a * 100) / b
+                Dim Tot_avg = If(b = 0, 0, (a * 100) / b)
                 DataGridView11.Rows(1).Cells(2).Value = Math.Round(Tot_avg, 2)
 
             Catch ex As Exception
@@ -373,7 +371,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim sta_To As Double = Math.Round(Stratum_Total_2_All)
                 Dim Tot_All_R As Double = Math.Round(Tot_Records_ALL)
-                Dim a = (sta_To * 100) / Tot_All_R
+                Dim a = If(Tot_All_R = 0, 0, (sta_To * 100) / Tot_All_R)
                 DataGridView11.Rows(1).Cells(4).Value = Math.Round(a, 2)
 
             Catch ex As Exception
@@ -388,7 +386,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim a As Double = DataGridView3.RowCount
                 Dim b As Double = DataGridView10.RowCount
-                Dim Tot_avg = (a * 100) / b
+                Dim Tot_avg = If(b = 0, 0, (a * 100) / b)
                 DataGridView11.Rows(2).Cells(2).Value = Math.Round(Tot_avg, 2)
 
             Catch ex As Exception
@@ -397,7 +395,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim sta_To As Double = Math.Round(Stratum_Total_3_All)
                 Dim Tot_All_R As Double = Math.Round(Tot_Records_ALL)
-                Dim a = (sta_To * 100) / Tot_All_R
+                Dim a = If(Tot_All_R = 0, 0, (sta_To * 100) / Tot_All_R)
                 DataGridView11.Rows(2).Cells(4).Value = Math.Round(a, 2)
 
             Catch ex As Exception
@@ -412,7 +410,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim a As Double = DataGridView4.RowCount
                 Dim b As Double = DataGridView10.RowCount
-                Dim Tot_avg = (a * 100) / b
+                Dim Tot_avg = If(b = 0, 0, (a * 100) / b)
                 DataGridView11.Rows(3).Cells(2).Value = Math.Round(Tot_avg, 2)
 
             Catch ex As Exception
@@ -423,7 +421,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim sta_To As Double = Math.Round(Stratum_Total_4_All)
                 Dim Tot_All_R As Double = Math.Round(Tot_Records_ALL)
-                Dim a = (sta_To * 100) / Tot_All_R
+                Dim a = If(Tot_All_R = 0, 0, (sta_To * 100) / Tot_All_R)
                 DataGridView11.Rows(3).Cells(4).Value = Math.Round(a, 2)
 
             Catch ex As Exception
@@ -438,7 +436,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim a As Double = DataGridView5.RowCount
                 Dim b As Double = DataGridView10.RowCount
-                Dim Tot_avg = (a * 100) / b
+                Dim Tot_avg = If(b = 0, 0, (a * 100) / b)
                 DataGridView11.Rows(4).Cells(2).Value = Math.Round(Tot_avg, 2)
 
             Catch ex As Exception
@@ -447,7 +445,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim sta_To As Double = Math.Round(Stratum_Total_5_All)
                 Dim Tot_All_R As Double = Math.Round(Tot_Records_ALL)
-                Dim a = (sta_To * 100) / Tot_All_R
+                Dim a = If(Tot_All_R = 0, 0, (sta_To * 100) / Tot_All_R)
                 DataGridView11.Rows(4).Cells(4).Value = Math.Round(a, 2)
 
             Catch ex As Exception
@@ -461,7 +459,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim a As Double = DataGridView6.RowCount
                 Dim b As Double = DataGridView10.RowCount
-                Dim Tot_avg = (a * 100) / b
+                Dim Tot_avg = If(b = 0, 0, (a * 100) / b)
                 DataGridView11.Rows(5).Cells(2).Value = Math.Round(Tot_avg, 2)
 
             Catch ex As Exception
@@ -470,7 +468,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim sta_To As Double = Math.Round(Stratum_Total_6_All)
                 Dim Tot_All_R As Double = Math.Round(Tot_Records_ALL)
-                Dim a = (sta_To * 100) / Tot_All_R
+                Dim a = If(Tot_All_R = 0, 0, (sta_To * 100) / Tot_All_R)
                 DataGridView11.Rows(5).Cells(4).Value = Math.Round(a, 2)
 
             Catch ex As Exception
@@ -485,7 +483,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim a As Double = DataGridView7.RowCount
                 Dim b As Double = DataGridView10.RowCount
-                Dim Tot_avg = (a * 100) / b
+                Dim Tot_avg = If(b = 0, 0, (a * 100) / b)
                 DataGridView11.Rows(6).Cells(2).Value = Math.Round(Tot_avg, 2)
 
             Catch ex As Exception
@@ -494,7 +492,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim sta_To As Double = Math.Round(Stratum_Total_7_All)
                 Dim Tot_All_R As Double = Math.Round(Tot_Records_ALL)
-                Dim a = (sta_To * 100) / Tot_All_R
+                Dim a = If(Tot_All_R = 0, 0, (sta_To * 100) / Tot_All_R)
                 DataGridView11.Rows(6).Cells(4).Value = Math.Round(a, 2)
 
             Catch ex As Exception
@@ -509,7 +507,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim a As Double = DataGridView8.RowCount
                 Dim b As Double = DataGridView10.RowCount
-                Dim Tot_avg = (a * 100) / b
+                Dim Tot_avg = If(b = 0, 0, (a * 100) / b)
                 DataGridView11.Rows(7).Cells(2).Value = Math.Round(Tot_avg, 2)
 
             Catch ex As Exception
@@ -518,7 +516,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim sta_To As Double = Math.Round(Stratum_Total_8_All)
                 Dim Tot_All_R As Double = Math.Round(Tot_Records_ALL)
-                Dim a = (sta_To * 100) / Tot_All_R
+                Dim a = If(Tot_All_R = 0, 0, (sta_To * 100) / Tot_All_R)
                 DataGridView11.Rows(7).Cells(4).Value = Math.Round(a, 2)
 
             Catch ex As Exception
@@ -532,7 +530,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim a As Double = DataGridView9.RowCount
                 Dim b As Double = DataGridView10.RowCount
-                Dim Tot_avg = (a * 100) / b
+                Dim Tot_avg = If(b = 0, 0, (a * 100) / b)
                 DataGridView11.Rows(8).Cells(2).Value = Math.Round(Tot_avg, 2)
 
             Catch ex As Exception
@@ -541,7 +539,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim sta_To As Double = Math.Round(Stratum_Total_9_All)
                 Dim Tot_All_R As Double = Math.Round(Tot_Records_ALL)
-                Dim a = (sta_To * 100) / Tot_All_R
+                Dim a = If(Tot_All_R = 0, 0, (sta_To * 100) / Tot_All_R)
                 DataGridView11.Rows(8).Cells(4).Value = Math.Round(a, 2)
 
             Catch ex As Exception
@@ -557,7 +555,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim a As Double = DataGridView10.RowCount
                 Dim b As Double = DataGridView10.RowCount
-                Dim Tot_avg = (a * 100) / b
+                Dim Tot_avg = If(b = 0, 0, (a * 100) / b)
                 DataGridView11.Rows(9).Cells(2).Value = Math.Round(Tot_avg, 2)
 
             Catch ex As Exception
@@ -567,7 +565,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                 Dim sta_To As Double = Math.Round(Tot_Records_ALL)
                 Dim Tot_All_R As Double = Math.Round(Tot_Records_ALL)
-                Dim a = (sta_To * 100) / Tot_All_R
+                Dim a = If(Tot_All_R = 0, 0, (sta_To * 100) / Tot_All_R)
                 DataGridView11.Rows(9).Cells(4).Value = Math.Round(a, 2)
 
             Catch ex As Exception

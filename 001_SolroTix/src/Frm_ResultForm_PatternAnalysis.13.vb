@@ -397,10 +397,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                 Dim Dvalue1 As Double = DataGridView1.RowCount
                 Dim Dvalue2 As Double = DataGridView5.RowCount
-                ' Percent of combined rows, e.g. 30 rows against 120 gives 25. If grid 5 is empty
-                ' this Double division does not throw: it gives Infinity, or NaN for 0/0, and that
-                ' value is written to the cell.
-                Dim Dresult As Double = (Dvalue1 * 100) / Dvalue2
+                ' Percent of combined rows, e.g. 30 rows against 120 gives 25. This Double
+                ' division does not throw, so an empty grid 5 is checked first and gives 0.
+                Dim Dresult As Double = If(Dvalue2 = 0, 0, (Dvalue1 * 100) / Dvalue2)
                 DataGridView6.Rows(0).Cells(2).Value = Math.Round(Dresult, 2)
             Catch ex As Exception
 
@@ -411,7 +410,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' Share of the combined total, taken from rounded totals. For example 1234.6
                 ' rounds to 1235, and 1235 against 4940 gives 25. Math.Round rounds halves to
                 ' even, so 2.5 becomes 2.
-                Dim Dresult As Double = (Dvalue1 * 100) / Dvalue2
+                Dim Dresult As Double = If(Dvalue2 = 0, 0, (Dvalue1 * 100) / Dvalue2)
                 DataGridView6.Rows(0).Cells(4).Value = Math.Round(Dresult, 2)
             Catch ex As Exception
 
@@ -423,7 +422,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Try
                 Dim Dvalue1 As Double = DataGridView2.RowCount
                 Dim Dvalue2 As Double = DataGridView5.RowCount
-                Dim Dresult As Double = (Dvalue1 * 100) / Dvalue2
+                Dim Dresult As Double = If(Dvalue2 = 0, 0, (Dvalue1 * 100) / Dvalue2)
                 DataGridView6.Rows(1).Cells(2).Value = Math.Round(Dresult, 2)
             Catch ex As Exception
 
@@ -432,7 +431,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Try
                 Dim Dvalue1 As Double = Math.Round(RowCount2)
                 Dim Dvalue2 As Double = Math.Round(RowCount5)
-                Dim Dresult As Double = (Dvalue1 * 100) / Dvalue2
+                Dim Dresult As Double = If(Dvalue2 = 0, 0, (Dvalue1 * 100) / Dvalue2)
                 DataGridView6.Rows(1).Cells(4).Value = Math.Round(Dresult, 2)
             Catch ex As Exception
 
@@ -444,7 +443,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Try
                 Dim Dvalue1 As Double = DataGridView3.RowCount
                 Dim Dvalue2 As Double = DataGridView5.RowCount
-                Dim Dresult As Double = (Dvalue1 * 100) / Dvalue2
+                Dim Dresult As Double = If(Dvalue2 = 0, 0, (Dvalue1 * 100) / Dvalue2)
                 DataGridView6.Rows(2).Cells(2).Value = Math.Round(Dresult, 2)
             Catch ex As Exception
 
@@ -453,7 +452,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Try
                 Dim Dvalue1 As Double = Math.Round(RowCount3)
                 Dim Dvalue2 As Double = Math.Round(RowCount5)
-                Dim Dresult As Double = (Dvalue1 * 100) / Dvalue2
+                Dim Dresult As Double = If(Dvalue2 = 0, 0, (Dvalue1 * 100) / Dvalue2)
                 DataGridView6.Rows(2).Cells(4).Value = Math.Round(Dresult, 2)
             Catch ex As Exception
             End Try
@@ -465,7 +464,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Try
                 Dim Dvalue1 As Double = DataGridView4.RowCount
                 Dim Dvalue2 As Double = DataGridView5.RowCount
-                Dim Dresult As Double = (Dvalue1 * 100) / Dvalue2
+                Dim Dresult As Double = If(Dvalue2 = 0, 0, (Dvalue1 * 100) / Dvalue2)
                 DataGridView6.Rows(3).Cells(2).Value = Math.Round(Dresult, 2)
             Catch ex As Exception
 
@@ -474,7 +473,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Try
                 Dim Dvalue1 As Double = Math.Round(RowCount4)
                 Dim Dvalue2 As Double = Math.Round(RowCount5)
-                Dim Dresult As Double = (Dvalue1 * 100) / Dvalue2
+                Dim Dresult As Double = If(Dvalue2 = 0, 0, (Dvalue1 * 100) / Dvalue2)
                 DataGridView6.Rows(3).Cells(4).Value = Math.Round(Dresult, 2)
             Catch ex As Exception
 
@@ -489,7 +488,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Dim Dvalue2 As Double = DataGridView5.RowCount
                 ' Quadrant All is measured against itself, so both percentages are 100 whenever
                 ' grid 5 has rows and a non-zero total.
-                Dim Dresult As Double = (Dvalue1 * 100) / Dvalue2
+                Dim Dresult As Double = If(Dvalue2 = 0, 0, (Dvalue1 * 100) / Dvalue2)
                 DataGridView6.Rows(4).Cells(2).Value = Math.Round(Dresult, 2)
             Catch ex As Exception
 
@@ -497,7 +496,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Try
                 Dim Dvalue1 As Double = Math.Round(RowCount5)
                 Dim Dvalue2 As Double = Math.Round(RowCount5)
-                Dim Dresult As Double = (Dvalue1 * 100) / Dvalue2
+                Dim Dresult As Double = If(Dvalue2 = 0, 0, (Dvalue1 * 100) / Dvalue2)
                 DataGridView6.Rows(4).Cells(4).Value = Math.Round(Dresult, 2)
             Catch ex As Exception
 

@@ -351,9 +351,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 x = DataGridView1.RowCount
                 y = DataGridView5.RowCount
                 ' The count share is this quadrant's rows as a percentage of the combined grid's
-                ' rows, e.g. 25 of 200 gives 12.5. Double division by a zero count gives NaN or
-                ' Infinity instead of throwing, so this Try does not catch an empty combined grid.
-                xy = (x * 100 / y)
+                ' rows, e.g. 25 of 200 gives 12.5. Double division by a zero count does not throw,
+                ' so an empty combined grid is checked first and gives 0.
+                xy = If(y = 0, 0, (x * 100 / y))
                 DataGridView6.Rows(0).Cells(2).Value = Math.Round(xy, 2)
             Catch ex As Exception
 
@@ -366,7 +366,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 ' The amount share uses the rounded totals, e.g. 1234.6 and 5000.4 become 1235 *
                 ' 100 / 5000 = 24.7. Math.Round with no mode rounds halves to even, so 2.5 becomes
                 ' 2.
-                xy = (x * 100 / y)
+                xy = If(y = 0, 0, (x * 100 / y))
                 DataGridView6.Rows(0).Cells(4).Value = Math.Round(xy, 2)
             Catch ex As Exception
 
@@ -380,7 +380,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim x, y, xy As Double
                 x = DataGridView2.RowCount
                 y = DataGridView5.RowCount
-                xy = (x * 100 / y)
+                xy = If(y = 0, 0, (x * 100 / y))
                 DataGridView6.Rows(1).Cells(2).Value = Math.Round(xy, 2)
             Catch ex As Exception
 
@@ -390,7 +390,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim x, y, xy As Double
                 x = Math.Round(Totalamount1)
                 y = Math.Round(Totalamount4)
-                xy = (x * 100 / y)
+                xy = If(y = 0, 0, (x * 100 / y))
                 DataGridView6.Rows(1).Cells(4).Value = Math.Round(xy, 2)
             Catch ex As Exception
 
@@ -404,7 +404,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim x, y, xy As Double
                 x = DataGridView3.RowCount
                 y = DataGridView5.RowCount
-                xy = (x * 100 / y)
+                xy = If(y = 0, 0, (x * 100 / y))
                 DataGridView6.Rows(2).Cells(2).Value = Math.Round(xy, 2)
             Catch ex As Exception
 
@@ -414,7 +414,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim x, y, xy As Double
                 x = Math.Round(Totalamount2)
                 y = Math.Round(Totalamount4)
-                xy = (x * 100 / y)
+                xy = If(y = 0, 0, (x * 100 / y))
                 DataGridView6.Rows(2).Cells(4).Value = Math.Round(xy, 2)
             Catch ex As Exception
 
@@ -428,7 +428,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim x, y, xy As Double
                 x = DataGridView4.RowCount
                 y = DataGridView5.RowCount
-                xy = (x * 100 / y)
+                xy = If(y = 0, 0, (x * 100 / y))
                 DataGridView6.Rows(3).Cells(2).Value = Math.Round(xy, 2)
             Catch ex As Exception
 
@@ -438,7 +438,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim x, y, xy As Double
                 x = Math.Round(Totalamount3)
                 y = Math.Round(Totalamount4)
-                xy = (x * 100 / y)
+                xy = If(y = 0, 0, (x * 100 / y))
                 DataGridView6.Rows(3).Cells(4).Value = Math.Round(xy, 2)
             Catch ex As Exception
 
@@ -452,7 +452,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim x, y, xy As Double
                 x = DataGridView5.RowCount
                 y = DataGridView5.RowCount
-                xy = (x * 100 / y)
+                xy = If(y = 0, 0, (x * 100 / y))
                 DataGridView6.Rows(4).Cells(2).Value = Math.Round(xy, 2)
             Catch ex As Exception
 
@@ -462,7 +462,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim x, y, xy As Double
                 x = Math.Round(Totalamount4)
                 y = Math.Round(Totalamount4)
-                xy = (x * 100 / y)
+                xy = If(y = 0, 0, (x * 100 / y))
                 DataGridView6.Rows(4).Cells(4).Value = Math.Round(xy, 2)
             Catch ex As Exception
 
@@ -497,8 +497,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 For k As Integer = 0 To DataGridView6.Rows.Count - 1
                     ' A row is hidden only when its count, both shares and its total all equal
-                    ' zero. A NaN share from an empty combined grid never equals zero, so that row
-                    ' stays shown.
+                    ' zero.
                     If DataGridView6.Rows(k).Cells(1).Value = 0 And DataGridView6.Rows(k).Cells(2).Value = 0.00 And DataGridView6.Rows(k).Cells(3).Value = 0.00 And DataGridView6.Rows(k).Cells(4).Value = 0.00 Then
                         DataGridView6.Rows(k).Visible = False
                     End If
