@@ -425,9 +425,9 @@ Partial Public Class Frm_Consolidate
                             Try
                                 ' Workbooks.Add makes the new workbook active, and SaveAs gives it
                                 ' the name used by the later Workbooks(WorkbookName) lookups. The
-                                ' xlOpenXMLWorkbook format matches the ".xlsx" extension. Failures
-                                ' are swallowed, and those later lookups then fail inside their
-                                ' own catches.
+                                ' xlOpenXMLWorkbook format matches the ".xlsx" extension. A failure
+                                ' is shown, and those later lookups then fail inside their own
+                                ' catches.
                                 Globals.ThisAddIn.Application.Workbooks.Add()
                                 Dim savelocation As String
                                 savelocation = Txt_FolderPath.Text + "\"
@@ -435,6 +435,7 @@ Partial Public Class Frm_Consolidate
                                 ChDir(savelocation)
                                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(savelocation & WorkbookName, Excel.XlFileFormat.xlOpenXMLWorkbook, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, False, Excel.XlSaveAsAccessMode.xlNoChange, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value)
                             Catch ex As Exception
+                                MessageBox.Show("The result workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                             End Try
                             ' The new workbook took focus, so the source workbook Cp is activated
                             ' again before its name and path are read.

@@ -432,7 +432,8 @@ Partial Public Class Frm_DateAnalysis
                             End If
 
                         Catch ex As Exception
-
+                            EndProgressBar()
+                            MessageBox.Show("The result workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         End Try
 
 

@@ -430,6 +430,8 @@ Public Class Frm_SoundEx
                             Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
                         End If
                     Catch ex As Exception
+                        EndProgressBar()
+                        MessageBox.Show("The result workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     End Try
                     EndProgressBar()
                     Globals.ThisAddIn.Application.DisplayAlerts = True

@@ -172,6 +172,7 @@ Partial Public Class GlobalVariable1
                 Globals.ThisAddIn.Application.Workbooks(WB_Name).Activate()
             End If
         Catch ex As Exception
+            MessageBox.Show("The result workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
         EndProgressBar()
         Globals.ThisAddIn.Application.DisplayAlerts = True
