@@ -341,14 +341,14 @@ Partial Public Class Frm_Analysis_Pattern_Result
 
             Try
                 ' A failed save is ignored. Any earlier failure skips the dialog and the save,
-                ' with no message to the user.
+                ' and its message is shown to the user.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Catch ex As Exception
             End Try
 
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub

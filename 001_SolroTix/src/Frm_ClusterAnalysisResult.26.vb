@@ -229,7 +229,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 
             End Try
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -62,6 +62,7 @@ Public Class Frm_ParatoAnalysisResult
             objCharts.ShowDialog()
             objCharts.Dispose()
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
