@@ -16,6 +16,7 @@ Partial Public Class Frm_DateAnalysisResult
         Dim X As String
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
         ''******************************************************
         ''LOAD DATA TO EXCEL SHEET
         If Ds.Tables(0).Rows.Count <> 0 Then
@@ -172,9 +173,11 @@ Partial Public Class Frm_DateAnalysisResult
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Me.Close()
             Me.Cursor = Cursors.Default
+        End If
+        Finally
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
-        End If
+        End Try
         ''******************************************************
     End Sub
 

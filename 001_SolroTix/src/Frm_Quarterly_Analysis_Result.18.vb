@@ -19,6 +19,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             .ScreenUpdating = False
             .DisplayAlerts = False
         End With
+        Try
 
         If Ds.Tables(0).Rows.Count <> 0 Then
             DataGridView5.DataSource = Ds.Tables(0) ' 15 March Mon 2021
@@ -183,10 +184,12 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
         Me.Close()
         Me.Cursor = Cursors.Default
+        Finally
         With Globals.ThisAddIn.Application
             .ScreenUpdating = True
             .DisplayAlerts = True
         End With
+        End Try
 
     End Sub
 

@@ -5,9 +5,10 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
     Private Sub Load_to_Excel_Sheet()
 
-        ' Both settings are set back to True at the end of the method.
+        ' Both settings are set back to True when the method ends, however it ends.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
 
         If Ds.Tables(0).Rows.Count <> 0 Then
             DataGridView1.DataSource = Ds.Tables(0)
@@ -204,8 +205,10 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Close()
         Me.Cursor = Cursors.Default
-        Globals.ThisAddIn.Application.ScreenUpdating = True
-        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
 
     End Sub
 

@@ -5,6 +5,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
     Private Sub Load_to_Excel_Sheet()
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
         ' The grid is bound only when the table has rows. An empty table leaves the grid as it
         ' was, and the row-count check below then decides whether to export.
         If Ds.Tables(0).Rows.Count <> 0 Then DataGridView1.DataSource = Ds.Tables(0)
@@ -149,7 +150,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
         Me.Close()
         Me.Cursor = Cursors.Default
-        Globals.ThisAddIn.Application.ScreenUpdating = True
-        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
     End Sub
 End Class
