@@ -33,6 +33,7 @@ Partial Public Class FrmAnalysisStatistics
                 Dim FrmDrillDwn As New FrmDrillDownResult
                 If Svr_sCAAT_Active = False Then DrillQryString = DrillDownStat(gStatfld)
                 FrmDrillDwn.ShowDialog()
+                FrmDrillDwn.Dispose()
             Case "Number of Null Values ==>>"
                 If gDGVcurrentValue = "0" Then
                     MessageBox.Show("No Records available", "eCAAT", MessageBoxButtons.OK)
@@ -42,6 +43,7 @@ Partial Public Class FrmAnalysisStatistics
                 Dim FrmDrillDwn As New FrmDrillDownResult
                 If Svr_sCAAT_Active = False Then DrillQryString = DrillDownStat(gStatfld)
                 FrmDrillDwn.ShowDialog()
+                FrmDrillDwn.Dispose()
 
             Case "Ending Value ==>>"
 
@@ -53,6 +55,7 @@ Partial Public Class FrmAnalysisStatistics
                 Dim FrmDrillDwn As New FrmDrillDownResult
                 If Svr_sCAAT_Active = False Then DrillQryString = DrillDownStat(gStatfld)
                 FrmDrillDwn.ShowDialog()
+                FrmDrillDwn.Dispose()
             Case "Earliest Date ==>>"
                 If gDGVcurrentValue = "0" Then
                     MessageBox.Show("No Records available", "eCAAT", MessageBoxButtons.OK)
@@ -62,6 +65,7 @@ Partial Public Class FrmAnalysisStatistics
                 Dim FrmDrillDwn As New FrmDrillDownResult
                 If Svr_sCAAT_Active = False Then DrillQryString = DrillDownStat(gStatfld)
                 FrmDrillDwn.ShowDialog()
+                FrmDrillDwn.Dispose()
 
             Case Else
                 If rCurRow >= 4 Then
@@ -77,6 +81,7 @@ Partial Public Class FrmAnalysisStatistics
                     Me.gDGVcurrentValue = gDGVcurrentValue
                     Dim FrmDrillDwn As New FrmDrillDownResult
                     FrmDrillDwn.ShowDialog()
+                    FrmDrillDwn.Dispose()
                 End If
         End Select
 

@@ -60,6 +60,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(Colname)
                 End If
                 FrmDrillDownResult.ShowDialog()
+                FrmDrillDownResult.Dispose()
             Case "No. of Positive Records ==>>"
                 If ColValue = "0" Then
                     Exit Sub
@@ -70,6 +71,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(Colname)
                 End If
                 FrmDrillDownResult.ShowDialog()
+                FrmDrillDownResult.Dispose()
             Case "No. of Zero Value Records ==>>"
                 If ColValue = "0" Then
                     Exit Sub
@@ -80,6 +82,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(Colname)
                 End If
                 FrmDrillDownResult.ShowDialog()
+                FrmDrillDownResult.Dispose()
 
             Case "Record No. Of. MAX Value ==>>"
 
@@ -97,6 +100,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(Colname)
                 End If
                 FrmDrillDownResult.ShowDialog()
+                FrmDrillDownResult.Dispose()
             Case "Record No. Of. MIN Value ==>>"
 
                 gReFirstFld = "sc_no"
@@ -110,6 +114,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(Colname)
                 End If
                 FrmDrillDownResult.ShowDialog()
+                FrmDrillDownResult.Dispose()
             Case "Maximum Value ==>>"
                 If ColValue = "0" Then
                     Exit Sub
@@ -120,6 +125,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(Colname)
                 End If
                 FrmDrillDownResult.ShowDialog()
+                FrmDrillDownResult.Dispose()
             Case "Minimum Value ==>>"
                 If ColValue = "0" Then
                     Exit Sub
@@ -130,6 +136,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(Colname)
                 End If
                 FrmDrillDownResult.ShowDialog()
+                FrmDrillDownResult.Dispose()
             Case "No. of Null Value Records ==>>"
                 If ColValue = "0" Then
                     Exit Sub
@@ -140,6 +147,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(Colname)
                 End If
                 FrmDrillDownResult.ShowDialog()
+                FrmDrillDownResult.Dispose()
             Case "No. of Distinct Records ==>>"
                 If ColValue = "0" Then
                     Exit Sub
@@ -150,6 +158,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(Colname)
                 End If
                 FrmDrillDownResult.ShowDialog()
+                FrmDrillDownResult.Dispose()
             Case "No. of Cells with Inconsistent Formula ==>>"
 
                 ' Alerts and screen updating are turned off for the sheet work below. The catch

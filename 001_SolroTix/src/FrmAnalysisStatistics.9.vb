@@ -64,6 +64,7 @@ Partial Public Class FrmAnalysisStatistics
                 ' The dialog is modal, so gDGVcurrentValue and DrillQryString must be set before
                 ' this call.
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "January ==>>"
                 If CurrentValue = "0" Then
@@ -77,6 +78,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "February ==>>"
                 If CurrentValue = "0" Then
@@ -88,6 +90,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "March ==>>"
                 If CurrentValue = "0" Then
@@ -99,6 +102,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "April ==>>"
                 If CurrentValue = "0" Then
@@ -110,6 +114,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "May ==>>"
                 If CurrentValue = "0" Then
@@ -122,6 +127,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "June ==>>"
                 If CurrentValue = "0" Then
@@ -133,6 +139,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "July ==>>"
                 If CurrentValue = "0" Then
@@ -144,6 +151,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "August ==>>"
                 If CurrentValue = "0" Then
@@ -155,6 +163,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "September ==>>"
                 If CurrentValue = "0" Then
@@ -166,6 +175,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "October ==>>"
                 If CurrentValue = "0" Then
@@ -177,6 +187,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "November ==>>"
                 If CurrentValue = "0" Then
@@ -188,6 +199,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "December ==>>"
                 If CurrentValue = "0" Then
@@ -200,6 +212,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Number of Null Value ==>>"
                 If CurrentValue = "0" Then
@@ -211,6 +224,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Latest Date ==>>"
                 If CurrentValue = "0" Then
@@ -222,6 +236,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Record Numbers of Earliest Date ==>>"
                 If CurrentValue = "0" Then
@@ -233,6 +248,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Record Numbers of Latest Date ==>>"
                 If CurrentValue = "0" Then
@@ -244,6 +260,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Monday ==>>"
                 If CurrentValue = "0" Then
@@ -255,6 +272,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Tuesday ==>>"
                 If CurrentValue = "0" Then
@@ -266,6 +284,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Wednesday ==>>"
                 If CurrentValue = "0" Then
@@ -277,6 +296,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Thursday ==>>"
                 If CurrentValue = "0" Then
@@ -288,6 +308,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Friday ==>>"
                 If CurrentValue = "0" Then
@@ -299,6 +320,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Saturday ==>>"
                 If CurrentValue = "0" Then
@@ -310,6 +332,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "Sunday ==>>"
                 If CurrentValue = "0" Then
@@ -321,6 +344,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(DateColName)
                 End If
                 SD.ShowDialog()
+                SD.Dispose()
 
             Case "No. of Cells with Inconsistent Date ==>>"
                 ' Closing the form does not end this handler. The remaining steps still run, now

@@ -389,6 +389,7 @@ Partial Public Class FrmExtractSamplingSize
             Dim Result As New FrmDrillDownResult
             Result.DataGridView1.DataSource = SamplingDataAdapter
             Result.ShowDialog()
+            Result.Dispose()
         End If
         ExtractSampling = Nothing
     End Sub

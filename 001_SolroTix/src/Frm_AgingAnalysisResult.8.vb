@@ -111,6 +111,7 @@ Partial Public Class Frm_AgingAnalysisResult
             ' This is assigned before ShowDialog, which blocks until the result form closes.
             DrillQryString = DrilQuery
             DrillresultFrm.ShowDialog()
+            DrillresultFrm.Dispose()
         Else
             ' When Svr_sCAAT_Active is True, an empty result gives no dialog and no message.
             If Svr_sCAAT_Active = False Then

@@ -112,6 +112,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             ' The query is stored before ShowDialog. The new form is given no other input here.
             DrillQryString = DrilQuery
             r.ShowDialog()
+            r.Dispose()
         Else
 
             ' In server mode, an empty result returns without any message.

@@ -78,6 +78,7 @@ Partial Public Class Frm_CharacterAnalysisResult
             ' session.
             DrillQryString = DrilQuery
             FormObj.ShowDialog()
+            FormObj.Dispose()
         Else
             ' Only the local mode shows the no-records message. With Svr_sCAAT_Active True the
             ' click ends silently.

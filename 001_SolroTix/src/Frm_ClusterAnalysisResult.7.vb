@@ -128,6 +128,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Dim Dq As New FrmDrillDownResult
             DrillQryString = DrilQuery
             Dq.ShowDialog()
+            Dq.Dispose()
 
         Else
             ' The message only appears when the query was run here.

@@ -71,6 +71,7 @@ Partial Public Class Frm_DateAnalysisResult
             ' unset until the modal dialog closes.
             DrillQryString = DrilQuery
             DrillResultFrm.ShowDialog()
+            DrillResultFrm.Dispose()
         Else
             ' The empty-result message appears only when Svr_sCAAT_Active is False.
             If Svr_sCAAT_Active = False Then

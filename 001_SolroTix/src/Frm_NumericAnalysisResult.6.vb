@@ -74,6 +74,7 @@ Partial Public Class Frm_NumericAnalysisResult
             ' this query while the dialog is open.
             DrillQryString = DrilQuery
             ObjFrmSummary.ShowDialog()
+            ObjFrmSummary.Dispose()
         Else
             If Svr_sCAAT_Active = False Then
                 MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -88,6 +88,7 @@ Partial Public Class Frm_Pattern_Result
             ' closes.
             DrillQryString = DrilQuery
             frm.ShowDialog()
+            frm.Dispose()
         Else
             MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub

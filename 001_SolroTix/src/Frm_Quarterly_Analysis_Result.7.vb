@@ -115,6 +115,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             ' back.
             DrillQryString = DrilQuery
             FF.ShowDialog()
+            FF.Dispose()
         Else
             ' The empty-result message is suppressed when Svr_sCAAT_Active is True.
             If Svr_sCAAT_Active = False Then

@@ -33,6 +33,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Dim DrillDownResultObj As New FrmDrillDownResult
             GlobalVariable1.DrillQryString = DrilQuery
             DrillDownResultObj.ShowDialog()
+            DrillDownResultObj.Dispose()
         End If
     End Sub
     Private Sub Btn_Sampling_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Sampling.Click

@@ -28,6 +28,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             ' assigned after it returns would come too late for the dialog.
             GlobalVariable1.DrillQryString = DrilQuery
             DrillDown.ShowDialog()
+            DrillDown.Dispose()
         Else
             If Svr_sCAAT_Active = False Then MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
