@@ -1447,6 +1447,7 @@ Partial Public Class Frm_CompareNColumn
 				Globals.ThisAddIn.Application.DisplayAlerts = True
 				Globals.ThisAddIn.Application.ScreenUpdating = True
 				Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+				MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 			End Try
 			Globals.ThisAddIn.Application.DisplayAlerts = True
 			Globals.ThisAddIn.Application.ScreenUpdating = True
