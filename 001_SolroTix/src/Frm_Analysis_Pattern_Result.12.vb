@@ -9,7 +9,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
 
     ''' <summary>
     ''' Unlike the Y handler, this handler neither checks for X equal to Y nor starts the rotation
-    ''' timers. Any failure is swallowed, and the chart keeps its previous binding.
+    ''' timers. Any failure shows its error, and the chart keeps its previous binding.
     ''' </summary>
     Private Sub CboXAxis_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CboXAxis.SelectedIndexChanged
         Try
@@ -83,14 +83,15 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Chart1.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
     Private Sub CboYAxis_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CboYAxis.SelectedIndexChanged
         Try
 
-            ' If either combo has no selection, ToString throws. The catch below then skips the
-            ' rebinding but still starts the timers.
+            ' If either combo has no selection, ToString throws. The catch below then shows the
+            ' error and skips the rebinding and the timers.
             If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                 MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ' Returning here also skips starting the timers.
@@ -161,6 +162,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Chart1.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         ' Both timers are started here, whatever the chart type. Each tick checks the type and

@@ -190,7 +190,8 @@ Partial Public Class Frm_CharacterAnalysisResult
 
     Private Sub Cbo_LoadTab_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_LoadTab.SelectedIndexChanged
         Try
-            ' If nothing is selected, ToString throws and the Catch leaves the charts as they are.
+            ' If nothing is selected, ToString throws and the Catch shows the error, leaving the
+            ' charts as they are.
             If Cbo_LoadTab.SelectedItem.ToString = "--None--" Then
                 DisableCtrls()
                 Chart1.Visible = False
@@ -205,7 +206,7 @@ Partial Public Class Frm_CharacterAnalysisResult
             ChartInitialize()
             ModifyChartView()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -63,10 +63,10 @@ Partial Public Class Frm_ClusterAnalysisResult
         If Cbo_LoadTab.SelectedItem.ToString = "Cluster-All" Then
 
             ' Chart1 belongs to the Cluster-All tab. Each later tab uses the chart numbered one
-            ' past its cluster, up to Chart11 for Statistics. The empty Catch swallows any
+            ' past its cluster, up to Chart11 for Statistics. The Catch shows any
             ' exception from here to the sort, such as a chart with no series named "Series1",
             ' which makes the name lookup throw. Steps already done stay applied, the later ones
-            ' are skipped, and the user sees no message.
+            ' are skipped, and the user sees the error.
             Try
                 ' Every Case below binds the same two members the same way, so the chart type only
                 ' decides whether binding happens at all. A type missing from this list, or an
@@ -141,7 +141,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 
                 ' The string "true" converts to the Boolean True under Visual Basic's conversion
                 ' rules. A text such as "yes" would raise an InvalidCastException instead, and the
-                ' Catch would hide it while skipping the indexing and sorting below.
+                ' Catch would show it while skipping the indexing and sorting below.
                 Chart1.Series("Series1").IsVisibleInLegend = "true"
                 ' With indexed X values the points sit at positions 1, 2, 3 and so on, in series
                 ' order, rather than at their own X values. Text columns and unevenly spaced
@@ -153,7 +153,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' carrying its own X value along. "Y" names the sort key, and the sort works on
                 ' the points Series1 holds when this line runs.
                 Chart1.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
             '_______________________________________________________________________________________________________
@@ -225,7 +226,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart2.Series("Series1").IsVisibleInLegend = "true"
                 Chart2.Series("Series1").IsXValueIndexed = True
                 Chart2.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
 
@@ -234,7 +236,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             'CLUSTER 2
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-2" Then
-            ' Cluster-2 drives Chart3 (2 + 1). The same binding, legend, indexing and silent Catch
+            ' Cluster-2 drives Chart3 (2 + 1). The same binding, legend, indexing and reporting Catch
             ' apply as in the Cluster-All block.
             Try
                 Select Case lstChartType.Text
@@ -296,7 +298,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart3.Series("Series1").IsVisibleInLegend = "true"
                 Chart3.Series("Series1").IsXValueIndexed = True
                 Chart3.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
 
@@ -368,7 +371,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart4.Series("Series1").IsVisibleInLegend = "true"
                 Chart4.Series("Series1").IsXValueIndexed = True
                 Chart4.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
 
@@ -440,7 +444,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart5.Series("Series1").IsVisibleInLegend = "true"
                 Chart5.Series("Series1").IsXValueIndexed = True
                 Chart5.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
             '_______________________________________________________________________________________________________
@@ -448,7 +453,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             'CLUSTER 5
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-5" Then
-            ' Cluster-5 drives Chart6 (5 + 1), with the same steps and the same silent Catch.
+            ' Cluster-5 drives Chart6 (5 + 1), with the same steps and the same reporting Catch.
             Try
                 Select Case lstChartType.Text
                     Case "Bar"
@@ -509,7 +514,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart6.Series("Series1").IsVisibleInLegend = "true"
                 Chart6.Series("Series1").IsXValueIndexed = True
                 Chart6.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
 
@@ -580,7 +586,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart7.Series("Series1").IsVisibleInLegend = "true"
                 Chart7.Series("Series1").IsXValueIndexed = True
                 Chart7.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
 
@@ -589,7 +596,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             'CLUSTER 7
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-7" Then
-            ' Cluster-7 drives Chart8 (7 + 1), with the same steps and the same silent Catch.
+            ' Cluster-7 drives Chart8 (7 + 1), with the same steps and the same reporting Catch.
             Try
                 Select Case lstChartType.Text
                     Case "Bar"
@@ -650,7 +657,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart8.Series("Series1").IsVisibleInLegend = "true"
                 Chart8.Series("Series1").IsXValueIndexed = True
                 Chart8.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
 
@@ -659,7 +667,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             'CLUSTER 8
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-8" Then
-            ' Cluster-8 drives Chart9 (8 + 1), with the same steps and the same silent Catch.
+            ' Cluster-8 drives Chart9 (8 + 1), with the same steps and the same reporting Catch.
             Try
                 Select Case lstChartType.Text
                     Case "Bar"
@@ -720,7 +728,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart9.Series("Series1").IsVisibleInLegend = "true"
                 Chart9.Series("Series1").IsXValueIndexed = True
                 Chart9.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
 
@@ -791,7 +800,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart10.Series("Series1").IsVisibleInLegend = "true"
                 Chart10.Series("Series1").IsXValueIndexed = True
                 Chart10.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
             '_______________________________________________________________________________________________________
@@ -862,7 +872,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart11.Series("Series1").IsVisibleInLegend = "true"
                 Chart11.Series("Series1").IsXValueIndexed = True
                 Chart11.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         End If

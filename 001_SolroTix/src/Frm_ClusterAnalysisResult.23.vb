@@ -28,10 +28,9 @@ Partial Public Class Frm_ClusterAnalysisResult
         ' the chart one number higher: Cluster-1 uses Chart2, and so on up to Cluster-9 with
         ' Chart10.
         If Cbo_LoadTab.SelectedItem.ToString = "Cluster-All" Then
-            ' Any exception in this block is swallowed, for example a chart with no series named
+            ' Any exception in this block is shown, for example a chart with no series named
             ' "Series1" or an axis box with no selected item. The chart keeps whatever part of the
-            ' update already ran, and control falls through to the timer restart at the end of the
-            ' handler.
+            ' update already ran, and the handler returns before the timer restart at its end.
             Try
                 ' The two axis items are compared through their text. Under Option Compare Text
                 ' the comparison ignores case, so "Amount" and "AMOUNT" count as the same field
@@ -123,10 +122,12 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' drawn as 10, 25, 40. The sort acts on the points present when this line runs.
                 Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-1" Then
             ' Cluster-1 tab. The steps are the same as the Cluster-All branch but applied to
-            ' Chart2, and any exception is swallowed in the same way.
+            ' Chart2, and any exception is shown in the same way.
             Try
                 If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                     MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -197,6 +198,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' Chart2's points are reordered by ascending first Y value.
                 Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-2" Then
             ' Cluster-2 tab. The same steps are applied to Chart3.
@@ -268,6 +271,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' Chart3's points are reordered by ascending first Y value.
                 Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-3" Then
             ' Cluster-3 tab. The same steps are applied to Chart4.
@@ -339,6 +344,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' Chart4's points are reordered by ascending first Y value.
                 Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-4" Then
             ' Cluster-4 tab. The same steps are applied to Chart5.
@@ -410,6 +417,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' Chart5's points are reordered by ascending first Y value.
                 Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-5" Then
             ' Cluster-5 tab. The same steps are applied to Chart6.
@@ -481,6 +490,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' Chart6's points are reordered by ascending first Y value.
                 Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-6" Then
             ' Cluster-6 tab. The same steps are applied to Chart7.
@@ -552,6 +563,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' Chart7's points are reordered by ascending first Y value.
                 Chart7.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-7" Then
             ' Cluster-7 tab. The same steps are applied to Chart8.
@@ -623,6 +636,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' Chart8's points are reordered by ascending first Y value.
                 Chart8.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-8" Then
             ' Cluster-8 tab. The same steps are applied to Chart9.
@@ -694,6 +709,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' Chart9's points are reordered by ascending first Y value.
                 Chart9.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-9" Then
             ' Cluster-9 tab. The same steps are applied to Chart10, the last of the cluster
@@ -766,10 +783,12 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' Chart10's points are reordered by ascending first Y value.
                 Chart10.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             ' Statistics tab. The same steps are applied to Chart11, with the same same-axis check
-            ' and the same swallowed exceptions.
+            ' and the same reported exceptions.
             Try
                 If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                     MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -838,11 +857,13 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' Chart11's points are reordered by ascending first Y value.
                 Chart11.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         End If
-        ' This line is reached after any branch completes or has its exception swallowed. It is
-        ' also reached when the tab name matches none of the branches, in which case no chart
-        ' changes. Only the same-axis return skips it. Because it is outside every Try, a failure
+        ' This line is reached after any branch completes. It is also reached when the tab name
+        ' matches none of the branches, in which case no chart changes. Only the same-axis return
+        ' and a failed binding skip it. Because it is outside every Try, a failure
         ' to start a timer is not swallowed.
         Timer1.Start()
         ' Timer2 is started after Timer1, and only when Timer1 started without raising.

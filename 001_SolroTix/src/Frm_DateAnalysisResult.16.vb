@@ -23,12 +23,12 @@ Partial Public Class Frm_DateAnalysisResult
         ' Option Compare Text at the top of the file makes this comparison, and every Select Case
         ' below, case-insensitive, so "datestrata-all" or "BAR" match as well. Cbo_LoadTab needs a
         ' selected item before this handler fires. The ToString call sits outside every Try block,
-        ' so an exception raised here reaches the caller instead of an empty Catch.
+        ' so an exception raised here reaches the caller instead of a Catch.
         If (Cbo_LoadTab.SelectedItem.ToString = "DateStrata-All") Then
             ' Everything from the series lookup to the sort is inside this Try. If any step
-            ' throws, for instance when the chart has no series named "Series1", the empty Catch
-            ' discards the exception. The later steps of this branch are then skipped, which
-            ' leaves the chart partly updated with no message to the user.
+            ' throws, for instance when the chart has no series named "Series1", the Catch
+            ' shows the error. The later steps of this branch are then skipped, which leaves the
+            ' chart partly updated.
             Try
                 ' The chart type only chooses which Case runs, and every Case assigns the same two
                 ' members, so the binding does not depend on the type. A type text that is not
@@ -113,12 +113,13 @@ Partial Public Class Frm_DateAnalysisResult
                 ' collection order is the order that appears on the axis.
                 Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "DateStrata-1") Then
             ' Tab "DateStrata-1" maps to Chart2, one chart number higher than the stratum number,
             ' because Chart1 belongs to the "DateStrata-All" tab. The steps and their order match
-            ' the first branch, and a failure inside is again discarded by the empty Catch.
+            ' the first branch, and a failure inside is again shown by the Catch.
             Try
                 Select Case lstChartType.Text
                     Case "Bar"
@@ -181,7 +182,8 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "DateStrata-2") Then
@@ -251,7 +253,8 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "DateStrata-3") Then
@@ -319,7 +322,8 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "DateStrata-4") Then
@@ -388,7 +392,8 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "DateStrata-5") Then
@@ -457,7 +462,8 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "DateStrata-6") Then
@@ -526,7 +532,8 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart7.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "DateStrata-7") Then
@@ -594,7 +601,8 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart8.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "DateStrata-8") Then
@@ -663,7 +671,8 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart9.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "DateStrata-9") Then
@@ -731,7 +740,8 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart10.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Statistics") Then
 
@@ -804,7 +814,8 @@ Partial Public Class Frm_DateAnalysisResult
                 ' smallest first, exactly as on the date-strata tabs.
                 Chart11.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         End If
 

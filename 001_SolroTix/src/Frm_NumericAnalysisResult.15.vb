@@ -122,6 +122,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' on indexing to make the new order visible.
                 Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-1" Then
@@ -207,6 +208,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' touches only Series1 of Chart2.
                 Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-2" Then
@@ -290,6 +292,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' turned on, so the ascending order shows left to right.
                 Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-3" Then
@@ -373,6 +376,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' turned on, so the ascending order shows left to right.
                 Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-4" Then
@@ -456,6 +460,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' turned on, so the ascending order shows left to right.
                 Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-5" Then
@@ -539,7 +544,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' turned on, so the ascending order shows left to right.
                 Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-6" Then
@@ -623,7 +628,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' turned on, so the ascending order shows left to right.
                 Chart7.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-7" Then
@@ -707,7 +712,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' turned on, so the ascending order shows left to right.
                 Chart8.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-8" Then
@@ -791,7 +796,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' turned on, so the ascending order shows left to right.
                 Chart9.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-9" Then
@@ -875,7 +880,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' turned on, so the ascending order shows left to right.
                 Chart10.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Statistics" Then
@@ -960,7 +965,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' turned on, so the ascending order shows left to right.
                 Chart11.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         End If
 

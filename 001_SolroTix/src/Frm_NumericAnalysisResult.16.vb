@@ -192,10 +192,12 @@ Partial Public Class Frm_NumericAnalysisResult
                 Chart2.Series("Series1").IsXValueIndexed = True
                 ' Sorts Chart2's "Series1" by first Y value, lowest first.
                 Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Strata-2" Then
-            ' "Strata-2" drives Chart3. Any failure in this Try is dropped and leaves Chart3's
+            ' "Strata-2" drives Chart3. Any failure in this Try is shown and leaves Chart3's
             ' earlier binding.
             Try
 
@@ -265,10 +267,12 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' Sorts Chart3's "Series1" by first Y value, lowest first; indexing above makes
                 ' the new order visible.
                 Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Strata-3" Then
-            ' "Strata-3" drives Chart4. Any failure in this Try is dropped and leaves Chart4's
+            ' "Strata-3" drives Chart4. Any failure in this Try is shown and leaves Chart4's
             ' earlier binding.
             Try
 
@@ -338,10 +342,12 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' Sorts Chart4's "Series1" by first Y value, lowest first; indexing above makes
                 ' the new order visible.
                 Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Strata-4" Then
-            ' "Strata-4" drives Chart5. Any failure in this Try is dropped and leaves Chart5's
+            ' "Strata-4" drives Chart5. Any failure in this Try is shown and leaves Chart5's
             ' earlier binding.
             Try
                 ' A refused pair exits here without starting either timer.
@@ -410,10 +416,12 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' Sorts Chart5's "Series1" by first Y value, lowest first; indexing above makes
                 ' the new order visible.
                 Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Strata-5" Then
-            ' "Strata-5" drives Chart6. Any failure in this Try is dropped and leaves Chart6's
+            ' "Strata-5" drives Chart6. Any failure in this Try is shown and leaves Chart6's
             ' earlier binding.
             Try
 
@@ -483,10 +491,12 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' Sorts Chart6's "Series1" by first Y value, lowest first; indexing above makes
                 ' the new order visible.
                 Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Strata-6" Then
-            ' "Strata-6" drives Chart7. Any failure in this Try is dropped and leaves Chart7's
+            ' "Strata-6" drives Chart7. Any failure in this Try is shown and leaves Chart7's
             ' earlier binding.
             Try
 
@@ -556,10 +566,12 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' Sorts Chart7's "Series1" by first Y value, lowest first; indexing above makes
                 ' the new order visible.
                 Chart7.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Strata-7" Then
-            ' "Strata-7" drives Chart8. Any failure in this Try is dropped and leaves Chart8's
+            ' "Strata-7" drives Chart8. Any failure in this Try is shown and leaves Chart8's
             ' earlier binding.
             Try
 
@@ -629,10 +641,12 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' Sorts Chart8's "Series1" by first Y value, lowest first; indexing above makes
                 ' the new order visible.
                 Chart8.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Strata-8" Then
-            ' "Strata-8" drives Chart9. Any failure in this Try is dropped and leaves Chart9's
+            ' "Strata-8" drives Chart9. Any failure in this Try is shown and leaves Chart9's
             ' earlier binding.
             Try
 
@@ -702,10 +716,12 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' Sorts Chart9's "Series1" by first Y value, lowest first; indexing above makes
                 ' the new order visible.
                 Chart9.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Strata-9" Then
-            ' "Strata-9" drives Chart10, the last strata chart. Any failure in this Try is dropped
+            ' "Strata-9" drives Chart10, the last strata chart. Any failure in this Try is shown
             ' and leaves Chart10's earlier binding.
             Try
                 ' A refused pair exits here without starting either timer.
@@ -774,7 +790,9 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' Sorts Chart10's "Series1" by first Y value, lowest first; indexing above makes
                 ' the new order visible.
                 Chart10.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
 
@@ -854,9 +872,8 @@ Partial Public Class Frm_NumericAnalysisResult
                 Exit Sub
             End Try
         End If
-        ' Reached after any branch except a refused pair or a failed "Strata-All" or "Statistics"
-        ' binding, including when a binding inside another Try failed silently or no tab name
-        ' matched.
+        ' Reached after any branch except a refused pair or a failed binding, including when no
+        ' tab name matched.
         Timer1.Start()
         Timer2.Start()
     End Sub

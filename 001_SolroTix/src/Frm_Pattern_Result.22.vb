@@ -6,8 +6,8 @@ Partial Public Class Frm_Pattern_Result
 
     ''' <summary>
     ''' Unlike the Y handler, this one neither rejects identical X and Y columns nor starts the
-    ''' rotation timers. Any failure, such as a missing "Series1" or an empty selection, is
-    ''' swallowed and leaves the chart unchanged.
+    ''' rotation timers. Any failure, such as a missing "Series1" or an empty selection, shows
+    ''' its error and leaves the chart unchanged.
     ''' </summary>
     Private Sub CboXAxis_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CboXAxis.SelectedIndexChanged
         Try
@@ -78,6 +78,7 @@ Partial Public Class Frm_Pattern_Result
             Chart1.Series("Series1").IsXValueIndexed = True
             Chart1.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -85,7 +86,7 @@ Partial Public Class Frm_Pattern_Result
         Try
             ' If both boxes hold the same column, the message is shown and Exit Sub skips both
             ' rebinding and starting the timers. If either box has no selection, the ToString call
-            ' throws, the empty Catch swallows it, and the timers still start.
+            ' throws, the Catch shows the error, and the timers do not start.
             If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                 MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
@@ -152,6 +153,8 @@ Partial Public Class Frm_Pattern_Result
             Chart1.Series("Series1").IsXValueIndexed = True
             Chart1.DataManipulator.Sort(System.Windows.Forms.DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         ' Both timers keep ticking after this, but their handlers act only while ChkRotate is
         ' checked and the chart type matches their own cases.

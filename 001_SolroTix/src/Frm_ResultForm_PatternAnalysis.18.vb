@@ -21,7 +21,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
         ' Quadrant-All
         If Cbo_LoadTab.SelectedItem.ToString = "Quadrant-All" Then
             ' Any exception in this block, such as Chart1 having no series named "Series1", is
-            ' caught and dropped without a message. Properties set before the failing line stay
+            ' caught and its message shown. Properties set before the failing line stay
             ' applied.
             Try
 
@@ -99,7 +99,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' Sorts by Y, not by X. Y values 5, 2, 9 are shown as 2, 5, 9 from left to right
                 ' because the indexed positions follow the new point order.
                 Me.Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
             ' Leaves once this view is handled. The view names are distinct, so at most one chart
             ' is touched per change.
@@ -177,7 +178,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' Only Chart2's "Series1" is sorted. Any other series in Chart2 keeps its point
                 ' order.
                 Me.Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
             ' Stops here so the Quadrant-2 to Statistics checks are skipped for this change.
             Exit Sub
@@ -185,7 +187,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
         ' ------------------- Quadrant-2 ------------------------------
         If Cbo_LoadTab.SelectedItem.ToString = "Quadrant-2" Then
-            ' Quadrant-2 drives Chart3. A failure inside leaves Chart3 partly updated and shows no
+            ' Quadrant-2 drives Chart3. A failure inside leaves Chart3 partly updated and shows its
             ' message.
             Try
 
@@ -253,7 +255,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Me.Chart3.Series("Series1").IsXValueIndexed = True
                 ' Points with equal Y values end up adjacent after this sort.
                 Me.Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
             ' Ends the handler after Chart3. The later checks cannot match once this one has.
             Exit Sub
@@ -261,7 +264,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
         ' ------------------- Quadrant-3------------------
         If Cbo_LoadTab.SelectedItem.ToString = "Quadrant-3" Then
-            ' Quadrant-3 drives Chart4. Any exception is swallowed like in the blocks above.
+            ' Quadrant-3 drives Chart4. Any exception is shown like in the blocks above.
             Try
 
                 ' Chart-type names are matched without regard to case. An unlisted type leaves
@@ -328,7 +331,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Me.Chart4.Series("Series1").IsXValueIndexed = True
                 ' Only Chart4's "Series1" is sorted, by its first Y value.
                 Me.Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
             ' Ends the handler after Chart4.
             Exit Sub
@@ -336,7 +340,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
         ' ------------------------------- Quadrant-4 -----------------------------
         If Cbo_LoadTab.SelectedItem.ToString = "Quadrant-4" Then
-            ' Quadrant-4 drives Chart5. Errors inside are caught and discarded.
+            ' Quadrant-4 drives Chart5. Errors inside are caught and shown.
             Try
 
                 ' Chart5 takes the same column names for every listed chart type.
@@ -402,7 +406,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Me.Chart5.Series("Series1").IsXValueIndexed = True
                 ' After sorting, the leftmost slot in Chart5 holds the smallest Y value.
                 Me.Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
             ' Ends the handler after Chart5.
             Exit Sub
@@ -479,7 +484,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' Only Chart6's "Series1" is sorted. Errors here are caught by the surrounding
                 ' Try.
                 Me.Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
             ' This is the last statement before End Sub, so leaving here has the same effect as
             ' falling through.

@@ -25,7 +25,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
         ' every chart untouched.
         If Cbo_LoadTab.SelectedItem Is Nothing Then Exit Sub
         If Cbo_LoadTab.SelectedItem.ToString = "Quadrant-All" Then
-            ' The empty Catch swallows any failure without a message, for example a chart with no
+            ' The Catch shows the message of any failure, for example a chart with no
             ' series named "Series1" or a binding error. Steps finished before the throw stay
             ' applied. X can therefore end up rebound while Y, the legend flag, indexing or the
             ' sort are not.
@@ -142,12 +142,12 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 ' at positions 1, 2 and 3.
                 Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-1" Then
-            ' The Quadrant-1 tab drives Chart2, not Chart1. The steps and the swallowed failures
+            ' The Quadrant-1 tab drives Chart2, not Chart1. The steps and the reported failures
             ' are the same as in the Quadrant-All branch.
             Try
 
@@ -246,8 +246,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Chart2.Series("Series1").IsXValueIndexed = True
                 Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-2" Then
             ' The Quadrant-2 tab drives Chart3. The steps are the same as in the Quadrant-All
@@ -349,8 +349,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Chart3.Series("Series1").IsXValueIndexed = True
                 Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-3" Then
             ' The Quadrant-3 tab drives Chart4. The steps are the same as in the Quadrant-All
@@ -452,8 +452,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Chart4.Series("Series1").IsXValueIndexed = True
                 Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-4" Then
             ' The Quadrant-4 tab drives Chart5. The steps are the same as in the Quadrant-All
@@ -555,8 +555,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Chart5.Series("Series1").IsXValueIndexed = True
                 Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             ' The Statistics tab drives Chart6. This is the last branch, so any other tab text
@@ -658,8 +658,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Chart6.Series("Series1").IsXValueIndexed = True
                 Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
 
         End If

@@ -461,7 +461,7 @@ Partial Public Class FrmNavigate
     ''' <summary>
     ''' Binds Series1 of Chart1 to the columns chosen in CboXAxis and CboYAxis. Every chart type
     ''' binds the same way; the points are then indexed and sorted ascending by Y. A failure (no
-    ''' chart yet, no selection) leaves the chart as it was.
+    ''' chart yet) shows its error and leaves the chart as it was.
     ''' </summary>
     Private Sub BindChartAxes()
         Try
@@ -471,6 +471,7 @@ Partial Public Class FrmNavigate
             Chart1.Series("Series1").IsXValueIndexed = True
             Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -485,6 +486,8 @@ Partial Public Class FrmNavigate
                 Exit Sub
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         BindChartAxes()
         Timer1.Start()
