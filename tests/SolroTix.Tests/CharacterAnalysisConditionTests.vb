@@ -77,4 +77,30 @@ Partial Public Class Investigate4Tests
         Assert.Equal({record}, drilled)
         Assert.Empty(a.Messages)
     End Sub
+
+    ''' <summary>Analysis - Character (Search and Run) with Statistics on a sheet whose amounts cancel out (a payment and its
+    ''' reversal): the statistics tab gives each stratum its share of the records and a share of 0 of the zero total amount,
+    ''' not Infinity or NaN.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_CharacterAnalysisWithStatisticsWhoseAmountsCancel_GivesAZeroAmountShare()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Dyne", -100})
+        Dim stats As List(Of String) = Nothing
+        a.Messages.AddRange(a.RunFromSearch("Character",
+            Sub(f)
+                Select Case f.Name
+                    Case "Frm_CharAnalysis"
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToTotal"), "Amount")
+                        AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = True
+                        Click(f, "buttonOk")
+                    Case "Frm_CharacterAnalysisResult"
+                        stats = Cells(AddIn.Ctl(Of DataGridView)(f, "DataGridView11"))
+                        f.Close()
+                    Case Else
+                        f.Close()
+                End Select
+            End Sub, "Analysis"))
+        Assert.True(stats IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal({"CharStrata-1|1|50|100|0", "CharStrata-2|1|50|-100|0", "CharStrata-All|2|100|0|0"}, stats)
+    End Sub
 End Class

@@ -6,11 +6,13 @@ Public Class ClassifyTests
 
     ''' <summary>Presses Classify, picks the field to classify and the fields to sum, sets the condition, and returns the
     ''' result form's grid as "cell|cell|..." lines (header first).</summary>
-    Private Shared Function Classify(a As AddIn, sums As String(), condition As String) As List(Of String)
+    Private Shared Function Classify(a As AddIn, sums As String(), condition As String, Optional untickedAgain As String = Nothing) As List(Of String)
         Dim grid As List(Of String) = Nothing
         a.Press("Mnu_Classify",
                 Sub(f)
-                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    Dim fields = AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification")
+                    AddIn.Tick(fields, "Party", untickedAgain)
+                    If untickedAgain IsNot Nothing Then fields.SetItemChecked(fields.Items.IndexOf(untickedAgain), False)
                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), sums)
                     AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = condition
                     f.BeginInvoke(New Action(Sub()
@@ -38,6 +40,16 @@ Public Class ClassifyTests
         ' 100.4 * 100 / 150.6 = 66.67 (of 151 it would be 66.49).
         Assert.StartsWith("Acme|1|100.4|66.66", grid(1))
         Assert.StartsWith("Bolt|1|50.2|33.33", grid(2))
+    End Sub
+
+    ''' <summary>A second field to classify ticked and unticked again: OK shows the result of the one left (the result
+    ''' options were left off, as for two fields, and nothing was shown).</summary>
+    <Fact>
+    Public Sub Mnu_Classify_SecondFieldUntickedAgain_ShowsTheResult()
+        Dim a As New AddIn(New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100}, New Object() {"Bolt", "South", 50})
+        Dim grid = Classify(a, {"Amount"}, "", "Region")
+        Assert.StartsWith("ClassifyOn_Party|CountOfParty|SumOfAmount", grid(0))
+        Assert.Equal(3, grid.Count)
     End Sub
 
     ''' <summary>A summed field with no value in the rows the condition selects: its total is Null, and the other

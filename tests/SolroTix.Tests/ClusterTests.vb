@@ -176,4 +176,44 @@ Public Class ClusterTests
                                                            End Sub))
         Assert.Equal({"Please enter the increment value.", "Please select fields to Perform Cluster Analysis."}, a.Messages)
     End Sub
+
+    ''' <summary>Run from Search and Run with no intervals: refused, and Excel's alerts and screen updating are back on while the
+    ''' dialog waits (the command that opens it from there does not restore them).</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_Clusters_NoIntervalsAreRefusedWithExcelRestored()
+        Dim a = Book()
+        Dim excelOn As Boolean
+        Dim messages = a.RunFromSearch("Clusters",
+            Sub(f)
+                If f.Name = "Frm_Cluster" Then
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    excelOn = CBool(a.Excel.DisplayAlerts) AndAlso CBool(a.Excel.ScreenUpdating)
+                End If
+                f.Close()
+            End Sub)
+        Assert.Equal({"Please fill the intervals to Perform Cluster Analysis."}, messages)
+        Assert.True(excelOn)
+    End Sub
+
+    ''' <summary>To a new workbook in a folder that does not exist: nothing can be saved, and the user is told so.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Cluster_NewWorkbookInAMissingFolder_SaysItWasNotSaved()
+        Dim a = Book()
+        a.Press("Mnu_Data_Cluster", Answers(
+                "Frm_Cluster", Sub(f)
+                                   f.BeginInvoke(Sub()
+                                                     ThreeIntervalsByParty(f)
+                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 End Sub)
+                               End Sub,
+                "Frm_ExcelSheet_Location", Sub(f)
+                                               AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                                               AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+                                               AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = "Clusters"
+                                               AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                           End Sub))
+        Assert.Single(a.Messages)
+        Assert.StartsWith("The result workbook could not be saved.", a.Messages(0))
+    End Sub
 End Class

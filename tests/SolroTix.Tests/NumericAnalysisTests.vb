@@ -44,4 +44,34 @@ Partial Public Class Investigate4Tests
         Assert.Equal({"Acme|10.5"}, drilled)
         Assert.Empty(a.Messages)
     End Sub
+
+    ''' <summary>Analysis - Numeric (Search and Run) with statistics, over amounts that cancel (Acme -100, Dyne 100): each
+    ''' amount share of the zero total is 0, not -Infinity / Infinity, and the empty strata with their 0 / 0 = NaN are hidden.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_NumericAnalysisWithStatisticsWhoseAmountsCancel_GivesAZeroAmountShare()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", -100}, {"Dyne", 100})
+        Dim stats As List(Of String) = Nothing
+        a.Messages.AddRange(a.RunFromSearch("Numeric",
+            Sub(f)
+                Select Case f.Name
+                    Case "Frm_NumericAnalysis"
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify"), "Amount")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToTotal"), "Amount")
+                        AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "-100"
+                        AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "100"
+                        AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "101"
+                        AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                        AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = True
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                        Click(f, "buttonOk")
+                    Case "Frm_NumericAnalysisResult"
+                        stats = Cells(AddIn.Ctl(Of DataGridView)(f, "DataGridView11"))
+                        f.Close()
+                    Case Else
+                        f.Close()
+                End Select
+            End Sub, "Analysis"))
+        Assert.True(stats IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal({"Strata-1|1|50|-100|0", "Strata-2|1|50|100|0", "Strata-All|2|100|0|0"}, stats)
+    End Sub
 End Class

@@ -168,4 +168,23 @@ Public Class SoundExTests
                End Sub)
         Assert.Equal({"Please select column name", "Please select secondary column"}, b.Messages)
     End Sub
+
+    ''' <summary>To a new workbook in a folder that does not exist: the user is told that the result workbook was not saved.</summary>
+    <Fact>
+    Public Sub Mnu_Soundex_SoundsLike_NewWorkbookInAMissingFolder_SaysItWasNotSaved()
+        Dim a = Book()
+        a.Press("Mnu_Soundex_SoundsLike", Sub(f) f.BeginInvoke(New Action(Sub()
+                                                                              Pick(f, "Cbo_SelectFlds", "Party")
+                                                                              Check(f, "Rb_SoundExStr", "Rb_ExcelSheet") ' opens the location dialog
+                                                                              AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                                          End Sub)),
+                Sub(f)
+                    Check(f, "Rb_NewWorkbook")
+                    AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+                    AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = "SoundEx"
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End Sub)
+        Assert.Single(a.Messages)
+        Assert.StartsWith("The result workbook could not be saved.", a.Messages(0))
+    End Sub
 End Class

@@ -585,6 +585,36 @@ Public Class UtilitiesTests
         Next
     End Sub
 
+    ''' <summary>"Classifier: Pattern" in summary mode with free intervals (Amount 10-40, 50-90; Qty 1-4, 5-9) counts in
+    ''' each band of Amount only its own rows that lie in a Qty interval: B (80, 7) is not counted in band 10-40.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierPattern_FreeIntervalSummary_CountsEachBandOnlyWithItsOwnRows()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 80, 7})
+        Dim rows As String = Nothing
+        Dim messages = a.RunFromSearch("Classifier: Pattern",
+            Sub(f)
+                If f.Name = "Frm_Analysis_Pattern" Then
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of RadioButton)(f, "radioFreeInterval").PerformClick()
+                    AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Add(10, 40)
+                    AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Add(50, 90)
+                    AddIn.Ctl(Of DataGridView)(f, "dgIntervals1").Rows.Add(1, 4)
+                    AddIn.Ctl(Of DataGridView)(f, "dgIntervals1").Rows.Add(5, 9)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    If f.Visible Then f.Close() ' a refused input leaves the dialog open
+                Else
+                    rows = GridText(f, "DataGridView1")
+                    f.Close()
+                End If
+            End Sub)
+        Assert.True(rows IsNot Nothing, "no result form; messages: " & String.Join(" / ", messages))
+        ' C_Identifier|Count_PS|Sum_Pri_Fld|Sum_Sec_Fld: above / below the lowest bounds, outside all intervals, each band.
+        Assert.Equal("Upperbound|1|80|7 Lowerbound|0|| OutOfRange|0|| C 10 - 40|1|10|1 C 50 - 90|1|80|7", rows)
+    End Sub
+
     ''' <summary>"Classifier: Pattern" with free intervals and both grids left empty (each holds only its new-entry row) is
     ''' refused with the fill-the-intervals message, and Excel's alerts and screen updating are back on.</summary>
     <Fact>
