@@ -32,6 +32,9 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Me.Btn_Extract.Visible = True
             End If
         Catch ex As Exception
+            Me.Btn_Excel_Chart.Visible = False
+            Me.Btn_Extract.Visible = TabControl1.SelectedTab Is Nothing OrElse TabControl1.SelectedTab.Name <> "TabPage1"
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
