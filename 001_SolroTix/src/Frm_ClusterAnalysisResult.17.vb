@@ -253,7 +253,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim result As String
                     result = TryCast(Me.DataGridView2.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     System.Windows.Forms.Clipboard.SetText(result, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & (DataGridView2.RowCount), misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & (DataGridView2.RowCount + 1), misValue).Select()
                     .Paste()
                     Windows.Forms.Clipboard.Clear()
                 End With
@@ -341,7 +341,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim result As String
                     result = TryCast(Me.DataGridView3.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     System.Windows.Forms.Clipboard.SetText(result, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & (DataGridView3.RowCount), misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & (DataGridView3.RowCount + 1), misValue).Select()
                     .Paste()
                     Windows.Forms.Clipboard.Clear()
                 End With
@@ -429,7 +429,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim result As String
                     result = TryCast(Me.DataGridView4.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     System.Windows.Forms.Clipboard.SetText(result, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & (DataGridView4.RowCount), misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & (DataGridView4.RowCount + 1), misValue).Select()
                     .Paste()
                     Windows.Forms.Clipboard.Clear()
                 End With
@@ -517,7 +517,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim result As String
                     result = TryCast(Me.DataGridView5.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     System.Windows.Forms.Clipboard.SetText(result, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & (DataGridView5.RowCount), misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & (DataGridView5.RowCount + 1), misValue).Select()
                     .Paste()
                     Windows.Forms.Clipboard.Clear()
                 End With
@@ -605,7 +605,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim result As String
                     result = TryCast(Me.DataGridView6.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     System.Windows.Forms.Clipboard.SetText(result, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & (DataGridView6.RowCount), misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & (DataGridView6.RowCount + 1), misValue).Select()
                     .Paste()
                     Windows.Forms.Clipboard.Clear()
                 End With
@@ -693,7 +693,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim result As String
                     result = TryCast(Me.DataGridView7.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     System.Windows.Forms.Clipboard.SetText(result, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & (DataGridView7.RowCount), misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & (DataGridView7.RowCount + 1), misValue).Select()
                     .Paste()
                     Windows.Forms.Clipboard.Clear()
                 End With
@@ -781,7 +781,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim result As String
                     result = TryCast(Me.DataGridView8.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     System.Windows.Forms.Clipboard.SetText(result, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & (DataGridView8.RowCount), misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & (DataGridView8.RowCount + 1), misValue).Select()
                     .Paste()
                     Windows.Forms.Clipboard.Clear()
                 End With
@@ -869,7 +869,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim result As String
                     result = TryCast(Me.DataGridView9.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     System.Windows.Forms.Clipboard.SetText(result, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & (DataGridView9.RowCount), misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & (DataGridView9.RowCount + 1), misValue).Select()
                     .Paste()
                     Windows.Forms.Clipboard.Clear()
                 End With
@@ -958,7 +958,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim result As String
                     result = TryCast(Me.DataGridView10.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     System.Windows.Forms.Clipboard.SetText(result, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView10.ColumnCount) & (DataGridView10.RowCount), misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView10.ColumnCount) & (DataGridView10.RowCount + 1), misValue).Select()
                     .Paste()
                     Windows.Forms.Clipboard.Clear()
                 End With
