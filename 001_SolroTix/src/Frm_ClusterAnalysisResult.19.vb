@@ -17,7 +17,7 @@ Partial Public Class Frm_ClusterAnalysisResult
         ' outside every Try and an empty selection throws to the caller. A name that matches no
         ' branch builds no chart.
         If Cbo_LoadTab.SelectedItem.ToString = "Cluster-All" Then
-            ' Any exception below goes to the empty Catch and silently ends the branch. A failure
+            ' Any exception below goes to the Catch, which shows its message and ends the branch. A failure
             ' before Parent is set leaves nothing on screen. A later failure leaves a chart that
             ' has only the steps done so far, filling the panel.
             Try
@@ -75,7 +75,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 SelfSeriesTotal.Color = Color.FromArgb(220, 102, 0, 102)
                 SelfSeriesTotal.Legend = "Default"
                 ' Series names must be unique within one chart. Adding a second series with the
-                ' same name throws, and the empty Catch would end the branch before the title is
+                ' same name throws, and the Catch would end the branch before the title is
                 ' added.
                 SelfSeriesTotal.Name = "Series1"
                 SelfSeriesKLTN.BorderColor = Color.FromArgb(180, 26, 59, 105)
@@ -98,7 +98,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart1.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-1" Then
             ' Cluster-1 view. From here on, view Cluster-N always uses Chart(N+1) bound to CN_cDs.
@@ -158,7 +159,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart2.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-2" Then
             ' Cluster-2 view: Chart3 bound to C2_cDs, styled the same as the other branches.
@@ -210,7 +212,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart3.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-3" Then
             ' Cluster-3 view: Chart4 bound to C3_cDs.
@@ -262,7 +265,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart4.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-4" Then
             ' Cluster-4 view: Chart5 bound to C4_cDs.
@@ -314,7 +318,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart5.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-5" Then
             ' Cluster-5 view: Chart6 bound to C5_cDs.
@@ -366,7 +371,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart6.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-6" Then
             ' Cluster-6 view: Chart7 bound to C6_cDs.
@@ -418,7 +424,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart7.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-7" Then
             ' Cluster-7 view: Chart8 bound to C7_cDs.
@@ -470,7 +477,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart8.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-8" Then
             ' Cluster-8 view: Chart9 bound to C8_cDs.
@@ -522,7 +530,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart9.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Cluster-9" Then
             ' Cluster-9 view: Chart10 bound to C9_cDs, the last numbered cluster handled.
@@ -574,7 +583,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart10.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             ' The Statistics view breaks the numbering pattern and uses Chart11 bound to CS_cDs.
@@ -626,7 +636,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart11.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
