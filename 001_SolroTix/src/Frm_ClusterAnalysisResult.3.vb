@@ -288,6 +288,9 @@ Partial Public Class Frm_ClusterAnalysisResult
 
                 End If
 
+                Dim sCond As String = Replace(gReActualcond, "WHERE", " and ", 1, 1)
+                sQry = sQry.Replace(" from [" + tabname + "] WHERE ", " from [" + tabname + "] WHERE (").Replace(") " + sCond + " group by ", ")) " + sCond + " group by ")
+
                 Dim Ole_Cmd_All As OleDb.OleDbCommand = Nothing
                 Dim Ole_Da_All As OleDb.OleDbDataAdapter = Nothing
                 Dim Ole_Con_All As OleDb.OleDbConnection
@@ -305,14 +308,18 @@ Partial Public Class Frm_ClusterAnalysisResult
                     End If
                 End If
                 Ole_Con_All.Open()
-                Dim Ole_Cmd_Count As New OleDb.OleDbCommand
-                Ole_Cmd_Count.Connection = Ole_Con_All
-                Ole_Cmd_Count.CommandText = sQry
-                Dim Ole_Cmd_Rdr_Count As OleDb.OleDbDataReader = Ole_Cmd_Count.ExecuteReader
-                Dim Ole_Da As New OleDb.OleDbDataAdapter(sQry, Ole_Con_All)
-                Ole_Da.Fill(Ds_All)
-                Ole_Cmd_Count.Cancel()
-                Ole_Con_All.Close()
+                Try
+                    Dim Ole_Cmd_Count As New OleDb.OleDbCommand
+                    Ole_Cmd_Count.Connection = Ole_Con_All
+                    Ole_Cmd_Count.CommandText = sQry
+                    Dim Ole_Cmd_Rdr_Count As OleDb.OleDbDataReader = Ole_Cmd_Count.ExecuteReader
+                    Dim Ole_Da As New OleDb.OleDbDataAdapter(sQry, Ole_Con_All)
+                    Ole_Da.Fill(Ds_All)
+                    Ole_Cmd_Count.Cancel()
+                    Ole_Cmd_Rdr_Count.Close()
+                Finally
+                    Ole_Con_All.Close()
+                End Try
             End If
         End If
         DataGridView10.DataSource = Ds_All.Tables(0)
