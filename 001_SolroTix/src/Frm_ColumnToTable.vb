@@ -71,6 +71,8 @@ Public Class Frm_ColumnToTable
         Try
             If Chlb_SelectFlds.CheckedItems.Count = 0 Then
                 ErrorProvider1.SetError(Me.Chlb_SelectFlds, "Please select at least one column to perform this function")
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                Globals.ThisAddIn.Application.DisplayAlerts = True
                 Exit Sub
             End If
 
@@ -115,8 +117,14 @@ Public Class Frm_ColumnToTable
                         Dim ImpSht As String
                         ImpSht = "Col_Table_" & AryColName.Item(intTwo).ToString
                         ' Sheet names must be unique within a workbook. If the name is already
-                        ' taken, the rename throws, and the catch skips the whole branch.
-                        Globals.ThisAddIn.Application.ActiveSheet.name = ImpSht
+                        ' taken, the rename throws, the added sheet is removed and the column is skipped.
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.name = ImpSht
+                        Catch ex As Exception
+                            NewSheet.Delete()
+                            MessageBox.Show("Could not create sheet " & ImpSht & ": " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            Continue For
+                        End Try
 
                         Try
                             Globals.ThisAddIn.Application.Sheets(Cp).Activate()
@@ -174,7 +182,13 @@ Public Class Frm_ColumnToTable
                     Dim ImpSht As String
                     ImpSht = "Col_Table"
 
-                    Globals.ThisAddIn.Application.ActiveSheet.Name = ImpSht
+                    Try
+                        Globals.ThisAddIn.Application.ActiveSheet.Name = ImpSht
+                    Catch ex As Exception
+                        NewSheet.Delete()
+                        MessageBox.Show("Could not create sheet " & ImpSht & ": " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        Throw
+                    End Try
                     Dim TotItems As Integer = 2
                     Dim sideBy As Integer = 0
                     Dim Rw_So As Integer = 0
