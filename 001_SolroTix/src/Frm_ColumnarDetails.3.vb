@@ -53,7 +53,7 @@ Partial Public Class Frm_ColumnarDetails
                 ' A count of one means the column holds a single non-empty cell.
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(i)) = 1 Then
 
-                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value IsNot DBNull.Value Then
+                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value IsNot Nothing Then
 
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(i).EntireColumn.Delete
 
