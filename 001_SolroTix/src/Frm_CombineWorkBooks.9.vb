@@ -32,7 +32,9 @@ Partial Public Class Frm_CombineWorkbooks
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Call EndPrb()
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Call EndPrb()
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub Chk_AppendFiles_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_AppendFiles.CheckedChanged
@@ -84,6 +86,7 @@ Partial Public Class Frm_CombineWorkbooks
                 ' dialog closes.
                 Dim FrmCombine As New Frm_AppendFiles_Consolidate
                 FrmCombine.ShowDialog()
+                FrmCombine.Dispose()
                 Try
                     ' The same row number is reinserted so the rows below return to their
                     ' positions. The new row is blank and only takes formatting from the row
@@ -98,9 +101,14 @@ Partial Public Class Frm_CombineWorkbooks
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                     End If
                 Catch ex As Exception
+                    System.Windows.Forms.MessageBox.Show(ex.Message)
                 End Try
             End If
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
     End Sub
 
