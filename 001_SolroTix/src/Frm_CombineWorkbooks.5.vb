@@ -67,7 +67,7 @@ Partial Public Class Frm_CombineWorkbooks
                     ' InvDate becomes "Format([InvDate],'dd/MMM/yyyy') As InvDate1". The header
                     ' fix-up after the append renames InvDate1 back to InvDate.
                     gReSecFld = gReSecFld & "Format([" & PriFileFldOrder.Item(Ctxtoindex) & "],'dd/MMM/yyyy') As " & s & "1,"
-                    gReFirstFld = gReFirstFld & "a.Format([" & PriFileFldOrder.Item(Ctxtoindex) & "],'dd/MMM/yyyy') As " & s & "1,"
+                    gReFirstFld = gReFirstFld & "Format(a.[" & PriFileFldOrder.Item(Ctxtoindex) & "],'dd/MMM/yyyy') As " & s & "1,"
                 Else
                     gReSecFld = gReSecFld & "[" & PriFileFldOrder.Item(Ctxtoindex) & "],"
                     ' Fields for the first table carry the "a." prefix, while the secondary list
