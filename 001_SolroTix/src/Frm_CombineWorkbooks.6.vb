@@ -39,8 +39,11 @@ Partial Public Class Frm_CombineWorkbooks
                 Globals.ThisAddIn.Application.Sheets(tempSh).Select()
 
                 value = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Address
+                If Not value.Contains(":") Then value = value & ":" & value
                 Dim lastcol() As String = value.Split(":")
                 lastcol(1) = lastcol(1).Replace("$", "")
+                ' A later sheet with no row below its header adds no rows.
+                If j > 0 AndAlso Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1 < 2 Then Continue For
 
                 ' Only the first sheet keeps its header row. Later sheets copy from row 2.
                 If j = 0 Then
