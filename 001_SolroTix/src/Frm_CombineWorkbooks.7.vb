@@ -11,6 +11,7 @@ Partial Public Class Frm_CombineWorkbooks
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         EmptyGlobalVariables()
         EmptyAuditLogVariables()
+        Dim progressStarted As Boolean = False
 
         Try
             Consolidate_SelSecSht = New ArrayList
@@ -78,7 +79,7 @@ Partial Public Class Frm_CombineWorkbooks
 
             'copy field from the Secondary filters 
             Try
-                Dim OleDb_Con_Up1 As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
+                Using OleDb_Con_Up1 As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
                 Dim OleDb_Com_Up1 As OleDb.OleDbCommand = Nothing
                 Dim adp_Up1 As OleDb.OleDbDataAdapter = Nothing
                 OleDb_Con_Up1.Open()
@@ -103,8 +104,10 @@ Partial Public Class Frm_CombineWorkbooks
                     OleDb_Com_Up1.Cancel()
                 Next
                 OleDb_Con_Up1.Close()
+                End Using
 
             Catch ex As Exception
+                Throw
             End Try
             gReintFld = gReintFld.TrimEnd(",")
 
@@ -152,6 +155,7 @@ Partial Public Class Frm_CombineWorkbooks
             Else
                 Dim res As New FrmNavigate
                 STartProgressBar()
+                progressStarted = True
                 With res
                     If (FrmResultsEarlyBinding()) Then
                         ' An empty result ends the progress bar before the message and loads
@@ -173,6 +177,10 @@ Partial Public Class Frm_CombineWorkbooks
                 End With
             End If
         Catch ex As Exception
+            If progressStarted Then EndProgressBar()
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
