@@ -35,6 +35,7 @@ Partial Public Class Frm_CompareColumns
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Globals.ThisAddIn.Application.Range("A1").Select()
         Catch ex As Exception
+            MessageBox.Show("The active sheet could not be converted to values and saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Try
