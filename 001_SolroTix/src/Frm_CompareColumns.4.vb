@@ -126,6 +126,7 @@ Partial Public Class Frm_CompareColumns
         If FrmNav.DataGridView1.RowCount = 0 Then
 
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            FrmNav.Dispose()
 
         Else
 
@@ -262,7 +263,7 @@ Partial Public Class Frm_CompareColumns
                                     Dim NoClm As Object = .Address
                                     NoClm = REMOVEALPHA(NoClm)
                                     Globals.ThisAddIn.Application.ActiveSheet.Columns("" & NoClm & "").EntireColumn.Select()
-                                    .Style = "Comma"
+                                    Globals.ThisAddIn.Application.Selection.Style = "Comma"
                                 End With
                             End If
 
@@ -274,7 +275,7 @@ Partial Public Class Frm_CompareColumns
                                     Dim NoClm As Object = .Address
                                     NoClm = REMOVEALPHA(NoClm)
                                     Globals.ThisAddIn.Application.ActiveSheet.Columns("" & NoClm & "").EntireColumn.Select()
-                                    .NumberFormat = "0.00"
+                                    Globals.ThisAddIn.Application.Selection.NumberFormat = "0.00"
                                 End With
                             End If
                         Catch ex As Exception
