@@ -164,7 +164,7 @@ Partial Public Class Frm_CompareFiles
                     ShtNoDel.Add(SheetFileName)
                 Catch ex As Exception
                 End Try
-                Globals.ThisAddIn.Application.Sheets(SheetFileName).Select()
+                Globals.ThisAddIn.Application.ActiveSheet.Select()
                 Globals.ThisAddIn.Application.Range("A1").Select()
                 Globals.ThisAddIn.Application.Selection.Font.Bold = True
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "No Record Found"
