@@ -24,6 +24,7 @@ Partial Public Class Frm_CompareFiles
         End If
         If frmNav.DataGridView1.RowCount = 0 Then
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            frmNav.Dispose()
         Else
             Dim sht As Object
             ' Worksheets.Add with the After argument puts the new sheet right after the
