@@ -78,6 +78,9 @@ Partial Public Class Frm_CompareFiles
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     ''' <summary>
@@ -160,6 +163,9 @@ Partial Public Class Frm_CompareFiles
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
