@@ -31,15 +31,21 @@ Partial Public Class Frm_CompareFiles
         End If
     End Sub
 
+    Private prevGroupByPrimary As String = Nothing
+    Private prevGroupBySecondary As String = Nothing
+
     Private Sub CboGroupBy_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CboGroupBy.SelectedIndexChanged
         Dim groupbyitem As String = Nothing
         ' Expects a selected item, since SelectedItem is Nothing when the index is -1.
         groupbyitem = CboGroupBy.SelectedItem.ToString
         ' Removes the first item equal to the group-by name, and ignores a name that is not in the
-        ' list. This handler never puts a field back, so after a new grouping field is chosen,
-        ' earlier ones stay gone from both lists.
+        ' list. The field removed for the previous grouping is put back first.
+        If prevGroupByPrimary IsNot Nothing AndAlso Not Chk_PrimaryShtFlds.Items.Contains(prevGroupByPrimary) Then Chk_PrimaryShtFlds.Items.Add(prevGroupByPrimary)
+        prevGroupByPrimary = If(Chk_PrimaryShtFlds.Items.Contains(groupbyitem), groupbyitem, Nothing)
         Chk_PrimaryShtFlds.Items.Remove(groupbyitem)
         Try
+            If prevGroupBySecondary IsNot Nothing AndAlso SecLstFld.Contains(prevGroupBySecondary) AndAlso Not Chk_SecondaryShtFlds.Items.Contains(prevGroupBySecondary) Then Chk_SecondaryShtFlds.Items.Add(prevGroupBySecondary)
+            prevGroupBySecondary = If(Chk_SecondaryShtFlds.Items.Contains(groupbyitem), groupbyitem, Nothing)
             Chk_SecondaryShtFlds.Items.Remove(groupbyitem)
         Catch ex As Exception
         End Try
