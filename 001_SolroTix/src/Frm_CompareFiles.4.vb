@@ -40,7 +40,7 @@ Partial Public Class Frm_CompareFiles
             Next
         Catch ex As Exception
         End Try
-        Dim Conn1 As OleDbConnection
+        Dim Conn1 As OleDbConnection = Nothing
         Dim Tables1, Columns1 As DataTable
         Dim x As Integer
         Try
@@ -132,6 +132,8 @@ Partial Public Class Frm_CompareFiles
             Next
 
         Catch ex As Exception
+        Finally
+            If Conn1 IsNot Nothing Then Conn1.Dispose()
         End Try
     End Sub
 
