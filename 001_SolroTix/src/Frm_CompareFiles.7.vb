@@ -231,6 +231,7 @@ Partial Public Class Frm_CompareFiles
 
 #Region "Mul_cboSecondarySheet SelectedIndexChanged"
     Private Sub Mul_cboSecondarySheet_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Mul_cboSecondarySheet.SelectedIndexChanged
+        Dim HdrSheet As String = Nothing
         Try
             ' The comparison must match the placeholder item text exactly, apart from case.
             If Mul_cboSecondarySheet.SelectedItem.ToString = "-Please select seconadry sheet-" Then
@@ -253,33 +254,39 @@ Partial Public Class Frm_CompareFiles
                 ' copied sheet.
                 Globals.ThisAddIn.Application.Workbooks(Wrkbk).Close()
                 CopiedSheet = Globals.ThisAddIn.Application.ActiveSheet.Name
+                HdrSheet = CopiedSheet
             End If
         Catch ex As Exception
+            If Mul_cboSecondarySheet.SelectedItem IsNot Nothing Then
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
         End Try
 
         SecFileFldOrder = New ArrayList
         SecLstFld = New ArrayList
         Dim i As Integer, Fld1, outerroopcount As Object
         Try
-            ' The header row is read through the active workbook's sheet named by the selected
-            ' item.
-            outerroopcount = Globals.ThisAddIn.Application.Worksheets(Mul_cboSecondarySheet.SelectedItem.ToString).UsedRange.Columns.Count
+            ' The header row is read from the sheet this selection copied into the active workbook;
+            ' with no copy (the placeholder) HdrSheet is Nothing and no header is read.
+            outerroopcount = Globals.ThisAddIn.Application.Worksheets(HdrSheet).UsedRange.Columns.Count
             ' Blank header cells are skipped, so positions in SecFileFldOrder need not match sheet
             ' column numbers.
             For Fld1 = 1 To outerroopcount
-                If Not Globals.ThisAddIn.Application.Worksheets(Mul_cboSecondarySheet.SelectedItem.ToString).Cells(1, Fld1).value Is Nothing Then
-                    SecFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(Mul_cboSecondarySheet.SelectedItem.ToString).Cells(1, Fld1).value)
+                If Not Globals.ThisAddIn.Application.Worksheets(HdrSheet).Cells(1, Fld1).value Is Nothing Then
+                    SecFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(HdrSheet).Cells(1, Fld1).value)
                 End If
             Next
         Catch ex As Exception
         End Try
-        Dim objConn As OleDbConnection
+        Dim objConn As OleDbConnection = Nothing
         Dim FileOrder_Data, objdt_header_INFo As DataTable
         Dim n As Integer
         Try
             'Replace New filter file
             s = pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Sample_Data.xlsx"
             Mul_Chlb_SecFld.Items.Clear()
+            Chk_SecondaryShtFlds.Items.Clear()
             objConn = New OleDbConnection
             FileOrder_Data = New DataTable
             objdt_header_INFo = New DataTable
@@ -299,8 +306,6 @@ Partial Public Class Frm_CompareFiles
             Else
                 setabname = setabname & "$"
             End If
-
-            Chk_SecondaryShtFlds.Items.Clear()
 
             ' Restrictions are catalog, schema, table and column, so only columns of the chosen
             ' sheet come back.
@@ -330,18 +335,21 @@ Partial Public Class Frm_CompareFiles
                     End Select
                 End If
             Next
-            ' Row-1 headers are appended after the schema names, so a name can appear twice in
-            ' SecLstFld; only names found in gCFNum are also offered as match fields.
-            For umn = 0 To SecFileFldOrder.Count - 1
-                SecLstFld.Add(SecFileFldOrder.Item(umn).ToString)
-                Chk_SecondaryShtFlds.Items.Add(SecFileFldOrder.Item(umn).ToString)
-                If gCFNum.Contains(SecFileFldOrder.Item(umn).ToString) Then
-                    Mul_Chlb_SecFld.Items.Add(SecFileFldOrder.Item(umn).ToString)
-                End If
-            Next
             objConn.Close()
         Catch ex As Exception
+        Finally
+            If objConn IsNot Nothing Then objConn.Dispose()
         End Try
+        ' Row-1 headers are appended after the schema names, so a name can appear twice in
+        ' SecLstFld; only names found in gCFNum are also offered as match fields. They are
+        ' listed even when the sample data file cannot be read.
+        For umn = 0 To SecFileFldOrder.Count - 1
+            SecLstFld.Add(SecFileFldOrder.Item(umn).ToString)
+            Chk_SecondaryShtFlds.Items.Add(SecFileFldOrder.Item(umn).ToString)
+            If gCFNum.Contains(SecFileFldOrder.Item(umn).ToString) Then
+                Mul_Chlb_SecFld.Items.Add(SecFileFldOrder.Item(umn).ToString)
+            End If
+        Next
     End Sub
 #End Region
 
