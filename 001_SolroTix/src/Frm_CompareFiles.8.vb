@@ -46,12 +46,20 @@ Partial Public Class Frm_CompareFiles
                     cnNew.Open()
                 Catch ex As Exception
                 End Try
+                cnNew.Dispose()
+                Dim prevScreenUpdating As Boolean = Globals.ThisAddIn.Application.ScreenUpdating
+                Dim prevDisplayAlerts As Boolean = Globals.ThisAddIn.Application.DisplayAlerts
+                Dim wbOpened As Excel.Workbook = Nothing
+                Dim wasOpen As Boolean = False
                 Try
                     Globals.ThisAddIn.Application.ScreenUpdating = False
                     Globals.ThisAddIn.Application.DisplayAlerts = False
+                    For Each wb As Excel.Workbook In Globals.ThisAddIn.Application.Workbooks
+                        If wb.FullName = xDirect & Wrkbk Then wasOpen = True
+                    Next
                     ' The path is plain concatenation, so xDirect must end with a directory
                     ' separator.
-                    Globals.ThisAddIn.Application.Workbooks.Open(xDirect & Wrkbk)
+                    wbOpened = Globals.ThisAddIn.Application.Workbooks.Open(xDirect & Wrkbk)
                     ' Reads from ActiveWorkbook, relying on Open making the just-opened workbook
                     ' active.
                     Dim y As Integer = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count
@@ -63,6 +71,10 @@ Partial Public Class Frm_CompareFiles
                         Mul_cboSecondarySheet.Items.Add(wstname)
                     Next
                 Catch ex As Exception
+                Finally
+                    Globals.ThisAddIn.Application.DisplayAlerts = prevDisplayAlerts
+                    Globals.ThisAddIn.Application.ScreenUpdating = prevScreenUpdating
+                    If wbOpened IsNot Nothing AndAlso Not wasOpen Then wbOpened.Close(False)
                 End Try
                 ' Runs even when the open fails, leaving only the placeholder.
                 Mul_cboSecondarySheet.SelectedIndex = 0
