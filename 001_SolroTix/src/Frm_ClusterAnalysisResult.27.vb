@@ -180,6 +180,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT11 As DataTable = DT1
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT11
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -189,6 +190,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT22 As DataTable = DT2
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT22
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -198,6 +200,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT33 As DataTable = DT3
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT33
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -207,6 +210,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT44 As DataTable = DT4
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT44
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -216,6 +220,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT55 As DataTable = DT5
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT55
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -225,6 +230,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT66 As DataTable = DT6
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT66
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -234,6 +240,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT77 As DataTable = DT7
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT77
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -243,6 +250,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT88 As DataTable = DT8
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT88
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -252,6 +260,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT99 As DataTable = DT9
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT99
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -261,6 +270,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     ' Rule 10 has no DT field and uses the first table of Ds_All.
                     FrmExtractSamplingSize.DataGridView1.DataSource = Ds_All.Tables(0)
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
