@@ -22,7 +22,7 @@ Partial Public Class Frm_ClusterAnalysisResult
         Dim CountOfNonNull As Double = 0
         ' Set only in the text branch, as the grid's row count minus Count.
         Dim CountOfNull As Double = 0
-        ' Accumulated only in the numeric branch, where a failed read adds 0.
+        ' Accumulated only in the numeric branch, where a failed read is skipped.
         Dim Sum As Double = 0
         ' Sum over Count, rounded to two decimals in the numeric branch.
         Dim Avg As Double = 0
@@ -173,7 +173,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             ' range if that read fails. Each cell is converted implicitly to Double. A cell that
             ' cannot convert, such as DBNull, throws and is skipped. When Count is 0, Sum / Count is NaN
             ' and Convert.ToDecimal throws, so the outer Catch leaves the label empty. Avg is
-            ' rounded to two places but printed with "#,#", so 1234.56 shows as "1,235". For
+            ' rounded to two places and printed with "#,0.##", so 1234.56 shows as "1,234.56". For
             ' columns whose name contains "PercentageOf", Sum is rounded first with Math.Round's
             ' default round-half-to-even. String.Contains is case-sensitive here, since Option
             ' Compare does not affect it. A sum of 12.5 becomes 12 and prints "12", where "#,#"
@@ -469,7 +469,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 "             Sum: " & Sum.ToString("#,#") & "" &
                                 "             Max: " & max.ToString("#,#") & "" &
                                 "            Min: " & min.ToString("#,#") & "" &
-                                "            Avg: " & Avg.ToString("#,#")
+                                "            Avg: " & Avg.ToString("#,0.##")
 273:                 '
 274:                 lblStat.Visible = True
 275:                 '
