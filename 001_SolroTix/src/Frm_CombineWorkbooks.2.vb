@@ -131,7 +131,7 @@ Partial Public Class Frm_CombineWorkbooks
                     Exit Sub
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
             Txt_SelectedPath.Text = xDirect
@@ -141,6 +141,7 @@ Partial Public Class Frm_CombineWorkbooks
     Private Sub Chk_SelectWorkbook_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Chk_SelectWorkbook.SelectedIndexChanged
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
         Try
 
             Dim chBox As String = Chk_SelectWorkbook.SelectedItem.ToString()
@@ -183,23 +184,28 @@ Partial Public Class Frm_CombineWorkbooks
             ' Skips a workbook that is already active, so the user's own workbook is never
             ' reopened or closed here.
             If CurrentWorkBookName = ActiveSheetName Then
+                GlobalVariable1.EndProgressBar()
                 Exit Sub
             End If
 
-            ' Opening makes this workbook the active one, which is why the sheet loop below reads
-            ' ActiveWorkbook.
-            Globals.ThisAddIn.Application.Workbooks.Open(xDirect & ActiveSheetName)
+            ' A workbook that is already open is read as it is and left open, so its unsaved
+            ' changes stay.
+            Dim WasOpen As Boolean = False
+            For Each wb As Object In Globals.ThisAddIn.Application.Workbooks
+                If wb.Name = ActiveSheetName Then WasOpen = True
+            Next
+            If Not WasOpen Then Globals.ThisAddIn.Application.Workbooks.Open(xDirect & ActiveSheetName)
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
             Dim sh As Integer = 0
-            sh = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count
+            sh = Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Sheets.Count
 
 
             ' Sheets is 1-based and also counts chart sheets, unlike the Worksheets collection
             ' used for the active workbook.
             For i = 1 To sh
 
-                SheetName = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(i).Name
+                SheetName = Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Sheets(i).Name
                 If SheetName = AVSheet Then
 
                     ' Sheet names are appended without clearing, so ticking several workbooks
@@ -214,14 +220,18 @@ Partial Public Class Frm_CombineWorkbooks
             ' With alerts off, Close does not prompt to save, so the workbook opened above is
             ' closed without asking.
             Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
+            If Not WasOpen Then Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
         Catch ex As Exception
-
             GlobalVariable1.EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
 
         GlobalVariable1.EndProgressBar()
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
     Private Sub Chk_SelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_SelectAll.CheckedChanged
