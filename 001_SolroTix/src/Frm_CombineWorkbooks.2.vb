@@ -285,7 +285,11 @@ Partial Public Class Frm_CombineWorkbooks
             Dim Copied As New ArrayList
             For Each Book As Object In Books
                 Dim Opened As Boolean = False
-                If Book.ToString <> Org_ActiveWorkBook Then
+                Dim WasOpen As Boolean = False
+                For Each wb As Object In App.Workbooks
+                    If wb.Name = Book.ToString Then WasOpen = True
+                Next
+                If Not WasOpen Then
                     App.Workbooks.Open(xDirect & Book.ToString)
                     Opened = True
                 End If
