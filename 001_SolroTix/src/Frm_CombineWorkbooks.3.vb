@@ -86,7 +86,7 @@ Partial Public Class Frm_CombineWorkbooks
                 ' Only row 1 is read, and blank headers are skipped, so PriFileFldOrder keeps the
                 ' header order with no gaps. Any failure here leaves the list partly filled and
                 ' loading goes on.
-                For Column_FieldCount As Object = 1 To Active_Sheet_Column_Count Step 1
+                For Column_FieldCount As Object = 1 To Active_Sheet_Column_Count + Globals.ThisAddIn.Application.Worksheets(ActiveWorkSheetName).UsedRange.Column - 1 Step 1
                     If Not Globals.ThisAddIn.Application.Worksheets(ActiveWorkSheetName).Cells(1, Column_FieldCount).value Is Nothing Then
                         PriFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(ActiveWorkSheetName).Cells(1, Column_FieldCount).value)
                     End If
@@ -189,6 +189,8 @@ Partial Public Class Frm_CombineWorkbooks
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         Chk_select_All.Checked = True
     End Sub
