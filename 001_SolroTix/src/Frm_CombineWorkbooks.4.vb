@@ -27,6 +27,7 @@ Partial Public Class Frm_CombineWorkbooks
                 ' left-to-right order. Blank header cells are skipped.
                 SecFileFldOrder.Clear()
                 Dim secSheetName As String = cboAppendSecondaryFile.Items(i).ToString
+                Dim st_Con As OleDbConnection = Nothing
 
                 Try
 
@@ -41,7 +42,7 @@ Partial Public Class Frm_CombineWorkbooks
                     PriLst.Clear()
                     Seclst.Clear()
                     'Secondary file selection
-                    Dim st_Con As New OleDbConnection
+                    st_Con = New OleDbConnection
 
                     Dim tblone As New DataTable
                     Dim seccolTable1 As New DataTable
@@ -147,6 +148,7 @@ Partial Public Class Frm_CombineWorkbooks
 end_1:
                     st_Con.Close()
                 Catch ex As Exception
+                    If st_Con IsNot Nothing Then st_Con.Close()
                 End Try
             Next
 
