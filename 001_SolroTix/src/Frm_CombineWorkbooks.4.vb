@@ -32,7 +32,7 @@ Partial Public Class Frm_CombineWorkbooks
                 Try
 
                     Dim TCols_Used As Object = Globals.ThisAddIn.Application.Worksheets(secSheetName).UsedRange.Columns.Count
-                    For s As Object = 1 To TCols_Used
+                    For s As Object = 1 To TCols_Used + Globals.ThisAddIn.Application.Worksheets(secSheetName).UsedRange.Column - 1
                         If Not Globals.ThisAddIn.Application.Worksheets(secSheetName).Cells(1, s).value Is Nothing Then
                             SecFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(secSheetName).Cells(1, s).value)
                         End If

@@ -267,7 +267,7 @@ Partial Public Class Frm_CombineWorkbooks
                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(str_wokshart).Select()
                         Try
                             Dim lastCol As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange().Columns().Count()
-                            For i As Long = 0 To lastCol - 1 Step 1
+                            For i As Long = 0 To lastCol + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column - 2 Step 1
                                 Dim hcellvalue As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i + 1).value
                                 ' Under Option Compare Text, comparing with Nothing treats it as
                                 ' "", so both empty and missing header cells are skipped.
