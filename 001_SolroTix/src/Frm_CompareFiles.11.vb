@@ -209,10 +209,12 @@ Partial Public Class Frm_CompareFiles
                 Chk_PercDiff_Primary.Visible = True
                 Chk_PercDiff_Secondary.Visible = True
             End If
-            ' Setting Checked in code does not raise Click, so unchecking here leaves the
-            ' percent-difference boxes hidden. Under Option Compare Text, "true" also matches.
+            ' Setting Checked in code does not raise Click, so the percent-difference boxes are
+            ' shown again here as well. Under Option Compare Text, "true" also matches.
             If ByFiles_CloseFormStatus = "True" Then
                 Chk_ResultOptions.Checked = False
+                Chk_PercDiff_Primary.Visible = True
+                Chk_PercDiff_Secondary.Visible = True
             End If
         Catch ex As Exception
         End Try
