@@ -166,6 +166,9 @@ Partial Public Class Frm_CompareFiles
         End Try
     End Sub
 
+    Private prevMulGroupByPrimary As String = Nothing
+    Private prevMulGroupBySecondary As String = Nothing
+
     Private Sub Mul_CboGroupBy_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Mul_CboGroupBy.SelectedIndexChanged
         Try
             ' ArrayList.Contains compares with Equals, so this match is case-sensitive despite
@@ -182,9 +185,14 @@ Partial Public Class Frm_CompareFiles
         Dim x As String
         x = Nothing
         x = Mul_CboGroupBy.SelectedItem.ToString
+        ' The field removed for the previous compare-by field is put back first.
+        If prevMulGroupByPrimary IsNot Nothing AndAlso Not Chk_PrimaryShtFlds.Items.Contains(prevMulGroupByPrimary) Then Chk_PrimaryShtFlds.Items.Add(prevMulGroupByPrimary)
+        prevMulGroupByPrimary = If(Chk_PrimaryShtFlds.Items.Contains(x), x, Nothing)
         Chk_PrimaryShtFlds.Items.Remove(x)
 
         Try
+            If prevMulGroupBySecondary IsNot Nothing AndAlso SecLstFld.Contains(prevMulGroupBySecondary) AndAlso Not Chk_SecondaryShtFlds.Items.Contains(prevMulGroupBySecondary) Then Chk_SecondaryShtFlds.Items.Add(prevMulGroupBySecondary)
+            prevMulGroupBySecondary = If(Chk_SecondaryShtFlds.Items.Contains(x), x, Nothing)
             Chk_SecondaryShtFlds.Items.Remove(x)
         Catch ex As Exception
         End Try
