@@ -262,12 +262,16 @@ Partial Public Class Frm_CompareFiles
             Dim myCommand As OleDbCommand = Nothing
             Dim myDataAdapter As OleDbDataAdapter = Nothing
             myConnection.Open()
-            myCommand = New OleDbCommand(sQuery, myConnection)
-            myCommand.ExecuteNonQuery()
-            myCommand.Cancel()
-            myCommand = New OleDbCommand(Grid_Query2, myConnection)
-            myCommand.ExecuteNonQuery()
-            myCommand.Cancel()
+            Try
+                myCommand = New OleDbCommand(sQuery, myConnection)
+                myCommand.ExecuteNonQuery()
+                myCommand.Cancel()
+                myCommand = New OleDbCommand(Grid_Query2, myConnection)
+                myCommand.ExecuteNonQuery()
+                myCommand.Cancel()
+            Finally
+                myConnection.Dispose()
+            End Try
             'Primary 
             Dim Dif_Tot1 As String = Nothing
             Dim Dif_Tot2 As String = Nothing
@@ -675,6 +679,8 @@ Partial Public Class Frm_CompareFiles
                         End With
                     End If
                 Catch ex As Exception
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
             End If
 SkipDelete:
