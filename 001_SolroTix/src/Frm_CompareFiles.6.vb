@@ -311,13 +311,17 @@ Partial Public Class Frm_CompareFiles
 
 
                     MyConn.Open()
-                    MyCommand = New OleDbCommand(FinalQryStr, MyConn)
-                    MyCommand.ExecuteNonQuery()
-                    MyCommand.Cancel()
+                    Try
+                        MyCommand = New OleDbCommand(FinalQryStr, MyConn)
+                        MyCommand.ExecuteNonQuery()
+                        MyCommand.Cancel()
 
-                    MyCommand = New OleDbCommand(Final_Qry_Str, MyConn)
-                    MyCommand.ExecuteNonQuery()
-                    MyCommand.Cancel()
+                        MyCommand = New OleDbCommand(Final_Qry_Str, MyConn)
+                        MyCommand.ExecuteNonQuery()
+                        MyCommand.Cancel()
+                    Finally
+                        MyConn.Dispose()
+                    End Try
 
                     Dim pris As String = Nothing
                     Dim secs As String = Nothing
@@ -549,7 +553,8 @@ Partial Public Class Frm_CompareFiles
 
 
                     Catch ex As Exception
-
+                        Call EndProgressBar()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
 
                     Call Me.Close()
