@@ -261,6 +261,9 @@ Partial Public Class Frm_CompareFiles
                 MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
 
         SecFileFldOrder = New ArrayList
