@@ -90,16 +90,13 @@ Partial Public Class Frm_CompareColumns
             Dim ClassifyDifference As String = Nothing
             Try
                 Dim TempAry() As String
-                ' Each item reads "First--->Second". The arrow becomes a comma and the split takes
-                ' the first two parts. For "Amount--->Paid" at index 0 this adds
+                ' Each item reads "First--->Second" and is split at the arrow, so a field name
+                ' that holds a comma stays whole. For "Amount--->Paid" at index 0 this adds
                 ' "IIF(IsNull([Amount]),0,[Amount]) - IIF(IsNull([Paid]),0,[Paid]) As
                 ' Difference1,", so an empty cell counts as zero and columns are numbered from 1.
-                ' A field name that itself holds a comma splits into more parts, and only the
-                ' first two are used.
                 For i As Integer = 0 To lstDifferenceFlds.Items.Count - 1 Step 1
                     Dim Val As String = lstDifferenceFlds.Items(i).ToString
-                    Val = Val.Replace("--->", ",")
-                    TempAry = Val.Split(",")
+                    TempAry = Val.Split(New String() {"--->"}, StringSplitOptions.None)
                     Dim Fst_Fld As String = "[" & TempAry(0).ToString & "]"
                     Dim Sec_Fld As String = "[" & TempAry(1).ToString & "]"
                     ClassifyDifference = ClassifyDifference & "IIF(IsNull(" & Fst_Fld & "),0," & Fst_Fld & ") - IIF(IsNull(" & Sec_Fld & "),0," & Sec_Fld & ") As Difference" & i + 1 & ","
@@ -1468,11 +1465,14 @@ Partial Public Class Frm_CompareColumns
                 CompCol_IndexSheets()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            ' Restored here however the run ends, an early return above included.
+            EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
-        ' Restored here even when an exception was swallowed above.
 SkipDelete:
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 
 
