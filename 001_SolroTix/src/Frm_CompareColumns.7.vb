@@ -162,13 +162,11 @@ Partial Public Class Frm_CompareColumns
                         For flds = 0 To lstDifferenceFlds.Items.Count - 1
 
                             Dim stLstitem As String = lstDifferenceFlds.Items(flds).ToString
-                            ' The arrow is turned into a comma and the text is split on commas,
-                            ' and only the first two pieces are used. A field name that itself
-                            ' contains a comma is cut at that comma. An item without the arrow has
-                            ' no arylst(1) and throws; the catch then leaves the text built so
-                            ' far, with its trailing comma, to be copied into ClassifyDiff.
-                            stLstitem = stLstitem.Replace("--->", ",")
-                            Dim arylst As String() = stLstitem.Split(",")
+                            ' The text is split at the arrow, so a field name that itself
+                            ' contains a comma stays whole. An item without the arrow has no
+                            ' arylst(1) and throws; the catch then leaves the text built so far,
+                            ' with its trailing comma, to be copied into ClassifyDiff.
+                            Dim arylst As String() = stLstitem.Split(New String() {"--->"}, StringSplitOptions.None)
 
                             Dim Ltefld As String = "[" + arylst(0).ToString + "]"
                             Dim Rtefld As String = "[" + arylst(1).ToString + "]"
@@ -209,10 +207,10 @@ Partial Public Class Frm_CompareColumns
                     gReSecFld = "[" & Cbo_SecondaryFld.SelectedItem & "]" 'Second field
 
                     ' Tabname and tabname are one identifier in Visual Basic, so this replaces the
-                    ' value built from w in this loop. The table read is always the sheet chosen
-                    ' in Cbo_SelectWorksheet, in brackets with the trailing $ that marks a
-                    ' worksheet as a table in Jet/ACE SQL. For "Ledger" the value is "[Ledger$]".
-                    Tabname = "[" & Cbo_SelectWorksheet.SelectedItem & "$]"
+                    ' value built from w in this loop. The table read is the worksheet w of this
+                    ' pass, in brackets with the trailing $ that marks a worksheet as a table in
+                    ' Jet/ACE SQL. For "Ledger" the value is "[Ledger$]".
+                    Tabname = "[" & w & "$]"
 
                     ' When exactly one result option is checked, one of the five branches below
                     ' runs. The branches differ only in the gReIncrVal code, and each runs the
@@ -313,9 +311,8 @@ Partial Public Class Frm_CompareColumns
                             With objFormResult
 
                                 ' If FrmResultsEarlyBinding returns False, WINCER_Err_Msg is shown
-                                ' and the whole method ends. Later worksheets and workbooks are
-                                ' then not processed, and alerts and screen updating stay as they
-                                ' were set at the start.
+                                ' and the pass goes on at SkipTable, so later worksheets and
+                                ' workbooks are still processed.
                                 If FrmResultsEarlyBinding() Then
                                     ' With no rows only a message is shown; no sheet is written
                                     ' and the new-workbook copy below is not reached.
@@ -423,7 +420,7 @@ Partial Public Class Frm_CompareColumns
                                 Else
                                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
-                                    Exit Sub
+                                    GoTo SkipTable
                                 End If
 
 
@@ -572,7 +569,7 @@ Partial Public Class Frm_CompareColumns
                                 Else
                                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
-                                    Exit Sub
+                                    GoTo SkipTable
                                 End If
                             End With
 
@@ -724,7 +721,7 @@ Partial Public Class Frm_CompareColumns
                                 Else
                                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
-                                    Exit Sub
+                                    GoTo SkipTable
                                 End If
                             End With
                         End If
@@ -875,7 +872,7 @@ Partial Public Class Frm_CompareColumns
                                 Else
                                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
-                                    Exit Sub
+                                    GoTo SkipTable
                                 End If
                             End With
                         End If
@@ -1026,7 +1023,7 @@ Partial Public Class Frm_CompareColumns
                                 Else
                                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
-                                    Exit Sub
+                                    GoTo SkipTable
                                 End If
                             End With
                         End If
@@ -1109,8 +1106,9 @@ Partial Public Class Frm_CompareColumns
 
                                 With objFormResult
 
-                                    ' A failure here ends the whole method, so options later in
-                                    ' the order are not run and the shared save block is skipped.
+                                    ' A failure here ends this worksheet's pass at SkipTable, so
+                                    ' options later in the order and the shared save block are
+                                    ' skipped for it.
                                     If FrmResultsEarlyBinding() Then
                                         If cDs.Tables(0).Rows.Count = 0 Then
                                             EndProgressBar()
@@ -1124,7 +1122,7 @@ Partial Public Class Frm_CompareColumns
                                     Else
                                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         EndProgressBar()
-                                        Exit Sub
+                                        GoTo SkipTable
                                     End If
 
                                     ' Each option starts its own progress bar, so each one also
@@ -1218,7 +1216,7 @@ Partial Public Class Frm_CompareColumns
                                     Else
                                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         EndProgressBar()
-                                        Exit Sub
+                                        GoTo SkipTable
                                     End If
                                     EndProgressBar()
                                 End With
@@ -1311,7 +1309,7 @@ Partial Public Class Frm_CompareColumns
                                     Else
                                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         EndProgressBar()
-                                        Exit Sub
+                                        GoTo SkipTable
                                     End If
                                     EndProgressBar()
                                 End With
@@ -1405,7 +1403,7 @@ Partial Public Class Frm_CompareColumns
                                     Else
                                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         EndProgressBar()
-                                        Exit Sub
+                                        GoTo SkipTable
                                     End If
                                     EndProgressBar()
                                 End With
@@ -1497,7 +1495,7 @@ Partial Public Class Frm_CompareColumns
                                     Else
                                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         EndProgressBar()
-                                        Exit Sub
+                                        GoTo SkipTable
                                     End If
                                     EndProgressBar()
                                 End With
@@ -1570,9 +1568,8 @@ Partial Public Class Frm_CompareColumns
 
                             Globals.ThisAddIn.Application.Workbooks(wb).Activate()
                             ' Deletes the names in AryBenfordFldDel from the starting workbook.
-                            ' Alerts are switched back on after each delete, so anything after
-                            ' this loop that would prompt, such as a save over an existing file,
-                            ' asks the user again.
+                            ' Alerts stay off, so a later pass's save over the same file asks
+                            ' nothing.
                             For xx = 0 To AryBenfordFldDel.Count - 1
 
                                 Dim sheetname As String = Nothing
@@ -1580,7 +1577,6 @@ Partial Public Class Frm_CompareColumns
 
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
                                 Globals.ThisAddIn.Application.Sheets(sheetname).Delete()
-                                Globals.ThisAddIn.Application.DisplayAlerts = True
 
                             Next
 
