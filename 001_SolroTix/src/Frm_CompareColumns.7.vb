@@ -43,8 +43,8 @@ Partial Public Class Frm_CompareColumns
         Dim i As Integer
 
         ' Alerts and screen updating stay off for the run so that SaveAs overwrites and sheet
-        ' deletes go through without prompts. They are turned back on at the normal end of the
-        ' method, and the last delete loop also turns alerts back on after each delete.
+        ' deletes go through without prompts. They are turned back on at the end of the method,
+        ' which a refused group-by field reaches at EndRun.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
 
@@ -222,15 +222,15 @@ Partial Public Class Frm_CompareColumns
                         gReIncrVal = "Avl_In_Both" 'Select check box - "Available in Both"
 
                         ' The primary field cannot also be a group-by field. The test is
-                        ' case-insensitive under Option Compare Text, and the method leaves before
-                        ' the form is closed or any result is built.
+                        ' case-insensitive under Option Compare Text, and the method leaves at
+                        ' EndRun before the form is closed or any result is built.
                         For i = 0 To lstGrpSelFlds.Items.Count - 1
 
                             If lstGrpSelFlds.GetItemChecked(i) Then
                                 If Cbo_PrimaryFld.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                     MessageBox.Show("Cannot Group By Field " & Cbo_PrimaryFld.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                    Exit Sub
+                                    GoTo EndRun
                                 End If
                             End If
                         Next
@@ -437,7 +437,7 @@ Partial Public Class Frm_CompareColumns
                                 If Cbo_PrimaryFld.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                     MessageBox.Show("Cannot Group By Field " & Cbo_PrimaryFld.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                    Exit Sub
+                                    GoTo EndRun
                                 End If
                             End If
 
@@ -586,7 +586,7 @@ Partial Public Class Frm_CompareColumns
                                 If Cbo_PrimaryFld.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                     MessageBox.Show("Cannot Group By Field " & Cbo_PrimaryFld.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                    Exit Sub
+                                    GoTo EndRun
                                 End If
                             End If
 
@@ -737,7 +737,7 @@ Partial Public Class Frm_CompareColumns
                                 If Cbo_PrimaryFld.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                     MessageBox.Show("Cannot Group By Field " & Cbo_PrimaryFld.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                    Exit Sub
+                                    GoTo EndRun
                                 End If
                             End If
 
@@ -888,7 +888,7 @@ Partial Public Class Frm_CompareColumns
                                 If Cbo_PrimaryFld.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                     MessageBox.Show("Cannot Group By Field " & Cbo_PrimaryFld.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                    Exit Sub
+                                    GoTo EndRun
                                 End If
                             End If
 
@@ -1044,7 +1044,7 @@ Partial Public Class Frm_CompareColumns
                                     If Cbo_PrimaryFld.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                         MessageBox.Show("Cannot Group By Field " & Cbo_PrimaryFld.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                        Exit Sub
+                                        GoTo EndRun
                                     End If
                                 End If
                             Next
@@ -1144,7 +1144,7 @@ Partial Public Class Frm_CompareColumns
                                     If Cbo_PrimaryFld.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                         MessageBox.Show("Cannot Group By Field " & Cbo_PrimaryFld.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                        Exit Sub
+                                        GoTo EndRun
                                     End If
                                 End If
 
@@ -1235,7 +1235,7 @@ Partial Public Class Frm_CompareColumns
                                     If Cbo_PrimaryFld.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                         MessageBox.Show("Cannot Group By Field " & Cbo_PrimaryFld.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                        Exit Sub
+                                        GoTo EndRun
                                     End If
                                 End If
                             Next
@@ -1329,7 +1329,7 @@ Partial Public Class Frm_CompareColumns
                                     If Cbo_PrimaryFld.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                         MessageBox.Show("Cannot Group By Field " & Cbo_PrimaryFld.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                        Exit Sub
+                                        GoTo EndRun
                                     End If
                                 End If
                             Next
@@ -1421,7 +1421,7 @@ Partial Public Class Frm_CompareColumns
                                     If Cbo_PrimaryFld.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                         MessageBox.Show("Cannot Group By Field " & Cbo_PrimaryFld.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                                        Exit Sub
+                                        GoTo EndRun
                                     End If
                                 End If
 
@@ -1611,8 +1611,10 @@ SkipTable:
         Next
 
         ' Closing here covers runs in which every worksheet name was skipped and no branch closed
-        ' the form. Alerts and screen updating are restored here on the normal end of the method.
+        ' the form. Alerts and screen updating are restored here on the normal end of the method
+        ' and after a refused group-by field, which leaves the form open.
         Me.Close()
+EndRun:
         EndProgressBar()
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
