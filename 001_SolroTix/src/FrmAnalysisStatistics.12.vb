@@ -190,6 +190,7 @@ Partial Public Class FrmAnalysisStatistics
 
         ' The dialog is modal, so this handler waits here until it closes.
         FrmExtractSamplingSize1.ShowDialog()
+        FrmExtractSamplingSize1.Dispose()
 
     End Sub
 

@@ -80,6 +80,7 @@ Partial Public Class FrmNavigate
         Dim f As New FrmExtractSamplingSize
         f.DataGridView1.DataSource = cDs.Tables(0)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub MnuDecimal0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuDecimal0.Click

@@ -95,5 +95,6 @@ Public Class Frm_ClusterResult
         Dim Sampling As New FrmExtractSamplingSize
         Sampling.DataGridView1.DataSource = Tables(Array.IndexOf(Pages, TabControl1.SelectedTab))
         Sampling.ShowDialog()
+        Sampling.Dispose()
     End Sub
 End Class

@@ -34,6 +34,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
 
                 Catch ex As Exception
                 End Try
@@ -55,6 +56,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
 
                 Catch ex As Exception
                 End Try
@@ -76,6 +78,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
 
                 Catch ex As Exception
                 End Try
@@ -98,6 +101,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
 
                 Catch ex As Exception
                 End Try
@@ -122,6 +126,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
 
                 Catch ex As Exception
                 End Try
@@ -148,6 +153,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
 
                 Catch ex As Exception
                 End Try
@@ -176,6 +182,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
 
                 Catch ex As Exception
                 End Try
@@ -206,6 +213,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
 
                 Catch ex As Exception
                 End Try
@@ -238,6 +246,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
 
                 Catch ex As Exception
                 End Try
@@ -274,6 +283,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
 
                 Catch ex As Exception
                 End Try
@@ -286,6 +296,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim FrmSampleExport As New FrmExtractSamplingSize
                     FrmSampleExport.DataGridView1.DataSource = Ds_Export
                     FrmSampleExport.ShowDialog()
+                    FrmSampleExport.Dispose()
                 Catch ex As Exception
 
                 End Try
