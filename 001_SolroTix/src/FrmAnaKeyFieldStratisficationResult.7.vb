@@ -306,7 +306,7 @@ GetStatistics:
                                         & "             Sum: " & xSum.ToString("#,#") _
                                         & "             Max: " & xNumericMax.ToString("#,#") _
                                         & "            Min: " & xNumericMin.ToString("#,#") _
-                                        & "            Avg: " & xAvg.ToString("#,#") & ""
+                                        & "            Avg: " & xAvg.ToString("#,0.##") & ""
                     Me.lblStat.Visible = True
                 Catch
                 End Try

@@ -488,9 +488,9 @@ Public Class FrmDrillDownResult
                     If lbl.Contains("PercentageOf") Then
                         gTotal = Math.Round(gTotal)
                     End If
-                    ' The "#,#" format shows zero as an empty string and drops all decimals. An
-                    ' Avg of 20.46 therefore displays as 20.
-                    lblStat.Text = "                             " & "Count: " & gNullCount.ToString("#,#").ToString & "             " & "Sum: " & gTotal.ToString("#,#").ToString & "             " & "Max: " & MyValueMax.ToString("#,#").ToString & "            " & "Min: " & MyValeMin.ToString("#,#").ToString & "            " & "Avg: " & gAvg.ToString("#,#").ToString
+                    ' The "#,#" format shows zero as an empty string and drops all decimals. The
+                    ' Avg uses "#,0.##", so an Avg of 20.46 displays as 20.46.
+                    lblStat.Text = "                             " & "Count: " & gNullCount.ToString("#,#").ToString & "             " & "Sum: " & gTotal.ToString("#,#").ToString & "             " & "Max: " & MyValueMax.ToString("#,#").ToString & "            " & "Min: " & MyValeMin.ToString("#,#").ToString & "            " & "Avg: " & gAvg.ToString("#,0.##").ToString
                     lblStat.Visible = True
                 Catch ex As Exception
 

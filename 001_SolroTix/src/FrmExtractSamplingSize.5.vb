@@ -190,7 +190,7 @@ Partial Public Class FrmExtractSamplingSize
                     ' Sums of columns whose name contains "PercentageOf" are rounded to a whole
                     ' number before display.
                     If ColumnName.Contains("PercentageOf") Then TotalOfValues = Math.Round(TotalOfValues)
-                    lblStat.Text = "                             Count: " & CountOfValues.ToString("#,#") & "             Sum: " & TotalOfValues.ToString("#,#") & "             Max: " & MaxValue.ToString("#,#") & "            Min: " & MinValue.ToString("#,#") & "            Avg: " & AverageOfValues.ToString("#,#")
+                    lblStat.Text = "                             Count: " & CountOfValues.ToString("#,#") & "             Sum: " & TotalOfValues.ToString("#,#") & "             Max: " & MaxValue.ToString("#,#") & "            Min: " & MinValue.ToString("#,#") & "            Avg: " & AverageOfValues.ToString("#,0.##")
                     lblStat.Visible = True
                 Catch
                 End Try

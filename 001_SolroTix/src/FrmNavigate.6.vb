@@ -332,14 +332,14 @@ Partial Public Class FrmNavigate
                 ' With no convertible cells Cnt is 0, so 0/0 gives NaN and CDec throws. The outer
                 ' Catch then leaves lblStat empty.
                 avg = CDec(Sum / Cnt)
-                ' The "#,#" format below prints no decimals, so this two-place rounding does not
-                ' show: 10.46 displays as 10.
+                ' The "#,0.##" format below prints this two-place rounding: 10.46 displays as
+                ' 10.46.
                 avg = Math.Round(CDec(avg), 2)
                 ' Percentage columns show their sum rounded to a whole number.
                 If sX.Contains("PercentageOf") Then
                     Sum = Math.Round(Sum)
                 End If
-                lblStat.Text = ("                             Count: " & Cnt.ToString("#,#") & "             Sum: " & Sum.ToString("#,#") & "             Max: " & biggest.ToString("#,#") & "            Min: " & smallest.ToString("#,#") & "            Avg: " & avg.ToString("#,#"))
+                lblStat.Text = ("                             Count: " & Cnt.ToString("#,#") & "             Sum: " & Sum.ToString("#,#") & "             Max: " & biggest.ToString("#,#") & "            Min: " & smallest.ToString("#,#") & "            Avg: " & avg.ToString("#,0.##"))
                 lblStat.Visible = True
             Catch
             End Try

@@ -455,11 +455,11 @@ Partial Public Class Frm_AgingAnalysisResult
           xSum = Math.Round(xSum)
         End If
 
-        ' "#,#" shows no decimals and rounds, so an Avg of 62.57 shows as "63". A zero shows as an
-        ' empty string, and -1234 shows as "-1,234".
+        ' "#,#" shows no decimals and rounds, and a zero shows as an empty string; the Avg uses
+        ' "#,0.##", so an Avg of 62.57 shows as "62.57". -1234 shows as "-1,234".
         Me.lblStat.Text = "                             Count: " & xCountNotNA.ToString("#,#") & "             Sum: " & xSum.ToString("#,#") &
                "             Max: " & xMax.ToString("#,#") &
-               "            Min: " & xMin.ToString("#,#") & "            Avg: " & xAvg.ToString("#,#")
+               "            Min: " & xMin.ToString("#,#") & "            Avg: " & xAvg.ToString("#,0.##")
 
         Me.lblStat.Visible = True
       Catch

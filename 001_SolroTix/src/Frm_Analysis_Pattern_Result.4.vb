@@ -644,7 +644,7 @@ HERE10:
                         sum1 = Math.Round(sum1)
                     End If
                     '-------------------------------------
-                    lblStat.Text = "                             Count: " & countRecords.ToString("#,#") & "             Sum: " & sum1.ToString("#,#") & "             Max: " & MaxValue.ToString("#,#") & "            Min: " & MinValue.ToString("#,#") & "            Avg: " & davg.ToString("#,#")
+                    lblStat.Text = "                             Count: " & countRecords.ToString("#,#") & "             Sum: " & sum1.ToString("#,#") & "             Max: " & MaxValue.ToString("#,#") & "            Min: " & MinValue.ToString("#,#") & "            Avg: " & davg.ToString("#,0.##")
                     ' The label above formats all five figures with "#,#", which shows no
                     ' decimals. An average of 75.25 shows as "75", a sum of 0 shows as an empty
                     ' string, and a value of 75.5 shows as "76".

@@ -735,11 +735,11 @@ Partial Public Class Frm_CharacterAnalysisResult
                 '----------------------------------------------------
                 '-----Display Statistics Values and Labels
                 '---------------------------------------------------
-                Me.lblStat.Text = "                             Count: " & int_count.ToString("#,#") & "             Sum: " & decimal_tot.ToString("#,#") & "             Max: " & decimal_max_value.ToString("#,#") & "            Min: " & decimal_min_value.ToString("#,#") & "            Avg: " & decimal_avg.ToString("#,#") & ""
+                Me.lblStat.Text = "                             Count: " & int_count.ToString("#,#") & "             Sum: " & decimal_tot.ToString("#,#") & "             Max: " & decimal_max_value.ToString("#,#") & "            Min: " & decimal_min_value.ToString("#,#") & "            Avg: " & decimal_avg.ToString("#,0.##") & ""
 
                 ' The "#,#" format in the label text above prints whole numbers with group
-                ' separators, so 1234.56 shows as 1,235. A value of exactly 0 prints as an empty
-                ' string, not as "0".
+                ' separators, so 1234.56 shows as 1,235 (the Avg, "#,0.##", as 1,234.56). A value
+                ' of exactly 0 prints as an empty string, not as "0".
                 Me.lblStat.Visible = True
 
 

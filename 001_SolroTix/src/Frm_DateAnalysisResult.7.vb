@@ -663,8 +663,8 @@ tryCaseNumber:
                     Avg = CDec(Sum / NoOfNotNullValues)
 
                     ' Math.Round on a Decimal to two places also rounds midpoints to even, so
-                    ' 2.345 becomes 2.34. The "#,#" format on the label then shows no
-                    ' decimals, so 1234.56 appears as "1,235".
+                    ' 2.345 becomes 2.34. The "#,0.##" format on the label keeps these
+                    ' decimals, so 1234.56 appears as "1,234.56".
                     Avg = Math.Round(CDec(Avg), 2)
 
                     ' This runs after the average, so the average always uses the unrounded
@@ -680,9 +680,9 @@ tryCaseNumber:
                     End If
 
                     ' "#,#" prints nothing for zero and no decimals, so a minimum of 0 shows
-                    ' as an empty value and an average of 20.4 shows as "20". Negative values
-                    ' keep their sign: -1500 prints as "-1,500".
-                    Me.lblStat.Text = "                             Count: " & CStr(NoOfNotNullValues.ToString("#,#")) & "             Sum: " & CStr(Sum.ToString("#,#")) & "             Max: " & CStr(ScanMaxNumeric_as_Double.ToString("#,#")) & "            Min: " & CStr(ScanMinNumeric.ToString("#,#")) & "            Avg: " & CStr(Avg.ToString("#,#"))
+                    ' as an empty value; the Avg uses "#,0.##", so 20.4 shows as "20.4".
+                    ' Negative values keep their sign: -1500 prints as "-1,500".
+                    Me.lblStat.Text = "                             Count: " & CStr(NoOfNotNullValues.ToString("#,#")) & "             Sum: " & CStr(Sum.ToString("#,#")) & "             Max: " & CStr(ScanMaxNumeric_as_Double.ToString("#,#")) & "            Min: " & CStr(ScanMinNumeric.ToString("#,#")) & "            Avg: " & CStr(Avg.ToString("#,0.##"))
 
                     Me.lblStat.Visible = True
                 Catch

@@ -220,7 +220,7 @@ Partial Public Class Frm_ExportResult
                     If col.Contains("PercentageOf") = True Then
                         Total = Math.Round(Total)
                     End If
-                    lblStat.Text = "                             Count: " + Count.ToString("#,#") + "             Sum: " + Total.ToString("#,#") + "             Max: " & maxVal.ToString("#,#") & "            Min: " & minVal.ToString("#,#") & "            Avg: " + avg.ToString("#,#")
+                    lblStat.Text = "                             Count: " + Count.ToString("#,#") + "             Sum: " + Total.ToString("#,#") + "             Max: " & maxVal.ToString("#,#") & "            Min: " & minVal.ToString("#,#") & "            Avg: " + avg.ToString("#,0.##")
 
                     lblStat.Visible = True
                 Catch

@@ -1098,11 +1098,11 @@ Partial Public Class Frm_NumericAnalysisResult
                If curr_Col_heading.Contains("PercentageOf") Then
                   Sum = Math.Round(Sum)
                End If
-               ' The "#,#" pattern prints whole numbers only and rounds midpoints away from zero.
-               ' An Avg of 62.62 shows as 63, and a Sum of 12.5 left unrounded would show as 13.
+               ' The "#,#" pattern prints whole numbers only and rounds midpoints away from zero,
+               ' so a Sum of 12.5 left unrounded would show as 13; the Avg's "#,0.##" shows 62.62.
                ' Any value that rounds to zero prints as an empty string, and negatives keep a
                ' leading minus.
-               lblStat.Text = "                             Count: " + Count.ToString("#,#") + "             Sum: " + Sum.ToString("#,#") + "             Max: " + max.ToString("#,#") + "            Min: " + min.ToString("#,#") + "            Avg: " + Avg.ToString("#,#")
+               lblStat.Text = "                             Count: " + Count.ToString("#,#") + "             Sum: " + Sum.ToString("#,#") + "             Max: " + max.ToString("#,#") + "            Min: " + min.ToString("#,#") + "            Avg: " + Avg.ToString("#,0.##")
                lblStat.Visible = True
             Catch ex As Exception
             End Try

@@ -1181,8 +1181,8 @@ Partial Public Class Frm_Pattern_Result
           ' a sum of 250 over a count of 4 gives 62.5.
           ShowAvg = CDec(ShowSum / ShowSampleData)
           ' Math.Round on a Decimal rounds halves to even: 62.345 becomes 62.34 and 62.355 becomes
-          ' 62.36. The "#,#" format in the label then drops the decimals again, so 62.34 shows as
-          ' "62".
+          ' 62.36. The "#,0.##" format in the label keeps these decimals, so 62.34 shows as
+          ' "62.34".
           ShowAvg = Math.Round(CDec(ShowAvg), 2)
 
           ' String.Contains is ordinal and case-sensitive, and Option Compare Text does not apply
@@ -1193,9 +1193,9 @@ Partial Public Class Frm_Pattern_Result
           End If
 
           ' "#,#" shows no decimals and rounds to the nearest whole number. A maximum of 0.4
-          ' appears as nothing and 1234.6 as "1,235". A zero sum, minimum, maximum or average
-          ' prints blank.
-          lblStat.Text = "                             Count: " & ShowSampleData.ToString("#,#") & "             Sum: " & ShowSum.ToString("#,#") & "             Max: " & MaxValue.ToString("#,#") & "            Min: " & MinValue.ToString("#,#") & "            Avg: " & ShowAvg.ToString("#,#") & ""
+          ' appears as nothing and 1234.6 as "1,235". A zero sum, minimum or maximum prints
+          ' blank; the average uses "#,0.##".
+          lblStat.Text = "                             Count: " & ShowSampleData.ToString("#,#") & "             Sum: " & ShowSum.ToString("#,#") & "             Max: " & MaxValue.ToString("#,#") & "            Min: " & MinValue.ToString("#,#") & "            Avg: " & ShowAvg.ToString("#,0.##") & ""
           lblStat.Visible = True
 
         Catch ex As Exception

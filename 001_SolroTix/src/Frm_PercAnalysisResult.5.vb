@@ -571,8 +571,8 @@ Partial Public Class Frm_PercAnalysisResult
                     ' With no cell converted, dblCount is 0 and 0 / 0 gives NaN, which CDec cannot
                     ' hold. The OverflowException goes to the outer catch, so the label stays
                     ' blank. Otherwise a sum of 10 over 4 values gives 2.5. The rounding that
-                    ' follows goes to even at two places, so 2.345 becomes 2.34. The "#,#" display
-                    ' then drops every decimal, so an average of 2.46 shows as 2.
+                    ' follows goes to even at two places, so 2.345 becomes 2.34. The "#,0.##"
+                    ' display keeps them, so an average of 2.46 shows as 2.46.
                     dblavg = CDec(dblsum / dblCount)
 
                     ' Round the values to two decimal places
@@ -585,7 +585,7 @@ Partial Public Class Frm_PercAnalysisResult
                         dblsum = Math.Round(dblsum)
                     End If
                     ' Display the metrics
-                    lblStat.Text = "                             Count: " & dblCount.ToString("#,#") & "             Sum: " & dblsum.ToString("#,#") & "             Max: " & dblMax.ToString("#,#") & "            Min: " & dblmin.ToString("#,#") & "            Avg: " & dblavg.ToString("#,#")
+                    lblStat.Text = "                             Count: " & dblCount.ToString("#,#") & "             Sum: " & dblsum.ToString("#,#") & "             Max: " & dblMax.ToString("#,#") & "            Min: " & dblmin.ToString("#,#") & "            Avg: " & dblavg.ToString("#,0.##")
                     lblStat.Visible = True
                 Catch ex As Exception
                 End Try

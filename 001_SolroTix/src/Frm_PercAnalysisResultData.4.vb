@@ -608,8 +608,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 AverageValue = CDec(TotalSum / CountOfRecordsRemained)
 
                 ' Math.Round on a Decimal also rounds half to even, so 2.345 becomes 2.34 and
-                ' 2.355 becomes 2.36. The "#,#" format in the label prints no decimals, so 2.34
-                ' shows as 2.
+                ' 2.355 becomes 2.36. The "#,0.##" format in the label keeps them, so 2.34
+                ' shows as 2.34.
                 AverageValue = Math.Round(CDec(AverageValue), 2)
                 ' String.Contains is ordinal and case-sensitive, whatever Option Compare says.
                 ' Math.Round on a Double rounds half to even, so a sum of 12.5 becomes 12 and 13.5
@@ -619,14 +619,14 @@ Partial Public Class Frm_PercAnalysisResultData
                     TotalSum = Math.Round(TotalSum)
                 End If
 
-                ' Every figure here uses "#,#", which prints whole numbers with the current
+                ' Every figure but Avg uses "#,#", which prints whole numbers with the current
                 ' culture's group separator, for example 1234 as 1,234. It prints nothing for
                 ' zero, so a Sum or Min of 0 appears blank. A fraction is rounded half away from
                 ' zero for display, so Max 7.5 shows as 8.
                 lblStat.Text = "                             Count: " + CountOfRecordsRemained.ToString("#,#") _
                     + "             Sum: " + TotalSum.ToString("#,#") + "             Max: " _
                     + Max.ToString("#,#") + "            Min: " + Min.ToString("#,#") _
-                    + "            Avg: " + AverageValue.ToString("#,#")
+                    + "            Avg: " + AverageValue.ToString("#,0.##")
                 lblStat.Visible = True
             Catch ex As Exception
 

@@ -639,7 +639,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     ' over 4 counted cells gives 2.75.
                     _NumAvarage = CDbl(CDec(_NumSum / _num3))
                     ' Math.Round on a Decimal rounds halves to even, so 2.345 becomes 2.34. The
-                    ' label's "#,#" format then drops the decimals again, so 2.75 is shown as 3.
+                    ' label's "#,0.##" format keeps them, so 2.75 is shown as 2.75.
                     _NumAvarage = CDbl(Math.Round(CDec(_NumAvarage), 2))
                     ' Column names containing "PercentageOf", matched ordinally and
                     ' case-sensitively, get a whole-number sum. Math.Round on a Double rounds
@@ -647,9 +647,9 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     If _ColumnName.Contains("PercentageOf") Then
                         _NumSum = Math.Round(_NumSum)
                     End If
-                    ' Every figure uses "#,#": no decimals, the culture's group separator, and a
+                    ' All but Avg use "#,#": no decimals, the culture's group separator, and a
                     ' blank for 0. In an English culture 1234567.8 shows as 1,234,568.
-                    lblStat.Text = "                             Count: " & _num3.ToString("#,#") & "             Sum: " & _NumSum.ToString("#,#") & "             Max: " & _Number1.ToString("#,#") & "            Min: " & _Number2.ToString("#,#") & "            Avg: " & _NumAvarage.ToString("#,#")
+                    lblStat.Text = "                             Count: " & _num3.ToString("#,#") & "             Sum: " & _NumSum.ToString("#,#") & "             Max: " & _Number1.ToString("#,#") & "            Min: " & _Number2.ToString("#,#") & "            Avg: " & _NumAvarage.ToString("#,0.##")
                     lblStat.Visible = True
                 Catch
 

@@ -392,9 +392,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         sum = Math.Round(sum)
                     End If
 
-                    ' The "#,#" format rounds to whole numbers and prints nothing for zero. An
-                    ' average of 33.33 shows as "33", and a zero sum shows as a blank.
-                    lblStat.Text = "                             Count: " & count.ToString("#,#") & "             Sum: " & sum.ToString("#,#") & "             Max: " & MaxValue.ToString("#,#") & "            Min: " & MinValue.ToString("#,#") & "            Avg: " & AverageResult.ToString("#,#") & ""
+                    ' The "#,#" format rounds to whole numbers and prints nothing for zero, so a
+                    ' zero sum shows as a blank; the average's "#,0.##" shows 33.33 as "33.33".
+                    lblStat.Text = "                             Count: " & count.ToString("#,#") & "             Sum: " & sum.ToString("#,#") & "             Max: " & MaxValue.ToString("#,#") & "            Min: " & MinValue.ToString("#,#") & "            Avg: " & AverageResult.ToString("#,0.##") & ""
 
                     lblStat.Visible = True
 

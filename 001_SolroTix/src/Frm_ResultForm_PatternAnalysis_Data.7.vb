@@ -355,9 +355,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 ' with this exact casing get a whole-number sum.
                 If _FieldName.Contains("PercentageOf") Then _Sum = Math.Round(_Sum)
 
-                ' Every figure uses "#,#", so a value of 0 displays as an empty string after its
+                ' All but Avg use "#,#", so a value of 0 displays as an empty string after its
                 ' caption.
-                lblStat.Text = "                             Count: " & _Count.ToString("#,#") & "             Sum: " & _Sum.ToString("#,#") & "             Max: " & _Temp_Max.ToString("#,#") & "            Min: " & _Temp_Min.ToString("#,#") & "            Avg: " & _Avg.ToString("#,#")
+                lblStat.Text = "                             Count: " & _Count.ToString("#,#") & "             Sum: " & _Sum.ToString("#,#") & "             Max: " & _Temp_Max.ToString("#,#") & "            Min: " & _Temp_Min.ToString("#,#") & "            Avg: " & _Avg.ToString("#,0.##")
                 lblStat.Visible = True
 
             Catch ex As Exception
