@@ -55,6 +55,8 @@ Partial Public Class Frm_AppendFiles
                 If c = 0 Then
                     Globals.ThisAddIn.Application.ActiveSheet.Range("A1" & ":" & strArr(1) & "").Select()
                 Else
+                    ' A later sheet with no row below its header adds no rows.
+                    If Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1 < 2 Then Continue For
                     Globals.ThisAddIn.Application.ActiveSheet.Range("A2" & ":" & strArr(1) & "").Select()
                 End If
                 Globals.ThisAddIn.Application.Selection.Copy()

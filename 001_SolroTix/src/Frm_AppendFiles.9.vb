@@ -77,8 +77,11 @@ Partial Public Class Frm_AppendFiles
                         Dim IgnoreCnt As Integer = CInt(Txt_IgnoreNoOfRows.Text)
                         IgnoreCnt += 2
 
+                        ' A later sheet with no row below its header adds no rows.
+                        If Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1 < IgnoreCnt Then Continue For
                         Globals.ThisAddIn.Application.ActiveSheet.Range("A" & IgnoreCnt & ":" & Array_Range_Availb(1) & "").Select()
                     Else
+                        If Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1 < 2 Then Continue For
                         Globals.ThisAddIn.Application.ActiveSheet.Range("A2:" & Array_Range_Availb(1) & "").Select()
                     End If
                 End If
