@@ -200,6 +200,7 @@ Partial Public Class Frm_AppendFiles
         Dim PriField As String
         Dim SecField As String
         Dim SumField As String
+        Dim progressStarted As Boolean = False
 
         Try
             Consolidate_SelSecSht = New ArrayList()
@@ -279,9 +280,8 @@ Partial Public Class Frm_AppendFiles
                 gReintFld = vbNullString
                 For i As Integer = 0 To Consolidate_SelSecSht.Count - 1
                     gReintFld = gReintFld & Consolidate_SelSecSht(i).ToString & ","
-                    ' Every secondary sheet must have all the columns in gCFAllPriField. Any
-                    ' failed insert jumps to the empty Catch, and the sheets after it are not
-                    ' appended.
+                    ' Every secondary sheet must have all the columns in gCFAllPriField. A
+                    ' failed insert ends the run with its message.
                     sSql = "Insert into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Consolidate] (" & gCFAllPriField & ",[SheetName]) select " & gCFAllPriField & ",'" & Replace(Consolidate_SelSecSht(i).ToString, "'", "''") & "' as [SheetName] from [" & Consolidate_SelSecSht(i).ToString & "$]"
                     OleCmd = New OleDbCommand(sSql, OleCnn)
                     OleCmd.ExecuteNonQuery()
@@ -289,6 +289,7 @@ Partial Public Class Frm_AppendFiles
                 Next
                 OleCnn.Close()
             Catch ex As Exception
+                Throw
             Finally
                 OleCnn.Close()
             End Try
@@ -338,6 +339,7 @@ Partial Public Class Frm_AppendFiles
             Else
                 Dim Nw As New FrmNavigate
                 STartProgressBar()
+                progressStarted = True
                 With Nw
 
                     If FrmResultsEarlyBinding() = True Then
@@ -359,6 +361,10 @@ Partial Public Class Frm_AppendFiles
             End If
 
         Catch ex As Exception
+            If progressStarted Then EndProgressBar()
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub '' End Logic for Consolidation
