@@ -313,14 +313,13 @@ Partial Public Class Frm_CompareFiles
             Dim Dif_Main2 As String = Nothing
             Dim Dif_Main3 As String = Nothing
             Try
-                ' Items are read as "PrimaryField--->SecondaryField". A field name that contains a
-                ' comma would split wrongly. "Amount--->Value" gives
+                ' Items are read as "PrimaryField--->SecondaryField" and split at the arrow, so a
+                ' field name that holds a comma stays whole. "Amount--->Value" gives
                 ' (A.[Total_Amount]-B.[Total_Value]) as [Diff_Pri_Sec_Amount]. Both names need a
                 ' matching Total_ column, so they must be among the checked numeric fields.
                 For j As Integer = 0 To lstDifferenceFlds.Items.Count - 1
                     Dim astr As String = lstDifferenceFlds.Items(j).ToString
-                    astr = astr.Replace("--->", ",")
-                    Dim tempstr() As String = astr.Split(",")
+                    Dim tempstr() As String = astr.Split(New String() {"--->"}, StringSplitOptions.None)
                     Dim str1 As String = "A.[Total_" & tempstr(0).ToString & "]"
                     Dim str2 As String = "B.[Total_" & tempstr(1).ToString & "]"
                     Dif_Main1 = Dif_Main1 & "(" & str1 & "-" & str2 & ") as [Diff_Pri_Sec_" & tempstr(0).ToString & "],"

@@ -380,13 +380,11 @@ Partial Public Class Frm_CompareFiles
 
                             Dim txtItemVal As String = Nothing
                             txtItemVal = lstDifferenceFlds.Items(k).ToString
-                            ' Items have the form "Pri--->Sec", so field names must not contain
-                            ' commas. For example, "Amount--->Amt" gives Diff_Pri_Sec_Amount =
+                            ' Items have the form "Pri--->Sec" and are split at the arrow. For
+                            ' example, "Amount--->Amt" gives Diff_Pri_Sec_Amount =
                             ' A.[Total_Amount] - B.[Total_Amt]. Both names must be among the
                             ' summed fields, or the Total_ columns do not exist.
-                            txtItemVal = txtItemVal.Replace("--->", ",")
-
-                            Dim spIt As String() = txtItemVal.Split(",")
+                            Dim spIt As String() = txtItemVal.Split(New String() {"--->"}, StringSplitOptions.None)
 
                             Dim PriTotField As String = Nothing
                             Dim SecTotField As String = Nothing

@@ -191,8 +191,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 Try
                     For f As Integer = 0 To lstDifferenceFlds.Items.Count - 1
                         Dim Value As String = lstDifferenceFlds.Items(f).ToString
-                        Value = Value.Replace("--->", ",")
-                        Dim fields() As String = Value.Split(","c)
+                        Dim fields() As String = Value.Split(New String() {"--->"}, StringSplitOptions.None)
                         Dim Priname As String = "A." & "[Total_" & fields(0).ToString & "]"
                         Dim Secname As String = "B." & "[Total_" & fields(1).ToString & "]"
                         REQryStrfr_Common = REQryStrfr_Common & "(" & Secname & "-" & Priname & ")" & " as " & "[" & "Diff_" & "Pri_Sec_" & fields(0).ToString & "]" & ", (" & Secname & "-" & Priname & ")/100.00 as [PercentageOfDiff_" & "Pri_Sec_" & fields(0).ToString & "],"

@@ -253,9 +253,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     ' compares A.[Total_Amount] with B.[Total_Amt].
                     For Ctr As Int32 = 0 To lstDifferenceFlds.Items.Count - 1
                         Dim strToParse As String = lstDifferenceFlds.Items(Ctr).ToString
-                        strToParse = strToParse.Replace("--->", ",")
-
-                        Dim strArray() As String = strToParse.Split(",")
+                        Dim strArray() As String = strToParse.Split(New String() {"--->"}, StringSplitOptions.None)
 
                         Dim Str_PrimaryTotalfld As String = "A.[Total_" & strArray(0).ToString() & "]"
                         Dim Str_Secndryfld As String = "B.[Total_" & strArray(1).ToString() & "]"

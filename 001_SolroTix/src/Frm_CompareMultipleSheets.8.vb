@@ -206,8 +206,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 Try
                     For ja As Integer = 0 To lstDifferenceFlds.Items.Count - 1
                         Dim Datapath As String = lstDifferenceFlds.Items.Item(ja).ToString
-                        Datapath = Datapath.Replace("--->", ",")
-                        Dim sArr As String() = Datapath.Split(New Char() {","c})
+                        Dim sArr As String() = Datapath.Split(New String() {"--->"}, StringSplitOptions.None)
                         Dim sW1 As String = "A.[Total_" & sArr(0).ToString & "]"
                         Dim sW2 As String = "B.[Total_" & sArr(1).ToString & "]"
                         DifferenceQry = DifferenceQry & "(" & sW2 & "-" & sW1 & ") as [Diff_Pri_Sec_" & sArr(0).ToString & "], (" & sW2 & "-" & sW1 & ")/100.00 as [PercentageOfDiff_Pri_Sec_" & sArr(0).ToString & "],"

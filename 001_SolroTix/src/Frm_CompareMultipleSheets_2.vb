@@ -259,15 +259,14 @@ Partial Public Class Frm_CompareMultipleSheets
                 tot_FirstSht = Nothing
                 tot_SecSht = Nothing
                 Try
-                    ' Each entry has the form "primary--->secondary". The arrow becomes a comma,
-                    ' so the split puts the primary field in words(0) and the secondary field in
+                    ' Each entry has the form "primary--->secondary". The split at the arrow
+                    ' puts the primary field in words(0) and the secondary field in
                     ' words(1). An entry without the arrow makes words(1) throw, and the Catch
                     ' keeps the strings built so far.
                     For i As Integer = 0 To (lstDifferenceFlds.Items.Count - 1)
                         Dim Chkstr As String = Nothing
                         Chkstr = lstDifferenceFlds.Items.Item(i).ToString
-                        Chkstr = Chkstr.Replace("--->", ",")
-                        Dim words() As String = Chkstr.Split(",")
+                        Dim words() As String = Chkstr.Split(New String() {"--->"}, StringSplitOptions.None)
                         Dim FirstStr As String = "A.[" & "Total_" & words(0).ToString & "]"
                         Dim SecStr As String = "B.[" & "Total_" & words(1).ToString & "]"
                         ' The difference is the secondary total minus the primary total, and the

@@ -394,12 +394,11 @@ Public Class Frm_ValueAnalysis
                     Try
                         ' Each entry has the form "Primary--->Secondary". Example: "Amt--->Amount"
                         ' yields "IIF(IsNull([Amt]),0,[Amt]) - IIF(IsNull([Amount]),0,[Amount]) As
-                        ' Difference1". A field name containing "," would split wrongly, because
-                        ' the arrow is turned into a comma.
+                        ' Difference1". The split is at the arrow, so a field name containing ","
+                        ' stays whole.
                         For n As Integer = 0 To lstDifferenceFlds.Items.Count - 1
                             Dim strings As String = lstDifferenceFlds.Items(n).ToString
-                            strings = strings.Replace("--->", ",")
-                            Dim Diffe As String() = strings.Split(",")
+                            Dim Diffe As String() = strings.Split(New String() {"--->"}, StringSplitOptions.None)
                             Dim Diff1 As String = "[" & Diffe(0).ToString() & "]"
                             Dim Diff2 As String = "[" & Diffe(1).ToString() & "]"
                             incrementvalue = incrementvalue & "IIF(IsNull(" & Diff1 & "),0," & Diff1 & ") - IIF(IsNull(" & Diff2 & "),0," & Diff2 & ") As Difference" & (n + 1) & ","
