@@ -402,7 +402,7 @@ Partial Public Class Frm_CompareFiles
                 If Avl_In_Primary = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "OnlyIn_Primary" : gRePeriodType = "OnlyIn_Primary"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Primary()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -416,11 +416,12 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
                 If Avl_In_Secondary = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "OnlyIn_Secondary" : gRePeriodType = "OnlyIn_Secondary"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Secondary()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -434,11 +435,12 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
                 If Inc_Primary_Dec_Secondary = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "Inc_Pri_Dec_Sec" : gRePeriodType = "Inc_Pri_Dec_Sec"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Inc_Primary_Desc_Secondary()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -452,11 +454,12 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
                 If Inc_Secondary_Dec_Primary = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "Inc_Sec_Dec_Pri" : gRePeriodType = "Inc_Sec_Dec_Pri"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Inc_Seconday_Desc_Primary()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -470,13 +473,14 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
                 ' This uses the same Prog_Primary as the primary-only sheet. Only
                 ' Check_DisplayResult and gRePeriodType differ here.
                 If No_Change_Pri_Sec = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "All_In_PriSec" : gRePeriodType = "All_In_PriSec"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Primary()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -490,12 +494,13 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
 
                 If Consolidate_List = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "Consolidate_List" : gRePeriodType = "Consolidate_List"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Consolidate()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -509,6 +514,7 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
                 If Save_Location = "Default_Location" Then
                     If IndexSheet_Opt = "True" Then
@@ -613,7 +619,7 @@ Partial Public Class Frm_CompareFiles
                         gReintFld = gREQryStr.Replace("'", "''")
                         AddTo_TemplateLog(1)
                     Else
-                        Dim frmNav As New FrmNavigate()
+                        Using frmNav As New FrmNavigate()
                         STartProgressBar()
                         With frmNav
                             If (Chk_PercDiff_Primary.Checked = True And Chk_PercDiff_Secondary.Checked = True) Then
@@ -676,6 +682,7 @@ Partial Public Class Frm_CompareFiles
                                 .Dispose()
                             End If
                         End With
+                        End Using
                     End If
                 Catch ex As Exception
                     EndProgressBar()
