@@ -568,6 +568,7 @@ Public Partial Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Compare Columns")
         Catch ex As Exception
         End Try
+        ExcelDisplayAndScreenupdationTrueStatus()
 
 
     End Sub
