@@ -185,7 +185,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Btn_Excel_Chart.Visible = False
             Else
                 ' The chart needs at least two columns in the first result table. Ds being Nothing
-                ' or holding no tables throws into the empty Catch.
+                ' or holding no tables throws into the Catch, which shows the error.
                 If Ds.Tables(0).Columns.Count >= 2 Then
                     Btn_Excel_Chart.Visible = True
                     ChartInitialize()
@@ -201,6 +201,8 @@ Partial Public Class Frm_AgingAnalysisResult
             End If
 
         Catch ex As Exception
+            Btn_Excel_Chart.Visible = False
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -222,7 +222,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             If TabControl1.SelectedTab.Name = "Chart" Then
                 ' The chart reads the first table of GlobalVariable1.Ds, not the selected rule's
                 ' table. With only one column, no chart is drawn and a message appears instead. If
-                ' Ds has no tables, the error is absorbed and the button keeps its previous
+                ' Ds has no tables, the error is shown and the button keeps its previous
                 ' visibility.
                 If GlobalVariable1.Ds.Tables(0).Columns.Count >= 2 Then
                     ' ChartInitialize runs before ModifyChartView every time.
@@ -238,7 +238,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                 Btn_Excel_Chart.Visible = False
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

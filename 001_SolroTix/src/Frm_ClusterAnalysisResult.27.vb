@@ -153,7 +153,7 @@ Partial Public Class Frm_ClusterAnalysisResult
     End Sub
     Private Sub Cbo_LoadTab_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_LoadTab.SelectedIndexChanged
         Try
-            ' If nothing is selected, SelectedItem is Nothing and the swallowed exception leaves
+            ' If nothing is selected, SelectedItem is Nothing and the Catch shows the error, leaving
             ' the charts unchanged. The "--None--" match ignores case.
             If Cbo_LoadTab.SelectedItem.ToString = "--None--" Then
                 Call DisableCtrls()
@@ -166,6 +166,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Call ModifyChartView()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub Btn_Sampling_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Sampling.Click

@@ -194,7 +194,7 @@ Partial Public Class Frm_NumericAnalysisResult
         Try
             If CType(TabControl1, TabControl).SelectedTab.Name = "Chart" Then
                 ' The chart is drawn only when the first result table has two or more columns. If
-                ' Ds has no table, the exception is swallowed and nothing changes.
+                ' Ds has no table, the Catch shows the error and hides the chart export button.
                 If Ds.Tables(0).Columns.Count >= 2 Then
                     Btn_Excel_Chart.Visible = True
                     ChartInitialize()
@@ -214,7 +214,8 @@ Partial Public Class Frm_NumericAnalysisResult
                 Btn_Extract.Visible = False
             End If
         Catch ex As Exception
-
+            Btn_Excel_Chart.Visible = False
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

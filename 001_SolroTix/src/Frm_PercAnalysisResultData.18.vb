@@ -160,7 +160,8 @@ Partial Public Class Frm_PercAnalysisResultData
             End If
 
         Catch ex As Exception
-
+            Btn_Extract.Visible = TabControl1.SelectedTab Is Nothing OrElse TabControl1.SelectedTab.Name <> "TabPage1"
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -28,7 +28,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             End If
 
         Catch ex As Exception
-
+            Btn_Excel_Chart.Visible = False
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

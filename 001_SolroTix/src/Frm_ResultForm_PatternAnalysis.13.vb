@@ -170,7 +170,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
         Try
             ' Only tab index 6 builds the chart, and only when the combined table has at least two
             ' columns. The name checks below run afterwards, so their Btn_Excel_Chart settings
-            ' take effect over this block.
+            ' take effect over this block, unless the chart build fails.
             If TabControl1.SelectedIndex <> 6 Then
                 UpDateMyStatus()
                 Btn_Excel_Chart.Visible = False
@@ -186,6 +186,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
         Catch ex As Exception
+            Btn_Excel_Chart.Visible = False
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         ' Tab names are compared with Option Compare Text, so case differences in the names still

@@ -166,10 +166,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Btn_Excel_Chart.Visible = False
             End If
         Catch ex As Exception
-
+            Btn_Excel_Chart.Visible = False
+            Btn_Extract.Visible = False
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         ' This block runs after the one above and is a separate Try, so it has the final say on
-        ' both buttons' visibility even when the chart setup failed.
+        ' both buttons' visibility unless the chart setup failed.
         Try
             If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                 Btn_Excel_Chart.Visible = False
