@@ -44,26 +44,31 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds1.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
                 Exit Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds2.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
                 Exit Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds3.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
                 Exit Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds4.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
                 Exit Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage1_Rule5" Then
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
                 Exit Try
             End If
         Catch ex As Exception

@@ -46,26 +46,31 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds1.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                 Me.TopMost = False
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds2.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
                 Me.TopMost = False
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds3.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
                 Me.TopMost = False
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds4.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
             ElseIf TabControl1.SelectedTab.Name = "TabPage1_Rule5" Then
                 Me.TopMost = False
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
             End If
         Catch ex As Exception
         End Try
