@@ -285,15 +285,22 @@ Partial Public Class Frm_JoinAndCompute2Files
             UnSelectAll(Chk_SecondaryShtFlds)
         End If
     End Sub
+    Private prevGroupByPrimary As String = Nothing
+    Private prevGroupBySecondary As String = Nothing
+
     ''' <summary>
     ''' The join field is taken out of both output lists so it cannot also be chosen as an output
-    ''' column.
+    ''' column. The field taken out for the previous join field is put back first.
     ''' </summary>
     Private Sub CboGroupBy_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CboGroupBy.SelectedIndexChanged
         Dim selectedField As String = Nothing
         selectedField = CboGroupBy.SelectedItem.ToString
+        If prevGroupByPrimary IsNot Nothing AndAlso Not Chk_PrimaryShtFlds.Items.Contains(prevGroupByPrimary) Then Chk_PrimaryShtFlds.Items.Add(prevGroupByPrimary)
+        prevGroupByPrimary = If(Chk_PrimaryShtFlds.Items.Contains(selectedField), selectedField, Nothing)
         Chk_PrimaryShtFlds.Items.Remove(selectedField)
         Try
+            If prevGroupBySecondary IsNot Nothing AndAlso SecLstFld.Contains(prevGroupBySecondary) AndAlso Not Chk_SecondaryShtFlds.Items.Contains(prevGroupBySecondary) Then Chk_SecondaryShtFlds.Items.Add(prevGroupBySecondary)
+            prevGroupBySecondary = If(Chk_SecondaryShtFlds.Items.Contains(selectedField), selectedField, Nothing)
             Chk_SecondaryShtFlds.Items.Remove(selectedField)
         Catch
 
