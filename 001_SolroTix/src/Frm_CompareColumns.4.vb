@@ -323,9 +323,7 @@ Partial Public Class Frm_CompareColumns
             Catch ex As Exception
 
             End Try
-            ' This selects by the stored name, so it relies on the rename above having set
-            ' SheetFileName.
-            Globals.ThisAddIn.Application.Sheets(SheetFileName).Select()
+            Globals.ThisAddIn.Application.ActiveSheet.Select()
             Globals.ThisAddIn.Application.Range("A1").Select()
             Globals.ThisAddIn.Application.Selection.Font.Bold = True
             ' A plain text value, so FormulaR1C1 stores it as-is and not as a formula.
