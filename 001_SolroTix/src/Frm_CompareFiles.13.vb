@@ -168,6 +168,7 @@ Partial Public Class Frm_CompareFiles
     Private Sub Mul_SecondaryFile_Reload()
 
         Dim SecSheetName As String
+        Dim HdrSheet As String = Nothing
 
         Try
             ' Exit Try skips only the copy; the header and schema reads below still run.
@@ -194,9 +195,17 @@ Partial Public Class Frm_CompareFiles
             ' After the source closes, the new copy is the active sheet. Its name is taken from
             ' Excel because Excel may rename it if the name is already in use.
             CopiedSheet = Globals.ThisAddIn.Application.ActiveSheet.Name
+            HdrSheet = CopiedSheet
 
 
         Catch ex As Exception
+            If Me.Mul_cboSecondarySheet.SelectedItem IsNot Nothing Then
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
 
         SecFileFldOrder = New ArrayList
@@ -206,14 +215,14 @@ Partial Public Class Frm_CompareFiles
         Dim b As Object
 
         Try
-            ' Worksheets refers to the active workbook, which after a successful copy is the one
-            ' holding the copied sheet.
-            Seclrws = Globals.ThisAddIn.Application.Worksheets(Me.Mul_cboSecondarySheet.SelectedItem.ToString).UsedRange.Columns.Count
+            ' The header row is read from the sheet this call copied into the active workbook;
+            ' with no copy (the placeholder) HdrSheet is Nothing and no header is read.
+            Seclrws = Globals.ThisAddIn.Application.Worksheets(HdrSheet).UsedRange.Columns.Count
 
             For b = 1 To Seclrws Step 1
 
-                If Globals.ThisAddIn.Application.Worksheets(Me.Mul_cboSecondarySheet.SelectedItem.ToString).Cells(1, b).value IsNot Nothing Then
-                    SecFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(Me.Mul_cboSecondarySheet.SelectedItem.ToString).Cells(1, b).value)
+                If Globals.ThisAddIn.Application.Worksheets(HdrSheet).Cells(1, b).value IsNot Nothing Then
+                    SecFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(HdrSheet).Cells(1, b).value)
 
                 End If
 
@@ -221,6 +230,7 @@ Partial Public Class Frm_CompareFiles
         Catch ex As Exception
         End Try
 
+        Dim conExcel As OleDbConnection = Nothing
         Try
 
             ' Column types come from this file on disk through OLE DB, not from the open workbook.
@@ -228,7 +238,6 @@ Partial Public Class Frm_CompareFiles
 
             Me.Mul_Chlb_SecFld.Items.Clear()
 
-            Dim conExcel As New OleDbConnection
             Dim tblSheets As New DataTable
             Dim dt2 As New DataTable
             Dim i As Integer
@@ -284,7 +293,18 @@ Partial Public Class Frm_CompareFiles
 
         Catch ex As Exception
 
+        Finally
+            If conExcel IsNot Nothing Then conExcel.Dispose()
         End Try
+
+        ' The headers are listed too, even when the sample data file cannot be read; only names
+        ' found in gCFNum are also offered as total fields.
+        For umn = 0 To SecFileFldOrder.Count - 1
+            If Not SecLstFld.Contains(SecFileFldOrder.Item(umn).ToString) Then SecLstFld.Add(SecFileFldOrder.Item(umn).ToString)
+            If gCFNum.Contains(SecFileFldOrder.Item(umn).ToString) AndAlso Not Me.Mul_Chlb_SecFld.Items.Contains(SecFileFldOrder.Item(umn).ToString) Then
+                Me.Mul_Chlb_SecFld.Items.Add(SecFileFldOrder.Item(umn).ToString)
+            End If
+        Next
 
     End Sub
 
