@@ -625,7 +625,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
             title1.ShadowOffset = 3
             Chart1.Titles.Add(title1)
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub

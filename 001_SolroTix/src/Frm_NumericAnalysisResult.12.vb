@@ -129,7 +129,7 @@ Partial Public Class Frm_NumericAnalysisResult
             'to stratum 1 table
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Strata-1") Then
             ' Stratum 1 goes to Chart2 with data from N1_cDs. The steps match the all-strata
-            ' block, but errors here are swallowed.
+            ' block.
             Try
 
                 Chart2 = New Chart
@@ -195,10 +195,11 @@ Partial Public Class Frm_NumericAnalysisResult
                 title1.ShadowOffset = 3
                 Chart2.Titles.Add(title1)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Strata-2") Then
-            ' Stratum 2 goes to Chart3 with data from N2_cDs. The steps and the swallowed errors
+            ' Stratum 2 goes to Chart3 with data from N2_cDs. The steps and the error message
             ' match the blocks above.
             Try
 
@@ -262,10 +263,11 @@ Partial Public Class Frm_NumericAnalysisResult
                 title1.ShadowOffset = 3
                 Chart3.Titles.Add(title1)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Strata-3") Then
-            ' Stratum 3 goes to Chart4 with data from N3_cDs. The steps and the swallowed errors
+            ' Stratum 3 goes to Chart4 with data from N3_cDs. The steps and the error message
             ' match the blocks above.
             Try
 
@@ -329,10 +331,11 @@ Partial Public Class Frm_NumericAnalysisResult
                 title1.ShadowColor = Color.FromArgb(CInt((CByte(32))), CInt((CByte(0))), CInt((CByte(0))), CInt((CByte(0))))
                 title1.ShadowOffset = 3
                 Chart4.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Strata-4") Then
-            ' Stratum 4 goes to Chart5 with data from N4_cDs. The steps and the swallowed errors
+            ' Stratum 4 goes to Chart5 with data from N4_cDs. The steps and the error message
             ' match the blocks above.
             Try
 
@@ -395,10 +398,11 @@ Partial Public Class Frm_NumericAnalysisResult
                 title1.ShadowOffset = 3
                 Chart5.Titles.Add(title1)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Strata-5") Then
-            ' Stratum 5 goes to Chart6 with data from N5_cDs. The steps and the swallowed errors
+            ' Stratum 5 goes to Chart6 with data from N5_cDs. The steps and the error message
             ' match the blocks above.
             Try
 
@@ -461,10 +465,11 @@ Partial Public Class Frm_NumericAnalysisResult
                 title1.ShadowOffset = 3
                 Chart6.Titles.Add(title1)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Strata-6") Then
-            ' Stratum 6 goes to Chart7 with data from N6_cDs. The steps and the swallowed errors
+            ' Stratum 6 goes to Chart7 with data from N6_cDs. The steps and the error message
             ' match the blocks above.
             Try
 
@@ -527,10 +532,11 @@ Partial Public Class Frm_NumericAnalysisResult
                 title1.ShadowOffset = 3
                 Chart7.Titles.Add(title1)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Strata-7") Then
-            ' Stratum 7 goes to Chart8 with data from N7_cDs. The steps and the swallowed errors
+            ' Stratum 7 goes to Chart8 with data from N7_cDs. The steps and the error message
             ' match the blocks above.
             Try
 
@@ -593,10 +599,11 @@ Partial Public Class Frm_NumericAnalysisResult
                 title1.ShadowOffset = 3
                 Chart8.Titles.Add(title1)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Strata-8") Then
-            ' Stratum 8 goes to Chart9 with data from N8_cDs. The steps and the swallowed errors
+            ' Stratum 8 goes to Chart9 with data from N8_cDs. The steps and the error message
             ' match the blocks above.
             Try
 
@@ -659,7 +666,8 @@ Partial Public Class Frm_NumericAnalysisResult
                 title1.ShadowOffset = 3
                 Chart9.Titles.Add(title1)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Strata-9") Then
             ' Stratum 9 goes to Chart10 with data from N9_cDs. This is the last numbered stratum;
@@ -725,7 +733,8 @@ Partial Public Class Frm_NumericAnalysisResult
                 title1.ShadowOffset = 3
                 Chart10.Titles.Add(title1)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Statistics") Then
             ' The statistics view goes to Chart11 with data from NS_cDs. It uses the same area,

@@ -23,10 +23,10 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
     Public Sub ChartInitialize()
         ' Option Compare Text makes these string tests case-insensitive, so "quadrant-all" also
         ' matches. An item must be selected: SelectedItem is read outside every Try, so a null
-        ' selection throws to the caller instead of being swallowed.
+        ' selection throws to the caller instead of being caught.
         If Cbo_LoadTab.SelectedItem.ToString = "Quadrant-All" Then
-            ' Any exception in the setup below is caught and discarded, which leaves the chart as
-            ' far as it got. The user sees no error.
+            ' Any exception in the setup below is caught and its message shown, which leaves the chart as
+            ' far as it got.
             Try
                 ' Each call creates a new chart and overwrites the field. Charts added to Panel2
                 ' by earlier calls are taken out just before this one is parented.
@@ -35,7 +35,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Chart1.Series.Clear()
                 Chart1.ChartAreas.Clear()
                 ' Binding comes before parenting. If the data set has no table, Tables(0) throws,
-                ' the Catch swallows it, and the chart is never added to the panel.
+                ' the Catch shows it, and the chart is never added to the panel.
                 Chart1.DataSource = GlobalVariable1.QA_cDs.Tables(0).DefaultView
 
                 ' Setting Parent adds the chart to Panel2's Controls. Dock Fill then sizes it to
@@ -109,13 +109,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart1.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-1" Then
             Try
                 ' Same setup as Quadrant-All, bound to Q1_cDs. A missing Tables(0) again leaves
-                ' the chart out of the panel, and the failure is swallowed.
+                ' the chart out of the panel, and the failure is shown.
                 Chart2 = New System.Windows.Forms.DataVisualization.Charting.Chart
                 Chart2.Legends.Clear()
                 Chart2.Series.Clear()
@@ -168,13 +169,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart2.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-2" Then
             Try
                 ' Same setup as Quadrant-All, bound to Q2_cDs. A missing Tables(0) again leaves
-                ' the chart out of the panel, and the failure is swallowed.
+                ' the chart out of the panel, and the failure is shown.
                 Chart3 = New System.Windows.Forms.DataVisualization.Charting.Chart
                 Chart3.Legends.Clear()
                 Chart3.Series.Clear()
@@ -227,13 +229,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart3.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-3" Then
             Try
                 ' Same setup as Quadrant-All, bound to Q3_cDs. A missing Tables(0) again leaves
-                ' the chart out of the panel, and the failure is swallowed.
+                ' the chart out of the panel, and the failure is shown.
                 Chart4 = New System.Windows.Forms.DataVisualization.Charting.Chart
                 Chart4.Legends.Clear()
                 Chart4.Series.Clear()
@@ -286,13 +289,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart4.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-4" Then
             Try
                 ' Same setup as Quadrant-All, bound to Q4_cDs. A missing Tables(0) again leaves
-                ' the chart out of the panel, and the failure is swallowed.
+                ' the chart out of the panel, and the failure is shown.
                 Chart5 = New System.Windows.Forms.DataVisualization.Charting.Chart
                 Chart5.Legends.Clear()
                 Chart5.Series.Clear()
@@ -345,13 +349,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart5.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             Try
                 ' Same setup as Quadrant-All, bound to QS_cDs. A missing Tables(0) again leaves
-                ' the chart out of the panel, and the failure is swallowed.
+                ' the chart out of the panel, and the failure is shown.
                 Chart6 = New System.Windows.Forms.DataVisualization.Charting.Chart
                 Chart6.Legends.Clear()
                 Chart6.Series.Clear()
@@ -404,7 +409,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart6.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
