@@ -332,9 +332,12 @@ Partial Public Class Frm_Analysis_Pattern_Result
                 cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             cn.Open()
+            Try
             Dim sAdapter As New OleDb.OleDbDataAdapter(sSQL, cn)
             sAdapter.Fill(Ds)
+            Finally
             cn.Close()
+            End Try
             Dim SortFld As String = Nothing
             Select Case Pattern_Result_Sort
                 Case "Count" : SortFld = "Count_PS"

@@ -346,6 +346,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 End If
 
                 Conn.Open()
+                Try
                 Cmd_Freq = New OleDbCommand
                 Cmd_Freq.Connection = Conn
                 Cmd_Freq.CommandText = frmSql
@@ -353,7 +354,10 @@ Partial Public Class Frm_ClusterAnalysisResult
                 da_Freq = New OleDbDataAdapter(frmSql, Conn)
                 da_Freq.Fill(Ds)
                 Cmd_Freq.Cancel()
+                dr.Close()
+                Finally
                 Conn.Close()
+                End Try
             End If
 
             DataGridView1.DataSource = Ds.Tables(0)
@@ -682,6 +686,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                         End If
                     End If
                     Conn.Open()
+                    Try
                     Cmd_Freq = New OleDbCommand
                     Cmd_Freq.Connection = Conn
                     Cmd_Freq.CommandText = Upper_PH_ConP
@@ -739,7 +744,10 @@ Partial Public Class Frm_ClusterAnalysisResult
 
 
                     Cmd_Freq.Cancel()
+                    dr.Close()
+                    Finally
                     Conn.Close()
+                    End Try
                 End If
 
             Next

@@ -390,6 +390,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 End If
 
                 Con1.Open()
+                Try
                 Cmd1 = New OleDbCommand
                 Cmd1.Connection = Con1
                 Cmd1.CommandText = SQLS
@@ -397,7 +398,10 @@ Partial Public Class Frm_ClusterAnalysisResult
                 adp1 = New OleDbDataAdapter(SQLS, Con1)
                 adp1.Fill(Ds)
                 Cmd1.Cancel()
+                reader.Close()
+                Finally
                 Con1.Close()
+                End Try
             End If
 
             DataGridView1.DataSource = Ds.Tables(0)
@@ -720,6 +724,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 
 
                     Con1.Open()
+                    Try
                     Cmd1 = New OleDbCommand
                     Cmd1.Connection = Con1
                     Cmd1.CommandText = SQLS_1
@@ -787,7 +792,10 @@ Partial Public Class Frm_ClusterAnalysisResult
                     End If
 
                     Cmd1.Cancel()
+                    reader.Close()
+                    Finally
                     Con1.Close()
+                    End Try
 
                 End If
 

@@ -414,6 +414,7 @@ Partial Class Frm_ClusterAnalysisResult
                 End If
 
                 oleDbConnection.Open()
+                Try
                 Dim Command As OleDb.OleDbCommand = New OleDb.OleDbCommand
                 Command.Connection = oleDbConnection
                 Command.CommandText = AllQuery
@@ -422,7 +423,10 @@ Partial Class Frm_ClusterAnalysisResult
                 da1 = New OleDb.OleDbDataAdapter(AllQuery, oleDbConnection)
                 da1.Fill(Ds)
                 Command.Cancel()
+                myReader.Close()
+                Finally
                 oleDbConnection.Close()
+                End Try
 
 
             End If
@@ -794,6 +798,7 @@ Partial Class Frm_ClusterAnalysisResult
 
 
                     oleDbConnection.Open()
+                    Try
                     Dim Command As OleDb.OleDbCommand = New OleDb.OleDbCommand
                     Command.Connection = oleDbConnection
                     Command.CommandText = AllQuery1
@@ -852,7 +857,10 @@ Partial Class Frm_ClusterAnalysisResult
 
                     End If
                     Command.Cancel()
+                    myReader.Close()
+                    Finally
                     oleDbConnection.Close()
+                    End Try
 
 
                 End If
