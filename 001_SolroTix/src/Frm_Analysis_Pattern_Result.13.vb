@@ -201,6 +201,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT1
                     frm.ShowDialog()
+                    frm.Dispose()
 
 
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
@@ -208,6 +209,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT2
                     frm.ShowDialog()
+                    frm.Dispose()
 
 
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
@@ -215,6 +217,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT3
                     frm.ShowDialog()
+                    frm.Dispose()
 
 
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
@@ -222,6 +225,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT4
                     frm.ShowDialog()
+                    frm.Dispose()
 
 
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
@@ -229,6 +233,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT5
                     frm.ShowDialog()
+                    frm.Dispose()
 
 
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
@@ -236,6 +241,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT6
                     frm.ShowDialog()
+                    frm.Dispose()
 
 
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
@@ -243,6 +249,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT7
                     frm.ShowDialog()
+                    frm.Dispose()
 
 
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
@@ -250,6 +257,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT8
                     frm.ShowDialog()
+                    frm.Dispose()
 
 
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
@@ -257,6 +265,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT9
                     frm.ShowDialog()
+                    frm.Dispose()
 
 
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
@@ -264,6 +273,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT10
                     frm.ShowDialog()
+                    frm.Dispose()
 
 
                 End If
