@@ -938,4 +938,104 @@ Public Class Investigate1Tests
         Assert.Equal(50, rows)
     End Sub
 
+    ''' <summary>Compare by Amt, then by ID: Amt is offered again among the fields of both sheets.</summary>
+    <Fact>
+    Public Sub Mnu_CompareFile_ChangingTheCompareByField_OffersTheEarlierOneAgain()
+        Dim a As New AddIn(Latest)
+        AddSheet(a, "Old", Previous)
+        Dim fields = ""
+        Press(a, "Mnu_CompareFile", Sub(f)
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Amt")
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "ID")
+                                        fields = String.Join(",", AddIn.Ctl(Of CheckedListBox)(f, "Chk_PrimaryShtFlds").Items.Cast(Of Object)()) & "|" &
+                                                 String.Join(",", AddIn.Ctl(Of CheckedListBox)(f, "Chk_SecondaryShtFlds").Items.Cast(Of Object)())
+                                        f.Close()
+                                    End Sub)
+        Assert.Equal("Name,Amt|Amt", fields)
+    End Sub
+
+    ''' <summary>Result Options ticked, then its dialog cancelled: the box is unticked and the % of difference choices
+    ''' are offered again.</summary>
+    <Fact>
+    Public Sub Mnu_CompareFile_CancelledResultOptions_OfferThePercentChoicesAgain()
+        Dim a As New AddIn(Latest)
+        AddSheet(a, "Old", Previous)
+        Dim state = ""
+        Press(a, "Mnu_CompareFile", Sub(f)
+                                        Dim options = AddIn.Ctl(Of CheckBox)(f, "Chk_ResultOptions")
+                                        GetType(CheckBox).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(options, {EventArgs.Empty})
+                                        Dim perc = AddIn.Ctl(Of CheckBox)(f, "Chk_PercDiff_Primary")
+                                        Dim page As Control = perc
+                                        Do Until TypeOf page Is TabPage : page = page.Parent : Loop
+                                        AddIn.Ctl(Of TabControl)(f, "Tab_Main").SelectedTab = CType(page, TabPage)
+                                        state = options.Checked & "|" & perc.Visible & "|" & AddIn.Ctl(Of CheckBox)(f, "Chk_PercDiff_Secondary").Visible
+                                        f.Close()
+                                    End Sub, Sub(o) o.BeginInvoke(New Action(Sub() AddIn.Ctl(Of Button)(o, "Btn_Cancel").PerformClick())))
+        Assert.Equal("False|True|True", state)
+    End Sub
+
+    ''' <summary>Multiple tab: a workbook chosen from the folder is closed again once its sheets are listed; its sheet
+    ''' "Old", copied in as "Old (2)" beside this workbook's own "Old", gives that copy's headers (Amount, Party), not those
+    ''' of this workbook's "Old".</summary>
+    <Fact>
+    Public Sub Mnu_CompareFile_MultipleTab_ClosesTheChosenWorkbookAndReadsItsCopiedSheet()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100})
+        AddSheet(a, "Old", {New Object() {"Party", "Amount"}, New Object() {"Acme", 100}})
+        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim other = a.Excel.Workbooks.Add()
+        other.ActiveSheet.Name = "Old"
+        other.ActiveSheet.Cells(1, 1).Value = "Amount" : other.ActiveSheet.Cells(1, 2).Value = "Party"
+        other.SaveAs(IO.Path.Combine(dir, "other.xlsx"))
+        other.Close()
+        Dim books = 0, fields As String() = Nothing
+        Press(a, "Mnu_CompareFile", Sub(f)
+                                        f.GetType().GetField("xDirect", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(f, dir & "/")
+                                        Dim wbList = AddIn.Ctl(Of ComboBox)(f, "Chlb_MultipleWorkbook")
+                                        wbList.Items.Add("other.xlsx")
+                                        Pick(wbList, "other.xlsx")
+                                        books = a.Excel.Workbooks.Count
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "Mul_cboSecondarySheet"), "Old")
+                                        fields = AddIn.Ctl(Of CheckedListBox)(f, "Chk_SecondaryShtFlds").Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray()
+                                        Click(f, "Btn_Cancel")
+                                    End Sub)
+        Assert.Empty(a.Messages)
+        Assert.Equal(1, books)
+        Assert.Equal({"Amount", "Party"}, fields)
+    End Sub
+
+    ''' <summary>As eLambda runs it on a listed sheet that is not the active one: the rows come from that sheet.</summary>
+    <Fact>
+    Public Sub Mnu_CompareColumns_ViaELambda_ComparesTheListedSheet()
+        Dim a As New AddIn({"Buyer", "Seller"}, {"A", "A"}, {"B", "C"})
+        AddSheet(a, "Later", {New Object() {"Buyer", "Seller"}, New Object() {"X", "X"}, New Object() {"Y", "Z"}})
+        Try
+            Press(a, "Mnu_CompareColumns", Sub(f)
+                                              SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                              SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+                                              SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Later"}
+                                              BuyerAgainstSeller(f)
+                                              AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                                              Click(f, "Btn_OK")
+                                          End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.Equal("X|X", Row(a.Excel.ActiveWorkbook.Worksheets("CompareColumns"), 2, 2))
+    End Sub
+
+    ''' <summary>Run from Search and Run, which gives Excel nothing back itself, with no row where Buyer and Seller
+    ''' agree: the job says so and turns Excel's alerts and screen updating back on.</summary>
+    <Fact>
+    Public Sub Mnu_CompareColumns_FromSearchAndRun_NoMatchingRow_TurnsAlertsBackOn()
+        Dim a As New AddIn({"Buyer", "Seller"}, {"A", "B"}, {"B", "C"})
+        Dim messages = a.RunFromSearch("Columns", Sub(f)
+                                                      BuyerAgainstSeller(f)
+                                                      AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                                                      Click(f, "Btn_OK")
+                                                  End Sub)
+        Assert.Equal({"No Records Found"}, messages.ToArray())
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
 End Class

@@ -992,4 +992,41 @@ Public Class UtilitiesTests
         Dim names = a.Excel.ActiveWorkbook.Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name)).OrderBy(Function(n) n).ToArray()
         Assert.Equal({"Chart", "Sheet1"}, names)
     End Sub
+
+    ''' <summary>Combine Multiple Workbooks (GlobalFunctions.Mnu_CombineMultipleWorkbooks; no ribbon button or Search and Run
+    ''' entry opens it) with Append ticked: a sheet that holds only its header adds no row, and the sheets after it are still
+    ''' appended.</summary>
+    <Fact>
+    Public Sub Mnu_CombineMultipleWorkbooks_AppendSkipsAHeaderOnlySheetAndKeepsTheSheetsAfterIt()
+        Dim a As New AddIn({"Amount"}, {100}, {250})
+        For Each n In {"Empty", "Later"}
+            a.Excel.ActiveWorkbook.Worksheets.Add(After:=a.Excel.ActiveWorkbook.Worksheets(a.Excel.ActiveWorkbook.Worksheets.Count)).Name = n
+            a.Sheet.Cells(1, 1).Value = "Amount"
+        Next
+        a.Sheet.Cells(2, 1).Value = 75
+        a.Excel.ActiveWorkbook.Worksheets(1).Select()
+        a.Excel.ActiveWorkbook.Save()
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.OfType(Of SolroTix.Frm_CombineWorkbooks)().Where(Function(x) x.Visible AndAlso x.Tag Is Nothing).ToList()
+                                       f.Tag = True
+                                       f.BeginInvoke(New MethodInvoker(Sub()
+                                                                           AddIn.Ctl(Of RadioButton)(f, "Rb_AllWorkSheets").Checked = True
+                                                                           AddIn.Ctl(Of TextBox)(f, "Txt_FileName").Text = "Combined_" & Guid.NewGuid().ToString("N")
+                                                                           AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = IO.Path.GetTempPath()
+                                                                           AddIn.Ctl(Of CheckBox)(f, "Chk_AppendFiles").Checked = True
+                                                                           AddIn.WithMessageAnswer("OK", Sub() AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick())
+                                                                       End Sub))
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            SolroTix.GlobalFunctions.Mnu_CombineMultipleWorkbooks()
+        Finally
+            timer.Stop()
+        End Try
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("AppendFiles")
+        Dim col = Enumerable.Range(1, 5).Select(Function(r) CStr(ws.Cells(r, 2).Value)).ToArray()
+        Assert.Equal({"Amount", "100", "250", "75", Nothing}, col)
+    End Sub
 End Class
