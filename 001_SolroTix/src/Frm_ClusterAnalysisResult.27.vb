@@ -153,7 +153,7 @@ Partial Public Class Frm_ClusterAnalysisResult
     End Sub
     Private Sub Cbo_LoadTab_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_LoadTab.SelectedIndexChanged
         Try
-            ' If nothing is selected, SelectedItem is Nothing and the swallowed exception leaves
+            ' If nothing is selected, SelectedItem is Nothing and the Catch shows the error, leaving
             ' the charts unchanged. The "--None--" match ignores case.
             If Cbo_LoadTab.SelectedItem.ToString = "--None--" Then
                 Call DisableCtrls()
@@ -166,6 +166,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Call ModifyChartView()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub Btn_Sampling_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Sampling.Click
@@ -180,6 +181,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT11 As DataTable = DT1
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT11
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -189,6 +191,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT22 As DataTable = DT2
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT22
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -198,6 +201,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT33 As DataTable = DT3
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT33
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -207,6 +211,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT44 As DataTable = DT4
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT44
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -216,6 +221,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT55 As DataTable = DT5
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT55
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -225,6 +231,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT66 As DataTable = DT6
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT66
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -234,6 +241,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT77 As DataTable = DT7
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT77
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -243,6 +251,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT88 As DataTable = DT8
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT88
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -252,6 +261,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim DT99 As DataTable = DT9
                     FrmExtractSamplingSize.DataGridView1.DataSource = DT99
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -261,6 +271,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     ' Rule 10 has no DT field and uses the first table of Ds_All.
                     FrmExtractSamplingSize.DataGridView1.DataSource = Ds_All.Tables(0)
                     FrmExtractSamplingSize.ShowDialog()
+                    FrmExtractSamplingSize.Dispose()
                 Catch ex As Exception
 
                 End Try

@@ -67,7 +67,7 @@ Partial Public Class Frm_CombineWorkbooks
                     ' InvDate becomes "Format([InvDate],'dd/MMM/yyyy') As InvDate1". The header
                     ' fix-up after the append renames InvDate1 back to InvDate.
                     gReSecFld = gReSecFld & "Format([" & PriFileFldOrder.Item(Ctxtoindex) & "],'dd/MMM/yyyy') As " & s & "1,"
-                    gReFirstFld = gReFirstFld & "a.Format([" & PriFileFldOrder.Item(Ctxtoindex) & "],'dd/MMM/yyyy') As " & s & "1,"
+                    gReFirstFld = gReFirstFld & "Format(a.[" & PriFileFldOrder.Item(Ctxtoindex) & "],'dd/MMM/yyyy') As " & s & "1,"
                 Else
                     gReSecFld = gReSecFld & "[" & PriFileFldOrder.Item(Ctxtoindex) & "],"
                     ' Fields for the first table carry the "a." prefix, while the secondary list
@@ -267,7 +267,7 @@ Partial Public Class Frm_CombineWorkbooks
                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(str_wokshart).Select()
                         Try
                             Dim lastCol As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange().Columns().Count()
-                            For i As Long = 0 To lastCol - 1 Step 1
+                            For i As Long = 0 To lastCol + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column - 2 Step 1
                                 Dim hcellvalue As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i + 1).value
                                 ' Under Option Compare Text, comparing with Nothing treats it as
                                 ' "", so both empty and missing header cells are skipped.

@@ -126,6 +126,7 @@ Partial Public Class Frm_CompareColumns
         If FrmNav.DataGridView1.RowCount = 0 Then
 
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            FrmNav.Dispose()
 
         Else
 
@@ -262,7 +263,7 @@ Partial Public Class Frm_CompareColumns
                                     Dim NoClm As Object = .Address
                                     NoClm = REMOVEALPHA(NoClm)
                                     Globals.ThisAddIn.Application.ActiveSheet.Columns("" & NoClm & "").EntireColumn.Select()
-                                    .Style = "Comma"
+                                    Globals.ThisAddIn.Application.Selection.Style = "Comma"
                                 End With
                             End If
 
@@ -274,7 +275,7 @@ Partial Public Class Frm_CompareColumns
                                     Dim NoClm As Object = .Address
                                     NoClm = REMOVEALPHA(NoClm)
                                     Globals.ThisAddIn.Application.ActiveSheet.Columns("" & NoClm & "").EntireColumn.Select()
-                                    .NumberFormat = "0.00"
+                                    Globals.ThisAddIn.Application.Selection.NumberFormat = "0.00"
                                 End With
                             End If
                         Catch ex As Exception
@@ -322,9 +323,7 @@ Partial Public Class Frm_CompareColumns
             Catch ex As Exception
 
             End Try
-            ' This selects by the stored name, so it relies on the rename above having set
-            ' SheetFileName.
-            Globals.ThisAddIn.Application.Sheets(SheetFileName).Select()
+            Globals.ThisAddIn.Application.ActiveSheet.Select()
             Globals.ThisAddIn.Application.Range("A1").Select()
             Globals.ThisAddIn.Application.Selection.Font.Bold = True
             ' A plain text value, so FormulaR1C1 stores it as-is and not as a formula.

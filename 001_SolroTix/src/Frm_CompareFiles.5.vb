@@ -262,12 +262,16 @@ Partial Public Class Frm_CompareFiles
             Dim myCommand As OleDbCommand = Nothing
             Dim myDataAdapter As OleDbDataAdapter = Nothing
             myConnection.Open()
-            myCommand = New OleDbCommand(sQuery, myConnection)
-            myCommand.ExecuteNonQuery()
-            myCommand.Cancel()
-            myCommand = New OleDbCommand(Grid_Query2, myConnection)
-            myCommand.ExecuteNonQuery()
-            myCommand.Cancel()
+            Try
+                myCommand = New OleDbCommand(sQuery, myConnection)
+                myCommand.ExecuteNonQuery()
+                myCommand.Cancel()
+                myCommand = New OleDbCommand(Grid_Query2, myConnection)
+                myCommand.ExecuteNonQuery()
+                myCommand.Cancel()
+            Finally
+                myConnection.Dispose()
+            End Try
             'Primary 
             Dim Dif_Tot1 As String = Nothing
             Dim Dif_Tot2 As String = Nothing
@@ -309,14 +313,13 @@ Partial Public Class Frm_CompareFiles
             Dim Dif_Main2 As String = Nothing
             Dim Dif_Main3 As String = Nothing
             Try
-                ' Items are read as "PrimaryField--->SecondaryField". A field name that contains a
-                ' comma would split wrongly. "Amount--->Value" gives
+                ' Items are read as "PrimaryField--->SecondaryField" and split at the arrow, so a
+                ' field name that holds a comma stays whole. "Amount--->Value" gives
                 ' (A.[Total_Amount]-B.[Total_Value]) as [Diff_Pri_Sec_Amount]. Both names need a
                 ' matching Total_ column, so they must be among the checked numeric fields.
                 For j As Integer = 0 To lstDifferenceFlds.Items.Count - 1
                     Dim astr As String = lstDifferenceFlds.Items(j).ToString
-                    astr = astr.Replace("--->", ",")
-                    Dim tempstr() As String = astr.Split(",")
+                    Dim tempstr() As String = astr.Split(New String() {"--->"}, StringSplitOptions.None)
                     Dim str1 As String = "A.[Total_" & tempstr(0).ToString & "]"
                     Dim str2 As String = "B.[Total_" & tempstr(1).ToString & "]"
                     Dif_Main1 = Dif_Main1 & "(" & str1 & "-" & str2 & ") as [Diff_Pri_Sec_" & tempstr(0).ToString & "],"
@@ -399,7 +402,7 @@ Partial Public Class Frm_CompareFiles
                 If Avl_In_Primary = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "OnlyIn_Primary" : gRePeriodType = "OnlyIn_Primary"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Primary()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -413,11 +416,12 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
                 If Avl_In_Secondary = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "OnlyIn_Secondary" : gRePeriodType = "OnlyIn_Secondary"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Secondary()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -431,11 +435,12 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
                 If Inc_Primary_Dec_Secondary = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "Inc_Pri_Dec_Sec" : gRePeriodType = "Inc_Pri_Dec_Sec"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Inc_Primary_Desc_Secondary()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -449,11 +454,12 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
                 If Inc_Secondary_Dec_Primary = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "Inc_Sec_Dec_Pri" : gRePeriodType = "Inc_Sec_Dec_Pri"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Inc_Seconday_Desc_Primary()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -467,13 +473,14 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
                 ' This uses the same Prog_Primary as the primary-only sheet. Only
                 ' Check_DisplayResult and gRePeriodType differ here.
                 If No_Change_Pri_Sec = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "All_In_PriSec" : gRePeriodType = "All_In_PriSec"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Primary()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -487,12 +494,13 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
 
                 If Consolidate_List = "True" Then
                     Total_SheetCount = Total_SheetCount + 1
                     Check_DisplayResult = "Consolidate_List" : gRePeriodType = "Consolidate_List"
-                    Dim frmNav As New FrmNavigate()
+                    Using frmNav As New FrmNavigate()
                     Prog_Consolidate()
                     With frmNav
                         If (FrmResultsEarlyBinding() = True) Then
@@ -506,6 +514,7 @@ Partial Public Class Frm_CompareFiles
                             EndProgressBar() : Exit Sub
                         End If
                     End With
+                    End Using
                 End If
                 If Save_Location = "Default_Location" Then
                     If IndexSheet_Opt = "True" Then
@@ -610,7 +619,7 @@ Partial Public Class Frm_CompareFiles
                         gReintFld = gREQryStr.Replace("'", "''")
                         AddTo_TemplateLog(1)
                     Else
-                        Dim frmNav As New FrmNavigate()
+                        Using frmNav As New FrmNavigate()
                         STartProgressBar()
                         With frmNav
                             If (Chk_PercDiff_Primary.Checked = True And Chk_PercDiff_Secondary.Checked = True) Then
@@ -673,8 +682,11 @@ Partial Public Class Frm_CompareFiles
                                 .Dispose()
                             End If
                         End With
+                        End Using
                     End If
                 Catch ex As Exception
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
             End If
 SkipDelete:

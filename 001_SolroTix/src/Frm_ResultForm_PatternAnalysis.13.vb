@@ -44,26 +44,31 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds1.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
                 Exit Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds2.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
                 Exit Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds3.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
                 Exit Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds4.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
                 Exit Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage1_Rule5" Then
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
                 Exit Try
             End If
         Catch ex As Exception
@@ -170,7 +175,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
         Try
             ' Only tab index 6 builds the chart, and only when the combined table has at least two
             ' columns. The name checks below run afterwards, so their Btn_Excel_Chart settings
-            ' take effect over this block.
+            ' take effect over this block, unless the chart build fails.
             If TabControl1.SelectedIndex <> 6 Then
                 UpDateMyStatus()
                 Btn_Excel_Chart.Visible = False
@@ -186,6 +191,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
         Catch ex As Exception
+            Btn_Excel_Chart.Visible = False
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         ' Tab names are compared with Option Compare Text, so case differences in the names still

@@ -46,26 +46,31 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds1.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                 Me.TopMost = False
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds2.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
                 Me.TopMost = False
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds3.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
                 Me.TopMost = False
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds4.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
             ElseIf TabControl1.SelectedTab.Name = "TabPage1_Rule5" Then
                 Me.TopMost = False
                 Dim ExtractSampling As New FrmExtractSamplingSize
                 ExtractSampling.DataGridView1.DataSource = GlobalVariable1.Ds.Tables(0)
                 ExtractSampling.ShowDialog()
+                ExtractSampling.Dispose()
             End If
         Catch ex As Exception
         End Try
@@ -166,10 +171,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Btn_Excel_Chart.Visible = False
             End If
         Catch ex As Exception
-
+            Btn_Excel_Chart.Visible = False
+            Btn_Extract.Visible = False
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         ' This block runs after the one above and is a separate Try, so it has the final say on
-        ' both buttons' visibility even when the chart setup failed.
+        ' both buttons' visibility unless the chart setup failed.
         Try
             If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                 Btn_Excel_Chart.Visible = False
