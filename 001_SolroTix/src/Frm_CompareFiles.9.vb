@@ -7,7 +7,7 @@ Partial Public Class Frm_CompareFiles
     ''' Checks each sheet named in Mul_cboSecondarySheet against the primary table's column list.
     ''' For each sheet whose sorted column names match, it records the sheet in three lists and
     ''' shows its header fields. It then copies all recorded sheets in one operation after sheet
-    ''' AVSheet of workbook Cp. Errors are caught at every level and no message is shown.
+    ''' AVSheet of workbook Cp. Errors are caught at every level; only a failed copy shows a message.
     ''' </summary>
     Private Sub Fetch_Matching_Sheets_And_Load_in_CheckBox1()
         Dim anu As Integer
@@ -24,6 +24,7 @@ Partial Public Class Frm_CompareFiles
                 ' Cleared for each sheet so the header list holds only the sheet now being
                 ' checked.
                 Mul_SecFileFldOrder.Clear()
+                Dim cnn As New OleDbConnection
                 Try
 
 
@@ -42,7 +43,6 @@ Partial Public Class Frm_CompareFiles
                     Mul_lstSelFlds.Items.Clear()
                     Mul_PriLst.Clear()
                     Mul_Seclst.Clear()
-                    Dim cnn As New OleDbConnection
                     Dim dtsch, dtcols As New DataTable
                     Dim dtcols1 As New DataTable
 
@@ -79,6 +79,12 @@ Partial Public Class Frm_CompareFiles
                     ' be a sheet or range of this workbook, given in the schema's own name form.
                     dtcols1 = cnn.GetOleDbSchemaTable(Data.OleDb.OleDbSchemaGuid.Columns, (New Object() {Nothing, Nothing, tabname, Nothing}))
                     Dim cnt2 As Integer = dtcols1.Rows.Count
+                    For fp As Integer = 0 To dtcols1.Rows.Count - 1
+                        Select Case dtcols1.Rows(fp)("DATA_TYPE")
+                            Case 130, 201, 129, 202, 3, 4, 2, 14, 5, 131, 16, 21, 19, 18, 17, 20, 7, 133, 135, 6
+                                Mul_PriLst.Add(dtcols1.Rows(fp)("COLUMN_NAME").ToString)
+                        End Select
+                    Next
                     If cnt2 = cnt1 Or Not cnt2 = cnt1 Then
 
                         ' Schema row order does not matter here, because both lists are sorted
@@ -175,6 +181,8 @@ Partial Public Class Frm_CompareFiles
 vtp2:
                 Catch ex As Exception
 
+                Finally
+                    cnn.Close()
                 End Try
                 'next sheet from secondary file
             Next
@@ -317,12 +325,14 @@ vtp2:
                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {Ary_Mul_AppendFile(0), Ary_Mul_AppendFile(1), Ary_Mul_AppendFile(2), Ary_Mul_AppendFile(3), Ary_Mul_AppendFile(4), Ary_Mul_AppendFile(5), Ary_Mul_AppendFile(6), Ary_Mul_AppendFile(7), Ary_Mul_AppendFile(8), Ary_Mul_AppendFile(9), Ary_Mul_AppendFile(10), Ary_Mul_AppendFile(11), Ary_Mul_AppendFile(12), Ary_Mul_AppendFile(13), Ary_Mul_AppendFile(14), Ary_Mul_AppendFile(15), Ary_Mul_AppendFile(16), Ary_Mul_AppendFile(17), Ary_Mul_AppendFile(18), Ary_Mul_AppendFile(19), Ary_Mul_AppendFile(20), Ary_Mul_AppendFile(21), Ary_Mul_AppendFile(22), Ary_Mul_AppendFile(23), Ary_Mul_AppendFile(24), Ary_Mul_AppendFile(25), Ary_Mul_AppendFile(26), Ary_Mul_AppendFile(27), Ary_Mul_AppendFile(28), Ary_Mul_AppendFile(29)}).Select()
                         Globals.ThisAddIn.Application.Sheets(Ary_Mul_AppendFile(0)).Activate()
                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {Ary_Mul_AppendFile(0), Ary_Mul_AppendFile(1), Ary_Mul_AppendFile(2), Ary_Mul_AppendFile(3), Ary_Mul_AppendFile(4), Ary_Mul_AppendFile(5), Ary_Mul_AppendFile(6), Ary_Mul_AppendFile(7), Ary_Mul_AppendFile(8), Ary_Mul_AppendFile(9), Ary_Mul_AppendFile(10), Ary_Mul_AppendFile(11), Ary_Mul_AppendFile(12), Ary_Mul_AppendFile(13), Ary_Mul_AppendFile(14), Ary_Mul_AppendFile(15), Ary_Mul_AppendFile(16), Ary_Mul_AppendFile(17), Ary_Mul_AppendFile(18), Ary_Mul_AppendFile(19), Ary_Mul_AppendFile(20), Ary_Mul_AppendFile(21), Ary_Mul_AppendFile(22), Ary_Mul_AppendFile(23), Ary_Mul_AppendFile(24), Ary_Mul_AppendFile(25), Ary_Mul_AppendFile(26), Ary_Mul_AppendFile(27), Ary_Mul_AppendFile(28), Ary_Mul_AppendFile(29)}).Copy(After:=Globals.ThisAddIn.Application.Workbooks(Cp).Worksheets(AVSheet))
-                        Globals.ThisAddIn.Application.ActiveWorkbook.Save()
 
                 End Select
+                If tcp > 0 And tcp <= 30 Then
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+                End If
 
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         Catch ex As Exception
         End Try
