@@ -108,7 +108,7 @@ Partial Public Class Frm_CompareMultipleSheets
                         End If
                     Next
                     If LCase(gReActualcond).Contains("sc_no") Then
-                        gReActualcond = gReActualcond.Replace("sc_no", "l" & "." & "[sc_no]")
+                        gReActualcond = gReActualcond.Replace("sc_no", "A" & "." & "[sc_no]")
                     End If
                 End If
             Catch ex As Exception
@@ -126,6 +126,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 Dim objXlcmd As OleDbCommand = Nothing
                 Dim objxlAdapter As OleDbDataAdapter = Nothing
                 objXlconn.Open()
+                Try
                 For i As Integer = 0 To Final_Manual_ShtList.Count - 1
                     Dim STrshtName As String = Nothing
                     STrshtName = Final_Manual_ShtList.Item(i).ToString
@@ -133,7 +134,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     '---- Get the numeric fields selected under primary file
                     For fld As Integer = 0 To AryPriNumFldNames.Count - 1
                         'Creating Numeric fields as primary file format
-                        If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString Then
+                        If AryPriNumFldNames(fld).ToString = SECAryPriNumFldNames(fld).ToString Then
                             REQryString = REQryString & "Sum(A." & "[" & AryPriNumFldNames(fld) & "]" & ") as [Total_" & AryPriNumFldNames(fld).ToString & "],"
                         Else
                             REQryString = REQryString & "Sum(A." & "[" & AryPriNumFldNames(fld) & "]" & ") as [Total_" & AryPriNumFldNames(fld).ToString & "]," & "Sum(A." & "[" & SECAryPriNumFldNames(fld) & "]" & ") as [Total_" & SECAryPriNumFldNames(fld).ToString & "],"
@@ -154,6 +155,9 @@ Partial Public Class Frm_CompareMultipleSheets
                     objXlcmd.ExecuteNonQuery()
                     objXlcmd.Cancel()
                 Next
+                Finally
+                    objXlconn.Dispose()
+                End Try
 
                 Dim REQryString5 As String = Nothing
                 Dim REQryString6 As String = Nothing
@@ -164,12 +168,12 @@ Partial Public Class Frm_CompareMultipleSheets
                 Dim sumqry1 As String = Nothing
                 Try
                     For prifl As Integer = 0 To AryPriNumFldNames.Count - 1
-                        REQryString5 = REQryString5 & "[Total_" & AryPriNumFldNames(prifl) & "]"
-                        sumqry1 = sumqry1 & "0"
+                        REQryString5 = REQryString5 & "[Total_" & AryPriNumFldNames(prifl) & "]" & ","
+                        sumqry1 = sumqry1 & "0" & ","
                     Next
                     If Not REQryString5 Is Nothing Then
-                        qry = REQryString5
-                        sumqry = sumqry1
+                        qry = REQryString5.TrimEnd(CChar(","))
+                        sumqry = sumqry1.TrimEnd(CChar(","))
                     End If
                     Count_Qry5 = Nothing
                     Ary_CalcPercentage.Clear()
@@ -183,7 +187,9 @@ Partial Public Class Frm_CompareMultipleSheets
                     REQrystring8 = REQrystring8.TrimEnd(CChar(","))
                     Count_Qry5 = Count_Qry5.TrimEnd(CChar(","))
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
                 End Try
                 Dim REQryStrfr_Common As String = Nothing
                 Dim REQryStrfr_Pri As String = Nothing
@@ -321,7 +327,8 @@ Partial Public Class Frm_CompareMultipleSheets
                         End With
                     End If
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception
