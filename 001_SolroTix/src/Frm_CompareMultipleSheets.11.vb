@@ -17,12 +17,22 @@ Partial Public Class Frm_CompareMultipleSheets
         ElseIf Rb_Manual.Checked = True Then
             ' In manual mode each checked primary field is offered in both pick lists, so it can
             ' be paired with any field.
-            Ary_TotCond.Add(CheckedListBox1.SelectedItem.ToString())
+            If CheckedListBox1.SelectedIndex >= 0 AndAlso CheckedListBox1.GetItemChecked(CheckedListBox1.SelectedIndex) AndAlso Not Ary_TotCond.Contains(CheckedListBox1.SelectedItem.ToString()) Then
+                Ary_TotCond.Add(CheckedListBox1.SelectedItem.ToString())
+            End If
             lstDifferenceFlds.Items.Clear()
+            ListBox1.Items.Clear()
+            ListBox2.Items.Clear()
             For I = 0 To CheckedListBox1.Items.Count - 1
                 If CheckedListBox1.GetItemChecked(I) Then
                     ListBox1.Items.Add(CheckedListBox1.Items(I).ToString())
                     ListBox2.Items.Add(CheckedListBox1.Items(I).ToString())
+                End If
+            Next
+            For I = 0 To CheckedListBox2.Items.Count - 1
+                If CheckedListBox2.GetItemChecked(I) Then
+                    ListBox1.Items.Add(CheckedListBox2.Items(I).ToString())
+                    ListBox2.Items.Add(CheckedListBox2.Items(I).ToString())
                 End If
             Next
         End If
@@ -37,6 +47,14 @@ Partial Public Class Frm_CompareMultipleSheets
                 End If
             Next
         ElseIf Rb_Manual.Checked = True Then
+            ListBox1.Items.Clear()
+            ListBox2.Items.Clear()
+            For I = 0 To CheckedListBox1.Items.Count - 1
+                If CheckedListBox1.GetItemChecked(I) Then
+                    ListBox1.Items.Add(CheckedListBox1.Items(I).ToString())
+                    ListBox2.Items.Add(CheckedListBox1.Items(I).ToString())
+                End If
+            Next
             For I = 0 To CheckedListBox2.Items.Count - 1
                 If CheckedListBox2.GetItemChecked(I) Then
                     ListBox1.Items.Add(CheckedListBox2.Items(I).ToString())
