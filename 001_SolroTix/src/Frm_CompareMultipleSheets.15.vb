@@ -12,8 +12,8 @@ Partial Public Class Frm_CompareMultipleSheets
          ' next lines depend on this order.
          cboSecondarySheet.Items.Insert(cboSecondarySheet.SelectedIndex + 1, cboSecondarySheet.Items(cboSecondarySheet.SelectedIndex - 1))
          cboSecondarySheet.Items.RemoveAt(cboSecondarySheet.SelectedIndex - 1)
-         cboSecondarySheet.SetItemChecked(cboSecondarySheet.SelectedIndex + 1, True)
-         cboSecondarySheet.SelectedIndex = cboSecondarySheet.SelectedIndex + 1
+         cboSecondarySheet.SetItemChecked(cboSecondarySheet.SelectedIndex, True)
+         cboSecondarySheet.SelectedIndex = cboSecondarySheet.SelectedIndex
       Catch
       End Try
    End Sub
@@ -24,8 +24,8 @@ Partial Public Class Frm_CompareMultipleSheets
          If cboSecondarySheet.SelectedItem = cboSecondarySheet.Items(iLast) Then Exit Sub
          cboSecondarySheet.Items.Insert(cboSecondarySheet.SelectedIndex, cboSecondarySheet.Items(cboSecondarySheet.SelectedIndex + 1))
          cboSecondarySheet.Items.RemoveAt(cboSecondarySheet.SelectedIndex + 1)
-         cboSecondarySheet.SetItemChecked(cboSecondarySheet.SelectedIndex - 1, True)
-         cboSecondarySheet.SelectedIndex = cboSecondarySheet.SelectedIndex - 1
+         cboSecondarySheet.SetItemChecked(cboSecondarySheet.SelectedIndex, True)
+         cboSecondarySheet.SelectedIndex = cboSecondarySheet.SelectedIndex
       Catch ex As Exception
       End Try
    End Sub
@@ -179,8 +179,8 @@ Partial Public Class Frm_CompareMultipleSheets
          Dim HeaderValue As String = Nothing
          For count = 1 To totalColums
             Dim HeaderCell = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, count)
-            ' An empty header cell adds Nothing. The ToString further down then throws, and the
-            ' outer Catch ends the method without output.
+            ' An empty header cell adds Nothing, which is left out of the column list further
+            ' down.
             HeaderValue = HeaderCell.Value
             colHeads.Add(HeaderValue)
          Next
@@ -210,14 +210,18 @@ Partial Public Class Frm_CompareMultipleSheets
          ObjDR = objcmd.ExecuteReader
          ObjDR.Read().ToString()
          For j As Integer = 1 To ObjDR.FieldCount
-            ' Each total is converted to Int64 from its text, so a fractional sum is rounded to a
-            ' whole number. An empty column sums to DBNull, whose empty text fails the conversion
+            ' Each total is converted to Double from its text, so a fractional sum keeps its
+            ' decimals. An empty column sums to DBNull, whose empty text fails the conversion
             ' and jumps to the Catch.
-            Dim col_val As Int64 = ObjDR(j - 1).ToString
+            Dim col_val As Double = ObjDR(j - 1).ToString
             ColumnValues.Add(col_val)
          Next
          ObjDR.Close()
       Catch ex As Exception
+         ObjConn.Close()
+         EndProgressBar()
+         Me.Cursor = Cursors.Default
+         Exit Sub
       End Try
       ObjConn.Close()
 
@@ -229,7 +233,7 @@ Partial Public Class Frm_CompareMultipleSheets
          Dim Str_Perc As String = Nothing
 
          For colcount As Integer = 0 To colHeads.Count - 1
-            Str_ColNames = Str_ColNames & colHeads(colcount).ToString & ","
+            If colHeads(colcount) IsNot Nothing Then Str_ColNames = Str_ColNames & colHeads(colcount).ToString & ","
          Next
          Str_ColNames = Str_ColNames.TrimEnd(",")
 
@@ -246,7 +250,11 @@ Partial Public Class Frm_CompareMultipleSheets
             HeaderVal = HeaderVal.Replace("-", "")
             ' ColumnValues(AryCount) is the total for the same column only while both lists keep
             ' the order of Ary_CalcPercentage.
-            Str_Perc = Str_Perc & HeaderName & "*100/" & HeaderVal & " as [Perc_" & HeaderName & "],"
+            If CDbl(HeaderVal) = 0 Then
+               Str_Perc = Str_Perc & "Null as [Perc_" & HeaderName & "],"
+            Else
+               Str_Perc = Str_Perc & HeaderName & "*100/" & HeaderVal & " as [Perc_" & HeaderName & "],"
+            End If
          Next
          Str_Perc = Str_Perc.TrimEnd(",")
 
@@ -277,7 +285,9 @@ Partial Public Class Frm_CompareMultipleSheets
          End With
          Me.Cursor = Cursors.Default
       Catch ex As Exception
-
+         EndProgressBar()
+         Me.Cursor = Cursors.Default
+         MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
       End Try
    End Sub
 
