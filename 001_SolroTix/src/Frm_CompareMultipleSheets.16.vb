@@ -25,8 +25,8 @@ Partial Public Class Frm_CompareMultipleSheets
 
             End Try
 
+            Dim DrawCs As OleDbConnection = Nothing
             Try
-                Dim DrawCs As OleDbConnection
                 GlobalVariable1.s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 CheckedListBox2.Items.Clear()
                 DrawCs = New OleDbConnection
@@ -107,7 +107,9 @@ Partial Public Class Frm_CompareMultipleSheets
                 Next
                 DrawCs.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                If DrawCs IsNot Nothing Then DrawCs.Close()
             End Try
         End If
 
