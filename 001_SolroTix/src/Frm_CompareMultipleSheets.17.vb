@@ -207,9 +207,13 @@ Partial Public Class Frm_CompareMultipleSheets
 
         'Rename the origina column sheets
         Globals.ThisAddIn.Application.Sheets(shtExtractData).Select()
-        ' The "_ColWise" suffix adds 8 characters, so this rename needs a source name of 23 or
-        ' fewer.
-        Globals.ThisAddIn.Application.Sheets(shtExtractData).Name = shtSource & "_ColWise"
+        ' The "_ColWise" suffix adds 8 characters, so a source name longer than 23 is cut to 23
+        ' to stay within Excel's 31-character limit.
+        Try
+            Globals.ThisAddIn.Application.Sheets(shtExtractData).Name = If(shtSource.Length > 23, shtSource.Substring(0, 23), shtSource) & "_ColWise"
+        Catch ex As Exception
+            Globals.ThisAddIn.Application.Sheets(shtExtractData).Name = If(shtSource.Length > 20, shtSource.Substring(0, 20), shtSource) & "_ColWise_" & Now.Second
+        End Try
 
 
         'Last Cell Address to set heading bold
