@@ -116,7 +116,7 @@ Partial Public Class Frm_CompareMultipleSheets
         Catch ex As Exception
             ' The name is already taken, so the current second is appended, for example
             ' "PT_Sheet1_42".
-            PT_Sht_Name = PT_Sht_Name & "_" & Now.Second
+            PT_Sht_Name = PT_Sht_Name.Substring(0, Math.Min(PT_Sht_Name.Length, 28)) & "_" & Now.Second
             Globals.ThisAddIn.Application.ActiveSheet.Name = PT_Sht_Name
         End Try
 
@@ -245,7 +245,12 @@ Partial Public Class Frm_CompareMultipleSheets
 
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Globals.ThisAddIn.Application.Sheets(Org2Dsplay_Sht_Name).Select()
-        Globals.ThisAddIn.Application.Sheets(Org2Dsplay_Sht_Name).Name = Org_Sht & "_Value"
+        Dim Value_Sht_Name As String = Org_Sht.Substring(0, Math.Min(Org_Sht.Length, 25)) & "_Value"
+        Try
+            Globals.ThisAddIn.Application.Sheets(Org2Dsplay_Sht_Name).Name = Value_Sht_Name
+        Catch ex As Exception
+            Globals.ThisAddIn.Application.Sheets(Org2Dsplay_Sht_Name).Name = Value_Sht_Name.Substring(0, Math.Min(Value_Sht_Name.Length, 28)) & "_" & Now.Second
+        End Try
 
         Dim Col_Name As String
 
