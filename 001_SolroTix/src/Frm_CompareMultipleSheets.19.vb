@@ -162,9 +162,13 @@ Partial Public Class Frm_CompareMultipleSheets
         Globals.ThisAddIn.Application.Range("A1").Select()
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Globals.ThisAddIn.Application.Sheets(OrgSht2Display).Select()
-        ' Unlike the earlier renames, this one has no fallback. The name "_Diff" must be unused
-        ' and within 31 characters.
-        Globals.ThisAddIn.Application.Sheets(OrgSht2Display).Name = OrgSht & "_Diff"
+        ' Like the earlier renames, this one falls back when the "_Diff" name is taken or longer
+        ' than 31 characters: a shortened name with the current second appended.
+        Try
+            Globals.ThisAddIn.Application.Sheets(OrgSht2Display).Name = OrgSht & "_Diff"
+        Catch ex As Exception
+            Globals.ThisAddIn.Application.Sheets(OrgSht2Display).Name = OrgSht.Substring(0, Math.Min(OrgSht.Length, 20)) & "_Diff_" & Now.Second
+        End Try
         Dim Frm_Add As String = Nothing
         Frm_Add = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Address
         ' For example, "$A$1:$H$12" becomes "$H$12", then "H12" after the "$" signs are removed.
