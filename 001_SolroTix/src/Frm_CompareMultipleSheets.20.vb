@@ -243,8 +243,13 @@ Partial Public Class Frm_CompareMultipleSheets
 
         Globals.ThisAddIn.Application.Sheets(NewShtName2OpenToDisplay).Select()
         ' "_Both" adds 5 characters, so this rename needs an original name of at most 26
-        ' characters and no existing sheet with this name.
-        Globals.ThisAddIn.Application.Sheets(NewShtName2OpenToDisplay).Name = OrgWksheetName & "_Both"
+        ' characters and no existing sheet with this name. Otherwise a shortened name with the
+        ' current second appended is used.
+        Try
+            Globals.ThisAddIn.Application.Sheets(NewShtName2OpenToDisplay).Name = OrgWksheetName & "_Both"
+        Catch ex As Exception
+            Globals.ThisAddIn.Application.Sheets(NewShtName2OpenToDisplay).Name = OrgWksheetName.Substring(0, Math.Min(OrgWksheetName.Length, 20)) & "_Both_" & Now.Second
+        End Try
 
         Dim HeaderRange As String = (Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Address)
         ' For "$A$1:$F$20", this gives "$F$20", then "F20". The REMOVEALPHA result serves as the
