@@ -12,6 +12,7 @@ Partial Public Class Frm_CompareMultipleSheets
             Dim OBJ As New Frm_DisplaySparklinesOption
             ' Modal; this form waits until the options dialog closes.
             OBJ.ShowDialog()
+            OBJ.Dispose()
         End If
     End Sub
 
