@@ -37,7 +37,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 Next
 
                 For m = 0 To CheckedSecItems.Count - 1
-                    Cond1 = Cond1 & CheckedSecItems(m).ToString
+                    Cond1 = Cond1 & CheckedSecItems(m).ToString & ","
                 Next
                 Cond1 = Cond1.TrimEnd(",")
                 ' These lists are not cleared here, so every selection change in manual mode
@@ -80,6 +80,7 @@ Partial Public Class Frm_CompareMultipleSheets
             Next
         Catch ex As Exception
         End Try
+        Dim Conn As New OleDbConnection
         Try
 
             '' open the Excel file
@@ -93,7 +94,6 @@ Partial Public Class Frm_CompareMultipleSheets
 
             End If
             '''================
-            Dim Conn As New OleDbConnection
             Dim objtable1 As New DataTable
             Dim objtable2 As New DataTable
             Dim i As Integer
@@ -222,7 +222,9 @@ Partial Public Class Frm_CompareMultipleSheets
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Conn.Close()
         End Try
     End Sub
     ''' <summary>
