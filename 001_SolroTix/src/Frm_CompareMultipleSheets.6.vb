@@ -93,15 +93,22 @@ Partial Public Class Frm_CompareMultipleSheets
                     gReActualcond = gReActualcond.Replace("[", "")
                     gReActualcond = gReActualcond.Replace("]", "")
 
+                    Dim FldNames As New List(Of String)
                     For cnt = 0 To gCFAllFields.Count - 1
 
                         If gReActualcond.Contains(gCFAllFields(cnt)) Then
-                            gReActualcond = gReActualcond.Replace(gCFAllFields(cnt), "A.[" + gCFAllFields(cnt) + "] ")
+                            FldNames.Add(System.Text.RegularExpressions.Regex.Escape(gCFAllFields(cnt).ToString))
                         End If
                     Next
+                    ' Longer names are tried first and all names are replaced in one pass, so a
+                    ' name that is part of a longer name does not split it.
+                    If FldNames.Count > 0 Then
+                        FldNames.Sort(Function(x, y) y.Length.CompareTo(x.Length))
+                        gReActualcond = System.Text.RegularExpressions.Regex.Replace(gReActualcond, String.Join("|", FldNames), Function(m) "A.[" + m.Value + "] ")
+                    End If
 
                     If LCase(gReActualcond).Contains("sc_no") Then
-                        gReActualcond = gReActualcond.Replace("sc_no", "l.[sc_no]")
+                        gReActualcond = gReActualcond.Replace("sc_no", "A.[sc_no]")
                     End If
                 End If
             Catch ex1 As Exception
@@ -110,6 +117,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
             STartProgressBar()
 
+            Dim OleCon As OleDb.OleDbConnection = Nothing
             Try
                 Str_MergeAll = Nothing
                 Str_DestinFile = Nothing
@@ -118,7 +126,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
                 ' HDR=YES makes the first sheet row the column names, which the [field] references
                 ' below depend on.
-                Dim OleCon As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                OleCon = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 Dim oCmd As OleDb.OleDbCommand = Nothing
                 Dim oAdapt As OleDb.OleDbDataAdapter = Nothing
                 OleCon.Open()
@@ -129,9 +137,9 @@ Partial Public Class Frm_CompareMultipleSheets
                 Str_MergeAll = " A.[" & Str_PrimaryFld & "] as [" & Str_PrimaryFld & "], count(A.[" & Str_PrimaryFld & "]) as [Count_" & Str_PrimaryFld & "],"
 
                 For Ctr As Int32 = 0 To Ary_PrimarySheet.Count - 1
-                    ' When the selected items in both lists have the same text, only the primary
-                    ' sum is added. Otherwise the primary and secondary sums are added as a pair.
-                    If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString = True Then
+                    ' When the fields at this position in both lists have the same name, only the
+                    ' primary sum is added. Otherwise the primary and secondary sums are added as a pair.
+                    If Ary_PrimarySheet(Ctr).ToString = Ary_SecondarySheet(Ctr).ToString Then
                         Str_MergeAll = Str_MergeAll & "Sum(A.[" & Ary_PrimarySheet(Ctr) & "]) as [Total_" & Ary_PrimarySheet(Ctr).ToString & "],"
                     Else
                         Str_MergeAll = Str_MergeAll & "Sum(A.[" & Ary_PrimarySheet(Ctr) & "]) as [Total_" & Ary_PrimarySheet(Ctr).ToString & "],Sum(A.[" & Ary_SecondarySheet(Ctr) & "]) as [Total_" & Ary_SecondarySheet(Ctr).ToString & "],"
@@ -173,7 +181,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     StrTblName_1 = " A.[" & Str_PrimaryFld & "] as [" & Str_PrimaryFld & "], count(A.[" & Str_PrimaryFld & "]) as [Count_" & Str_PrimaryFld & "],"
 
                     For Ctr As Int32 = 0 To Ary_SecondarySheet.Count - 1
-                        If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString = True Then
+                        If Ary_PrimarySheet(Ctr).ToString = Ary_SecondarySheet(Ctr).ToString Then
                             StrTblName_1 = StrTblName_1 & "Sum(A.[" & Ary_SecondarySheet(Ctr) & "]) as [Total_" & Ary_SecondarySheet(Ctr).ToString & "],"
                         Else
                             ' In these tables the secondary sum comes before the primary sum, the
@@ -211,16 +219,16 @@ Partial Public Class Frm_CompareMultipleSheets
                 Dim StrCalculate As String = Nothing
 
                 Try
-                    ' The names and zeros are joined with no separator. With one field Amount this
+                    ' The names and zeros are joined with commas. With one field Amount this
                     ' gives [Total_Amount] and 0.
                     For Fld As Int32 = 0 To Ary_PrimarySheet.Count - 1
-                        Str_ColName = Str_ColName & "[Total_" & Ary_PrimarySheet(Fld) & "]"
-                        Str_ColValue = Str_ColValue & "0"
+                        Str_ColName = Str_ColName & "[Total_" & Ary_PrimarySheet(Fld) & "],"
+                        Str_ColValue = Str_ColValue & "0,"
                     Next
 
                     If Str_ColName IsNot Nothing Then
-                        Str_ColName = Str_ColName
-                        Str_ColValue = Str_ColValue
+                        Str_ColName = Str_ColName.TrimEnd(",")
+                        Str_ColValue = Str_ColValue.TrimEnd(",")
                     End If
 
                     Count_Qry5 = Nothing
@@ -264,8 +272,8 @@ Partial Public Class Frm_CompareMultipleSheets
                         ColumnStr_1 = ColumnStr_1 & "(" & Str_Secndryfld & "-" & Str_PrimaryTotalfld & ") as [Diff_Pri_Sec_" & strArray(0).ToString() & "], (" & Str_Secndryfld & "-" & Str_PrimaryTotalfld & ")/100.00 as [PercentageOfDiff_Pri_Sec_" & strArray(0).ToString() & "],"
                         ' For keys found only on the primary side, the other side counts as 0, so
                         ' the difference is the primary total itself.
-                        ColumnStr_2 = ColumnStr_2 & "(" & Str_PrimaryTotalfld & "-0) as [Diff_Pri_Sec_" & strArray(0).ToString() & "], (" & Str_PrimaryTotalfld & "-0)/100.00 as [PercentageOfDiff_Pri_Sec_" & strArray(0).ToString() & "]"
-                        ColumnStr_3 = ColumnStr_3 & "(" & Str_Secndryfld & "-0) as [Diff_Pri_Sec_" & strArray(0).ToString() & "], (" & Str_Secndryfld & "-0)/100.00 as [PercentageOfDiff_Pri_Sec_" & strArray(0).ToString() & "]"
+                        ColumnStr_2 = ColumnStr_2 & "(" & Str_PrimaryTotalfld & "-0) as [Diff_Pri_Sec_" & strArray(0).ToString() & "], (" & Str_PrimaryTotalfld & "-0)/100.00 as [PercentageOfDiff_Pri_Sec_" & strArray(0).ToString() & "],"
+                        ColumnStr_3 = ColumnStr_3 & "(" & Str_Secndryfld & "-0) as [Diff_Pri_Sec_" & strArray(0).ToString() & "], (" & Str_Secndryfld & "-0)/100.00 as [PercentageOfDiff_Pri_Sec_" & strArray(0).ToString() & "],"
                     Next
 
                     ColumnStr_1 = ColumnStr_1.TrimEnd(",")
@@ -385,11 +393,14 @@ Partial Public Class Frm_CompareMultipleSheets
                         .DataGridView1.DoubleBuffered(True)
                     End With
                 Catch ex1 As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex1.Message(), "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message(), "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Finally
+                If OleCon IsNot Nothing Then OleCon.Dispose()
             End Try
 
         Catch ex As Exception
