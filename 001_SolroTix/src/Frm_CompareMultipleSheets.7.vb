@@ -141,14 +141,19 @@ Partial Public Class Frm_CompareMultipleSheets
                     gReActualcond = gReActualcond.Replace("[", "")
                     gReActualcond = gReActualcond.Replace("]", "")
 
+                    Dim flds As New List(Of String)
                     For i As Integer = 0 To gCFAllFields.Count - 1
                         If gReActualcond.Contains(gCFAllFields(i)) Then
-                            gReActualcond = gReActualcond.Replace(gCFAllFields(i), "A.[" + gCFAllFields(i) + "] ")
+                            flds.Add(System.Text.RegularExpressions.Regex.Escape(gCFAllFields(i).ToString()))
                         End If
 
                     Next
+                    If flds.Count > 0 Then
+                        flds.Sort(Function(x, y) y.Length.CompareTo(x.Length))
+                        gReActualcond = System.Text.RegularExpressions.Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", flds) & ")(?!\w)", "A.[$1] ")
+                    End If
                     If LCase(gReActualcond).Contains("sc_no") Then
-                        gReActualcond = gReActualcond.Replace("sc_no", "l.[sc_no]")
+                        gReActualcond = gReActualcond.Replace("sc_no", "A.[sc_no]")
                     End If
 
                 End If
@@ -170,7 +175,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
                 ' HDR=YES makes the first sheet row the column names, which the bracketed field
                 ' names below refer to.
-                Dim connsec As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                Using connsec As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 Dim sCmd_Sec As OleDbCommand = Nothing
                 Dim sAdapter_Sec As OleDbDataAdapter = Nothing
                 connsec.Open()
@@ -206,6 +211,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 sCmd_Sec = New OleDbCommand(sqry, connsec)
                 sCmd_Sec.ExecuteNonQuery()
                 sCmd_Sec.Cancel()
+                sCmd_Sec.Dispose()
                 Count_Qry1 = vbNullString
                 Count_Qry2 = vbNullString
                 Count_Qry3 = vbNullString
@@ -246,6 +252,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     sCmd_Sec = New OleDbCommand(Extqry, connsec)
                     sCmd_Sec.ExecuteNonQuery()
                     sCmd_Sec.Cancel()
+                    sCmd_Sec.Dispose()
                 Next
 
                 Count_Qry1 = Count_Qry1.TrimEnd(","c)
@@ -299,7 +306,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     Next
                     Count_Qry5 = Count_Qry5.TrimEnd(","c)
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 Dim Diffls As String = Nothing
@@ -344,19 +351,19 @@ Partial Public Class Frm_CompareMultipleSheets
 
                         ' The select list and join rely on at least one checked secondary sheet.
                         ' With none, Count_Qry1 through Count_Qry4 are empty.
-                        gREQryStr = "Select [1].[" + strdupfldname + "] as [" + strdupfldname + "]" + "," + "[1].[" + "Count_" + strdupfldname + "]" + " as [" + "Count_" & strdupfldname + "_1" + "]," + Count_Qry1 + ", " + Count_Qry2 + " " + AryTot_1 + " " + AryTot_2 + " " + " from [" + "Com_1" + "]" + " as [1]," + Count_Qry3 + " where " + Count_Qry4
+                        gREQryStr = "Select [1].[" + strdupfldname + "] as [" + strdupfldname + "]" + "," + "[1].[" + "Count_" + strdupfldname + "]" + " as [" + "Count_" & strdupfldname + "_1" + "]," + Count_Qry1 + ", " + Count_Qry2 + " " + If(AryTot_1, ",") + " " + AryTot_2 + " " + " from [" + "Com_1" + "]" + " as [1]," + Count_Qry3 + " where " + Count_Qry4
 
                     Else
-                        gREQryStr = "Select [1].[" + strdupfldname + "] as [" + strdupfldname + "]" + "," + "[1].[" + "Count_" + strdupfldname + "]" + " as [" + "Count_" & strdupfldname + "_1" + "]," + Count_Qry1 + ", " + Count_Qry2 + " " + AryTot_1 + " " + AryTot_2 + "," + Count_Qry5 + " from [" + "Com_1" + "]" + " as [1]," + Count_Qry3 + " where " + Count_Qry4
+                        gREQryStr = "Select [1].[" + strdupfldname + "] as [" + strdupfldname + "]" + "," + "[1].[" + "Count_" + strdupfldname + "]" + " as [" + "Count_" & strdupfldname + "_1" + "]," + Count_Qry1 + ", " + Count_Qry2 + " " + If(AryTot_1, ",") + " " + AryTot_2 + "," + Count_Qry5 + " from [" + "Com_1" + "]" + " as [1]," + Count_Qry3 + " where " + Count_Qry4
 
                     End If
                 Else
 
                     If Count_Qry5 = vbNullString Then
-                        gREQryStr = "SELECT [1].[" + strdupfldname + "] as [" + strdupfldname + "]" + "," + "[1].[" + "Count_" + strdupfldname + "]" + " as [" + "Count_" & strdupfldname + "_1" + "]," + Count_Qry1 + ", " + Count_Qry2 + " " + AryTot_1 + " " + AryTot_2 + "," + "[A].[" & gReGroupBy + "]" + " from [" + "Com_1" + "]" + " as [1]," + Count_Qry3 + " where " + Count_Qry4
+                        gREQryStr = "SELECT [1].[" + strdupfldname + "] as [" + strdupfldname + "]" + "," + "[1].[" + "Count_" + strdupfldname + "]" + " as [" + "Count_" & strdupfldname + "_1" + "]," + Count_Qry1 + ", " + Count_Qry2 + " " + If(AryTot_1, ",") + " " + AryTot_2 + "," + "[1].[" & gReGroupBy + "]" + " from [" + "Com_1" + "]" + " as [1]," + Count_Qry3 + " where " + Count_Qry4
                     Else
-                        gREQryStr = "SELECT [1].[" + strdupfldname + "] as [" + strdupfldname + "]" + "," + "[1].[" + "Count_" + strdupfldname + "]" + " as [" + "Count_" & strdupfldname + "_1" + "]," + Count_Qry1 + ", " + Count_Qry2 + " " + AryTot_1 + " " + AryTot_2 + "," + Count_Qry5 + "," _
-                            + "[A].[" & gReGroupBy + "]" + " from [" + "Com_1" + "]" + " as [1]," + Count_Qry3 + " where " + Count_Qry4
+                        gREQryStr = "SELECT [1].[" + strdupfldname + "] as [" + strdupfldname + "]" + "," + "[1].[" + "Count_" + strdupfldname + "]" + " as [" + "Count_" & strdupfldname + "_1" + "]," + Count_Qry1 + ", " + Count_Qry2 + " " + If(AryTot_1, ",") + " " + AryTot_2 + "," + Count_Qry5 + "," _
+                            + "[1].[" & gReGroupBy + "]" + " from [" + "Com_1" + "]" + " as [1]," + Count_Qry3 + " where " + Count_Qry4
                     End If
 
                 End If
@@ -444,10 +451,11 @@ Partial Public Class Frm_CompareMultipleSheets
 
                     End If
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
-
+                End Using
             Catch ex As Exception
 
                 MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
