@@ -78,13 +78,14 @@ Partial Public Class Frm_CompareMultipleSheets
                         End If
                     Next
                     If LCase(gReActualcond).Contains("sc_no") = True Then
-                        gReActualcond = gReActualcond.Replace("sc_no", "l.[sc_no]")
+                        gReActualcond = gReActualcond.Replace("sc_no", "A.[sc_no]")
                     End If
                 End If
             Catch ex As Exception
 
             End Try
             STartProgressBar()
+            Dim Cn1 As OleDbConnection = Nothing
             Try
                 Dim f1ff1 As String
                 Dim fn1 As String
@@ -92,7 +93,6 @@ Partial Public Class Frm_CompareMultipleSheets
                 Dim F1Son As String
                 Dim rFirstfld As String
                 Dim Sonfls As String
-                Dim Cn1 As OleDbConnection
 
 
                 Dim Cmd As OleDbCommand
@@ -107,7 +107,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
                 Sonfls = " A.[" & rFirstfld & "] as [" & rFirstfld & "], count(A.[" & rFirstfld & "]) as [Count_" & rFirstfld & "],"
                 For ii As Integer = 0 To Ary_Pri_FileTotalFlds.Count - 1
-                    If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString Then
+                    If Ary_Pri_FileTotalFlds(ii).ToString = Ary_Sec_FileTotalFlds(ii).ToString Then
                         Sonfls = Sonfls & "Sum(A.[" & Ary_Pri_FileTotalFlds(ii) & "]) as [Total_" & Ary_Pri_FileTotalFlds(ii).ToString & "],"
                     Else
                         Sonfls = Sonfls & "Sum(A.[" & Ary_Pri_FileTotalFlds(ii) & "]) as [Total_" & Ary_Pri_FileTotalFlds(ii).ToString & "],Sum(A.[" & Ary_Sec_FileTotalFlds(ii) & "]) as [Total_" & Ary_Sec_FileTotalFlds(ii).ToString & "],"
@@ -139,7 +139,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     F1Son = Nothing
                     F1Son = " A.[" & rFirstfld & "] as [" & rFirstfld & "], count(A.[" & rFirstfld & "]) as [Count_" & rFirstfld & "],"
                     For ij As Integer = 0 To Ary_Sec_FileTotalFlds.Count - 1
-                        If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString Then
+                        If Ary_Pri_FileTotalFlds(ij).ToString = Ary_Sec_FileTotalFlds(ij).ToString Then
                             F1Son = F1Son & "Sum(A.[" & Ary_Sec_FileTotalFlds(ij) & "]) as [Total_" & Ary_Sec_FileTotalFlds(ij).ToString & "],"
                         Else
                             F1Son = F1Son & "Sum(A.[" & Ary_Sec_FileTotalFlds(ij) & "]) as [Total_" & Ary_Sec_FileTotalFlds(ij).ToString & "],Sum(A.[" & Ary_Pri_FileTotalFlds(ij) & "]) as [Total_" & Ary_Pri_FileTotalFlds(ij).ToString & "],"
@@ -207,11 +207,11 @@ Partial Public Class Frm_CompareMultipleSheets
                     For ja As Integer = 0 To lstDifferenceFlds.Items.Count - 1
                         Dim Datapath As String = lstDifferenceFlds.Items.Item(ja).ToString
                         Dim sArr As String() = Datapath.Split(New String() {"--->"}, StringSplitOptions.None)
-                        Dim sW1 As String = "A.[Total_" & sArr(0).ToString & "]"
-                        Dim sW2 As String = "B.[Total_" & sArr(1).ToString & "]"
+                        Dim sW1 As String = "[1].[Total_" & sArr(0).ToString & "]"
+                        Dim sW2 As String = "[#].[Total_" & sArr(1).ToString & "]"
                         DifferenceQry = DifferenceQry & "(" & sW2 & "-" & sW1 & ") as [Diff_Pri_Sec_" & sArr(0).ToString & "], (" & sW2 & "-" & sW1 & ")/100.00 as [PercentageOfDiff_Pri_Sec_" & sArr(0).ToString & "],"
-                        DifferenceQry_ByOne = DifferenceQry_ByOne & "(" & sW1 & "-0) as [Diff_Pri_Sec_" & sArr(0).ToString & "], (" & sW1 & "-0)/100.00 as [PercentageOfDiff_Pri_Sec_" & sArr(0).ToString & "]"
-                        DifferenceCondQry = DifferenceCondQry & "(" & sW2 & "-0) as [Diff_Pri_Sec_" & sArr(0).ToString & "], (" & sW2 & "-0)/100.00 as [PercentageOfDiff_Pri_Sec_" & sArr(0).ToString & "]"
+                        DifferenceQry_ByOne = DifferenceQry_ByOne & "(" & sW1 & "-0) as [Diff_Pri_Sec_" & sArr(0).ToString & "], (" & sW1 & "-0)/100.00 as [PercentageOfDiff_Pri_Sec_" & sArr(0).ToString & "],"
+                        DifferenceCondQry = DifferenceCondQry & "(" & sW2 & "-0) as [Diff_Pri_Sec_" & sArr(0).ToString & "], (" & sW2 & "-0)/100.00 as [PercentageOfDiff_Pri_Sec_" & sArr(0).ToString & "],"
                     Next
                     DifferenceQry = DifferenceQry.TrimEnd(",")
                     DifferenceQry_ByOne = DifferenceQry_ByOne.TrimEnd(",")
@@ -234,15 +234,17 @@ Partial Public Class Frm_CompareMultipleSheets
                 gREQryStr = Nothing
                 If gReGroupBy = Nothing Then
                     For join_cond As Integer = 0 To cboSecondarySheet.CheckedItems.Count - 1
-                        gREQryStr = gREQryStr & "SELECT [1].[" & rFirstfld & "] as [" & rFirstfld & "],[1].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_1],[" & join_cond + 2 & "].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_1]-[Count_" & rFirstfld & "_" & join_cond + 2 & "]) as [Difference_Count] " & QryTotFld1 & " [" & join_cond + 2 & "]." & f1ff1 & " as [Total_" & Ary_Sec_FileTotalFlds(0).ToString & "_" & join_cond + 2 & "]" & DifferenceQry & ",'Comp_1_" & join_cond + 2 & "' As Comment from [Com_1] as [1],[Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]  Union All" & _
-                        " SELECT [1].[" & rFirstfld & "] as [" & rFirstfld & "],[1].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_1],0 as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_1]-[Count_" & rFirstfld & "_" & join_cond + 2 & "]) as [Difference_Count]   " & QryTotFld1 & " " & QryTotFld2 & " as [Total_" & Ary_Sec_FileTotalFlds(0).ToString & "_" & join_cond + 2 & "]" & DifferenceQry_ByOne & ",'Comp_1_" & join_cond + 2 & "' As Comment from [Com_1] as [1] WHERE NOT EXISTS (Select [" & rFirstfld & "] from [Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]) Union All" & _
-                        " SELECT [" & join_cond + 2 & "].[" & rFirstfld & "] as [" & rFirstfld & "],0 as [Count_" & rFirstfld & "_1],[" & join_cond + 2 & "].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_" & join_cond + 2 & "]-[Count_" & rFirstfld & "_1]) as [Difference_Count] " & qry4 & " [" & join_cond + 2 & "]." & f1ff1 & " as [Total_" & Ary_Sec_FileTotalFlds(0).ToString & "_" & join_cond + 2 & "]" & DifferenceCondQry & ",'Comp_1_" & join_cond + 2 & "' As Comment from [Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] WHERE NOT EXISTS (Select [" & rFirstfld & "] from [Com_1] as [1] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]) Union All "
+                        gREQryStr = gREQryStr & "SELECT [1].[" & rFirstfld & "] as [" & rFirstfld & "],[1].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_1],[" & join_cond + 2 & "].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_1]-[Count_" & rFirstfld & "_" & join_cond + 2 & "]) as [Difference_Count] " & QryTotFld1 & " " & BuildSecTotals(Ary_Sec_FileTotalFlds, join_cond + 2, False) & DifferenceQry & ",'Comp_1_" & join_cond + 2 & "' As Comment from [Com_1] as [1],[Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]  Union All" & _
+                        " SELECT [1].[" & rFirstfld & "] as [" & rFirstfld & "],[1].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_1],0 as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_1]-[Count_" & rFirstfld & "_" & join_cond + 2 & "]) as [Difference_Count]   " & QryTotFld1 & " " & BuildSecTotals(Ary_Sec_FileTotalFlds, join_cond + 2, True) & DifferenceQry_ByOne & ",'Comp_1_" & join_cond + 2 & "' As Comment from [Com_1] as [1] WHERE NOT EXISTS (Select [" & rFirstfld & "] from [Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]) Union All" & _
+                        " SELECT [" & join_cond + 2 & "].[" & rFirstfld & "] as [" & rFirstfld & "],0 as [Count_" & rFirstfld & "_1],[" & join_cond + 2 & "].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_" & join_cond + 2 & "]-[Count_" & rFirstfld & "_1]) as [Difference_Count] " & qry4 & " " & BuildSecTotals(Ary_Sec_FileTotalFlds, join_cond + 2, False) & DifferenceCondQry & ",'Comp_1_" & join_cond + 2 & "' As Comment from [Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] WHERE NOT EXISTS (Select [" & rFirstfld & "] from [Com_1] as [1] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]) Union All "
+                        gREQryStr = gREQryStr.Replace("[#]", "[" & join_cond + 2 & "]")
                     Next
                 Else
                     For join_cond As Integer = 0 To cboSecondarySheet.CheckedItems.Count - 1
-                        gREQryStr = gREQryStr & "SELECT [1].[" & rFirstfld & "] as [" & rFirstfld & "],[1].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_1],[" & join_cond + 2 & "].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_1]-[Count_" & rFirstfld & "_" & join_cond + 2 & "]) as [Difference_Count] " & QryTotFld1 & " [" & join_cond + 2 & "]." & f1ff1 & " as [Total_" & Ary_Sec_FileTotalFlds(0).ToString & "_" & join_cond + 2 & "]" & DifferenceQry & ",[1].[" & gReGroupBy & "],'Comp_1_" & join_cond + 2 & "' As Comment from [Com_1] as [1],[Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]  Union All" & _
-                        " SELECT [1].[" & rFirstfld & "] as [" & rFirstfld & "],[1].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_1],0 as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_1]-[Count_" & rFirstfld & "_" & join_cond + 2 & "]) as [Difference_Count]   " & QryTotFld1 & " " & QryTotFld2 & " as [Total_" & Ary_Sec_FileTotalFlds(0).ToString & "_" & join_cond + 2 & "]" & DifferenceQry_ByOne & ",[1].[" & gReGroupBy & "],'Comp_1_" & join_cond + 2 & "' As Comment from [Com_1] as [1] WHERE NOT EXISTS (Select [" & rFirstfld & "] from [Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]) Union All" & _
-                        " SELECT [" & join_cond + 2 & "].[" & rFirstfld & "] as [" & rFirstfld & "],0 as [Count_" & rFirstfld & "_1],[" & join_cond + 2 & "].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_" & join_cond + 2 & "]-[Count_" & rFirstfld & "_1]) as [Difference_Count] " & qry4 & " [" & join_cond + 2 & "]." & f1ff1 & " as [Total_" & Ary_Sec_FileTotalFlds(0).ToString & "_" & join_cond + 2 & "]" & DifferenceCondQry & ",[" & join_cond + 2 & "].[" & gReGroupBy & "],'Comp_1_" & join_cond + 2 & "' As Comment from [Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] WHERE NOT EXISTS (Select [" & rFirstfld & "] from [Com_1] as [1] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]) Union All "
+                        gREQryStr = gREQryStr & "SELECT [1].[" & rFirstfld & "] as [" & rFirstfld & "],[1].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_1],[" & join_cond + 2 & "].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_1]-[Count_" & rFirstfld & "_" & join_cond + 2 & "]) as [Difference_Count] " & QryTotFld1 & " " & BuildSecTotals(Ary_Sec_FileTotalFlds, join_cond + 2, False) & DifferenceQry & ",[1].[" & gReGroupBy & "],'Comp_1_" & join_cond + 2 & "' As Comment from [Com_1] as [1],[Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]  Union All" & _
+                        " SELECT [1].[" & rFirstfld & "] as [" & rFirstfld & "],[1].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_1],0 as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_1]-[Count_" & rFirstfld & "_" & join_cond + 2 & "]) as [Difference_Count]   " & QryTotFld1 & " " & BuildSecTotals(Ary_Sec_FileTotalFlds, join_cond + 2, True) & DifferenceQry_ByOne & ",[1].[" & gReGroupBy & "],'Comp_1_" & join_cond + 2 & "' As Comment from [Com_1] as [1] WHERE NOT EXISTS (Select [" & rFirstfld & "] from [Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]) Union All" & _
+                        " SELECT [" & join_cond + 2 & "].[" & rFirstfld & "] as [" & rFirstfld & "],0 as [Count_" & rFirstfld & "_1],[" & join_cond + 2 & "].[Count_" & rFirstfld & "] as [Count_" & rFirstfld & "_" & join_cond + 2 & "], ([Count_" & rFirstfld & "_" & join_cond + 2 & "]-[Count_" & rFirstfld & "_1]) as [Difference_Count] " & qry4 & " " & BuildSecTotals(Ary_Sec_FileTotalFlds, join_cond + 2, False) & DifferenceCondQry & ",[" & join_cond + 2 & "].[" & gReGroupBy & "],'Comp_1_" & join_cond + 2 & "' As Comment from [Com_" & join_cond + 2 & "] as [" & join_cond + 2 & "] WHERE NOT EXISTS (Select [" & rFirstfld & "] from [Com_1] as [1] where [1].[" & rFirstfld & "]=[" & join_cond + 2 & "].[" & rFirstfld & "]) Union All "
+                        gREQryStr = gREQryStr.Replace("[#]", "[" & join_cond + 2 & "]")
                     Next
 
                 End If
@@ -334,16 +336,27 @@ Partial Public Class Frm_CompareMultipleSheets
                     End If
 
                 Catch ex1 As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch EX As Exception
                 MessageBox.Show(EX.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
+            Finally
+                If Cn1 IsNot Nothing Then Cn1.Dispose()
             End Try
 
         Catch E As Exception
 
         End Try
     End Sub
+
+    Private Function BuildSecTotals(ByVal flds As ArrayList, ByVal tbl As Integer, ByVal zero As Boolean) As String
+        Dim res As String = ""
+        For Each fld As Object In flds
+            res = res & If(zero, "0", "[" & tbl & "].[Total_" & fld.ToString & "]") & " as [Total_" & fld.ToString & "_" & tbl & "],"
+        Next
+        Return res.TrimEnd(","c)
+    End Function
 End Class
