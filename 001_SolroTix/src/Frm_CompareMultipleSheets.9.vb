@@ -25,7 +25,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     End If
                 Next
                 For i = 0 To Ary_Cond.Count - 1
-                    Cond1 = Cond1 & Ary_Cond(i).ToString
+                    Cond1 = Cond1 & Ary_Cond(i).ToString & ","
                 Next
                 Cond1 = Cond1.TrimEnd(",")
                 Ary_gQryTotal2.Add(Cond1)
@@ -121,7 +121,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 Dim gSecCompFileName As String = Nothing
                 Dim GroupyBy As String = CboGroupBy.SelectedItem.ToString
 
-                Dim ExcelConnection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                Using ExcelConnection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 Dim strNewSQL2 As OleDbCommand = Nothing
                 Dim Ole_dbAdpt1 As OleDbDataAdapter = Nothing
                 Dim i As Integer
@@ -164,7 +164,7 @@ Partial Public Class Frm_CompareMultipleSheets
                         If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString Then
                             gSecCompFileName = gSecCompFileName & "Sum(A.[" & Ary_gQryTotal2(i) & "]) as [Total_" & Ary_gQryTotal2(i).ToString & "],"
                         Else
-                            gSecCompFileName = gSecCompFileName & "Sum(A.[" & Ary_gQryTotal2(i) & "]) as [Total_" & Ary_gQryTotal2(i).ToString & "],Sum(A.[" & Ary_CompPri(i).ToString & "]) as [Total_" & Ary_CompPri.ToString & "],"
+                            gSecCompFileName = gSecCompFileName & "Sum(A.[" & Ary_gQryTotal2(i) & "]) as [Total_" & Ary_gQryTotal2(i).ToString & "],Sum(A.[" & Ary_CompPri(j).ToString & "]) as [Total_" & Ary_CompPri(j).ToString & "],"
                         End If
                     Next
                     gSecCompFileName = gSecCompFileName.TrimEnd(",")
@@ -257,9 +257,9 @@ Partial Public Class Frm_CompareMultipleSheets
                     End If
                 Else
                     If Count_Qry5 = Nothing Then
-                        gREQryStr = "SELECT [1].[" & GroupyBy & "] as [" & GroupyBy & "],[1].[Count_" & GroupyBy & "] as [Count_" & GroupyBy & "_1]," & Count_Qry1 & ", " & Count_Qry2 & " " & CountTot_Qry & " " & CountTot_Aty & ",[A].[" & gReGroupBy & "] from [Com_1] as [1]," & Count_Qry3 & " where " & Count_Qry4 & ""
+                        gREQryStr = "SELECT [1].[" & GroupyBy & "] as [" & GroupyBy & "],[1].[Count_" & GroupyBy & "] as [Count_" & GroupyBy & "_1]," & Count_Qry1 & ", " & Count_Qry2 & " " & CountTot_Qry & " " & CountTot_Aty & ",[1].[" & gReGroupBy & "] from [Com_1] as [1]," & Count_Qry3 & " where " & Count_Qry4 & ""
                     Else
-                        gREQryStr = "SELECT [1].[" & GroupyBy & "] as [" & GroupyBy & "],[1].[Count_" & GroupyBy & "] as [Count_" & GroupyBy & "_1]," & Count_Qry1 & ", " & Count_Qry2 & " " & CountTot_Qry & " " & CountTot_Aty & "," & Count_Qry5 & ",[A].[" & gReGroupBy & "] from [Com_1] as [1]," & Count_Qry3 & " where " & Count_Qry4 & ""
+                        gREQryStr = "SELECT [1].[" & GroupyBy & "] as [" & GroupyBy & "],[1].[Count_" & GroupyBy & "] as [Count_" & GroupyBy & "_1]," & Count_Qry1 & ", " & Count_Qry2 & " " & CountTot_Qry & " " & CountTot_Aty & "," & Count_Qry5 & ",[1].[" & gReGroupBy & "] from [Com_1] as [1]," & Count_Qry3 & " where " & Count_Qry4 & ""
                     End If
                 End If
 
@@ -320,9 +320,11 @@ Partial Public Class Frm_CompareMultipleSheets
                         End With
                     End If
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
+                End Using
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
