@@ -82,14 +82,19 @@ Partial Public Class Frm_CompareMultipleSheets
                 If gReActualcond <> vbNullString Then
                     gReActualcond = gReActualcond.Replace("[", "")
                     gReActualcond = gReActualcond.Replace("]", "")
+                    Dim fldNames As New List(Of String)
                     For c As Integer = 0 To gCFAllFields.Count - 1
                         If gReActualcond.Contains(gCFAllFields(c)) Then
-                            gReActualcond = gReActualcond.Replace(gCFAllFields(c), "A.[" + gCFAllFields(c) + "] ")
+                            fldNames.Add(System.Text.RegularExpressions.Regex.Escape(gCFAllFields(c)))
                         End If
                     Next
+                    If fldNames.Count > 0 Then
+                        fldNames.Sort(Function(x, y) y.Length.CompareTo(x.Length))
+                        gReActualcond = System.Text.RegularExpressions.Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", fldNames) & ")(?!\w)(?=(?:[^']*'[^']*')*[^']*$)", "A.[$1] ")
+                    End If
 
                     If LCase(gReActualcond).Contains("sc_no") Then
-                        gReActualcond = gReActualcond.Replace("sc_no", "l.[sc_no]")
+                        gReActualcond = gReActualcond.Replace("sc_no", "A.[sc_no]")
                     End If
 
                 End If
@@ -111,7 +116,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
                 ' HDR=YES makes the first row of each sheet supply the column names that the
                 ' bracketed field references use.
-                Dim itms1 As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                Using itms1 As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 Dim Mycmd As System.Data.OleDb.OleDbCommand = Nothing
                 Dim objda As System.Data.OleDb.OleDbDataAdapter = Nothing
                 itms1.Open()
@@ -125,7 +130,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     ' Compare Text the test ignores case. When they match only the primary field
                     ' is summed. Otherwise the secondary field at the same index is summed as
                     ' well.
-                    If (CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString) Then
+                    If (AryPrimaryNumtoCalc.Item(j).ToString = ArySecondaryNumtoCalc.Item(j).ToString) Then
                         ReSqlstr = ReSqlstr & "Sum(A.[" & AryPrimaryNumtoCalc.Item(j) & "]) as [Total_" & AryPrimaryNumtoCalc.Item(j).ToString & "],"
                     Else
                         ReSqlstr = ReSqlstr & "Sum(A.[" & AryPrimaryNumtoCalc.Item(j) & "]) as [Total_" & AryPrimaryNumtoCalc.Item(j).ToString & "],Sum(A.[" & ArySecondaryNumtoCalc.Item(j) & "]) as [Total_" & ArySecondaryNumtoCalc.Item(j).ToString & "],"
@@ -177,7 +182,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     ' the reverse of Com_1. Later queries reach these columns by name, so the
                     ' order inside a Com table does not matter.
                     For i As Integer = 0 To (ArySecondaryNumtoCalc.Count - 1)
-                        If (CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString) Then
+                        If (AryPrimaryNumtoCalc.Item(i).ToString = ArySecondaryNumtoCalc.Item(i).ToString) Then
                             pQry = pQry & "Sum(A.[" & ArySecondaryNumtoCalc.Item(i) & "]) as [Total_" & ArySecondaryNumtoCalc.Item(i).ToString & "],"
                         Else
                             pQry = pQry & "Sum(A.[" & ArySecondaryNumtoCalc.Item(i) & "]) as [Total_" & ArySecondaryNumtoCalc.Item(i).ToString & "],Sum(A.[" & AryPrimaryNumtoCalc.Item(i) & "]) as [Total_" & AryPrimaryNumtoCalc.Item(i).ToString & "],"
@@ -222,12 +227,12 @@ Partial Public Class Frm_CompareMultipleSheets
                     ' stands in for the primary total when a key exists only on the other side.
                     For i As Integer = 0 To (AryPrimaryNumtoCalc.Count - 1)
                         ' Primary Field
-                        SumPrimaryfld = SumPrimaryfld & "[Total_" & AryPrimaryNumtoCalc.Item(i) & "]"
-                        Tot_Prim = Tot_Prim & "0"
+                        SumPrimaryfld = SumPrimaryfld & "[Total_" & AryPrimaryNumtoCalc.Item(i) & "],"
+                        Tot_Prim = Tot_Prim & "0" & ","
                     Next
                     If (SumPrimaryfld Is Nothing) = False Then
-                        SumPrimaryfld = SumPrimaryfld
-                        Tot_Prim = Tot_Prim
+                        SumPrimaryfld = SumPrimaryfld.TrimEnd(",")
+                        Tot_Prim = Tot_Prim.TrimEnd(",")
                     End If
 
 
@@ -274,8 +279,8 @@ Partial Public Class Frm_CompareMultipleSheets
                         ' 250 give 50 and 0.5. tot_FirstSht and tot_SecSht subtract 0, so a
                         ' one-sided row carries that side's total: 200 gives 200 and 2.
                         ref_CalPercentage = ref_CalPercentage & "(" & SecStr & "-" & FirstStr & ") as [Diff_Pri_Sec_" & words(0).ToString & "], (" & SecStr & "-" & FirstStr & ")/100.00 as [PercentageOfDiff_Pri_Sec_" & words(0).ToString & "]" & ","
-                        tot_FirstSht = tot_FirstSht & "(" & FirstStr & "-" & 0 & ") as [Diff_Pri_Sec_" & words(0).ToString & "], (" & FirstStr & "-" & 0 & ")/100.00 as [PercentageOfDiff_Pri_Sec_" & words(0).ToString & "]"
-                        tot_SecSht = tot_SecSht & "(" & SecStr & "-" & 0 & ") as [Diff_Pri_Sec_" & words(0).ToString & "], (" & SecStr & "-" & 0 & ")/100.00 as [PercentageOfDiff_Pri_Sec_" & words(0).ToString & "]"
+                        tot_FirstSht = tot_FirstSht & "(" & FirstStr & "-" & 0 & ") as [Diff_Pri_Sec_" & words(0).ToString & "], (" & FirstStr & "-" & 0 & ")/100.00 as [PercentageOfDiff_Pri_Sec_" & words(0).ToString & "]" & ","
+                        tot_SecSht = tot_SecSht & "(" & SecStr & "-" & 0 & ") as [Diff_Pri_Sec_" & words(0).ToString & "], (" & SecStr & "-" & 0 & ")/100.00 as [PercentageOfDiff_Pri_Sec_" & words(0).ToString & "]" & ","
                     Next
                     ref_CalPercentage = ref_CalPercentage.TrimEnd(",")
                     tot_FirstSht = tot_FirstSht.TrimEnd(",")
@@ -351,6 +356,8 @@ Partial Public Class Frm_CompareMultipleSheets
                     End If
                 End If
 
+                ' Points the A and B references of the difference columns at each pair's tables.
+                gREQryStr = QualifyDiffCols(gREQryStr)
                 Try
                     ' Qry's text is placed ahead of the generated union. When Qry is Nothing, the
                     ' concatenation yields just the union.
@@ -376,6 +383,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
                 gReFirstFld = Nothing
                 gReFirstFld = "[" & PrimarySheet & "]"
+                SecSheetName = ArryDynamicList(1).ToString
                 gReSecFld = SecSheetName & "$"
 
                 gReIncrVal = Nothing
@@ -451,14 +459,29 @@ Partial Public Class Frm_CompareMultipleSheets
                         End With
                     End If
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    EndProgressBar()
                 End Try
+                End Using
             Catch ex As Exception
                 ' Reports errors from opening the workbook, running the SELECT INTO statements and
                 ' building the query. Failures caught by the inner Try blocks never reach here.
                 MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                EndProgressBar()
             End Try
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Function QualifyDiffCols(ByVal qryStr As String) As String
+        If qryStr Is Nothing Then Return qryStr
+        Dim parts() As String = qryStr.Split(New String() {" Union All "}, StringSplitOptions.None)
+        For p As Integer = 0 To parts.Length - 1
+            Dim m As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(parts(p), "'Comp_(\d+)_(\d+)' As Comment")
+            If m.Success Then
+                parts(p) = parts(p).Replace("A.[", "[" & m.Groups(1).Value & "].[").Replace("B.[", "[" & m.Groups(2).Value & "].[")
+            End If
+        Next
+        Return String.Join(" Union All ", parts)
+    End Function
 End Class
