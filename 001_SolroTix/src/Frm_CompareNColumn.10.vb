@@ -78,6 +78,7 @@ Partial Public Class Frm_CompareNColumn
             Catch ex As Exception
             End Try
         Next
+        oleConn.Close()
         '*************** this collects a data set for the TOOL TIP *******************
         cDs = DrillDataSet
         '*************** this collects a data set for the TOOL TIP *******************
@@ -99,6 +100,7 @@ Partial Public Class Frm_CompareNColumn
                 ShtNo.Add(SheetFileName)
                 ShtNoDel.Add(SheetFileName)
             Catch ex As Exception
+                SheetFileName = Globals.ThisAddIn.Application.ActiveSheet.Name
             End Try
             Globals.ThisAddIn.Application.Sheets(SheetFileName).Select()
             Globals.ThisAddIn.Application.Range("A1").Select()
@@ -123,7 +125,7 @@ Partial Public Class Frm_CompareNColumn
         Dim FType As String = Nothing
         Dim FName As String = Nothing
         Dim flrpt As String
-        Dim oleConn As OleDb.OleDbConnection
+        Dim oleConn As OleDb.OleDbConnection = Nothing
         Dim rsgt As Integer
         Dim dtblTables As DataTable
         Dim dtblCol As DataTable
@@ -145,11 +147,13 @@ Partial Public Class Frm_CompareNColumn
             End If
             oleConn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
             oleConn.Open()
-            dtblTables = oleConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+            dtblTables = oleConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, setabname})
             ' The restriction array is catalog, schema, table, column, so only columns of
             ' setabname come back.
             dtblCol = oleConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
             FrmJoin = New FrmJoinFiles
+            SecRelName.Clear()
+            SecRelType.Clear()
             For i = 0 To dtblCol.Rows.Count - 1
                 If dtblTables.Rows.Item(rsgt).Item("TABLE_TYPE").ToString = "TABLE" Then
                     ' These are OLE DB type codes. 131 also appears under Date, but the first
@@ -157,8 +161,8 @@ Partial Public Class Frm_CompareNColumn
                     Select Case dtblCol.Rows.Item(i).Item("DATA_TYPE")
                         Case 130, 201, 129, 202
                             ' Names and types are added in step, so the same index pairs a column
-                            ' with its type. Nothing clears them, so entries from earlier calls
-                            ' remain and the first match wins.
+                            ' with its type. They are cleared above on each call, so only this
+                            ' sheet's columns are matched.
                             SecRelName.Add(dtblCol.Rows.Item(i).Item("COLUMN_NAME").ToString)
                             SecRelType.Add("text")
                         Case 3, 4, 2, 14, 5, 131, 16, 21, 19, 18, 17, 20
@@ -183,13 +187,15 @@ Partial Public Class Frm_CompareNColumn
             Next
             oleConn.Close()
         Catch ex As Exception
+        Finally
+            If oleConn IsNot Nothing Then oleConn.Close()
         End Try
         Return FType
     End Function
     Private Function RelPriFlds(ByVal SelCol As String) As String
         Dim FType As String = Nothing
         Dim FName As String = Nothing
-        Dim oleConn As OleDb.OleDbConnection
+        Dim oleConn As OleDb.OleDbConnection = Nothing
         Dim rsgt As Integer
         Dim dtblTables As DataTable
         Dim dtblCol As DataTable
@@ -198,7 +204,7 @@ Partial Public Class Frm_CompareNColumn
         Try
             oleConn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
             oleConn.Open()
-            dtblTables = oleConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+            dtblTables = oleConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tabname})
             ' Unlike RelSecFlds, no $ or quotes are added, so tabname must already be in schema
             ' table form.
             dtblCol = oleConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
@@ -230,6 +236,8 @@ Partial Public Class Frm_CompareNColumn
             Next
             oleConn.Close()
         Catch ex As Exception
+        Finally
+            If oleConn IsNot Nothing Then oleConn.Close()
         End Try
         Return FType
     End Function
@@ -275,6 +283,7 @@ Partial Public Class Frm_CompareNColumn
             oleDbCon1 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         oleDbCon1.Open()
+        Try
         Dim strSQL As String = Nothing
         Dim cmd As New OleDb.OleDbCommand
         ' ACE SQL has no COUNT(DISTINCT), so a DISTINCT subquery is counted instead. Blank cells
@@ -287,6 +296,9 @@ Partial Public Class Frm_CompareNColumn
         End While
         rdr1.Close()
         cmd.Cancel()
+        Finally
+            oleDbCon1.Close()
+        End Try
     End Sub
 
 End Class
