@@ -106,13 +106,13 @@ Partial Public Class Frm_CompareNColumn
 
         Dim AryJoinFields2 As New ArrayList
         Dim tabIdx As Integer
+        Dim con As New OleDbConnection
 
         Try
             lstJoinSecFlds.Items.Clear()
             cboAccuSec.Items.Clear()
             lstAccuSecFlds.Items.Clear()
 
-            Dim con As New OleDbConnection
             Dim dt As New DataTable
             Dim tblcolumns As New DataTable
             con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -228,6 +228,8 @@ Partial Public Class Frm_CompareNColumn
 
         Catch ex As Exception
 
+        Finally
+            con.Close()
         End Try
     End Sub
 
@@ -243,17 +245,19 @@ Partial Public Class Frm_CompareNColumn
         Dim PriCommaListWithDesc As New ArrayList
 
         ' With no selection, SelectedItem is Nothing, and Nothing = "" is True in VB. Setting
-        ' DialogResult to None keeps the form open, but the handler carries on.
+        ' DialogResult to None keeps the form open, and the handler stops.
         If lstJoinPriFlds.SelectedItem = "" Then
             MessageBox.Show("Please select a primary field to match", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Me.DialogResult = DialogResult.None
+            Exit Sub
         End If
 
         If lstJoinSecFlds.SelectedItem = "" Then
             MessageBox.Show("Please select a secondary field to match", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Me.DialogResult = DialogResult.None
+            Exit Sub
         End If
 
         'Here first checking selected secondary sheet having any duplicates
@@ -346,7 +350,9 @@ Partial Public Class Frm_CompareNColumn
                 End If
             End If
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
 
         Dim tabletype As Object = Nothing
