@@ -55,7 +55,7 @@ Partial Public Class Frm_CompareNColumn
                 End If
             Next
             ' Drops the trailing comma left by the last field appended.
-            gReMaxVal = gReMaxVal.TrimEnd(",")
+            gReMaxVal = (gReMaxVal & "").TrimEnd(",")
             SecondaryVal = gReMaxVal
         Catch ex As Exception
         End Try
@@ -75,7 +75,7 @@ Partial Public Class Frm_CompareNColumn
                     End If
                 End If
             Next
-            gReMinVal = gReMinVal.TrimEnd(",")
+            gReMinVal = (gReMinVal & "").TrimEnd(",")
             PrimaryVal = gReMinVal
         Catch ex As Exception
         End Try
@@ -352,9 +352,9 @@ Partial Public Class Frm_CompareNColumn
                     End Try
                 End If
 
-                ' SheetFileName must name a sheet in the active workbook. There is no Catch around
+                ' The sheet added above is the last sheet of the workbook. There is no Catch around
                 ' this part, so a failed Select passes the error to the caller.
-                Globals.ThisAddIn.Application.Sheets(SheetFileName).Select()
+                Workbook.Sheets(Workbook.Sheets.Count).Select()
                 Globals.ThisAddIn.Application.Range("A1").Select()
                 Globals.ThisAddIn.Application.Selection.Font.Bold = True
                 ' The text goes into A1 of whichever sheet is active after the Select above.
