@@ -23,6 +23,7 @@ Partial Public Class Frm_CompareNColumn
         ' added.
         If FrmView.DataGridView1.RowCount = 0 Then
           MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+          .Dispose()
           Exit Sub
         End If
 
@@ -214,7 +215,8 @@ Partial Public Class Frm_CompareNColumn
       Me.Cursor = Cursors.Default
 
     Catch ex As Exception
-
+      Me.Cursor = Cursors.Default
+      MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Try
 
   End Sub
