@@ -6,11 +6,13 @@ Partial Public Class Frm_CompareNColumn
     ''' <summary>
     ''' Writes the rows of the first table in GlobalVariable1.cDs to a new worksheet with a bold
     ''' header row, aligned and formatted amount columns and a frozen header, then closes this form.
-    ''' Every exception is swallowed, so a failure just leaves the sheet partly built.
+    ''' Failures in the formatting steps are ignored; any other failure is reported to the user and
+    ''' may leave the sheet partly built.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet1()
+        Dim new_form As FrmNavigate = Nothing
         Try
-            Dim new_form As New FrmNavigate
+            new_form = New FrmNavigate
             Dim new_form_ptr As FrmNavigate
             new_form_ptr = new_form
             If GlobalVariable1.cDs.Tables(0).Rows.Count <> 0 Then
@@ -151,6 +153,8 @@ Partial Public Class Frm_CompareNColumn
                 Globals.ThisAddIn.Application.Cells(1, 1).Select()
             Catch ex As Exception
 
+            Finally
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             End Try
             With Globals.ThisAddIn.Application.ActiveSheet
                 ' This runs after the column-wide alignments so the header row ends up centred
@@ -170,7 +174,10 @@ Partial Public Class Frm_CompareNColumn
             new_form_ptr = Nothing
             Me.Cursor = Cursors.Default
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If new_form IsNot Nothing Then new_form.Dispose()
         End Try
     End Sub
 End Class
