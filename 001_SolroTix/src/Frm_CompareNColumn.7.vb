@@ -17,8 +17,9 @@ Partial Public Class Frm_CompareNColumn
     ''' rows into text that is pasted through the clipboard.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet2()
+        Dim frm As FrmNavigate = Nothing
         Try
-            Dim frm As New FrmNavigate
+            frm = New FrmNavigate
             With frm
                 If cDs.Tables(0).Rows.Count <> 0 Then
                     frm.DataGridView1.DataSource = cDs.Tables(0)
@@ -209,6 +210,8 @@ Partial Public Class Frm_CompareNColumn
                     Globals.ThisAddIn.Application.Cells(1, 1).Select
                 Catch ex As Exception
 
+                Finally
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                 End Try
 
 
@@ -226,7 +229,9 @@ Partial Public Class Frm_CompareNColumn
                 Me.Cursor = Cursors.Default
             End With
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
 
     End Sub
