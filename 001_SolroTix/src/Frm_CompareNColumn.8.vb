@@ -18,8 +18,9 @@ Partial Public Class Frm_CompareNColumn
 
 
     Private Sub Load_to_Excel_Sheet3()
+        Dim frm_Navigate As FrmNavigate = Nothing
         Try
-            Dim frm_Navigate As New FrmNavigate
+            frm_Navigate = New FrmNavigate
             Dim l_frm_Navigate = frm_Navigate
 
             ' An empty table leaves the grid unbound with zero rows, so the check below shows the
@@ -85,9 +86,9 @@ Partial Public Class Frm_CompareNColumn
             End With
             sheet.Paste()
             Clipboard.Clear()
-            sheet = Nothing
-            temp_sheetnames.Add(Globals.ThisAddIn.Application.ActiveSheet.name)
             releaseObject1(sheet)
+            temp_sheetnames.Add(Globals.ThisAddIn.Application.ActiveSheet.name)
+            sheet = Nothing
 
 
             With Globals.ThisAddIn.Application.ActiveSheet.tab
@@ -264,7 +265,10 @@ Partial Public Class Frm_CompareNColumn
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            If frm_Navigate IsNot Nothing Then frm_Navigate.Dispose()
         End Try
 
     End Sub
