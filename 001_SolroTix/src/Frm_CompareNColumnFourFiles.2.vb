@@ -45,7 +45,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                     Lst_PriFld.Items.Add(GlobalVariable1.gCFOrderFields.Item(ai)) : Lst_SF_3_PriFld.Items.Add(GlobalVariable1.gCFOrderFields.Item(ai))
                 Next
             Else
-                For ai As Integer = 0 To GlobalVariable1.gCFAllFields.Count - 1
+                For ai As Integer = 0 To GlobalVariable1.gCFOrderFields.Count - 1
                     Dim st As String = Nothing
                     st = GlobalVariable1.gCFOrderFields.Item(ai)
                     ' If the entry is Nothing, the "#" replacement is skipped instead of ending
