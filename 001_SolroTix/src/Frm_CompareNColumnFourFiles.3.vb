@@ -179,7 +179,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                     PrimaryVal = gReMinVal
                     ' The full select list joins the field lists with commas, primary first. With
                     ' one field ticked in each list it reads "pf.[A] as [p_A],sf.[B] as
-                    ' [s_B],tf.[C] as [t_C],ff.[D] as [f_D]". The single-option fully matched
+                    ' [s_B],tf.[C] as [t_C],ff.[D] as [f_D]". Every fully matched
                     ' branch and every only-in-fourth branch append gReActualcond; all other
                     ' branches stop after SecFldToDisplay.
                     gReIncrVal = PrimaryVal & "," & gReMaxVal & "," & SecFldToDisplay & "," & gReActualcond
@@ -208,7 +208,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                     ' temp_GFunName. The audit fields above are filled in either case.
                     If eCTemp = "Yes" Then
                         gReReRunStatus = False
-                        temp_GFunName = ("Relate- CompareNColumn_Multiple""                      'Function name")
+                        temp_GFunName = "Relate- 3_WayMatching"
                         AddTo_TemplateLog(1)
                     Else
                         ' The results window is created before binding, but it is only shown once
@@ -649,7 +649,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                     MessageBox.Show(GlobalVariable1.WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return
                 End Try
-            ElseIf Chk_MatchBothTable.Checked = False And Chk_OnlyInPrimary.Checked = False And Chk_OnlyInSecondary.Checked = False And Chk_OnlyInThird.Checked = False And Chk_AllInPrimary.Checked = True And Chk_AllInBoth.Checked = False Then
+            ElseIf Chk_MatchBothTable.Checked = False And Chk_OnlyInPrimary.Checked = False And Chk_OnlyInSecondary.Checked = False And Chk_OnlyInThird.Checked = False And Chk_OnlyInFourth.Checked = False And Chk_AllInPrimary.Checked = True And Chk_AllInBoth.Checked = False Then
                 ' All-in-primary run. The sheet names are stored bare, as in the only-in branches.
                 GlobalVariable1.StableFlds = Nothing
 
@@ -738,7 +738,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                     MessageBox.Show(GlobalVariable1.WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return
                 End Try
-            ElseIf Chk_MatchBothTable.Checked = False And Chk_OnlyInPrimary.Checked = False And Chk_OnlyInThird.Checked = False And Chk_OnlyInSecondary.Checked = False And Chk_AllInPrimary.Checked = False And Chk_AllInBoth.Checked = True Then
+            ElseIf Chk_MatchBothTable.Checked = False And Chk_OnlyInPrimary.Checked = False And Chk_OnlyInThird.Checked = False And Chk_OnlyInSecondary.Checked = False And Chk_OnlyInFourth.Checked = False And Chk_AllInPrimary.Checked = False And Chk_AllInBoth.Checked = True Then
                 ' All-records run. This is the only mode that fills StableFlds.
                 GlobalVariable1.StableFlds = Nothing
 
@@ -879,9 +879,9 @@ Partial Public Class Frm_CompareNColumnFourFiles
                             ' branches do not set it.
                             Way_ShtName = "All_Matched_Records"
                             PrimaryVal = gReMinVal
-                            ' Unlike the single-option fully matched branch, this select list
-                            ' stops after SecFldToDisplay and leaves out the fourth list.
-                            gReIncrVal = PrimaryVal & "," & gReMaxVal & "," & SecFldToDisplay
+                            ' As in the single-option fully matched branch, this select list
+                            ' ends with the fourth list.
+                            gReIncrVal = PrimaryVal & "," & gReMaxVal & "," & SecFldToDisplay & "," & gReActualcond
 
                             GlobalVariable1.EmptyAuditLogVariables()
                             ALgRechkFunc = GlobalVariable1.GFName
@@ -947,8 +947,9 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                         ' dialog is closed and the method returns, so Load_Excel
                                         ' is not called for this option and no later ticked option
                                         ' runs.
-                                        Console.WriteLine(ex.Message)
+                                        Console.WriteLine(ex1.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -1713,7 +1714,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                             ' Sheet label for this option's output.
                             Way_ShtName = "All_Matched_Records"
                             PrimaryVal = gReMinVal
-                            gReIncrVal = PrimaryVal & "," & gReMaxVal & "," & SecFldToDisplay
+                            gReIncrVal = PrimaryVal & "," & gReMaxVal & "," & SecFldToDisplay & "," & gReActualcond
 
                             GlobalVariable1.EmptyAuditLogVariables()
                             ALgRechkFunc = GlobalVariable1.GFName
@@ -2485,7 +2486,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     Catch ex As Exception
-        ' Last restore, reached only if the restore code above itself throws.
+        ' Restore reached only if the restore code above itself throws.
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     Finally
