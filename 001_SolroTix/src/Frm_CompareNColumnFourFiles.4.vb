@@ -38,6 +38,11 @@ Partial Public Class Frm_CompareNColumnFourFiles
                 ' which the SelectedIndex = 0 below relies on.
                 Cbo_3WaySht.Items.Clear()
                 Cbo_3WaySht.Items.Add("--Please select worksheet--")
+                Cbo_4thSht.Items.Clear()
+                Cbo_4thSht.Items.Add("--Please select worksheet--")
+                Lst_4thWayFld.Items.Clear()
+                Lst_SF_3_FourthFld.Items.Clear()
+                AryFourthFldList.Clear()
                 SecFld = Cbo_SecSht.SelectedItem.ToString
                 SecTable = SecFld
 
@@ -68,8 +73,8 @@ Partial Public Class Frm_CompareNColumnFourFiles
                 ArySecondaryFldList.Clear()
 
                 Try
-                    ' Headers are read from row 1, columns 1 to the UsedRange column count.
-                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count
+                    ' Headers are read from row 1, columns 1 to the last column of the UsedRange.
+                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     ' Row count of the used range, header row included.
                     Validation2 = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Rows.Count
 
