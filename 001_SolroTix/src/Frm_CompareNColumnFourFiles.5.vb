@@ -290,13 +290,13 @@ Partial Public Class Frm_CompareNColumnFourFiles
 
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
         Catch ex As Exception
 
         End Try
-        ' Any exception in the duplicate checks is swallowed, and execution falls through to the
-        ' type comparison.
+        ' Any exception in the duplicate checks ends the click before the type comparison.
         PkTyp = RelPriFlds(Lst_PriFld.SelectedItem)
         SndTyp = RelSecFlds(Lst_SecFld.SelectedItem)
         Thdtyp = Rel3WayFlds(Lst_3WayFld.SelectedItem)
@@ -310,11 +310,11 @@ Partial Public Class Frm_CompareNColumnFourFiles
         For Each iitm As Object In Lst_PriFld.SelectedItems
             ArySample.Add(iitm)
         Next
-        ' The condition is added only when the primary and secondary key types are equal.
-        If PkTyp = SndTyp Then
+        ' The condition is added only when all four key types are equal.
+        If PkTyp = SndTyp AndAlso PkTyp = Thdtyp AndAlso PkTyp = Thd1Typ Then
             ' With column Id chosen in all four lists, this gives pf.[Id] = sf.[Id] AND pf.[Id] =
             ' tf.[Id] AND pf.[Id] = ff.[Id].
-            AItem = AItem & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "tf.[" & Lst_3WayFld.SelectedItem & "] AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "ff.[" & Lst_4thWayFld.SelectedItem & "]"
+            AItem = "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "tf.[" & Lst_3WayFld.SelectedItem & "] AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "ff.[" & Lst_4thWayFld.SelectedItem & "]"
             For I As Integer = 0 To Lst_Condition.Items.Count - 1
                 Try
                     ' If an identical condition is already listed, the list is left unchanged.
@@ -366,10 +366,11 @@ Partial Public Class Frm_CompareNColumnFourFiles
     Private Function RelPriFlds(ByVal SelCol As String) As String
         Dim RelPriType As String = Nothing
         Dim RelPrifld As String = Nothing
+        Dim conn1 As OleDb.OleDbConnection = Nothing
         Try
             Dim Declarations As Object
             Dim DeclarationstDs As Object
-            Dim conn1 As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            conn1 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             Dim i As Integer
 
 
@@ -423,6 +424,10 @@ Partial Public Class Frm_CompareNColumnFourFiles
             conn1.Close()
         Catch ex As Exception
 
+        Finally
+            If conn1 IsNot Nothing Then
+                conn1.Dispose()
+            End If
         End Try
         ' A Nothing result compares unequal to a real type name, so Btn_Equal1_Click reports a
         ' mismatch.
