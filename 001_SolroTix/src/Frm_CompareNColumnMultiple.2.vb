@@ -67,11 +67,12 @@ Partial Public Class Frm_CompareNColumnMultiple
             Cbo_SecSht.Items.Remove(AVSheet)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Lst_SF_3_PriFld_SelectAll.Checked = True
 
-        ' This still runs if loading failed partway, because the outer Catch swallows the error.
+        ' This still runs if loading failed partway, because the outer Catch reports the error and carries on.
         Cbo_SecSht.SelectedIndex = 0
 
         Cbo_3WaySht.SelectedIndex = 0
