@@ -176,7 +176,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                         ' entry.
                         If eCTemp = "Yes" Then
                             gReReRunStatus = False
-                            temp_GFunName = "Relate- CompareNColumn_Multiple""                      'Function name"
+                            temp_GFunName = "Relate- 3_WayMatching" 'Function name
                             Call AddTo_TemplateLog(1)
                         Else
                             Dim frm As New FrmNavigate
@@ -791,8 +791,8 @@ Partial Public Class Frm_CompareNColumnMultiple
                                             ' column to weight 1, which raises the ceiling to
                                             ' 65535 columns, and binds again. If the second bind
                                             ' also fails, an exception message goes to the
-                                            ' console, the dialog is closed and the handler
-                                            ' returns without a message box.
+                                            ' console, the dialog is closed, Excel is restored,
+                                            ' the error is shown and the handler returns.
                                             DataGridView2.DataSource = cDs.Tables(0).DefaultView
 
                                         Catch ex As Exception
@@ -809,6 +809,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
