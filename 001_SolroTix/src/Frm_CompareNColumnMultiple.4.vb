@@ -81,7 +81,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Unable to read the headers of the selected worksheet. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
             Catch ex As Exception
 
@@ -174,9 +174,9 @@ Partial Public Class Frm_CompareNColumnMultiple
                         sFld = Nothing
                         For cCol As Integer = 0 To ArySecondaryFldList.Count - 1
                             Dim str As String
-                            ' Builds a comma list of the header names; for example, "ID,Amount,"
-                            ' is trimmed to "ID,Amount" on the line after the loop.
-                            str = ArySecondaryFldList(cCol).ToString() & ","
+                            ' Builds a comma list of the header names; for example, "[ID],[Amount],"
+                            ' is trimmed to "[ID],[Amount]" on the line after the loop.
+                            str = "[" & ArySecondaryFldList(cCol).ToString() & "],"
                             sFld = sFld & str
                         Next
                         sFld = sFld.TrimEnd(",")
@@ -261,7 +261,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                         sFld = Nothing
                         For cCol As Integer = 0 To AryThirdFldList.Count - 1
                             Dim str As String
-                            str = AryThirdFldList(cCol).ToString() & ","
+                            str = "[" & AryThirdFldList(cCol).ToString() & "],"
                             sFld = sFld & str
                         Next
                         sFld = sFld.TrimEnd(",")
@@ -348,7 +348,7 @@ Partial Public Class Frm_CompareNColumnMultiple
         Next
 
         ' This comparison is also case-insensitive under Option Compare Text.
-        If IItm = JItm Then
+        If IItm = JItm AndAlso IItm = KItm Then
             ' For example, with ID chosen in all three lists: pf.[ID] = sf.[ID] AND pf.[ID] =
             ' tf.[ID].
             AItem = AItem & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "tf.[" & Lst_3WayFld.SelectedItem & "]"
