@@ -26,7 +26,10 @@ Partial Public Class Frm_CompareNColumnMultiple
             Dim FrmJoin As New FrmJoinFiles
             Dim nrow As Integer
             For nrow = 0 To ccTable.Rows.Count - 1
-                If tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
+                For i = 0 To tTable.Rows.Count - 1
+                    If tTable.Rows(i)("TABLE_NAME").ToString() = ccTable.Rows(nrow)("TABLE_NAME").ToString() Then Exit For
+                Next
+                If i < tTable.Rows.Count AndAlso tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
                     Dim DType As Object = ccTable.Rows(nrow)("DATA_TYPE")
                     Dim ConsFields As Boolean
                     ' The groups are tested in order, so a DATA_TYPE code listed in more than one
@@ -160,6 +163,7 @@ Partial Public Class Frm_CompareNColumnMultiple
         Try
             Setabname = Nothing
             Setabname = Cbo_3WaySht.SelectedItem
+            Dim firstIdx As Integer = SecRelName.Count
             If Setabname.Contains(" ") Then
                 Setabname = "'" + Setabname + "$'"
             Else
@@ -202,7 +206,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                     End If
                 End If
             Next
-            For idx = 0 To SecRelName.Count - 1
+            For idx = firstIdx To SecRelName.Count - 1
                 If SecRelName(idx) = SelCol Then
                     RelName = SecRelName(idx)
                     RelTyp = SecRelType(idx)
