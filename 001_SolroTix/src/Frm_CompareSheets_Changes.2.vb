@@ -74,7 +74,9 @@ Partial Public Class Frm_CompareSheets_Changes
                 Panel_Changed.Visible = False
                 Panel_NotChanged.Visible = False
 
-            Catch ex As Exception : End Try
+            Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
+            End Try
         End If
 
     End Sub
@@ -93,7 +95,7 @@ Partial Public Class Frm_CompareSheets_Changes
                     ' queries below.
                     strCnxnString = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;"""
                 End If
-                Dim objCn_Report As New OleDbConnection()
+                Using objCn_Report As New OleDbConnection()
                 objCn_Report.ConnectionString = strCnxnString
                 objCn_Report.Open()
 
@@ -136,10 +138,11 @@ Partial Public Class Frm_CompareSheets_Changes
                 ObjSqlCmd_Rec.Cancel()
 
                 objCn_Report.Close()
+                End Using
             Catch ex As Exception
-
+                Throw
             End Try
-            ' Any failure is swallowed, so the return is whatever was counted before it, often 0.
+            ' Any failure is passed on to the caller instead of returning a partial count.
             Return Total_DupRecords
         End If
     End Function
