@@ -97,10 +97,12 @@ Partial Public Class Frm_CompareSheets_Changes
                     ' Closed here and again after the block. Closing an already closed
                     ' OleDbConnection does nothing.
                     oledbConn.Close()
+                    MessageBox.Show(ex.Message)
                 End Try
                 oledbConn.Close()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub RadioLocation_CheckedChanged(sender As Object, e As EventArgs) Handles RadioLocation.CheckedChanged
@@ -123,7 +125,7 @@ Partial Public Class Frm_CompareSheets_Changes
     End Sub
     Private Sub BrowseBtn_Click(sender As Object, e As EventArgs) Handles BrowseBtn.Click
         OpenFileDialog1.Title = "Please Select a File"
-        OpenFileDialog1.InitialDirectory = "My Documents:\"
+        OpenFileDialog1.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
         OpenFileDialog1.Filter = "Excel files (*.xls,*.xlsx)|*.xls;*.xlsx"
         OpenFileDialog1.FilterIndex = 1
         OpenFileDialog1.RestoreDirectory = True
@@ -177,6 +179,7 @@ Partial Public Class Frm_CompareSheets_Changes
                     End If
                 Catch ex As Exception
                     oledbConn.Close()
+                    MessageBox.Show(ex.Message)
                 End Try
                 oledbConn.Close()
             End If
@@ -189,6 +192,7 @@ Partial Public Class Frm_CompareSheets_Changes
                 End If
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub ComboSheetName1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboSheetName1.SelectedIndexChanged
@@ -198,20 +202,20 @@ Partial Public Class Frm_CompareSheets_Changes
             Dim IncIndxFldATab As New ArrayList
             Clb_IndexField.Items.Clear()
             Try
-                ' Application.Worksheets resolves the name in the active workbook.
-                For i = 1 To Globals.ThisAddIn.Application.Worksheets(ComboSheetName1.SelectedItem.ToString()).UsedRange.Columns.Count
+                ' Worksheets resolves the name in the workbook chosen in ComboWorkBookName1.
+                For i = 1 To Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName1.Text).Worksheets(ComboSheetName1.SelectedItem.ToString()).UsedRange.Columns.Count
                     ' Empty header cells are skipped, so this list can be shorter than the used
                     ' column count.
-                    If Globals.ThisAddIn.Application.Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value IsNot Nothing Then
-                        IncIndxFldATab.Add(Globals.ThisAddIn.Application.Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value)
+                    If Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName1.Text).Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value IsNot Nothing Then
+                        IncIndxFldATab.Add(Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName1.Text).Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value)
                     End If
                 Next
             Catch ex As Exception
             End Try
+            Dim oledbConn As New OleDbConnection()
             Try
                 Dim i_Notused As Integer
                 Dim NumAColumns As New ArrayList
-                Dim oledbConn As New OleDbConnection()
                 Dim dt As New DataTable()
                 Dim dtCols As New DataTable()
                 oledbConn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -268,6 +272,7 @@ Partial Public Class Frm_CompareSheets_Changes
                     Next
                 End If
             Catch ex As Exception
+                oledbConn.Close()
             End Try
 
         Catch ex As Exception
