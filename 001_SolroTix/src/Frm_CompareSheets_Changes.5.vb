@@ -33,10 +33,10 @@ Partial Public Class Frm_CompareSheets_Changes
 
                 End Try
 
+                Dim SelConn = New OleDbConnection
                 Try
                     '' source sheet
                     Dim SecFields As New ArrayList
-                    Dim SelConn = New OleDbConnection
                     Dim SelDT As New DataTable
                     Dim SelColDT As New DataTable
 
@@ -94,7 +94,9 @@ Partial Public Class Frm_CompareSheets_Changes
                     ' Every listed field starts ticked.
                     SelectAll(Clb_DisplayFields)
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
+                Finally
+                    SelConn.Close()
                 End Try
             End If
 
