@@ -216,6 +216,7 @@ Partial Public Class Frm_CompareTB
 1190:                   ALgReRngFrom = gReRngFrom
 1200:                   ALgReRngTo = gReRngTo
 1210:                   ALgReTblNo = gReTblNo
+                        ALgReintFld = gReintFld
 
 1220:                   If eCTemp = "Yes" Then
 1230:                       temp_GFunName = "Relate- Join Files"
@@ -281,6 +282,7 @@ Partial Public Class Frm_CompareTB
 1690:                   ALgReRngFrom = gReRngFrom
 1700:                   ALgReRngTo = gReRngTo
 1710:                   ALgReTblNo = gReTblNo
+                        ALgReintFld = gReintFld
 
 
 1720:                   If eCTemp = "Yes" Then
@@ -1151,6 +1153,9 @@ Partial Public Class Frm_CompareTB
 8560:   Catch ex As Exception
 
 
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
 8570:   End Try
 8580:   Globals.ThisAddIn.Application.ScreenUpdating = True
 8590:   Globals.ThisAddIn.Application.DisplayAlerts = True
