@@ -145,6 +145,7 @@ Partial Public Class Frm_CompareTB
                 lstAccuPriFlds.SetSelected(i, True)
             Next i
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -152,6 +153,7 @@ Partial Public Class Frm_CompareTB
         Try
             Lst_Condition.Text = ""
             CompareTB_Cond_Consolidate = Nothing
+            CompareTB_Cond = Nothing
         Catch ex As Exception
         End Try
     End Sub
@@ -336,7 +338,7 @@ Partial Public Class Frm_CompareTB
 
     Private Sub lstAccuPriFlds_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstAccuPriFlds.SelectedIndexChanged
         Try
-            gReMinVal = Nothing
+            gReMinVal = ""
             ' The loop index is also used against lstAccuPriFlds. This relies on both primary
             ' lists holding the same field names in the same order.
             For i As Integer = 0 To lstJoinPriFlds.Items.Count - 1
@@ -360,7 +362,7 @@ Partial Public Class Frm_CompareTB
 
     Private Sub lstAccuSecFlds_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstAccuSecFlds.SelectedIndexChanged
         Try
-            gReMaxVal = Nothing
+            gReMaxVal = ""
             For i As Integer = 0 To lstJoinSecFlds.Items.Count - 1
                 If chk_SelectAllSecondaryFields.Checked = True Then
                     ' Each field is written as "sf.[Name] as [s_Name]". The s_ prefix separates
