@@ -77,6 +77,7 @@ Partial Public Class Frm_CompareTB
                 Continue For
             End Try
         Next
+        cnExcel.Close()
 
         ' cDs receives the same DataSet reference, not a copy.
         cDs = DrillDataSet
@@ -101,7 +102,10 @@ Partial Public Class Frm_CompareTB
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_BothTableMatch"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_BothTableMatch_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_BothTableMatch_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Primary Files" Then
                     Try
