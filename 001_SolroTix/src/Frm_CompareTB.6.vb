@@ -27,6 +27,7 @@ Partial Public Class Frm_CompareTB
 
                 If Frm.DataGridView1.RowCount = 0 Then
                     MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    .Dispose()
                     Exit Sub
                 End If
                 ' Adding with After places the new sheet right after the current one and makes
@@ -231,6 +232,7 @@ Partial Public Class Frm_CompareTB
         Catch ex As Exception
 
 
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
