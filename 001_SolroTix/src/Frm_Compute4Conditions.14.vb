@@ -214,7 +214,9 @@ Partial Public Class Frm_Compute4Conditions
               = "=CONCATENATE(IF(ISBLANK(RC[1]),"""","" AND ""),RC[1],IF(ISBLANK(RC[2]),"""","" AND ""),RC[2],IF(ISBLANK(RC[3]),"""","" AND ""),RC[3],IF(ISBLANK(RC[4]),"""","" AND ""),RC[4],IF(ISBLANK(RC[5]),"""","" AND ""),RC[5],IF(ISBLANK(RC[6]),"""","" AND ""),RC[6],IF(ISBLANK(RC[7]),"""","" AND ""),RC[7],IF(ISBLANK(RC[8]),"""","" AND ""),RC[8])"
         End If
 
-        Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range(Addr3 + "2" + ":" + Addr3 & RowCount & ""))
+        If RowCount > 2 Then
+            Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range(Addr3 + "2" + ":" + Addr3 & RowCount & ""))
+        End If
 
         Globals.ThisAddIn.Application.Range(Addr3 + "2" + ":" + Addr3 & RowCount & "").Select()
 
