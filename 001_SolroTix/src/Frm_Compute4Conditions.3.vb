@@ -33,7 +33,7 @@ Partial Public Class Frm_Compute4Conditions
         ' DISTINCT applies before TOP, so this reads at most 1,000 unique rows, not the first
         ' 1,000 sheet rows.
         pzStrSQL = "SELECT distinct top " & 1000 & " * FROM [" & tabname & "]"
-        ' Any failure while opening or filling is caught and ignored. The form still loads with
+        ' Any failure while opening or filling is caught and reported. The form still loads with
         ' whatever pzdt already holds.
         Try
             pzconn.ConnectionString =
@@ -42,6 +42,7 @@ Partial Public Class Frm_Compute4Conditions
             pzda = New OleDb.OleDbDataAdapter(pzStrSQL, pzconn)
             pzda.Fill(pzdt)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Split never returns an empty array here. An empty or unset string gives one element
         ' holding an empty string.
