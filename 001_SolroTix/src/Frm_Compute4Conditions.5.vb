@@ -124,6 +124,11 @@ Partial Public Class Frm_Compute4Conditions
                                         conditiontext.Add(StringFilterVal(ReplaceChars(CboField1.Text), CboValue1.Text, CboFilter1.Text))
                                         Condition_Single.Add("[" & ReplaceChars(CboField1.Text) & "]")
                                         Condition_Single1.Add("[" & ReplaceChars(CboField1.Text) & "]")
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue1.Text = Nothing
+                                        CboValue1.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -258,6 +263,11 @@ Partial Public Class Frm_Compute4Conditions
 
                                         End Try
                                         Condition_Single1.Add("[" & ReplaceChars(CboField2.Text) & "]")
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue2.Text = Nothing
+                                        CboValue2.Focus()
+                                        Exit Sub
                                     End If
 
                                 End If
@@ -391,6 +401,11 @@ Partial Public Class Frm_Compute4Conditions
 
                                         End Try
                                         Condition_Single1.Add("[" & ReplaceChars(CboField3.Text) & "]")
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue3.Text = Nothing
+                                        CboValue3.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -522,6 +537,11 @@ Partial Public Class Frm_Compute4Conditions
 
                                         End Try
                                         Condition_Single1.Add("[" & ReplaceChars(CboField4.Text) & "]")
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue4.Text = Nothing
+                                        CboValue4.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -646,6 +666,11 @@ Partial Public Class Frm_Compute4Conditions
 
                                         End Try
                                         Condition_Single1.Add("[" & ReplaceChars(CboField5.Text) & "]")
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue5.Text = Nothing
+                                        CboValue5.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -770,6 +795,11 @@ Partial Public Class Frm_Compute4Conditions
 
                                         End Try
                                         Condition_Single1.Add("[" & ReplaceChars(CboField6.Text) & "]")
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue6.Text = Nothing
+                                        CboValue6.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -889,6 +919,11 @@ Partial Public Class Frm_Compute4Conditions
 
                                         End Try
                                         Condition_Single1.Add("[" & ReplaceChars(CboField7.Text) & "]")
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue7.Text = Nothing
+                                        CboValue7.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -1010,6 +1045,11 @@ Partial Public Class Frm_Compute4Conditions
 
                                         End Try
                                         Condition_Single1.Add("[" & ReplaceChars(CboField8.Text) & "]")
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue8.Text = Nothing
+                                        CboValue8.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
