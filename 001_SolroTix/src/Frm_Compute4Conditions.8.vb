@@ -26,6 +26,8 @@ Partial Public Class Frm_Compute4Conditions
             If FldName = 0 Then
                 EndProgressBar()
                 MessageBox.Show("Please fill the select options.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
 
@@ -114,6 +116,8 @@ Partial Public Class Frm_Compute4Conditions
                     If .DataGridView1.RowCount = 0 Then  'Added on 18 Mar 2014
                         EndPrb()
                         MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
 
@@ -185,6 +189,10 @@ Partial Public Class Frm_Compute4Conditions
 
         Catch ex As Exception
             EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Exit Sub
         End Try
 
         If (Rb_Compare.Checked = True) Or (Rb_Match.Checked = True) Then
@@ -311,10 +319,10 @@ Partial Public Class Frm_Compute4Conditions
                                 Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         Catch ex As Exception
-
+                            Throw
                         End Try
 
                         ' The source sheet, whose name was captured after loading, is deleted and
