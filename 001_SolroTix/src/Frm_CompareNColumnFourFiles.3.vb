@@ -1064,6 +1064,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -1173,6 +1174,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -1289,6 +1291,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -1406,6 +1409,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -1513,6 +1517,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -1629,6 +1634,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -1763,6 +1769,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -1873,6 +1880,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -1981,6 +1989,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -2096,6 +2105,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -2213,6 +2223,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -2321,6 +2332,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch
@@ -2434,6 +2446,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                                     Catch ex1 As Exception
                                         Console.WriteLine(ex.Message)
                                         EndProgressBar()
+                                        MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Try
                                             Me.Close()
                                         Catch

@@ -913,6 +913,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1006,6 +1007,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1107,6 +1109,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1201,6 +1204,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1301,6 +1305,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1417,6 +1422,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1511,6 +1517,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1604,6 +1611,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1703,6 +1711,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1796,6 +1805,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1894,6 +1904,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
