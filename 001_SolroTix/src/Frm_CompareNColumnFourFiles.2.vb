@@ -73,6 +73,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
             Cbo_SecSht.Items.Remove(GlobalVariable1.AVSheet)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' This runs only after the field lists are filled.
