@@ -91,7 +91,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Unable to read the headers of the selected worksheet. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception
@@ -145,7 +145,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                 AryThirdFldList.Clear()
 
                 Try
-                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count
+                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     Validation3 = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Rows.Count
 
                     For iColumnCnt = 1 To Ctnumber
@@ -156,7 +156,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Unable to read the headers of the selected worksheet. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception
@@ -193,7 +193,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                 AryFourthFldList.Clear()
 
                 Try
-                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_4thSht.SelectedItem.ToString).UsedRange.Columns.Count
+                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_4thSht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_4thSht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     Validation4 = Globals.ThisAddIn.Application.Worksheets(Cbo_4thSht.SelectedItem.ToString).UsedRange.Rows.Count
 
                     For iColumnCnt = 1 To Ctnumber
@@ -204,7 +204,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Unable to read the headers of the selected worksheet. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception

@@ -67,7 +67,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                 sSheet = Cbo_SecSht.SelectedItem.ToString
                 ArySecondaryFldList.Clear()
                 Try
-                    NoOfCol = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count
+                    NoOfCol = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     ' Total used rows including the header; compared with Validation in
                     ' Btn_Equal1_Click.
                     Validation2 = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Rows.Count
@@ -115,7 +115,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                 Dim RowCnt As Object
                 AryThirdFldList.Clear()
                 Try
-                    NoOfCol = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count
+                    NoOfCol = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     ' Total used rows including the header; compared with Validation1 in
                     ' Btn_Equal1_Click.
                     Validation3 = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Rows.Count
@@ -127,7 +127,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Unable to read the headers of the selected worksheet. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception
