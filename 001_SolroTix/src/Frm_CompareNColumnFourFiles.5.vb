@@ -38,10 +38,10 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         Dim ds As New DataSet
                         Dim FldList As String = Nothing
                         For I As Integer = 0 To ArySecondaryFldList.Count - 1
-                            FldList = FldList & ArySecondaryFldList(I).ToString & ","
+                            FldList = FldList & "[" & ArySecondaryFldList(I).ToString & "],"
                         Next
-                        ' Drops the trailing comma from the joined list. For example, "Id,Code,"
-                        ' becomes "Id,Code".
+                        ' Drops the trailing comma from the joined list. For example, "[Id],[Code],"
+                        ' becomes "[Id],[Code]".
                         FldList = FldList.TrimEnd(",")
                         Dim conn5 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         Try
@@ -138,7 +138,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         Dim ds As New DataSet
                         Dim FldList As String = Nothing
                         For i As Integer = 0 To AryThirdFldList.Count - 1
-                            FldList = FldList & AryThirdFldList(i).ToString & ","
+                            FldList = FldList & "[" & AryThirdFldList(i).ToString & "],"
                         Next
                         FldList = FldList.TrimEnd(",")
                         Dim conn5 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -223,7 +223,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         Dim ds As New DataSet
                         Dim FldList As String = Nothing
                         For i As Integer = 0 To AryFourthFldList.Count - 1
-                            FldList = FldList & AryFourthFldList(i).ToString & ","
+                            FldList = FldList & "[" & AryFourthFldList(i).ToString & "],"
                         Next
                         FldList = FldList.TrimEnd(",")
                         Dim conn5 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")

@@ -320,15 +320,15 @@ Partial Public Class Frm_CompareNColumnMultiple
                 End If
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
         Catch ex As Exception
 
         End Try
 
 
-        ' Exceptions in the checks above are caught and dropped, so this point is also reached
-        ' when they fail.
+        ' Any exception in the duplicate checks above ends the click before this point.
         Dim IItm As Object
         Dim JItm As Object
         Dim KItm As Object
@@ -351,7 +351,7 @@ Partial Public Class Frm_CompareNColumnMultiple
         If IItm = JItm AndAlso IItm = KItm Then
             ' For example, with ID chosen in all three lists: pf.[ID] = sf.[ID] AND pf.[ID] =
             ' tf.[ID].
-            AItem = AItem & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "tf.[" & Lst_3WayFld.SelectedItem & "]"
+            AItem = "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "tf.[" & Lst_3WayFld.SelectedItem & "]"
             Dim objItem As Integer
             ' Lst_Condition holds at most one entry: an identical entry ends the sub; otherwise
             ' the list is cleared and the new condition added.
