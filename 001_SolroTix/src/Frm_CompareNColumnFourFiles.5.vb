@@ -385,7 +385,10 @@ Partial Public Class Frm_CompareNColumnFourFiles
             Dim FrmJ As New FrmJoinFiles()
 
             For col As Integer = 0 To PKCdt.Rows.Count - 1
-                If PKDs.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+                For i = 0 To PKDs.Rows.Count - 1
+                    If PKDs.Rows(i)("TABLE_NAME").ToString = PKCdt.Rows(col)("TABLE_NAME").ToString Then Exit For
+                Next
+                If i < PKDs.Rows.Count AndAlso PKDs.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
                     Declarations = PKCdt.Rows(col)("DATA_TYPE")
 
                     ' DATA_TYPE codes from the OLE DB Columns schema fold into four names: text,

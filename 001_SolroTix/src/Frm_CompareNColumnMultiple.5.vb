@@ -15,10 +15,11 @@ Partial Public Class Frm_CompareNColumnMultiple
         Dim RelName As String = Nothing
         Dim i As Integer
         Dim idx As Object
+        Dim myCon As OleDb.OleDbConnection = Nothing
         Try
             ' HDR=YES makes the first sheet row supply the column names; Chr(34) quotes the
             ' extended properties because they contain a semicolon.
-            Dim myCon As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
+            myCon = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
             myCon.Open()
             Dim tTable As DataTable = myCon.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             ' The third restriction limits the schema rows to the one sheet named by tabname.
@@ -75,6 +76,8 @@ Partial Public Class Frm_CompareNColumnMultiple
             Next
             myCon.Close()
         Catch ex As Exception
+        Finally
+            If myCon IsNot Nothing Then myCon.Dispose()
         End Try
         ' Every failure ends in the empty Catch, so the caller sees only Nothing and cannot tell a
         ' missing column from an error.
@@ -89,6 +92,7 @@ Partial Public Class Frm_CompareNColumnMultiple
         Dim RelName As String = Nothing
         Dim i As Integer
         Dim idx As Object
+        Dim myCon As OleDb.OleDbConnection = Nothing
         Try
             Setabname = Nothing
             ' If no sheet is selected, Setabname is Nothing, Contains throws, and the function
@@ -101,14 +105,17 @@ Partial Public Class Frm_CompareNColumnMultiple
             Else
                 Setabname = Setabname + "$"
             End If
-            Dim myCon As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
+            myCon = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
             myCon.Open()
             Dim tTable As DataTable = myCon.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             Dim ccTable As DataTable = myCon.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, Setabname, Nothing})
             Dim FrmJoin As New FrmJoinFiles
             Dim nrow As Integer
             For nrow = 0 To ccTable.Rows.Count - 1
-                If tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
+                For i = 0 To tTable.Rows.Count - 1
+                    If tTable.Rows(i)("TABLE_NAME").ToString() = ccTable.Rows(nrow)("TABLE_NAME").ToString() Then Exit For
+                Next
+                If i < tTable.Rows.Count AndAlso tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
                     Dim DType As Object = ccTable.Rows(nrow)("DATA_TYPE")
                     Dim ConsFields As Boolean
                     ConsFields = DType = 130 Or DType = 201 Or DType = 129 Or DType = 202   'String
@@ -147,6 +154,8 @@ Partial Public Class Frm_CompareNColumnMultiple
             Next
             myCon.Close()
         Catch ex As Exception
+        Finally
+            If myCon IsNot Nothing Then myCon.Dispose()
         End Try
         Return RelTyp
     End Function
@@ -160,6 +169,7 @@ Partial Public Class Frm_CompareNColumnMultiple
         Dim RelName As String = Nothing
         Dim i As Integer
         Dim idx As Object
+        Dim myCon As OleDb.OleDbConnection = Nothing
         Try
             Setabname = Nothing
             Setabname = Cbo_3WaySht.SelectedItem
@@ -169,14 +179,17 @@ Partial Public Class Frm_CompareNColumnMultiple
             Else
                 Setabname = Setabname + "$"
             End If
-            Dim myCon As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
+            myCon = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
             myCon.Open()
             Dim tTable As DataTable = myCon.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             Dim ccTable As DataTable = myCon.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, Setabname, Nothing})
             Dim FrmJoin As New FrmJoinFiles
             Dim nrow As Integer
             For nrow = 0 To ccTable.Rows.Count - 1
-                If tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
+                For i = 0 To tTable.Rows.Count - 1
+                    If tTable.Rows(i)("TABLE_NAME").ToString() = ccTable.Rows(nrow)("TABLE_NAME").ToString() Then Exit For
+                Next
+                If i < tTable.Rows.Count AndAlso tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
                     Dim DType As Object = ccTable.Rows(nrow)("DATA_TYPE")
                     Dim ConsFields As Boolean
                     ConsFields = DType = 130 Or DType = 201 Or DType = 129 Or DType = 202   'String
@@ -215,6 +228,8 @@ Partial Public Class Frm_CompareNColumnMultiple
             Next
             myCon.Close()
         Catch ex As Exception
+        Finally
+            If myCon IsNot Nothing Then myCon.Dispose()
         End Try
         Return RelTyp
     End Function
