@@ -398,6 +398,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
         ' There is no exception handling here. A failed open, or no sheet selected in Cbo_SecSht,
         ' reaches the caller.
         xConnection.Open()
+        Try
         Dim vselst As String = Nothing
         Dim xreader As OleDbDataReader
         Dim xcommand As New OleDbCommand
@@ -415,6 +416,9 @@ Partial Public Class Frm_CompareNColumnFourFiles
         End While
         xreader.Close()
         xcommand.Cancel()
+        Finally
+            xConnection.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Same count as FillStatistics, for the third sheet's field, stored in Validation1.
@@ -427,6 +431,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
             xConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         xConnection.Open()
+        Try
         Dim vselst As String = Nothing
         Dim xreader As OleDbDataReader
         Dim xcommand As New OleDbCommand
@@ -439,6 +444,9 @@ Partial Public Class Frm_CompareNColumnFourFiles
         End While
         xreader.Close()
         xcommand.Cancel()
+        Finally
+            xConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -452,6 +460,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
             xConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         xConnection.Open()
+        Try
         Dim vselst As String = Nothing
         Dim xreader As OleDbDataReader
         Dim xcommand As New OleDbCommand
@@ -464,6 +473,9 @@ Partial Public Class Frm_CompareNColumnFourFiles
         End While
         xreader.Close()
         xcommand.Cancel()
+        Finally
+            xConnection.Close()
+        End Try
     End Sub
 
     Private Sub Lst_SF_3_PriFld_SelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lst_SF_3_PriFld_SelectAll.CheckedChanged
