@@ -373,6 +373,7 @@ Partial Public Class Frm_CompareNColumnMultiple
 
         End If
         DatabaseConn.Open()
+        Try
         Dim strSelectQuery As String = Nothing
         Dim dbCommand As New OleDbCommand
         ' Count(*) over the DISTINCT subquery counts blank cells as one more value. For example,
@@ -387,6 +388,9 @@ Partial Public Class Frm_CompareNColumnMultiple
         End While
         dbReader.Close()
         dbCommand.Cancel()
+        Finally
+            DatabaseConn.Close()
+        End Try
     End Sub
 
     Private Sub FillStatistics1()
@@ -400,6 +404,7 @@ Partial Public Class Frm_CompareNColumnMultiple
 
         End If
         DatabaseConn.Open()
+        Try
         Dim strSelectQuery As String = Nothing
         Dim dbCommand As New OleDbCommand
         ' This is the same distinct count as the secondary sheet's, run against the third sheet
@@ -413,6 +418,9 @@ Partial Public Class Frm_CompareNColumnMultiple
         End While
         dbReader.Close()
         dbCommand.Cancel()
+        Finally
+            DatabaseConn.Close()
+        End Try
     End Sub
 
     Private Sub Lst_SF_3_PriFld_SelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lst_SF_3_PriFld_SelectAll.CheckedChanged
