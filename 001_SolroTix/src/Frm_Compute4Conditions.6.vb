@@ -146,6 +146,11 @@ Partial Public Class Frm_Compute4Conditions
                                 ElseIf (CboValue1.Text Is Nothing) Or CboValue1.Text Is Nothing Or Len(CboValue1.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField1.Text), CboValue1.Text, CboFilter1.Text) & "," & QuoteText(Txt_Remark1.Text) & ")"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField1.Text), CboValue1.Text, CboFilter1.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue1.Text = Nothing
+                                    CboValue1.Focus()
+                                    Exit For
                                 End If
                             ElseIf CboField1.Text.Contains("between") = True Then
                                 mulcond = "Switch([" & ReplaceChars(CboField1.Text) & "] " & NumericFilterVal(CboFilter1.Text) & " " & CboValue1.Text & " And " & Cbo_BW_Value1.Text & "," & QuoteText(Txt_Remark1.Text) & ")"
@@ -255,6 +260,11 @@ Partial Public Class Frm_Compute4Conditions
                                 ElseIf (CboValue2.Text Is Nothing) Or CboValue2.Text Is Nothing Or Len(CboValue2.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField2.Text), CboValue2.Text, CboFilter2.Text) & "," & QuoteText(Txt_Remark2.Text) & ")"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField2.Text), CboValue2.Text, CboFilter2.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue2.Text = Nothing
+                                    CboValue2.Focus()
+                                    Exit For
                                 End If
                             ElseIf CboField2.Text.Contains("between") = True Then
                                 mulcond = "Switch([" & ReplaceChars(CboField2.Text) & "] " & NumericFilterVal(CboFilter2.Text) & " " & CboValue2.Text & " And " & Cbo_BW_Value2.Text & "," & QuoteText(Txt_Remark2.Text) & ")"
@@ -357,6 +367,11 @@ Partial Public Class Frm_Compute4Conditions
                                 ElseIf (CboValue3.Text Is Nothing) Or CboValue3.Text Is Nothing Or Len(CboValue3.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField3.Text), CboValue3.Text, CboFilter3.Text) & "," & QuoteText(Txt_Remark3.Text) & ")"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField3.Text), CboValue3.Text, CboFilter3.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue3.Text = Nothing
+                                    CboValue3.Focus()
+                                    Exit For
                                 End If
                             ElseIf CboField3.Text.Contains("between") = True Then
                                 mulcond = "Switch([" & ReplaceChars(CboField3.Text) & "] " & NumericFilterVal(CboFilter3.Text) & " " & CboValue3.Text & " And " & Cbo_BW_Value3.Text & "," & QuoteText(Txt_Remark3.Text) & ")"
@@ -454,6 +469,11 @@ Partial Public Class Frm_Compute4Conditions
                                 ElseIf (CboValue4.Text Is Nothing) Or CboValue4.Text Is Nothing Or Len(CboValue4.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField4.Text), CboValue4.Text, CboFilter4.Text) & "," & QuoteText(Txt_Remark4.Text) & ")"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField4.Text), CboValue4.Text, CboFilter4.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue4.Text = Nothing
+                                    CboValue4.Focus()
+                                    Exit For
                                 End If
                             ElseIf CboField4.Text.Contains("between") = True Then
                                 mulcond = "Switch([" & ReplaceChars(CboField4.Text) & "] " & NumericFilterVal(CboFilter4.Text) & " " & CboValue4.Text & " And " & Cbo_BW_Value4.Text & "," & QuoteText(Txt_Remark4.Text) & ")"
@@ -550,6 +570,11 @@ Partial Public Class Frm_Compute4Conditions
                                 ElseIf (CboValue5.Text Is Nothing) Or CboValue5.Text Is Nothing Or Len(CboValue5.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField5.Text), CboValue5.Text, CboFilter5.Text) & "," & QuoteText(Txt_Remark5.Text) & ")"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField5.Text), CboValue5.Text, CboFilter5.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue5.Text = Nothing
+                                    CboValue5.Focus()
+                                    Exit For
                                 End If
                             ElseIf CboField5.Text.Contains("between") = True Then
                                 mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & " And " & Cbo_BW_Value5.Text & "," & QuoteText(Txt_Remark5.Text) & ")"
@@ -646,6 +671,11 @@ Partial Public Class Frm_Compute4Conditions
                                 ElseIf (CboValue6.Text Is Nothing) Or CboValue6.Text Is Nothing Or Len(CboValue6.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField6.Text), CboValue6.Text, CboFilter6.Text) & "," & QuoteText(Txt_Remark6.Text) & ")"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField6.Text), CboValue6.Text, CboFilter6.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue6.Text = Nothing
+                                    CboValue6.Focus()
+                                    Exit For
                                 End If
                             ElseIf CboField6.Text.Contains("between") = True Then
                                 mulcond = "Switch([" & ReplaceChars(CboField6.Text) & "] " & NumericFilterVal(CboFilter6.Text) & " " & CboValue6.Text & " And " & Cbo_BW_Value6.Text & "," & QuoteText(Txt_Remark6.Text) & ")"
@@ -743,6 +773,11 @@ Partial Public Class Frm_Compute4Conditions
                                 ElseIf (CboValue7.Text Is Nothing) Or CboValue7.Text Is Nothing Or Len(CboValue7.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField7.Text), CboValue7.Text, CboFilter7.Text) & "," & QuoteText(Txt_Remark7.Text) & ")"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField7.Text), CboValue7.Text, CboFilter7.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue7.Text = Nothing
+                                    CboValue7.Focus()
+                                    Exit For
                                 End If
                             ElseIf CboField7.Text.Contains("between") = True Then
                                 mulcond = "Switch([" & ReplaceChars(CboField7.Text) & "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text & " And " & Cbo_BW_Value7.Text & "," & QuoteText(Txt_Remark7.Text) & ")"
@@ -839,6 +874,11 @@ Partial Public Class Frm_Compute4Conditions
                                 ElseIf (CboValue8.Text Is Nothing) Or CboValue8.Text Is Nothing Or Len(CboValue8.Text) = 0 Then
                                     mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField8.Text), CboValue8.Text, CboFilter8.Text) & "," & QuoteText(Txt_Remark8.Text) & ")"
                                     Cond = "[" & StringFilterVal(ReplaceChars(CboField8.Text), CboValue8.Text, CboFilter8.Text) & ""
+                                Else
+                                    MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    CboValue8.Text = Nothing
+                                    CboValue8.Focus()
+                                    Exit For
                                 End If
                             ElseIf CboField8.Text.Contains("between") = True Then
                                 mulcond = "Switch([" & ReplaceChars(CboField8.Text) & "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text & " And " & Cbo_BW_Value8.Text & "," & QuoteText(Txt_Remark8.Text) & ")"
