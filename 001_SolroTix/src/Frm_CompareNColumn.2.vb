@@ -117,7 +117,6 @@ Partial Public Class Frm_CompareNColumn
             Dim tblcolumns As New DataTable
             con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             con.Open()
-            dt = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
 
             'Secondary sheet name having first character as numeric, So please rename the selected worksheet and perform this function.
             Try
@@ -166,6 +165,7 @@ Partial Public Class Frm_CompareNColumn
             End Try
 
 
+            dt = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, setabname})
             tblcolumns = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
             cboAccuSec.Items.Add(setabname.TrimEnd("$"c))
             cboAccuSec.SelectedIndex = 0
