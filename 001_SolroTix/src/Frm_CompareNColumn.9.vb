@@ -142,7 +142,7 @@ Partial Public Class Frm_CompareNColumn
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             EnableDisableMenuAfterExcelView()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub
