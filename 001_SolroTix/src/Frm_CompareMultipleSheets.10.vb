@@ -198,8 +198,8 @@ Partial Public Class Frm_CompareMultipleSheets
                     For f As Integer = 0 To lstDifferenceFlds.Items.Count - 1
                         Dim Value As String = lstDifferenceFlds.Items(f).ToString
                         Dim fields() As String = Value.Split(New String() {"--->"}, StringSplitOptions.None)
-                        Dim Priname As String = "A." & "[Total_" & fields(0).ToString & "]"
-                        Dim Secname As String = "B." & "[Total_" & fields(1).ToString & "]"
+                        Dim Priname As String = "[#1]." & "[Total_" & fields(0).ToString & "]"
+                        Dim Secname As String = "[#2]." & "[Total_" & fields(1).ToString & "]"
                         REQryStrfr_Common = REQryStrfr_Common & "(" & Secname & "-" & Priname & ")" & " as " & "[" & "Diff_" & "Pri_Sec_" & fields(0).ToString & "]" & ", (" & Secname & "-" & Priname & ")/100.00 as [PercentageOfDiff_" & "Pri_Sec_" & fields(0).ToString & "],"
                         REQryStrfr_Pri = REQryStrfr_Pri & "(" & Priname & "-" & "0" & ")" & " as " & "[" & "Diff_" & "Pri_Sec_" & fields(0).ToString & "]" & ", (" & Priname & "-" & "0" & ")/100.00 as [PercentageOfDiff_" & "Pri_Sec_" & fields(0).ToString & "],"
                         REQryStrfr_Sec = REQryStrfr_Sec & "(" & Secname & "-" & "0" & ")" & " as " & "[" & "Diff_" & "Pri_Sec_" & fields(0).ToString & "]" & ", (" & Secname & "-" & "0" & ")/100.00 as [PercentageOfDiff_" & "Pri_Sec_" & fields(0).ToString & "],"
@@ -233,6 +233,7 @@ Partial Public Class Frm_CompareMultipleSheets
                                 " Union All SELECT " & "[" & (Cond + 2) & "].[" & GrpByFld & "] as [" & GrpByFld & "]" & ",0 as [Count_" & GrpByFld & "_" & (Cond + 1) & "]" & "," & "[" & (Cond + 2) & "].[Count_" & GrpByFld & "]" & " as [Count_" & GrpByFld & "_" & (Cond + 2) & "]" & ", ([Count_" & GrpByFld & "_" & (Cond + 2) & "]-[Count_" & GrpByFld & "_" & (Cond + 1) & "]) as [Difference_Count], " _
                                 & sumqry & " " & " as " & "[Total_" & AryPriNumFldNames(0).ToString & "_" & (Cond + 1) & "], " & "[" & (Cond + 2) & "]." & REQryString6 & " as " & "[Total_" & SECAryPriNumFldNames(0).ToString & "_" & (Cond + 2) & "]" & REQryStrfr_Sec & "," & "'Comp_" & TblP & "_" & TblS & "' As Comment" & " from " & "[" & TblS & "]" & " as " & "[" & (Cond + 2) & "]" & " WHERE NOT EXISTS (Select " & "[" & GrpByFld & "] from " _
                                 & "[" & TblP & "]" & " as " & "[" & (Cond + 1) & "]" & " where " & "[" & (Cond + 1) & "].[" & GrpByFld & "]=[" & (Cond + 2) & "]." & "[" & GrpByFld & "]" & ")" & " Union All "
+                        gREQryStr = gREQryStr.Replace("[#1]", "[" & (Cond + 1) & "]").Replace("[#2]", "[" & (Cond + 2) & "]")
                     Next
                 Else
                     For Cond As Integer = 0 To Manual_Condition.Count - 1
@@ -249,6 +250,7 @@ Partial Public Class Frm_CompareMultipleSheets
                                 " Union All SELECT " & "[" & (Cond + 2) & "].[" & GrpByFld & "] as [" & GrpByFld & "]" & ",0 as [Count_" & GrpByFld & "_" & (Cond + 1) & "]" & "," & "[" & (Cond + 2) & "].[Count_" & GrpByFld & "]" & " as [Count_" & GrpByFld & "_" & (Cond + 2) & "]" & ", ([Count_" & GrpByFld & "_" & (Cond + 2) & "]-[Count_" & GrpByFld & "_" & (Cond + 1) & "]) as [Difference_Count], " _
                                 & sumqry & " " & " as " & "[Total_" & AryPriNumFldNames(0).ToString & "_" & (Cond + 1) & "], " & "[" & (Cond + 2) & "]." & REQryString6 & " as " & "[Total_" & SECAryPriNumFldNames(0).ToString & "_" & (Cond + 2) & "]" & REQryStrfr_Sec & "," & "[" & (Cond + 2) & "]" & ".[" & gReGroupBy & "]" & "," & "'Comp_" & TblP & "_" & TblS & "' As Comment" & " from " & "[" & TblS & "]" & " as " & "[" & (Cond + 2) & "]" & " WHERE NOT EXISTS (Select " & "[" & GrpByFld & "] from " _
                                 & "[" & TblP & "]" & " as " & "[" & (Cond + 1) & "]" & " where " & "[" & (Cond + 1) & "].[" & GrpByFld & "]=[" & (Cond + 2) & "]." & "[" & GrpByFld & "]" & ")" & " Union All "
+                        gREQryStr = gREQryStr.Replace("[#1]", "[" & (Cond + 1) & "]").Replace("[#2]", "[" & (Cond + 2) & "]")
 
                     Next
                 End If
