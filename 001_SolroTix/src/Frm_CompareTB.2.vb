@@ -2,7 +2,7 @@ Partial Public Class Frm_CompareTB
     Inherits System.Windows.Forms.Form
 
     Private Sub Frm_CompareTB_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        ' Any exception ends the load silently, leaving later lists unfilled and Cp unset.
+        ' Any exception ends the load and is shown, leaving later lists unfilled and Cp unset.
         Try
             Stylize(Me)
             cboJoinPriFiles.Items.Clear()
@@ -22,9 +22,10 @@ Partial Public Class Frm_CompareTB
             cboJoinPriFiles.SelectedIndex = 0
 
             cboAccuPri.Text = tabname
-            ' Drops only the last character, so "Sheet1$" becomes "Sheet1"; an empty tabname
-            ' throws here and the rest of the load is skipped.
-            cboAccuPri.Items.Add(tabname.Substring(0, tabname.Length - 1))
+            ' Strips enclosing quotes, then drops the last character, so "Sheet1$" becomes "Sheet1"
+            ' and "'Sheet 1$'" becomes "Sheet 1"; an empty tabname throws here and the rest of the load is skipped.
+            Dim AccuTabname As String = tabname.Trim("'"c)
+            cboAccuPri.Items.Add(AccuTabname.Substring(0, AccuTabname.Length - 1))
             cboAccuPri.SelectedIndex = 0
 
             lstJoinPriFlds.Items.Clear()
@@ -70,6 +71,7 @@ Partial Public Class Frm_CompareTB
             Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
