@@ -96,9 +96,9 @@ Partial Public Class Frm_CompareTB
             ' The restriction array is catalog, schema, table, column. Only the table slot is set,
             ' so this returns just the chosen sheet's columns.
             Table2 = objConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
-            ' TrimEnd strips only a trailing "$". "Sheet1$" shows as "Sheet1", but a quoted name
-            ' ends in "'" and keeps its "$" and quotes.
-            cboAccuSec.Items.Add(setabname.TrimEnd("$"))
+            ' The quotes are stripped, then a trailing "$", so "Sheet1$" shows as "Sheet1" and
+            ' "'Sheet 2$'" as "Sheet 2".
+            cboAccuSec.Items.Add(setabname.Trim("'"c).TrimEnd("$"))
             cboAccuSec.SelectedIndex = 0
             For i As Integer = 0 To Table2.Rows.Count - 1
                 If objTable.Rows(y).Item("TABLE_TYPE").ToString = "TABLE" Then
