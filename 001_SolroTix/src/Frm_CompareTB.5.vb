@@ -111,31 +111,46 @@ Partial Public Class Frm_CompareTB
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlyPrimary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlyPrimary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlyPrimary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Secondary Files" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlySecondary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlySecondary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlySecondary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Records in Primary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPrimary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPrimary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPrimary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Records in Secondary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInSecondary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInSecondary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInSecondary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Records in Primary/Secondary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPriSec"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPriSec_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPriSec_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 End If
 

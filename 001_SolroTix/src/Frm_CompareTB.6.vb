@@ -40,39 +40,57 @@ Partial Public Class Frm_CompareTB
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_BothTableMatch"
                     Catch
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_BothTableMatch" & "_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_BothTableMatch" & "_" & Now.Millisecond
+                        Catch
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Primary Files" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlyPrimary"
                     Catch
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlyPrimary" & "_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlyPrimary" & "_" & Now.Millisecond
+                        Catch
+                        End Try
                     End Try
 
                 ElseIf gReintFld = "All Secondary Files" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlySecondary"
                     Catch
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlySecondary" & "_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlySecondary" & "_" & Now.Millisecond
+                        Catch
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Records in Primary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPrimary"
                     Catch
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPrimary" & "_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPrimary" & "_" & Now.Millisecond
+                        Catch
+                        End Try
 
                     End Try
                 ElseIf gReintFld = "All Records in Secondary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInSecondary"
                     Catch
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInSecondary" & "_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInSecondary" & "_" & Now.Millisecond
+                        Catch
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Records in Primary/Secondary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPriSec"
                     Catch
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPriSec" & "_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPriSec" & "_" & Now.Millisecond
+                        Catch
+                        End Try
                     End Try
                 End If
                 For i As Int32 = 0 To cDs.Tables(0).Columns.Count - 1
