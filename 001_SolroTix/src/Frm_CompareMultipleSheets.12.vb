@@ -19,7 +19,7 @@ Partial Public Class Frm_CompareMultipleSheets
     ''' staying active.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet()
-        Dim newFrmNavigate As New FrmNavigate()
+        Using newFrmNavigate As New FrmNavigate()
         ' frm and newFrmNavigate are one instance, so disposing frm at the end disposes the grid
         ' used for copying.
         Dim frm As FrmNavigate = newFrmNavigate
@@ -284,6 +284,7 @@ Partial Public Class Frm_CompareMultipleSheets
             frm = Nothing
             Me.Cursor = Cursors.Default
         End If
+        End Using
     End Sub
 
 End Class
