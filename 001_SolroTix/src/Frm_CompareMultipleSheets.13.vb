@@ -20,7 +20,7 @@ Partial Public Class Frm_CompareMultipleSheets
     ''' it, then deletes the sheet named Org_ShtName and gives the new sheet that name.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet_Perc()
-        Dim FrmGrid As New FrmNavigate
+        Using FrmGrid As New FrmNavigate
         Dim f As FrmNavigate = FrmGrid
         ' An empty table leaves the grid unbound, so RowCount stays 0 and only the message is
         ' shown.
@@ -243,5 +243,6 @@ Partial Public Class Frm_CompareMultipleSheets
             End Try
             Me.Cursor = Cursors.Default
         End If
+        End Using
     End Sub
 End Class
