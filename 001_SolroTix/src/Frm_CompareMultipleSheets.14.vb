@@ -58,6 +58,7 @@ Partial Public Class Frm_CompareMultipleSheets
         Me.Close()
         f2.Hide()
         f2.Dispose()
+        FN.Dispose()
         f2 = Nothing
         ' The wait cursor set elsewhere is restored after this form closes.
         Cursor = Cursors.Default
@@ -104,7 +105,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
         End Try
 
-        Dim cn As OleDbConnection
+        Dim cn As OleDbConnection = Nothing
         Dim dtCnSchema As DataTable
         Dim dtColSchema As DataTable
         Dim setabcount, i As Int32
@@ -119,12 +120,12 @@ Partial Public Class Frm_CompareMultipleSheets
             cn.Open()
             dtCnSchema = cn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             setabname = cboSecondarySheet.SelectedItem
-            ' The name must match the table name the ACE schema reports. Names with spaces or
-            ' numeric names are quoted with the $ inside, so "My Sheet" becomes "'My Sheet$'",
-            ' while "Data" becomes "Data$".
-            If setabname.Contains(" ") Then
+            ' The name must match the table name the ACE schema reports. Names with spaces,
+            ' hyphens or dots, and names starting with a digit, are quoted with the $ inside, so
+            ' "My Sheet" becomes "'My Sheet$'", while "Data" becomes "Data$".
+            If setabname.Contains(" ") Or setabname.Contains("-") Or setabname.Contains(".") Then
                 setabname = "'" & setabname & "$'"
-            ElseIf IsNumeric(setabname) Then
+            ElseIf IsNumeric(setabname) Or Char.IsDigit(CStr(setabname), 0) Then
                 setabname = "'" & setabname & "$'"
             Else
                 setabname = setabname & "$"
@@ -157,16 +158,19 @@ Partial Public Class Frm_CompareMultipleSheets
             'REORDER THE SECOND FILE LIST BY THE COLUMN ORDER OF ITS SHEET
             If SecLstFld.Count = SecFileFldOrder.Count Then
                 Dim P As Integer
+                Dim numFlds As New ArrayList(Me.CheckedListBox2.Items)
                 Me.CheckedListBox2.Items.Clear()
 
                 For P = 0 To SecFileFldOrder.Count - 1
-                    Me.CheckedListBox2.Items.Add(SecFileFldOrder(P).ToString)
+                    If numFlds.Contains(SecFileFldOrder(P).ToString) Then Me.CheckedListBox2.Items.Add(SecFileFldOrder(P).ToString)
 
 
                 Next
 
             End If
         Catch ex As Exception
+        Finally
+            If cn IsNot Nothing Then cn.Close()
         End Try
 
     End Sub
@@ -193,6 +197,7 @@ Partial Public Class Frm_CompareMultipleSheets
     End Sub
 
     Private Sub cboPrimarySheet_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboPrimarySheet.SelectedIndexChanged
+        Dim cn As OleDbConnection = Nothing
         Try
             ' The global type lists are cleared before refilling, so fields from the previously
             ' chosen sheet do not carry over.
@@ -226,7 +231,6 @@ Partial Public Class Frm_CompareMultipleSheets
             Me.CheckedListBox2.Items.Clear()
             PriLst.Clear()
             Seclst.Clear()
-            Dim cn As OleDbConnection
             Dim dtCnSchema As DataTable
             Dim dtColSchema As DataTable
             Dim dtColSchema1 As DataTable
@@ -343,6 +347,9 @@ Partial Public Class Frm_CompareMultipleSheets
                 Exit Sub
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If cn IsNot Nothing Then cn.Close()
         End Try
 
     End Sub
