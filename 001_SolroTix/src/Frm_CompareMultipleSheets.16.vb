@@ -66,7 +66,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 ' The provider names a sheet as its name plus "$". Names with a space or all-digit
                 ' names must be quoted, e.g. "Q1 Data" becomes 'Q1 Data$' and "2023" becomes
                 ' '2023$'.
-                If GlobalVariable1.setabname.Contains(" ") Then
+                If GlobalVariable1.setabname.Contains(" ") Or GlobalVariable1.setabname.Contains("-") Or GlobalVariable1.setabname.Contains(".") Then
                     GlobalVariable1.setabname = "'" + GlobalVariable1.setabname + "$'"
                 Else
                     If IsNumeric(GlobalVariable1.setabname) Then
