@@ -64,7 +64,7 @@ Partial Public Class Frm_CompareMultipleSheets
                         End If
                     Next
                     If Rb_Auto.Checked = True Then
-                        If SecLstFld.Contains(CheckedListBox2.SelectedItem.ToString) = False Then
+                        If CheckedListBox2.SelectedItem IsNot Nothing AndAlso SecLstFld.Contains(CheckedListBox2.SelectedItem.ToString) = False Then
                             MessageBox.Show("Selected Total field is not available in the secondary sheet", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Tab_Main.SelectedIndex = 0
                             Exit Sub
@@ -255,15 +255,18 @@ Partial Public Class Frm_CompareMultipleSheets
             End If
             EndProgressBar()
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
-        ' The save runs before the percentage columns are added, so those columns are left
-        ' unsaved.
+        ' The save runs before the percentage columns are added, as they are read from the
+        ' saved file, and again after them.
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         If Chk_PercentageCol.Checked = True Then
             STartProgressBar()
             LoadGlobalVariables()
             CalculatePercentage()
+            Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         End If
         EndProgressBar()
         Globals.ThisAddIn.Application.DisplayAlerts = True
