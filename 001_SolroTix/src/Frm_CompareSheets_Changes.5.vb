@@ -22,12 +22,12 @@ Partial Public Class Frm_CompareSheets_Changes
                 ' A failed read leaves the header list empty or partial, so the schema names are
                 ' used below.
                 Try
-                    oSheetColumnCount2 = Globals.ThisAddIn.Application.Worksheets(ComboSheetName2.SelectedItem.ToString).UsedRange.Columns.Count
+                    oSheetColumnCount2 = Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName2.Text).Worksheets(ComboSheetName2.SelectedItem.ToString).UsedRange.Columns.Count
 
                     For imrow2 = 1 To oSheetColumnCount2 Step 1
                         ' Blank header cells are skipped, so this list can be shorter than the
                         ' used column count.
-                        If Globals.ThisAddIn.Application.Worksheets(ComboSheetName2.SelectedItem.ToString).Cells(1, imrow2).value IsNot Nothing Then oSheetColumns2.Add(Globals.ThisAddIn.Application.Worksheets(ComboSheetName2.SelectedItem.ToString).Cells(1, imrow2).value)
+                        If Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName2.Text).Worksheets(ComboSheetName2.SelectedItem.ToString).Cells(1, imrow2).value IsNot Nothing Then oSheetColumns2.Add(Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName2.Text).Worksheets(ComboSheetName2.SelectedItem.ToString).Cells(1, imrow2).value)
                     Next
                 Catch ex As Exception
 
