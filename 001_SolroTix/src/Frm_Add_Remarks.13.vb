@@ -64,7 +64,9 @@ Partial Public Class Frm_Add_Remarks
 
         ' RowCount is a count of used rows but is treated as the last row number. That only holds
         ' when the used range starts in row 1.
-        Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range(Addr3 & "2:" & Addr3 & RowCount & ""))
+        If RowCount > 2 Then
+            Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range(Addr3 & "2:" & Addr3 & RowCount & ""))
+        End If
 
         Globals.ThisAddIn.Application.Range(Addr3 & "2:" & Addr3 & RowCount & "").Select()
         Globals.ThisAddIn.Application.Columns(Addr3 & ":" & Addr3 & "").EntireColumn.AutoFit()
