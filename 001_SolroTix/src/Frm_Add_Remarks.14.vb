@@ -153,6 +153,8 @@ Partial Public Class Frm_Add_Remarks
                     If FldName = 0 Then
                         EndProgressBar()
                         MessageBox.Show("Please fill the select options.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                     For i = 0 To cond_list.Count - 1
@@ -334,6 +336,8 @@ Partial Public Class Frm_Add_Remarks
                     If FldName = 0 Then
                         EndProgressBar()
                         MessageBox.Show("Please fill the select options.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                     For i = 0 To cond_list.Count - 1
