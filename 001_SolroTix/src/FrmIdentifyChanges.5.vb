@@ -19,12 +19,16 @@ Partial Public Class FrmIdentifyChanges
             Try
                 Dim t As Object
                 Dim i As Object
-                t = Globals.ThisAddIn.Application.Worksheets(ComboSheetName2.SelectedItem.ToString).UsedRange.Columns.Count()
+                ' The sheet is the one in the workbook chosen in ComboWorkBookName2. A file picked from a drive is
+                ' not open, so there the active workbook is read as before.
+                Dim wb2 As Object = Globals.ThisAddIn.Application.ActiveWorkbook
+                If RadioExcel.Checked = True Then wb2 = Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName2.Text)
+                t = wb2.Worksheets(ComboSheetName2.SelectedItem.ToString).UsedRange.Columns.Count()
                 For i = 1 To t
                     ' Blank headings are skipped, so a gap between headings does not leave an
                     ' empty entry.
-                    If Globals.ThisAddIn.Application.Worksheets(ComboSheetName2.SelectedItem.ToString).Cells(1, i).value IsNot Nothing Then
-                        arr.Add(Globals.ThisAddIn.Application.Worksheets(ComboSheetName2.SelectedItem.ToString).Cells(1, i).value)
+                    If wb2.Worksheets(ComboSheetName2.SelectedItem.ToString).Cells(1, i).value IsNot Nothing Then
+                        arr.Add(wb2.Worksheets(ComboSheetName2.SelectedItem.ToString).Cells(1, i).value)
                     End If
                 Next
             Catch ex As Exception
