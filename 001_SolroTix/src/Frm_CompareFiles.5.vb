@@ -128,13 +128,18 @@ Partial Public Class Frm_CompareFiles
             If gReActualcond <> Nothing Then
                 gReActualcond = gReActualcond.Replace("[", "")
                 gReActualcond = gReActualcond.Replace("]", "")
+                Dim fldNames As New List(Of String)
                 For col As Integer = 0 To gCFAllFields.Count - 1
                     If gReActualcond.Contains(gCFAllFields(col)) Then
-                        gReActualcond = gReActualcond.Replace(gCFAllFields(col), "A.[" + gCFAllFields(col) + "] ")
+                        fldNames.Add(System.Text.RegularExpressions.Regex.Escape(gCFAllFields(col)))
                     End If
                 Next
+                If fldNames.Count > 0 Then
+                    fldNames.Sort(Function(x, y) y.Length.CompareTo(x.Length))
+                    gReActualcond = System.Text.RegularExpressions.Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", fldNames) & ")(?!\w)(?=(?:[^']*'[^']*')*[^']*$)", "A.[$1] ")
+                End If
                 If LCase(gReActualcond).Contains("sc_no") Then
-                    gReActualcond = gReActualcond.Replace("sc_no", "l.[sc_no]")
+                    gReActualcond = gReActualcond.Replace("sc_no", "A.[sc_no]")
                 End If
             End If
         Catch ex As Exception

@@ -146,14 +146,19 @@ Partial Public Class Frm_CompareFiles
                 ' For example, with field Amount, "[Amount] > 100" becomes "A.[Amount]  > 100".
                 gReActualcond = gReActualcond.Replace("[", "")
                 gReActualcond = gReActualcond.Replace("]", "")
+                Dim fldNames As New List(Of String)
                 For i As Integer = 0 To gCFAllFields.Count - 1
                     If gReActualcond.Contains(gCFAllFields(i)) Then
-                        gReActualcond = gReActualcond.Replace(gCFAllFields(i), "A.[" + gCFAllFields(i) + "] ")
+                        fldNames.Add(System.Text.RegularExpressions.Regex.Escape(gCFAllFields(i)))
                     End If
                 Next
+                If fldNames.Count > 0 Then
+                    fldNames.Sort(Function(x, y) y.Length.CompareTo(x.Length))
+                    gReActualcond = System.Text.RegularExpressions.Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", fldNames) & ")(?!\w)(?=(?:[^']*'[^']*')*[^']*$)", "A.[$1] ")
+                End If
 
                 If LCase(gReActualcond).Contains("sc_no") Then
-                    gReActualcond = gReActualcond.Replace("sc_no", "l.[sc_no]")
+                    gReActualcond = gReActualcond.Replace("sc_no", "A.[sc_no]")
                 End If
 
 
