@@ -130,14 +130,15 @@ Partial Public Class Frm_CompareFiles
             conExcel.Close()
 
             ' When every schema column was classified, the list is rebuilt from the sheet's own
-            ' header order. At that point it includes non-numeric headers too.
+            ' header order. Only the numeric headers listed above are kept.
             If SecLstFld.Count = SecFileFldOrder.Count Then
 
+                Dim numFlds As New ArrayList(Me.CheckedListBox2.Items)
                 Me.CheckedListBox2.Items.Clear()
 
                 For k As Integer = 0 To SecFileFldOrder.Count - 1
 
-                    Me.CheckedListBox2.Items.Add(SecFileFldOrder(k).ToString)
+                    If numFlds.Contains(SecFileFldOrder(k).ToString) Then Me.CheckedListBox2.Items.Add(SecFileFldOrder(k).ToString)
 
                 Next
 
