@@ -98,8 +98,8 @@ NextSheet:
                 i = Ary_Mul_AppendFile.Count
                 ' Every branch does the same three steps: select the group, activate its first
                 ' sheet, and copy the group after AVSheet in workbook Cp. Each branch lists
-                ' indexes 0 to count minus 1, so the array names every match exactly once. Only
-                ' the branch for 30 sheets also saves.
+                ' indexes 0 to count minus 1, so the array names every match exactly once. Any
+                ' branch that copied is then saved.
                 Select Case i
                     Case 1
                         ' Selecting all matched sheets at once makes them one selected group in
@@ -262,10 +262,12 @@ NextSheet:
 
                         Globals.ThisAddIn.Application.Sheets(Ary_Mul_AppendFile(0)).Activate()
                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {CStr(Ary_Mul_AppendFile(0)), Ary_Mul_AppendFile(1), Ary_Mul_AppendFile(2), Ary_Mul_AppendFile(3), Ary_Mul_AppendFile(4), Ary_Mul_AppendFile(5), Ary_Mul_AppendFile(6), Ary_Mul_AppendFile(7), Ary_Mul_AppendFile(8), Ary_Mul_AppendFile(9), Ary_Mul_AppendFile(10), Ary_Mul_AppendFile(11), Ary_Mul_AppendFile(12), Ary_Mul_AppendFile(13), Ary_Mul_AppendFile(14), Ary_Mul_AppendFile(15), Ary_Mul_AppendFile(16), Ary_Mul_AppendFile(17), Ary_Mul_AppendFile(18), Ary_Mul_AppendFile(19), Ary_Mul_AppendFile(20), Ary_Mul_AppendFile(21), Ary_Mul_AppendFile(22), Ary_Mul_AppendFile(23), Ary_Mul_AppendFile(24), Ary_Mul_AppendFile(25), Ary_Mul_AppendFile(26), Ary_Mul_AppendFile(27), Ary_Mul_AppendFile(28), Ary_Mul_AppendFile(29)}).Copy(After:=Globals.ThisAddIn.Application.Workbooks(Cp).Worksheets(AVSheet))
-                        ' Only a group of exactly 30 sheets leads to a save here. The workbook
-                        ' saved is whichever one is active after the copy.
-                        Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 End Select
+                ' Any group of 1 to 30 sheets is saved. The workbook saved is whichever one is
+                ' active after the copy.
+                If i > 0 And i <= 30 Then
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+                End If
             Catch ex As Exception
             End Try
 

@@ -18,6 +18,7 @@ Partial Public Class Frm_Consolidate
             For k As Integer = 0 To Cbo_SecondaryFile.Items.Count - 1
                 ' Cleared for every sheet, so it only ever holds the current sheet's header row.
                 Mul_SecFileFldOrder.Clear()
+                Dim cnn3 As New OleDbConnection
                 Try
 
                     Dim getfldCount1 = Globals.ThisAddIn.Application.Worksheets(Cbo_SecondaryFile.Items(k).ToString).UsedRange.Columns.Count
@@ -34,7 +35,6 @@ Partial Public Class Frm_Consolidate
                     Mul_lstSelFlds.Items.Clear()
                     Mul_PriLst.Clear()
                     Mul_Seclst.Clear()
-                    Dim cnn3 As New OleDbConnection
                     Dim dt As New DataTable
                     Dim dt1 As New DataTable
                     Dim dt2 As New DataTable
@@ -70,6 +70,12 @@ Partial Public Class Frm_Consolidate
 
                     dt2 = cnn3.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, GlobalVariable1.tabname, Nothing})
                     priColumnCount = dt2.Rows.Count
+                    For fp As Integer = 0 To dt2.Rows.Count - 1
+                        Select Case dt2.Rows(fp)("DATA_TYPE")
+                            Case 130, 201, 129, 202, 3, 4, 2, 14, 5, 131, 16, 21, 19, 18, 17, 20, 7, 133, 135, 6
+                                Mul_PriLst.Add(dt2.Rows(fp)("COLUMN_NAME").ToString)
+                        End Select
+                    Next
 
                     ' Only sheets as wide as the primary sheet are compared name by name.
                     If priColumnCount = secColumnCount Then
@@ -145,6 +151,8 @@ one:
                     cnn3.Close()
 
                 Catch ex As Exception
+                Finally
+                    cnn3.Close()
                 End Try
             Next
         Catch ex As Exception
