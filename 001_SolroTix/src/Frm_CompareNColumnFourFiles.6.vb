@@ -15,6 +15,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
     Private Function RelSecFlds(ByVal SelCol As String) As String
         Dim ReturnType As String = Nothing
         Dim SelName As String = Nothing
+        Dim conSCH As OleDb.OleDbConnection = Nothing
         Try
             setabname = Nothing
             setabname = Cbo_SecSht.SelectedItem
@@ -29,14 +30,18 @@ Partial Public Class Frm_CompareNColumnFourFiles
             End If
             ' HDR=YES makes the first sheet row supply COLUMN_NAME; without it ACE reports generic
             ' names and SelCol would not match.
-            Dim conSCH As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            conSCH = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             conSCH.Open()
             Dim ShtIdx As Integer
             Dim dtShts As System.Data.DataTable = conSCH.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             Dim dtCol As System.Data.DataTable = conSCH.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
             Dim FrmJoinFiles As New FrmJoinFiles
+            Dim firstIdx As Integer = SecRelName.Count
             For i As Integer = 0 To dtCol.Rows.Count - 1
-                If dtShts.Rows(ShtIdx).Item("TABLE_TYPE").ToString() = "TABLE" Then
+                For ShtIdx = 0 To dtShts.Rows.Count - 1
+                    If dtShts.Rows(ShtIdx).Item("TABLE_NAME").ToString() = dtCol.Rows(i).Item("TABLE_NAME").ToString() Then Exit For
+                Next
+                If ShtIdx < dtShts.Rows.Count AndAlso dtShts.Rows(ShtIdx).Item("TABLE_TYPE").ToString() = "TABLE" Then
                     Dim Col_DataType = dtCol.Rows(i).Item("DATA_TYPE")
                     ' DATA_TYPE holds OLE DB type codes. A code in none of the Case lists adds
                     ' nothing, so that column can never be found below. Select Case runs only the
@@ -61,9 +66,9 @@ Partial Public Class Frm_CompareNColumnFourFiles
                     End Select
                 End If
             Next
-            ' Under Option Compare Text this match ignores case. The first hit wins, and anything
-            ' added to the lists before this call is checked first.
-            For j = 0 To SecRelName.Count - 1
+            ' Under Option Compare Text this match ignores case. The first hit wins, and only the
+            ' entries this call added are searched.
+            For j = firstIdx To SecRelName.Count - 1
                 If SecRelName(j) = SelCol Then
                     SelName = SecRelName(j)
                     ReturnType = SecRelType(j)
@@ -72,6 +77,8 @@ Partial Public Class Frm_CompareNColumnFourFiles
             Next
             conSCH.Close()
         Catch ex As Exception
+        Finally
+            If conSCH IsNot Nothing Then conSCH.Dispose()
         End Try
         Return ReturnType
     End Function
@@ -82,6 +89,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
     Private Function Rel3WayFlds(ByVal SelCol As String) As String
         Dim ReturnType As String = Nothing
         Dim SelName As String = Nothing
+        Dim conSCH As OleDb.OleDbConnection = Nothing
         Try
             setabname = Nothing
             setabname = Cbo_3WaySht.SelectedItem
@@ -90,14 +98,18 @@ Partial Public Class Frm_CompareNColumnFourFiles
             Else
                 setabname = setabname & "$"
             End If
-            Dim conSCH As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            conSCH = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             conSCH.Open()
             Dim ShtIdx As Integer
             Dim dtShts As System.Data.DataTable = conSCH.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             Dim dtCol As System.Data.DataTable = conSCH.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
             Dim FrmJoinFiles As New FrmJoinFiles
+            Dim firstIdx As Integer = SecRelName.Count
             For i As Integer = 0 To dtCol.Rows.Count - 1
-                If dtShts.Rows(ShtIdx).Item("TABLE_TYPE").ToString() = "TABLE" Then
+                For ShtIdx = 0 To dtShts.Rows.Count - 1
+                    If dtShts.Rows(ShtIdx).Item("TABLE_NAME").ToString() = dtCol.Rows(i).Item("TABLE_NAME").ToString() Then Exit For
+                Next
+                If ShtIdx < dtShts.Rows.Count AndAlso dtShts.Rows(ShtIdx).Item("TABLE_TYPE").ToString() = "TABLE" Then
                     Dim Col_DataType = dtCol.Rows(i).Item("DATA_TYPE")
                     Select Case Col_DataType
                         Case 130, 201, 129, 202 '"Text"
@@ -115,7 +127,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                     End Select
                 End If
             Next
-            For j = 0 To SecRelName.Count - 1
+            For j = firstIdx To SecRelName.Count - 1
                 If SecRelName(j) = SelCol Then
                     SelName = SecRelName(j)
                     ReturnType = SecRelType(j)
@@ -124,6 +136,8 @@ Partial Public Class Frm_CompareNColumnFourFiles
             Next
             conSCH.Close()
         Catch ex As Exception
+        Finally
+            If conSCH IsNot Nothing Then conSCH.Dispose()
         End Try
         Return ReturnType
     End Function
@@ -133,6 +147,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
     Private Function Rel4thFlds(ByVal SelCol As String) As String
         Dim ReturnType As String = Nothing
         Dim SelName As String = Nothing
+        Dim conSCH As OleDb.OleDbConnection = Nothing
         Try
             setabname = Nothing
             setabname = Cbo_4thSht.SelectedItem
@@ -141,14 +156,18 @@ Partial Public Class Frm_CompareNColumnFourFiles
             Else
                 setabname = setabname & "$"
             End If
-            Dim conSCH As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            conSCH = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             conSCH.Open()
             Dim ShtIdx As Integer
             Dim dtShts As System.Data.DataTable = conSCH.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             Dim dtCol As System.Data.DataTable = conSCH.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
             Dim FrmJoinFiles As New FrmJoinFiles
+            Dim firstIdx As Integer = SecRelName.Count
             For i As Integer = 0 To dtCol.Rows.Count - 1
-                If dtShts.Rows(ShtIdx).Item("TABLE_TYPE").ToString() = "TABLE" Then
+                For ShtIdx = 0 To dtShts.Rows.Count - 1
+                    If dtShts.Rows(ShtIdx).Item("TABLE_NAME").ToString() = dtCol.Rows(i).Item("TABLE_NAME").ToString() Then Exit For
+                Next
+                If ShtIdx < dtShts.Rows.Count AndAlso dtShts.Rows(ShtIdx).Item("TABLE_TYPE").ToString() = "TABLE" Then
                     Dim Col_DataType = dtCol.Rows(i).Item("DATA_TYPE")
                     Select Case Col_DataType
                         Case 130, 201, 129, 202 '"Text"
@@ -166,7 +185,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                     End Select
                 End If
             Next
-            For j = 0 To SecRelName.Count - 1
+            For j = firstIdx To SecRelName.Count - 1
                 If SecRelName(j) = SelCol Then
                     SelName = SecRelName(j)
                     ReturnType = SecRelType(j)
@@ -175,6 +194,8 @@ Partial Public Class Frm_CompareNColumnFourFiles
             Next
             conSCH.Close()
         Catch ex As Exception
+        Finally
+            If conSCH IsNot Nothing Then conSCH.Dispose()
         End Try
         Return ReturnType
     End Function

@@ -98,6 +98,7 @@ Partial Public Class Frm_CompareNColumnMultiple
             ' If no sheet is selected, Setabname is Nothing, Contains throws, and the function
             ' returns Nothing.
             Setabname = Cbo_SecSht.SelectedItem
+            Dim firstIdx As Integer = SecRelName.Count
             ' The provider lists a sheet as a table ending in "$", quoted when the name has a
             ' space: "Sales Data" becomes 'Sales Data$', and "Sheet1" becomes Sheet1$.
             If Setabname.Contains(" ") Then
@@ -145,7 +146,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                     End If
                 End If
             Next
-            For idx = 0 To SecRelName.Count - 1
+            For idx = firstIdx To SecRelName.Count - 1
                 If SecRelName(idx) = SelCol Then
                     RelName = SecRelName(idx)
                     RelTyp = SecRelType(idx)
