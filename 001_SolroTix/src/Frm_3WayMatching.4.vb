@@ -83,7 +83,7 @@ Partial Public Class Frm_3WayMatching
                     ArySecondaryFldList.Clear()
                     Try
                         Dim col3, i3 As Object
-                        col3 = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count
+                        col3 = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                         ' Validation2 keeps the used-range row count, header row included.
                         Validation2 = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Rows.Count
                         For i3 = 1 To col3
@@ -149,7 +149,7 @@ Partial Public Class Frm_3WayMatching
                     ArySecondaryFldList.Clear()
                     Try
                         Dim col3, i3 As Object
-                        col3 = Globals.ThisAddIn.Application.Worksheets(SecFld).UsedRange.Columns.Count
+                        col3 = Globals.ThisAddIn.Application.Worksheets(SecFld).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(SecFld).UsedRange.Columns.Count - 1
                         Validation2 = Globals.ThisAddIn.Application.Worksheets(SecFld).UsedRange.Rows.Count
                         For i3 = 1 To col3
                             If Globals.ThisAddIn.Application.Worksheets(SecFld).cells(1, i3).value Is Nothing Then

@@ -31,7 +31,7 @@ Partial Public Class Frm_3WayMatching
                         Try
                             ' The used-range column count bounds the scan. Blank header cells are
                             ' skipped, so a list position need not equal the column number.
-                            Dim col3 As Object = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count
+                            Dim col3 As Object = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                             ' The used row count includes the header row.
                             Validation3 = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Rows.Count
                             For k3 = 1 To col3
@@ -98,7 +98,7 @@ Partial Public Class Frm_3WayMatching
                     ThdTable = ThdFld
                     AryThirdFldList.Clear()
                     Try
-                        Dim col3 As Object = Globals.ThisAddIn.Application.Worksheets(ThdFld).UsedRange.Columns.Count
+                        Dim col3 As Object = Globals.ThisAddIn.Application.Worksheets(ThdFld).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(ThdFld).UsedRange.Columns.Count - 1
                         Validation3 = Globals.ThisAddIn.Application.Worksheets(ThdFld).UsedRange.Rows.Count
                         For k3 = 1 To col3
                             If Globals.ThisAddIn.Application.Worksheets(ThdFld).Cells(1, k3).value Is Nothing = False Then

@@ -93,7 +93,7 @@ Partial Public Class Frm_CompareNColumn
         Try
             ' Only non-empty header cells in row 1 are kept, so blank header columns are skipped.
             ' That can leave AryJoinFields1 shorter than the schema column list.
-            Dim lr_secondary As Object = Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Columns.Count
+            Dim lr_secondary As Object = Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Columns.Count - 1
             Validation1 = Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Rows.Count
             For i = 1 To lr_secondary
                 If Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).Cells(1, i).value IsNot Nothing Then
