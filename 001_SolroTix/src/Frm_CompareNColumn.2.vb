@@ -32,9 +32,10 @@ Partial Public Class Frm_CompareNColumn
             cboJoinPriFiles.SelectedIndex = 0
 
             cboAccuPri.Text = tabname
-            ' Drops the last character of tabname, so "Sheet1$" becomes "Sheet1". An empty tabname
-            ' makes Substring throw, which ends loading through the Catch.
-            cboAccuPri.Items.Add(tabname.Substring(0, tabname.Length - 1))
+            ' Strips enclosing quotes, then drops the last character, so "Sheet1$" becomes "Sheet1"
+            ' and "'Sheet 1$'" becomes "Sheet 1". An empty tabname makes Substring throw, which ends loading through the Catch.
+            Dim AccuTabname As String = tabname.Trim("'"c)
+            cboAccuPri.Items.Add(AccuTabname.Substring(0, AccuTabname.Length - 1))
             cboAccuPri.SelectedIndex = 0
 
 
@@ -167,7 +168,7 @@ Partial Public Class Frm_CompareNColumn
 
             dt = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, setabname})
             tblcolumns = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
-            cboAccuSec.Items.Add(setabname.TrimEnd("$"c))
+            cboAccuSec.Items.Add(setabname.Trim("'"c).TrimEnd("$"c))
             cboAccuSec.SelectedIndex = 0
             For j As Integer = 0 To tblcolumns.Rows.Count - 1
                 If dt.Rows(tabIdx)("TABLE_TYPE").ToString = "TABLE" Then
