@@ -72,11 +72,16 @@ Partial Public Class Frm_CompareMultipleSheets
                 If gReActualcond <> Nothing Then
                     gReActualcond = gReActualcond.Replace("[", "")
                     gReActualcond = gReActualcond.Replace("]", "")
+                    Dim fldNames As New List(Of String)
                     For cnt As Integer = 0 To gCFAllFields.Count - 1
                         If gReActualcond.Contains(gCFAllFields(cnt)) Then
-                            gReActualcond = gReActualcond.Replace(gCFAllFields(cnt), "A.[" + gCFAllFields(cnt) + "] ")
+                            fldNames.Add(System.Text.RegularExpressions.Regex.Escape(gCFAllFields(cnt)))
                         End If
                     Next
+                    If fldNames.Count > 0 Then
+                        fldNames.Sort(Function(x, y) y.Length.CompareTo(x.Length))
+                        gReActualcond = System.Text.RegularExpressions.Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", fldNames) & ")(?!\w)(?=(?:[^']*'[^']*')*[^']*$)", "A.[$1] ")
+                    End If
                     If LCase(gReActualcond).Contains("sc_no") = True Then
                         gReActualcond = gReActualcond.Replace("sc_no", "A.[sc_no]")
                     End If

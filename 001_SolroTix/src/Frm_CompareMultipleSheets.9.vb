@@ -100,11 +100,16 @@ Partial Public Class Frm_CompareMultipleSheets
                     gReActualcond = gReActualcond.Replace("[", "")
                     gReActualcond = gReActualcond.Replace("]", "")
                     Dim j As Integer
+                    Dim fldNames As New List(Of String)
                     For j = 0 To gCFAllFields.Count - 1
                         If gReActualcond.Contains(gCFAllFields(j)) Then
-                            gReActualcond = gReActualcond.Replace(gCFAllFields(j), "A.[" + gCFAllFields(j) + "] ")
+                            fldNames.Add(System.Text.RegularExpressions.Regex.Escape(gCFAllFields(j)))
                         End If
                     Next
+                    If fldNames.Count > 0 Then
+                        fldNames.Sort(Function(x, y) y.Length.CompareTo(x.Length))
+                        gReActualcond = System.Text.RegularExpressions.Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", fldNames) & ")(?!\w)(?=(?:[^']*'[^']*')*[^']*$)", "A.[$1] ")
+                    End If
 
                     If LCase(gReActualcond).Contains("sc_no") Then
                         gReActualcond = gReActualcond.Replace("sc_no", "A.[sc_no]")
