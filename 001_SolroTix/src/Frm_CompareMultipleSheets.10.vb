@@ -274,6 +274,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 gReFirstFld = Nothing
 
                 gReFirstFld = "[" & GrpByFld & "]"
+                SecShtName = Manual_CondSecSheets(0).ToString
                 gReSecFld = SecShtName & "$"
                 gReIncrVal = Nothing
                 Try

@@ -327,6 +327,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
                 gReFirstFld = Nothing
                 gReFirstFld = "[" & Str_PrimaryFld & "]"
+                Str_SecSheetName = ArryDynamicList(1).ToString
                 gReSecFld = Str_SecSheetName & "$"
                 gReIncrVal = Nothing
 

@@ -277,6 +277,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
                 gReFirstFld = Nothing
                 gReFirstFld = "[" & rFirstfld & "]"
+                qry3 = ArryDynamicList(1).ToString
                 gReSecFld = qry3 & "$"
                 gReIncrVal = Nothing
                 Try
