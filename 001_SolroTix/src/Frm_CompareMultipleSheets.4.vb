@@ -147,7 +147,7 @@ Partial Public Class Frm_CompareMultipleSheets
             ' OleDb names an Excel sheet as name plus "$", quoted when it has a space or is all
             ' digits: "Sales Data" gives "'Sales Data$'", "2023" gives "'2023$'", "Sheet1" gives
             ' "Sheet1$".
-            If GlobalVariable1.setabname.Contains(" ") Then
+            If GlobalVariable1.setabname.Contains(" ") Or GlobalVariable1.setabname.Contains("-") Or GlobalVariable1.setabname.Contains(".") Then
                 GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$" & "'"
             ElseIf IsNumeric(GlobalVariable1.setabname) = True Then
                 GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$" & "'"
@@ -204,6 +204,7 @@ Partial Public Class Frm_CompareMultipleSheets
             ' order, which also lists text and date columns; otherwise it keeps only the numeric
             ' and currency ones.
             If SecLstFld.Count = SecFileFldOrder.Count Then
+                Dim numFlds As New ArrayList(Me.CheckedListBox2.Items)
 
                 If Rb_Auto.Checked Then
                 ElseIf Rb_Manual.Checked Then
@@ -215,7 +216,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     If Rb_Auto.Checked Then
                     ElseIf Rb_Manual.Checked Then
 
-                        Me.CheckedListBox2.Items.Add(SecFileFldOrder(y).ToString)
+                        If numFlds.Contains(SecFileFldOrder(y).ToString) Then Me.CheckedListBox2.Items.Add(SecFileFldOrder(y).ToString)
                     End If
 
                 Next
