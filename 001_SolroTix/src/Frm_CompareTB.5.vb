@@ -154,9 +154,9 @@ Partial Public Class Frm_CompareTB
                     End Try
                 End If
 
-                ' The notice goes into A1 of the sheet named by SheetFileName, which is selected
+                ' The notice goes into A1 of the sheet added above (wks), which is selected
                 ' here.
-                Globals.ThisAddIn.Application.Sheets(SheetFileName).Select()
+                wks.Select()
                 Globals.ThisAddIn.Application.Range("A1").Select()
                 Globals.ThisAddIn.Application.Selection.Font.Bold = True
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "No Record Found"
