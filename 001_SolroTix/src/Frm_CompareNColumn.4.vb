@@ -315,40 +315,58 @@ Partial Public Class Frm_CompareNColumn
                     Catch ex As Exception
                         ' The fallback adds the current millisecond (0 to 999), for example
                         ' "JF_BothTableMatch_437". This stays well under Excel's 31-character
-                        ' limit. It can still collide if that suffix is already in use, and this
-                        ' Catch has no further handling.
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_BothTableMatch_" & Now.Millisecond
+                        ' limit. It can still collide if that suffix is already in use; the sheet
+                        ' then keeps the name Excel gave it.
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_BothTableMatch_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Primary Files" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_OnlyPrimary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_OnlyPrimary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_OnlyPrimary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Secondary Files" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_OnlySecondary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_OnlySecondary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_OnlySecondary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Records in Primary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_AllInPrimary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_AllInPrimary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_AllInPrimary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Records in Secondary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_AllInSecondary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_AllInSecondary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_AllInSecondary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
 
                 ElseIf gReintFld = "All Records in Primary/Secondary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_AllInPriSec"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_AllInPriSec_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "JF_AllInPriSec_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 End If
 
