@@ -420,6 +420,80 @@ Public Class Investigate1Tests
         Assert.Equal({"Select Secondary sheet"}, CompareMultiple({}).Messages.ToArray())
     End Sub
 
+    ''' <summary>Sheet1 against Old by Party with the primary total field Amount ticked and no secondary total field picked:
+    ''' OK says so (it used to do nothing).</summary>
+    <Fact>
+    Public Sub Mnu_Compare_ByMultipleFiles_WithNoSecondaryTotalPicked_AsksForOne()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 250})
+        AddSheet(a, "Old", {New Object() {"Party", "Amount"}, New Object() {"Acme", 90}})
+        Press(a, "Mnu_Compare_ByMultipleFiles", Sub(f)
+                                                    Dim sec = AddIn.Ctl(Of CheckedListBox)(f, "cboSecondarySheet")
+                                                    AddIn.Tick(sec, "Old")
+                                                    sec.SelectedIndex = 0
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                                                    Dim pri = AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1")
+                                                    AddIn.Tick(pri, "Amount")
+                                                    pri.SelectedIndex = 0
+                                                    Click(f, "Btn_OK")
+                                                End Sub)
+        Assert.Equal({"Select a numeric field to total in the Secondary file"}, a.Messages.ToArray())
+    End Sub
+
+    ''' <summary>Base Primary compare by Party of Sheet1 with Old, Amount ticked in both lists; in the primary list the
+    ''' highlight was then moved on to Qty (arrow key), which leaves Amount the ticked field: counts and totals of
+    ''' Amount.</summary>
+    <Fact>
+    Public Sub Mnu_Compare_ByMultipleFiles_BasePrimary_TotalsTheTickedFieldWhereverTheHighlightIs()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 100, 1}, {"Bolt", 250, 2}, {"Acme", 40, 3}, {"Core", 1000, 4})
+        AddSheet(a, "Old", {New Object() {"Party", "Amount", "Qty"}, New Object() {"Acme", 100, 5}, New Object() {"Bolt", 200, 6}, New Object() {"Dyne", 5, 7}})
+        Press(a, "Mnu_Compare_ByMultipleFiles", Sub(f)
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_BasePrimary").Checked = True
+                                                    Dim sec = AddIn.Ctl(Of CheckedListBox)(f, "cboSecondarySheet")
+                                                    AddIn.Tick(sec, "Old")
+                                                    sec.SelectedIndex = 0
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                                                    For Each l In {"CheckedListBox1", "CheckedListBox2"} ' selected and ticked, as a click does
+                                                        AddIn.Ctl(Of CheckedListBox)(f, l).SelectedItem = "Amount"
+                                                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, l), "Amount")
+                                                    Next
+                                                    AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1").SelectedItem = "Qty"
+                                                    Click(f, "Btn_OK")
+                                                End Sub)
+        Assert.Empty(a.Messages)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Pri_Base_Compare")
+        Assert.Equal({"Party|Count_Party_1|Count_Party_2|Difference_Count|Total_Amount_1|Total_Amount_2|Difference_Value|Comment",
+                      "Acme|2|1|1|140|100|-40|Comp_1_2", "Bolt|1|1|0|250|200|-50|Comp_1_2", "Core|1|0|1|1000|0|-1000|Comp_1_2",
+                      "Dyne|0|1|1|0|5|5|Comp_1_2"}, Enumerable.Range(1, 5).Select(Function(r) Row(ws, r, 8)).ToArray())
+    End Sub
+
+    ''' <summary>All Combination compare of Sheet1, Old and Older by Party, totalling Amount (ticked in both lists, with no
+    ''' item highlighted in the first list and the first in the second): the Amount pair is totalled in every pair of
+    ''' sheets (1-2, 2-3, 1-3) whatever item the lists highlight.</summary>
+    <Fact>
+    Public Sub Mnu_Compare_ByMultipleFiles_AllCombination_TotalsTheTickedPair_WhateverIsHighlighted()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 100, 1}, {"Bolt", 250, 2}, {"Acme", 40, 3})
+        AddSheet(a, "Old", {New Object() {"Party", "Amount", "Qty"}, New Object() {"Acme", 100, 1}, New Object() {"Dyne", 5, 2}})
+        AddSheet(a, "Older", {New Object() {"Party", "Amount", "Qty"}, New Object() {"Acme", 90, 4}, New Object() {"Bolt", 900, 5}})
+        Press(a, "Mnu_Compare_ByMultipleFiles", Sub(f)
+                                                    Dim sec = AddIn.Ctl(Of CheckedListBox)(f, "cboSecondarySheet")
+                                                    AddIn.Tick(sec, "Old", "Older")
+                                                    sec.SelectedIndex = 0
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_AllCombination").Checked = True
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1"), "Amount")
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Amount")
+                                                    AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1").SelectedIndex = -1
+                                                    AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2").SelectedIndex = 0
+                                                    Click(f, "Btn_OK")
+                                                End Sub)
+        Assert.Empty(a.Messages)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Combo_Compare")
+        Assert.Equal({"Party|Count_Party_1|Count_Party_2|Difference_Count|Total_Amount_1|Total_Amount_2|Difference_Value|Comment",
+                      "Acme|2|1|1|140|100|-40|Comp_1_2", "Bolt|1|0|1|250|0|-250|Comp_1_2", "Dyne|0|1|1|0|5|5|Comp_1_2",
+                      "Acme|1|1|0|100|90|-10|Comp_2_3", "Dyne|1|0|1|5|0|-5|Comp_2_3", "Bolt|0|1|1|0|900|900|Comp_2_3",
+                      "Acme|2|1|1|140|90|-50|Comp_1_3", "Bolt|1|1|0|250|900|650|Comp_1_3"}, Enumerable.Range(1, 9).Select(Function(r) Row(ws, r, 8)).ToArray())
+    End Sub
+
     Private Shared Function Strata(fill As Boolean) As AddIn
         Dim a As New AddIn(Mixed)
         Press(a, "Mnu_StrataAnalysis", Sub(f)
@@ -708,6 +782,53 @@ Public Class Investigate1Tests
         Assert.Equal({"Please select two data to extract"}, a.Messages.ToArray())
     End Sub
 
+    ''' <summary>Chooses the secondary sheet and the field of each list, then presses the = button.</summary>
+    Private Shared Sub MatchOn(f As Form, secondary As String, primaryField As String, secondaryField As String)
+        Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), secondary)
+        AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = primaryField
+        AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = secondaryField
+        AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
+    End Sub
+
+    ''' <summary>Ref (text) matched on Ledger, then the secondary sheet changed to Codes, whose Ref is a number: Bank's
+    ''' Amount matches it, as the type of Codes' own Ref is looked up, not Ledger's.</summary>
+    <Fact>
+    Public Sub Mnu_CompareNColumn_AnotherSecondarySheet_TypesItsOwnField()
+        Dim a = Entered()
+        AddSheet(a, "Codes", {New Object() {"Ref"}, New Object() {7}})
+        Dim matched As String() = Nothing
+        Press(a, "Mnu_CompareNColumn", Extract({"Bank", "Ledger"}, "Bank", "Ledger"),
+              Sub(f)
+                  MatchOn(f, "Ledger", "Ref", "Ref")
+                  MatchOn(f, "Codes", "Amount", "Ref")
+                  matched = AddIn.Ctl(Of ListBox)(f, "lstJoinMatchingFlds").Items.Cast(Of Object)().Select(Function(x) CStr(x)).ToArray()
+                  f.Close()
+              End Sub)
+        Assert.Empty(a.Messages)
+        Assert.Equal({"[Bank$].[Amount] = [Codes$].[Ref]"}, matched)
+    End Sub
+
+    ''' <summary>Two options into the existing workbook: "Only in primary" finds nothing (R1 and R2 are both in Ledger),
+    ''' so its own new sheet says "No Record Found".</summary>
+    <Fact>
+    Public Sub Mnu_CompareNColumn_TwoOptions_AnOptionWithNoRows_SaysSoOnItsOwnSheet()
+        Dim a = Entered()
+        Press(a, "Mnu_CompareNColumn", Extract({"Bank", "Ledger"}, "Bank", "Ledger"),
+              Sub(f)
+                  MatchOn(f, "Ledger", "Ref", "Ref")
+                  AddIn.Ctl(Of CheckBox)(f, "Chk_BothTables").Checked = True
+                  AddIn.Ctl(Of CheckBox)(f, "Chk_Primary").Checked = True
+                  AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                  AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                  Click(f, "buttonOK")
+              End Sub)
+        Dim wb = a.Excel.ActiveWorkbook
+        Assert.Empty(a.Messages)
+        Assert.Equal("No Record Found", Row(wb.Worksheets("JF_OnlyPrimary"), 1, 1))
+        Assert.Equal("Bank|R1|100|Ledger|R1|100", Row(wb.Worksheets("JF_BothTableMatch"), 2, 6))
+        Assert.Equal("Bank|R1|100", Row(wb.Worksheets("Bank"), 2, 3))
+    End Sub
+
     ''' <summary>Entries of three (or four) sources, split by the extract step into one sheet each.</summary>
     Private Shared Function EnteredFour() As AddIn
         Dim a As New AddIn({"Source", "Ref", "Amount"}, {"Bank", "R1", 100}, {"Bank", "R2", 200}, {"Ledger", "R1", 100}, {"Ledger", "R2", 250},
@@ -800,6 +921,65 @@ Public Class Investigate1Tests
                                                    Click(f, "buttonOK")
                                                End Sub)
         Assert.Equal({"Please select primary sheet"}, a.Messages.ToArray())
+    End Sub
+
+    ''' <summary>Chooses Ledger, Cash (and Card) and the field of each list, then presses the = button.</summary>
+    Private Shared Sub JoinSheets(f As Form, four As Boolean, ParamArray fields As String())
+        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Ledger")
+        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Cash")
+        If four Then Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_4thSht"), "Card")
+        Dim lists = {"Lst_PriFld", "Lst_SecFld", "Lst_3WayFld", "Lst_4thWayFld"}
+        For i = 0 To fields.Length - 1
+            AddIn.Ctl(Of ListBox)(f, lists(i)).SelectedItem = fields(i)
+        Next
+        AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+    End Sub
+
+    ''' <summary>Fully matched ticked with another option writes the sheets' results into the workbook; the fully
+    ''' matched sheet carries the fourth sheet's fields too, as the same option run alone shows them.</summary>
+    <Fact>
+    Public Sub Mnu_CompareNColumn4Files_FullyMatchedWithAnotherOption_KeepsTheFourthSheetsFields()
+        Dim a = EnteredFour()
+        Press(a, "Mnu_CompareNColumn4Files", ExtractMultiple({"Bank", "Ledger", "Cash", "Card"}),
+              Sub(f)
+                  JoinSheets(f, True, "Ref", "Ref", "Ref", "Ref")
+                  AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
+                  AddIn.Ctl(Of CheckBox)(f, "Chk_AllInPrimary").Checked = True
+                  Click(f, "buttonOK")
+              End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("All_Matched_Records")
+        Assert.Equal({"p_Source|p_Ref|p_Amount|s_Source|s_Ref|s_Amount|t_Source|t_Ref|t_Amount|f_Source|f_Ref|f_Amount",
+                      "Bank|R1|100|Ledger|R1|100|Cash|R1|100|Card|R1|100"}, {Row(ws, 1, 12), Row(ws, 2, 12)})
+    End Sub
+
+    ''' <summary>A second press of = with other fields lists only the new condition, not the two run together.</summary>
+    <Fact>
+    Public Sub Mnu_CompareNColumn4Files_SecondConditionPress_ListsOnlyTheNewCondition()
+        Dim a = EnteredFour()
+        Dim conditions As String() = Nothing
+        Press(a, "Mnu_CompareNColumn4Files", ExtractMultiple({"Bank", "Ledger", "Cash", "Card"}),
+              Sub(f)
+                  JoinSheets(f, True, "Ref", "Ref", "Ref", "Ref")
+                  JoinSheets(f, True, "Amount", "Amount", "Amount", "Amount")
+                  conditions = AddIn.Ctl(Of ListBox)(f, "Lst_Condition").Items.Cast(Of Object)().Select(Function(x) CStr(x)).ToArray()
+                  f.Close()
+              End Sub)
+        Assert.Equal({"pf.[Amount] = sf.[Amount] AND pf.[Amount] = tf.[Amount] AND pf.[Amount] = ff.[Amount]"}, conditions)
+    End Sub
+
+    ''' <summary>A text key in the first two sheets against a number field in the third is a type mismatch.</summary>
+    <Fact>
+    Public Sub Mnu_CompareNColumnMultiple_ThirdFieldOfAnotherType_IsAMismatch()
+        Dim a = EnteredFour()
+        Dim conditions As Integer = -1
+        Press(a, "Mnu_CompareNColumnMultiple", ExtractMultiple({"Bank", "Ledger", "Cash"}),
+              Sub(f)
+                  JoinSheets(f, False, "Ref", "Ref", "Amount")
+                  conditions = AddIn.Ctl(Of ListBox)(f, "Lst_Condition").Items.Count
+                  f.Close()
+              End Sub)
+        Assert.Equal({"Selected fields Data type mismatch"}, a.Messages.ToArray())
+        Assert.Equal(0, conditions)
     End Sub
 
     Private Shared ReadOnly Postings As Object()() = {

@@ -1041,6 +1041,63 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme|North|100|Acme|120", "Beta|South|200|Beta|200", "Acme|South|50|Acme|120"}, found.ToArray())
     End Sub
 
+    ''' <summary>Compare TB of Sheet1 (Account, Debit) with Old, Both Tables ticked, after the joins that the answer sets; the
+    ''' result grid's rows (both ledgers' fields) into found.</summary>
+    Private Shared Function CompareTB(found As List(Of String), joins As Action(Of Form)) As AddIn
+        Dim a As New AddIn({"Account", "Debit"}, {"Cash", 100}, {"Bank", 200}, {"Rent", 50})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws.Name = "Old"
+        ws.Cells(1, 1).Value = "Account" : ws.Cells(1, 2).Value = "Debit"
+        ws.Cells(2, 1).Value = "Cash" : ws.Cells(2, 2).Value = 100
+        ws.Cells(3, 1).Value = "Bank" : ws.Cells(3, 2).Value = 999
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim res = ResultGrid(found, 4)
+        a.Press("Mnu_CompareTbs",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Old")
+                                                    joins(f)
+                                                    AddIn.Ctl(Of CheckBox)(f, "Chk_BothTables").Checked = True
+                                                    Click(f, "buttonOK")
+                                                End Sub))), res, res, res)
+        Return a
+    End Function
+
+    Private Shared Sub JoinOn(f As Form, field As String)
+        AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = field
+        AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = field
+        AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
+    End Sub
+
+    ''' <summary>Remove takes the joins set so far out of the query too: after joining on Account and Debit, Remove,
+    ''' then a join on Account alone, Bank (200 / 999) matches as well.</summary>
+    <Fact>
+    Public Sub Mnu_CompareTbs_RemovedJoinIsNotUsed()
+        Dim found As New List(Of String)
+        Dim a = CompareTB(found, Sub(f)
+                                     JoinOn(f, "Account")
+                                     JoinOn(f, "Debit")
+                                     AddIn.Ctl(Of Button)(f, "btnRemove").PerformClick()
+                                     JoinOn(f, "Account")
+                                 End Sub)
+        Assert.Empty(a.Messages)
+        Assert.Equal({"Cash|100|Cash|100", "Bank|200|Bank|999"}, found.ToArray())
+    End Sub
+
+    ''' <summary>With every primary field deselected, the run asks for the join field rather than showing the fields
+    ''' that were selected before.</summary>
+    <Fact>
+    Public Sub Mnu_CompareTbs_NoPrimaryFieldSelected_AsksForTheJoinField()
+        Dim found As New List(Of String)
+        Dim a = CompareTB(found, Sub(f)
+                                     AddIn.Ctl(Of CheckBox)(f, "chk_SelectAllPrimaryFields").Checked = False
+                                     JoinOn(f, "Debit")
+                                 End Sub)
+        Assert.Equal({"User must select ""Debit"" in select field tab Primary file."}, a.Messages.ToArray())
+        Assert.Empty(found)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Authentication_ShowsTheSamePartyRowsWhoseAmountsDiffer()
         Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 100}, {"Beta", 150}, {"Gamma", 75})

@@ -355,6 +355,29 @@ Public Class Investigate3Tests
         Assert.Equal({"Acme|100|High", "Bolt|70|High", "Acme|40|"}, Enumerable.Range(2, 3).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 4).Value & "|" & ws.Cells(r, 5).Value).ToArray())
     End Sub
 
+    ''' <summary>From Search and Run no caller turns them back on after the form.</summary>
+    <Fact>
+    Public Sub Compute4ConditionsFromSearch_NoFieldChosenTurnsAlertsAndScreenUpdatingBackOn()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100})
+        Dim messages = a.RunFromSearch("Compute4Conditions", Sub(f) Click(f, "Btn_OK"))
+        Assert.Contains("Please fill the select options.", messages)
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Compute4Conditions_DateCompareWithNoDateAsksForADate()
+        Dim a = Run({New Object() {"Party", "InvDate"}, New Object() {"Acme", New Date(2024, 1, 5)}}, "Mnu_Compute4Conditions",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "CboField1"), "InvDate (D)")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "CboFilter1"), "equals")
+                        AddIn.Ctl(Of ComboBox)(f, "CboValue1").Text = "soon"
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Operator1"), "=")
+                        AddIn.Ctl(Of TextBox)(f, "Txt_Remark1").Text = "Due"
+                        Click(f, "Btn_OK")
+                    End Sub)
+        Assert.Contains("Please enter date values", a.Messages)
+    End Sub
+
     ' Acme: 100 and 40 (count 2, sum 140, average 70, min 40, max 100, MVF (100-40)/40 = 1.5); Bolt: 70.
     <Fact>
     Public Sub Mnu_Range_ListsEachPartysValuesInColumnsWithTheirStatistics()
