@@ -102,13 +102,18 @@ Partial Public Class Frm_CompareMultipleSheets
                     gReActualcond = gReActualcond.Replace("[", "")
                     gReActualcond = gReActualcond.Replace("]", "")
 
+                    Dim fldNames As New List(Of String)
                     For Str As Integer = 0 To gCFAllFields.Count - 1
                         If gReActualcond.Contains(CStr(gCFAllFields(Str))) = True Then
-                            gReActualcond = gReActualcond.Replace(gCFAllFields(Str), "A.[" + gCFAllFields(Str) + "] ")
+                            fldNames.Add(System.Text.RegularExpressions.Regex.Escape(gCFAllFields(Str)))
                         End If
                     Next
+                    If fldNames.Count > 0 Then
+                        fldNames.Sort(Function(x, y) y.Length.CompareTo(x.Length))
+                        gReActualcond = System.Text.RegularExpressions.Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", fldNames) & ")(?!\w)(?=(?:[^']*'[^']*')*[^']*$)", "A.[$1] ")
+                    End If
                     If LCase(gReActualcond).Contains("sc_no") Then
-                        gReActualcond = gReActualcond.Replace("sc_no", "l" & "." & "[sc_no]")
+                        gReActualcond = gReActualcond.Replace("sc_no", "A" & "." & "[sc_no]")
                     End If
                 End If
             Catch ex As Exception
@@ -126,6 +131,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 Dim objXlcmd As OleDbCommand = Nothing
                 Dim objxlAdapter As OleDbDataAdapter = Nothing
                 objXlconn.Open()
+                Try
                 For i As Integer = 0 To Final_Manual_ShtList.Count - 1
                     Dim STrshtName As String = Nothing
                     STrshtName = Final_Manual_ShtList.Item(i).ToString
@@ -133,7 +139,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     '---- Get the numeric fields selected under primary file
                     For fld As Integer = 0 To AryPriNumFldNames.Count - 1
                         'Creating Numeric fields as primary file format
-                        If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString Then
+                        If AryPriNumFldNames(fld).ToString = SECAryPriNumFldNames(fld).ToString Then
                             REQryString = REQryString & "Sum(A." & "[" & AryPriNumFldNames(fld) & "]" & ") as [Total_" & AryPriNumFldNames(fld).ToString & "],"
                         Else
                             REQryString = REQryString & "Sum(A." & "[" & AryPriNumFldNames(fld) & "]" & ") as [Total_" & AryPriNumFldNames(fld).ToString & "]," & "Sum(A." & "[" & SECAryPriNumFldNames(fld) & "]" & ") as [Total_" & SECAryPriNumFldNames(fld).ToString & "],"
@@ -154,6 +160,9 @@ Partial Public Class Frm_CompareMultipleSheets
                     objXlcmd.ExecuteNonQuery()
                     objXlcmd.Cancel()
                 Next
+                Finally
+                    objXlconn.Dispose()
+                End Try
 
                 Dim REQryString5 As String = Nothing
                 Dim REQryString6 As String = Nothing
@@ -164,12 +173,12 @@ Partial Public Class Frm_CompareMultipleSheets
                 Dim sumqry1 As String = Nothing
                 Try
                     For prifl As Integer = 0 To AryPriNumFldNames.Count - 1
-                        REQryString5 = REQryString5 & "[Total_" & AryPriNumFldNames(prifl) & "]"
-                        sumqry1 = sumqry1 & "0"
+                        REQryString5 = REQryString5 & "[Total_" & AryPriNumFldNames(prifl) & "]" & ","
+                        sumqry1 = sumqry1 & "0" & ","
                     Next
                     If Not REQryString5 Is Nothing Then
-                        qry = REQryString5
-                        sumqry = sumqry1
+                        qry = REQryString5.TrimEnd(CChar(","))
+                        sumqry = sumqry1.TrimEnd(CChar(","))
                     End If
                     Count_Qry5 = Nothing
                     Ary_CalcPercentage.Clear()
@@ -183,7 +192,9 @@ Partial Public Class Frm_CompareMultipleSheets
                     REQrystring8 = REQrystring8.TrimEnd(CChar(","))
                     Count_Qry5 = Count_Qry5.TrimEnd(CChar(","))
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
                 End Try
                 Dim REQryStrfr_Common As String = Nothing
                 Dim REQryStrfr_Pri As String = Nothing
@@ -192,8 +203,8 @@ Partial Public Class Frm_CompareMultipleSheets
                     For f As Integer = 0 To lstDifferenceFlds.Items.Count - 1
                         Dim Value As String = lstDifferenceFlds.Items(f).ToString
                         Dim fields() As String = Value.Split(New String() {"--->"}, StringSplitOptions.None)
-                        Dim Priname As String = "A." & "[Total_" & fields(0).ToString & "]"
-                        Dim Secname As String = "B." & "[Total_" & fields(1).ToString & "]"
+                        Dim Priname As String = "[#1]." & "[Total_" & fields(0).ToString & "]"
+                        Dim Secname As String = "[#2]." & "[Total_" & fields(1).ToString & "]"
                         REQryStrfr_Common = REQryStrfr_Common & "(" & Secname & "-" & Priname & ")" & " as " & "[" & "Diff_" & "Pri_Sec_" & fields(0).ToString & "]" & ", (" & Secname & "-" & Priname & ")/100.00 as [PercentageOfDiff_" & "Pri_Sec_" & fields(0).ToString & "],"
                         REQryStrfr_Pri = REQryStrfr_Pri & "(" & Priname & "-" & "0" & ")" & " as " & "[" & "Diff_" & "Pri_Sec_" & fields(0).ToString & "]" & ", (" & Priname & "-" & "0" & ")/100.00 as [PercentageOfDiff_" & "Pri_Sec_" & fields(0).ToString & "],"
                         REQryStrfr_Sec = REQryStrfr_Sec & "(" & Secname & "-" & "0" & ")" & " as " & "[" & "Diff_" & "Pri_Sec_" & fields(0).ToString & "]" & ", (" & Secname & "-" & "0" & ")/100.00 as [PercentageOfDiff_" & "Pri_Sec_" & fields(0).ToString & "],"
@@ -227,6 +238,7 @@ Partial Public Class Frm_CompareMultipleSheets
                                 " Union All SELECT " & "[" & (Cond + 2) & "].[" & GrpByFld & "] as [" & GrpByFld & "]" & ",0 as [Count_" & GrpByFld & "_" & (Cond + 1) & "]" & "," & "[" & (Cond + 2) & "].[Count_" & GrpByFld & "]" & " as [Count_" & GrpByFld & "_" & (Cond + 2) & "]" & ", ([Count_" & GrpByFld & "_" & (Cond + 2) & "]-[Count_" & GrpByFld & "_" & (Cond + 1) & "]) as [Difference_Count], " _
                                 & sumqry & " " & " as " & "[Total_" & AryPriNumFldNames(0).ToString & "_" & (Cond + 1) & "], " & "[" & (Cond + 2) & "]." & REQryString6 & " as " & "[Total_" & SECAryPriNumFldNames(0).ToString & "_" & (Cond + 2) & "]" & REQryStrfr_Sec & "," & "'Comp_" & TblP & "_" & TblS & "' As Comment" & " from " & "[" & TblS & "]" & " as " & "[" & (Cond + 2) & "]" & " WHERE NOT EXISTS (Select " & "[" & GrpByFld & "] from " _
                                 & "[" & TblP & "]" & " as " & "[" & (Cond + 1) & "]" & " where " & "[" & (Cond + 1) & "].[" & GrpByFld & "]=[" & (Cond + 2) & "]." & "[" & GrpByFld & "]" & ")" & " Union All "
+                        gREQryStr = gREQryStr.Replace("[#1]", "[" & (Cond + 1) & "]").Replace("[#2]", "[" & (Cond + 2) & "]")
                     Next
                 Else
                     For Cond As Integer = 0 To Manual_Condition.Count - 1
@@ -243,6 +255,7 @@ Partial Public Class Frm_CompareMultipleSheets
                                 " Union All SELECT " & "[" & (Cond + 2) & "].[" & GrpByFld & "] as [" & GrpByFld & "]" & ",0 as [Count_" & GrpByFld & "_" & (Cond + 1) & "]" & "," & "[" & (Cond + 2) & "].[Count_" & GrpByFld & "]" & " as [Count_" & GrpByFld & "_" & (Cond + 2) & "]" & ", ([Count_" & GrpByFld & "_" & (Cond + 2) & "]-[Count_" & GrpByFld & "_" & (Cond + 1) & "]) as [Difference_Count], " _
                                 & sumqry & " " & " as " & "[Total_" & AryPriNumFldNames(0).ToString & "_" & (Cond + 1) & "], " & "[" & (Cond + 2) & "]." & REQryString6 & " as " & "[Total_" & SECAryPriNumFldNames(0).ToString & "_" & (Cond + 2) & "]" & REQryStrfr_Sec & "," & "[" & (Cond + 2) & "]" & ".[" & gReGroupBy & "]" & "," & "'Comp_" & TblP & "_" & TblS & "' As Comment" & " from " & "[" & TblS & "]" & " as " & "[" & (Cond + 2) & "]" & " WHERE NOT EXISTS (Select " & "[" & GrpByFld & "] from " _
                                 & "[" & TblP & "]" & " as " & "[" & (Cond + 1) & "]" & " where " & "[" & (Cond + 1) & "].[" & GrpByFld & "]=[" & (Cond + 2) & "]." & "[" & GrpByFld & "]" & ")" & " Union All "
+                        gREQryStr = gREQryStr.Replace("[#1]", "[" & (Cond + 1) & "]").Replace("[#2]", "[" & (Cond + 2) & "]")
 
                     Next
                 End If
@@ -261,6 +274,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 gReFirstFld = Nothing
 
                 gReFirstFld = "[" & GrpByFld & "]"
+                SecShtName = Manual_CondSecSheets(0).ToString
                 gReSecFld = SecShtName & "$"
                 gReIncrVal = Nothing
                 Try
@@ -321,7 +335,8 @@ Partial Public Class Frm_CompareMultipleSheets
                         End With
                     End If
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception

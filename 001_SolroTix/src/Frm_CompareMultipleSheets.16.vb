@@ -25,8 +25,8 @@ Partial Public Class Frm_CompareMultipleSheets
 
             End Try
 
+            Dim DrawCs As OleDbConnection = Nothing
             Try
-                Dim DrawCs As OleDbConnection
                 GlobalVariable1.s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 CheckedListBox2.Items.Clear()
                 DrawCs = New OleDbConnection
@@ -66,7 +66,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 ' The provider names a sheet as its name plus "$". Names with a space or all-digit
                 ' names must be quoted, e.g. "Q1 Data" becomes 'Q1 Data$' and "2023" becomes
                 ' '2023$'.
-                If GlobalVariable1.setabname.Contains(" ") Then
+                If GlobalVariable1.setabname.Contains(" ") Or GlobalVariable1.setabname.Contains("-") Or GlobalVariable1.setabname.Contains(".") Then
                     GlobalVariable1.setabname = "'" + GlobalVariable1.setabname + "$'"
                 Else
                     If IsNumeric(GlobalVariable1.setabname) Then
@@ -107,7 +107,9 @@ Partial Public Class Frm_CompareMultipleSheets
                 Next
                 DrawCs.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                If DrawCs IsNot Nothing Then DrawCs.Close()
             End Try
         End If
 

@@ -37,7 +37,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 Next
 
                 For m = 0 To CheckedSecItems.Count - 1
-                    Cond1 = Cond1 & CheckedSecItems(m).ToString
+                    Cond1 = Cond1 & CheckedSecItems(m).ToString & ","
                 Next
                 Cond1 = Cond1.TrimEnd(",")
                 ' These lists are not cleared here, so every selection change in manual mode
@@ -80,6 +80,7 @@ Partial Public Class Frm_CompareMultipleSheets
             Next
         Catch ex As Exception
         End Try
+        Dim Conn As New OleDbConnection
         Try
 
             '' open the Excel file
@@ -93,7 +94,6 @@ Partial Public Class Frm_CompareMultipleSheets
 
             End If
             '''================
-            Dim Conn As New OleDbConnection
             Dim objtable1 As New DataTable
             Dim objtable2 As New DataTable
             Dim i As Integer
@@ -147,7 +147,7 @@ Partial Public Class Frm_CompareMultipleSheets
             ' OleDb names an Excel sheet as name plus "$", quoted when it has a space or is all
             ' digits: "Sales Data" gives "'Sales Data$'", "2023" gives "'2023$'", "Sheet1" gives
             ' "Sheet1$".
-            If GlobalVariable1.setabname.Contains(" ") Then
+            If GlobalVariable1.setabname.Contains(" ") Or GlobalVariable1.setabname.Contains("-") Or GlobalVariable1.setabname.Contains(".") Then
                 GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$" & "'"
             ElseIf IsNumeric(GlobalVariable1.setabname) = True Then
                 GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$" & "'"
@@ -204,6 +204,7 @@ Partial Public Class Frm_CompareMultipleSheets
             ' order, which also lists text and date columns; otherwise it keeps only the numeric
             ' and currency ones.
             If SecLstFld.Count = SecFileFldOrder.Count Then
+                Dim numFlds As New ArrayList(Me.CheckedListBox2.Items)
 
                 If Rb_Auto.Checked Then
                 ElseIf Rb_Manual.Checked Then
@@ -215,14 +216,16 @@ Partial Public Class Frm_CompareMultipleSheets
                     If Rb_Auto.Checked Then
                     ElseIf Rb_Manual.Checked Then
 
-                        Me.CheckedListBox2.Items.Add(SecFileFldOrder(y).ToString)
+                        If numFlds.Contains(SecFileFldOrder(y).ToString) Then Me.CheckedListBox2.Items.Add(SecFileFldOrder(y).ToString)
                     End If
 
                 Next
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Conn.Close()
         End Try
     End Sub
     ''' <summary>

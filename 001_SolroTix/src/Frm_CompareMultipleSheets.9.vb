@@ -25,7 +25,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     End If
                 Next
                 For i = 0 To Ary_Cond.Count - 1
-                    Cond1 = Cond1 & Ary_Cond(i).ToString
+                    Cond1 = Cond1 & Ary_Cond(i).ToString & ","
                 Next
                 Cond1 = Cond1.TrimEnd(",")
                 Ary_gQryTotal2.Add(Cond1)
@@ -100,14 +100,19 @@ Partial Public Class Frm_CompareMultipleSheets
                     gReActualcond = gReActualcond.Replace("[", "")
                     gReActualcond = gReActualcond.Replace("]", "")
                     Dim j As Integer
+                    Dim fldNames As New List(Of String)
                     For j = 0 To gCFAllFields.Count - 1
                         If gReActualcond.Contains(gCFAllFields(j)) Then
-                            gReActualcond = gReActualcond.Replace(gCFAllFields(j), "A.[" + gCFAllFields(j) + "] ")
+                            fldNames.Add(System.Text.RegularExpressions.Regex.Escape(gCFAllFields(j)))
                         End If
                     Next
+                    If fldNames.Count > 0 Then
+                        fldNames.Sort(Function(x, y) y.Length.CompareTo(x.Length))
+                        gReActualcond = System.Text.RegularExpressions.Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", fldNames) & ")(?!\w)(?=(?:[^']*'[^']*')*[^']*$)", "A.[$1] ")
+                    End If
 
                     If LCase(gReActualcond).Contains("sc_no") Then
-                        gReActualcond = gReActualcond.Replace("sc_no", "l.[sc_no]")
+                        gReActualcond = gReActualcond.Replace("sc_no", "A.[sc_no]")
                     End If
                 End If
             Catch ex As Exception
@@ -121,7 +126,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 Dim gSecCompFileName As String = Nothing
                 Dim GroupyBy As String = CboGroupBy.SelectedItem.ToString
 
-                Dim ExcelConnection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                Using ExcelConnection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 Dim strNewSQL2 As OleDbCommand = Nothing
                 Dim Ole_dbAdpt1 As OleDbDataAdapter = Nothing
                 Dim i As Integer
@@ -129,7 +134,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 ExcelConnection.Open()
                 gCreqry = " A.[" & GroupyBy & "] as [" & GroupyBy & "], count(A.[" & GroupyBy & "]) as [Count_" & GroupyBy & "],"
                 For i = 0 To Ary_CompPri.Count - 1
-                    If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString Then
+                    If Ary_CompPri(i).ToString = Ary_CompSec(i).ToString Then
                         gCreqry = gCreqry & "Sum(A.[" & Ary_CompPri(i) & "]) as [Total_" & Ary_CompPri(i).ToString & "],"
                     Else
                         gCreqry = gCreqry & "Sum(A.[" & Ary_CompPri(i) & "]) as [Total_" & Ary_CompPri(i).ToString & "],Sum(A.[" & Ary_CompSec(i) & "]) as [Total_" & Ary_CompSec(i).ToString & "],"
@@ -161,10 +166,10 @@ Partial Public Class Frm_CompareMultipleSheets
                     gSecCompFileName = Nothing
                     gSecCompFileName = " A.[" & GroupyBy & "] as [" & GroupyBy & "], count(A.[" & GroupyBy & "]) as [Count_" & GroupyBy & "],"
                     For j = 0 To Ary_CompSec.Count - 1
-                        If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString Then
+                        If Ary_CompPri(j).ToString = Ary_CompSec(j).ToString Then
                             gSecCompFileName = gSecCompFileName & "Sum(A.[" & Ary_gQryTotal2(i) & "]) as [Total_" & Ary_gQryTotal2(i).ToString & "],"
                         Else
-                            gSecCompFileName = gSecCompFileName & "Sum(A.[" & Ary_gQryTotal2(i) & "]) as [Total_" & Ary_gQryTotal2(i).ToString & "],Sum(A.[" & Ary_CompPri(i).ToString & "]) as [Total_" & Ary_CompPri.ToString & "],"
+                            gSecCompFileName = gSecCompFileName & "Sum(A.[" & Ary_gQryTotal2(i) & "]) as [Total_" & Ary_gQryTotal2(i).ToString & "],Sum(A.[" & Ary_CompPri(j).ToString & "]) as [Total_" & Ary_CompPri(j).ToString & "],"
                         End If
                     Next
                     gSecCompFileName = gSecCompFileName.TrimEnd(",")
@@ -257,9 +262,9 @@ Partial Public Class Frm_CompareMultipleSheets
                     End If
                 Else
                     If Count_Qry5 = Nothing Then
-                        gREQryStr = "SELECT [1].[" & GroupyBy & "] as [" & GroupyBy & "],[1].[Count_" & GroupyBy & "] as [Count_" & GroupyBy & "_1]," & Count_Qry1 & ", " & Count_Qry2 & " " & CountTot_Qry & " " & CountTot_Aty & ",[A].[" & gReGroupBy & "] from [Com_1] as [1]," & Count_Qry3 & " where " & Count_Qry4 & ""
+                        gREQryStr = "SELECT [1].[" & GroupyBy & "] as [" & GroupyBy & "],[1].[Count_" & GroupyBy & "] as [Count_" & GroupyBy & "_1]," & Count_Qry1 & ", " & Count_Qry2 & " " & CountTot_Qry & " " & CountTot_Aty & ",[1].[" & gReGroupBy & "] from [Com_1] as [1]," & Count_Qry3 & " where " & Count_Qry4 & ""
                     Else
-                        gREQryStr = "SELECT [1].[" & GroupyBy & "] as [" & GroupyBy & "],[1].[Count_" & GroupyBy & "] as [Count_" & GroupyBy & "_1]," & Count_Qry1 & ", " & Count_Qry2 & " " & CountTot_Qry & " " & CountTot_Aty & "," & Count_Qry5 & ",[A].[" & gReGroupBy & "] from [Com_1] as [1]," & Count_Qry3 & " where " & Count_Qry4 & ""
+                        gREQryStr = "SELECT [1].[" & GroupyBy & "] as [" & GroupyBy & "],[1].[Count_" & GroupyBy & "] as [Count_" & GroupyBy & "_1]," & Count_Qry1 & ", " & Count_Qry2 & " " & CountTot_Qry & " " & CountTot_Aty & "," & Count_Qry5 & ",[1].[" & gReGroupBy & "] from [Com_1] as [1]," & Count_Qry3 & " where " & Count_Qry4 & ""
                     End If
                 End If
 
@@ -320,9 +325,11 @@ Partial Public Class Frm_CompareMultipleSheets
                         End With
                     End If
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
+                End Using
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try

@@ -32,9 +32,10 @@ Partial Public Class Frm_CompareNColumn
             cboJoinPriFiles.SelectedIndex = 0
 
             cboAccuPri.Text = tabname
-            ' Drops the last character of tabname, so "Sheet1$" becomes "Sheet1". An empty tabname
-            ' makes Substring throw, which ends loading through the Catch.
-            cboAccuPri.Items.Add(tabname.Substring(0, tabname.Length - 1))
+            ' Strips enclosing quotes, then drops the last character, so "Sheet1$" becomes "Sheet1"
+            ' and "'Sheet 1$'" becomes "Sheet 1". An empty tabname makes Substring throw, which ends loading through the Catch.
+            Dim AccuTabname As String = tabname.Trim("'"c)
+            cboAccuPri.Items.Add(AccuTabname.Substring(0, AccuTabname.Length - 1))
             cboAccuPri.SelectedIndex = 0
 
 
@@ -93,7 +94,7 @@ Partial Public Class Frm_CompareNColumn
         Try
             ' Only non-empty header cells in row 1 are kept, so blank header columns are skipped.
             ' That can leave AryJoinFields1 shorter than the schema column list.
-            Dim lr_secondary As Object = Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Columns.Count
+            Dim lr_secondary As Object = Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Columns.Count - 1
             Validation1 = Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Rows.Count
             For i = 1 To lr_secondary
                 If Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).Cells(1, i).value IsNot Nothing Then
@@ -106,18 +107,17 @@ Partial Public Class Frm_CompareNColumn
 
         Dim AryJoinFields2 As New ArrayList
         Dim tabIdx As Integer
+        Dim con As New OleDbConnection
 
         Try
             lstJoinSecFlds.Items.Clear()
             cboAccuSec.Items.Clear()
             lstAccuSecFlds.Items.Clear()
 
-            Dim con As New OleDbConnection
             Dim dt As New DataTable
             Dim tblcolumns As New DataTable
             con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             con.Open()
-            dt = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
 
             'Secondary sheet name having first character as numeric, So please rename the selected worksheet and perform this function.
             Try
@@ -166,8 +166,9 @@ Partial Public Class Frm_CompareNColumn
             End Try
 
 
+            dt = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, setabname})
             tblcolumns = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
-            cboAccuSec.Items.Add(setabname.TrimEnd("$"c))
+            cboAccuSec.Items.Add(setabname.Trim("'"c).TrimEnd("$"c))
             cboAccuSec.SelectedIndex = 0
             For j As Integer = 0 To tblcolumns.Rows.Count - 1
                 If dt.Rows(tabIdx)("TABLE_TYPE").ToString = "TABLE" Then
@@ -228,6 +229,8 @@ Partial Public Class Frm_CompareNColumn
 
         Catch ex As Exception
 
+        Finally
+            con.Close()
         End Try
     End Sub
 
@@ -243,17 +246,19 @@ Partial Public Class Frm_CompareNColumn
         Dim PriCommaListWithDesc As New ArrayList
 
         ' With no selection, SelectedItem is Nothing, and Nothing = "" is True in VB. Setting
-        ' DialogResult to None keeps the form open, but the handler carries on.
+        ' DialogResult to None keeps the form open, and the handler stops.
         If lstJoinPriFlds.SelectedItem = "" Then
             MessageBox.Show("Please select a primary field to match", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Me.DialogResult = DialogResult.None
+            Exit Sub
         End If
 
         If lstJoinSecFlds.SelectedItem = "" Then
             MessageBox.Show("Please select a secondary field to match", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Me.DialogResult = DialogResult.None
+            Exit Sub
         End If
 
         'Here first checking selected secondary sheet having any duplicates
@@ -346,7 +351,9 @@ Partial Public Class Frm_CompareNColumn
                 End If
             End If
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
 
         Dim tabletype As Object = Nothing

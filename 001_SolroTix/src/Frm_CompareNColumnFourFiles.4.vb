@@ -38,6 +38,11 @@ Partial Public Class Frm_CompareNColumnFourFiles
                 ' which the SelectedIndex = 0 below relies on.
                 Cbo_3WaySht.Items.Clear()
                 Cbo_3WaySht.Items.Add("--Please select worksheet--")
+                Cbo_4thSht.Items.Clear()
+                Cbo_4thSht.Items.Add("--Please select worksheet--")
+                Lst_4thWayFld.Items.Clear()
+                Lst_SF_3_FourthFld.Items.Clear()
+                AryFourthFldList.Clear()
                 SecFld = Cbo_SecSht.SelectedItem.ToString
                 SecTable = SecFld
 
@@ -68,8 +73,8 @@ Partial Public Class Frm_CompareNColumnFourFiles
                 ArySecondaryFldList.Clear()
 
                 Try
-                    ' Headers are read from row 1, columns 1 to the UsedRange column count.
-                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count
+                    ' Headers are read from row 1, columns 1 to the last column of the UsedRange.
+                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     ' Row count of the used range, header row included.
                     Validation2 = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Rows.Count
 
@@ -86,7 +91,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Unable to read the headers of the selected worksheet. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception
@@ -140,7 +145,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                 AryThirdFldList.Clear()
 
                 Try
-                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count
+                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     Validation3 = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Rows.Count
 
                     For iColumnCnt = 1 To Ctnumber
@@ -151,7 +156,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Unable to read the headers of the selected worksheet. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception
@@ -188,7 +193,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                 AryFourthFldList.Clear()
 
                 Try
-                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_4thSht.SelectedItem.ToString).UsedRange.Columns.Count
+                    Dim Ctnumber = Globals.ThisAddIn.Application.Worksheets(Cbo_4thSht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_4thSht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     Validation4 = Globals.ThisAddIn.Application.Worksheets(Cbo_4thSht.SelectedItem.ToString).UsedRange.Rows.Count
 
                     For iColumnCnt = 1 To Ctnumber
@@ -199,7 +204,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Unable to read the headers of the selected worksheet. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception

@@ -38,10 +38,10 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         Dim ds As New DataSet
                         Dim FldList As String = Nothing
                         For I As Integer = 0 To ArySecondaryFldList.Count - 1
-                            FldList = FldList & ArySecondaryFldList(I).ToString & ","
+                            FldList = FldList & "[" & ArySecondaryFldList(I).ToString & "],"
                         Next
-                        ' Drops the trailing comma from the joined list. For example, "Id,Code,"
-                        ' becomes "Id,Code".
+                        ' Drops the trailing comma from the joined list. For example, "[Id],[Code],"
+                        ' becomes "[Id],[Code]".
                         FldList = FldList.TrimEnd(",")
                         Dim conn5 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         Try
@@ -138,7 +138,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         Dim ds As New DataSet
                         Dim FldList As String = Nothing
                         For i As Integer = 0 To AryThirdFldList.Count - 1
-                            FldList = FldList & AryThirdFldList(i).ToString & ","
+                            FldList = FldList & "[" & AryThirdFldList(i).ToString & "],"
                         Next
                         FldList = FldList.TrimEnd(",")
                         Dim conn5 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -223,7 +223,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
                         Dim ds As New DataSet
                         Dim FldList As String = Nothing
                         For i As Integer = 0 To AryFourthFldList.Count - 1
-                            FldList = FldList & AryFourthFldList(i).ToString & ","
+                            FldList = FldList & "[" & AryFourthFldList(i).ToString & "],"
                         Next
                         FldList = FldList.TrimEnd(",")
                         Dim conn5 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -290,13 +290,13 @@ Partial Public Class Frm_CompareNColumnFourFiles
 
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
         Catch ex As Exception
 
         End Try
-        ' Any exception in the duplicate checks is swallowed, and execution falls through to the
-        ' type comparison.
+        ' Any exception in the duplicate checks ends the click before the type comparison.
         PkTyp = RelPriFlds(Lst_PriFld.SelectedItem)
         SndTyp = RelSecFlds(Lst_SecFld.SelectedItem)
         Thdtyp = Rel3WayFlds(Lst_3WayFld.SelectedItem)
@@ -310,11 +310,11 @@ Partial Public Class Frm_CompareNColumnFourFiles
         For Each iitm As Object In Lst_PriFld.SelectedItems
             ArySample.Add(iitm)
         Next
-        ' The condition is added only when the primary and secondary key types are equal.
-        If PkTyp = SndTyp Then
+        ' The condition is added only when all four key types are equal.
+        If PkTyp = SndTyp AndAlso PkTyp = Thdtyp AndAlso PkTyp = Thd1Typ Then
             ' With column Id chosen in all four lists, this gives pf.[Id] = sf.[Id] AND pf.[Id] =
             ' tf.[Id] AND pf.[Id] = ff.[Id].
-            AItem = AItem & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "tf.[" & Lst_3WayFld.SelectedItem & "] AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "ff.[" & Lst_4thWayFld.SelectedItem & "]"
+            AItem = "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "tf.[" & Lst_3WayFld.SelectedItem & "] AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "ff.[" & Lst_4thWayFld.SelectedItem & "]"
             For I As Integer = 0 To Lst_Condition.Items.Count - 1
                 Try
                     ' If an identical condition is already listed, the list is left unchanged.
@@ -366,10 +366,11 @@ Partial Public Class Frm_CompareNColumnFourFiles
     Private Function RelPriFlds(ByVal SelCol As String) As String
         Dim RelPriType As String = Nothing
         Dim RelPrifld As String = Nothing
+        Dim conn1 As OleDb.OleDbConnection = Nothing
         Try
             Dim Declarations As Object
             Dim DeclarationstDs As Object
-            Dim conn1 As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            conn1 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             Dim i As Integer
 
 
@@ -384,7 +385,10 @@ Partial Public Class Frm_CompareNColumnFourFiles
             Dim FrmJ As New FrmJoinFiles()
 
             For col As Integer = 0 To PKCdt.Rows.Count - 1
-                If PKDs.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+                For i = 0 To PKDs.Rows.Count - 1
+                    If PKDs.Rows(i)("TABLE_NAME").ToString = PKCdt.Rows(col)("TABLE_NAME").ToString Then Exit For
+                Next
+                If i < PKDs.Rows.Count AndAlso PKDs.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
                     Declarations = PKCdt.Rows(col)("DATA_TYPE")
 
                     ' DATA_TYPE codes from the OLE DB Columns schema fold into four names: text,
@@ -423,6 +427,10 @@ Partial Public Class Frm_CompareNColumnFourFiles
             conn1.Close()
         Catch ex As Exception
 
+        Finally
+            If conn1 IsNot Nothing Then
+                conn1.Dispose()
+            End If
         End Try
         ' A Nothing result compares unequal to a real type name, so Btn_Equal1_Click reports a
         ' mismatch.

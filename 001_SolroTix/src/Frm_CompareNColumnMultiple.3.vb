@@ -176,7 +176,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                         ' entry.
                         If eCTemp = "Yes" Then
                             gReReRunStatus = False
-                            temp_GFunName = "Relate- CompareNColumn_Multiple""                      'Function name"
+                            temp_GFunName = "Relate- 3_WayMatching" 'Function name
                             Call AddTo_TemplateLog(1)
                         Else
                             Dim frm As New FrmNavigate
@@ -791,8 +791,8 @@ Partial Public Class Frm_CompareNColumnMultiple
                                             ' column to weight 1, which raises the ceiling to
                                             ' 65535 columns, and binds again. If the second bind
                                             ' also fails, an exception message goes to the
-                                            ' console, the dialog is closed and the handler
-                                            ' returns without a message box.
+                                            ' console, the dialog is closed, Excel is restored,
+                                            ' the error is shown and the handler returns.
                                             DataGridView2.DataSource = cDs.Tables(0).DefaultView
 
                                         Catch ex As Exception
@@ -809,6 +809,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -912,6 +913,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1005,6 +1007,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1106,6 +1109,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1200,6 +1204,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1300,6 +1305,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1416,6 +1422,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1510,6 +1517,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1603,6 +1611,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1702,6 +1711,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1795,6 +1805,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 
@@ -1893,6 +1904,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                                                 Catch
                                                 End Try
                                                 GC.Collect()
+                                                MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 Return
                                             End Try
 

@@ -67,7 +67,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                 sSheet = Cbo_SecSht.SelectedItem.ToString
                 ArySecondaryFldList.Clear()
                 Try
-                    NoOfCol = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count
+                    NoOfCol = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     ' Total used rows including the header; compared with Validation in
                     ' Btn_Equal1_Click.
                     Validation2 = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Rows.Count
@@ -81,7 +81,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Unable to read the headers of the selected worksheet. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
             Catch ex As Exception
 
@@ -115,7 +115,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                 Dim RowCnt As Object
                 AryThirdFldList.Clear()
                 Try
-                    NoOfCol = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count
+                    NoOfCol = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     ' Total used rows including the header; compared with Validation1 in
                     ' Btn_Equal1_Click.
                     Validation3 = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Rows.Count
@@ -127,7 +127,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Unable to read the headers of the selected worksheet. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
             Catch ex As Exception
@@ -174,9 +174,9 @@ Partial Public Class Frm_CompareNColumnMultiple
                         sFld = Nothing
                         For cCol As Integer = 0 To ArySecondaryFldList.Count - 1
                             Dim str As String
-                            ' Builds a comma list of the header names; for example, "ID,Amount,"
-                            ' is trimmed to "ID,Amount" on the line after the loop.
-                            str = ArySecondaryFldList(cCol).ToString() & ","
+                            ' Builds a comma list of the header names; for example, "[ID],[Amount],"
+                            ' is trimmed to "[ID],[Amount]" on the line after the loop.
+                            str = "[" & ArySecondaryFldList(cCol).ToString() & "],"
                             sFld = sFld & str
                         Next
                         sFld = sFld.TrimEnd(",")
@@ -261,7 +261,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                         sFld = Nothing
                         For cCol As Integer = 0 To AryThirdFldList.Count - 1
                             Dim str As String
-                            str = AryThirdFldList(cCol).ToString() & ","
+                            str = "[" & AryThirdFldList(cCol).ToString() & "],"
                             sFld = sFld & str
                         Next
                         sFld = sFld.TrimEnd(",")
@@ -320,15 +320,15 @@ Partial Public Class Frm_CompareNColumnMultiple
                 End If
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
         Catch ex As Exception
 
         End Try
 
 
-        ' Exceptions in the checks above are caught and dropped, so this point is also reached
-        ' when they fail.
+        ' Any exception in the duplicate checks above ends the click before this point.
         Dim IItm As Object
         Dim JItm As Object
         Dim KItm As Object
@@ -348,10 +348,10 @@ Partial Public Class Frm_CompareNColumnMultiple
         Next
 
         ' This comparison is also case-insensitive under Option Compare Text.
-        If IItm = JItm Then
+        If IItm = JItm AndAlso IItm = KItm Then
             ' For example, with ID chosen in all three lists: pf.[ID] = sf.[ID] AND pf.[ID] =
             ' tf.[ID].
-            AItem = AItem & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "tf.[" & Lst_3WayFld.SelectedItem & "]"
+            AItem = "pf.[" & Lst_PriFld.SelectedItem & "] = " & "sf.[" & Lst_SecFld.SelectedItem & "]" & " AND " & "pf.[" & Lst_PriFld.SelectedItem & "] = " & "tf.[" & Lst_3WayFld.SelectedItem & "]"
             Dim objItem As Integer
             ' Lst_Condition holds at most one entry: an identical entry ends the sub; otherwise
             ' the list is cleared and the new condition added.

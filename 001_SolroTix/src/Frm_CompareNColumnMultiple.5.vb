@@ -15,10 +15,11 @@ Partial Public Class Frm_CompareNColumnMultiple
         Dim RelName As String = Nothing
         Dim i As Integer
         Dim idx As Object
+        Dim myCon As OleDb.OleDbConnection = Nothing
         Try
             ' HDR=YES makes the first sheet row supply the column names; Chr(34) quotes the
             ' extended properties because they contain a semicolon.
-            Dim myCon As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
+            myCon = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
             myCon.Open()
             Dim tTable As DataTable = myCon.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             ' The third restriction limits the schema rows to the one sheet named by tabname.
@@ -26,7 +27,10 @@ Partial Public Class Frm_CompareNColumnMultiple
             Dim FrmJoin As New FrmJoinFiles
             Dim nrow As Integer
             For nrow = 0 To ccTable.Rows.Count - 1
-                If tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
+                For i = 0 To tTable.Rows.Count - 1
+                    If tTable.Rows(i)("TABLE_NAME").ToString() = ccTable.Rows(nrow)("TABLE_NAME").ToString() Then Exit For
+                Next
+                If i < tTable.Rows.Count AndAlso tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
                     Dim DType As Object = ccTable.Rows(nrow)("DATA_TYPE")
                     Dim ConsFields As Boolean
                     ' The groups are tested in order, so a DATA_TYPE code listed in more than one
@@ -72,6 +76,8 @@ Partial Public Class Frm_CompareNColumnMultiple
             Next
             myCon.Close()
         Catch ex As Exception
+        Finally
+            If myCon IsNot Nothing Then myCon.Dispose()
         End Try
         ' Every failure ends in the empty Catch, so the caller sees only Nothing and cannot tell a
         ' missing column from an error.
@@ -86,11 +92,13 @@ Partial Public Class Frm_CompareNColumnMultiple
         Dim RelName As String = Nothing
         Dim i As Integer
         Dim idx As Object
+        Dim myCon As OleDb.OleDbConnection = Nothing
         Try
             Setabname = Nothing
             ' If no sheet is selected, Setabname is Nothing, Contains throws, and the function
             ' returns Nothing.
             Setabname = Cbo_SecSht.SelectedItem
+            Dim firstIdx As Integer = SecRelName.Count
             ' The provider lists a sheet as a table ending in "$", quoted when the name has a
             ' space: "Sales Data" becomes 'Sales Data$', and "Sheet1" becomes Sheet1$.
             If Setabname.Contains(" ") Then
@@ -98,14 +106,17 @@ Partial Public Class Frm_CompareNColumnMultiple
             Else
                 Setabname = Setabname + "$"
             End If
-            Dim myCon As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
+            myCon = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
             myCon.Open()
             Dim tTable As DataTable = myCon.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             Dim ccTable As DataTable = myCon.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, Setabname, Nothing})
             Dim FrmJoin As New FrmJoinFiles
             Dim nrow As Integer
             For nrow = 0 To ccTable.Rows.Count - 1
-                If tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
+                For i = 0 To tTable.Rows.Count - 1
+                    If tTable.Rows(i)("TABLE_NAME").ToString() = ccTable.Rows(nrow)("TABLE_NAME").ToString() Then Exit For
+                Next
+                If i < tTable.Rows.Count AndAlso tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
                     Dim DType As Object = ccTable.Rows(nrow)("DATA_TYPE")
                     Dim ConsFields As Boolean
                     ConsFields = DType = 130 Or DType = 201 Or DType = 129 Or DType = 202   'String
@@ -135,7 +146,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                     End If
                 End If
             Next
-            For idx = 0 To SecRelName.Count - 1
+            For idx = firstIdx To SecRelName.Count - 1
                 If SecRelName(idx) = SelCol Then
                     RelName = SecRelName(idx)
                     RelTyp = SecRelType(idx)
@@ -144,6 +155,8 @@ Partial Public Class Frm_CompareNColumnMultiple
             Next
             myCon.Close()
         Catch ex As Exception
+        Finally
+            If myCon IsNot Nothing Then myCon.Dispose()
         End Try
         Return RelTyp
     End Function
@@ -157,22 +170,27 @@ Partial Public Class Frm_CompareNColumnMultiple
         Dim RelName As String = Nothing
         Dim i As Integer
         Dim idx As Object
+        Dim myCon As OleDb.OleDbConnection = Nothing
         Try
             Setabname = Nothing
             Setabname = Cbo_3WaySht.SelectedItem
+            Dim firstIdx As Integer = SecRelName.Count
             If Setabname.Contains(" ") Then
                 Setabname = "'" + Setabname + "$'"
             Else
                 Setabname = Setabname + "$"
             End If
-            Dim myCon As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
+            myCon = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=" + Chr(34) + "Excel 12.0;HDR=YES;" + Chr(34))
             myCon.Open()
             Dim tTable As DataTable = myCon.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             Dim ccTable As DataTable = myCon.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, Setabname, Nothing})
             Dim FrmJoin As New FrmJoinFiles
             Dim nrow As Integer
             For nrow = 0 To ccTable.Rows.Count - 1
-                If tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
+                For i = 0 To tTable.Rows.Count - 1
+                    If tTable.Rows(i)("TABLE_NAME").ToString() = ccTable.Rows(nrow)("TABLE_NAME").ToString() Then Exit For
+                Next
+                If i < tTable.Rows.Count AndAlso tTable.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
                     Dim DType As Object = ccTable.Rows(nrow)("DATA_TYPE")
                     Dim ConsFields As Boolean
                     ConsFields = DType = 130 Or DType = 201 Or DType = 129 Or DType = 202   'String
@@ -202,7 +220,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                     End If
                 End If
             Next
-            For idx = 0 To SecRelName.Count - 1
+            For idx = firstIdx To SecRelName.Count - 1
                 If SecRelName(idx) = SelCol Then
                     RelName = SecRelName(idx)
                     RelTyp = SecRelType(idx)
@@ -211,6 +229,8 @@ Partial Public Class Frm_CompareNColumnMultiple
             Next
             myCon.Close()
         Catch ex As Exception
+        Finally
+            If myCon IsNot Nothing Then myCon.Dispose()
         End Try
         Return RelTyp
     End Function

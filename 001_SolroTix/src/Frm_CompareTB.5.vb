@@ -77,6 +77,7 @@ Partial Public Class Frm_CompareTB
                 Continue For
             End Try
         Next
+        cnExcel.Close()
 
         ' cDs receives the same DataSet reference, not a copy.
         cDs = DrillDataSet
@@ -101,43 +102,61 @@ Partial Public Class Frm_CompareTB
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_BothTableMatch"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_BothTableMatch_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_BothTableMatch_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Primary Files" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlyPrimary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlyPrimary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlyPrimary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Secondary Files" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlySecondary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlySecondary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_OnlySecondary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Records in Primary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPrimary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPrimary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPrimary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Records in Secondary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInSecondary"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInSecondary_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInSecondary_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 ElseIf gReintFld = "All Records in Primary/Secondary" Then
                     Try
                         Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPriSec"
                     Catch ex As Exception
-                        Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPriSec_" & Now.Millisecond
+                        Try
+                            Globals.ThisAddIn.Application.ActiveSheet.Name = "CW_AllInPriSec_" & Now.Millisecond
+                        Catch ex2 As Exception
+                        End Try
                     End Try
                 End If
 
-                ' The notice goes into A1 of the sheet named by SheetFileName, which is selected
+                ' The notice goes into A1 of the sheet added above (wks), which is selected
                 ' here.
-                Globals.ThisAddIn.Application.Sheets(SheetFileName).Select()
+                wks.Select()
                 Globals.ThisAddIn.Application.Range("A1").Select()
                 Globals.ThisAddIn.Application.Selection.Font.Bold = True
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "No Record Found"
