@@ -759,10 +759,7 @@ Public Class Investigate1Tests
         Dim a = Entered()
         Press(a, "Mnu_CompareNColumn", Extract({"Bank", "Ledger"}, "Bank", "Ledger"),
               Sub(f)
-                  Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Ledger")
-                  AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = "Ref"
-                  AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = "Ref"
-                  AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
+                  MatchOn(f, "Ledger", "Ref", "Ref")
                   AddIn.Ctl(Of CheckBox)(f, "Chk_BothTables").Checked = True
                   AddIn.Ctl(Of CheckBox)(f, "Chk_Secondary").Checked = True
                   AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
@@ -851,12 +848,7 @@ Public Class Investigate1Tests
 
     ''' <summary>Bank, Ledger and Cash matched by Ref: only R1 is in all three.</summary>
     Private Shared Sub MatchThree(f As Form)
-        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Ledger")
-        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Cash")
-        AddIn.Ctl(Of ListBox)(f, "Lst_PriFld").SelectedItem = "Ref"
-        AddIn.Ctl(Of ListBox)(f, "Lst_SecFld").SelectedItem = "Ref"
-        AddIn.Ctl(Of ListBox)(f, "Lst_3WayFld").SelectedItem = "Ref"
-        AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+        JoinSheets(f, False, "Ref", "Ref", "Ref")
         AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
         Click(f, "buttonOK")
     End Sub
@@ -883,13 +875,7 @@ Public Class Investigate1Tests
         Dim grid As String() = Nothing
         Press(a, "Mnu_CompareNColumn4Files", ExtractMultiple({"Bank", "Ledger", "Cash", "Card"}),
               Sub(f)
-                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Ledger")
-                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Cash")
-                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_4thSht"), "Card")
-                  For Each l In {"Lst_PriFld", "Lst_SecFld", "Lst_3WayFld", "Lst_4thWayFld"}
-                      AddIn.Ctl(Of ListBox)(f, l).SelectedItem = "Ref"
-                  Next
-                  AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+                  JoinSheets(f, True, "Ref", "Ref", "Ref", "Ref")
                   AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
                   Click(f, "buttonOK")
               End Sub, Sub(f)
@@ -1049,12 +1035,7 @@ Public Class Investigate1Tests
         Dim rows As String() = Nothing
         Press(a, "Mnu_CompareNColumnMultiple", ExtractMultiple({"Bank", "Ledger", "Cash"}),
               Sub(f)
-                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Ledger")
-                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Cash")
-                  For Each l In {"Lst_PriFld", "Lst_SecFld", "Lst_3WayFld"}
-                      AddIn.Ctl(Of ListBox)(f, l).SelectedItem = "Ref"
-                  Next
-                  AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+                  JoinSheets(f, False, "Ref", "Ref", "Ref")
                   AddIn.Ctl(Of CheckBox)(f, opt).Checked = True
                   Click(f, "buttonOK")
               End Sub, Sub(f)

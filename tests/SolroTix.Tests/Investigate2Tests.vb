@@ -1032,9 +1032,7 @@ Public Class Investigate2Tests
         a.Press("Mnu_CompareTbs",
                 Answer(Sub(f) f.BeginInvoke(New Action(Sub()
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Rates")
-                                                    AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = "Party"
-                                                    AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = "Party"
-                                                    AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
+                                                    JoinOn(f, "Party")
                                                     AddIn.Ctl(Of CheckBox)(f, "Chk_BothTables").Checked = True
                                                     Click(f, "buttonOK")
                                                 End Sub))), res, res, res, res)
