@@ -320,8 +320,8 @@ Partial Public Class FrmJoinFiles
             ' set, to limit the rows to this one sheet.
             AccuRs1 = AccuCtrsr.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
 
-            ' The quotes are stripped, then a trailing "$", so "Data$" shows as "Data" and "'Sheet 1$'" as "Sheet 1".
-            cboAccuSec.Items.Add(setabname.Trim("'"c).TrimEnd("$"c))
+            ' For "Data$" this shows "Data". A quoted name ends in "'", so its "$" is not trimmed.
+            cboAccuSec.Items.Add(setabname.TrimEnd("$"c))
             cboAccuSec.SelectedIndex = 0
             Dim i As Integer
             For i = 0 To AccuRs.Rows.Count - 1

@@ -60,7 +60,7 @@ Partial Public Class FrmJoinFiles
                 End If
             Next
 
-            cboAccuSec.Items.Add(GlobalVariable1.setabname.Trim("'"c).TrimEnd("$"))
+            cboAccuSec.Items.Add(GlobalVariable1.setabname.TrimEnd("$"))
             cboAccuSec.SelectedIndex = 0
 
             objcnx.Close()
@@ -174,9 +174,9 @@ Partial Public Class FrmJoinFiles
             End If
 
             dtfields = objcnx.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, GlobalVariable1.setabname, Nothing})
-            ' The quotes are stripped, then a final "$", so "Sales$" shows as "Sales" and
-            ' "'Q1 Data$'" as "Q1 Data".
-            cboAccuSec.Items.Add(GlobalVariable1.setabname.Trim("'"c).TrimEnd("$"))
+            ' Only a final "$" is trimmed. "Sales$" shows as "Sales", while a quoted name ends in
+            ' an apostrophe and shows unchanged.
+            cboAccuSec.Items.Add(GlobalVariable1.setabname.TrimEnd("$"))
             cboAccuSec.SelectedIndex = 0
 
             For j = 0 To dtfields.Rows.Count - 1

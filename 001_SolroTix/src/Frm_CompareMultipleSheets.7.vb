@@ -184,7 +184,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
                     ' When the items highlighted in both lists match, only the primary sum is
                     ' added. Otherwise the primary and secondary sums are both added.
-                    If ResNumarray.Item(i).ToString() = ResNumarray3.Item(i).ToString() Then
+                    If CheckedListBox1.SelectedItem.ToString() = CheckedListBox2.SelectedItem.ToString() Then
                         sqry2 = sqry2 & "Sum(A.[" & ResNumarray.Item(i) & "]) as [Total_" & ResNumarray.Item(i).ToString() & "]" & ","
                     Else
                         sqry2 = sqry2 & "Sum(A.[" & ResNumarray.Item(i) & "]) as [Total_" & ResNumarray.Item(i).ToString() & "]" & "," & "Sum(A.[" & ResNumarray3.Item(i) & "]) as [Total_" & ResNumarray3.Item(i).ToString() & "]" & ","
@@ -233,7 +233,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     sqry2 = " A.[" & strdupfldname & "] as [" & strdupfldname & "], count(A.[" & strdupfldname & "]) as [Count_" & strdupfldname & "]," ' Count of Dup Fld Name
                     For i = 0 To ResNumarray3.Count - 1
 
-                        If ResNumarray.Item(i).ToString() = ResNumarray3.Item(i).ToString() Then
+                        If CheckedListBox1.SelectedItem.ToString() = CheckedListBox2.SelectedItem.ToString() Then
                             sqry2 = sqry2 & "Sum(A.[" & Ary_gQryTotal2.Item(j) & "]) as [Total_" & Ary_gQryTotal2.Item(j).ToString() & "]" & ","
                         Else
                             sqry2 = sqry2 & "Sum(A.[" & Ary_gQryTotal2.Item(j) & "]) as [Total_" & Ary_gQryTotal2.Item(j).ToString() & "]" & "," & "Sum(A.[" & ResNumarray.Item(i) & "]) as [Total_" & ResNumarray.Item(i).ToString() & "]" & ","

@@ -100,19 +100,14 @@ Partial Public Class Frm_CompareMultipleSheets
                     gReActualcond = gReActualcond.Replace("[", "")
                     gReActualcond = gReActualcond.Replace("]", "")
                     Dim j As Integer
-                    Dim fldNames As New List(Of String)
                     For j = 0 To gCFAllFields.Count - 1
                         If gReActualcond.Contains(gCFAllFields(j)) Then
-                            fldNames.Add(System.Text.RegularExpressions.Regex.Escape(gCFAllFields(j)))
+                            gReActualcond = gReActualcond.Replace(gCFAllFields(j), "A.[" + gCFAllFields(j) + "] ")
                         End If
                     Next
-                    If fldNames.Count > 0 Then
-                        fldNames.Sort(Function(x, y) y.Length.CompareTo(x.Length))
-                        gReActualcond = System.Text.RegularExpressions.Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", fldNames) & ")(?!\w)(?=(?:[^']*'[^']*')*[^']*$)", "A.[$1] ")
-                    End If
 
                     If LCase(gReActualcond).Contains("sc_no") Then
-                        gReActualcond = gReActualcond.Replace("sc_no", "A.[sc_no]")
+                        gReActualcond = gReActualcond.Replace("sc_no", "l.[sc_no]")
                     End If
                 End If
             Catch ex As Exception
@@ -134,7 +129,7 @@ Partial Public Class Frm_CompareMultipleSheets
                 ExcelConnection.Open()
                 gCreqry = " A.[" & GroupyBy & "] as [" & GroupyBy & "], count(A.[" & GroupyBy & "]) as [Count_" & GroupyBy & "],"
                 For i = 0 To Ary_CompPri.Count - 1
-                    If Ary_CompPri(i).ToString = Ary_CompSec(i).ToString Then
+                    If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString Then
                         gCreqry = gCreqry & "Sum(A.[" & Ary_CompPri(i) & "]) as [Total_" & Ary_CompPri(i).ToString & "],"
                     Else
                         gCreqry = gCreqry & "Sum(A.[" & Ary_CompPri(i) & "]) as [Total_" & Ary_CompPri(i).ToString & "],Sum(A.[" & Ary_CompSec(i) & "]) as [Total_" & Ary_CompSec(i).ToString & "],"
@@ -166,7 +161,7 @@ Partial Public Class Frm_CompareMultipleSheets
                     gSecCompFileName = Nothing
                     gSecCompFileName = " A.[" & GroupyBy & "] as [" & GroupyBy & "], count(A.[" & GroupyBy & "]) as [Count_" & GroupyBy & "],"
                     For j = 0 To Ary_CompSec.Count - 1
-                        If Ary_CompPri(j).ToString = Ary_CompSec(j).ToString Then
+                        If CheckedListBox1.SelectedItem.ToString = CheckedListBox2.SelectedItem.ToString Then
                             gSecCompFileName = gSecCompFileName & "Sum(A.[" & Ary_gQryTotal2(i) & "]) as [Total_" & Ary_gQryTotal2(i).ToString & "],"
                         Else
                             gSecCompFileName = gSecCompFileName & "Sum(A.[" & Ary_gQryTotal2(i) & "]) as [Total_" & Ary_gQryTotal2(i).ToString & "],Sum(A.[" & Ary_CompPri(j).ToString & "]) as [Total_" & Ary_CompPri(j).ToString & "],"
