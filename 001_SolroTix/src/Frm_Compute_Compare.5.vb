@@ -19,12 +19,13 @@ Partial Public Class Frm_Compute_Compare
 
     ''' <summary>
     ''' Writes the first table of GlobalVariable1.cDs to a new sheet after the active one, formats
-    ''' it, and records the sheet's name. Any exception ends the export silently.
+    ''' it, and records the sheet's name. Any exception ends the export with a message.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet()
+        Dim f As FrmNavigate = Nothing
         Try
 
-            Dim f = New FrmNavigate
+            f = New FrmNavigate
             Dim fm = f
 
             ' An empty table is never bound, so the row-count check below shows the message and
@@ -234,7 +235,11 @@ Partial Public Class Frm_Compute_Compare
             Cursor = Cursors.Default
 
         Catch ex As Exception
-
+            Cursor = Cursors.Default
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            If f IsNot Nothing Then f.Dispose()
         End Try
 
     End Sub
