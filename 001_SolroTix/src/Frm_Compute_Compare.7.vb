@@ -21,6 +21,8 @@ Partial Public Class Frm_Compute_Compare
 
             Dim i As Integer
             If Me.TabControl1.SelectedTab.Name = "TabPage2" Then
+                Chk_DisplayFlds.Items.Clear()
+                Chk_DisFld_SelectAll.Checked = False
                 For i = 0 To lvSelFlds.CheckedItems.Count - 1
 
                     Chk_DisplayFlds.Items.Add(lvSelFlds.CheckedItems(i).ToString())
@@ -43,10 +45,10 @@ Partial Public Class Frm_Compute_Compare
                     Next
                 End If
 
-                If lstAuthMatchingNumFlds.Items.Count = 0 Then
+                If lstAuthMatchingNumFlds.Items.Count = 0 OrElse lstAuthSecNumFlds.SelectedItem Is Nothing Then
                 Else
-                    ' If lstAuthSecNumFlds has no selection, ToString throws and the Catch skips
-                    ' the compute columns and Select All below.
+                    ' If lstAuthSecNumFlds has no selection, no secondary column is added; the
+                    ' compute columns and Select All below still run.
                     Chk_DisplayFlds.Items.Add(lstAuthSecNumFlds.SelectedItem.ToString())
 
                 End If
@@ -64,8 +66,8 @@ Partial Public Class Frm_Compute_Compare
 
                 End If
 
-                ' CheckedChanged fires only if the box was unchecked; if it was already checked,
-                ' SelectAll is not called again here.
+                ' The box was unchecked above, so CheckedChanged fires and SelectAll ticks the
+                ' rebuilt list.
                 Chk_DisFld_SelectAll.Checked = True
 
             End If
