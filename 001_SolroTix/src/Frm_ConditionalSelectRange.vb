@@ -14,10 +14,10 @@ Public Class Frm_ConditionalSelectRange
         End If
 
         Try
-            ' Treats the first character as the column and the rest as the row, so "B12" becomes
-            ' "$B$12"; only single-letter columns fit this form.
-            Dim Address1 As String = "$" & Mid(TextBox1.Text, 1, 1) & "$" & Mid(TextBox1.Text, 2, TextBox1.Text.Length)
-            Dim Address2 As String = "$" & Mid(TextBox2.Text, 1, 1) & "$" & Mid(TextBox2.Text, 2, TextBox2.Text.Length)
+            ' Passes the entered addresses to Excel as typed, so "B12" or "AB12" are both
+            ' accepted; columns of any width fit this form.
+            Dim Address1 As String = TextBox1.Text
+            Dim Address2 As String = TextBox2.Text
             Globals.ThisAddIn.Application.Range(Address1, Address2).Select()
             GlobalVariable1.ConditionalSelectedAddress = Globals.ThisAddIn.Application.Selection.address
         Catch ex As Exception
