@@ -51,10 +51,10 @@ Public Class Frm_ConditionalSelectResult
                     ' address and value are shown.
                     DGV_ConditionalSelectResult.Columns(0).Visible = False
                     If SelectOptions = "Worksheet" Then
-                        ' These are counts of the used range. The loops below index the sheet from
-                        ' row 2 and column 1 up to these counts.
-                        Dim AvailColumns As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                        Dim AvailRows As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                        ' These are the last column and row of the used range. The loops below index
+                        ' the sheet from row 2 and column 1 up to these positions.
+                        Dim AvailColumns As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
+                        Dim AvailRows As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                         Dim row As Integer
                         ' Starting at row 2 skips the header row, whose text is used as the label
                         ' for each column.
@@ -107,11 +107,11 @@ Public Class Frm_ConditionalSelectResult
 
                                             End If
                                         ElseIf Condtion = "not between" Then
-                                            ' Unlike "between", this compares strings, not
-                                            ' numbers. Under Option Compare Text, "9" sorts after
-                                            ' "10". A cell matches when its text falls outside the
+                                            ' Like "between", this compares numbers converted with
+                                            ' CDbl, so non-numeric text is skipped. A cell matches
+                                            ' when its value falls outside the
                                             ' Val1 to Val2 range.
-                                            If (LCase(Globals.ThisAddIn.Application.ActiveSheet.Cells(row, col).text.ToString) < LCase(CellVal1)) Or (LCase(Globals.ThisAddIn.Application.ActiveSheet.Cells(row, col).text.ToString) > LCase(CellVal2)) Then
+                                            If (CDbl(Globals.ThisAddIn.Application.ActiveSheet.Cells(row, col).text.ToString) < CDbl(CellVal1)) Or (CDbl(Globals.ThisAddIn.Application.ActiveSheet.Cells(row, col).text.ToString) > CDbl(CellVal2)) Then
                                                 sCellAddress = Globals.ThisAddIn.Application.ActiveSheet.Cells(row, col).address
                                                 Dim tempStr() As String = sCellAddress.Split("$")
                                                 Dim row1 As String = tempStr(2)
