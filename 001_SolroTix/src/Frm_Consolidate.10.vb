@@ -29,8 +29,8 @@ Partial Public Class Frm_Consolidate
                 ' active workbook, skips only that sheet.
                 Try
                     ' Reads row 1 only, one cell for each column of the used range. Example: a
-                    ' used range 6 columns wide reads Cells(1, 1) through Cells(1, 6).
-                    For idx = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecondaryFile.Items(i).ToString).UsedRange.Columns.Count Step 1
+                    ' used range in columns C to H reads Cells(1, 3) through Cells(1, 8).
+                    For idx = Globals.ThisAddIn.Application.Worksheets(Cbo_SecondaryFile.Items(i).ToString).UsedRange.Column To Globals.ThisAddIn.Application.Worksheets(Cbo_SecondaryFile.Items(i).ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecondaryFile.Items(i).ToString).UsedRange.Columns.Count - 1 Step 1
                         ' Blank header cells come back as Nothing and are left out. They count
                         ' neither toward the field match nor toward the header total.
                         If Globals.ThisAddIn.Application.Worksheets(Cbo_SecondaryFile.Items(i).ToString).Cells(1, idx).value IsNot Nothing Then
