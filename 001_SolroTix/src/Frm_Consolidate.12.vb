@@ -126,11 +126,11 @@ Partial Public Class Frm_Consolidate
                     Globals.ThisAddIn.Application.ScreenUpdating = False
 
                     Try
-                        ' A failure inside the append is swallowed. Formatting below then runs on
-                        ' whatever sheet is active.
+                        ' A failure inside the append is passed to the outer Catch, which reports
+                        ' it and closes the form.
                         AppendFilesMultiple_NewLogic()
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                     Try
