@@ -63,9 +63,12 @@ Partial Public Class Frm_Consolidate
 
         oCmd = New OleDbCommand(ssql, cnn)
         Dim adp As New OleDbDataAdapter(oCmd)
-        adp.Fill(dt)
-        oCmd.Cancel()
-        cnn.Close()
+        Try
+            adp.Fill(dt)
+            oCmd.Cancel()
+        Finally
+            cnn.Close()
+        End Try
         Dim oForm As New FrmNavigate
         With oForm
             GlobalVariable1.cDs.Tables.Clear()
@@ -161,9 +164,12 @@ Partial Public Class Frm_Consolidate
         ssql = ssql.TrimEnd(" ")
         oCmd = New OleDbCommand(ssql, cnn)
         Dim adp As New OleDbDataAdapter(oCmd)
-        adp.Fill(dt)
-        oCmd.Cancel()
-        cnn.Close()
+        Try
+            adp.Fill(dt)
+            oCmd.Cancel()
+        Finally
+            cnn.Close()
+        End Try
         Dim oForm As New FrmNavigate
         With oForm
             GlobalVariable1.cDs.Tables.Clear()
@@ -212,7 +218,7 @@ Partial Public Class Frm_Consolidate
         Try
             StartPrB()
             Dim LastRow As Long
-            LastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+            LastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             Dim value As Long
             ' Runs bottom-up so that a deletion never shifts rows that are still to be checked.
             For value = LastRow To 1 Step -1
