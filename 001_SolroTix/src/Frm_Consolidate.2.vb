@@ -25,12 +25,16 @@ Partial Public Class Frm_Consolidate
             ' The tidy helpers take no sheet argument, so each sheet is selected before they run.
             ' The active sheet is saved first and reselected after the loop.
             For iSh = 1 To CountSh
-                gStr = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(iSh).Name.ToString
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(gStr).Select()
-                RemoveEmptyColumns()
-                HarmoniseColumnName()
-                RemoveEmptyRows()
-                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
+                Try
+                    gStr = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(iSh).Name.ToString
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(gStr).Select()
+                    RemoveEmptyColumns()
+                    HarmoniseColumnName()
+                    RemoveEmptyRows()
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
+                Catch exSh As Exception
+                    System.Diagnostics.Debug.WriteLine(exSh.Message)
+                End Try
             Next
         Catch ex As Exception
         End Try
@@ -50,9 +54,11 @@ Partial Public Class Frm_Consolidate
             Cbo_MB_PriSht.SelectedIndex = 0
 
             ' Leaving here also skips filling the sheet lists, the workbook box and lstGrpSelFlds,
-            ' and returns before the Excel settings below are reset.
+            ' so the Excel settings are reset before returning.
             If gCFAllFields.Count = 0 Then
                 MessageBox.Show("No fields available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
 
@@ -71,7 +77,9 @@ Partial Public Class Frm_Consolidate
             For ic As Integer = 0 To gCFStr.Count - 1
                 Cbo_GroupByFld.Items.Add(gCFStr(ic))
             Next
-            Cbo_GroupByFld.SelectedIndex = 0
+            If Cbo_GroupByFld.Items.Count > 0 Then
+                Cbo_GroupByFld.SelectedIndex = 0
+            End If
 
             For ic As Integer = 0 To gCFOrderFields.Count - 1
                 ' Only numeric fields (those in gCFNum) are offered for summing, and they keep the
@@ -97,26 +105,25 @@ Partial Public Class Frm_Consolidate
             cboAppendSecondaryFile.Items.Remove(AVSheet)
             Try
                 For Each wb In Globals.ThisAddIn.Application.Workbooks
-                    ' Each workbook's window is activated because its sheets are read through
-                    ' ActiveWorkbook; the last workbook in the loop stays active afterwards.
-                    Globals.ThisAddIn.Application.Windows(wb.name).Activate()
-                    For ishtall As Integer = 1 To Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Count
+                    ' Each workbook's sheets are read through the workbook itself, so no window is
+                    ' activated and the user's workbook stays active.
+                    For ishtall As Integer = 1 To wb.Worksheets.Count
 
                         ' All sheets of other workbooks are listed, but the current workbook skips
                         ' only CurrentSh.
                         If CurrentWB = wb.name Then
-                            If Not CurrentSh = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(ishtall).Name Then
+                            If Not CurrentSh = wb.Worksheets(ishtall).Name Then
 
 
                                 ' WB_FullName gets one entry per sheet item added, so index i of
                                 ' WB_FullName gives the full path of the workbook behind item i of
                                 ' Chlb_AllSecondarySheet.
                                 WB_FullName.Add(wb.FullName)
-                                Chlb_AllSecondarySheet.Items.Add(wb.Name & ":" & Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(ishtall).Name)
+                                Chlb_AllSecondarySheet.Items.Add(wb.Name & ":" & wb.Worksheets(ishtall).Name)
                             End If
                         Else
                             WB_FullName.Add(wb.FullName)
-                            Chlb_AllSecondarySheet.Items.Add(wb.Name & ":" & Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(ishtall).Name)
+                            Chlb_AllSecondarySheet.Items.Add(wb.Name & ":" & wb.Worksheets(ishtall).Name)
                         End If
                     Next
                 Next
