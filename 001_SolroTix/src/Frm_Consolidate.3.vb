@@ -90,7 +90,7 @@ Partial Public Class Frm_Consolidate
                         gReActualcond = " WHERE " & txtCondition.Text & " AND  sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text
                     End If
                     ' SelectedItem is Nothing when no group field is chosen. The ToString call
-                    ' then throws, and the catch below ends the run without a message.
+                    ' then throws, and the catch below ends the run with a message.
                     gReGroupBy = Cbo_GroupByFld.SelectedItem.ToString
                     Dim ldQryStr As String = Nothing
                     Dim ActualSecFlds As String = Nothing
@@ -123,7 +123,7 @@ Partial Public Class Frm_Consolidate
                         ' HDR=YES makes the first row of each sheet the column names, and
                         ' "[Name$]" addresses a whole worksheet. The data source is the workbook
                         ' path held in s.
-                        Dim conn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                        Using conn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         Dim testCommand As OleDb.OleDbCommand = Nothing
                         Dim AutoBookDataAdapter As OleDb.OleDbDataAdapter = Nothing
                         conn.Open()
@@ -147,14 +147,17 @@ Partial Public Class Frm_Consolidate
                             ' The column list is explicit, so every secondary sheet must carry
                             ' each primary column header under the same name. The first insert
                             ' that fails leaves the loop, so the sheets after it are not copied
-                            ' and the report still runs on the partial table.
+                            ' and the run stops with a message instead of reporting on the partial table.
                             ldQryStr = "Insert into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Consolidate] (" & gCFAllPriField & ",[SheetName]) select " & gCFAllPriField & ",'" & Consolidate_SelSecSht(w).ToString & "' as [SheetName] from [" & Consolidate_SelSecSht(w).ToString & "$]"
                             testCommand = New OleDb.OleDbCommand(ldQryStr, conn)
                             testCommand.ExecuteNonQuery()
                             testCommand.Cancel()
                         Next
                         conn.Close()
+                        End Using
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
                     End Try
 
 
@@ -237,11 +240,12 @@ Partial Public Class Frm_Consolidate
                         NavigateFrm = Nothing
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
                 Try
                     ' This runs even when the report block above threw, because that block
-                    ' swallows its errors. Any Exit Sub above skips it.
+                    ' catches its errors. Any Exit Sub above skips it.
                     If Chk_SigleAppendFiles.Checked = True Then
                         AppendFiles_SingleSheetLogic()
                     End If
@@ -530,11 +534,11 @@ Partial Public Class Frm_Consolidate
                             Catch ex As Exception
                             End Try
 
-                            ' This query string has no gReActualcond part.
+                            ' gReActualcond is empty or starts with " WHERE ".
                             If gReMinVal = "" Then
-                                gREQryStr = "Select [" & gReGroupBy & "], " & ActualSumFlds & " From [Consolidate] a Group By a.[" & gReGroupBy & "]"
+                                gREQryStr = "Select [" & gReGroupBy & "], " & ActualSumFlds & " From [Consolidate] a " & gReActualcond & " Group By a.[" & gReGroupBy & "]"
                             Else
-                                gREQryStr = "Select [" & gReGroupBy & "], [" & gReMinVal & "], " & ActualSumFlds & " From [Consolidate] a Group By a.[" & gReMinVal & "], a.[" & gReGroupBy & "]"
+                                gREQryStr = "Select [" & gReGroupBy & "], [" & gReMinVal & "], " & ActualSumFlds & " From [Consolidate] a " & gReActualcond & " Group By a.[" & gReMinVal & "], a.[" & gReGroupBy & "]"
                             End If
                             GFName = "Consolidate Report"
                             Close()
@@ -625,7 +629,7 @@ Partial Public Class Frm_Consolidate
 
                                     Try
                                         Dim cnt As Integer = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count
-                                        For i = 1 To cnt
+                                        For i = cnt To 1 Step -1
                                             Dim Sheet_name As String = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(i).Name
                                             ' "$" and quote characters are stripped so the name
                                             ' matches the plain sheet name passed to Sheets().
@@ -653,7 +657,7 @@ Partial Public Class Frm_Consolidate
 
                                     Try
                                         Dim cnt As Integer = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count
-                                        For i = 1 To cnt
+                                        For i = cnt To 1 Step -1
                                             Dim Sheet_name As String = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(i).Name
                                             Sheet_name = Sheet_name.Replace("$", "")
                                             Sheet_name = Sheet_name.Replace("'", "")
@@ -679,10 +683,11 @@ Partial Public Class Frm_Consolidate
                 End Try
             End If
         Catch ex As Exception
+        Finally
+            ' Alerts and screen updating are restored here on every path out of the
+            ' handler.
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
-        ' Alerts and screen updating are restored here for paths that reach the end of the
-        ' handler.
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 End Class
