@@ -30,7 +30,7 @@ Partial Public Class Frm_Consolidate
         End With
 
         ' Returns before a worksheet is added, so an empty result adds no sheet.
-        If AnotherForm.DataGridView1.RowCount = 0 Then MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
+        If AnotherForm.DataGridView1.RowCount = 0 Then MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : AnotherForm.Dispose() : Exit Sub
 
 
         'Create new worksheet
@@ -40,10 +40,13 @@ Partial Public Class Frm_Consolidate
         Try
             ' Adding after the active sheet makes the new sheet active, so ActiveSheet here is the
             ' new one. If the name exists, the minute is appended, e.g. "Consolidate_Result_7". If
-            ' that name also exists, the error is not caught and leaves this method.
+            ' that name also exists, the sheet keeps the name Excel gave it.
             Globals.ThisAddIn.Application.ActiveSheet.Name = "Consolidate_Result"
         Catch
-            Globals.ThisAddIn.Application.ActiveSheet.Name = "Consolidate_Result_" & Now.Minute
+            Try
+                Globals.ThisAddIn.Application.ActiveSheet.Name = "Consolidate_Result_" & Now.Minute
+            Catch
+            End Try
         End Try
 
         'Adding table Headre in Excel
