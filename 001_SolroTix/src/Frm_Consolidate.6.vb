@@ -34,6 +34,7 @@ Partial Public Class Frm_Consolidate
         ' on the grid.
         If frmView.DataGridView1.RowCount = 0 Then
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            frmView.Dispose()
             Exit Sub
         End If
 
@@ -52,8 +53,12 @@ Partial Public Class Frm_Consolidate
             ' The fallback runs when the fixed name cannot be set, for example when a sheet
             ' already has it. It adds the current minute, giving a name like
             ' "Mul_Consolidate_Result_7".
-            NewWorksheetName = "Mul_Consolidate_Result" & "_" & Now.Minute
-            Globals.ThisAddIn.Application.ActiveSheet.Name = NewWorksheetName
+            Try
+                NewWorksheetName = "Mul_Consolidate_Result" & "_" & Now.Minute
+                Globals.ThisAddIn.Application.ActiveSheet.Name = NewWorksheetName
+            Catch
+                NewWorksheetName = Globals.ThisAddIn.Application.ActiveSheet.Name
+            End Try
         End Try
 
         ' The same name is also added to temp_sheetnames after the paste.
