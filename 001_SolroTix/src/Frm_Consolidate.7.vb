@@ -13,11 +13,12 @@ Partial Public Class Frm_Consolidate
             ' items or no selection the exception is swallowed and nothing moves.
             If Chlb_SecondarySheet.SelectedItem = Chlb_SecondarySheet.Items(0) Then
             Else
-                Chlb_SecondarySheet.Items.Insert(Chlb_SecondarySheet.SelectedIndex + 1, Chlb_SecondarySheet.Items(Chlb_SecondarySheet.SelectedIndex - 1))
+                Dim Sidx As Integer = Chlb_SecondarySheet.SelectedIndex
+                Chlb_SecondarySheet.Items.Insert(Sidx + 1, Chlb_SecondarySheet.Items(Sidx - 1))
 
-                Chlb_SecondarySheet.Items.RemoveAt(Chlb_SecondarySheet.SelectedIndex - 1)
-                Chlb_SecondarySheet.SetItemChecked(Chlb_SecondarySheet.SelectedIndex + 1, True)
-                Chlb_SecondarySheet.SelectedIndex = Chlb_SecondarySheet.SelectedIndex + 1
+                Chlb_SecondarySheet.Items.RemoveAt(Sidx - 1)
+                Chlb_SecondarySheet.SetItemChecked(Sidx - 1, True)
+                Chlb_SecondarySheet.SelectedIndex = Sidx - 1
             End If
 
         Catch
@@ -36,11 +37,12 @@ Partial Public Class Frm_Consolidate
             ' Moving the last item down is skipped, which guards Items(SelectedIndex + 1).
             If Chlb_SecondarySheet.SelectedItem = Chlb_SecondarySheet.Items(Ucount) Then
             Else
-                Chlb_SecondarySheet.Items.Insert(Chlb_SecondarySheet.SelectedIndex, Chlb_SecondarySheet.Items(Chlb_SecondarySheet.SelectedIndex + 1))
-                Chlb_SecondarySheet.Items.RemoveAt(Chlb_SecondarySheet.SelectedIndex + 1)
+                Dim Sidx As Integer = Chlb_SecondarySheet.SelectedIndex
+                Chlb_SecondarySheet.Items.Insert(Sidx, Chlb_SecondarySheet.Items(Sidx + 1))
+                Chlb_SecondarySheet.Items.RemoveAt(Sidx + 2)
 
-                Chlb_SecondarySheet.SetItemChecked(Chlb_SecondarySheet.SelectedIndex - 1, True)
-                Chlb_SecondarySheet.SelectedIndex = Chlb_SecondarySheet.SelectedIndex - 1
+                Chlb_SecondarySheet.SetItemChecked(Sidx + 1, True)
+                Chlb_SecondarySheet.SelectedIndex = Sidx + 1
             End If
 
         Catch
@@ -95,6 +97,7 @@ Partial Public Class Frm_Consolidate
 
         ' Each change of the primary sheet rebuilds the accepted-table list from scratch.
         AppendTBlList.Clear()
+        Chlb_SecondarySheet.Items.Clear()
         Dim i As Integer
 
         Try
@@ -112,6 +115,7 @@ Partial Public Class Frm_Consolidate
                 ' Headers are read from row 1 of the used range, skipping empty cells, to keep the
                 ' sheet's column order.
                 SecFileFldOrder.Clear()
+                Dim SecDs As New OleDbConnection
 
                 Try
 
@@ -128,7 +132,6 @@ Partial Public Class Frm_Consolidate
                     PriLst.Clear()
                     Seclst.Clear()
 
-                    Dim SecDs As New OleDbConnection
                     Dim SecTable As New DataTable
                     Dim SecTable1 As New DataTable
                     Dim SecTable2 As New DataTable
@@ -238,7 +241,8 @@ Partial Public Class Frm_Consolidate
                                     Next
                                 End If
                             Else
-                                Continue For
+                                lstSelFlds.Items.Clear()
+                                Exit For
                             End If
                         Next
 
@@ -273,6 +277,8 @@ Partial Public Class Frm_Consolidate
 
                 Catch ex As Exception
                     Continue For
+                Finally
+                    SecDs.Close()
                 End Try
             Next
 
@@ -307,6 +313,7 @@ Partial Public Class Frm_Consolidate
 
 
         If Rb_ActiveWorkbook.Checked = True Then
+            If Chlb_SecondarySheet.SelectedItem Is Nothing Then Exit Sub
             SecDs = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             SecDs.Open()
 
@@ -393,7 +400,7 @@ Partial Public Class Frm_Consolidate
             For p = 0 To PriLst.Count - 1
                 ' The first pair that differs stops the check. The connection is closed here, and
                 ' the jump skips the second Close.
-                If PriLst(p) = Seclst(p) Then
+                If p < Seclst.Count AndAlso PriLst(p) = Seclst(p) Then
                 Else
                     MessageBox.Show("Number of Fields are Matched, But Field Names are Not Matched", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
 
