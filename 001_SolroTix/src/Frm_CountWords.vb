@@ -43,12 +43,14 @@ Public Class Frm_CountWords
                 If Txt_CellRange.Text = "" Then
                     EndProgressBar()
                     MessageBox.Show("Please enter/select cell range", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
                     Exit Sub
                 End If
 
                 Dim Count As Long
-                ' Any error in this branch, such as an address Excel cannot read, ends it with no
-                ' message shown.
+                ' Any error in this branch, such as an address Excel cannot read, ends it with the
+                ' error message shown.
                 Try
                     RangeCell = Txt_CellRange.Text
                     Globals.ThisAddIn.Application.Range(RangeCell & ":" & RangeCell).Select()
@@ -75,6 +77,8 @@ Public Class Frm_CountWords
                     MessageBox.Show("There are total " & Format(Count, "#,##0") & " words in the selected cell", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                 Catch ex As Exception
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
             Else
@@ -82,6 +86,8 @@ Public Class Frm_CountWords
                     If Txt_RangeFrom.Text = "" Or Txt_RangeTo.Text = "" Then
                         EndProgressBar()
                         MessageBox.Show("Please enter/select cell range", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
                         Exit Sub
                     End If
 
@@ -105,6 +111,8 @@ Public Class Frm_CountWords
                         MessageBox.Show("There are total " & Format(Count, "#,##0") & " words in the selected range", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                     Catch ex As Exception
+                        EndProgressBar()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
                 Else
                     If Rb_ActiveSheet.Checked = True Then
@@ -141,11 +149,11 @@ Public Class Frm_CountWords
                                 Try
                                     STartProgressBar()
                                     For Each tb As Excel.Worksheet In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets
-                                        ' The inner loop reads ActiveSheet, so each sheet must be
-                                        ' activated first, or the same sheet would be counted once
-                                        ' per worksheet.
-                                        tb.Activate()
-                                        For Each i As Excel.Range In Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Cells
+                                        ' The inner loop reads each sheet's own UsedRange. Only
+                                        ' visible sheets can be activated, so hidden sheets are
+                                        ' counted without being activated.
+                                        If tb.Visible = Excel.XlSheetVisibility.xlSheetVisible Then tb.Activate()
+                                        For Each i As Excel.Range In tb.UsedRange.Cells
                                             Dim TextValue As String = Globals.ThisAddIn.Application.WorksheetFunction.Trim(i.Text)
                                             Dim WordCount As Long = 0
 
@@ -159,7 +167,7 @@ Public Class Frm_CountWords
 
                                     EndPrb()
                                     ' After the workbook loop, the active sheet is the last
-                                    ' worksheet, so A1 is selected there.
+                                    ' visible worksheet, so A1 is selected there.
                                     Globals.ThisAddIn.Application.Range("A1:A1").Select()
 
                                     EndProgressBar()
@@ -240,12 +248,12 @@ Public Class Frm_CountWords
                 Grp_SelectedRange.Visible = True
                 Try
                     ' This refills the boxes from the current selection each time the option is
-                    ' chosen, replacing typed text. For a single cell, From is filled and To keeps
-                    ' its old text.
+                    ' chosen, replacing typed text. For a single cell, From and To both get that
+                    ' cell.
                     Dim Address As String = Globals.ThisAddIn.Application.Selection.Address
                     Address = Address.Replace("$", "")
                     Txt_RangeFrom.Text = Address.Split(":")(0)
-                    Txt_RangeTo.Text = Address.Split(":")(1)
+                    Txt_RangeTo.Text = Address.Split(":")(Address.Split(":").Length - 1)
                 Catch ex As Exception
                 End Try
             End If
