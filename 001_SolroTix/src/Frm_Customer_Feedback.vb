@@ -104,6 +104,8 @@ Public Class Frm_Customer_Feedback
 
         ElseIf prefix = Nothing And suffix = Nothing Then
             ticks = ticket_generator
+        ElseIf prefix = Nothing And Not suffix = Nothing Then
+            ticks = ticket_generator & suffix
         End If
 
     End Sub
@@ -121,6 +123,7 @@ Public Class Frm_Customer_Feedback
         Dim Responsible_staff_id As Integer
         Dim Testing_staff_id As Integer
         Dim Approving_staff_id As Integer
+        Dim assign_found As Boolean = True
         Try
             Dim MyString As String = "'"
             Dim MyStringedited As String = "''"
@@ -165,6 +168,7 @@ Public Class Frm_Customer_Feedback
 
             End Try
         Catch ex As Exception
+            MessageBox.Show("Unable to save your Feedback, please check the details and try again", software, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
         Try
@@ -200,26 +204,28 @@ Public Class Frm_Customer_Feedback
                 newCMPcon28.Close()
             End Using
         Catch ex As Exception
-
+            assign_found = False
         End Try
         Try
             Dim assigned_date As Date = DateTime.Now
             Dim sql As String = Nothing
-            sql = "INSERT INTO Bug_Assigned_Master (Report_Id, Status, ticket_Id, Emp_Id, Testing_empId, Approver_empId,Assigned_Date) VALUES ('" & Sql_Quote(id_bug) & "',0,'" & Sql_Quote(ticks) & "', " & Responsible_staff_id & "," & Testing_staff_id & "," & Approving_staff_id & ",CAST (GETDATE() AS date))"
-            Using newCMPcon As New SqlConnection(connectionstring)
-                newCMPcon.Open()
-                Using newCMPcmd As New SqlCommand
-                    newCMPcmd.Connection = newCMPcon
-                    newCMPcmd.CommandText = sql
-                    newCMPcmd.ExecuteNonQuery()
+            If assign_found Then
+                sql = "INSERT INTO Bug_Assigned_Master (Report_Id, Status, ticket_Id, Emp_Id, Testing_empId, Approver_empId,Assigned_Date) VALUES ('" & Sql_Quote(id_bug) & "',0,'" & Sql_Quote(ticks) & "', " & Responsible_staff_id & "," & Testing_staff_id & "," & Approving_staff_id & ",CAST (GETDATE() AS date))"
+                Using newCMPcon As New SqlConnection(connectionstring)
+                    newCMPcon.Open()
+                    Using newCMPcmd As New SqlCommand
+                        newCMPcmd.Connection = newCMPcon
+                        newCMPcmd.CommandText = sql
+                        newCMPcmd.ExecuteNonQuery()
+                    End Using
+                    newCMPcon.Close()
                 End Using
-                newCMPcon.Close()
-            End Using
-            Try
-                Call Insert_Update_Delete_Query_for_Azure_Database(sql, "Bug_Assigned_Master", False)
-            Catch ex As Exception
+                Try
+                    Call Insert_Update_Delete_Query_for_Azure_Database(sql, "Bug_Assigned_Master", False)
+                Catch ex As Exception
 
-            End Try
+                End Try
+            End If
             Try ''''Send mail
                 processThread.Show("Sending Response to Specified Email ID,Please wait")
                 Try
@@ -270,22 +276,24 @@ Public Class Frm_Customer_Feedback
                         HTML_Body = HTML_Body & "<br />"
                         MyMailMessage.Body = HTML_Body
                         MyMailMessage.IsBodyHtml = True
-                        Dim SmtpMail As New SmtpClient
-                        SmtpMail.Host = "smtpout.secureserver.net"
-                        SmtpMail.EnableSsl = False
-                        Dim NetworkCred As New NetworkCredential(From, "SMTP_PASSWORD_PLACEHOLDER")
-                        MyMailMessage.From = DisplayFrom
+                        Using SmtpMail As New SmtpClient
+                            SmtpMail.Host = "smtpout.secureserver.net"
+                            SmtpMail.EnableSsl = False
+                            Dim NetworkCred As New NetworkCredential(From, "SMTP_PASSWORD_PLACEHOLDER")
+                            MyMailMessage.From = DisplayFrom
 
-                        SmtpMail.UseDefaultCredentials = True
+                            SmtpMail.UseDefaultCredentials = True
 
-                        SmtpMail.Credentials = NetworkCred
-                        SmtpMail.Port = 80
-                        SmtpMail.Send(MyMailMessage)
+                            SmtpMail.Credentials = NetworkCred
+                            SmtpMail.Port = 80
+                            SmtpMail.Send(MyMailMessage)
+                        End Using
                     End Using
                     processThread.Close()
                 Catch ex As Exception
                     processThread.Close()
-                    Exit Sub
+                    MessageBox.Show("Your Feedback has been saved, but the mail could not be sent", software, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Throw
                 End Try
                 MessageBox.Show("Your Feedback has been sent to Contoso Support Team, We will get back to you shortly", software, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
