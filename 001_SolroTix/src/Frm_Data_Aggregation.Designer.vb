@@ -240,7 +240,7 @@ Partial Class Frm_Data_Aggregation
         '
         'Btn_Help
         '
-        Me.Btn_Help.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Btn_Help.DialogResult = System.Windows.Forms.DialogResult.None
         Me.Btn_Help.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Btn_Help.Location = New System.Drawing.Point(3, 3)
         Me.Btn_Help.Name = "Btn_Help"
