@@ -70,6 +70,7 @@ Public Class Frm_Data_Aggregation
                 AggregateWorkbook()
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -209,7 +210,7 @@ Public Class Frm_Data_Aggregation
         'Code for if start Column formate like A1
         Try
             If (System.Text.RegularExpressions.Regex.IsMatch(RngFrmVal, "[A-Za-z]")) Then
-                FromRange = RangeFrom.Remove(0, 1)
+                FromRange = System.Text.RegularExpressions.Regex.Replace(RangeFrom, "^[A-Za-z]+", "")
             End If
         Catch ex As Exception
         End Try
@@ -233,7 +234,7 @@ Public Class Frm_Data_Aggregation
         'Code for if End Column formate like A1
         Try
             If (System.Text.RegularExpressions.Regex.IsMatch(RngToVal, "[A-Za-z]")) Then
-                ToRange = RangeTo.Remove(0, 1)
+                ToRange = System.Text.RegularExpressions.Regex.Replace(RangeTo, "^[A-Za-z]+", "")
             End If
         Catch ex As Exception
         End Try
@@ -581,7 +582,7 @@ Public Class Frm_Data_Aggregation
         'Code for if start Column formate like A1
         Try
             If (System.Text.RegularExpressions.Regex.IsMatch(RngFrmVal, "[A-Za-z]")) Then
-                FromRange = RangeFrom.Remove(0, 1)
+                FromRange = System.Text.RegularExpressions.Regex.Replace(RangeFrom, "^[A-Za-z]+", "")
             End If
         Catch ex As Exception
         End Try
@@ -605,7 +606,7 @@ Public Class Frm_Data_Aggregation
         'Code for if End Column formate like A1
         Try
             If (System.Text.RegularExpressions.Regex.IsMatch(RngToVal, "[A-Za-z]")) Then
-                ToRange = RangeTo.Remove(0, 1)
+                ToRange = System.Text.RegularExpressions.Regex.Replace(RangeTo, "^[A-Za-z]+", "")
             End If
         Catch ex As Exception
         End Try
@@ -676,6 +677,7 @@ Public Class Frm_Data_Aggregation
 
                     While xFname <> ""
                         Row1 = Row1 + 1
+                        Try
                         Globals.ThisAddIn.Application.Workbooks.Open((xDirect & xFname))
                         Globals.ThisAddIn.Application.ScreenUpdating = False
                         'Delete Worksheets which have no data
@@ -684,7 +686,7 @@ Public Class Frm_Data_Aggregation
                             ' because Open made it active. A count of 0 means the sheet has no
                             ' non-blank cell. DisplayAlerts is off, so the deletion asks for no
                             ' confirmation.
-                            If Globals.ThisAddIn.Application.WorksheetFunction.CountA(item.UsedRange) = 0 Then
+                            If Globals.ThisAddIn.Application.WorksheetFunction.CountA(item.UsedRange) = 0 AndAlso Not Chk_ListofWorkSheet.CheckedItems.Contains(item.Name) AndAlso Globals.ThisAddIn.Application.Worksheets.Count > 1 Then
                                 item.Delete()
                             End If
                         Next
@@ -716,9 +718,14 @@ Public Class Frm_Data_Aggregation
                             ' pass refer to that file rather than the summary workbook.
                             Globals.ThisAddIn.Application.Workbooks(xFname).Activate()
                         Next
+                        Catch ex As Exception
+                        End Try
                         ' The workbook is looked up by its file name, which is also its name in
                         ' the Workbooks collection.
-                        Globals.ThisAddIn.Application.Workbooks(xFname).Close()
+                        Try
+                            Globals.ThisAddIn.Application.Workbooks(xFname).Close()
+                        Catch ex As Exception
+                        End Try
                         xFname = Dir()
                     End While
                 End If
@@ -822,7 +829,7 @@ Public Class Frm_Data_Aggregation
         'Code for if start Column formate like A1
         Try
             If (System.Text.RegularExpressions.Regex.IsMatch(RngFrmVal, "[A-Za-z]")) Then
-                FromRange = RangeFrom.Remove(0, 1)
+                FromRange = System.Text.RegularExpressions.Regex.Replace(RangeFrom, "^[A-Za-z]+", "")
             End If
         Catch ex As Exception
         End Try
@@ -846,7 +853,7 @@ Public Class Frm_Data_Aggregation
         'Code for if End Column formate like A1
         Try
             If (System.Text.RegularExpressions.Regex.IsMatch(RngToVal, "[A-Za-z]")) Then
-                ToRange = RangeTo.Remove(0, 1)
+                ToRange = System.Text.RegularExpressions.Regex.Replace(RangeTo, "^[A-Za-z]+", "")
             End If
         Catch ex As Exception
         End Try
@@ -986,10 +993,10 @@ Public Class Frm_Data_Aggregation
                         xFname = Dir(xDirect, FileAttribute.Normal)
                         ' The placeholder is always item 0. File names follow in the order Dir
                         ' returns them.
-                        Cbo_Sec_Workbook.Items.Add(xFname)
+                        If xFname <> "" Then Cbo_Sec_Workbook.Items.Add(xFname)
                         While xFname <> ""
                             xFname = Dir()
-                            Cbo_Sec_Workbook.Items.Add(xFname)
+                            If xFname <> "" Then Cbo_Sec_Workbook.Items.Add(xFname)
                         End While
                         ' Selecting the placeholder makes Cbo_Sec_Workbook_SelectedIndexChanged
                         ' clear the secondary sheet list without opening any file. If the folder
