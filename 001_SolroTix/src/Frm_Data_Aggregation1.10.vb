@@ -35,8 +35,9 @@ Partial Public Class Frm_Data_Aggregation1
             Else
                 ' Swaps the selected item with the one above it by copying that neighbour below
                 ' the selection and then removing its old entry. A,B,C with C selected becomes
-                ' A,C,B. The copied neighbour goes in unchecked.
+                ' A,C,B. The copied neighbour keeps its checked state.
                 Chk_ListofWorkSheet1.Items.Insert(Chk_ListofWorkSheet1.SelectedIndex + 1, Chk_ListofWorkSheet1.Items(Chk_ListofWorkSheet1.SelectedIndex - 1))
+                Chk_ListofWorkSheet1.SetItemChecked(Chk_ListofWorkSheet1.SelectedIndex + 1, Chk_ListofWorkSheet1.GetItemChecked(Chk_ListofWorkSheet1.SelectedIndex - 1))
                 Chk_ListofWorkSheet1.Items.RemoveAt(Chk_ListofWorkSheet1.SelectedIndex - 1)
             End If
         Catch
@@ -50,8 +51,10 @@ Partial Public Class Frm_Data_Aggregation1
             If (CStr(Chk_ListofWorkSheet1.SelectedItem) = Chk_ListofWorkSheet1.Items(xCount)) Then
                 Return
             Else
+                Dim xChecked As Boolean = Chk_ListofWorkSheet1.GetItemChecked(Chk_ListofWorkSheet1.SelectedIndex + 1)
                 Chk_ListofWorkSheet1.Items.Insert(Chk_ListofWorkSheet1.SelectedIndex, Chk_ListofWorkSheet1.Items(Chk_ListofWorkSheet1.SelectedIndex + 1))
                 Chk_ListofWorkSheet1.Items.RemoveAt(Chk_ListofWorkSheet1.SelectedIndex + 1)
+                Chk_ListofWorkSheet1.SetItemChecked(Chk_ListofWorkSheet1.SelectedIndex - 1, xChecked)
             End If
         Catch
         End Try
@@ -185,7 +188,7 @@ Partial Public Class Frm_Data_Aggregation1
                         ' name was never added.
                         If CStr(Cp) = xFname Then
                             Me.Cbo_Sec_Workbook2.Items.Remove(xFname)
-                        Else
+                        ElseIf xFname <> "" Then
                             Me.Cbo_Sec_Workbook2.Items.Add(xFname)
                         End If
 
@@ -193,7 +196,7 @@ Partial Public Class Frm_Data_Aggregation1
                             xFname = Dir()
                             If CStr(Cp) = xFname Then
                                 Me.Cbo_Sec_Workbook2.Items.Remove(xFname)
-                            Else
+                            ElseIf xFname <> "" Then
                                 Me.Cbo_Sec_Workbook2.Items.Add(xFname)
                             End If
                         End While
@@ -208,7 +211,7 @@ Partial Public Class Frm_Data_Aggregation1
                     Return
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
 
             Me.Cbo_Sec_Workbook2.SelectedIndex = 0
@@ -254,10 +257,12 @@ Partial Public Class Frm_Data_Aggregation1
 
                 'Close Secondary Workbook.
                 Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
+                Globals.ThisAddIn.Application.ScreenUpdating = True
 
             End If
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
