@@ -49,13 +49,13 @@ Partial Public Class Frm_Data_Aggregation1
                 ToRng = ToRng + 1
                 Comb = FrmRng & ToRng
                 Globals.ThisAddIn.Application.Range(Comb).Select()
-                ' The block runs from the cell below the header to the sheet's last used cell, so
-                ' it takes every column from the header's to the last one. A header at $C$3 with
-                ' the last cell at F120 gives C4:F120.
-                Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell)).Select()
+                ' The block runs from the cell below the header down to the row of the sheet's
+                ' last used cell, in the header's column only. A header at $C$3 with the last
+                ' cell at F120 gives C4:C120.
+                Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell).Row, Globals.ThisAddIn.Application.ActiveCell.Column)).Select()
                 Addr1 = Globals.ThisAddIn.Application.Selection.Address
-                ' "$B$4:$F$120" becomes "B4:F120", which splits into RangeFrom "B4" and RangeTo
-                ' "F120".
+                ' "$B$4:$B$120" becomes "B4:B120", which splits into RangeFrom "B4" and RangeTo
+                ' "B120".
                 Addr1 = Addr1.Replace("$", "")
                 Try
                     RangeFrom = Split(Addr1, ":")(0)
@@ -70,7 +70,8 @@ Partial Public Class Frm_Data_Aggregation1
                 End Try
 
             Catch ex As Exception
-
+                MessageBox.Show(" " & Cbo_ColName.Text & " : Column name mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Return
             End Try
 
             Try
@@ -196,7 +197,7 @@ LL2:
                     End If
 
                 Catch ex As Exception
-
+                    MessageBox.Show(" " & SheetName & " : " & ex.Message, "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
 
                 ' Runs after either layout, even when every sheet was skipped for a mismatch.
@@ -217,7 +218,9 @@ LL2:
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
             Catch ex As Exception
-
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                MessageBox.Show(ex.Message, "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             '*************Multiple Sheet : Multiple Coulmn Name***************
         ElseIf Rb_MultipleColName.Checked = True Then
@@ -231,7 +234,14 @@ LL2:
                 Globals.ThisAddIn.Application.ActiveSheet.Name = FileName
             Catch ex As Exception
                 FileName = "Collate_" & Now.Minute
-                Globals.ThisAddIn.Application.ActiveSheet.Name = FileName
+                Try
+                    Globals.ThisAddIn.Application.ActiveSheet.Name = FileName
+                Catch ex1 As Exception
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    MessageBox.Show(ex1.Message, "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Return
+                End Try
             End Try
 
             Globals.ThisAddIn.Application.Sheets(FileName).Select()
@@ -300,7 +310,7 @@ LL2:
                             ToRng = ToRng + 1
                             Comb = FrmRng & ToRng
                             Globals.ThisAddIn.Application.Range(Comb).Select()
-                            Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell)).Select()
+                            Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell).Row, Globals.ThisAddIn.Application.ActiveCell.Column)).Select()
                             Addr1 = Globals.ThisAddIn.Application.Selection.Address
                             Addr1 = Addr1.Replace("$", "")
                             Try
@@ -388,7 +398,7 @@ LL21:
                             ToRng = ToRng + 1
                             Comb = FrmRng & ToRng
                             Globals.ThisAddIn.Application.Range(Comb).Select()
-                            Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell)).Select()
+                            Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell).Row, Globals.ThisAddIn.Application.ActiveCell.Column)).Select()
                             Addr1 = Globals.ThisAddIn.Application.Selection.Address
                             Addr1 = Addr1.Replace("$", "")
                             Try
