@@ -39,11 +39,11 @@ Partial Public Class Frm_Data_Aggregation1
                 Tbl = Nothing
 
                 ' Searches the active sheet by rows, starting after the active cell. It looks for
-                ' a partial, case-insensitive match in formulas and selects the first hit. A cell
-                ' that merely contains the chosen name also matches. When nothing matches, Select
+                ' a whole-cell, case-insensitive match in formulas and selects the first hit. A cell
+                ' must hold the chosen name in full to match. When nothing matches, Select
                 ' on Nothing throws, and the handler at the end of this block leaves RangeFrom and
                 ' RangeTo unchanged.
-                Globals.ThisAddIn.Application.Cells.Find(Cbo_ColName.SelectedItem.ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                Globals.ThisAddIn.Application.Cells.Find(Cbo_ColName.SelectedItem.ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                 Addr = Globals.ThisAddIn.Application.Selection.Address
                 Try
                     Tbl = Addr.Split("$")(0)
@@ -70,15 +70,15 @@ Partial Public Class Frm_Data_Aggregation1
                 Comb = FrmRng & ToRng
                 Globals.ThisAddIn.Application.Range(Comb, System.Reflection.Missing.Value).Select()
 
-                ' The range runs from the first data cell to the sheet's last used cell. It
-                ' therefore spans every column from the header's column rightward and every row
+                ' The range runs from the first data cell down to the row of the sheet's last
+                ' used cell. It therefore stays in the header's column and spans every row
                 ' down to the last used one. With the last cell at F40 the address is
-                ' "$C$6:$F$40".
-                Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell)).Select()
+                ' "$C$6:$C$40".
+                Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell).Row, Globals.ThisAddIn.Application.ActiveCell.Column)).Select()
                 Addr1 = Globals.ThisAddIn.Application.Selection.Address
-                ' With the dollar signs removed, "C6:F40" splits into RangeFrom "C6" and RangeTo
-                ' "F40". A single-cell selection has no colon, so index 1 throws and RangeTo keeps
-                ' its previous value.
+                ' With the dollar signs removed, "C6:C40" splits into RangeFrom "C6" and RangeTo
+                ' "C40". A single-cell selection has no colon, so index 1 throws and RangeTo takes
+                ' the value of RangeFrom.
                 Addr1 = Addr1.Replace("$", "")
                 Try
                     RangeFrom = Addr1.Split(":")(0)
@@ -89,7 +89,7 @@ Partial Public Class Frm_Data_Aggregation1
                 Try
                     RangeTo = Addr1.Split(":")(1)
                 Catch ex As Exception
-
+                    RangeTo = RangeFrom
                 End Try
 
             Catch ex As Exception
@@ -187,10 +187,10 @@ Partial Public Class Frm_Data_Aggregation1
                             Dim lc As Integer
 
                             lr = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count + 1
-                            ' lc is the used column count plus one. That is the next free column
-                            ' only while UsedRange begins in column A. On an empty sheet UsedRange
+                            ' lc is the first used column plus the used column count, which is the
+                            ' next free column wherever UsedRange begins. On an empty sheet UsedRange
                             ' is A1 alone, so the first column-wise block starts in column B.
-                            lc = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count + 1
+                            lc = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count
                             SheetName = Chk_ListofWorkSheet2.CheckedItems.Item(i).ToString()
                             Globals.ThisAddIn.Application.Sheets(SheetName).Select()
 
@@ -249,9 +249,9 @@ Partial Public Class Frm_Data_Aggregation1
                         ' The trailing backslash makes both the Dir listing and xDirect & xFname
                         ' point inside the chosen folder.
                         xDirect = fDialog.SelectedPath & "\"
-                        ' Dir with a folder path and no pattern lists every file in the folder,
-                        ' not only workbooks, and each name is handed to Workbooks.Open.
-                        xFname = Dir(xDirect)
+                        ' Dir with a folder path and a workbook pattern lists only the Excel
+                        ' workbook files in the folder, and each name is handed to Workbooks.Open.
+                        xFname = Dir(xDirect & "*.xls*")
 
                         ' Dir() with no argument continues the listing started above. Calling Dir
                         ' with a path anywhere inside this loop would restart that listing.
@@ -266,6 +266,7 @@ Partial Public Class Frm_Data_Aggregation1
                             ' Opening makes the file the active workbook, so Worksheets, Sheets
                             ' and Cells below refer to it until Cp is activated again.
                             Globals.ThisAddIn.Application.Workbooks.Open(xDirect & xFname)
+                            Try
                             Globals.ThisAddIn.Application.ScreenUpdating = False
                             'Worksheets
                             For Each GV In Globals.ThisAddIn.Application.Worksheets
@@ -380,7 +381,9 @@ Partial Public Class Frm_Data_Aggregation1
 
                             ' With DisplayAlerts off, closing raises no save prompt even though
                             ' empty sheets were deleted above.
-                            Globals.ThisAddIn.Application.Workbooks(xFname).Close()
+                            Finally
+                                Globals.ThisAddIn.Application.Workbooks(xFname).Close()
+                            End Try
 3:                          xFname = Dir()
                         Loop
                     End If
@@ -421,6 +424,8 @@ Partial Public Class Frm_Data_Aggregation1
             Catch ex As Exception
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
+                GlobalVariable1.EndProgressBar()
+                MessageBox.Show(ex.Message, "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         ElseIf Rb_MultipleColName.Checked = True Then
@@ -550,9 +555,9 @@ Partial Public Class Frm_Data_Aggregation1
                             Dim lc As Integer
 
                             lr = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count + 1
-                            ' The same rule as the single-column case applies: used columns plus
-                            ' one is the next free column only while UsedRange begins in column A.
-                            lc = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count + 1
+                            ' The same rule as the single-column case applies: the first used
+                            ' column plus the used column count is the next free column.
+                            lc = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count
                             SheetName = Chk_ListofWorkSheet2.CheckedItems.Item(i).ToString()
 
                             For a = 0 To GlobalVariable1.SelectMultipleCol.Count - 1
