@@ -36,10 +36,10 @@ Partial Public Class Frm_Data_Aggregation1
                 Dim strtCell As String = Nothing
 
                 ' The search starts after the active cell and wraps round the sheet. It matches by
-                ' row order, ignores case, and matches on part of the cell text, so "Amount" also
-                ' finds "Total Amount". If nothing matches, Find returns Nothing, Select throws,
-                ' and the outer Catch skips the whole range set-up.
-                Globals.ThisAddIn.Application.Cells.Find(Cbo_ColName.SelectedItem.ToString, Globals.ThisAddIn.Application.ActiveCell, XlFindLookIn.xlFormulas, XlLookAt.xlPart, XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False, , False).Select()
+                ' row order, ignores case, and matches the whole cell text, so "Amount" does not
+                ' find "Total Amount". If nothing matches, Find returns Nothing, Select throws,
+                ' and the outer Catch reports the mismatch and stops.
+                Globals.ThisAddIn.Application.Cells.Find(Cbo_ColName.SelectedItem.ToString, Globals.ThisAddIn.Application.ActiveCell, XlFindLookIn.xlFormulas, XlLookAt.xlWhole, XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False, , False).Select()
                 ' Selection.Address is absolute, so "$C$5" splits into "", "C" and "5". strtCell
                 ' is therefore always empty, FrmRng gets the column letters and ToRng gets the
                 ' header's row number.
@@ -67,9 +67,9 @@ Partial Public Class Frm_Data_Aggregation1
                 Globals.ThisAddIn.Application.Range(Comb).Select()
                 ' ActiveCell is now the cell under the header, and xlCellTypeLastCell is the
                 ' bottom-right corner of the sheet's used area. The selection therefore spans from
-                ' under the header to the last used row and column. For example, header C5 with
-                ' last cell F100 gives C6:F100, which covers columns D to F as well as C.
-                Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell)).Select()
+                ' under the header to the last used row, in the header's column only. For example,
+                ' header C5 with last cell F100 gives C6:C100.
+                Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell).Row, Globals.ThisAddIn.Application.ActiveCell.Column)).Select()
                 Addr1 = Globals.ThisAddIn.Application.Selection.Address
                 Addr1 = Addr1.Replace("$", "")
                 Try
@@ -79,16 +79,17 @@ Partial Public Class Frm_Data_Aggregation1
                 End Try
 
                 Try
-                    ' If the last cell is the cell under the header itself, Address holds no colon
-                    ' and this index throws. RangeTo then keeps whatever value it already held.
+                    ' If the range is the single cell under the header, Address holds no colon
+                    ' and this index throws. RangeTo is then set to RangeFrom.
                     RangeTo = Addr1.Split(":")(1)
                 Catch ex As Exception
-
+                    RangeTo = RangeFrom
                 End Try
 
                 '---------------------------------------------------------------------------------------------------------------
             Catch ex As Exception
-
+                MessageBox.Show("Column name mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
             Try
                 ' Screen updating and alerts stay off until the end of this Try, or until its
@@ -219,7 +220,8 @@ L1:                         Globals.ThisAddIn.Application.Sheets(FileName).Selec
                         Next
                     End If
                 Catch ex As Exception
-
+                    GlobalVariable1.EndProgressBar()
+                    MessageBox.Show(" " & SheetName & " : " & ex.Message, "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
                 '*******************************************************************************************************
                 Try
@@ -242,7 +244,7 @@ L1:                         Globals.ThisAddIn.Application.Sheets(FileName).Selec
                                 For i = 0 To Chk_Sec_ListofWorkSheet2.CheckedItems.Count - 1
                                     Try
                                         SheetName = Chk_Sec_ListofWorkSheet2.CheckedItems(i).ToString
-                                        If SheetName.Contains(ActiveSheetName) Then
+                                        If ItemBelongsToWorkbook(SheetName, ActiveSheetName) Then
                                             Dim SecondaryWorkbookLength As String = Nothing
                                             ' The length is stored in a String, so += 1 relies on
                                             ' numeric conversion. "10" plus 1 gives 11.
@@ -255,6 +257,7 @@ L1:                         Globals.ThisAddIn.Application.Sheets(FileName).Selec
                                             ' characters, so 11 are removed and "Sheet1
                                             ' Book2.xlsx" becomes "Sheet1".
                                             SheetName = SheetName.Substring(0, SheetName.Length - (SecondaryWorkbookLength))
+                                            Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Activate()
                                             Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                                             Try
                                                 Dim Sresult As String = Nothing
@@ -308,6 +311,7 @@ L2:
                                             SecondaryWorkbookLength = ActiveSheetName.Length
                                             SecondaryWorkbookLength += 1
                                             SheetName = SheetName.Substring(0, SheetName.Length - (SecondaryWorkbookLength))
+                                            Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Activate()
                                             Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                                             Try
                                                 Dim Sresult As String = Nothing
@@ -393,7 +397,8 @@ L3:
             Catch ex As Exception
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         ElseIf Me.Rb_MultipleColName.Checked = True Then
             ' Multiple-column mode recomputes the copy range for every field on every sheet,
@@ -424,9 +429,10 @@ L3:
                 Try
                     If Me.Rb_Rowwise.Checked = True Then
                         For i = 0 To Chk_ListofWorkSheet2.CheckedItems.Count - 1
-                            ' NR1 is fixed once per sheet, so all fields of the sheet share one
-                            ' row, with field k in column 3 + k. Three fields land in columns C, D
-                            ' and E.
+                            ' NR1 is fixed once per sheet. Without transpose, all fields of the
+                            ' sheet share one row, with field k in column 3 + k, so three fields
+                            ' land in columns C, D and E. With transpose, field k starts on row
+                            ' NR1 + k in column 3.
                             Dim NR1 As Integer = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count + 1
                             SheetName = Chk_ListofWorkSheet2.CheckedItems(i).ToString
                             'FOR FIELD
@@ -480,7 +486,7 @@ L3:
                                     Try
                                         RangeTo = Addr1.Split(":")(1)
                                     Catch ex As Exception
-
+                                        RangeTo = RangeFrom
                                     End Try
                                 Catch ex As Exception
 
@@ -493,7 +499,11 @@ L3:
                                 'Paste Value in Collate
                                 Globals.ThisAddIn.Application.Cells(NR1, 1).Value = Cp
                                 Globals.ThisAddIn.Application.Cells(NR1, 2).Value = SheetName
-                                Globals.ThisAddIn.Application.Cells(NR1, 3 + k).select()
+                                If Chk_Transpose2.Checked = True Then
+                                    Globals.ThisAddIn.Application.Cells(NR1 + k, 3).select()
+                                Else
+                                    Globals.ThisAddIn.Application.Cells(NR1, 3 + k).select()
+                                End If
                                 'Pasting Column Heading
                                 Globals.ThisAddIn.Application.Cells(1, 3 + k).Value = FldName
                                 If Chk_Transpose2.Checked = True Then
@@ -639,6 +649,7 @@ L5:
                                             'FOR FIELD
                                             For K = 0 To SelectMultipleCol.Count - 1
                                                 FldName = SelectMultipleCol(K).ToString
+                                                Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Activate()
                                                 Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                                                 Try
                                                     Dim Sresult As String = Nothing
@@ -738,6 +749,7 @@ L6:
                                             'FOR MULTIPLE FIELD
                                             For P = 0 To SelectMultipleCol.Count - 1
                                                 FldName = SelectMultipleCol(P).ToString
+                                                Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Activate()
                                                 Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                                                 Try
                                                     Dim Sresult As String = Nothing
@@ -863,5 +875,18 @@ L7:
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' True when a secondary list item ends with the given workbook name and no longer listed
+    ''' workbook name also ends the item.
+    ''' </summary>
+    Private Function ItemBelongsToWorkbook(ByVal Item As String, ByVal WorkbookName As String) As Boolean
+        If Item.Length <= WorkbookName.Length OrElse Not Item.EndsWith(WorkbookName, StringComparison.Ordinal) Then Return False
+        For n As Integer = 0 To ColName.Count - 1
+            Dim OtherName As String = ColName(n).ToString
+            If OtherName.Length > WorkbookName.Length AndAlso Item.Length > OtherName.Length AndAlso Item.EndsWith(OtherName, StringComparison.Ordinal) Then Return False
+        Next
+        Return True
+    End Function
 #End Region
 End Class
