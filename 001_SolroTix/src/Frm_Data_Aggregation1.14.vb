@@ -36,8 +36,10 @@ Partial Public Class Frm_Data_Aggregation1
             ' This swaps by copying the item above to just below the selection, then removing the
             ' original above. Example: A,B,C with C selected becomes A,B,C,B, then A,C,B, and the
             ' selection stays on C.
+            Dim NeighbourChecked As Boolean = Chk_ListofWorkSheet2.GetItemChecked(Chk_ListofWorkSheet2.SelectedIndex - 1)
             Chk_ListofWorkSheet2.Items.Insert(Chk_ListofWorkSheet2.SelectedIndex + 1, Chk_ListofWorkSheet2.Items(Chk_ListofWorkSheet2.SelectedIndex - 1))
             Chk_ListofWorkSheet2.Items.RemoveAt(Chk_ListofWorkSheet2.SelectedIndex - 1)
+            Chk_ListofWorkSheet2.SetItemChecked(Chk_ListofWorkSheet2.SelectedIndex + 1, NeighbourChecked)
         Catch
         End Try
     End Sub
@@ -54,8 +56,10 @@ Partial Public Class Frm_Data_Aggregation1
             ' Copying the item below in front of the selection shifts the selection down by one,
             ' so SelectedIndex + 1 is then the original neighbour. Example: A,B,C with A selected
             ' becomes B,A,B,C, then B,A,C.
+            Dim NeighbourChecked As Boolean = Chk_ListofWorkSheet2.GetItemChecked(Chk_ListofWorkSheet2.SelectedIndex + 1)
             Chk_ListofWorkSheet2.Items.Insert(Chk_ListofWorkSheet2.SelectedIndex, Chk_ListofWorkSheet2.Items(Chk_ListofWorkSheet2.SelectedIndex + 1))
             Chk_ListofWorkSheet2.Items.RemoveAt(Chk_ListofWorkSheet2.SelectedIndex + 1)
+            Chk_ListofWorkSheet2.SetItemChecked(Chk_ListofWorkSheet2.SelectedIndex - 1, NeighbourChecked)
         Catch
         End Try
 
@@ -106,8 +110,10 @@ Partial Public Class Frm_Data_Aggregation1
             If Chk_Sec_ListofWorkSheet2.SelectedItem = Chk_Sec_ListofWorkSheet2.Items(0) Then
                 Exit Sub
             End If
+            Dim NeighbourChecked As Boolean = Chk_Sec_ListofWorkSheet2.GetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex - 1)
             Chk_Sec_ListofWorkSheet2.Items.Insert(Chk_Sec_ListofWorkSheet2.SelectedIndex + 1, Chk_Sec_ListofWorkSheet2.Items(Chk_Sec_ListofWorkSheet2.SelectedIndex - 1))
             Chk_Sec_ListofWorkSheet2.Items.RemoveAt(Chk_Sec_ListofWorkSheet2.SelectedIndex - 1)
+            Chk_Sec_ListofWorkSheet2.SetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex + 1, NeighbourChecked)
 
         Catch
         End Try
