@@ -156,7 +156,7 @@ Partial Public Class Frm_Data_Aggregation1
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -185,6 +185,7 @@ Partial Public Class Frm_Data_Aggregation1
                 End If
 
                 Dim C1 As Integer
+                Cbo_ColName.Items.Clear()
                 For C1 = 0 To gCFAllFields.Count - 1
                     Cbo_ColName.Items.Add(gCFAllFields.Item(C1))
                 Next C1
@@ -250,7 +251,7 @@ Partial Public Class Frm_Data_Aggregation1
                         xFname = Dir(xDirect, vbNormal)
                         If Cp = xFname Then
                             Cbo_Sec_Workbook.Items.Remove(xFname)
-                        Else
+                        ElseIf xFname <> "" Then
                             Cbo_Sec_Workbook.Items.Add(xFname)
                         End If
 
@@ -258,7 +259,7 @@ Partial Public Class Frm_Data_Aggregation1
                             xFname = Dir()
                             If Cp = xFname Then
                                 Cbo_Sec_Workbook.Items.Remove(xFname)
-                            Else
+                            ElseIf xFname <> "" Then
                                 Cbo_Sec_Workbook.Items.Add(xFname)
                             End If
                         Loop
@@ -285,9 +286,9 @@ Partial Public Class Frm_Data_Aggregation1
     Private Sub Cbo_Sec_Workbook_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_Sec_Workbook.SelectedIndexChanged
 
         Try
-            ' Every selection, including the placeholder, is appended, so CellRef grows with each
-            ' change.
-            CellRef.Add(Cbo_Sec_Workbook.SelectedItem.ToString)
+            ' Every selection, including the placeholder, is appended once, so CellRef grows with
+            ' each workbook picked.
+            If Not CellRef.Contains(Cbo_Sec_Workbook.SelectedItem.ToString) Then CellRef.Add(Cbo_Sec_Workbook.SelectedItem.ToString)
         Catch ex As Exception
 
         End Try
@@ -310,7 +311,7 @@ Partial Public Class Frm_Data_Aggregation1
                 ' Each entry carries its file name, e.g. "Sheet1" in Data.xlsx lists as
                 ' "Sheet1_Data.xlsx".
                 SheetName = SheetName & "_" & ActiveSheetName
-                Chk_Sec_ListofWorkSheet.Items.Add(SheetName)
+                If Not Chk_Sec_ListofWorkSheet.Items.Contains(SheetName) Then Chk_Sec_ListofWorkSheet.Items.Add(SheetName)
             Next
             ' The secondary workbook is closed again by its file name once its sheet names are
             ' listed.
@@ -318,6 +319,7 @@ Partial Public Class Frm_Data_Aggregation1
         Catch ex As Exception
 
         End Try
+        Globals.ThisAddIn.Application.ScreenUpdating = True
 
     End Sub
 
