@@ -32,9 +32,8 @@ Partial Public Class Frm_Data_Aggregation1
             RangeTo = Txt_RangeTo.Text
 
             Try
-                ' With Option Compare Text this compares the two strings character by character,
-                ' ignoring case, not by row number.
-                If RangeFrom > RangeTo Then
+                ' The row and column numbers of the two references are compared.
+                If Globals.ThisAddIn.Application.Range(RangeFrom).Row > Globals.ThisAddIn.Application.Range(RangeTo).Row Or Globals.ThisAddIn.Application.Range(RangeFrom).Column > Globals.ThisAddIn.Application.Range(RangeTo).Column Then
                     ErrorProvider1.SetError(Txt_RangeFrom, "To cell reference cannot be greater than From cell reference")
                     Exit Sub
                 End If
@@ -73,6 +72,8 @@ Partial Public Class Frm_Data_Aggregation1
 
         ' The 1-, 2- and 3-letter checks run in that order, so the longest all-letter prefix is
         ' stripped last. For example, "AB12" gives "B12", then "12", and "AB1" does not match.
+        FromRange = ""
+        ToRange = ""
         Try
             If Regex.IsMatch(RngFrmVal, "[A-Za-z]") Then
                 FromRange = RangeFrom.Remove(0, 1)
@@ -111,9 +112,14 @@ Partial Public Class Frm_Data_Aggregation1
         Catch ex As Exception
         End Try
 
-        ' Row count of the range, e.g. A3 to A7 gives 7 - 3 + 1 = 5. There is no Try around this
-        ' line, so a row part that is not a number makes CDbl throw out of the method.
-        Diff = CDbl(ToRange) - CDbl(FromRange) + 1
+        ' Row count of the range, e.g. A3 to A7 gives 7 - 3 + 1 = 5. A row part that is not a
+        ' number is reported on the From box.
+        Try
+            Diff = CDbl(ToRange) - CDbl(FromRange) + 1
+        Catch ex As Exception
+            ErrorProvider1.SetError(Txt_RangeFrom, "Please enter a valid cell reference")
+            Exit Sub
+        End Try
 
         Try
 
@@ -185,6 +191,8 @@ Partial Public Class Frm_Data_Aggregation1
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
         Catch ex As Exception
+            GlobalVariable1.EndProgressBar()
+            MsgBox(ex.Message)
         End Try
 
     End Sub
