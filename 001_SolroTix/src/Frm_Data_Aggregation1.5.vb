@@ -31,9 +31,9 @@ Partial Public Class Frm_Data_Aggregation1
             RangeFrom = Txt_RangeFrom.Text
             RangeTo = Txt_RangeTo.Text
             Try
-                ' Under Option Compare Text this is a case-insensitive string comparison of the
-                ' two references, not a comparison of cell positions.
-                If RangeFrom > RangeTo Then
+                ' Both references are resolved through Excel, so their row and column positions
+                ' are compared as numbers.
+                If Globals.ThisAddIn.Application.Range(RangeFrom).Row > Globals.ThisAddIn.Application.Range(RangeTo).Row OrElse Globals.ThisAddIn.Application.Range(RangeFrom).Column > Globals.ThisAddIn.Application.Range(RangeTo).Column Then
                     ErrorProvider1.SetError(Txt_RangeFrom, "To cell reference cannot be greater than From cell reference")
                     Exit Sub
                 End If
@@ -197,14 +197,19 @@ Partial Public Class Frm_Data_Aggregation1
 
                     End If
                     Cntr_F = Cntr_F + 1
-                    Globals.ThisAddIn.Application.Workbooks.Open(xDirect & xFname)
+                    Try
+                        Globals.ThisAddIn.Application.Workbooks.Open(xDirect & xFname)
+                    Catch ex As Exception
+                        GoTo nxt
+                    End Try
+                    Try
                     Globals.ThisAddIn.Application.ScreenUpdating = False
 
                     For Each sht In Globals.ThisAddIn.Application.Worksheets()
                         ' Worksheets here are those of the just-opened workbook. Sheets with no
                         ' non-blank cells are deleted, and DisplayAlerts being False suppresses
                         ' Excel's delete confirmation.
-                        If Globals.ThisAddIn.Application.WorksheetFunction.CountA(sht.UsedRange) = 0 Then
+                        If Globals.ThisAddIn.Application.WorksheetFunction.CountA(sht.UsedRange) = 0 AndAlso Globals.ThisAddIn.Application.Worksheets.Count > 1 Then
                             sht.Delete
                         End If
                     Next
@@ -212,11 +217,12 @@ Partial Public Class Frm_Data_Aggregation1
                     STartProgressBar()
                     For s As Integer = 0 To Chk_ListofWorkSheet.CheckedItems.Count - 1
                         SheetName = Chk_ListofWorkSheet.CheckedItems(s).ToString
-                        ' If the opened workbook has no sheet of that name, the error is ignored
-                        ' and the range is copied from whichever sheet is active.
+                        ' If the opened workbook has no sheet of that name, that sheet name is
+                        ' skipped and nothing is copied for it.
                         Try
                             Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                         Catch ex As Exception
+                            Continue For
                         End Try
                         Globals.ThisAddIn.Application.Range(RangeFrom & " : " & RangeTo).Copy()
                         Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
@@ -238,6 +244,10 @@ Partial Public Class Frm_Data_Aggregation1
 
                         Globals.ThisAddIn.Application.Workbooks(xFname).Activate()
                     Next
+                    Catch ex As Exception
+                        Globals.ThisAddIn.Application.Workbooks(xFname).Close(False)
+                        Throw
+                    End Try
                     Globals.ThisAddIn.Application.Workbooks(xFname).Close()
 nxt:
                     ' Dir() with no argument continues the listing started by Dir(xDirect,
