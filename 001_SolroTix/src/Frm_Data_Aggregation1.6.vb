@@ -35,9 +35,8 @@ Partial Public Class Frm_Data_Aggregation1
             RangeTo = Me.Txt_RangeTo.Text
 
             Try
-                ' Option Compare Text makes this a case-insensitive character-by-character
-                ' comparison, not a numeric one.
-                If RangeFrom > RangeTo Then
+                ' Compares the row and column numbers of the two references, not their text.
+                If Globals.ThisAddIn.Application.Range(RangeFrom).Row > Globals.ThisAddIn.Application.Range(RangeTo).Row OrElse Globals.ThisAddIn.Application.Range(RangeFrom).Column > Globals.ThisAddIn.Application.Range(RangeTo).Column Then
                     Me.ErrorProvider1.SetError(Me.Txt_RangeFrom, "To cell reference cannot be greater than From cell reference")
                     Exit Sub
                 End If
@@ -99,7 +98,7 @@ Partial Public Class Frm_Data_Aggregation1
 
         Try
             'Check If first Cellrefence is in Alphabetic Format
-            If Regex.IsMatch(RngFrmVal1, "[A-Za-z][A-Za-z]") Then
+            If Regex.IsMatch(RngFrmVal1, "[A-Za-z][A-Za-z]") AndAlso Not Regex.IsMatch(RngFrmVal2, "[A-Za-z][A-Za-z][A-Za-z]") Then
                 FromRange = RangeFrom.Remove(0, 2)
             End If
         Catch ex As Exception
@@ -108,7 +107,7 @@ Partial Public Class Frm_Data_Aggregation1
 
         Try
             'Check If first Cellrefence is in Alphabetic Format
-            If Regex.IsMatch(RngFrmVal, "[A-Za-z]") Then
+            If Regex.IsMatch(RngFrmVal, "[A-Za-z]") AndAlso Not Regex.IsMatch(RngFrmVal1, "[A-Za-z][A-Za-z]") Then
                 FromRange = RangeFrom.Remove(0, 1)
             End If
         Catch ex As Exception
@@ -127,7 +126,7 @@ Partial Public Class Frm_Data_Aggregation1
 
         Try
             'Check if 2nd Cellreference is in Alphabetic Format
-            If Regex.IsMatch(RngToVal1, "[A-Za-z][A-Za-z]") Then
+            If Regex.IsMatch(RngToVal1, "[A-Za-z][A-Za-z]") AndAlso Not Regex.IsMatch(RngToVal2, "[A-Za-z][A-Za-z][A-Za-z]") Then
                 ToRange = RangeTo.Remove(0, 2)
             End If
 
@@ -137,7 +136,7 @@ Partial Public Class Frm_Data_Aggregation1
 
         Try
             'Check if 2nd Cellreference is in Alphabetic Format
-            If Regex.IsMatch(RngToVal, "[A-Za-z]") Then
+            If Regex.IsMatch(RngToVal, "[A-Za-z]") AndAlso Not Regex.IsMatch(RngToVal1, "[A-Za-z][A-Za-z]") Then
                 ToRange = RangeTo.Remove(0, 1)
             End If
 
@@ -182,6 +181,7 @@ Partial Public Class Frm_Data_Aggregation1
             Dim c As Integer
             Try
                 For c = 0 To Me.Chk_ListofWorkSheet.CheckedItems.Count - 1
+                    Try
                     ' The summary sheet is active at this point, and its header is on row 1, so
                     ' used rows + 1 is the next free row.
                     RwCnt = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count + 1
@@ -206,6 +206,9 @@ Partial Public Class Frm_Data_Aggregation1
                         Globals.ThisAddIn.Application.Selection.PasteSpecial _
                             (Excel.XlPasteType.xlPasteAll, Transpose:=False)
                     End If
+                    Catch ex As Exception
+
+                    End Try
                 Next
             Catch ex As Exception
 
@@ -215,6 +218,7 @@ Partial Public Class Frm_Data_Aggregation1
                 ' CellRef holds workbook file names that are opened from xDirect; the placeholder
                 ' entry is skipped.
                 For Ct = 0 To CellRef.Count - 1
+                    Try
                     ActiveSheetName = CellRef.Item(Ct).ToString
                     If ActiveSheetName = "-Select Secondary Workbook-" Then
                         Continue For
@@ -237,6 +241,7 @@ Partial Public Class Frm_Data_Aggregation1
                                 ' Removes the workbook name and its separator from the end, e.g.
                                 ' "Sheet1 Book2.xlsx" minus 10 + 1 characters gives "Sheet1".
                                 SheetName = SheetName.Substring(0, SheetName.Length - Extract)
+                                Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Activate()
                                 Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                                 Globals.ThisAddIn.Application.Range(RangeFrom & " : " & RangeTo).Copy()
                                 Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
@@ -268,6 +273,9 @@ Partial Public Class Frm_Data_Aggregation1
                     ' Each secondary workbook is closed after its sheets are copied, so only one
                     ' is open at a time.
                     Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
+                    Catch ex As Exception
+
+                    End Try
                 Next
 
             Catch ex As Exception
@@ -319,8 +327,11 @@ Partial Public Class Frm_Data_Aggregation1
             If Chk_ListofWorkSheet.SelectedItem = Chk_ListofWorkSheet.Items(0) Then Exit Sub
             ' Swaps with the item above, e.g. [A,B,C] with C selected: insert B at 3 gives
             ' [A,B,C,B], then removing index 1 gives [A,C,B].
+            Dim Sel As Integer = Chk_ListofWorkSheet.SelectedIndex
+            Dim AboveChecked As Boolean = Chk_ListofWorkSheet.GetItemChecked(Sel - 1)
             Chk_ListofWorkSheet.Items.Insert(Chk_ListofWorkSheet.SelectedIndex + 1, Chk_ListofWorkSheet.Items(Chk_ListofWorkSheet.SelectedIndex - 1))
             Chk_ListofWorkSheet.Items.RemoveAt(Chk_ListofWorkSheet.SelectedIndex - 1)
+            Chk_ListofWorkSheet.SetItemChecked(Sel, AboveChecked)
         Catch
         End Try
     End Sub
@@ -331,8 +342,11 @@ Partial Public Class Frm_Data_Aggregation1
             If Chk_ListofWorkSheet.SelectedItem = Chk_ListofWorkSheet.Items(Max) Then Exit Sub
             ' Swaps with the item below by inserting it above the selection and removing its old
             ' copy.
+            Dim Sel As Integer = Chk_ListofWorkSheet.SelectedIndex
+            Dim BelowChecked As Boolean = Chk_ListofWorkSheet.GetItemChecked(Sel + 1)
             Chk_ListofWorkSheet.Items.Insert(Chk_ListofWorkSheet.SelectedIndex, Chk_ListofWorkSheet.Items(Chk_ListofWorkSheet.SelectedIndex + 1))
             Chk_ListofWorkSheet.Items.RemoveAt(Chk_ListofWorkSheet.SelectedIndex + 1)
+            Chk_ListofWorkSheet.SetItemChecked(Sel, BelowChecked)
         Catch
         End Try
     End Sub
