@@ -11,11 +11,12 @@ Partial Public Class Frm_Data_Aggregation1
             ' The copy goes in at 0, which shifts the selected original down by one, so the
             ' RemoveAt below drops the original, not the copy. With A,B,C and C selected: C,A,B,C,
             ' then C,A,B.
+            Dim WasChecked As Boolean = Chk_Sec_ListofWorkSheet.GetItemChecked(Chk_Sec_ListofWorkSheet.SelectedIndex)
             Chk_Sec_ListofWorkSheet.Items.Insert(0, Chk_Sec_ListofWorkSheet.Items(Chk_Sec_ListofWorkSheet.SelectedIndex))
             Chk_Sec_ListofWorkSheet.Items.RemoveAt(Chk_Sec_ListofWorkSheet.SelectedIndex)
             ' The moved item is a new entry, so its check mark and selection are gone; both are
             ' set again here.
-            Chk_Sec_ListofWorkSheet.SetItemChecked(0, True)
+            Chk_Sec_ListofWorkSheet.SetItemChecked(0, WasChecked)
             Chk_Sec_ListofWorkSheet.SelectedIndex = 0
         Catch ex As Exception
         End Try
@@ -26,8 +27,11 @@ Partial Public Class Frm_Data_Aggregation1
             If Chk_Sec_ListofWorkSheet.SelectedItem = Chk_Sec_ListofWorkSheet.Items(0) Then Exit Sub
             ' Moves the selected item up by copying the previous item to just after it and
             ' deleting that previous item. With A,B,C and B selected: A,B,A,C, then B,A,C.
+            Dim NeighbourIndex As Integer = Chk_Sec_ListofWorkSheet.SelectedIndex
+            Dim NeighbourChecked As Boolean = Chk_Sec_ListofWorkSheet.GetItemChecked(NeighbourIndex - 1)
             Chk_Sec_ListofWorkSheet.Items.Insert(Chk_Sec_ListofWorkSheet.SelectedIndex + 1, Chk_Sec_ListofWorkSheet.Items(Chk_Sec_ListofWorkSheet.SelectedIndex - 1))
             Chk_Sec_ListofWorkSheet.Items.RemoveAt(Chk_Sec_ListofWorkSheet.SelectedIndex - 1)
+            Chk_Sec_ListofWorkSheet.SetItemChecked(NeighbourIndex, NeighbourChecked)
         Catch ex As Exception
         End Try
     End Sub
@@ -41,8 +45,11 @@ Partial Public Class Frm_Data_Aggregation1
             ' Inserting the next item before the selected one pushes the selection down with the
             ' original, so SelectedIndex + 1 is then the old copy of the next item. With A,B,C and
             ' B selected: A,C,B,C, then A,C,B.
+            Dim NeighbourIndex As Integer = Chk_Sec_ListofWorkSheet.SelectedIndex
+            Dim NeighbourChecked As Boolean = Chk_Sec_ListofWorkSheet.GetItemChecked(NeighbourIndex + 1)
             Chk_Sec_ListofWorkSheet.Items.Insert(Chk_Sec_ListofWorkSheet.SelectedIndex, Chk_Sec_ListofWorkSheet.Items(Chk_Sec_ListofWorkSheet.SelectedIndex + 1))
             Chk_Sec_ListofWorkSheet.Items.RemoveAt(Chk_Sec_ListofWorkSheet.SelectedIndex + 1)
+            Chk_Sec_ListofWorkSheet.SetItemChecked(NeighbourIndex, NeighbourChecked)
         Catch ex As Exception
         End Try
     End Sub
@@ -53,9 +60,10 @@ Partial Public Class Frm_Data_Aggregation1
             If Chk_Sec_ListofWorkSheet.SelectedItem = Chk_Sec_ListofWorkSheet.Items(LastIndex) Then Exit Sub
             ' Appending after the selected item leaves its index unchanged, so the RemoveAt below
             ' drops the original.
+            Dim WasChecked As Boolean = Chk_Sec_ListofWorkSheet.GetItemChecked(Chk_Sec_ListofWorkSheet.SelectedIndex)
             Chk_Sec_ListofWorkSheet.Items.Insert(LastIndex + 1, Chk_Sec_ListofWorkSheet.Items(Chk_Sec_ListofWorkSheet.SelectedIndex))
             Chk_Sec_ListofWorkSheet.Items.RemoveAt(Chk_Sec_ListofWorkSheet.SelectedIndex)
-            Chk_Sec_ListofWorkSheet.SetItemChecked(LastIndex, True)
+            Chk_Sec_ListofWorkSheet.SetItemChecked(LastIndex, WasChecked)
             Chk_Sec_ListofWorkSheet.SelectedIndex = LastIndex
         Catch ex As Exception
         End Try
@@ -99,14 +107,14 @@ Partial Public Class Frm_Data_Aggregation1
                         ' left out of the list; Remove finds nothing because it was never added.
                         If Cp = xFname Then
                             Cbo_Sec_Workbook1.Items.Remove(xFname)
-                        Else
+                        ElseIf xFname <> "" Then
                             Cbo_Sec_Workbook1.Items.Add(xFname)
                         End If
                         Do While xFname <> ""
                             xFname = Dir()
                             If Cp = xFname Then
                                 Cbo_Sec_Workbook1.Items.Remove(xFname)
-                            Else
+                            ElseIf xFname <> "" Then
                                 Cbo_Sec_Workbook1.Items.Add(xFname)
                             End If
                         Loop
@@ -150,6 +158,7 @@ Partial Public Class Frm_Data_Aggregation1
                     Chk_Sec_ListofWorkSheet1.Items.Add(SheetName)
                 Next
                 CType(Globals.ThisAddIn.Application.Workbooks(ActiveSheetName), Excel._Workbook).Close()
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             End If
         Catch ex As Exception
         End Try
@@ -238,6 +247,7 @@ Partial Public Class Frm_Data_Aggregation1
                         Catch ex As Exception
                             GlobalVariable1.EndProgressBar()
                             MessageBox.Show(" " & SheetName & " : Cell content mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                            Globals.ThisAddIn.Application.Sheets(FileName).Select()
                             Continue For
                         End Try
                         Globals.ThisAddIn.Application.Range(RangeFrom & " : " & RangeTo).Copy()
@@ -273,6 +283,10 @@ Partial Public Class Frm_Data_Aggregation1
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
                 Catch ex As Exception
+                    GlobalVariable1.EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    MessageBox.Show(ex.Message, "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                 End Try
             End If
         End If
