@@ -33,6 +33,7 @@ Partial Public Class Frm_Data_Aggregation1
         Catch ex As Exception
 
         End Try
+        Dim OpenedFile As String = Nothing
         Try
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
@@ -47,8 +48,13 @@ Partial Public Class Frm_Data_Aggregation1
                 Globals.ThisAddIn.Application.ActiveSheet.Name = FileName
             Catch ex As Exception
                 ' A sheet named "Collate" already exists, so the current minute is appended, for
-                ' example "Collate7" at 10:07.
+                ' example "Collate7" at 10:07, with a counter added when that name is also taken.
                 FileName = "Collate" & Now.Minute
+                Dim nSuffix As Integer = 1
+                Do While SheetNameUsed(FileName)
+                    nSuffix += 1
+                    FileName = "Collate" & Now.Minute & "_" & nSuffix
+                Loop
                 Globals.ThisAddIn.Application.ActiveSheet.Name = FileName
             End Try
 
@@ -57,7 +63,7 @@ Partial Public Class Frm_Data_Aggregation1
             Globals.ThisAddIn.Application.Cells(1, 2) = "Worksheet Name"
             Try
                 For i = 0 To Chk_ListofWorkSheet1.CheckedItems.Count - 1
-
+                    Try
                     Dim Sno As Integer
                     ' Row 1 holds the headers, so with only the headers present the first entry
                     ' goes to row 2.
@@ -78,8 +84,10 @@ Partial Public Class Frm_Data_Aggregation1
                         Globals.ThisAddIn.Application(Addr).Select()
                         If Rb_Row.Checked = True Then
                             ' End(xlToRight) stops at the last filled cell before the first blank,
-                            ' so a gap directly after the match limits the copy to that cell.
-                            Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlToRight)).Select()
+                            ' and a blank directly after the match limits the copy to that cell.
+                            If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.Selection.Offset(0, 1)) > 0 Then
+                                Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlToRight)).Select()
+                            End If
                         ElseIf Rb_Column.Checked = True Then
                             Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
                         ElseIf Rb_Cells.Checked = True Then
@@ -132,7 +140,10 @@ Partial Public Class Frm_Data_Aggregation1
 
                     Globals.ThisAddIn.Application.Sheets(FileName).Select()
 
-
+                    Catch ex_S As Exception
+                        MessageBox.Show(" " & SheetName & " : Not collated", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.Sheets(FileName).Select()
+                    End Try
                 Next
             Catch ex As Exception
 
@@ -168,13 +179,14 @@ Partial Public Class Frm_Data_Aggregation1
                             i1 = i1 + 1
 
                             Globals.ThisAddIn.Application.Workbooks.Open((xDirect & xFname))
+                            OpenedFile = xFname
                             Globals.ThisAddIn.Application.ScreenUpdating = False
 
 
                             For Each dt In Globals.ThisAddIn.Application.Worksheets
-                                ' Empty sheets of the opened file are removed, and DisplayAlerts
+                                ' Empty sheets of the opened file are removed, keeping at least one, and DisplayAlerts
                                 ' set to False keeps Excel from asking to confirm each delete.
-                                If Globals.ThisAddIn.Application.WorksheetFunction.CountA(dt.UsedRange) = 0 Then
+                                If Globals.ThisAddIn.Application.WorksheetFunction.CountA(dt.UsedRange) = 0 AndAlso Globals.ThisAddIn.Application.Worksheets.Count > 1 Then
                                     dt.Delete()
                                 End If
 
@@ -191,7 +203,9 @@ Partial Public Class Frm_Data_Aggregation1
                                     Globals.ThisAddIn.Application.Sheets(SheetName).Select()
 
                                 Catch ex As Exception
-
+                                    GlobalVariable1.EndProgressBar()
+                                    MessageBox.Show(" " & SheetName & " : Sheet not found", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    GoTo lbl
                                 End Try
                                 ' find column number which contain same heading text.
                                 Try
@@ -201,7 +215,9 @@ Partial Public Class Frm_Data_Aggregation1
                                     Addr = Addr.Replace("$", "")
                                     Globals.ThisAddIn.Application(Addr).Select()
                                     If Rb_Row.Checked = True Then
-                                        Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlToRight)).Select()
+                                        If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.Selection.Offset(0, 1)) > 0 Then
+                                            Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlToRight)).Select()
+                                        End If
                                     ElseIf Rb_Column.Checked = True Then
                                         Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
                                     ElseIf Rb_Cells.Checked = True Then
@@ -271,6 +287,7 @@ lbl:
                             ' The opened file is closed before Dir() moves on, so only one extra
                             ' workbook is open at a time.
                             Globals.ThisAddIn.Application.Workbooks(xFname).Close()
+                            OpenedFile = Nothing
                         End If
 
 
@@ -308,11 +325,22 @@ lbl:
             Globals.ThisAddIn.Application.ScreenUpdating = True
         Catch ex As Exception
             ' Any failure restores alerts and screen updating so Excel is not left with them
-            ' switched off.
+            ' switched off. A folder file still open is closed without saving.
+            Try
+                If OpenedFile <> Nothing Then Globals.ThisAddIn.Application.Workbooks(OpenedFile).Close(False)
+            Catch ex_C As Exception
+            End Try
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
 
         End Try
     End Sub
+
+    Private Function SheetNameUsed(ByVal sheetTitle As String) As Boolean
+        For Each sh As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
+            If sh.Name = sheetTitle Then Return True
+        Next
+        Return False
+    End Function
 
 End Class
