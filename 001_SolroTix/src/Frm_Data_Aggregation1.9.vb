@@ -107,6 +107,7 @@ Partial Public Class Frm_Data_Aggregation1
 
                         EndProgressBar()
                         MessageBox.Show(" " & SheetName & " : " & "Cell content mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.Sheets(FileName).Select()
                         Continue For
 
                     End Try
@@ -245,7 +246,13 @@ Partial Public Class Frm_Data_Aggregation1
 
 
             Catch ex As Exception
-
+                Try
+                    If ActiveSheetName <> Cp Then
+                        Globals.ThisAddIn.Application.Workbooks.Item(ActiveSheetName).Close()
+                    End If
+                Catch
+                End Try
+                MessageBox.Show(" " & ActiveSheetName & " : " & ex.Message, "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
 
@@ -258,6 +265,8 @@ Partial Public Class Frm_Data_Aggregation1
 
 
             ' Formatting applies to the active sheet, which at this point is the summary sheet.
+            Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+            Globals.ThisAddIn.Application.Sheets(FileName).Select()
             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).select()
             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).EntireRow.font.bold = True
             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).EntireRow.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
