@@ -104,7 +104,7 @@ Partial Public Class Frm_DateAnalysis
         Dim CP2 As String = ""
 
         ' When Svr_sCAAT_Active is True, no query runs and both date pickers get empty text.
-        If Svr_sCAAT_Active = False Then
+        If Svr_sCAAT_Active = False And cboDateStratFieldToStrat.SelectedIndex > 0 Then
             ' Brackets let field and table names contain spaces.
             Dim qryMin = "Select min([" & sender.Text & "]) From [" & tabname & "]"
 
@@ -117,6 +117,7 @@ Partial Public Class Frm_DateAnalysis
                 cnr = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
 
+            Try
             cnr.Open()
 
             Dim cmd1 = New OleDbCommand(qryMin, cnr)
@@ -140,7 +141,9 @@ Partial Public Class Frm_DateAnalysis
             dr2.Close()
             CP2 = resultqry
 
-            cnr.Close()
+            Finally
+                cnr.Close()
+            End Try
         End If
 
         DateStratMinVal.Text = CP1
