@@ -43,10 +43,16 @@ Partial Public Class Frm_Compute_Compare
         If Rb_ExcelSheet.Checked = True Then ''Workbook section
             If ExcelSheetLoc_NewWB = "New_WB" Then
                 If ExcelSheetLoc_WBLocation = Nothing Then
+                    EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
                 If ExcelSheetLoc_WBName = Nothing Then
+                    EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
@@ -174,6 +180,9 @@ Partial Public Class Frm_Compute_Compare
                     End If
                 Next i
                 If gRESelFld_ToDis.Count = 0 Then
+                    EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     MessageBox.Show("Please select a Field from Select Fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     MyBase.Show()
                     Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
@@ -214,6 +223,8 @@ Partial Public Class Frm_Compute_Compare
                         ElseIf DialogRes = DialogResult.No Then
                             If Not Sampling_BySelection_ByCharacter Then
                                 EndProgressBar()
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
                                 MessageBox.Show("Please select a Field to Summarize On", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 MyBase.Show()
                                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
@@ -350,9 +361,9 @@ Partial Public Class Frm_Compute_Compare
                         sql_command2.Cancel()
                         sql_conn2.Close()
                     Catch ex1 As Exception
-                        ' A failed totals query is not reported; the connection is closed and
-                        ' processing goes on.
-                        sql_conn2.Close()
+                        ' A failed totals query is not reported; the connection, if made, is
+                        ' closed and processing goes on.
+                        If sql_conn2 IsNot Nothing Then sql_conn2.Close()
                     End Try
 
                     gReFirstFld = "[" & FirstFld & "]"
@@ -446,6 +457,8 @@ SkipToGroupBy:
                                 ' An empty result stops the run with a message, before any export.
                                 If cDs.Tables.Item(0).Rows.Count = 0 Then
                                     EndProgressBar()
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Exit Sub
                                 End If
@@ -536,6 +549,8 @@ SkipDelete:
                                 End If
                             Else
                                 EndProgressBar()
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
                                 MessageBox.Show("Error in Result Binding" & vbNewLine & WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
                             End If
@@ -550,6 +565,8 @@ SkipDelete:
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                 EndProgressBar()
                 Me.Close()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
