@@ -21,6 +21,7 @@ Partial Public Class Frm_Compute_Compare
         Dim oleDbcon As OleDbConnection
         oleDbcon = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         oleDbcon.Open()
+        Try
 
         Dim tbls As DataTable = oleDbcon.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim cols As DataTable = oleDbcon.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
@@ -62,8 +63,10 @@ Partial Public Class Frm_Compute_Compare
                 Exit For
             End If
         Next
-        oleDbcon.Close()
         Return RetPriColType
+        Finally
+            oleDbcon.Close()
+        End Try
     End Function
     Private Function CompPriFlds(ByVal SelCol As String) As String
         Dim RetPriColName As String = Nothing
@@ -71,6 +74,7 @@ Partial Public Class Frm_Compute_Compare
         Dim oleDbcon As OleDbConnection
         oleDbcon = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         oleDbcon.Open()
+        Try
 
         Dim tbls As DataTable = oleDbcon.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim cols As DataTable = oleDbcon.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
@@ -115,8 +119,10 @@ Partial Public Class Frm_Compute_Compare
                 Exit For
             End If
         Next
-        oleDbcon.Close()
         Return RetPriColType
+        Finally
+            oleDbcon.Close()
+        End Try
     End Function
     Private Function TyrpReturn(ByVal ttypeName As String)
         Select Case ttypeName
@@ -159,7 +165,7 @@ Partial Public Class Frm_Compute_Compare
                 CboInteger.Enabled = True
             End If
         End If
-        Dim FldSelList As String = Nothing
+        Dim FldSelList As String = ""
         Dim SecFldSel As String = lstAuthSecNumFlds.SelectedItem.ToString
         Dim SelCount As Integer = lvSelFlds.CheckedItems.Count - 1
         For i = 0 To SelCount
@@ -225,7 +231,7 @@ Partial Public Class Frm_Compute_Compare
                     End If
                 Next
             Else
-                If Me.CboInteger.SelectedItem.ToString = "" Then
+                If Me.CboInteger.SelectedItem.ToString = "Between" Then
                     Fld_Str = "[" & lstAuthNumPriFlds.SelectedItem & "] " & CboInteger.Text & " " & Txt_Entered.Text & " And " & Txt_EnteredTo.Text & ""
                 Else
 
