@@ -28,10 +28,16 @@ Partial Public Class Frm_Compute_Compare
                 ' Comparing a String to Nothing in VB is also true for "", so a blank location or
                 ' name stops here too.
                 If ExcelSheetLoc_WBLocation = Nothing Then
+                    EndProgressBar()
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 ElseIf ExcelSheetLoc_WBName = Nothing Then
+                    EndProgressBar()
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
             End If
@@ -161,7 +167,10 @@ Partial Public Class Frm_Compute_Compare
                 Next
 
                 If gRESelFld_ToDis.Count = 0 Then
+                    EndProgressBar()
                     MessageBox.Show("Please select a Field from Select Fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Me.Show()
                     Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                     Exit Sub
@@ -198,6 +207,8 @@ Partial Public Class Frm_Compute_Compare
                             If Sampling_BySelection_ByCharacter = False Then
                                 EndProgressBar()
                                 MessageBox.Show("Please select a Field to Summarize On", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
                                 Me.Show()
                                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                                 Exit Sub
@@ -210,6 +221,8 @@ Partial Public Class Frm_Compute_Compare
                         If lvSelFlds.Items.Count = 0 Then
                             EndProgressBar()
                             MessageBox.Show("Please select a Field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Me.Show()
                             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                             Exit Sub
@@ -229,6 +242,8 @@ Partial Public Class Frm_Compute_Compare
                             If FirstFld = lstGrpSelFlds.Items(iGridselcol) Then
                                 EndProgressBar()
                                 MessageBox.Show("Cannot Group By Field " & FirstFld & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
                                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                                 DialogResult = System.Windows.Forms.DialogResult.None
                                 Exit Sub
@@ -339,7 +354,7 @@ Partial Public Class Frm_Compute_Compare
                         sqlconn.Close()
 
                     Catch ex As Exception
-                        sqlconn.Close()
+                        If sqlconn IsNot Nothing Then sqlconn.Close()
                     End Try
                     gReFirstFld = "[" & FirstFld & "]" 'first field on combobox
                     For irow As Integer = 0 To lvSelFlds.Items.Count - 1 Step 1
@@ -539,6 +554,8 @@ CountOnly:
                                     Else
                                         EndProgressBar()
                                         MessageBox.Show("Error in Result Binding" & vbNewLine & WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
                                         Exit Sub
                                     End If
                                 End If
@@ -564,6 +581,8 @@ ExitLoop:
 
                 MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End Try
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
