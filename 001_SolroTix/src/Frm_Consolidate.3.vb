@@ -341,7 +341,7 @@ Partial Public Class Frm_Consolidate
                                 ' The connection reads sPath, not the active-workbook path set
                                 ' above.
                                 s = sPath
-                                Dim conn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                Using conn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                 Dim testCommand As OleDb.OleDbCommand = Nothing
                                 Dim AutoBookDataAdapter As OleDb.OleDbDataAdapter = Nothing
                                 conn.Open()
@@ -357,6 +357,7 @@ Partial Public Class Frm_Consolidate
                                     testCommand.Cancel()
                                 Next
                                 conn.Close()
+                                End Using
                             Catch ex As Exception
                             End Try
 
@@ -514,7 +515,7 @@ Partial Public Class Frm_Consolidate
 
                             Try
                                 s = sPath
-                                Dim conn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                Using conn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                 Dim testCommand As OleDb.OleDbCommand = Nothing
                                 Dim AutoBookDataAdapter As OleDb.OleDbDataAdapter = Nothing
                                 conn.Open()
@@ -531,6 +532,7 @@ Partial Public Class Frm_Consolidate
                                     testCommand.Cancel()
                                 Next
                                 conn.Close()
+                                End Using
                             Catch ex As Exception
                             End Try
 
