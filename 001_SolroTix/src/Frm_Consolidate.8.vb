@@ -201,6 +201,7 @@ Partial Public Class Frm_Consolidate
                 Mwb = Chlb_MultipleWorkbook.SelectedItem.ToString
             End If
         Next
+        If Mwb Is Nothing Then Exit Sub
         ' Keep the clicked index, which is needed to untick this item if no sheet matches.
         Dim cursorI As Integer = Chlb_MultipleWorkbook.SelectedIndex
 
@@ -225,6 +226,7 @@ Partial Public Class Frm_Consolidate
                 Globals.ThisAddIn.Application.Workbooks.Open(xDirect & Mwb)
             Catch ex As Exception
                 Call EndProgressBar()
+                Exit Sub
             End Try
             Cbo_SecondaryFile.Items.Clear()
             For cnt As Integer = 1 To Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count
@@ -243,6 +245,7 @@ Partial Public Class Frm_Consolidate
                 ' Mwb now holds "0", which converts to CheckState 0, Unchecked, so the workbook
                 ' just clicked is unticked.
                 Chlb_MultipleWorkbook.SetItemCheckState(cursorI, Mwb)
+                Call EndProgressBar()
                 MessageBox.Show("No Matching files available to Append", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
