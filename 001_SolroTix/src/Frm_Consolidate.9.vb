@@ -21,6 +21,7 @@ Partial Public Class Frm_Consolidate
             PriLst.Add(gCFAllFields(c))
         Next
         selindex = 0
+        Try
         If Rb_ActiveWorkbook.Checked = True Then
             ' Create the Connection Object
             adoconnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -96,7 +97,7 @@ Partial Public Class Frm_Consolidate
             PriLst.Sort()
             Seclst.Sort()
             For vid As Integer = 0 To PriLst.Count - 1
-                If PriLst(vid) = Seclst(vid) Then
+                If vid < Seclst.Count AndAlso PriLst(vid) = Seclst(vid) Then
                     Continue For
                 Else
                     MessageBox.Show("Number of Fields are Matched, But Field Names are Not Matched", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -110,7 +111,9 @@ Partial Public Class Frm_Consolidate
             adoconnection.Close()
             dataflag = False
         End If
-        adoconnection.Close()
+        Finally
+            adoconnection.Close()
+        End Try
 
 lastline:
         ' A sheet that fails either check is unticked so that it is not appended.
