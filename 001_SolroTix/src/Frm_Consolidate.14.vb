@@ -35,10 +35,14 @@ Partial Public Class Frm_Consolidate
             Dim Name As String = GFName
             Try
                 ' Sheet names must be unique; if "AppendFiles" already exists, the current minute
-                ' is appended instead, e.g. "AppendFiles_7".
+                ' is appended instead, e.g. "AppendFiles_7". If that name exists too, the sheet
+                ' keeps the name Excel gave it.
                 Globals.ThisAddIn.Application.ActiveSheet.Name = "AppendFiles"
             Catch ex As Exception
-                Globals.ThisAddIn.Application.ActiveSheet.Name = "AppendFiles" & "_" & Now.Minute
+                Try
+                    Globals.ThisAddIn.Application.ActiveSheet.Name = "AppendFiles" & "_" & Now.Minute
+                Catch ex2 As Exception
+                End Try
             End Try
             Dim oldColHeader As String
             For i As Integer = 0 To cDs.Tables(0).Columns.Count - 1
