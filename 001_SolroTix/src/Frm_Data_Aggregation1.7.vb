@@ -224,8 +224,11 @@ Partial Public Class Frm_Data_Aggregation1
                             Globals.ThisAddIn.Application.Range(Addr).Select()
                             If Rb_Row.Checked = True Then
                                 ' End stops at the last filled cell before the first blank, so
-                                ' only the unbroken run from the match is taken.
-                                Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(Excel.XlDirection.xlToRight)).Select()
+                                ' only the unbroken run from the match is taken; a blank directly
+                                ' after the match limits the copy to that cell.
+                                If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.Selection.Offset(0, 1)) > 0 Then
+                                    Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(Excel.XlDirection.xlToRight)).Select()
+                                End If
                             ElseIf Rb_Column.Checked = True Then
                                 Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(Excel.XlDirection.xlDown)).Select()
                             ElseIf Rb_Cells.Checked = True Then
