@@ -115,7 +115,7 @@ Partial Public Class Frm_Data_Aggregation1
 
                         GlobalVariable1.EndProgressBar()
                         MessageBox.Show(" " & SheetName & " : Cell Content mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-
+                        Globals.ThisAddIn.Application.Sheets(FileName).Select()
                         Continue For
                     End Try
                     Globals.ThisAddIn.Application(RangeFrom & " : " & RangeTo & "").Copy()
@@ -167,9 +167,9 @@ Partial Public Class Frm_Data_Aggregation1
 
                     xDirect = oFDlg.SelectedPath & "\"
 
-                    ' Dir returns the first file in the folder and Dir() the next, with an empty
+                    ' Dir returns the first workbook file in the folder and Dir() the next, with an empty
                     ' string once the folder is exhausted.
-                    xFname = Dir(xDirect, vbNormal)
+                    xFname = Dir(xDirect & "*.xls*", vbNormal)
                     Do While xFname <> ""
 
                         ' The workbook that started the run is skipped, and Option Compare Text
@@ -200,6 +200,9 @@ Partial Public Class Frm_Data_Aggregation1
                                 SheetName = Chk_ListofWorkSheet1.CheckedItems(kk).ToString
                                 Dim row_Count_File As Integer
                                 Try
+                                    ' The opened file is activated again, since the previous sheet left the
+                                    ' collation workbook active.
+                                    Globals.ThisAddIn.Application.Workbooks(xFname).Activate()
                                     Globals.ThisAddIn.Application.Sheets(SheetName).Select()
 
                                 Catch ex As Exception
