@@ -73,8 +73,11 @@ Partial Public Class Frm_Data_Aggregation1
                         Globals.ThisAddIn.Application(Addr & "").Select()
                         If Rb_Row.Checked = True Then
                             ' End stops at the last filled cell before the first blank, so a gap
-                            ' in the row cuts the block short.
-                            Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(Excel.XlDirection.xlToRight)).Select()
+                            ' in the row cuts the block short; a blank directly after the match
+                            ' limits the copy to that cell.
+                            If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.Selection.Offset(0, 1)) > 0 Then
+                                Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(Excel.XlDirection.xlToRight)).Select()
+                            End If
                         ElseIf Rb_Column.Checked = True Then
                             Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(Excel.XlDirection.xlDown)).Select()
                         ElseIf Rb_Cells.Checked = True Then
@@ -161,7 +164,7 @@ Partial Public Class Frm_Data_Aggregation1
 
                         ' Only items that mention the workbook just opened are processed, so each
                         ' secondary workbook handles only its own checked sheets.
-                        If SheetName.Contains(ActiveSheetName) Then
+                        If SheetName.EndsWith("_" & ActiveSheetName) Then
                             Dim AS1 As String = Nothing
                             AS1 = ActiveSheetName.Length
                             AS1 = AS1 + 1
@@ -170,6 +173,9 @@ Partial Public Class Frm_Data_Aggregation1
                             ' the end. For example, "Sheet1 Book2.xlsx" with workbook "Book2.xlsx"
                             ' (10 characters) loses 11 and becomes "Sheet1".
                             SheetName = SheetName.Substring(0, SheetName.Length - AS1)
+                            ' The secondary workbook is activated again, since the previous sheet
+                            ' left the summary workbook active.
+                            Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Activate()
                             Globals.ThisAddIn.Application.Sheets(SheetName).Select()
 
                             Try
@@ -179,7 +185,9 @@ Partial Public Class Frm_Data_Aggregation1
                                 Addr = Addr.Replace("$", "")
                                 Globals.ThisAddIn.Application(Addr & "").Select()
                                 If Rb_Row.Checked = True Then
-                                    Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(Excel.XlDirection.xlToRight)).Select()
+                                    If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.Selection.Offset(0, 1)) > 0 Then
+                                        Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(Excel.XlDirection.xlToRight)).Select()
+                                    End If
                                 ElseIf Rb_Column.Checked = True Then
                                     Globals.ThisAddIn.Application(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(Excel.XlDirection.xlDown)).Select()
                                 ElseIf Rb_Cells.Checked = True Then
