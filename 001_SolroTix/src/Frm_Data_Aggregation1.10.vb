@@ -17,11 +17,11 @@ Partial Public Class Frm_Data_Aggregation1
             If (CStr(Chk_ListofWorkSheet1.SelectedItem) = Chk_ListofWorkSheet1.Items(0)) Then
                 Return
             Else
+                Dim xChecked As Boolean = Chk_ListofWorkSheet1.GetItemChecked(Chk_ListofWorkSheet1.SelectedIndex)
                 Chk_ListofWorkSheet1.Items.Insert(0, Chk_ListofWorkSheet1.Items(Chk_ListofWorkSheet1.SelectedIndex))
                 Chk_ListofWorkSheet1.Items.RemoveAt(Chk_ListofWorkSheet1.SelectedIndex)
-                ' Insert adds the copy unchecked, so the moved sheet always ends up checked,
-                ' whatever its earlier state.
-                Chk_ListofWorkSheet1.SetItemChecked(0, True)
+                ' Insert adds the copy unchecked, so the moved sheet is given its earlier state.
+                Chk_ListofWorkSheet1.SetItemChecked(0, xChecked)
                 Chk_ListofWorkSheet1.SelectedIndex = 0
             End If
         Catch
@@ -71,9 +71,10 @@ Partial Public Class Frm_Data_Aggregation1
                 ' it, brings the list back to its size, so the copy ends at xCount. With five
                 ' items, the copy goes in at 5, the old entry is removed, and the moved item sits
                 ' at 4.
+                Dim xChecked As Boolean = Chk_ListofWorkSheet1.GetItemChecked(Chk_ListofWorkSheet1.SelectedIndex)
                 Chk_ListofWorkSheet1.Items.Insert(xCount + 1, Chk_ListofWorkSheet1.Items(Chk_ListofWorkSheet1.SelectedIndex))
                 Chk_ListofWorkSheet1.Items.RemoveAt(Chk_ListofWorkSheet1.SelectedIndex)
-                Chk_ListofWorkSheet1.SetItemChecked(xCount, True)
+                Chk_ListofWorkSheet1.SetItemChecked(xCount, xChecked)
                 Chk_ListofWorkSheet1.SelectedIndex = xCount
             End If
         Catch
@@ -86,9 +87,10 @@ Partial Public Class Frm_Data_Aggregation1
                 Return
             Else
                 ' Same steps as Btn_FullUp1_Click, applied to Chk_Sec_ListofWorkSheet1.
+                Dim xChecked As Boolean = Chk_Sec_ListofWorkSheet1.GetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex)
                 Chk_Sec_ListofWorkSheet1.Items.Insert(0, Chk_Sec_ListofWorkSheet1.Items(Chk_Sec_ListofWorkSheet1.SelectedIndex))
                 Chk_Sec_ListofWorkSheet1.Items.RemoveAt(Chk_Sec_ListofWorkSheet1.SelectedIndex)
-                Chk_Sec_ListofWorkSheet1.SetItemChecked(0, True)
+                Chk_Sec_ListofWorkSheet1.SetItemChecked(0, xChecked)
                 Chk_Sec_ListofWorkSheet1.SelectedIndex = 0
             End If
         Catch
@@ -101,6 +103,7 @@ Partial Public Class Frm_Data_Aggregation1
                 Return
             Else
                 Chk_Sec_ListofWorkSheet1.Items.Insert(Chk_Sec_ListofWorkSheet1.SelectedIndex + 1, Chk_Sec_ListofWorkSheet1.Items(Chk_Sec_ListofWorkSheet1.SelectedIndex - 1))
+                Chk_Sec_ListofWorkSheet1.SetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex + 1, Chk_Sec_ListofWorkSheet1.GetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex - 1))
                 Chk_Sec_ListofWorkSheet1.Items.RemoveAt(Chk_Sec_ListofWorkSheet1.SelectedIndex - 1)
             End If
         Catch
@@ -114,8 +117,10 @@ Partial Public Class Frm_Data_Aggregation1
             If (CStr(Chk_Sec_ListofWorkSheet1.SelectedItem) = Chk_Sec_ListofWorkSheet1.Items(xCount)) Then
                 Return
             Else
+                Dim xChecked As Boolean = Chk_Sec_ListofWorkSheet1.GetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex + 1)
                 Chk_Sec_ListofWorkSheet1.Items.Insert(Chk_Sec_ListofWorkSheet1.SelectedIndex, Chk_Sec_ListofWorkSheet1.Items(Chk_Sec_ListofWorkSheet1.SelectedIndex + 1))
                 Chk_Sec_ListofWorkSheet1.Items.RemoveAt(Chk_Sec_ListofWorkSheet1.SelectedIndex + 1)
+                Chk_Sec_ListofWorkSheet1.SetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex - 1, xChecked)
             End If
         Catch
         End Try
@@ -129,9 +134,10 @@ Partial Public Class Frm_Data_Aggregation1
                 Return
             Else
                 ' Same steps as Btn_FullDown1_Click, applied to Chk_Sec_ListofWorkSheet1.
+                Dim xChecked As Boolean = Chk_Sec_ListofWorkSheet1.GetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex)
                 Chk_Sec_ListofWorkSheet1.Items.Insert(xCount + 1, Chk_Sec_ListofWorkSheet1.Items(Chk_Sec_ListofWorkSheet1.SelectedIndex))
                 Chk_Sec_ListofWorkSheet1.Items.RemoveAt(Chk_Sec_ListofWorkSheet1.SelectedIndex)
-                Chk_Sec_ListofWorkSheet1.SetItemChecked(xCount, True)
+                Chk_Sec_ListofWorkSheet1.SetItemChecked(xCount, xChecked)
                 Chk_Sec_ListofWorkSheet1.SelectedIndex = xCount
             End If
         Catch
