@@ -21,9 +21,9 @@ Partial Public Class Frm_Data_Aggregation1
                 Dim ActvRng1 As String = Nothing
                 ' The block address is worked out once here, from the sheet active when this runs.
                 ' It is then reused unchanged on every checked sheet, so those sheets need the
-                ' header in the same place. The search is partial and case-insensitive, so
-                ' "Amount" also matches "Net Amount".
-                Globals.ThisAddIn.Application.Cells.Find(What:=Cbo_ColName.SelectedItem.ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                ' header in the same place. The search matches the whole cell, case-insensitively, so
+                ' "Amount" does not match "Net Amount".
+                Globals.ThisAddIn.Application.Cells.Find(What:=Cbo_ColName.SelectedItem.ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                 Addr = Globals.ThisAddIn.Application.Selection.Address
                 Try
                     ' An absolute address splits on "$" into an empty first part, then the column,
@@ -279,7 +279,7 @@ LL2:
                                 Dim FoundCol As String = Nothing
                                 ' The search starts after the source sheet's active cell, which is
                                 ' left at A1 after each field.
-                                FoundCol = Globals.ThisAddIn.Application.Cells.Find(What:=FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                                FoundCol = Globals.ThisAddIn.Application.Cells.Find(What:=FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                             Catch ex As Exception
                                 EndProgressBar()
                                 MessageBox.Show(" " & SheetName & " : Column name mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -367,7 +367,7 @@ LL21:
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                             Try
                                 Dim FoundCol As String = Nothing
-                                FoundCol = Globals.ThisAddIn.Application.Cells.Find(What:=FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                                FoundCol = Globals.ThisAddIn.Application.Cells.Find(What:=FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                             Catch ex As Exception
                                 EndProgressBar()
                                 MessageBox.Show(" " & SheetName & " : Column name mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
