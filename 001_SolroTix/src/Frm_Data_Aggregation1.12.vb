@@ -282,10 +282,11 @@ Partial Public Class Frm_Data_Aggregation1
                             If Rb_Rowwise.Checked = True Then
                                 For i = 0 To Chk_ListofWorkSheet2.CheckedItems.Count - 1
                                     SheetName = Chk_ListofWorkSheet2.CheckedItems.Item(i).ToString()
-                                    ' Sheets(SheetName) resolves in whichever workbook is active
-                                    ' at this point. A name missing there throws past the inner
-                                    ' handlers into the outer one, which restores ScreenUpdating
-                                    ' and DisplayAlerts and ends the whole run.
+                                    ' Sheets(SheetName) resolves in the active workbook, so the
+                                    ' opened file is activated again after the previous sheet left
+                                    ' the summary workbook active. A name missing there throws past
+                                    ' the inner handlers into the outer one, which ends the run.
+                                    Globals.ThisAddIn.Application.Workbooks(xFname).Activate()
                                     Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                                     Dim lc As Integer
                                     Try
@@ -337,6 +338,7 @@ Partial Public Class Frm_Data_Aggregation1
                                     Dim lcol As Integer
 
                                     SheetName = Chk_ListofWorkSheet2.CheckedItems.Item(i).ToString()
+                                    Globals.ThisAddIn.Application.Workbooks(xFname).Activate()
                                     Globals.ThisAddIn.Application.Sheets(SheetName).Select()
 
                                     Try
@@ -469,7 +471,7 @@ Partial Public Class Frm_Data_Aggregation1
                                     Dim Tbl As String
                                     Tbl = Nothing
 
-                                    Tbl = Globals.ThisAddIn.Application.Cells.Find(FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select
+                                    Tbl = Globals.ThisAddIn.Application.Cells.Find(FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select
 
                                 Catch ex As Exception
                                     GlobalVariable1.EndProgressBar()
@@ -568,7 +570,7 @@ Partial Public Class Frm_Data_Aggregation1
                                     Dim Tbl As String
                                     Tbl = Nothing
 
-                                    Tbl = Globals.ThisAddIn.Application.Cells.Find(FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select
+                                    Tbl = Globals.ThisAddIn.Application.Cells.Find(FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select
 
                                 Catch ex As Exception
                                     GlobalVariable1.EndProgressBar()
@@ -662,7 +664,7 @@ Partial Public Class Frm_Data_Aggregation1
                 If fDialog.ShowDialog = DialogResult.OK Then
                     If fDialog.SelectedPath.Count <> 0 Then
                         xDirect = fDialog.SelectedPath & "\"
-                        xFname = Dir(xDirect)
+                        xFname = Dir(xDirect & "*.xls*")
                         Do While xFname <> ""
                             ' This is the same case-insensitive skip of the summary workbook as in
                             ' the single-column folder loop.
@@ -671,6 +673,7 @@ Partial Public Class Frm_Data_Aggregation1
                             End If
                             j = j + 1
                             Globals.ThisAddIn.Application.Workbooks.Open(xDirect & xFname)
+                            Try
                             Globals.ThisAddIn.Application.ScreenUpdating = False
                             'Worksheets
                             For Each GV In Globals.ThisAddIn.Application.Worksheets
@@ -693,12 +696,13 @@ Partial Public Class Frm_Data_Aggregation1
 
                                     For a = 0 To GlobalVariable1.SelectMultipleCol.Count - 1
                                         FldName = GlobalVariable1.SelectMultipleCol.Item(a).ToString()
+                                        Globals.ThisAddIn.Application.Workbooks(xFname).Activate()
                                         Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                                         Try
                                             Dim Tbl As String
                                             Tbl = Nothing
 
-                                            Tbl = Globals.ThisAddIn.Application.Cells.Find(FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select
+                                            Tbl = Globals.ThisAddIn.Application.Cells.Find(FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select
 
                                         Catch ex As Exception
                                             GlobalVariable1.EndProgressBar()
@@ -790,12 +794,13 @@ Partial Public Class Frm_Data_Aggregation1
 
                                     For a = 0 To GlobalVariable1.SelectMultipleCol.Count - 1
                                         FldName = GlobalVariable1.SelectMultipleCol.Item(a).ToString()
+                                        Globals.ThisAddIn.Application.Workbooks(xFname).Activate()
                                         Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                                         Try
                                             Dim Tbl As String
                                             Tbl = Nothing
 
-                                            Tbl = Globals.ThisAddIn.Application.Cells.Find(FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select
+                                            Tbl = Globals.ThisAddIn.Application.Cells.Find(FldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select
 
                                         Catch ex As Exception
                                             GlobalVariable1.EndProgressBar()
@@ -881,7 +886,9 @@ Partial Public Class Frm_Data_Aggregation1
                                 Next
                             End If
 
-                            Globals.ThisAddIn.Application.Workbooks(xFname).Close()
+                            Finally
+                                Globals.ThisAddIn.Application.Workbooks(xFname).Close()
+                            End Try
 11:                         xFname = Dir()
                         Loop
                     End If
