@@ -441,7 +441,7 @@ L3:
                                 Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                                 Try
                                     Dim CResult As String = Nothing
-                                    CResult = (Globals.ThisAddIn.Application.Cells.Find(FldName, Globals.ThisAddIn.Application.ActiveCell, XlFindLookIn.xlFormulas, XlLookAt.xlPart, XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False, , False).Select())
+                                    CResult = (Globals.ThisAddIn.Application.Cells.Find(FldName, Globals.ThisAddIn.Application.ActiveCell, XlFindLookIn.xlFormulas, XlLookAt.xlWhole, XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False, , False).Select())
                                 Catch ex As Exception
                                     GlobalVariable1.EndProgressBar()
                                     MessageBox.Show(" " & SheetName & " : Column name mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -534,7 +534,7 @@ L4:
                                 Try
                                     Dim CResult As String = Nothing
 
-                                    CResult = (Globals.ThisAddIn.Application.Cells.Find(FldName, Globals.ThisAddIn.Application.ActiveCell, XlFindLookIn.xlFormulas, XlLookAt.xlPart, XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False, , False).Select())
+                                    CResult = (Globals.ThisAddIn.Application.Cells.Find(FldName, Globals.ThisAddIn.Application.ActiveCell, XlFindLookIn.xlFormulas, XlLookAt.xlWhole, XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False, , False).Select())
                                 Catch ex As Exception
                                     GlobalVariable1.EndProgressBar()
                                     MessageBox.Show(" " & SheetName & " : Column name mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -653,7 +653,7 @@ L5:
                                                 Globals.ThisAddIn.Application.Sheets(SheetName).Select()
                                                 Try
                                                     Dim Sresult As String = Nothing
-                                                    Sresult = (Globals.ThisAddIn.Application.Cells.Find(FldName, Globals.ThisAddIn.Application.ActiveCell, XlFindLookIn.xlFormulas, XlLookAt.xlPart, XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False, , False).Select())
+                                                    Sresult = (Globals.ThisAddIn.Application.Cells.Find(FldName, Globals.ThisAddIn.Application.ActiveCell, XlFindLookIn.xlFormulas, XlLookAt.xlWhole, XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False, , False).Select())
                                                 Catch ex As Exception
                                                     GlobalVariable1.EndProgressBar()
                                                     MessageBox.Show(" " & SheetName & " : Column name mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -754,7 +754,7 @@ L6:
                                                 Try
                                                     Dim Sresult As String = Nothing
 
-                                                    Sresult = (Globals.ThisAddIn.Application.Cells.Find(FldName, Globals.ThisAddIn.Application.ActiveCell, XlFindLookIn.xlFormulas, XlLookAt.xlPart, XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False, , False).Select())
+                                                    Sresult = (Globals.ThisAddIn.Application.Cells.Find(FldName, Globals.ThisAddIn.Application.ActiveCell, XlFindLookIn.xlFormulas, XlLookAt.xlWhole, XlSearchOrder.xlByRows, XlSearchDirection.xlNext, False, , False).Select())
                                                 Catch ex As Exception
                                                     GlobalVariable1.EndProgressBar()
                                                     MessageBox.Show(" " & SheetName & " : Column name mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
