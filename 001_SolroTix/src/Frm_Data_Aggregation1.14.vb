@@ -17,11 +17,11 @@ Partial Public Class Frm_Data_Aggregation1
             ' Insert a copy first, then remove the original. The list box shifts the selection
             ' down with the original, so RemoveAt takes the old entry, not the copy. Example:
             ' A,B,C with C selected becomes C,A,B,C, then C,A,B.
+            Dim WasChecked As Boolean = Chk_ListofWorkSheet2.GetItemChecked(Chk_ListofWorkSheet2.SelectedIndex)
             Chk_ListofWorkSheet2.Items.Insert(0, Chk_ListofWorkSheet2.Items(Chk_ListofWorkSheet2.SelectedIndex))
             Chk_ListofWorkSheet2.Items.RemoveAt(Chk_ListofWorkSheet2.SelectedIndex)
-            ' Inserted entries start unticked, so the moved sheet is ticked here. A sheet moved to
-            ' the top is always ticked, even if it was not ticked before.
-            Chk_ListofWorkSheet2.SetItemChecked(0, True)
+            ' Inserted entries start unticked, so the moved sheet is given its earlier tick here.
+            Chk_ListofWorkSheet2.SetItemChecked(0, WasChecked)
             Chk_ListofWorkSheet2.SelectedIndex = 0
         Catch
         End Try
@@ -76,9 +76,10 @@ Partial Public Class Frm_Data_Aggregation1
             ' Appending a copy leaves the selection index unchanged. Removing the original
             ' restores the count, so End1 is again the last index. Example: A,B,C with A selected
             ' becomes A,B,C,A, then B,C,A.
+            Dim WasChecked As Boolean = Chk_ListofWorkSheet2.GetItemChecked(Chk_ListofWorkSheet2.SelectedIndex)
             Chk_ListofWorkSheet2.Items.Insert(End1 + 1, Chk_ListofWorkSheet2.Items(Chk_ListofWorkSheet2.SelectedIndex))
             Chk_ListofWorkSheet2.Items.RemoveAt(Chk_ListofWorkSheet2.SelectedIndex)
-            Chk_ListofWorkSheet2.SetItemChecked(End1, True)
+            Chk_ListofWorkSheet2.SetItemChecked(End1, WasChecked)
             Chk_ListofWorkSheet2.SelectedIndex = End1
         Catch
         End Try
@@ -94,10 +95,11 @@ Partial Public Class Frm_Data_Aggregation1
                 Exit Sub
             End If
 
+            Dim WasChecked As Boolean = Chk_Sec_ListofWorkSheet2.GetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex)
             Chk_Sec_ListofWorkSheet2.Items.Insert(0, Chk_Sec_ListofWorkSheet2.Items(Chk_Sec_ListofWorkSheet2.SelectedIndex))
 
             Chk_Sec_ListofWorkSheet2.Items.RemoveAt(Chk_Sec_ListofWorkSheet2.SelectedIndex)
-            Chk_Sec_ListofWorkSheet2.SetItemChecked(0, True)
+            Chk_Sec_ListofWorkSheet2.SetItemChecked(0, WasChecked)
             Chk_Sec_ListofWorkSheet2.SelectedIndex = 0
 
         Catch
@@ -129,8 +131,10 @@ Partial Public Class Frm_Data_Aggregation1
                 Exit Sub
             End If
 
+            Dim NeighbourChecked As Boolean = Chk_Sec_ListofWorkSheet2.GetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex + 1)
             Chk_Sec_ListofWorkSheet2.Items.Insert(Chk_Sec_ListofWorkSheet2.SelectedIndex, Chk_Sec_ListofWorkSheet2.Items(Chk_Sec_ListofWorkSheet2.SelectedIndex + 1))
             Chk_Sec_ListofWorkSheet2.Items.RemoveAt(Chk_Sec_ListofWorkSheet2.SelectedIndex + 1)
+            Chk_Sec_ListofWorkSheet2.SetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex - 1, NeighbourChecked)
 
         Catch
         End Try
@@ -145,9 +149,10 @@ Partial Public Class Frm_Data_Aggregation1
                 Exit Sub
             End If
 
+            Dim WasChecked As Boolean = Chk_Sec_ListofWorkSheet2.GetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex)
             Chk_Sec_ListofWorkSheet2.Items.Insert(End1 + 1, Chk_Sec_ListofWorkSheet2.Items(Chk_Sec_ListofWorkSheet2.SelectedIndex))
             Chk_Sec_ListofWorkSheet2.Items.RemoveAt(Chk_Sec_ListofWorkSheet2.SelectedIndex)
-            Chk_Sec_ListofWorkSheet2.SetItemChecked(End1, True)
+            Chk_Sec_ListofWorkSheet2.SetItemChecked(End1, WasChecked)
             Chk_Sec_ListofWorkSheet2.SelectedIndex = End1
 
         Catch
