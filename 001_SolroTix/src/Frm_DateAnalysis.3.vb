@@ -276,6 +276,7 @@ Partial Public Class Frm_DateAnalysis
                 ' without showing it.
                 If Result_Form = "ResultForm" Then
                     iResult.ShowDialog()
+                    iResult.Dispose()
                 ElseIf Result_Form = "ExcelSheet" Then
 
                     STartProgressBar()
@@ -402,6 +403,7 @@ Partial Public Class Frm_DateAnalysis
                         MessageBox.Show("The result workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     End Try
 
+                    iResult.Dispose()
                     EndProgressBar()
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -424,6 +426,8 @@ Partial Public Class Frm_DateAnalysis
                 Me.Close()
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 MessageBox.Show(PRISAREX_Err_Msg, ("eCAAT"), MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Return
