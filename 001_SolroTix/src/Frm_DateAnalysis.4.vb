@@ -215,6 +215,7 @@ Partial Public Class Frm_DateAnalysis
             Dim intR As Integer
             intR = dgIntervals.Rows.Count
             Me.dgIntervals.AllowUserToAddRows = True
+            intRow = Me.dgIntervals.Rows.Add
             dgIntervals.Rows(intRow).Cells(2).Value = DateStratMinVal.Text
             dgIntervals.Rows(intRow).Cells(3).Value = DateStratMinVal.Text
         End If
