@@ -438,6 +438,7 @@ Partial Public Class Frm_DateAnalysis
 
 
                     End If
+                    Res.Dispose()
 
 Nextws:
                     EndProgressBar()
