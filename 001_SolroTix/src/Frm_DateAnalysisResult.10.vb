@@ -10,15 +10,19 @@ Partial Public Class Frm_DateAnalysisResult
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Returns the value unquoted when it is empty or parses as a finite Double under the invariant
-    ''' culture. Anything else is wrapped in single quotes with inner quotes doubled. For example,
+    ''' Returns NULL when the value is empty, and the value unquoted when it parses as a finite
+    ''' Double under the invariant culture. Anything else is wrapped in single quotes with inner
+    ''' quotes doubled. For example,
     ''' 12.5 gives 12.5, and O'Brien gives 'O''Brien'. NaN and Infinity are quoted rather than
     ''' passed through as numbers.
     ''' </summary>
     Private Function SqlNumber(ByVal value As Object) As String
         Dim text As String = Convert.ToString(value, CultureInfo.InvariantCulture)
         Dim number As Double
-        If text.Length = 0 OrElse (Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) AndAlso Not Double.IsNaN(number) AndAlso Not Double.IsInfinity(number)) Then
+        If text.Length = 0 Then
+            Return "NULL"
+        End If
+        If (Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) AndAlso Not Double.IsNaN(number) AndAlso Not Double.IsInfinity(number)) Then
             Return text
         End If
         Return "'" & text.Replace("'", "''") & "'"
