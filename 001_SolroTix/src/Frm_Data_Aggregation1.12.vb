@@ -273,7 +273,7 @@ Partial Public Class Frm_Data_Aggregation1
                                 ' Worksheets in the opened file whose used range holds no values
                                 ' are deleted. With DisplayAlerts off, Excel asks for no
                                 ' confirmation.
-                                If Globals.ThisAddIn.Application.WorksheetFunction.CountA(GV.UsedRange) = 0 Then
+                                If Globals.ThisAddIn.Application.WorksheetFunction.CountA(GV.UsedRange) = 0 AndAlso Globals.ThisAddIn.Application.Worksheets.Count > 1 Then
                                     GV.Delete()
                                 End If
                             Next
@@ -677,7 +677,7 @@ Partial Public Class Frm_Data_Aggregation1
                             Globals.ThisAddIn.Application.ScreenUpdating = False
                             'Worksheets
                             For Each GV In Globals.ThisAddIn.Application.Worksheets
-                                If Globals.ThisAddIn.Application.WorksheetFunction.CountA(GV.UsedRange) = 0 Then
+                                If Globals.ThisAddIn.Application.WorksheetFunction.CountA(GV.UsedRange) = 0 AndAlso Globals.ThisAddIn.Application.Worksheets.Count > 1 Then
                                     GV.Delete()
                                 End If
                             Next
