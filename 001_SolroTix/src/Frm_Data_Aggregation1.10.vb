@@ -233,7 +233,7 @@ Partial Public Class Frm_Data_Aggregation1
         Try
             ' This is kept in its own Try so a failure here does not stop the chosen workbook's
             ' sheets from being listed.
-            ColName.Add(CStr(Me.Cbo_Sec_Workbook2.SelectedItem.ToString))
+            If Not ColName.Contains(CStr(Me.Cbo_Sec_Workbook2.SelectedItem.ToString)) Then ColName.Add(CStr(Me.Cbo_Sec_Workbook2.SelectedItem.ToString))
         Catch ex As Exception
 
         End Try
@@ -258,7 +258,7 @@ Partial Public Class Frm_Data_Aggregation1
                     ' e.g. "Sheet1" from "Data.xlsx" becomes "Sheet1_Data.xlsx". The list is not
                     ' cleared first, so each workbook picked adds to the earlier entries.
                     SheetName = SheetName & "_" & ActiveSheetName
-                    Chk_Sec_ListofWorkSheet2.Items.Add(SheetName)
+                    If Not Chk_Sec_ListofWorkSheet2.Items.Contains(SheetName) Then Chk_Sec_ListofWorkSheet2.Items.Add(SheetName)
                 Next
 
                 'Close Secondary Workbook.

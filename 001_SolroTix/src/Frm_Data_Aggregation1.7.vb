@@ -139,7 +139,7 @@ Partial Public Class Frm_Data_Aggregation1
     Private Sub Cbo_Sec_Workbook1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbo_Sec_Workbook1.SelectedIndexChanged
         Try
             ' Kept in its own Try so a failure here cannot stop the sheet listing below.
-            CellCon.Add(Cbo_Sec_Workbook1.SelectedItem.ToString())
+            If Not CellCon.Contains(Cbo_Sec_Workbook1.SelectedItem.ToString()) Then CellCon.Add(Cbo_Sec_Workbook1.SelectedItem.ToString())
         Catch ex As Exception
         End Try
         Try
@@ -155,7 +155,7 @@ Partial Public Class Frm_Data_Aggregation1
                     SheetName = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(g).Name
                     ' Each sheet name is tagged with its file, e.g. "Sheet1_Book2.xlsx".
                     SheetName = SheetName & "_" & ActiveSheetName
-                    Chk_Sec_ListofWorkSheet1.Items.Add(SheetName)
+                    If Not Chk_Sec_ListofWorkSheet1.Items.Contains(SheetName) Then Chk_Sec_ListofWorkSheet1.Items.Add(SheetName)
                 Next
                 CType(Globals.ThisAddIn.Application.Workbooks(ActiveSheetName), Excel._Workbook).Close()
                 Globals.ThisAddIn.Application.ScreenUpdating = True
