@@ -234,7 +234,7 @@ Partial Public Class Frm_Data_Aggregation1
                             SheetName = Chk_Sec_ListofWorkSheet.CheckedItems(c).ToString
                             ' Secondary entries hold the sheet name, one separator character, then
                             ' the workbook name. Only entries for the open workbook are used.
-                            If SheetName.Contains(ActiveSheetName) Then
+                            If SheetName.EndsWith("_" & ActiveSheetName) Then
                                 Dim Extract As String = Nothing
                                 Extract = ActiveSheetName.Length
                                 Extract = Extract + 1
@@ -313,10 +313,11 @@ Partial Public Class Frm_Data_Aggregation1
         Try
             ' An empty list or no selection throws here; the Catch makes the click do nothing.
             If Chk_ListofWorkSheet.SelectedItem = Chk_ListofWorkSheet.Items(0) Then Exit Sub
+            Dim WasChecked As Boolean = Chk_ListofWorkSheet.GetItemChecked(Chk_ListofWorkSheet.SelectedIndex)
             Chk_ListofWorkSheet.Items.Insert(0, Chk_ListofWorkSheet.Items(Chk_ListofWorkSheet.SelectedIndex))
             Chk_ListofWorkSheet.Items.RemoveAt(Chk_ListofWorkSheet.SelectedIndex)
-            ' The moved item always ends checked and selected at the top.
-            Chk_ListofWorkSheet.SetItemChecked(0, True)
+            ' The moved item keeps its tick and ends selected at the top.
+            Chk_ListofWorkSheet.SetItemChecked(0, WasChecked)
             Chk_ListofWorkSheet.SelectedIndex = 0
         Catch
         End Try
@@ -356,9 +357,10 @@ Partial Public Class Frm_Data_Aggregation1
             Dim Max As Integer = Chk_ListofWorkSheet.Items.Count - 1
             If Chk_ListofWorkSheet.SelectedItem = Chk_ListofWorkSheet.Items(Max) Then Exit Sub
             ' After the removal the count is back to Max + 1, so the moved item sits at index Max.
+            Dim WasChecked As Boolean = Chk_ListofWorkSheet.GetItemChecked(Chk_ListofWorkSheet.SelectedIndex)
             Chk_ListofWorkSheet.Items.Insert(Max + 1, Chk_ListofWorkSheet.Items(Chk_ListofWorkSheet.SelectedIndex))
             Chk_ListofWorkSheet.Items.RemoveAt(Chk_ListofWorkSheet.SelectedIndex)
-            Chk_ListofWorkSheet.SetItemChecked(Max, True)
+            Chk_ListofWorkSheet.SetItemChecked(Max, WasChecked)
             Chk_ListofWorkSheet.SelectedIndex = Max
         Catch
         End Try
