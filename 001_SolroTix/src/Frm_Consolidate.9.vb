@@ -23,6 +23,7 @@ Partial Public Class Frm_Consolidate
         selindex = 0
         Try
         If Rb_ActiveWorkbook.Checked = True Then
+            If Chlb_MB_SecSht.SelectedItem Is Nothing Then Exit Sub
             ' Create the Connection Object
             adoconnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             adoconnection.Open()
@@ -30,6 +31,7 @@ Partial Public Class Frm_Consolidate
             setabname = Chlb_MB_SecSht.SelectedItem
 
         ElseIf Rb_AllWorkbook.Checked = True Then
+            If Chlb_AllSecondarySheet.SelectedItem Is Nothing Then Exit Sub
             selindex = Chlb_AllSecondarySheet.SelectedIndex
             ' Items read "workbook:sheet"; Excel sheet names cannot contain a colon, so xn(1) is
             ' the whole sheet name. The selected index also picks the matching path in
