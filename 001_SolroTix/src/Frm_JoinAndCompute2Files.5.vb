@@ -177,7 +177,7 @@ Partial Public Class Frm_JoinAndCompute2Files
                     End If
                 Next
             Else
-                If Me.CboInteger.SelectedItem.ToString = "" Then
+                If Me.CboInteger.SelectedItem.ToString = "Between" Then
                     Fld_Str = "[" & lstAuthNumPriFlds.SelectedItem & "] " & CboInteger.Text & " " & Txt_Entered.Text & " And " & Txt_EnteredTo.Text & ""
                 Else
 
