@@ -56,13 +56,13 @@ Partial Public Class Frm_CharAnalysis
 #End Region
 #Region "Combo Boxes"
     ''' <summary>
-    ''' Fills the read-only Min and Max boxes from the chosen field. When Svr_sCAAT_Active is True
+    ''' Fills the read-only Min and Max boxes from the chosen field. When Svr_sCAAT_Active is True or "None" is chosen,
     ''' no query runs, and both boxes are set to empty.
     ''' </summary>
     Private Sub cboCharStratFieldToStrat_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCharStratFieldToStrat.SelectedIndexChanged
         Dim MinValue As String = ""
         Dim MaxValue As String = ""
-        If Svr_sCAAT_Active = False Then
+        If Svr_sCAAT_Active = False And cboCharStratFieldToStrat.SelectedIndex > 0 Then
             Dim SQLSelString As Object
             Dim SQLSelString2 As Object
             ' Brackets let field and table names with spaces or punctuation be used as
