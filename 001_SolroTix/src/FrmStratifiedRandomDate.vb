@@ -587,6 +587,7 @@ Public Class FrmStratifiedRandomDate
             dgIntervals.Rows.Clear()
             i = dgIntervals.Rows.Count
             dgIntervals.AllowUserToAddRows = True
+            index = dgIntervals.Rows.Add()
             ' Both calendar cells start at the minimum date, and the user then edits each
             ' interval.
             dgIntervals.Rows.Item(index).Cells(2).Value = DateStratMinVal.Text
