@@ -146,8 +146,10 @@ Partial Public Class Frm_DateAnalysis
             End Try
         End If
 
-        DateStratMinVal.Text = CP1
-        DateStratMaxVal.Text = CP2
+        ' Value, not Text, as in FrmStratifiedRandomDate: Mono parses Text with the pickers' empty custom format and
+        ' throws. An empty Text sets a picker to today.
+        DateStratMinVal.Value = If(CP1 = "", Now, CDate(CP1))
+        DateStratMaxVal.Value = If(CP2 = "", Now, CDate(CP2))
         ' The increment resets to 50 on every field change. The Integer is converted to "50".
         txtResultIncVal.Text = 50
 
