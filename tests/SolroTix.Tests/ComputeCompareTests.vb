@@ -1,7 +1,8 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' Compute & Compare (Mnu_Compute_Compare): the result condition.
+' Compute & Compare (Mnu_Compute_Compare): the result condition, the Between comparison on a field, the display fields
+' tab opened twice, and Excel's updating after a refused OK.
 Partial Public Class Investigate3Tests
 
     ''' <summary>The result condition (fx) with no group field ticked: the condition dialog offers the computed field
@@ -27,5 +28,73 @@ Partial Public Class Investigate3Tests
         Assert.True(fields IsNot Nothing, "no condition dialog; messages: " & String.Join(" / ", a.Messages))
         Assert.Contains("SumOfQty (N)", fields)
         Assert.Contains("Compute_Result1 (N)", fields)
+    End Sub
+
+    ''' <summary>A comparison "Qty Between 3 And 4" entered on the plain field Qty keeps the records whose Qty lies in the
+    ''' range, not a condition without its upper bound.</summary>
+    <Fact>
+    Public Sub Mnu_Compute_Compare_EnteredBetweenOnAField_KeepsTheRecordsInTheRange()
+        Dim grid As New List(Of String)
+        Dim a = Run(Lines, "Mnu_Compute_Compare",
+                    Sub(f)
+                        Dim fields = AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds")
+                        AddIn.Tick(fields, "Qty", "Rate")
+                        fields.SelectedIndex = fields.Items.IndexOf("Rate")
+                        Shown(Of CheckBox)(f, "Chk_Between").Checked = True
+                        AddIn.Ctl(Of ListBox)(f, "lstAuthNumPriFlds").SelectedItem = "Qty"
+                        AddIn.Ctl(Of TextBox)(f, "Txt_Entered").Text = "3"
+                        AddIn.Ctl(Of TextBox)(f, "Txt_EnteredTo").Text = "4"
+                        AddIn.Ctl(Of ComboBox)(f, "CboInteger").SelectedItem = "Between"
+                        Click(f, "cmdOK")
+                    End Sub, ReadGrid(grid))
+        Assert.True(grid.Count > 0, "no results; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Bolt", "Core"}, grid.Skip(1).Select(Function(r) r.Split("|"c)(0)))
+    End Sub
+
+    ''' <summary>The display fields tab opened, left and opened again: it lists each field once, all ticked as its Select
+    ''' All box is.</summary>
+    <Fact>
+    Public Sub Mnu_Compute_Compare_DisplayFieldsTabOpenedTwice_ListsEachFieldOnceTicked()
+        Dim listed As List(Of String) = Nothing
+        Dim a = Run(Lines, "Mnu_Compute_Compare",
+                    Sub(f)
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Qty", "Rate")
+                        AddIn.Ctl(Of TextBox)(f, "Txt_SelectedComputeCond").Text = "Qty * Rate"
+                        Shown(Of Button)(f, "Btn_Add").PerformClick()
+                        Dim tabs = AddIn.Ctl(Of TabControl)(f, "TabControl1")
+                        Dim first = tabs.SelectedTab
+                        tabs.SelectedTab = AddIn.Ctl(Of TabPage)(f, "TabPage2")
+                        tabs.SelectedTab = first
+                        tabs.SelectedTab = AddIn.Ctl(Of TabPage)(f, "TabPage2")
+                        Dim d = AddIn.Ctl(Of CheckedListBox)(f, "Chk_DisplayFlds")
+                        listed = Enumerable.Range(0, d.Items.Count).Select(Function(i) d.Items(i).ToString() & "=" & d.GetItemChecked(i).ToString()).ToList()
+                        f.Close()
+                    End Sub)
+        Assert.True(listed IsNot Nothing, "no dialog; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Qty=True", "%_Qty=True", "Rate=True", "%_Rate=True", "[Qty*Rate]=True"}, listed)
+    End Sub
+
+    ''' <summary>OK with no field ticked under Select Fields is refused, the dialog stays open and Excel updates its screen
+    ''' and shows its alerts again.</summary>
+    <Fact>
+    Public Sub Mnu_Compute_Compare_NoSelectField_RefusedWithExcelUpdatingAgain()
+        Dim a As New AddIn(Lines)
+        Dim updating As Boolean? = Nothing, alerts As Boolean? = Nothing
+        Run(a, "Mnu_Compute_Compare",
+            Sub(f)
+                f.BeginInvoke(New Action(Sub()
+                                             AddIn.Ctl(Of CheckBox)(f, "Chk_LstSelFldSelAll").Checked = False
+                                             AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                             If f.Visible Then
+                                                 updating = CBool(a.Excel.ScreenUpdating)
+                                                 alerts = CBool(a.Excel.DisplayAlerts)
+                                                 f.Close()
+                                             End If
+                                         End Sub))
+            End Sub)
+        Assert.Contains("Please select a Field from Select Fields.", a.Messages)
+        Assert.True(updating.HasValue, "the dialog closed; messages: " & String.Join(" / ", a.Messages))
+        Assert.True(updating.Value)
+        Assert.True(alerts.Value)
     End Sub
 End Class

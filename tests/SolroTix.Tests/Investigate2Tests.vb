@@ -38,10 +38,14 @@ Public Class Investigate2Tests
 
     ''' <summary>The book with a second sheet "Rates" (first row the header), saved, Sheet1 active.</summary>
     Private Shared Function TwoSheets(ParamArray rows As Object()()) As AddIn
-        Dim a = Book()
+        Return WithSheet(Book(), "Rates", rows)
+    End Function
+
+    ''' <summary>The add-in's book with a sheet of that name (first row the header) added after the last, saved, Sheet1 active.</summary>
+    Private Shared Function WithSheet(a As AddIn, name As String, ParamArray rows As Object()()) As AddIn
         Dim wb = a.Excel.ActiveWorkbook
-        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
-        ws.Name = "Rates"
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(wb.Worksheets.Count))
+        ws.Name = name
         For r = 0 To rows.Length - 1
             For c = 0 To rows(r).Length - 1
                 ws.Cells(r + 1, c + 1).Value = rows(r)(c)
@@ -1008,6 +1012,101 @@ Public Class Investigate2Tests
                      Enumerable.Range(1, 6).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
     End Sub
 
+    ''' <summary>A sheet whose sorted field names differ from the primary's in the middle but end on the same name
+    ''' (Code, Region, Amount against Party, Region, Amount) is not offered as a secondary sheet.</summary>
+    <Fact>
+    Public Sub Mnu_Consolidate_OffersOnlySheetsWithThePrimarysFields()
+        Dim a = WithSheet(WithSheet(New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Beta", "South", 200}),
+                                    "Codes", {"Code", "Region", "Amount"}, {"C1", "East", 5}),
+                          "Rates", {"Party", "Region", "Amount"}, {"Acme", "East", 10})
+        Dim offered As String() = Nothing
+        a.Press("Mnu_Consolidate", Dialog("Frm_Consolidate", Sub(d)
+                                                                 offered = AddIn.Ctl(Of CheckedListBox)(d, "Chlb_SecondarySheet").Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray()
+                                                                 d.Close()
+                                                             End Sub))
+        Assert.Equal({"Rates"}, offered)
+    End Sub
+
+    ''' <summary>Into a new workbook, with a condition: only the rows that meet it are consolidated.</summary>
+    <Fact>
+    Public Sub Mnu_Consolidate_NewWorkbook_KeepsTheCondition()
+        Dim a = WithSheet(New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Beta", "South", 200}),
+                          "Rates", {"Party", "Region", "Amount"}, {"Acme", "North", 10}, {"Gamma", "South", 5})
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "cons_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        a.Press("Mnu_Consolidate", Dialog("Frm_Consolidate", Sub(d)
+                                                                 Dim tabs = AddIn.Ctl(Of TabControl)(d, "TabControl1")
+                                                                 tabs.SelectedTab = tabs.TabPages("TabPage2")
+                                                                 AddIn.Ctl(Of RadioButton)(d, "Rb_NewWorkbook").Checked = True
+                                                                 AddIn.Ctl(Of TextBox)(d, "Txt_FolderPath").Text = folder
+                                                                 AddIn.Ctl(Of TextBox)(d, "Txt_WorkBookName").Text = "Result"
+                                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(d, "Chlb_MB_SecSht"), "Rates")
+                                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(d, "Chlb_MB_SumFld"), "Amount")
+                                                                 Pick(AddIn.Ctl(Of ComboBox)(d, "Cbo_MB_GrpFld"), "Party")
+                                                                 AddIn.Ctl(Of RadioButton)(d, "OptAll").Checked = True
+                                                                 AddIn.Ctl(Of TextBox)(d, "txtCondition").Text = "[Region] = 'North'"
+                                                                 Click(d, "Btn_OK")
+                                                             End Sub))
+        Dim result As Object = Nothing
+        For Each wb In a.Excel.Workbooks
+            For Each ws In wb.Worksheets
+                If CStr(ws.Name).StartsWith("Mul_Consolidate") Then result = ws
+            Next
+        Next
+        Assert.True(result IsNot Nothing, "no result sheet: " & String.Join("|", a.Messages))
+        Assert.Equal({"Party|Cnt_Amount|Sum_Amount", "Acme|2|110", "||"},
+                     Enumerable.Range(1, 3).Select(Function(r) result.Cells(r, 1).Value & "|" & result.Cells(r, 2).Value & "|" & result.Cells(r, 3).Value).ToArray())
+    End Sub
+
+    ''' <summary>Consolidate with "Append" ticked, run when the book already holds an AppendFiles sheet and one named
+    ''' with the current minute (two earlier runs in the same minute): the appended rows still get a sheet of their own.</summary>
+    <Fact>
+    Public Sub Mnu_Consolidate_AppendRunTwiceInAMinuteBeforeStillWritesTheAppendedRows()
+        Dim a = WithSheet(New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Beta", "South", 200}),
+                          "Rates", {"Party", "Region", "Amount"}, {"Delta", "East", 10})
+        ' Earlier results, the second named with the minute (the next minute too, should the clock turn during the run).
+        For Each n In {"AppendFiles", "AppendFiles_" & Now.Minute, "AppendFiles_" & ((Now.Minute + 1) Mod 60)}
+            WithSheet(a, n)
+        Next
+        a.Press("Mnu_Consolidate",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                           Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimarySheet"), "Sheet1")
+                                                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SecondarySheet"), "Rates")
+                                                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SummaryFld"), "Amount")
+                                                           Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_GroupByFld"), "Party")
+                                                           AddIn.Ctl(Of CheckBox)(f, "Chk_SigleAppendFiles").Checked = True
+                                                           Click(f, "Btn_OK")
+                                                       End Sub))))
+        Dim appended As Object = Nothing
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If CStr(ws.Cells(1, 1).Value) = "WorkSheetName" Then appended = ws
+        Next
+        Assert.True(appended IsNot Nothing, "no appended sheet: " & String.Join("|", a.Messages))
+        Assert.Equal({"WorkSheetName|Party|Amount", "Sheet1|Acme|100", "Sheet1|Beta|200", "Rates|Delta|10", "||"},
+                     Enumerable.Range(1, 5).Select(Function(r) appended.Cells(r, 1).Value & "|" & appended.Cells(r, 2).Value & "|" & appended.Cells(r, 4).Value).ToArray())
+    End Sub
+
+    ''' <summary>Consolidate on the second tab with "Append" ticked and a condition on the consolidated sheet name, which the
+    ''' sheets to append do not have: the append fails, and the user is told so, not left to think it was done.</summary>
+    <Fact>
+    Public Sub Mnu_Consolidate_AppendThatFailsOnTheConditionIsReported()
+        Dim a = WithSheet(New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Beta", "South", 200}),
+                          "Rates", {"Party", "Region", "Amount"}, {"Delta", "East", 10})
+        a.Press("Mnu_Consolidate",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                           AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = AddIn.Ctl(Of TabPage)(f, "TabPage2")
+                                                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_MB_SecSht"), "Rates")
+                                                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_MB_SumFld"), "Amount")
+                                                           Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_MB_GrpFld"), "Party")
+                                                           AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "SheetName = 'Rates'"
+                                                           AddIn.Ctl(Of CheckBox)(f, "Chk_MultipleAppendFiles").Checked = True
+                                                           Click(f, "Btn_OK")
+                                                       End Sub))))
+        Dim ws = SheetNamed(a, "Mul_Consolidate_Result")
+        Assert.Equal({"Party|Sum_Amount", "Delta|10", "|"}, Enumerable.Range(1, 3).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+        Assert.Contains(a.Messages, Function(m) m.Contains("Task cannot be completed"))
+    End Sub
+
     <Fact>
     Public Sub Mnu_DataAggregation_CollatesTheRangeOfEachTickedSheet()
         Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
@@ -1023,6 +1122,141 @@ Public Class Investigate2Tests
         Assert.Equal({"Worksheet Name|Column_1|Column_3", "Rates|Delta|10", "|Acme|20", "Sheet1|Acme|100", "|Beta|200", "||"},
                      Enumerable.Range(1, 6).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 4).Value).ToArray())
     End Sub
+
+    ''' <summary>Runs Collate (Mnu_DataAggregation): the answer sets its dialog up, then OK is clicked; the later answers
+    ''' are given to the forms that follow (the others are closed). The Collate sheet.</summary>
+    Private Shared Function Collate(a As AddIn, setUp As Action(Of Form), ParamArray later As Action(Of Form)()) As Object
+        a.Press("Mnu_DataAggregation",
+                {Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                            setUp(f)
+                                                            Click(f, "cmdOK")
+                                                        End Sub)))}.Concat(later).ToArray())
+        Return SheetNamed(a, "Collate")
+    End Function
+
+    ''' <summary>Rows 1 to the count of the sheet, as "cell|cell" lines of the columns given.</summary>
+    Private Shared Function SheetLines(ws As Object, rows As Integer, ParamArray cols As Integer()) As String()
+        Return Enumerable.Range(1, rows).Select(Function(r) String.Join("|", cols.Select(Function(c) CStr(ws.Cells(r, c).Value) & ""))).ToArray()
+    End Function
+
+    ''' <summary>A ticked sheet without the cell content is skipped, and the next sheet's block still goes on the next
+    ''' free row of the summary, not below the skipped sheet's own rows.</summary>
+    <Fact>
+    Public Sub Mnu_DataAggregation_ByCellContent_ASheetWithoutTheContentDoesNotMoveTheNextBlock()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        Dim ws = Collate(a, Sub(f)
+                                AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = AddIn.Ctl(Of TabPage)(f, "grpBy")
+                                AddIn.Ctl(Of RadioButton)(f, "Rb_Row").Checked = True
+                                AddIn.Ctl(Of TextBox)(f, "Txt_CellContent").Text = "Gamma"
+                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet1"), "Sheet1", "Rates")
+                            End Sub)
+        Assert.Contains(a.Messages, Function(m) m.Contains("Rates : Cell content mismatched"))
+        Assert.Equal({"Worksheet Name|Column_1|Column_2|Column_3", "Sheet1|Gamma|North|75", "|||", "|||"}, SheetLines(ws, 4, 1, 2, 3, 4))
+    End Sub
+
+    ''' <summary>One column by name: only the chosen column is collated from each sheet, not every column to its right.</summary>
+    <Fact>
+    Public Sub Mnu_DataAggregation_ByColumnName_TakesOnlyTheChosenColumn()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        Dim ws = Collate(a, Sub(f)
+                                AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = AddIn.Ctl(Of TabPage)(f, "ConditionRange")
+                                AddIn.Ctl(Of RadioButton)(f, "Rb_SingleColumn").Checked = True
+                                AddIn.Ctl(Of RadioButton)(f, "Rb_Colwise").Checked = True
+                                Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_ColName"), "Region")
+                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet2"), "Sheet1", "Rates")
+                            End Sub)
+        Assert.Equal({"Worksheet Name|Region|Worksheet Name|Region||", "Rates|East|Sheet1|North||", "|West||South||", "|||South||",
+                      "|||North||", "|||||"}, SheetLines(ws, 6, 1, 2, 3, 4, 5, 6))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DataAggregation_CollatesRowsTwoToTen()
+        Dim a As New AddIn({New Object() {"Party"}}.Concat(Enumerable.Range(1, 10).Select(Function(i) New Object() {"P" & i})).ToArray())
+        Dim ws = Collate(a, Sub(f)
+                                AddIn.Ctl(Of RadioButton)(f, "Rb_SingleWorkBook").Checked = True
+                                AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "A2"
+                                AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "A10"
+                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet"), "Sheet1")
+                            End Sub)
+        Assert.Equal({"Worksheet Name", "Sheet1", "", "", "", "", "", "", "", ""}, SheetLines(ws, 10, 1))
+        Assert.Equal({"Column_1", "P1", "P2", "P3", "P4", "P5", "P6", "P7", "P8", "P9"}, SheetLines(ws, 10, 2))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DataAggregation_TwoWorkbookModeCollatesColumnsPastZ()
+        Dim head = Enumerable.Range(1, 28).Select(Function(c) CObj("F" & c)).ToArray()
+        Dim first = Enumerable.Range(1, 28).Select(Function(c) CObj(c)).ToArray()
+        Dim second = Enumerable.Range(1, 28).Select(Function(c) CObj(100 + c)).ToArray()
+        Dim a As New AddIn(head, first, second)
+        Dim ws = Collate(a, Sub(f)
+                                ' Checked, not clicked: the secondary-workbook folder dialog stays shut.
+                                AddIn.Ctl(Of RadioButton)(f, "Rb_Aggregate2Workbooks").Checked = True
+                                AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "AA2"
+                                AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "AB3"
+                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet"), "Sheet1")
+                            End Sub)
+        Assert.Equal({"Worksheet Name", "Sheet1", ""}, SheetLines(ws, 3, 2))
+        Assert.Equal({"27", "127"}, {CStr(ws.Cells(2, 3).Value), CStr(ws.Cells(3, 3).Value)})
+        Assert.Equal({"28", "128"}, {CStr(ws.Cells(2, 4).Value), CStr(ws.Cells(3, 4).Value)})
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DataAggregation_SheetMovedUpKeepsItsTickedNeighbour()
+        Dim a = WithSheet(New AddIn({"Party"}, {"Acme"}, {"Beta"}), "Rates", {"Party"}, {"Delta"}, {"Gamma"})
+        Dim ws = Collate(a, Sub(f)
+                                AddIn.Ctl(Of RadioButton)(f, "Rb_SingleWorkBook").Checked = True
+                                AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "A2"
+                                AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "A3"
+                                Dim list = AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet")
+                                AddIn.Tick(list, "Sheet1", "Rates")
+                                list.SelectedIndex = 1
+                                AddIn.Ctl(Of Button)(f, "Btn_Up").PerformClick()
+                            End Sub)
+        Dim names = SheetLines(ws, 6, 1).Where(Function(n) n <> "").OrderBy(Function(n) n).ToArray()
+        Assert.Equal({"Rates", "Sheet1", "Worksheet Name"}, names)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DataAggregation_TwoWorkbookModeCollatesEachPickedSheetOnce()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "sec_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim a As New AddIn({"Party"}, {"Acme"}, {"Beta"})
+        Dim main = a.Excel.ActiveWorkbook
+        For Each file In {"B1", "B2"}
+            Dim wb = a.Excel.Workbooks.Add()
+            For Each sheet In If(file = "B1", {"S1", "S2"}, {"S1"})
+                Dim ws = If(sheet = "S1", wb.ActiveSheet, wb.Worksheets.Add(After:=wb.Worksheets(1)))
+                ws.Name = sheet
+                ws.Cells(2, 1).Value = file & sheet
+            Next
+            wb.SaveAs(IO.Path.Combine(folder, file & ".xlsx"))
+            wb.Close()
+        Next
+        main.Activate()
+        ' The folder dialog (Mono's) is given the folder and its OK pressed.
+        Dim pickFolder As Action(Of Form) =
+            Sub(f)
+                Dim tree = AllControls(f).First(Function(c) c.GetType().Name = "FolderBrowserTreeView")
+                CType(tree.GetType().GetField("parentDialog", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(tree), FolderBrowserDialog).SelectedPath = folder
+                AllControls(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "OK").PerformClick()
+            End Sub
+        Dim collated = Collate(a, Sub(f)
+                                      AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "A2"
+                                      AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "A2"
+                                      AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet"), "Sheet1")
+                                      AddIn.Ctl(Of RadioButton)(f, "Rb_Aggregate2Workbooks").PerformClick()
+                                      Dim cbo = AddIn.Ctl(Of ComboBox)(f, "Cbo_Sec_Workbook")
+                                      For Each n In {"B1.xlsx", "B2.xlsx", "B1.xlsx"}
+                                          cbo.SelectedIndex = cbo.Items.IndexOf(n)
+                                      Next
+                                      AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_Sec_ListofWorkSheet"), "S1_B1.xlsx", "S2_B1.xlsx", "S1_B2.xlsx")
+                                  End Sub, pickFolder)
+        Assert.Equal({"B1.xlsx|S1|B1S1", "B1.xlsx|S2|B1S2", "B2.xlsx|S1|B2S1", "||"}, SheetLines(collated, 6, 1, 2, 3).Skip(2).ToArray())
+    End Sub
+
+    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
 
     <Fact>
     Public Sub Mnu_CompareTbs_ShowsTheRowsMatchedInBothSheets()

@@ -74,4 +74,43 @@ Partial Public Class Investigate4Tests
         Assert.True(stats IsNot Nothing, String.Join(" / ", a.Messages))
         Assert.Equal({"Strata-1|1|50|-100|0", "Strata-2|1|50|100|0", "Strata-All|2|100|0|0"}, stats)
     End Sub
+
+    ''' <summary>Analysis - Date (Search and Run): the user picks the date field, then "None", then the date field again:
+    ''' "None" looks up no dates (no query on a field named None that throws out of the list's handler), and the analysis
+    ''' then runs and shows its strata.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_DateAnalysis_PickingNoneAfterAField_ThrowsNothingAndTheAnalysisRuns()
+        Dim a As New AddIn({"Party", "Amount", "Posted"}, {"Acme", 100, #2024-01-05#}, {"Bolt", 50, #2024-02-05#}, {"Acme", 25, #2024-03-05#})
+        Dim errors As New List(Of String)
+        Dim all As List(Of String) = Nothing
+        a.Messages.AddRange(a.RunFromSearch("Date",
+            Sub(f)
+                Select Case f.Name
+                    Case "Frm_DateAnalysis"
+                        Dim strat = AddIn.Ctl(Of ComboBox)(f, "cboDateStratFieldToStrat")
+                        For Each field In {"Posted", "None", "Posted"}
+                            Try
+                                strat.SelectedItem = field
+                            Catch ex As Exception
+                                errors.Add(field & ": " & ex.Message)
+                            End Try
+                        Next
+                        AddIn.Ctl(Of ComboBox)(f, "cboDateStratFieldToTotal").SelectedItem = "Amount"
+                        AddIn.Ctl(Of DateTimePicker)(f, "DateStratMinVal").Value = #2024-01-01#
+                        AddIn.Ctl(Of DateTimePicker)(f, "DateStratMaxVal").Value = #2024-03-31#
+                        AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").SelectedItem = "Months"
+                        AddIn.Ctl(Of TextBox)(f, "txtResultIncVal").Text = "1"
+                        AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                        Click(f, "buttonOk")
+                    Case "Frm_DateAnalysisResult"
+                        all = Cells(AddIn.Ctl(Of DataGridView)(f, "DataGridView10"))
+                        f.Close()
+                    Case Else
+                        f.Close()
+                End Select
+            End Sub, "Analysis"))
+        Assert.Empty(errors)
+        Assert.True(all IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal(3, all.Count)
+    End Sub
 End Class

@@ -812,6 +812,31 @@ Public Class ProfileTests
         Assert.Equal({"1|1|1|1|1|1|Quadrants-1", "2|2|1|1|2|2|Quadrants-2", "", "3|3|1|1|3|3|Quadrants-4"}, q)
     End Sub
 
+    ''' <summary>Quadrants to a new workbook in a folder that does not exist: nothing can be saved, the user is told so
+    ''' once, and Excel's alerts are back on at the end.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_NewWorkbookInAMissingFolder_SaysItWasNotSaved()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9}, {"Acme", 20, 8}, {"Bolt", 80, 2}, {"Cyan", 50, 5})
+        a.Press("Mnu_Data_Quadrants", Then_(
+                Sub(f)
+                    f.BeginInvoke(Sub()
+                                      AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                      AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                                      AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                      AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                  End Sub)
+                End Sub, "Frm_ExcelSheet_Location",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+                    AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = "Quadrants"
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End Sub))
+        Assert.Single(a.Messages)
+        Assert.StartsWith("The workbook could not be saved.", a.Messages(0))
+        Assert.True(CBool(a.Excel.DisplayAlerts))
+    End Sub
+
     ''' <summary>The numeric-field jobs refuse a sheet with no numeric column, with the handler's own message.</summary>
     <Fact>
     Public Sub NumericJobs_NoNumericColumn_SayNoNumericFieldAvailable()
