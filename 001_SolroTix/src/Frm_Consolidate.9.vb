@@ -21,7 +21,9 @@ Partial Public Class Frm_Consolidate
             PriLst.Add(gCFAllFields(c))
         Next
         selindex = 0
+        Try
         If Rb_ActiveWorkbook.Checked = True Then
+            If Chlb_MB_SecSht.SelectedItem Is Nothing Then Exit Sub
             ' Create the Connection Object
             adoconnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             adoconnection.Open()
@@ -29,6 +31,7 @@ Partial Public Class Frm_Consolidate
             setabname = Chlb_MB_SecSht.SelectedItem
 
         ElseIf Rb_AllWorkbook.Checked = True Then
+            If Chlb_AllSecondarySheet.SelectedItem Is Nothing Then Exit Sub
             selindex = Chlb_AllSecondarySheet.SelectedIndex
             ' Items read "workbook:sheet"; Excel sheet names cannot contain a colon, so xn(1) is
             ' the whole sheet name. The selected index also picks the matching path in
@@ -96,7 +99,7 @@ Partial Public Class Frm_Consolidate
             PriLst.Sort()
             Seclst.Sort()
             For vid As Integer = 0 To PriLst.Count - 1
-                If PriLst(vid) = Seclst(vid) Then
+                If vid < Seclst.Count AndAlso PriLst(vid) = Seclst(vid) Then
                     Continue For
                 Else
                     MessageBox.Show("Number of Fields are Matched, But Field Names are Not Matched", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -110,7 +113,9 @@ Partial Public Class Frm_Consolidate
             adoconnection.Close()
             dataflag = False
         End If
-        adoconnection.Close()
+        Finally
+            adoconnection.Close()
+        End Try
 
 lastline:
         ' A sheet that fails either check is unticked so that it is not appended.

@@ -17,11 +17,11 @@ Partial Public Class Frm_Data_Aggregation1
             If (CStr(Chk_ListofWorkSheet1.SelectedItem) = Chk_ListofWorkSheet1.Items(0)) Then
                 Return
             Else
+                Dim xChecked As Boolean = Chk_ListofWorkSheet1.GetItemChecked(Chk_ListofWorkSheet1.SelectedIndex)
                 Chk_ListofWorkSheet1.Items.Insert(0, Chk_ListofWorkSheet1.Items(Chk_ListofWorkSheet1.SelectedIndex))
                 Chk_ListofWorkSheet1.Items.RemoveAt(Chk_ListofWorkSheet1.SelectedIndex)
-                ' Insert adds the copy unchecked, so the moved sheet always ends up checked,
-                ' whatever its earlier state.
-                Chk_ListofWorkSheet1.SetItemChecked(0, True)
+                ' Insert adds the copy unchecked, so the moved sheet is given its earlier state.
+                Chk_ListofWorkSheet1.SetItemChecked(0, xChecked)
                 Chk_ListofWorkSheet1.SelectedIndex = 0
             End If
         Catch
@@ -35,8 +35,9 @@ Partial Public Class Frm_Data_Aggregation1
             Else
                 ' Swaps the selected item with the one above it by copying that neighbour below
                 ' the selection and then removing its old entry. A,B,C with C selected becomes
-                ' A,C,B. The copied neighbour goes in unchecked.
+                ' A,C,B. The copied neighbour keeps its checked state.
                 Chk_ListofWorkSheet1.Items.Insert(Chk_ListofWorkSheet1.SelectedIndex + 1, Chk_ListofWorkSheet1.Items(Chk_ListofWorkSheet1.SelectedIndex - 1))
+                Chk_ListofWorkSheet1.SetItemChecked(Chk_ListofWorkSheet1.SelectedIndex + 1, Chk_ListofWorkSheet1.GetItemChecked(Chk_ListofWorkSheet1.SelectedIndex - 1))
                 Chk_ListofWorkSheet1.Items.RemoveAt(Chk_ListofWorkSheet1.SelectedIndex - 1)
             End If
         Catch
@@ -50,8 +51,10 @@ Partial Public Class Frm_Data_Aggregation1
             If (CStr(Chk_ListofWorkSheet1.SelectedItem) = Chk_ListofWorkSheet1.Items(xCount)) Then
                 Return
             Else
+                Dim xChecked As Boolean = Chk_ListofWorkSheet1.GetItemChecked(Chk_ListofWorkSheet1.SelectedIndex + 1)
                 Chk_ListofWorkSheet1.Items.Insert(Chk_ListofWorkSheet1.SelectedIndex, Chk_ListofWorkSheet1.Items(Chk_ListofWorkSheet1.SelectedIndex + 1))
                 Chk_ListofWorkSheet1.Items.RemoveAt(Chk_ListofWorkSheet1.SelectedIndex + 1)
+                Chk_ListofWorkSheet1.SetItemChecked(Chk_ListofWorkSheet1.SelectedIndex - 1, xChecked)
             End If
         Catch
         End Try
@@ -68,9 +71,10 @@ Partial Public Class Frm_Data_Aggregation1
                 ' it, brings the list back to its size, so the copy ends at xCount. With five
                 ' items, the copy goes in at 5, the old entry is removed, and the moved item sits
                 ' at 4.
+                Dim xChecked As Boolean = Chk_ListofWorkSheet1.GetItemChecked(Chk_ListofWorkSheet1.SelectedIndex)
                 Chk_ListofWorkSheet1.Items.Insert(xCount + 1, Chk_ListofWorkSheet1.Items(Chk_ListofWorkSheet1.SelectedIndex))
                 Chk_ListofWorkSheet1.Items.RemoveAt(Chk_ListofWorkSheet1.SelectedIndex)
-                Chk_ListofWorkSheet1.SetItemChecked(xCount, True)
+                Chk_ListofWorkSheet1.SetItemChecked(xCount, xChecked)
                 Chk_ListofWorkSheet1.SelectedIndex = xCount
             End If
         Catch
@@ -83,9 +87,10 @@ Partial Public Class Frm_Data_Aggregation1
                 Return
             Else
                 ' Same steps as Btn_FullUp1_Click, applied to Chk_Sec_ListofWorkSheet1.
+                Dim xChecked As Boolean = Chk_Sec_ListofWorkSheet1.GetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex)
                 Chk_Sec_ListofWorkSheet1.Items.Insert(0, Chk_Sec_ListofWorkSheet1.Items(Chk_Sec_ListofWorkSheet1.SelectedIndex))
                 Chk_Sec_ListofWorkSheet1.Items.RemoveAt(Chk_Sec_ListofWorkSheet1.SelectedIndex)
-                Chk_Sec_ListofWorkSheet1.SetItemChecked(0, True)
+                Chk_Sec_ListofWorkSheet1.SetItemChecked(0, xChecked)
                 Chk_Sec_ListofWorkSheet1.SelectedIndex = 0
             End If
         Catch
@@ -98,6 +103,7 @@ Partial Public Class Frm_Data_Aggregation1
                 Return
             Else
                 Chk_Sec_ListofWorkSheet1.Items.Insert(Chk_Sec_ListofWorkSheet1.SelectedIndex + 1, Chk_Sec_ListofWorkSheet1.Items(Chk_Sec_ListofWorkSheet1.SelectedIndex - 1))
+                Chk_Sec_ListofWorkSheet1.SetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex + 1, Chk_Sec_ListofWorkSheet1.GetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex - 1))
                 Chk_Sec_ListofWorkSheet1.Items.RemoveAt(Chk_Sec_ListofWorkSheet1.SelectedIndex - 1)
             End If
         Catch
@@ -111,8 +117,10 @@ Partial Public Class Frm_Data_Aggregation1
             If (CStr(Chk_Sec_ListofWorkSheet1.SelectedItem) = Chk_Sec_ListofWorkSheet1.Items(xCount)) Then
                 Return
             Else
+                Dim xChecked As Boolean = Chk_Sec_ListofWorkSheet1.GetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex + 1)
                 Chk_Sec_ListofWorkSheet1.Items.Insert(Chk_Sec_ListofWorkSheet1.SelectedIndex, Chk_Sec_ListofWorkSheet1.Items(Chk_Sec_ListofWorkSheet1.SelectedIndex + 1))
                 Chk_Sec_ListofWorkSheet1.Items.RemoveAt(Chk_Sec_ListofWorkSheet1.SelectedIndex + 1)
+                Chk_Sec_ListofWorkSheet1.SetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex - 1, xChecked)
             End If
         Catch
         End Try
@@ -126,9 +134,10 @@ Partial Public Class Frm_Data_Aggregation1
                 Return
             Else
                 ' Same steps as Btn_FullDown1_Click, applied to Chk_Sec_ListofWorkSheet1.
+                Dim xChecked As Boolean = Chk_Sec_ListofWorkSheet1.GetItemChecked(Chk_Sec_ListofWorkSheet1.SelectedIndex)
                 Chk_Sec_ListofWorkSheet1.Items.Insert(xCount + 1, Chk_Sec_ListofWorkSheet1.Items(Chk_Sec_ListofWorkSheet1.SelectedIndex))
                 Chk_Sec_ListofWorkSheet1.Items.RemoveAt(Chk_Sec_ListofWorkSheet1.SelectedIndex)
-                Chk_Sec_ListofWorkSheet1.SetItemChecked(xCount, True)
+                Chk_Sec_ListofWorkSheet1.SetItemChecked(xCount, xChecked)
                 Chk_Sec_ListofWorkSheet1.SelectedIndex = xCount
             End If
         Catch
@@ -185,7 +194,7 @@ Partial Public Class Frm_Data_Aggregation1
                         ' name was never added.
                         If CStr(Cp) = xFname Then
                             Me.Cbo_Sec_Workbook2.Items.Remove(xFname)
-                        Else
+                        ElseIf xFname <> "" Then
                             Me.Cbo_Sec_Workbook2.Items.Add(xFname)
                         End If
 
@@ -193,7 +202,7 @@ Partial Public Class Frm_Data_Aggregation1
                             xFname = Dir()
                             If CStr(Cp) = xFname Then
                                 Me.Cbo_Sec_Workbook2.Items.Remove(xFname)
-                            Else
+                            ElseIf xFname <> "" Then
                                 Me.Cbo_Sec_Workbook2.Items.Add(xFname)
                             End If
                         End While
@@ -208,7 +217,7 @@ Partial Public Class Frm_Data_Aggregation1
                     Return
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
 
             Me.Cbo_Sec_Workbook2.SelectedIndex = 0
@@ -224,7 +233,7 @@ Partial Public Class Frm_Data_Aggregation1
         Try
             ' This is kept in its own Try so a failure here does not stop the chosen workbook's
             ' sheets from being listed.
-            ColName.Add(CStr(Me.Cbo_Sec_Workbook2.SelectedItem.ToString))
+            If Not ColName.Contains(CStr(Me.Cbo_Sec_Workbook2.SelectedItem.ToString)) Then ColName.Add(CStr(Me.Cbo_Sec_Workbook2.SelectedItem.ToString))
         Catch ex As Exception
 
         End Try
@@ -249,15 +258,17 @@ Partial Public Class Frm_Data_Aggregation1
                     ' e.g. "Sheet1" from "Data.xlsx" becomes "Sheet1_Data.xlsx". The list is not
                     ' cleared first, so each workbook picked adds to the earlier entries.
                     SheetName = SheetName & "_" & ActiveSheetName
-                    Chk_Sec_ListofWorkSheet2.Items.Add(SheetName)
+                    If Not Chk_Sec_ListofWorkSheet2.Items.Contains(SheetName) Then Chk_Sec_ListofWorkSheet2.Items.Add(SheetName)
                 Next
 
                 'Close Secondary Workbook.
                 Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
+                Globals.ThisAddIn.Application.ScreenUpdating = True
 
             End If
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

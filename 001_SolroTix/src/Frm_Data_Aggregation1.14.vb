@@ -17,11 +17,11 @@ Partial Public Class Frm_Data_Aggregation1
             ' Insert a copy first, then remove the original. The list box shifts the selection
             ' down with the original, so RemoveAt takes the old entry, not the copy. Example:
             ' A,B,C with C selected becomes C,A,B,C, then C,A,B.
+            Dim WasChecked As Boolean = Chk_ListofWorkSheet2.GetItemChecked(Chk_ListofWorkSheet2.SelectedIndex)
             Chk_ListofWorkSheet2.Items.Insert(0, Chk_ListofWorkSheet2.Items(Chk_ListofWorkSheet2.SelectedIndex))
             Chk_ListofWorkSheet2.Items.RemoveAt(Chk_ListofWorkSheet2.SelectedIndex)
-            ' Inserted entries start unticked, so the moved sheet is ticked here. A sheet moved to
-            ' the top is always ticked, even if it was not ticked before.
-            Chk_ListofWorkSheet2.SetItemChecked(0, True)
+            ' Inserted entries start unticked, so the moved sheet is given its earlier tick here.
+            Chk_ListofWorkSheet2.SetItemChecked(0, WasChecked)
             Chk_ListofWorkSheet2.SelectedIndex = 0
         Catch
         End Try
@@ -36,8 +36,10 @@ Partial Public Class Frm_Data_Aggregation1
             ' This swaps by copying the item above to just below the selection, then removing the
             ' original above. Example: A,B,C with C selected becomes A,B,C,B, then A,C,B, and the
             ' selection stays on C.
+            Dim NeighbourChecked As Boolean = Chk_ListofWorkSheet2.GetItemChecked(Chk_ListofWorkSheet2.SelectedIndex - 1)
             Chk_ListofWorkSheet2.Items.Insert(Chk_ListofWorkSheet2.SelectedIndex + 1, Chk_ListofWorkSheet2.Items(Chk_ListofWorkSheet2.SelectedIndex - 1))
             Chk_ListofWorkSheet2.Items.RemoveAt(Chk_ListofWorkSheet2.SelectedIndex - 1)
+            Chk_ListofWorkSheet2.SetItemChecked(Chk_ListofWorkSheet2.SelectedIndex + 1, NeighbourChecked)
         Catch
         End Try
     End Sub
@@ -54,8 +56,10 @@ Partial Public Class Frm_Data_Aggregation1
             ' Copying the item below in front of the selection shifts the selection down by one,
             ' so SelectedIndex + 1 is then the original neighbour. Example: A,B,C with A selected
             ' becomes B,A,B,C, then B,A,C.
+            Dim NeighbourChecked As Boolean = Chk_ListofWorkSheet2.GetItemChecked(Chk_ListofWorkSheet2.SelectedIndex + 1)
             Chk_ListofWorkSheet2.Items.Insert(Chk_ListofWorkSheet2.SelectedIndex, Chk_ListofWorkSheet2.Items(Chk_ListofWorkSheet2.SelectedIndex + 1))
             Chk_ListofWorkSheet2.Items.RemoveAt(Chk_ListofWorkSheet2.SelectedIndex + 1)
+            Chk_ListofWorkSheet2.SetItemChecked(Chk_ListofWorkSheet2.SelectedIndex - 1, NeighbourChecked)
         Catch
         End Try
 
@@ -72,9 +76,10 @@ Partial Public Class Frm_Data_Aggregation1
             ' Appending a copy leaves the selection index unchanged. Removing the original
             ' restores the count, so End1 is again the last index. Example: A,B,C with A selected
             ' becomes A,B,C,A, then B,C,A.
+            Dim WasChecked As Boolean = Chk_ListofWorkSheet2.GetItemChecked(Chk_ListofWorkSheet2.SelectedIndex)
             Chk_ListofWorkSheet2.Items.Insert(End1 + 1, Chk_ListofWorkSheet2.Items(Chk_ListofWorkSheet2.SelectedIndex))
             Chk_ListofWorkSheet2.Items.RemoveAt(Chk_ListofWorkSheet2.SelectedIndex)
-            Chk_ListofWorkSheet2.SetItemChecked(End1, True)
+            Chk_ListofWorkSheet2.SetItemChecked(End1, WasChecked)
             Chk_ListofWorkSheet2.SelectedIndex = End1
         Catch
         End Try
@@ -90,10 +95,11 @@ Partial Public Class Frm_Data_Aggregation1
                 Exit Sub
             End If
 
+            Dim WasChecked As Boolean = Chk_Sec_ListofWorkSheet2.GetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex)
             Chk_Sec_ListofWorkSheet2.Items.Insert(0, Chk_Sec_ListofWorkSheet2.Items(Chk_Sec_ListofWorkSheet2.SelectedIndex))
 
             Chk_Sec_ListofWorkSheet2.Items.RemoveAt(Chk_Sec_ListofWorkSheet2.SelectedIndex)
-            Chk_Sec_ListofWorkSheet2.SetItemChecked(0, True)
+            Chk_Sec_ListofWorkSheet2.SetItemChecked(0, WasChecked)
             Chk_Sec_ListofWorkSheet2.SelectedIndex = 0
 
         Catch
@@ -106,8 +112,10 @@ Partial Public Class Frm_Data_Aggregation1
             If Chk_Sec_ListofWorkSheet2.SelectedItem = Chk_Sec_ListofWorkSheet2.Items(0) Then
                 Exit Sub
             End If
+            Dim NeighbourChecked As Boolean = Chk_Sec_ListofWorkSheet2.GetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex - 1)
             Chk_Sec_ListofWorkSheet2.Items.Insert(Chk_Sec_ListofWorkSheet2.SelectedIndex + 1, Chk_Sec_ListofWorkSheet2.Items(Chk_Sec_ListofWorkSheet2.SelectedIndex - 1))
             Chk_Sec_ListofWorkSheet2.Items.RemoveAt(Chk_Sec_ListofWorkSheet2.SelectedIndex - 1)
+            Chk_Sec_ListofWorkSheet2.SetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex + 1, NeighbourChecked)
 
         Catch
         End Try
@@ -123,8 +131,10 @@ Partial Public Class Frm_Data_Aggregation1
                 Exit Sub
             End If
 
+            Dim NeighbourChecked As Boolean = Chk_Sec_ListofWorkSheet2.GetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex + 1)
             Chk_Sec_ListofWorkSheet2.Items.Insert(Chk_Sec_ListofWorkSheet2.SelectedIndex, Chk_Sec_ListofWorkSheet2.Items(Chk_Sec_ListofWorkSheet2.SelectedIndex + 1))
             Chk_Sec_ListofWorkSheet2.Items.RemoveAt(Chk_Sec_ListofWorkSheet2.SelectedIndex + 1)
+            Chk_Sec_ListofWorkSheet2.SetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex - 1, NeighbourChecked)
 
         Catch
         End Try
@@ -139,9 +149,10 @@ Partial Public Class Frm_Data_Aggregation1
                 Exit Sub
             End If
 
+            Dim WasChecked As Boolean = Chk_Sec_ListofWorkSheet2.GetItemChecked(Chk_Sec_ListofWorkSheet2.SelectedIndex)
             Chk_Sec_ListofWorkSheet2.Items.Insert(End1 + 1, Chk_Sec_ListofWorkSheet2.Items(Chk_Sec_ListofWorkSheet2.SelectedIndex))
             Chk_Sec_ListofWorkSheet2.Items.RemoveAt(Chk_Sec_ListofWorkSheet2.SelectedIndex)
-            Chk_Sec_ListofWorkSheet2.SetItemChecked(End1, True)
+            Chk_Sec_ListofWorkSheet2.SetItemChecked(End1, WasChecked)
             Chk_Sec_ListofWorkSheet2.SelectedIndex = End1
 
         Catch
