@@ -321,7 +321,6 @@ Partial Public Class Frm_Consolidate
 
             setabname = Chlb_SecondarySheet.SelectedItem
         ElseIf Rb_AllWorkbook.Checked = True Then
-            If Chlb_AllSecondarySheet.SelectedItem Is Nothing Then Exit Sub
 
             AB = Chlb_AllSecondarySheet.SelectedIndex
             ' Items in the all-workbook list have the form "workbook:sheet", and index 1 is the

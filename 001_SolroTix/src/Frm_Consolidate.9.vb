@@ -31,7 +31,6 @@ Partial Public Class Frm_Consolidate
             setabname = Chlb_MB_SecSht.SelectedItem
 
         ElseIf Rb_AllWorkbook.Checked = True Then
-            If Chlb_AllSecondarySheet.SelectedItem Is Nothing Then Exit Sub
             selindex = Chlb_AllSecondarySheet.SelectedIndex
             ' Items read "workbook:sheet"; Excel sheet names cannot contain a colon, so xn(1) is
             ' the whole sheet name. The selected index also picks the matching path in
