@@ -51,7 +51,7 @@ Partial Public Class Frm_Data_Aggregation1
                 ' example "Collate7" at 10:07, with a counter added when that name is also taken.
                 FileName = "Collate" & Now.Minute
                 Dim nSuffix As Integer = 1
-                Do While SheetNameUsed(FileName)
+                Do While SheetExists(FileName)
                     nSuffix += 1
                     FileName = "Collate" & Now.Minute & "_" & nSuffix
                 Loop
@@ -338,12 +338,5 @@ lbl:
 
         End Try
     End Sub
-
-    Private Function SheetNameUsed(ByVal sheetTitle As String) As Boolean
-        For Each sh As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
-            If sh.Name = sheetTitle Then Return True
-        Next
-        Return False
-    End Function
 
 End Class
