@@ -1,4 +1,0 @@
-Partial Class Frm_ExceptionReport
-    Inherits System.Windows.Forms.Form
-
-End Class

@@ -1,4 +1,0 @@
-Partial Public Class Frm_ExtractColumns
-    Inherits System.Windows.Forms.Form
-
-End Class
