@@ -9,7 +9,7 @@ Option Explicit On
 Partial Public NotInheritable Class ThisAddIn
     Inherits Microsoft.Office.Tools.AddInBase
 
-    ' Shared: three forms (FrmASKeyField.4, Frm_ImportTextFilesWithFormatting.6, Frm_SeggregateRowsFontStyle) reach it
+    ' Shared: three forms (FrmASKeyField, Frm_ImportTextFilesWithFormatting, Frm_SeggregateRowsFontStyle) reach it
     ' through the class name (ThisAddIn.Application), the rest through Globals.ThisAddIn.Application.
     Friend Shared Property Application As Microsoft.Office.Interop.Excel.Application
 

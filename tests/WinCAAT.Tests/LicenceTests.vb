@@ -3,7 +3,7 @@ Imports Microsoft.Win32
 Imports Xunit
 
 ''' <summary>
-''' The offline licence rules the program's checks rest on (Class_exe_Loading.3/.4/.8.vb): what the
+''' The offline licence rules the program's checks rest on (Class_exe_Loading's offline checks): what the
 ''' registry holds decides, and every case here ends refused. The registry values are written as the
 ''' program writes them after an activation (encrypted with its own key).
 ''' </summary>
