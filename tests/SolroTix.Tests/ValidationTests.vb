@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-''' <summary>The OK buttons of issue 16: PAN, GSTIN, SoundEx and Join Files.</summary>
+''' <summary>The OK buttons of PAN, GSTIN, SoundEx and Join Files.</summary>
 Public Class ValidationTests
     Implements IDisposable
 

@@ -168,7 +168,7 @@ Public Class MainFormTests
         Assert.Contains(s.Shown, Function(m) m.StartsWith("WinCAAT Troubleshooter: The uninstall could not be completed: "))
     End Sub
 
-    ''' <summary>Escape presses Close (issue 16: the form's KeyDown), which the blocked server leaves disabled.</summary>
+    ''' <summary>Escape presses Close (the form's KeyDown), which the blocked server leaves disabled.</summary>
     <Fact>
     Public Sub EscapePressesClose()
         Dim s As New Session()
