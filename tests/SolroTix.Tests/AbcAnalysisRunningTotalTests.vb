@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' ABC Analysis: the running total of a summed field (mends of GlobalVariable1.90 / .91, swept into GlobalVariable1.31).
+' ABC Analysis: the running total of a summed field (GlobalVariable1.CallABCAnalysis).
 Partial Public Class Investigate3Tests
 
     ''' <summary>A sum field with fractional amounts (100.4, 50.4, 20.4, 10.4), with or without an analysis field: the
@@ -34,7 +34,7 @@ Partial Public Class Investigate3Tests
     End Sub
 
     ''' <summary>Sum of Pri/Sec Fields (Qty times Price per Qty value: 100.4, 50.4, 20.4, 10.4): the running total
-    ''' keeps the decimals too (GlobalVariable1.33).</summary>
+    ''' keeps the decimals too (GlobalVariable1.SumCallABCAnalysis).</summary>
     <Fact>
     Public Sub Mnu_ABCAnalysis_TwoFieldsFractionalSumsKeepTheirRunningTotal()
         Dim totals As New List(Of String)

@@ -1,8 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' ABCD Analysis: the running total of a summed field (fault of GlobalVariable1.88 / .90 / .91, swept into
-' GlobalVariable1.35 CallPatternAnalysis and GlobalVariable1.37 Sum_CallPatternAnalysis).
+' ABCD Analysis: the running total of a summed field (GlobalVariable1.CallPatternAnalysis and Sum_CallPatternAnalysis).
 Partial Public Class Investigate3Tests
 
     ''' <summary>A sum field with fractional amounts (single field: Amount 100.4, 50.4, 20.4, 10.4 per party; sum of two

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' Stratify on key field, sum of two fields: mends of GlobalVariable1.9 (KeyfieldStratification_Two).
+' Stratify on key field, sum of two fields (GlobalVariable1.KeyfieldStratification_Two).
 Partial Public Class ProfileTests
 
     ''' <summary>A row whose field to stratify is blank has a Blanks row of its own in the sum of two fields, as in the

@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports Xunit
 
-' Pareto Analysis: the running total of a summed field (mends of GlobalVariable1.88, swept into GlobalVariable1.27).
+' Pareto Analysis: the running total of a summed field (GlobalVariable1.CallParetoAnalysis).
 Partial Public Class Investigate3Tests
 
     ''' <summary>A sum field with fractional amounts (100.4, 50.4, 20.4, 10.4), with or without an analysis field: the
@@ -29,7 +29,7 @@ Partial Public Class Investigate3Tests
     End Sub
 
     ''' <summary>Sum of two fields (Qty times Price, fractional): the running total keeps the decimals too
-    ''' (GlobalVariable1.29).</summary>
+    ''' (GlobalVariable1.Two_CallParetoAnalysis).</summary>
     <Fact>
     Public Sub Mnu_ParetoAnalysis_TwoFieldsFractionalSumsKeepTheirRunningTotal()
         Dim totals As New List(Of String)
