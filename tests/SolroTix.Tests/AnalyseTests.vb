@@ -514,7 +514,7 @@ Partial Public Class AnalyseTests
         Assert.Equal("IdentifyChanges", CStr(ws.Name))
         Assert.Equal({"Party|Amount", "Acme|100", "Beta|50", "Gamma|70"}, Enumerable.Range(1, 4).Select(Function(r) CStr(ws.Cells(r, 1).Value) & "|" & CStr(ws.Cells(r, 2).Value)))
         ' Only Beta's amount changed (55 before): green (colour index 4); nothing else is filled.
-        Dim filled = From r In Enumerable.Range(1, 4) From c In Enumerable.Range(1, 3) Where CInt(ws.Cells(r, c).Interior.ColorIndex) <> -4142 Select r & "," & c & "=" & CInt(ws.Cells(r, c).Interior.ColorIndex)
+        Dim filled = From r In Enumerable.Range(1, 4) From c In Enumerable.Range(1, 3) Where CInt(ws.Cells(r, c).Interior.ColorIndex) <> Microsoft.Office.Interop.Excel.XlColorIndex.xlColorIndexNone Select r & "," & c & "=" & CInt(ws.Cells(r, c).Interior.ColorIndex)
         Assert.Equal({"3,2=4"}, filled)
     End Sub
 
