@@ -4,7 +4,7 @@ Imports Microsoft.Win32
 Imports Xunit
 
 ''' <summary>
-''' The jobs main(args) dispatches by name (Class_exe_Loading.2.vb), run through that dispatch. No
+''' The jobs main(args) dispatches by name (Pass_Arguments_and_Decide_The_functions_to_Use), run through that dispatch. No
 ''' licence server answers here: what needs it ends in the program's own refusal, or in the
 ''' SqlConnection error of a connection string that was never set (no server was ever reached).
 ''' </summary>
