@@ -456,7 +456,7 @@ Public Class Sampling2Tests
 
     ''' <summary>Each job checks the active sheet has a column of the type it needs before its dialog opens.</summary>
     <Fact>
-    Public Sub Sampling2_JobsOnASheetWithoutTheNeededType_SayWhichTypeIsMissing()
+    Public Sub SamplingJobs_OnASheetWithoutTheNeededType_SayWhichTypeIsMissing()
         Dim numbers = Settled(New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2}, {300, 3}))
         For Each job In {"Mnu_Sampling_Percentile", "Mnu_Sampling_Data_Cluster", "Mnu_Sampl_Pattern", "Mnu_Sampling_Classify", "Mnu_Sampling_ABCDAnalysis", "Mnu_Sampling_AgingSummary"}
             numbers.Press(job)
@@ -472,7 +472,7 @@ Public Class Sampling2Tests
     ''' <summary>The cluster and pattern dialogs need intervals and an analysis field; percentiles need an analysis or
     ''' summary field.</summary>
     <Fact>
-    Public Sub Sampling2_IntervalDialogsWithoutIntervalsOrField_AreRefused()
+    Public Sub SamplingIntervalDialogs_WithoutIntervalsOrField_AreRefused()
         Dim a = Book()
         a.Press("Mnu_Sampling_Data_Cluster", Sub(f) Click(f, "Btn_OK", True))
         a.Press("Mnu_Sampl_Pattern", Sub(f) Click(f, "Btn_OK", True))
