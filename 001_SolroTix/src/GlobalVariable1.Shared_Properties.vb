@@ -1,7 +1,7 @@
 ' Members of GlobalVariable1 that its files and the forms use but no file declared.
 Partial Public Class GlobalVariable1
 
-    ''' <summary>Item type of the concurrent result bags (aliases CtableAry / SubsetAry in GlobalVariable1.109).</summary>
+    ''' <summary>Item type of the concurrent result bags (the CtableAry / SubsetAry import aliases).</summary>
     Public Class EnumData
     End Class
 
