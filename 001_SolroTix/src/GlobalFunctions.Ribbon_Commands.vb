@@ -1,4 +1,4 @@
-' Members of GlobalFunctions that the forms and the shared files call but no file declared. The
+' Members of GlobalFunctions that the forms and the shared files call. The
 ' menu entries mirror the ribbon commands of the same name (without the ribbon's usage report).
 Partial Public Class GlobalFunctions
 

@@ -1,4 +1,4 @@
-' Members of GlobalVariable1 that its files and the forms use but no file declared.
+' Members of GlobalVariable1 that its files and the forms use.
 Partial Public Class GlobalVariable1
 
     ''' <summary>Item type of the concurrent result bags (the CtableAry / SubsetAry import aliases).</summary>

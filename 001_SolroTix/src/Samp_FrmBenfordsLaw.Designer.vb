@@ -2,9 +2,9 @@
 Partial Class Samp_FrmBenfordsLaw
     Inherits System.Windows.Forms.Form
 
-    ' The sampling variant of FrmBenfordsLaw came without its designer part: these are the
-    ' controls its code uses (the others are declared in Samp_FrmBenfordsLaw.vb), laid out like
-    ' the Benford's Law dialog.
+    ' The designer part of the sampling variant of FrmBenfordsLaw: the controls its code uses
+    ' (the others are declared in Samp_FrmBenfordsLaw.vb), laid out like the Benford's Law
+    ' dialog.
     Friend WithEvents btnGenerate As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents btnHelp As System.Windows.Forms.Button

@@ -1,4 +1,4 @@
-' Members of Server_Connection that its files call but no file declared.
+' Members of Server_Connection that its files call.
 Partial Public Class Server_Connection
 
     ''' <summary>
