@@ -149,12 +149,12 @@ Partial Public Class GlobalFunctions
         UndoFileLocation = Nothing
         UndoFileName = Nothing
         Try
-            Dim ufl As String = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
+            Dim undoFolder As String = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim wkbn() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
-            wkbn(0) = wkbn(0) + "_undo"
-            System.IO.File.Delete(ufl + "\" + wkbn(0) & "." & wkbn(1))
-            UndoFileLocation = ufl + "\" + wkbn(0) & "." & wkbn(1)
+            Dim nameParts() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
+            nameParts(0) = nameParts(0) + "_undo"
+            System.IO.File.Delete(undoFolder + "\" + nameParts(0) & "." & nameParts(1))
+            UndoFileLocation = undoFolder + "\" + nameParts(0) & "." & nameParts(1)
             Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(UndoFileLocation)
         Catch ex As Exception
         End Try
