@@ -1,6 +1,6 @@
 Option Compare Text
 
-Imports Excel1 = Microsoft.Office.Interop.Excel
+Imports Excel = Microsoft.Office.Interop.Excel
 
 Partial Public Class GlobalVariable1
 
@@ -164,7 +164,7 @@ Partial Public Class GlobalVariable1
                 ' Copying several sheets at once puts them in one new workbook, which becomes the
                 ' active one.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(names).Copy()
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(WB_Location & WB_Name, Excel1.XlFileFormat.xlOpenXMLWorkbook, , , , False)
+                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(WB_Location & WB_Name, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False)
                 Globals.ThisAddIn.Application.Workbooks(sourceBook).Activate()
                 For Each name As String In names
                     Globals.ThisAddIn.Application.Sheets(name).Delete()
