@@ -1,5 +1,5 @@
 -- The tables of the add-in's own database (C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb), from the add-in's SQL:
--- the CREATE TABLE / ALTER TABLE of Frm_Start_up_Events and GlobalVariable1.73, and the INSERT / SELECT / UPDATE
+-- the CREATE TABLE / ALTER TABLE of Frm_Start_up_Events and GlobalVariable1.InsertToAuditLog, and the INSERT / SELECT / UPDATE
 -- column lists of the dialogs for the tables nothing creates. ThisAddIn_Startup runs it when the database is missing.
 -- One Access SQL statement per ";" at a line end; lines starting with "--" are skipped.
 
