@@ -504,8 +504,8 @@ Namespace Global.System.Data.OleDb
                             Dim code = DataType(ty)
                             dt.Rows.Add(Nothing, Nothing, DisplayName(t.Item1), name, Convert.ToInt64(r.GetValue(0)) + 1, Not AceValue.IsNull(r.GetValue(4)),
                                         If(AceValue.IsNull(r.GetValue(4)), Nothing, CStr(r.GetValue(4))), Convert.ToInt64(r.GetValue(3)) = 0, code,
-                                        If(code = 130, CObj(255L), If(code = 203, CObj(536870910L), DBNull.Value)),
-                                        If(code = 5, CObj(15), If(code = 3, CObj(10), DBNull.Value)), DBNull.Value, Nothing)
+                                        If(code = OleDbType.WChar, CObj(255L), If(code = OleDbType.LongVarWChar, CObj(536870910L), DBNull.Value)),
+                                        If(code = OleDbType.Double, CObj(15), If(code = OleDbType.Integer, CObj(10), DBNull.Value)), DBNull.Value, Nothing)
                         End While
                     End Using
                 End Using
@@ -516,20 +516,20 @@ Namespace Global.System.Data.OleDb
         ' OLE DB type code (OleDbType) of a declared column type.
         Friend Shared Function DataType(decl As String) As Integer
             Select Case decl
-                Case "DOUBLE", "REAL", "NUMBER" : Return 5
-                Case "FLOAT" : Return 4
-                Case "CURRENCY" : Return 6
-                Case "ACEDATE", "DATETIME", "DATE" : Return 7
-                Case "YESNO" : Return 11
-                Case "INTEGER", "INT" : Return 3
-                Case "SMALLINT" : Return 2
-                Case "TINYINT" : Return 17
-                Case "BIGINT" : Return 20
-                Case "NUMERIC", "DECIMAL" : Return 131
-                Case "LONGTEXT" : Return 203
-                Case "BLOB" : Return 128
+                Case "DOUBLE", "REAL", "NUMBER" : Return OleDbType.Double
+                Case "FLOAT" : Return OleDbType.Single
+                Case "CURRENCY" : Return OleDbType.Currency
+                Case "ACEDATE", "DATETIME", "DATE" : Return OleDbType.Date
+                Case "YESNO" : Return OleDbType.Boolean
+                Case "INTEGER", "INT" : Return OleDbType.Integer
+                Case "SMALLINT" : Return OleDbType.SmallInt
+                Case "TINYINT" : Return OleDbType.UnsignedTinyInt
+                Case "BIGINT" : Return OleDbType.BigInt
+                Case "NUMERIC", "DECIMAL" : Return OleDbType.Numeric
+                Case "LONGTEXT" : Return OleDbType.LongVarWChar
+                Case "BLOB" : Return OleDbType.Binary
             End Select
-            Return 130
+            Return OleDbType.WChar
         End Function
 
         ' ------------------------------------------------------------ workbooks
