@@ -267,7 +267,7 @@ Namespace Microsoft.Office.Interop.Excel
                           Optional TextCodepage As Object = Nothing, Optional TextVisualLayout As Object = Nothing,
                           Optional Local As Object = Nothing)
             Dim f = ArgStr(Filename, FullName)
-            If System.IO.Path.GetExtension(f) = "" Then f &= If(ArgInt(FileFormat, 51) = XlFileFormat.xlWorkbookNormal, ".xls", ".xlsx")
+            If System.IO.Path.GetExtension(f) = "" Then f &= If(ArgInt(FileFormat, XlFileFormat.xlWorkbookDefault) = XlFileFormat.xlWorkbookNormal, ".xls", ".xlsx")
             f = System.IO.Path.GetFullPath(f)
             WriteTo(f)
             _name = System.IO.Path.GetFileName(f)
