@@ -791,7 +791,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim delims = If(ArgBool(Tab, False), vbTab, "") & If(ArgBool(Semicolon, False), ";", "") & If(ArgBool(Comma, False), ",", "") &
                          If(ArgBool(Space, False), " ", "") & If(ArgBool(Other, False), ArgStr(OtherChar, "").Substring(0, Math.Min(1, ArgStr(OtherChar, "").Length)), "")
             Dim dest = If(IsMissing(Destination), At(A.R1, A.C1), DirectCast(Destination, Range))
-            Dim q = If(TextQualifier = XlTextQualifier.xlTextQualifierDoubleQuote, """"c, ChrW(0))
+            Dim q = If(TextQualifier = XlTextQualifier.xlTextQualifierDoubleQuote, """"c, ControlChars.NullChar)
             Dim cx = Clip(A)
             If Not cx.HasValue Then Return True
             Dim r0 = If(dest.A.FullCols, A.R1, dest.A.R1)

@@ -115,7 +115,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim delims = If(ArgBool(Tab, False), vbTab, "") & If(ArgBool(Semicolon, False), ";", "") & If(ArgBool(Comma, False), ",", "") &
                          If(ArgBool(Space, False), " ", "") & If(ArgBool(Other, False), Left(ArgStr(OtherChar, ""), 1), "")
             Dim full = System.IO.Path.GetFullPath(Filename)
-            Dim q = If(TextQualifier = XlTextQualifier.xlTextQualifierDoubleQuote, """"c, ChrW(0))
+            Dim q = If(TextQualifier = XlTextQualifier.xlTextQualifierDoubleQuote, """"c, ControlChars.NullChar)
             Dim wb = New Workbook(_app, LoadText(full, If(delims = "", vbTab, delims), q, ArgBool(ConsecutiveDelimiter, False), ArgInt(StartRow, 1)),
                                   System.IO.Path.GetFileName(full), System.IO.Path.GetDirectoryName(full))
             List.Add(wb)

@@ -199,9 +199,9 @@ Namespace Microsoft.Office.Interop.Excel
             Dim dest = If(TryCast(Destination, Range), If(TryCast(Selection, Range), ActCell))
             If Application.Clip Is Nothing AndAlso System.Windows.Forms.Clipboard.ContainsText() Then
                 ' Text on the system clipboard pastes as tab-separated rows; numbers become numbers.
-                Dim lines = System.Windows.Forms.Clipboard.GetText().Replace(vbCr, "").TrimEnd(ChrW(10)).Split(ChrW(10))
+                Dim lines = System.Windows.Forms.Clipboard.GetText().Replace(vbCr, "").TrimEnd(ControlChars.Lf).Split(ControlChars.Lf)
                 For i = 0 To lines.Length - 1
-                    Dim f = lines(i).Split(ChrW(9))
+                    Dim f = lines(i).Split(ControlChars.Tab)
                     For j = 0 To f.Length - 1
                         Dim d As Double
                         Cells(dest.Row + i, dest.Column + j).Value = If(Double.TryParse(f(j), d), CObj(d), If(f(j) = "", Nothing, f(j)))

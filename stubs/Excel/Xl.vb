@@ -239,7 +239,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim inQ = False, lastWasDelim = False
             For i = 0 To line.Length - 1
                 Dim ch = line(i)
-                If quote <> ChrW(0) AndAlso ch = quote Then
+                If quote <> ControlChars.NullChar AndAlso ch = quote Then
                     If inQ AndAlso i + 1 < line.Length AndAlso line(i + 1) = quote Then
                         sb.Append(quote) : i += 1
                     Else
