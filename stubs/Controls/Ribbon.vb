@@ -407,7 +407,6 @@ Namespace System.Windows.Forms
                     menu.Items.Add(New ToolStripSeparator())
                     Continue For
                 End If
-                Dim sub1 = it
                 Dim mi As New ToolStripMenuItem(it.Text, If(it.SmallImage, it.Image)) With {.Enabled = it.Enabled}
                 Dim rb = TryCast(it, RibbonButton)
                 If rb IsNot Nothing AndAlso rb.DropDownItems.Count > 0 Then
@@ -415,7 +414,7 @@ Namespace System.Windows.Forms
                         mi.DropDownItems.Add(child)
                     Next
                 Else
-                    AddHandler mi.Click, Sub() sub1.PerformClick()
+                    AddHandler mi.Click, Sub() it.PerformClick()
                 End If
                 menu.Items.Add(mi)
             Next
