@@ -437,8 +437,8 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 If String.IsNullOrEmpty(s.YValueMembers) Then Continue For
                 s.Points.Clear()
                 For Each r In rows
-                    Dim get1 = Function(col As String) If(TypeOf r Is Global.System.Data.DataRow, CType(r, Global.System.Data.DataRow)(col), CType(r, Global.System.Data.DataRowView)(col))
-                    s.Points.AddXY(If(String.IsNullOrEmpty(s.XValueMember), Nothing, get1(s.XValueMember)), s.YValueMembers.Split(","c).Select(Function(c) get1(c.Trim())).ToArray())
+                    Dim fieldValue = Function(col As String) If(TypeOf r Is Global.System.Data.DataRow, CType(r, Global.System.Data.DataRow)(col), CType(r, Global.System.Data.DataRowView)(col))
+                    s.Points.AddXY(If(String.IsNullOrEmpty(s.XValueMember), Nothing, fieldValue(s.XValueMember)), s.YValueMembers.Split(","c).Select(Function(c) fieldValue(c.Trim())).ToArray())
                 Next
             Next
         End Sub
