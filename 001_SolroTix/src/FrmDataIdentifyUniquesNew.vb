@@ -14,7 +14,7 @@ Public Class FrmDataIdentifyUniquesNew
     ''' This handles HandleCreated, not Load. Cp holds the name of the workbook that is active when
     ''' the dialog opens.
     ''' </summary>
-    Private Sub FrmDataIdentifyUniques_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
+    Private Sub FrmDataIdentifyUniquesNew_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         If eCAAT_Pro_SelectState = True Then
             QuickTip = "Identify Uniques"

@@ -23,7 +23,7 @@ Public Class FrmDataRemoveDuplicatesNew
     ''' Wired to HandleCreated rather than Load. Cp records the workbook that was active when the
     ''' dialog opened.
     ''' </summary>
-    Private Sub FrmDataRemoveDuplicates_Load(ByVal sender As System.Object, ByVal e As EventArgs) Handles MyBase.HandleCreated
+    Private Sub FrmDataRemoveDuplicatesNew_Load(ByVal sender As System.Object, ByVal e As EventArgs) Handles MyBase.HandleCreated
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
         If eCAAT_Pro_SelectState = True Then

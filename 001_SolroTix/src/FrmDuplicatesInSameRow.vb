@@ -12,7 +12,7 @@ Public Class FrmDuplicatesInSameRow
     Dim SheetFileName As String = Nothing
     Dim Cp As String = Nothing
     'Added to StyLize Form Controls and Events
-    Private Sub FrmDataIdentifyDuplicates_Load(sender As Object, e As EventArgs) Handles Me.HandleCreated
+    Private Sub FrmDuplicatesInSameRow_Load(sender As Object, e As EventArgs) Handles Me.HandleCreated
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
         ' The QuickTip title depends on which edition flag is set. Pro takes precedence over BI.

@@ -20,7 +20,7 @@ Public Class FrmGAPSCharacter
     ''' </summary>
     Dim Cp As String = Nothing
 
-    Private Sub FrmDataIdentifyGapsCharacter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmGAPSCharacter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         If eCAAT_Pro_SelectState = True Then

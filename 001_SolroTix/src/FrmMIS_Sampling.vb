@@ -9,7 +9,7 @@ Public Class FrmMIS_Sampling
     Dim AryBenfordFld As New ArrayList
     Dim AryBenfordFldDel As New ArrayList
     Public Checklistcount As Integer = 0
-    Private Sub FrmMIS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmMIS_Sampling_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         GlobalVariable1.SamplingLoadFields.Clear()
         If eCAAT_Pro_SelectState = True Then
             QuickTip = "MIS Details"

@@ -17,7 +17,7 @@ Public Class FrmOutofValues
     Public PriColName As New ArrayList
     Public PriColType As New ArrayList
     Public FieldLen As Integer
-    Private Sub FrmOutofMask_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmOutofValues_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         If eCAAT_BI_SelectState = True Then
             QuickTip = "Out of Bounds"

@@ -18,7 +18,7 @@ Public Class FrmQueryByValues
     Dim Cp As String = Nothing
 
 
-    Private Sub FrmQueryByExample_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmQueryByValues_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         If eCAAT_BI_SelectState Then
             QuickTip = "Dynamic Query"

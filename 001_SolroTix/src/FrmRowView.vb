@@ -14,7 +14,7 @@ Public Class FrmRowView
     Public r As Long
     Public max_col As Long
 
-    Private Sub RowView_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmRowView_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' All four branches set the same tip text, so the edition flags do not change it.
         If eCAAT_Pro_SelectState = True Then
             QuickTip = "Row Properties"

@@ -3,7 +3,7 @@ Public Class FrmSatisfiedRandomSampling
         Me.Close()
     End Sub
 
-    Private Sub FrmSamplingStratifiedRandon_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmSatisfiedRandomSampling_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Stylize(Me)
         ' Numeric is preselected so OK always finds one option checked.
         radioNumeric.Checked = True

@@ -17,7 +17,7 @@ Public Class Frm_AnalyticalReview
 
     Dim store_Values As New ArrayList
 
-    Private Sub Frm_AnaliticalReview_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_AnalyticalReview_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Name of the source workbook. It is needed later to switch back after Sheets.Copy makes a
         ' new workbook active.

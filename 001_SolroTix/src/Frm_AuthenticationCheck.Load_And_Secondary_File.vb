@@ -13,7 +13,7 @@ Partial Public Class Frm_AuthenticationCheck
     ''' Fills both tabs' primary lists from the current sheet's column lists and leaves every
     ''' matching control disabled until a secondary sheet is chosen.
     ''' </summary>
-    Private Sub FrmAuthentication_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_AuthenticationCheck_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         ' eLambda_Status holds text, so it is compared with the string "True".
         If eLambda_Status = "True" Then

@@ -389,7 +389,7 @@ Partial Public Class Frm_AutoRun
                     If GFName = "Cluster" Then
                         Dim Rs_frm_ClusterAnalysisResult As New Frm_ClusterResult
                         With Rs_frm_ClusterAnalysisResult
-                            .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                            .Frm_ClusterResult_Load(Nothing, Nothing)
                             .ShowDialog()
 
 
@@ -407,7 +407,7 @@ Partial Public Class Frm_AutoRun
                     If GFName = "Pattern" Then
                         Dim Rs_frm_Analysis_Pattern_Result As New Frm_Pattern_Result
                         With Rs_frm_Analysis_Pattern_Result
-                            .Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                            .Frm_Pattern_Result_Load(Nothing, Nothing)
                             .ShowDialog()
 
 

@@ -447,7 +447,7 @@ Partial Public Class Frm_AutoRun
                     If (GFName = "Cluster") Then
                         Dim cluresult = New Frm_ClusterResult
                         With cluresult
-                            cluresult.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                            cluresult.Frm_ClusterResult_Load(Nothing, Nothing)
                             cluresult.ShowDialog()
                         End With
                         Exit Sub
@@ -463,7 +463,7 @@ Partial Public Class Frm_AutoRun
                     If (GFName = "Pattern") Then
                         Dim cluresult = New Frm_Pattern_Result
                         With cluresult
-                            cluresult.Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                            cluresult.Frm_Pattern_Result_Load(Nothing, Nothing)
                             cluresult.ShowDialog()
                         End With
                         Exit Sub

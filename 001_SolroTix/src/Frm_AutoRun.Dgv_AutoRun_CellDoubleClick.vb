@@ -347,7 +347,7 @@ Partial Public Class Frm_AutoRun
             ElseIf GFName = "Cluster" Then
                 Dim klj As New Frm_ClusterResult
                 With klj
-                    Call .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                    Call .Frm_ClusterResult_Load(Nothing, Nothing)
                     klj.ShowDialog()
                 End With
                 Exit Sub
@@ -361,7 +361,7 @@ Partial Public Class Frm_AutoRun
             ElseIf GFName = "Pattern" Then
                 Dim klj As New Frm_Pattern_Result
                 With klj
-                    Call .Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                    Call .Frm_Pattern_Result_Load(Nothing, Nothing)
                     klj.ShowDialog()
                 End With
                 Exit Sub

@@ -371,7 +371,7 @@ Partial Public Class Frm_AutoRun
             ElseIf (GFName = "Cluster") = True Then
                 Dim FrmQuadForm As New Frm_ClusterResult
                 With FrmQuadForm
-                    FrmQuadForm.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                    FrmQuadForm.Frm_ClusterResult_Load(Nothing, Nothing)
                     FrmQuadForm.ShowDialog()
                 End With
                 Exit Sub
@@ -385,7 +385,7 @@ Partial Public Class Frm_AutoRun
             ElseIf (GFName = "Pattern") = True Then
                 Dim FrmQuadForm As New Frm_Pattern_Result
                 With FrmQuadForm
-                    FrmQuadForm.Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                    FrmQuadForm.Frm_Pattern_Result_Load(Nothing, Nothing)
                     FrmQuadForm.ShowDialog()
                 End With
                 Exit Sub

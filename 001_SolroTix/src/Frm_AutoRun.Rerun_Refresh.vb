@@ -419,7 +419,7 @@ Partial Public Class Frm_AutoRun
                     With CAna
 
 
-                        Call .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                        Call .Frm_ClusterResult_Load(Nothing, Nothing)
 
 
                         .ShowDialog()
@@ -447,7 +447,7 @@ Partial Public Class Frm_AutoRun
                     With F
 
 
-                        Call .Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                        Call .Frm_Pattern_Result_Load(Nothing, Nothing)
 
 
                         .ShowDialog()

@@ -32,7 +32,7 @@ Public Class Frm_ClusterResult
         Controls.Add(Btn_Sampling)
     End Sub
 
-    Public Sub Frm_ClusterAnalysisResult_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Public Sub Frm_ClusterResult_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Load_Event_Code()
     End Sub
 

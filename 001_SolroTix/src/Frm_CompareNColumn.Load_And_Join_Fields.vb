@@ -6,7 +6,7 @@ Imports Excel = Microsoft.Office.Interop.Excel
 Partial Public Class Frm_CompareNColumn
     Inherits System.Windows.Forms.Form
 
-    Private Sub FrmJoinFiles_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_CompareNColumn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Under Option Compare Text, string comparisons in this file ignore case.
         If eCAAT_Pro_SelectState = True Then

@@ -25,7 +25,7 @@ Imports WINCER_PF.Common_NET_ADOX
 Partial Public Class Frm_CompareSheets_Changes
     Inherits System.Windows.Forms.Form
 
-    Private Sub FrmHighLightChanges_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_CompareSheets_Changes_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The first edition flag that is set picks the help topic, and "By Worksheets" is the
         ' fallback when none is set.
         If eCAAT_Pro_SelectState = True Then

@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class Frm_ExtractCol_Condition
     Inherits System.Windows.Forms.Form
 
-    Private Sub FrmAnaliticalFilterr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_ExtractCol_Condition_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Layout stays suspended until ResumeLayout near the end, so the combo fills do not
         ' relayout the form one item at a time.

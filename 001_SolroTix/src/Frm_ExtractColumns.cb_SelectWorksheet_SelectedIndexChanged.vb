@@ -6,7 +6,7 @@ Imports System.Data.OleDb
 Partial Public Class Frm_ExtractColumns
     Inherits System.Windows.Forms.Form
 
-    Private Sub Frm_ExtractWorksheets_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_ExtractColumns_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If eCAAT_Pro_SelectState = True Then
             QuickTip = "Extract Columns"
         ElseIf eCAAT_BI_SelectState = True Then

@@ -18,7 +18,7 @@ Public Class Frm_FunctionError
     Dim RangeTo As String = Nothing
     Dim Cp As String = Nothing
 
-    Private Sub Frm_HighlightMispelledWords_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_FunctionError_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
         If eLambda_Status = "True" Then

@@ -12,7 +12,7 @@ Public Class Frm_IdentifyDuplicatesInSameRow
     ''' This handles HandleCreated, not Load, so the lists are rebuilt whenever the form's handle is
     ''' created.
     ''' </summary>
-    Private Sub FrmDataIdentifyDuplicates_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
+    Private Sub Frm_IdentifyDuplicatesInSameRow_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
 
         Try
             Me.AcceptButton = buttonOK

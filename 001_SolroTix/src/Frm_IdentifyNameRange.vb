@@ -17,7 +17,7 @@ Public Class Frm_IdentifyNameRange
 #End Region
 
 
-    Private Sub Frm_DeleteNameRange_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_IdentifyNameRange_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         If eCAAT_BI_SelectState = True Then
             GlobalVariable1.QuickTip = "Identify Named Ranges"

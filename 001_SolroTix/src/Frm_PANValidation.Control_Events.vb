@@ -58,7 +58,7 @@ Partial Public Class Frm_PANValidation
             End If
         End If
     End Sub
-    Private Sub Frm_Validation_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_PANValidation_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
         ' Option Compare Text makes this match "True" in any case.

@@ -40,7 +40,7 @@ Partial Public Class Frm_Pattern
     ''' Prepares the dialog for one of three modes: trend, sampling or plain patterns. Trend mode
     ''' takes precedence over sampling wherever both flags are set.
     ''' </summary>
-    Private Sub Frm_Analysis_Pattern_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_Pattern_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
 
         ' Records the workbook that was active when the dialog opened. With no workbook open,

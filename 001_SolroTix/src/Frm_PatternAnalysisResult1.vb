@@ -249,7 +249,7 @@ Public Class Frm_PatternAnalysisResult1
     End Sub
 
 
-    Private Sub Frm_PatternAnalysisResult_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub Frm_PatternAnalysisResult1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
 
         UpDateMyStatus()

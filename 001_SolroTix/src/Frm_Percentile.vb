@@ -5,7 +5,7 @@ Public Class Frm_Percentile
     Dim CellVal As String = Nothing
     Dim PriAvgVal, SecAvgVal As Double
 
-    Private Sub Frm_PercAnalysis_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Percentile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             cboAnalysisField.Items.Clear()
             For i = 0 To gCFAllFields.Count - 1

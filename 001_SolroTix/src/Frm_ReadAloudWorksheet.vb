@@ -9,7 +9,7 @@ Public Class Frm_ReadAloudWorksheet
     Dim RangeFrom As String = Nothing
     Dim RangeTo As String = Nothing
 
-    Private Sub Frm_ReadAloud_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_ReadAloudWorksheet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         If eCAAT_TS_SelectState = True Then
             QuickTip = "Read Aloud"

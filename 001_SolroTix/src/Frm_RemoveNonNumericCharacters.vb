@@ -6,7 +6,7 @@ Imports Microsoft.Office.Interop.Excel
 
 Public Class Frm_RemoveNonNumericCharacters
 
-    Private Sub Frm_RemoveNonNumericCharacter_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_RemoveNonNumericCharacters_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         If eCAAT_Pro_SelectState = True Then
             QuickTip = "Remove Non-Numeric Characters"
         ElseIf eCAAT_BI_SelectState = True Then

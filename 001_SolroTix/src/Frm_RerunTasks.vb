@@ -408,7 +408,7 @@ Public Class Frm_RerunTasks
             If GFName = "Cluster" Then
                 Dim Frm As New Frm_ClusterResult
                 With Frm
-                    Frm.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                    Frm.Frm_ClusterResult_Load(Nothing, Nothing)
                     Frm.ShowDialog()
                 End With
                 Exit Sub
@@ -424,7 +424,7 @@ Public Class Frm_RerunTasks
             If GFName = "Pattern" Then
                 Dim frm_pattern As New Frm_Pattern_Result
                 With frm_pattern
-                    frm_pattern.Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                    frm_pattern.Frm_Pattern_Result_Load(Nothing, Nothing)
                     frm_pattern.ShowDialog()
                 End With
                 Exit Sub
@@ -842,7 +842,7 @@ Public Class Frm_RerunTasks
             If GFName = "Cluster" Then
                 Dim Frm As New Frm_ClusterResult
                 With Frm
-                    Frm.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                    Frm.Frm_ClusterResult_Load(Nothing, Nothing)
                     Frm.ShowDialog()
                 End With
                 Exit Sub
@@ -858,7 +858,7 @@ Public Class Frm_RerunTasks
             If GFName = "Pattern" Then
                 Dim frm_pattern As New Frm_Pattern_Result
                 With frm_pattern
-                    frm_pattern.Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                    frm_pattern.Frm_Pattern_Result_Load(Nothing, Nothing)
                     frm_pattern.ShowDialog()
                 End With
                 Exit Sub

@@ -6,7 +6,7 @@ Imports Microsoft.Office.Interop
 
 Public Class Frm_SendMail_AllFormatType
 
-    Private Sub Frm_SendMultipleMails_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_SendMail_AllFormatType_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim KStr As String = ""
 

@@ -15,7 +15,7 @@ Public Class Frm_SendMultipleMailsInWord
     ''' example, "$B$2:$B$20" becomes "B2" and "B20". A single-cell selection has no ":", so index 1
     ''' throws and both boxes are left as they were.
     ''' </summary>
-    Private Sub Frm_SendMultipleMails_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_SendMultipleMailsInWord_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Selected_WorkSheet As String = ""
         Selected_WorkSheet = Globals.ThisAddIn.Application.ActiveSheet.Name
         Try

@@ -5,7 +5,7 @@ Imports System.Data.OleDb
 Partial Public Class Frm_Validate_Existence
     Inherits System.Windows.Forms.Form
 
-    Private Sub Frm_Validate_Duplicates_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_Validate_Existence_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' This holds the name of the workbook that was active when the dialog opened.
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         If eLambda_Status = "True" Then

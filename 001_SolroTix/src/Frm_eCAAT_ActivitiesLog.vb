@@ -23,7 +23,7 @@ Public Class Frm_eCAAT_ActivitiesLog
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 
-    Private Sub Frm_RerunTasks_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_eCAAT_ActivitiesLog_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If eCAAT_Pro_SelectState = True Then
             QuickTip = "Activities Log"
         ElseIf eCAAT_BI_SelectState = True Then

@@ -407,7 +407,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             ElseIf GFName = "Cluster" Then
                 Dim CA_frm As New Frm_ClusterResult
                 With CA_frm
-                    CA_frm.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                    CA_frm.Frm_ClusterResult_Load(Nothing, Nothing)
                     CA_frm.ShowDialog()
                 End With
                 Exit Sub
@@ -421,7 +421,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             ElseIf GFName = "Pattern" Then
                 Dim CA_frm As New Frm_Pattern_Result
                 With CA_frm
-                    CA_frm.Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                    CA_frm.Frm_Pattern_Result_Load(Nothing, Nothing)
                     CA_frm.ShowDialog()
                 End With
                 Exit Sub

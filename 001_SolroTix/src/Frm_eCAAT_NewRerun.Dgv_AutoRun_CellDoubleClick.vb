@@ -393,7 +393,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             If GFName = "Cluster" Then
                 Dim frmstr As New Frm_ClusterResult
                 With frmstr
-                    frmstr.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                    frmstr.Frm_ClusterResult_Load(Nothing, Nothing)
                     frmstr.ShowDialog()
                 End With
                 Exit Sub
@@ -413,7 +413,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             If GFName = "Pattern" Then
                 Dim frmstr As New Frm_Pattern_Result
                 With frmstr
-                    frmstr.Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                    frmstr.Frm_Pattern_Result_Load(Nothing, Nothing)
                     frmstr.ShowDialog()
                 End With
                 Exit Sub

@@ -396,7 +396,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 ElseIf gFname = "Cluster" Then
                     Dim Cluster_Frm_Result As New Frm_ClusterResult
                     With Cluster_Frm_Result
-                        Cluster_Frm_Result.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                        Cluster_Frm_Result.Frm_ClusterResult_Load(Nothing, Nothing)
                         Cluster_Frm_Result.ShowDialog()
                     End With
                     Exit Sub
@@ -410,7 +410,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 ElseIf gFname = "Pattern" Then
                     Dim Frm_Analysis_Pattern_Result As New Frm_Pattern_Result
                     With Frm_Analysis_Pattern_Result
-                        Frm_Analysis_Pattern_Result.Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                        Frm_Analysis_Pattern_Result.Frm_Pattern_Result_Load(Nothing, Nothing)
                         Frm_Analysis_Pattern_Result.ShowDialog()
                     End With
                     Exit Sub

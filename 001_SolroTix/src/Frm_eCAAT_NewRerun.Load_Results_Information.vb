@@ -17,7 +17,7 @@ Partial Public Class Frm_eCAAT_NewRerun
     ''' Sets the quick tip and then fills the grid and the saved-template list in two separate Try
     ''' blocks, so a failure in one does not stop the other.
     ''' </summary>
-    Private Sub Frm_AutoRun_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_eCAAT_NewRerun_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         If GlobalVariable1.eCAAT_Pro_SelectState Then
             GlobalVariable1.QuickTip = "Rerun"

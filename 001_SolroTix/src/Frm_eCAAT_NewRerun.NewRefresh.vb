@@ -461,7 +461,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 Case "Cluster"
                     Dim Frm_Cluster_result As New Frm_ClusterResult
                     With Frm_Cluster_result
-                        Frm_Cluster_result.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                        Frm_Cluster_result.Frm_ClusterResult_Load(Nothing, Nothing)
 
                         Frm_Cluster_result.ShowDialog()
                     End With
@@ -480,7 +480,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 Case "Pattern"
                     Dim Frm_p_result As New Frm_Pattern_Result
                     With Frm_p_result
-                        Frm_p_result.Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                        Frm_p_result.Frm_Pattern_Result_Load(Nothing, Nothing)
 
                         Frm_p_result.ShowDialog()
 
@@ -903,7 +903,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     If GFName = "Cluster" Then
                         Dim Rs_frm_ClusterAnalysisResult As New Frm_ClusterResult
                         With Rs_frm_ClusterAnalysisResult
-                            .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                            .Frm_ClusterResult_Load(Nothing, Nothing)
                             .ShowDialog()
 
                         End With
@@ -919,7 +919,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     If GFName = "Pattern" Then
                         Dim Rs_frm_Analysis_Pattern_Result As New Frm_Pattern_Result
                         With Rs_frm_Analysis_Pattern_Result
-                            .Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                            .Frm_Pattern_Result_Load(Nothing, Nothing)
                             .ShowDialog()
 
                         End With

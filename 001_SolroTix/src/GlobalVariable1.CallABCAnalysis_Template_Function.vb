@@ -308,7 +308,7 @@ Partial Public Class GlobalVariable1
             With frmabc
                 ' The result form is loaded and exported without ever being shown, then disposed.
                 ' The export is the only output of this run.
-                .Frm_ABCAnalysisResult_Load(Nothing, Nothing)
+                .Temp_Frm_ABCAnalysisResult_Load(Nothing, Nothing)
                 .Btn_Export_Click(Nothing, Nothing)
                 .Hide()
                 .Dispose()

@@ -240,7 +240,7 @@ Partial Public Class GlobalVariable1
             frm.DataGridView2.DataSource = DataTable2.DefaultView
             frm.TabControl1.TabPages(0).Text = "Pareto-" & par(0)
             frm.TabControl1.TabPages(1).Text = "Pareto-" & par(1)
-            frm.Frm_ParatoAnalysisResult_Load(Nothing, Nothing)
+            frm.Temp_Frm_ParatoAnalysisResult_Load(Nothing, Nothing)
             frm.Btn_Export_Click(Nothing, Nothing)
             frm.Hide()
             frm.Dispose()

@@ -30,7 +30,7 @@ Partial Public Class GlobalVariable1
         Fm.ChkFlag = Pareto_ChkFlag
         Fm.DisplayType = gRePeriodType
         ShowPercentileResult(Fm, labels, New DataGridView() {Fm.DataGridView1, Fm.DataGridView2, Fm.DataGridView3, Fm.DataGridView4, Fm.DataGridView5, Fm.DataGridView6, Fm.DataGridView7, Fm.DataGridView8, Fm.DataGridView9, Fm.DataGridView10, Fm.DataGridView11},
-                             Fm.TabControl1, Fm.Cbo_LoadTab, AddressOf Fm.Frm_PercAnalysisResult_Load, AddressOf Fm.Btn_Export1)
+                             Fm.TabControl1, Fm.Cbo_LoadTab, AddressOf Fm.Frm_PercAnalysisResultData_Load, AddressOf Fm.Btn_Export1)
     End Sub
 
     ''' <summary>

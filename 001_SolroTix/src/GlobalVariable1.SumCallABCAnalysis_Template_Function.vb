@@ -304,7 +304,7 @@ Partial Public Class GlobalVariable1
                 ' handlers are called with Nothing as sender and arguments, so they must not read
                 ' either.
                 With ABC
-                    .Frm_ABCAnalysisResult_Load(Nothing, Nothing)
+                    .Temp_Frm_ABCAnalysisResult_Load(Nothing, Nothing)
                     .Btn_Export_Click(Nothing, Nothing)
                     .Hide()
                     .Dispose()

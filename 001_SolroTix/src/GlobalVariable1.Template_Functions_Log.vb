@@ -34,7 +34,7 @@ Partial Public Class GlobalVariable1
     Public Shared Sub CallCluster_Template_Function()
         Dim Cls As New Frm_ClusterResult
         With Cls
-            .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+            .Frm_ClusterResult_Load(Nothing, Nothing)
             .Btn_Export1()
             .Hide()
             .Dispose()
@@ -55,7 +55,7 @@ Partial Public Class GlobalVariable1
     Public Shared Sub CallPattern_Template_Function()
         Dim Cls As New Frm_Pattern_Result
         With Cls
-            .Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+            .Frm_Pattern_Result_Load(Nothing, Nothing)
             .Btn_Export1()
             .Hide()
             .Dispose()

@@ -217,7 +217,7 @@ Partial Public Class GlobalVariable1
                 CType(frm_ParetoAnalysisResult.TabControl1, TabControl).TabPages(0).Text = "Pareto - " & pareto_perc_str(0) : CType(frm_ParetoAnalysisResult.TabControl1, TabControl).TabPages(1).Text = "Pareto - " & pareto_perc_str(1)
                 ' The form is never shown. Load and export are called directly with Nothing arguments,
                 ' and the export must finish before Dispose on the next lines.
-                frm_ParetoAnalysisResult.Frm_ParatoAnalysisResult_Load(Nothing, Nothing)
+                frm_ParetoAnalysisResult.Temp_Frm_ParatoAnalysisResult_Load(Nothing, Nothing)
                 frm_ParetoAnalysisResult.Btn_Export_Click(Nothing, Nothing)
                 frm_ParetoAnalysisResult.Hide()
                 frm_ParetoAnalysisResult.Dispose()

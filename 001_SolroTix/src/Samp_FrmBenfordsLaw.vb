@@ -26,7 +26,7 @@ Partial Public Class Samp_FrmBenfordsLaw
     Private AryBenfordFld As New ArrayList
     Private AryBenfordFldDel As New ArrayList
 
-    Private Sub FrmBenfordsLaw_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Samp_FrmBenfordsLaw_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' SamplingLoadFields is emptied on every load, and btnGenerate_Click adds the chosen field
         ' to it.

@@ -15,7 +15,7 @@ Public Class Sampling_TopLastRecords
     Public res As String = Nothing
 
     'On Form Load Event:
-    Private Sub FrmTopToLastXRecords_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Sampling_TopLastRecords_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
             If Not ((gCFAllFields.Count <> 0)) Then

@@ -171,7 +171,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
         Next
     End Sub
 
-    Public Sub Frm_ABCAnalysisResult_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub Temp_Frm_ABCAnalysisResult_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         UpDateMyStatus()
 
         NumericSettings(2, False)

@@ -116,7 +116,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
         Next
 
     End Sub
-    Public Sub Frm_ParatoAnalysisResult_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub Temp_Frm_ParatoAnalysisResult_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         UpDateMyStatus()
         NumericSettings(2, False)
         For Each column In DataGridView1.Columns

@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class FrmStatifyNumeric
     Inherits System.Windows.Forms.Form
 
-    Private Sub FrmStaNumeric_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmStatifyNumeric_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Keeps the name of the workbook that was active when the dialog opened.
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         If eLambda_Status = "True" Then

@@ -16,7 +16,7 @@ Partial Public Class Frm_PercentileAnalysisData
     ''' Sets up the dialog from the global mode flags. Each block has its own Try, so a failure in
     ''' one block leaves its remaining controls as designed and the later blocks still run.
     ''' </summary>
-    Private Sub Frm_PercAnalysis_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_PercentileAnalysisData_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Cleared on every load, so nothing from an earlier opening of the dialog carries over.
         SamplingLoadFields.Clear()

@@ -2,7 +2,7 @@ Option Compare Text
 Partial Public Class Frm_Consolidate
     Inherits System.Windows.Forms.Form
 
-    Private Sub FormConsolidate_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_Consolidate_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If eCAAT_Pro_SelectState = True Then
             QuickTip = "Consolidate Columns"
         ElseIf eCAAT_BI_SelectState = True Then

@@ -5,7 +5,7 @@ Partial Public Class Frm_HarmoniseWorksheet
     Inherits System.Windows.Forms.Form
 
 #Region "Load Event"
-    Private Sub Frm_PurifyWorksheet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_HarmoniseWorksheet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Every edition sets the same QuickTip text, so the result does not depend on which flag
         ' is set.
         If eCAAT_Pro_SelectState = True Then

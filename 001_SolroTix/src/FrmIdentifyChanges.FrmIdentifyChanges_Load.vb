@@ -7,7 +7,7 @@ Partial Public Class FrmIdentifyChanges
     ''' except hiding the result panels. With no workbook open, ActiveWorkbook is Nothing and
     ''' setup stops early.
     ''' </summary>
-    Private Sub FrmHighLightChanges_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmIdentifyChanges_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' All three branches set the same help topic.
         If eCAAT_Pro_SelectState = True Then
             GlobalVariable1.QuickTip = "Identify Changes"

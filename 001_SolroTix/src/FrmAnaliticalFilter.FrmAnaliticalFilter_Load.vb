@@ -10,7 +10,7 @@ Partial Public Class FrmAnaliticalFilter
     ''' Fills the sample data, splits the per-type filter lists and fills the field lists. Layout
     ''' stays suspended until the end so the value boxes are restyled in one pass.
     ''' </summary>
-    Private Sub FrmAnaliticalFilterr_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmAnaliticalFilter_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.SuspendLayout()
 
         Cursor = Cursors.WaitCursor

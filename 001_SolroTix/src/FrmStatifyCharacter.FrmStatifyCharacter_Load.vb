@@ -7,7 +7,7 @@ Partial Public Class FrmStatifyCharacter
     ''' Fills the stratify, total and date pick lists from the workbook's known field-type lists and
     ''' records which workbook the dialog was opened for.
     ''' </summary>
-    Private Sub FrmStaCharacter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmStatifyCharacter_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
         If eLambda_Status = "True" Then

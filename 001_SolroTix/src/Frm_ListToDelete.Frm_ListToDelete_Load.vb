@@ -8,7 +8,7 @@ Partial Public Class Frm_ListToDelete
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub Frm_ListToFind_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_ListToDelete_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         If eCAAT_BI_SelectState = True Then
             QuickTip = "List to Delete"

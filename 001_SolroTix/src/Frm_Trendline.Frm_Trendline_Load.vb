@@ -10,7 +10,7 @@ Partial Public Class Frm_Trendline
     ''' enables options only when the active workbook name looks like an Excel file. It also records
     ''' the installed Excel version and then drops the second tab page.
     ''' </summary>
-    Private Sub Frm_TransposeSpecial_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Trendline_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Under Option Compare Text this match ignores case, so "true" or "TRUE" also shows the
         ' two parent/group check boxes.
         If TCAAT_TrendlineStatus = "True" Then

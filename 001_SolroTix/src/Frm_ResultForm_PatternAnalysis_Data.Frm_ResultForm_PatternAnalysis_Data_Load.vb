@@ -15,7 +15,7 @@ Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Partial Public Class Frm_ResultForm_PatternAnalysis_Data
     Inherits System.Windows.Forms.Form
 
-    Public Sub Frm_ResultForm_PatternAnalysis_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub Frm_ResultForm_PatternAnalysis_Data_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Me.Cbo_LoadTab.Items.Add("--None--") 'Default Item added to the Combo. 
         Catch ex As Exception

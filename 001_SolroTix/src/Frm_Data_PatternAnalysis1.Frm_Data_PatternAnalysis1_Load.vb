@@ -7,7 +7,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
     ''' Sets the quick-tip topic, fills the field lists and shows the controls for the current mode.
     ''' A trend line takes precedence over sampling, and in BI mode sampling is not checked at all.
     ''' </summary>
-    Private Sub Frm_PatternAnalysis1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_Data_PatternAnalysis1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If eCAAT_Pro_SelectState = True Then
             If TrendLineStatus = True Then
                 QuickTip = "for Quadrants"

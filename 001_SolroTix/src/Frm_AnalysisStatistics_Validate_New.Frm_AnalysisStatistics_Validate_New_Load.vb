@@ -27,8 +27,8 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
     End Sub
 
 #End Region
-#Region "Frm_AnalysisStatistics_Validate_Load"
-    Private Sub Frm_AnalysisStatistics_Validate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+#Region "Frm_AnalysisStatistics_Validate_New_Load"
+    Private Sub Frm_AnalysisStatistics_Validate_New_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' An active workbook must be open here, since this line runs before the Try and its
         ' failure is not caught.
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name

@@ -9,7 +9,7 @@ Imports System.Data.SqlClient
 Partial Public Class Frm_ClassifyTestNewLogic
     Inherits System.Windows.Forms.Form
 
-    Private Sub FormAnalysisClassify_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_ClassifyTestNewLogic_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         ' In any of the three product modes the tip is always "Group By". Otherwise a trend run

@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class Frm_Cluster
     Inherits System.Windows.Forms.Form
 
-    Private Sub Frm_ClusterAnalysis_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Cluster_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' When no workbook is open, ActiveWorkbook is Nothing and this line throws outside any
         ' Try.
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name

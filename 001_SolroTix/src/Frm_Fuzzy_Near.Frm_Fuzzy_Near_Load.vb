@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class Frm_Fuzzy_Near
     Inherits System.Windows.Forms.Form
 
-    Private Sub Frm_Near_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Fuzzy_Near_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Records the name of the workbook active when the dialog opens. With no workbook open,
         ' ActiveWorkbook is Nothing and this line throws, outside the Try below.

@@ -6,7 +6,7 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Partial Public Class Temp_Frm_Classify
     Inherits System.Windows.Forms.Form
 
-    Private Sub FormAnalysisClassify_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Temp_Frm_Classify_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Quick-tip priority depends on mode. Pro checks only sampling, BI checks only trend line,
         ' and otherwise trend line wins over sampling.
         If GlobalVariable1.eCAAT_Pro_SelectState = True Then

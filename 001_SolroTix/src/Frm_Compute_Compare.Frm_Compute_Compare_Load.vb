@@ -7,7 +7,7 @@ Imports CAAT_Module
 Partial Public Class Frm_Compute_Compare
     Inherits System.Windows.Forms.Form
 
-    Private Sub FormAnalysisClassify_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Frm_Compute_Compare_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Clears results left in the shared list by an earlier run of this dialog before anything
         ' is rebuilt.
         Ary_ComputeAndCompare.Clear()

@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 Partial Public Class Frm_CompareNColumnFourFiles
     Inherits System.Windows.Forms.Form
 
-    Private Sub Frm_CompareNColumnMultiple_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_CompareNColumnFourFiles_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         If GlobalVariable1.eCAAT_Pro_SelectState = True Then
             GlobalVariable1.QuickTip = "CompareNColumn"

@@ -9,7 +9,7 @@ Partial Class Frm_PercAnalysisResultData
     ''' Option Compare Text makes every "=" and Select Case string test here case-insensitive, so
     ''' "details" or "TRUE" also match.
     ''' </summary>
-    Public Sub Frm_PercAnalysisResult_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Public Sub Frm_PercAnalysisResultData_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             ' Only the grid on the selected tab gets its details loaded, and the other grids keep
             ' what they already hold. Any exception here, including one from a Nothing

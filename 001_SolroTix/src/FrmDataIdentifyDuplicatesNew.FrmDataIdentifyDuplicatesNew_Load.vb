@@ -10,7 +10,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
     ''' <summary>
     ''' Wired to HandleCreated rather than Load, so this runs whenever the window handle is created.
     ''' </summary>
-    Private Sub FrmDataIdentifyDuplicates_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
+    Private Sub FrmDataIdentifyDuplicatesNew_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
         SamplingLoadFields.Clear()
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         SelectedUniqueColName.Clear()

@@ -5,7 +5,7 @@ Partial Public Class Frm_Pattern_Result
     Inherits System.Windows.Forms.Form
 
 
-    Public Sub Frm_Analysis_Pattern_Result_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Public Sub Frm_Pattern_Result_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The sampling button is visible only while Sampling_Status is True.
         If Sampling_Status = True Then

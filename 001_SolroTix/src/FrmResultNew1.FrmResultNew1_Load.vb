@@ -9,7 +9,7 @@ Partial Public Class FrmResultNew1
     ''' Runs the analysis named by GFName and fills the grid. Any failure outside the inner handlers
     ''' closes the form, and the correlation path returns early.
     ''' </summary>
-    Private Sub FrmResultNew_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmResultNew1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         STartProgressBar()
 
         QryString = Nothing

@@ -8,7 +8,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub FrmAging_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FrmStratifyAgingTwoFlds_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Records the workbook that was active when the dialog opened.
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 

@@ -11,7 +11,7 @@ Partial Public Class Frm_TCAAT_Sparklines
     ''' On load, choose between two layouts. A workbook with an Excel file name gets column and sort
     ''' options. Any other workbook gets a save location instead.
     ''' </summary>
-    Private Sub Frm_Sparklines_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Frm_TCAAT_Sparklines_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
 
 
