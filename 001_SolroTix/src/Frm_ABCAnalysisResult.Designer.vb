@@ -50,7 +50,7 @@ Partial Class Frm_ABCAnalysisResult
         Me.TabControl1.Name = "TabControl1"
         Me.TabControl1.Location = New System.Drawing.Point(12, 36)
         Me.TabControl1.Size = New System.Drawing.Size(736, 430)
-        Me.TabControl1.Anchor = CType(15, System.Windows.Forms.AnchorStyles)
+        Me.TabControl1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         '
         'TabPage_Rule1
         '
@@ -134,7 +134,7 @@ Partial Class Frm_ABCAnalysisResult
         Me.Btn_Cancel.Text = "Close"
         Me.Btn_Cancel.Location = New System.Drawing.Point(663, 480)
         Me.Btn_Cancel.Size = New System.Drawing.Size(85, 26)
-        Me.Btn_Cancel.Anchor = CType(10, System.Windows.Forms.AnchorStyles)
+        Me.Btn_Cancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         '
         'Btn_Export
         '
@@ -142,7 +142,7 @@ Partial Class Frm_ABCAnalysisResult
         Me.Btn_Export.Text = "Export to Excel"
         Me.Btn_Export.Location = New System.Drawing.Point(545, 480)
         Me.Btn_Export.Size = New System.Drawing.Size(110, 26)
-        Me.Btn_Export.Anchor = CType(10, System.Windows.Forms.AnchorStyles)
+        Me.Btn_Export.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         '
         'Frm_ABCAnalysisResult
         '

@@ -51,7 +51,7 @@ Partial Class Frm_ExportResult
         Me.TableLayoutPanel3.Size = New System.Drawing.Size(736, 410)
         Me.TableLayoutPanel3.ColumnCount = 1
         Me.TableLayoutPanel3.RowCount = 1
-        Me.TableLayoutPanel3.Anchor = CType(7, System.Windows.Forms.AnchorStyles)
+        Me.TableLayoutPanel3.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         '
         'Btn_Help
         '
@@ -59,7 +59,7 @@ Partial Class Frm_ExportResult
         Me.Btn_Help.Text = "&Help"
         Me.Btn_Help.Location = New System.Drawing.Point(12, 454)
         Me.Btn_Help.Size = New System.Drawing.Size(85, 26)
-        Me.Btn_Help.Anchor = CType(6, System.Windows.Forms.AnchorStyles)
+        Me.Btn_Help.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         '
         'Btn_Extract
         '
@@ -67,7 +67,7 @@ Partial Class Frm_ExportResult
         Me.Btn_Extract.Text = "E&xtract"
         Me.Btn_Extract.Location = New System.Drawing.Point(570, 454)
         Me.Btn_Extract.Size = New System.Drawing.Size(85, 26)
-        Me.Btn_Extract.Anchor = CType(10, System.Windows.Forms.AnchorStyles)
+        Me.Btn_Extract.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         '
         'Btn_Cancel
         '
@@ -75,7 +75,7 @@ Partial Class Frm_ExportResult
         Me.Btn_Cancel.Text = "&Cancel"
         Me.Btn_Cancel.Location = New System.Drawing.Point(663, 454)
         Me.Btn_Cancel.Size = New System.Drawing.Size(85, 26)
-        Me.Btn_Cancel.Anchor = CType(10, System.Windows.Forms.AnchorStyles)
+        Me.Btn_Cancel.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         '
         'Frm_ExportResult
         '

@@ -35,7 +35,7 @@ Partial Class Frm_HtmlScraper_Result
         Me.DataGridView1.ReadOnly = True
         Me.DataGridView1.AllowUserToAddRows = False
         Me.DataGridView1.AllowUserToDeleteRows = False
-        Me.DataGridView1.Anchor = CType(15, System.Windows.Forms.AnchorStyles)
+        Me.DataGridView1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         '
         'lblRecords
         '
@@ -44,7 +44,7 @@ Partial Class Frm_HtmlScraper_Result
         Me.lblRecords.Location = New System.Drawing.Point(12, 424)
         Me.lblRecords.Size = New System.Drawing.Size(300, 20)
         Me.lblRecords.AutoSize = False
-        Me.lblRecords.Anchor = CType(6, System.Windows.Forms.AnchorStyles)
+        Me.lblRecords.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         '
         'Btn_Close
         '
@@ -52,7 +52,7 @@ Partial Class Frm_HtmlScraper_Result
         Me.Btn_Close.Text = "Close"
         Me.Btn_Close.Location = New System.Drawing.Point(603, 422)
         Me.Btn_Close.Size = New System.Drawing.Size(85, 26)
-        Me.Btn_Close.Anchor = CType(10, System.Windows.Forms.AnchorStyles)
+        Me.Btn_Close.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         '
         'Frm_HtmlScraper_Result
         '
