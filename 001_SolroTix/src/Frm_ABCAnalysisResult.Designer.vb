@@ -151,8 +151,6 @@ Partial Class Frm_ABCAnalysisResult
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.Btn_Cancel)
         Me.Controls.Add(Me.Btn_Export)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.CancelButton = Me.Btn_Cancel

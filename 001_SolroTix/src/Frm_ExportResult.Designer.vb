@@ -85,8 +85,6 @@ Partial Class Frm_ExportResult
         Me.Controls.Add(Me.Btn_Help)
         Me.Controls.Add(Me.Btn_Extract)
         Me.Controls.Add(Me.Btn_Cancel)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.CancelButton = Me.Btn_Cancel

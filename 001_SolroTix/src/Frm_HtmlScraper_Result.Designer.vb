@@ -60,8 +60,6 @@ Partial Class Frm_HtmlScraper_Result
         Me.Controls.Add(Me.DataGridView1)
         Me.Controls.Add(Me.lblRecords)
         Me.Controls.Add(Me.Btn_Close)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.CancelButton = Me.Btn_Close
