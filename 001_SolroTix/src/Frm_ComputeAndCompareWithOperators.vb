@@ -84,8 +84,8 @@ Public Class Frm_ComputeAndCompareWithOperators
             Dim matched As Boolean = False
             Try
                 Dim a As Object = row(cboFirstField.Text)
-                Dim b As Object = If(cboSecondField.Text = ValueItem, CObj(txtSecondValue.Text), row(cboSecondField.Text))
-                Dim target As Object = If(cboCompareField.Text = ValueItem, CObj(txtCompareValue.Text), row(cboCompareField.Text))
+                Dim b As Object = If(cboSecondField.Text = ValueItem, txtSecondValue.Text, row(cboSecondField.Text))
+                Dim target As Object = If(cboCompareField.Text = ValueItem, txtCompareValue.Text, row(cboCompareField.Text))
                 computed = Compute(a, b, cboOperator.Text)
                 matched = CompareValues(computed, target, cboCompareOperator.Text)
             Catch ex As Exception
