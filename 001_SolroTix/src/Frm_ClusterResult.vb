@@ -3,7 +3,7 @@ Option Compare Text
 Imports System.Data.OleDb
 
 ''' <summary>
-''' The one-field cluster result that Frm_Cluster opens (the class was missing from the sources; written from its callers).
+''' The one-field cluster result that Frm_Cluster opens.
 ''' Each interval of gReFirstFld set in Frm_Cluster (Perc_Ary_StartVal/EndVal) is a cluster with a tab of its own,
 ''' Cluster-1 to Cluster-9, and Cluster-All joins them. Details lists each value of the field in the cluster with its
 ''' count and sum; Summary gives the count and sum of the cluster. Both are split by the group-by field when one is chosen.
