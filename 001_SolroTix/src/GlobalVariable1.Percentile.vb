@@ -1,6 +1,6 @@
 Option Compare Text
 
-Imports Excel1 = Microsoft.Office.Interop.Excel
+Imports Excel = Microsoft.Office.Interop.Excel
 
 Partial Public Class GlobalVariable1
 
@@ -30,7 +30,7 @@ Partial Public Class GlobalVariable1
         Fm.ChkFlag = Pareto_ChkFlag
         Fm.DisplayType = gRePeriodType
         ShowPercentileResult(Fm, labels, New DataGridView() {Fm.DataGridView1, Fm.DataGridView2, Fm.DataGridView3, Fm.DataGridView4, Fm.DataGridView5, Fm.DataGridView6, Fm.DataGridView7, Fm.DataGridView8, Fm.DataGridView9, Fm.DataGridView10, Fm.DataGridView11},
-                             Fm.TabControl1, Fm.Cbo_LoadTab, AddressOf Fm.Frm_PercAnalysisResult_Load, AddressOf Fm.Btn_Export1)
+                             Fm.TabControl1, Fm.Cbo_LoadTab, AddressOf Fm.Frm_PercAnalysisResultData_Load, AddressOf Fm.Btn_Export1)
     End Sub
 
     ''' <summary>
@@ -164,7 +164,7 @@ Partial Public Class GlobalVariable1
                 ' Copying several sheets at once puts them in one new workbook, which becomes the
                 ' active one.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(names).Copy()
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(WB_Location & WB_Name, Excel1.XlFileFormat.xlOpenXMLWorkbook, , , , False)
+                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(WB_Location & WB_Name, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False)
                 Globals.ThisAddIn.Application.Workbooks(sourceBook).Activate()
                 For Each name As String In names
                     Globals.ThisAddIn.Application.Sheets(name).Delete()
