@@ -309,7 +309,7 @@ Public Class FrmColumnProperties
     ''' This handles the Cancel button, which is also the form's CancelButton, so Esc closes the
     ''' form too.
     ''' </summary>
-    Private Sub Button_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Cancel.Click
+    Private Sub Button_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Cancel.Click
         Me.Close()
         System.GC.Collect()
     End Sub

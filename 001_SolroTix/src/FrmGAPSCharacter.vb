@@ -489,7 +489,7 @@ ylp:
 
     End Sub
 
-    Private Sub txtResultCharacterGapDetectionFieldMaskVal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtResultCharacterGapDetectionFieldMaskVal2.KeyPress
+    Private Sub txtResultCharacterGapDetectionFieldMaskVal2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtResultCharacterGapDetectionFieldMaskVal2.KeyPress
         If Char.IsLetter("c"c) Or Char.IsLetter("n"c) Or Char.IsLetter("C"c) Or Char.IsLetter("N"c) Then
             'True
         Else
@@ -550,7 +550,7 @@ ylp:
     ''' <summary>
     ''' The mask box takes only c or n in either case, plus Backspace and Space.
     ''' </summary>
-    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtResultCharacterGapDetectionFieldMaskVal.KeyPress
+    Private Sub txtResultCharacterGapDetectionFieldMaskVal_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtResultCharacterGapDetectionFieldMaskVal.KeyPress
         If Asc(e.KeyChar) = Keys.Back Then
 
         ElseIf Asc(e.KeyChar) = Keys.Space Then

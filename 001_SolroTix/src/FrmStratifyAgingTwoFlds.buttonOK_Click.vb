@@ -384,7 +384,7 @@ lbl1:
             Txt_TF_IncVal.Text = ""
         End If
     End Sub
-    Private Sub dgIntervals1_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgIntervals11.CellContentClick
+    Private Sub dgIntervals11_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgIntervals11.CellContentClick
 
         If (IsNumeric(dgIntervals1.Text)) Then
         Else
@@ -548,7 +548,7 @@ lbl1:
     End Sub
 
 
-    Private Sub dgIntervals1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dgIntervals11.KeyPress
+    Private Sub dgIntervals11_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles dgIntervals11.KeyPress
         If IsNumeric(dgIntervals1.Text) Then
 
         Else

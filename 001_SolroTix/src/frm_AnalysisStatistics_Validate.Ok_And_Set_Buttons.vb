@@ -628,7 +628,7 @@ Partial Public Class Frm_AnalysisStatistics_Validate
     ''' Despite its name, this runs for cb_NSelectAll. It uses Click, not CheckedChanged, so it
     ''' reacts to the user and not to Checked being set from code.
     ''' </summary>
-    Private Sub cb_NAveragePositive_Click(sender As Object, e As EventArgs) Handles cb_NSelectAll.Click
+    Private Sub cb_NSelectAll_Click(sender As Object, e As EventArgs) Handles cb_NSelectAll.Click
 
         Dim ch As CheckBox = Nothing
         If cb_NSelectAll.Checked = True Then
