@@ -609,8 +609,8 @@ Public Class Frm_SplitSheet_ByDateTime
                 End If
             End If
             ' In background mode the step is logged and handed to a separate process, with its
-            ' arguments joined by single spaces. The form then closes without running the query
-            ' here.
+            ' arguments joined by single spaces and the connection values each in quotes. The form
+            ' then closes without running the query here.
             If Svr_sCAAT_Work_In_Background = True Then
                 temp_GFunName = GFName
                 AddTo_TemplateLog(1)
@@ -622,7 +622,7 @@ Public Class Frm_SplitSheet_ByDateTime
                         MessageBox.Show("Tasks will be performed in the background, you can continue working on the current workbook. Message will be displayed after completion of the tasks.", "eC-Template", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         processThread.Show("sCAAT Task Running")
                         Dim ArgString As String = Nothing
-                        ArgString = Temp_ID & " " & "Nothing" & " " & Svr_Con_Server_Name & " " & Svr_Con_Initial_Catalog & " " & Svr_Con_UName & " " & Svr_Con_Pwd
+                        ArgString = Temp_ID & " " & "Nothing" & " """ & Svr_Con_Server_Name & """ """ & Svr_Con_Initial_Catalog & """ """ & Svr_Con_UName & """ """ & Svr_Con_Pwd & """"
                         Dim cmdPInfo As System.Diagnostics.ProcessStartInfo
                         cmdPInfo = New System.Diagnostics.ProcessStartInfo
                         cmdPInfo.FileName = "C:\ProgramData\PRISAREX\eCAAT\Fabrikam_sCAAT.exe"

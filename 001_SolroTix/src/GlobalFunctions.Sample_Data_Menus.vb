@@ -146,9 +146,9 @@ Partial Public Class GlobalFunctions
             Else
                 Try
                     System.IO.Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName)
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName, "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", Environment.UserDomainName & "\" & Environment.UserName)
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", Environment.UserDomainName & "\" & Environment.UserName)
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName, Environment.UserDomainName & "\" & Environment.UserName)
                 Catch ex As Exception
 
                 End Try

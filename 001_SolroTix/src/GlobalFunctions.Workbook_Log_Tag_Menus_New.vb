@@ -172,11 +172,11 @@ CheckOrgann1:
                 ' steps below still run.
                 Try
                     Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName)
-                    ' Permissions are set on each level in turn, from WINCER down to the user's
+                    ' Permissions are set on each level in turn, from PRISAREX down to the user's
                     ' own folder.
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName, "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", Environment.UserDomainName & "\" & Environment.UserName)
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", Environment.UserDomainName & "\" & Environment.UserName)
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName, Environment.UserDomainName & "\" & Environment.UserName)
                 Catch ex As Exception
                 End Try
             End If

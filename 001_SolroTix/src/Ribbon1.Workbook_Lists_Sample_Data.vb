@@ -236,10 +236,10 @@ Partial Public Class Ribbon1
                 ' File.Exists check below decides whether anything opens.
                 Try
                     Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName)
-                    ' Both shared parent folders are opened to every user account, so later users
-                    ' can create their own subfolders.
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
+                    ' Both shared parent folders are opened to the account that runs this, not to
+                    ' every user account.
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", Environment.UserDomainName & "\" & Environment.UserName)
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", Environment.UserDomainName & "\" & Environment.UserName)
                 Catch ex As Exception
                 End Try
             End If
@@ -288,8 +288,8 @@ Partial Public Class Ribbon1
             If Not Directory.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName) Then
                 Try
                     Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName)
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", Environment.UserDomainName & "\" & Environment.UserName)
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", Environment.UserDomainName & "\" & Environment.UserName)
                 Catch ex As Exception
                 End Try
             End If

@@ -614,9 +614,9 @@ Partial Public Class Class_exe_Loading
                                 Else
                                     Try
                                         Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files")
-                                        GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
-                                        GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
-                                        GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files", "Everyone")
+                                        GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", Environment.UserDomainName & "\" & Environment.UserName)
+                                        GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", Environment.UserDomainName & "\" & Environment.UserName)
+                                        GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files", Environment.UserDomainName & "\" & Environment.UserName)
                                     Catch ex As Exception
                                     End Try
                                 End If

@@ -84,7 +84,7 @@ Partial Public Class Frm_WinCAAT_EXE
 
         Try
             Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files")
-            GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files", "Everyone")
+            GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files", Environment.UserDomainName & "\" & Environment.UserName)
 
         Catch ex As Exception
 
