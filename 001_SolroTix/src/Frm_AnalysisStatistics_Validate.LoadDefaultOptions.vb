@@ -22,11 +22,9 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             ' depends on Option Strict being off for this file.
             Dim ltext_value As String = Nothing
 
-            ' When a value is missing, GetValue returns the default "", which is not a number. The
-            ' comparison on the next line then throws, so every checkbox after it keeps its
-            ' current state. This makes the order of the reads matter: one missing value early on
-            ' leaves the rest of the form untouched.
-            ltext_value = rkApp.GetValue("gReNAvgPos", "")
+            ' When a value is missing, GetValue returns the default "0", so its box is cleared and
+            ' the reads after it go on.
+            ltext_value = rkApp.GetValue("gReNAvgPos", "0")
             ' The string is compared to the Integer 1 as a number, not as text. So "1", "01" and
             ' "1.0" all tick the box, "0" and "2" clear it, and text such as "yes" throws. A DWORD
             ' value of 1 becomes the string "1" and ticks the box.
@@ -36,35 +34,35 @@ Partial Public Class Frm_AnalysisStatistics_Validate
                 cb_NAveragePositive.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNAvgNeg", "")
+            ltext_value = rkApp.GetValue("gReNAvgNeg", "0")
             If ltext_value = 1 Then
                 cb_NAverageNegetive.Checked = True
             Else
                 cb_NAverageNegetive.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNSumNeg", "")
+            ltext_value = rkApp.GetValue("gReNSumNeg", "0")
             If ltext_value = 1 Then
                 cb_NSumNegetive.Checked = True
             Else
                 cb_NSumNegetive.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNNegNo", "")
+            ltext_value = rkApp.GetValue("gReNNegNo", "0")
             If ltext_value = 1 Then
                 cb_NNumberNegetive.Checked = True
             Else
                 cb_NNumberNegetive.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNPosNo", "")
+            ltext_value = rkApp.GetValue("gReNPosNo", "0")
             If ltext_value = 1 Then
                 cb_NNumberPositive.Checked = True
             Else
                 cb_NNumberPositive.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNZeroNo", "")
+            ltext_value = rkApp.GetValue("gReNZeroNo", "0")
             If ltext_value = 1 Then
                 cb_NNumberZeroValue.Checked = True
             Else
@@ -73,14 +71,14 @@ Partial Public Class Frm_AnalysisStatistics_Validate
 
             ' Registry value names are not case sensitive, so the capital U in this name does not
             ' have to match how the name was written when it was saved.
-            ltext_value = rkApp.GetValue("gReNNUllNo", "")
+            ltext_value = rkApp.GetValue("gReNNUllNo", "0")
             If ltext_value = 1 Then
                 cb_NNullValues.Checked = True
             Else
                 cb_NNullValues.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNSumAll", "")
+            ltext_value = rkApp.GetValue("gReNSumAll", "0")
             If ltext_value = 1 Then
                 cb_NSum.Checked = True
             Else
@@ -89,7 +87,7 @@ Partial Public Class Frm_AnalysisStatistics_Validate
 
             ' gReNTot sets the total row count box for numeric columns. Its date and text versions
             ' are gReDTot and gReCTot.
-            ltext_value = rkApp.GetValue("gReNTot", "")
+            ltext_value = rkApp.GetValue("gReNTot", "0")
             If ltext_value = 1 Then
                 cb_NTotalRows.Checked = True
             Else
@@ -97,42 +95,42 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             End If
 
 
-            ltext_value = rkApp.GetValue("gReNMinVal", "")
+            ltext_value = rkApp.GetValue("gReNMinVal", "0")
             If ltext_value = 1 Then
                 cb_NMinValue.Checked = True
             Else
                 cb_NMinValue.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNMaxVal", "")
+            ltext_value = rkApp.GetValue("gReNMaxVal", "0")
             If ltext_value = 1 Then
                 cb_NMaxValue.Checked = True
             Else
                 cb_NMaxValue.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNAbs", "")
+            ltext_value = rkApp.GetValue("gReNAbs", "0")
             If ltext_value = 1 Then
                 cb_NAbsolute.Checked = True
             Else
                 cb_NAbsolute.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNNetVal", "")
+            ltext_value = rkApp.GetValue("gReNNetVal", "0")
             If ltext_value = 1 Then
                 cb_NNetvalue.Checked = True
             Else
                 cb_NNetvalue.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNRange", "")
+            ltext_value = rkApp.GetValue("gReNRange", "0")
             If ltext_value = 1 Then
                 cb_NRange.Checked = True
             Else
                 cb_NRange.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReNVari", "")
+            ltext_value = rkApp.GetValue("gReNVari", "0")
             If ltext_value = 1 Then
                 cb_NVariance.Checked = True
             Else
@@ -143,84 +141,84 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             ' The month values are numbered 1 to 12 from January to December. For example, gReDPM6
             ' sets cb_DPJune and gReDPM12 sets cb_DPDec. Keep this numbering if months are ever
             ' read in a loop.
-            ltext_value = rkApp.GetValue("gReDPM1", "")
+            ltext_value = rkApp.GetValue("gReDPM1", "0")
             If ltext_value = 1 Then
                 cb_DPJan.Checked = True
             Else
                 cb_DPJan.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM2", "")
+            ltext_value = rkApp.GetValue("gReDPM2", "0")
             If ltext_value = 1 Then
                 cb_DPFeb.Checked = True
             Else
                 cb_DPFeb.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM3", "")
+            ltext_value = rkApp.GetValue("gReDPM3", "0")
             If ltext_value = 1 Then
                 cb_DPMar.Checked = True
             Else
                 cb_DPMar.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM4", "")
+            ltext_value = rkApp.GetValue("gReDPM4", "0")
             If ltext_value = 1 Then
                 cb_DPApr.Checked = True
             Else
                 cb_DPApr.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM5", "")
+            ltext_value = rkApp.GetValue("gReDPM5", "0")
             If ltext_value = 1 Then
                 cb_DPMay.Checked = True
             Else
                 cb_DPMay.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM6", "")
+            ltext_value = rkApp.GetValue("gReDPM6", "0")
             If ltext_value = 1 Then
                 cb_DPJune.Checked = True
             Else
                 cb_DPJune.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM7", "")
+            ltext_value = rkApp.GetValue("gReDPM7", "0")
             If ltext_value = 1 Then
                 cb_DPJuly.Checked = True
             Else
                 cb_DPJuly.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM8", "")
+            ltext_value = rkApp.GetValue("gReDPM8", "0")
             If ltext_value = 1 Then
                 cb_DPAug.Checked = True
             Else
                 cb_DPAug.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM9", "")
+            ltext_value = rkApp.GetValue("gReDPM9", "0")
             If ltext_value = 1 Then
                 cb_DPSep.Checked = True
             Else
                 cb_DPSep.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM10", "")
+            ltext_value = rkApp.GetValue("gReDPM10", "0")
             If ltext_value = 1 Then
                 cb_DPOct.Checked = True
             Else
                 cb_DPOct.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM11", "")
+            ltext_value = rkApp.GetValue("gReDPM11", "0")
             If ltext_value = 1 Then
                 cb_DPNov.Checked = True
             Else
                 cb_DPNov.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPM12", "")
+            ltext_value = rkApp.GetValue("gReDPM12", "0")
             If ltext_value = 1 Then
                 cb_DPDec.Checked = True
             Else
@@ -230,28 +228,28 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             ' These four values are the date column summaries: record count, null count, latest
             ' date and earliest date. Their order among the other date values does not matter,
             ' except that a failing read stops every read after it.
-            ltext_value = rkApp.GetValue("gReDTot", "")
+            ltext_value = rkApp.GetValue("gReDTot", "0")
             If ltext_value = 1 Then
                 cb_DNoRecords.Checked = True
             Else
                 cb_DNoRecords.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDNlNo", "")
+            ltext_value = rkApp.GetValue("gReDNlNo", "0")
             If ltext_value = 1 Then
                 cb_DNullValues.Checked = True
             Else
                 cb_DNullValues.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDLatD", "")
+            ltext_value = rkApp.GetValue("gReDLatD", "0")
             If ltext_value = 1 Then
                 cb_DLatestDate.Checked = True
             Else
                 cb_DLatestDate.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDEarD", "")
+            ltext_value = rkApp.GetValue("gReDEarD", "0")
             If ltext_value = 1 Then
                 cb_DEarliestDate.Checked = True
             Else
@@ -261,49 +259,49 @@ Partial Public Class Frm_AnalysisStatistics_Validate
             ' The weekday values are numbered 1 to 7 from Monday to Sunday. For example, gReDPW1
             ' is cb_DMonday and gReDPW7 is cb_DSunday. This is not the DayOfWeek numbering, where
             ' Sunday is 0, so a value cannot be used as a DayOfWeek without remapping it.
-            ltext_value = rkApp.GetValue("gReDPW1", "")
+            ltext_value = rkApp.GetValue("gReDPW1", "0")
             If ltext_value = 1 Then
                 cb_DMonday.Checked = True
             Else
                 cb_DMonday.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPW2", "")
+            ltext_value = rkApp.GetValue("gReDPW2", "0")
             If ltext_value = 1 Then
                 cb_DTuesday.Checked = True
             Else
                 cb_DTuesday.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPW3", "")
+            ltext_value = rkApp.GetValue("gReDPW3", "0")
             If ltext_value = 1 Then
                 cb_DWednesday.Checked = True
             Else
                 cb_DWednesday.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPW4", "")
+            ltext_value = rkApp.GetValue("gReDPW4", "0")
             If ltext_value = 1 Then
                 cb_DThursday.Checked = True
             Else
                 cb_DThursday.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPW5", "")
+            ltext_value = rkApp.GetValue("gReDPW5", "0")
             If ltext_value = 1 Then
                 cb_DFriday.Checked = True
             Else
                 cb_DFriday.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPW6", "")
+            ltext_value = rkApp.GetValue("gReDPW6", "0")
             If ltext_value = 1 Then
                 cb_dSaturday.Checked = True
             Else
                 cb_dSaturday.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReDPW7", "")
+            ltext_value = rkApp.GetValue("gReDPW7", "0")
             If ltext_value = 1 Then
                 cb_DSunday.Checked = True
             Else
@@ -312,28 +310,28 @@ Partial Public Class Frm_AnalysisStatistics_Validate
 
             ' The text column options start here. There are four summary values, then one value
             ' for each starting letter.
-            ltext_value = rkApp.GetValue("gReCTot", "")
+            ltext_value = rkApp.GetValue("gReCTot", "0")
             If ltext_value = 1 Then
                 cb_CNoOfRows.Checked = True
             Else
                 cb_CNoOfRows.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCSVal", "")
+            ltext_value = rkApp.GetValue("gReCSVal", "0")
             If ltext_value = 1 Then
                 cb_CStatingValue.Checked = True
             Else
                 cb_CStatingValue.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCEVal", "")
+            ltext_value = rkApp.GetValue("gReCEVal", "0")
             If ltext_value = 1 Then
                 cb_CEndingValue.Checked = True
             Else
                 cb_CEndingValue.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCNUllNo", "")
+            ltext_value = rkApp.GetValue("gReCNUllNo", "0")
             If ltext_value = 1 Then
                 cb_CNullValues.Checked = True
             Else
@@ -342,183 +340,184 @@ Partial Public Class Frm_AnalysisStatistics_Validate
 
             ' Each letter from A to Z has its own value, gReCStartA to gReCStartZ, matching
             ' cb_CStartA to cb_CStartZ: 26 reads in total. Because any failing read stops the
-            ' load, a missing gReCStartM leaves the boxes for M through Z unchanged.
-            ltext_value = rkApp.GetValue("gReCStartA", "")
+            ' load, a gReCStartM holding text such as "yes" leaves the boxes for M through Z
+            ' unchanged.
+            ltext_value = rkApp.GetValue("gReCStartA", "0")
             If ltext_value = 1 Then
                 cb_CStartA.Checked = True
             Else
                 cb_CStartA.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartB", "")
+            ltext_value = rkApp.GetValue("gReCStartB", "0")
             If ltext_value = 1 Then
                 cb_CStartB.Checked = True
             Else
                 cb_CStartB.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartC", "")
+            ltext_value = rkApp.GetValue("gReCStartC", "0")
             If ltext_value = 1 Then
                 cb_CStartC.Checked = True
             Else
                 cb_CStartC.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartD", "")
+            ltext_value = rkApp.GetValue("gReCStartD", "0")
             If ltext_value = 1 Then
                 cb_CStartD.Checked = True
             Else
                 cb_CStartD.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartE", "")
+            ltext_value = rkApp.GetValue("gReCStartE", "0")
             If ltext_value = 1 Then
                 cb_CStartE.Checked = True
             Else
                 cb_CStartE.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartF", "")
+            ltext_value = rkApp.GetValue("gReCStartF", "0")
             If ltext_value = 1 Then
                 cb_CStartF.Checked = True
             Else
                 cb_CStartF.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartG", "")
+            ltext_value = rkApp.GetValue("gReCStartG", "0")
             If ltext_value = 1 Then
                 cb_CStartG.Checked = True
             Else
                 cb_CStartG.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartH", "")
+            ltext_value = rkApp.GetValue("gReCStartH", "0")
             If ltext_value = 1 Then
                 cb_CStartH.Checked = True
             Else
                 cb_CStartH.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartI", "")
+            ltext_value = rkApp.GetValue("gReCStartI", "0")
             If ltext_value = 1 Then
                 cb_CStartI.Checked = True
             Else
                 cb_CStartI.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartJ", "")
+            ltext_value = rkApp.GetValue("gReCStartJ", "0")
             If ltext_value = 1 Then
                 cb_CStartJ.Checked = True
             Else
                 cb_CStartJ.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartK", "")
+            ltext_value = rkApp.GetValue("gReCStartK", "0")
             If ltext_value = 1 Then
                 cb_CStartK.Checked = True
             Else
                 cb_CStartK.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartL", "")
+            ltext_value = rkApp.GetValue("gReCStartL", "0")
             If ltext_value = 1 Then
                 cb_CStartL.Checked = True
             Else
                 cb_CStartL.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartM", "")
+            ltext_value = rkApp.GetValue("gReCStartM", "0")
             If ltext_value = 1 Then
                 cb_CStartM.Checked = True
             Else
                 cb_CStartM.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartN", "")
+            ltext_value = rkApp.GetValue("gReCStartN", "0")
             If ltext_value = 1 Then
                 cb_CStartN.Checked = True
             Else
                 cb_CStartN.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartO", "")
+            ltext_value = rkApp.GetValue("gReCStartO", "0")
             If ltext_value = 1 Then
                 cb_CStartO.Checked = True
             Else
                 cb_CStartO.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartP", "")
+            ltext_value = rkApp.GetValue("gReCStartP", "0")
             If ltext_value = 1 Then
                 cb_CStartP.Checked = True
             Else
                 cb_CStartP.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartQ", "")
+            ltext_value = rkApp.GetValue("gReCStartQ", "0")
             If ltext_value = 1 Then
                 cb_CStartQ.Checked = True
             Else
                 cb_CStartQ.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartR", "")
+            ltext_value = rkApp.GetValue("gReCStartR", "0")
             If ltext_value = 1 Then
                 cb_CStartR.Checked = True
             Else
                 cb_CStartR.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartS", "")
+            ltext_value = rkApp.GetValue("gReCStartS", "0")
             If ltext_value = 1 Then
                 cb_CStartS.Checked = True
             Else
                 cb_CStartS.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartT", "")
+            ltext_value = rkApp.GetValue("gReCStartT", "0")
             If ltext_value = 1 Then
                 cb_CStartT.Checked = True
             Else
                 cb_CStartT.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartU", "")
+            ltext_value = rkApp.GetValue("gReCStartU", "0")
             If ltext_value = 1 Then
                 cb_CStartU.Checked = True
             Else
                 cb_CStartU.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartV", "")
+            ltext_value = rkApp.GetValue("gReCStartV", "0")
             If ltext_value = 1 Then
                 cb_CStartV.Checked = True
             Else
                 cb_CStartV.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartW", "")
+            ltext_value = rkApp.GetValue("gReCStartW", "0")
             If ltext_value = 1 Then
                 cb_CStartW.Checked = True
             Else
                 cb_CStartW.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartX", "")
+            ltext_value = rkApp.GetValue("gReCStartX", "0")
             If ltext_value = 1 Then
                 cb_CStartX.Checked = True
             Else
                 cb_CStartX.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartY", "")
+            ltext_value = rkApp.GetValue("gReCStartY", "0")
             If ltext_value = 1 Then
                 cb_CStartY.Checked = True
             Else
                 cb_CStartY.Checked = False
             End If
 
-            ltext_value = rkApp.GetValue("gReCStartZ", "")
+            ltext_value = rkApp.GetValue("gReCStartZ", "0")
             If ltext_value = 1 Then
                 cb_CStartZ.Checked = True
             Else

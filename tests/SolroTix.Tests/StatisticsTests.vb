@@ -277,4 +277,20 @@ Public Class StatisticsTests
         Assert.Equal({"STATISTICS"}, num)
         Assert.Equal({"STATISTICS|Booked", "Total No of Records|5"}, dates.Take(2))
     End Sub
+
+    ''' <summary>Column statistics options with one never saved (the average of negative records): the options after it
+    ''' still take their saved state, April among them (the saved defaults tick it).</summary>
+    <Theory>
+    <InlineData("Frm_AnalysisStatistics_Validate_New")>
+    <InlineData("Frm_AnalysisStatistics_Validate")>
+    Public Sub Statistics_AnOptionNeverSavedLeavesTheLaterOptionsAsSaved(form As String)
+        SolroTix.GlobalVariable1.LoadStatistics()
+        Using key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\MicrosoftWave3XL\\JavaVM", True)
+            key.DeleteValue("gReNAvgNeg", False)
+        End Using
+        Using f = CType(Activator.CreateInstance(GetType(SolroTix.ThisAddIn).Assembly.GetType("SolroTix." & form)), Form)
+            CallByName(f, "LoadDefaultOptions", CallType.Method)
+            Assert.True(AddIn.Ctl(Of CheckBox)(f, "cb_DPApr").Checked)
+        End Using
+    End Sub
 End Class
