@@ -28,53 +28,59 @@ Partial Public Class Frm_AgingAnalysisResult
             ' value such as 3 or 1.5 matches no Case: sorting is still turned off, but every
             ' format set earlier stays in place.
             Select Case DecimalPlaces
-                ' Unlike the two-decimal case, this branch has no Try. The grid must have at
-                ' least five columns, or reading Columns(4) throws and stops formatting for
-                ' this and every later grid.
+                ' As in the two-decimal case, the columns follow ColumnCount and a failed
+                ' lookup is discarded, so a grid too narrow for them keeps its earlier formats
+                ' and every later grid is still processed.
                 Case 0
-                    If ThouSep = True Then
-                        ' Commas between digit placeholders only switch on grouping. The group
-                        ' sizes come from the current culture, not from where the commas sit
-                        ' in the pattern. Under en-US, 1234567 shows as "1,234,567". Because
-                        ' every placeholder is "#", a value of zero shows as an empty cell,
-                        ' and a negative value keeps its sign, so -1234567 shows as
-                        ' "-1,234,567".
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    Else
-                        ' The nine placeholders set no upper limit. A value with more integer
-                        ' digits shows them all, so 12345678901 appears as "12345678901". The
-                        ' fractional part is rounded away with no decimal point, so 1234.5
-                        ' shows as "1235".
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########"
+                    Try
+                        If ThouSep = True Then
+                            ' Commas between digit placeholders only switch on grouping. The group
+                            ' sizes come from the current culture, not from where the commas sit
+                            ' in the pattern. Under en-US, 1234567 shows as "1,234,567". Because
+                            ' every placeholder is "#", a value of zero shows as an empty cell,
+                            ' and a negative value keeps its sign, so -1234567 shows as
+                            ' "-1,234,567".
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        Else
+                            ' The nine placeholders set no upper limit. A value with more integer
+                            ' digits shows them all, so 12345678901 appears as "12345678901". The
+                            ' fractional part is rounded away with no decimal point, so 1234.5
+                            ' shows as "1235".
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = True Then
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
 
-                    Else
-                        ' One fractional placeholder rounds to a single decimal, so 1234.56
-                        ' shows as "1234.6". With no "0" placeholder before the point, 0.75
-                        ' shows as ".8" and zero shows as an empty cell.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            ' One fractional placeholder rounds to a single decimal, so 1234.56
+                            ' shows as "1234.6". With no "0" placeholder before the point, 0.75
+                            ' shows as ".8" and zero shows as an empty cell.
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     ' Any exception from the index lookups below is discarded. A grid too
                     ' narrow for the chosen indices then keeps its earlier formats, and the
                     ' remaining columns and grids are still processed.
                     Try
 
-                        ' The column positions depend on ColumnCount only when two decimal
-                        ' places are chosen. A seven-column grid formats indices 4 and 6, a
+                        ' The column positions depend on ColumnCount, as in the 0 and 1
+                        ' decimal cases. A seven-column grid formats indices 4 and 6, a
                         ' six-column grid formats 3 and 5, and any other width formats 2 and
-                        ' 4. The 0 and 1 decimal cases always use 2 and 4, whatever the width.
+                        ' 4.
                         ' Indices are zero-based, so Columns(4) is the fifth column.
                         If DataGridView1.ColumnCount = 7 Then
                             If ThouSep = True Then
@@ -130,37 +136,41 @@ Partial Public Class Frm_AgingAnalysisResult
 
         Next
         ' DataGridView2 follows the same rules as DataGridView1: sorting off on every column,
-        ' and amount columns chosen by decimal places and, for two decimals, by ColumnCount.
+        ' and amount columns chosen by ColumnCount and formatted by decimal places.
         For Each column As DataGridViewColumn In DataGridView2.Columns
             column.SortMode = DataGridViewColumnSortMode.NotSortable
 
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = True Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        Else
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
 
-                    End If
-                ' The one-decimal case also ignores ColumnCount, so a six- or seven-column
-                ' grid gets indices 2 and 4 formatted here even though its two-decimal amounts
-                ' sit elsewhere.
+                        End If
+                    Catch ex As Exception
+                    End Try
+                ' The one-decimal case picks the same columns by ColumnCount as the
+                ' two-decimal case.
                 Case 1
-                    If ThouSep = True Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
 
-                    Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    End If
-                ' Exceptions here are discarded, while the 0 and 1 cases just above let them
-                ' escape.
+                        End If
+                    Catch ex As Exception
+                    End Try
+                ' Exceptions here are discarded, as in the 0 and 1 cases just above.
                 Case 2
                     Try
                         If DataGridView2.ColumnCount = 7 Then
@@ -205,33 +215,39 @@ Partial Public Class Frm_AgingAnalysisResult
             End Select
 
         Next
-        ' DataGridView3 follows the same rules. Its cases 0 and 1 also need at least five
-        ' columns.
+        ' DataGridView3 follows the same rules. In every case a grid too narrow for the
+        ' chosen columns keeps its earlier formats.
         For Each column As DataGridViewColumn In DataGridView3.Columns
             column.SortMode = DataGridViewColumnSortMode.NotSortable
 
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = True Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        Else
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = True Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
 
-                    Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 ' Columns are selected by ColumnCount exactly as in the first grid.
                 Case 2
                     Try
@@ -277,33 +293,39 @@ Partial Public Class Frm_AgingAnalysisResult
             End Select
 
         Next
-        ' DataGridView4 follows the same rules. A failure in its cases 0 or 1 leaves grids 5
-        ' to 10 unformatted.
+        ' DataGridView4 follows the same rules. A failed lookup in any case is discarded, so
+        ' grids 5 to 10 are still formatted.
         For Each column As DataGridViewColumn In DataGridView4.Columns
             column.SortMode = DataGridViewColumnSortMode.NotSortable
 
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = True Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        Else
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = True Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
 
-                    Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView4.ColumnCount = 7 Then
@@ -355,26 +377,32 @@ Partial Public Class Frm_AgingAnalysisResult
 
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = True Then
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    Else
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        Else
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = True Then
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
 
-                    Else
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView5.ColumnCount = 7 Then
@@ -419,33 +447,39 @@ Partial Public Class Frm_AgingAnalysisResult
             End Select
 
         Next
-        ' DataGridView6 follows the same rules, with the two-decimal column positions chosen
-        ' by ColumnCount.
+        ' DataGridView6 follows the same rules, with the column positions chosen by
+        ' ColumnCount.
         For Each column As DataGridViewColumn In DataGridView6.Columns
             column.SortMode = DataGridViewColumnSortMode.NotSortable
 
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = True Then
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    Else
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        Else
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = True Then
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
 
-                    Else
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView6.ColumnCount = 7 Then
@@ -496,26 +530,32 @@ Partial Public Class Frm_AgingAnalysisResult
 
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = True Then
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    Else
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        Else
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = True Then
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
 
-                    Else
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView7.ColumnCount = 7 Then
@@ -566,26 +606,32 @@ Partial Public Class Frm_AgingAnalysisResult
 
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = True Then
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    Else
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        Else
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = True Then
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
 
-                    Else
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView8.ColumnCount = 7 Then
@@ -636,26 +682,32 @@ Partial Public Class Frm_AgingAnalysisResult
 
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = True Then
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    Else
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        Else
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = True Then
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
 
-                    Else
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView9.ColumnCount = 7 Then
@@ -708,26 +760,32 @@ Partial Public Class Frm_AgingAnalysisResult
 
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = True Then
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    Else
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        Else
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = True Then
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                    Try
+                        If ThouSep = True Then
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
 
-                    Else
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView10.ColumnCount = 7 Then

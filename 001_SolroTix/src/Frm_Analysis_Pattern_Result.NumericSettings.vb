@@ -12,7 +12,7 @@ Partial Class Frm_Analysis_Pattern_Result
 
         ' The Select sits inside the column loop, so the same two formats are assigned once per
         ' column, and the end result equals a single assignment. A table with no columns gets no
-        ' sort mode change and no format, and its fixed indexes are never touched.
+        ' sort mode change and no format, and its column indexes are never touched.
         For Each Col As DataGridViewColumn In DataGridView1.Columns
 
             ' This is set before the formatting, so a format that fails in case 2 still leaves
@@ -23,52 +23,57 @@ Partial Class Frm_Analysis_Pattern_Result
             ' cells are not rounded, and text values show unchanged.
             Select Case DecimalPlaces
 
-                ' Cases 0 and 1 always format columns 2 and 4, whatever the column count, and they
-                ' are not inside a Try. With fewer than five columns the index raises an exception
-                ' that leaves this method. The remaining columns of this table and all later
-                ' tables then keep their sort modes and formats.
+                ' Cases 0 and 1 pick the amount columns by column count, as case 2 does, inside a
+                ' Try. With fewer than five columns the failed index is swallowed, and the
+                ' remaining columns of this table and all later tables are still handled.
                 Case 0
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        ' With only "#" placeholders, a zero amount shows as an empty cell and no
-                        ' decimal part is printed: 1234.6 shows as "1235". Nine placeholders do
-                        ' not cap the length, so 12345678901 still shows in full.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########"
+                            ' With only "#" placeholders, a zero amount shows as an empty cell and no
+                            ' decimal part is printed: 1234.6 shows as "1235". Nine placeholders do
+                            ' not cap the length, so 12345678901 still shows in full.
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
-                    Else
+                        Else
 
-                        ' A comma between "#" placeholders only switches grouping on. The group
-                        ' sizes and the separator come from the current culture, not from where
-                        ' the commas sit. Under en-US, 1234567 shows as "1,234,567", and under
-                        ' de-DE as "1.234.567".
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                            ' A comma between "#" placeholders only switches grouping on. The group
+                            ' sizes and the separator come from the current culture, not from where
+                            ' the commas sit. Under en-US, 1234567 shows as "1,234,567", and under
+                            ' de-DE as "1.234.567".
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        ' "." stands for the culture's decimal separator. A "#" after it drops
-                        ' trailing zeros, so this gives at most one decimal: 12.34 shows as
-                        ' "12.3", 12.0 as "12", and 0.4 as ".4" with no leading zero.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########.#"
+                            ' "." stands for the culture's decimal separator. A "#" after it drops
+                            ' trailing zeros, so this gives at most one decimal: 12.34 shows as
+                            ' "12.3", 12.0 as "12", and 0.4 as ".4" with no leading zero.
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    Else
+                        Else
 
-                        ' Under en-US, 1234567.89 shows as "1,234,567.9".
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                            ' Under en-US, 1234567.89 shows as "1,234,567.9".
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
-                ' Only this case looks at ColumnCount to find the amount columns. Seven columns
-                ' means indexes 4 and 6, six columns means 3 and 5, and any other count falls back
-                ' to 2 and 4.
+                ' Like cases 0 and 1, this case looks at ColumnCount to find the amount columns.
+                ' Seven columns means indexes 4 and 6, six columns means 3 and 5, and any other
+                ' count falls back to 2 and 4.
                 Case 2
 
                     ' Any exception is swallowed. The table keeps whatever was set before the
@@ -139,8 +144,8 @@ Partial Class Frm_Analysis_Pattern_Result
 
         Next
 
-        ' DataGridView2 follows the same rules as DataGridView1: sort mode first, columns 2 and 4
-        ' for cases 0 and 1, and a column-count choice inside a silent Try for case 2.
+        ' DataGridView2 follows the same rules as DataGridView1: sort mode first, then a
+        ' column-count choice inside a silent Try for every case.
         For Each Col As DataGridViewColumn In DataGridView2.Columns
 
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
@@ -148,32 +153,38 @@ Partial Class Frm_Analysis_Pattern_Result
             Select Case DecimalPlaces
 
                 Case 0
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
-                    Else
+                        Else
 
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########.#"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    Else
+                        Else
 
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2
 
@@ -232,8 +243,8 @@ Partial Class Frm_Analysis_Pattern_Result
 
         Next
 
-        ' DataGridView3 uses the same column indexes and patterns. It is only reached if the first
-        ' two tables raised nothing in cases 0 or 1.
+        ' DataGridView3 uses the same column indexes and patterns. It is reached even when the
+        ' first two tables are too narrow for their amount columns.
         For Each Col As DataGridViewColumn In DataGridView3.Columns
 
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
@@ -241,32 +252,38 @@ Partial Class Frm_Analysis_Pattern_Result
             Select Case DecimalPlaces
 
                 Case 0
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
-                    Else
+                        Else
 
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########.#"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    Else
+                        Else
 
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2
 
@@ -333,32 +350,38 @@ Partial Class Frm_Analysis_Pattern_Result
             Select Case DecimalPlaces
 
                 Case 0
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
-                    Else
+                        Else
 
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########.#"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    Else
+                        Else
 
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2
 
@@ -425,32 +448,38 @@ Partial Class Frm_Analysis_Pattern_Result
             Select Case DecimalPlaces
 
                 Case 0
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
-                    Else
+                        Else
 
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########.#"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    Else
+                        Else
 
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2
 
@@ -518,32 +547,38 @@ Partial Class Frm_Analysis_Pattern_Result
             Select Case DecimalPlaces
 
                 Case 0
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
-                    Else
+                        Else
 
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########.#"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    Else
+                        Else
 
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2
 
@@ -603,7 +638,7 @@ Partial Class Frm_Analysis_Pattern_Result
         Next
 
         ' DataGridView7 uses the same layout rules: seven columns means amounts at 4 and 6, six
-        ' columns at 3 and 5, and otherwise 2 and 4, but only for two decimals.
+        ' columns at 3 and 5, and otherwise 2 and 4, for every number of decimals.
         For Each Col As DataGridViewColumn In DataGridView7.Columns
 
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
@@ -611,32 +646,38 @@ Partial Class Frm_Analysis_Pattern_Result
             Select Case DecimalPlaces
 
                 Case 0
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
-                    Else
+                        Else
 
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########.#"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    Else
+                        Else
 
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2
 
@@ -703,32 +744,38 @@ Partial Class Frm_Analysis_Pattern_Result
             Select Case DecimalPlaces
 
                 Case 0
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
-                    Else
+                        Else
 
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########.#"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    Else
+                        Else
 
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2
 
@@ -786,8 +833,7 @@ Partial Class Frm_Analysis_Pattern_Result
 
         Next
 
-        ' DataGridView9 follows the same rules. Failures in case 2 are hidden, and failures in
-        ' cases 0 and 1 end the method.
+        ' DataGridView9 follows the same rules. Failures in every case are hidden.
         For Each Col As DataGridViewColumn In DataGridView9.Columns
 
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
@@ -795,32 +841,38 @@ Partial Class Frm_Analysis_Pattern_Result
             Select Case DecimalPlaces
 
                 Case 0
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
-                    Else
+                        Else
 
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########.#"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    Else
+                        Else
 
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2
 
@@ -879,8 +931,8 @@ Partial Class Frm_Analysis_Pattern_Result
 
         Next
 
-        ' This is the last table. An exception from an earlier table's case 0 or 1 means this loop
-        ' never runs, and its columns stay sortable.
+        ' This is the last table. Failures in the earlier tables are hidden, so this loop runs
+        ' whenever the table has columns.
         For Each Col As DataGridViewColumn In DataGridView10.Columns
 
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
@@ -888,32 +940,38 @@ Partial Class Frm_Analysis_Pattern_Result
             Select Case DecimalPlaces
 
                 Case 0
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
 
-                    Else
+                        Else
 
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
+                    Try
 
-                    If ThouSep = False Then
+                        If ThouSep = False Then
 
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########.#"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
 
-                    Else
+                        Else
 
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
 
-                    End If
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2
 

@@ -29,56 +29,58 @@ Partial Public Class Frm_CharacterAnalysisResult
             ' even when a format line below throws.
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' Cases 0 and 1 always target indices 2 and 4, whatever the column count. A grid
-                ' with fewer than five columns makes Columns.Item throw, and that exception leaves
-                ' the method.
+                ' Cases 0 and 1 pick the amount columns by column count, as case 2 does. A grid
+                ' with fewer than five columns makes Columns.Item throw, and the Catch ignores it.
                 Case 0
-                    If ThouSep = False Then
-                        ' The column's DefaultCellStyle.Format applies to every cell in the column
-                        ' whose own style sets no format. It only changes cells whose values are
-                        ' formattable numbers; text values show unchanged. Custom "#" placeholders
-                        ' print no leading or padding zeros, and the nine of them do not cap the
-                        ' digit count: 1234567890 still shows as 1234567890. The value is rounded
-                        ' to a whole number, so 12.6 shows as 13. A zero, or anything that rounds
-                        ' to zero such as 0.4, shows as an empty cell rather than "0".
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        ' A comma between "#" placeholders only switches grouping on. Where the
-                        ' separators fall comes from the current culture's group sizes, not from
-                        ' where the commas sit in the pattern. With groups of three, 1234567 shows
-                        ' as 1,234,567. A culture that groups three then two shows 12,34,567. The
-                        ' separator character also comes from the culture.
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
-                Case 1
-                    If ThouSep = False Then
-                        ' One "#" after the point rounds to a single decimal and drops a trailing
-                        ' zero. For example, 12.34 shows as 12.3, 12.04 shows as 12 with no point,
-                        ' and 0.5 shows as .5 with no leading zero. The number of digits after the
-                        ' point can therefore differ from row to row.
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        ' This combines culture grouping with one optional decimal. With groups of
-                        ' three, 1234567.89 shows as 1,234,567.9, and 1234567 shows as 1,234,567
-                        ' with no point.
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
-                Case 2
-                    ' Only the two-decimal case is wrapped in Try. An exception here is caught and
-                    ' ignored, and the loop moves on to the next column. For example, a grid with
-                    ' fewer than five columns that reaches the last branch raises an index
-                    ' exception. Cases 0 and 1 have no such guard, so the same grid raises out of
-                    ' the whole method there.
                     Try
-                        ' For two decimals, the amount columns are chosen by column count. Seven
-                        ' columns use indices 4 and 6, six columns use 3 and 5, and any other
-                        ' count uses 2 and 4, as cases 0 and 1 always do. Adding or removing a
-                        ' column in a grid changes which branch applies and which columns get a
-                        ' format.
+                        If ThouSep = False Then
+                            ' The column's DefaultCellStyle.Format applies to every cell in the column
+                            ' whose own style sets no format. It only changes cells whose values are
+                            ' formattable numbers; text values show unchanged. Custom "#" placeholders
+                            ' print no leading or padding zeros, and the nine of them do not cap the
+                            ' digit count: 1234567890 still shows as 1234567890. The value is rounded
+                            ' to a whole number, so 12.6 shows as 13. A zero, or anything that rounds
+                            ' to zero such as 0.4, shows as an empty cell rather than "0".
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            ' A comma between "#" placeholders only switches grouping on. Where the
+                            ' separators fall comes from the current culture's group sizes, not from
+                            ' where the commas sit in the pattern. With groups of three, 1234567 shows
+                            ' as 1,234,567. A culture that groups three then two shows 12,34,567. The
+                            ' separator character also comes from the culture.
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
+                Case 1
+                    Try
+                        If ThouSep = False Then
+                            ' One "#" after the point rounds to a single decimal and drops a trailing
+                            ' zero. For example, 12.34 shows as 12.3, 12.04 shows as 12 with no point,
+                            ' and 0.5 shows as .5 with no leading zero. The number of digits after the
+                            ' point can therefore differ from row to row.
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            ' This combines culture grouping with one optional decimal. With groups of
+                            ' three, 1234567.89 shows as 1,234,567.9, and 1234567 shows as 1,234,567
+                            ' with no point.
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
+                Case 2
+                    ' As in cases 0 and 1, an exception here is caught and ignored, and the loop
+                    ' moves on to the next column. For example, a grid with fewer than five
+                    ' columns that reaches the last branch raises an index exception.
+                    Try
+                        ' As in cases 0 and 1, the amount columns are chosen by column count.
+                        ' Seven columns use indices 4 and 6, six columns use 3 and 5, and any
+                        ' other count uses 2 and 4. Adding or removing a column in a grid
+                        ' changes which branch applies and which columns get a format.
                         If DataGridView1.ColumnCount = 7 Then
                             If ThouSep = False Then
                                 ' Two optional decimals round and drop trailing zeros. For
@@ -118,27 +120,32 @@ Partial Public Class Frm_CharacterAnalysisResult
         Next
 
         ' DataGridView2 uses the same steps, patterns and column rules as DataGridView1. A change
-        ' to the rules must be repeated in all ten blocks for the grids to keep matching. If an
-        ' earlier grid threw in case 0 or 1, this block is never reached.
+        ' to the rules must be repeated in all ten blocks for the grids to keep matching.
         For Each Col As DataGridViewColumn In DataGridView2.Columns
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView2.ColumnCount = 7 Then
@@ -177,21 +184,27 @@ Partial Public Class Frm_CharacterAnalysisResult
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView3.ColumnCount = 7 Then
@@ -229,21 +242,27 @@ Partial Public Class Frm_CharacterAnalysisResult
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView4.ColumnCount = 7 Then
@@ -281,21 +300,27 @@ Partial Public Class Frm_CharacterAnalysisResult
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView5.ColumnCount = 7 Then
@@ -333,21 +358,27 @@ Partial Public Class Frm_CharacterAnalysisResult
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView6.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView6.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView6.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView6.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView6.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView6.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView6.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView6.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView6.ColumnCount = 7 Then
@@ -385,21 +416,27 @@ Partial Public Class Frm_CharacterAnalysisResult
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView7.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView7.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView7.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView7.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView7.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView7.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView7.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView7.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView7.ColumnCount = 7 Then
@@ -437,21 +474,27 @@ Partial Public Class Frm_CharacterAnalysisResult
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView8.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView8.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView8.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView8.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView8.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView8.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView8.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView8.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView8.ColumnCount = 7 Then
@@ -490,21 +533,27 @@ Partial Public Class Frm_CharacterAnalysisResult
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView9.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView9.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView9.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView9.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView9.Columns.Item(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView9.Columns.Item(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView9.Columns.Item(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView9.Columns.Item(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView9.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView9.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView9.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView9.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView9.Columns.Item(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView9.Columns.Item(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView9.Columns.Item(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView9.Columns.Item(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView9.ColumnCount = 7 Then
@@ -543,21 +592,27 @@ Partial Public Class Frm_CharacterAnalysisResult
             Col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView10.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView10.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView10.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView10.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView10.Columns.Item(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView10.Columns.Item(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView10.Columns.Item(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView10.Columns.Item(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView10.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView10.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView10.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView10.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView10.Columns.Item(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView10.Columns.Item(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView10.Columns.Item(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView10.Columns.Item(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView10.ColumnCount = 7 Then

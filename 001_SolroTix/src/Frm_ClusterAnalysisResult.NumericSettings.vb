@@ -41,43 +41,48 @@ Partial Public Class Frm_ClusterAnalysisResult
             ' DecimalPlaces is a Single compared exactly against 0, 1 and 2. A value such as 3 or
             ' 1.5 matches no case, so it changes no format but still turns sorting off.
             Select Case DecimalPlaces
-                ' Cases 0 and 1 always target Columns(2) and Columns(4), whatever the column
-                ' count. They have no Try, so the grid needs at least five columns. With fewer,
-                ' ArgumentOutOfRangeException leaves the method, and every later grid keeps its
-                ' old formats and sort modes.
+                ' Cases 0 and 1 pick the value columns by column count, as case 2 does, inside a
+                ' Try. A grid with fewer than five columns keeps its old formats, and every later
+                ' grid is still handled.
                 Case 0  ' No decimals
-                    If ThouSep = False Then
-                        ' Each # is an optional digit, so there are no leading zeros and a value
-                        ' of 0 shows as an empty cell. The nine placeholders do not cap the width:
-                        ' 12345678901 still shows all eleven digits. Rounding gives 1234.6 as
-                        ' "1235". A format string only affects cells whose values are numeric;
-                        ' text values are shown unchanged.
-                        Me.DataGridView1.Columns(2).DefaultCellStyle.Format = "#########"
-                        Me.DataGridView1.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        ' Any comma between digit placeholders turns grouping on. The group sizes
-                        ' and separator come from the current culture, not from where the commas
-                        ' sit. Under en-US, 1234567.8 shows as "1,234,568". Only a culture whose
-                        ' group sizes are 3 then 2 gives "12,34,568".
-                        Me.DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        Me.DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            ' Each # is an optional digit, so there are no leading zeros and a value
+                            ' of 0 shows as an empty cell. The nine placeholders do not cap the width:
+                            ' 12345678901 still shows all eleven digits. Rounding gives 1234.6 as
+                            ' "1235". A format string only affects cells whose values are numeric;
+                            ' text values are shown unchanged.
+                            Me.DataGridView1.Columns(If(Me.DataGridView1.ColumnCount = 7, 4, If(Me.DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            Me.DataGridView1.Columns(If(Me.DataGridView1.ColumnCount = 7, 6, If(Me.DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            ' Any comma between digit placeholders turns grouping on. The group sizes
+                            ' and separator come from the current culture, not from where the commas
+                            ' sit. Under en-US, 1234567.8 shows as "1,234,568". Only a culture whose
+                            ' group sizes are 3 then 2 gives "12,34,568".
+                            Me.DataGridView1.Columns(If(Me.DataGridView1.ColumnCount = 7, 4, If(Me.DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            Me.DataGridView1.Columns(If(Me.DataGridView1.ColumnCount = 7, 6, If(Me.DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1  ' 1 decimal
-                    If ThouSep = False Then
-                        ' One optional decimal: 1234.56 shows as "1234.6", 0.3 as ".3" with no
-                        ' leading zero, and 0.04 as an empty cell. A whole number such as 12 shows
-                        ' as "12" with no trailing point.
-                        Me.DataGridView1.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        Me.DataGridView1.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        ' Under en-US, 1234567.84 shows as "1,234,567.8". The group sizes still
-                        ' follow the culture, as in case 0.
-                        Me.DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        Me.DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            ' One optional decimal: 1234.56 shows as "1234.6", 0.3 as ".3" with no
+                            ' leading zero, and 0.04 as an empty cell. A whole number such as 12 shows
+                            ' as "12" with no trailing point.
+                            Me.DataGridView1.Columns(If(Me.DataGridView1.ColumnCount = 7, 4, If(Me.DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            Me.DataGridView1.Columns(If(Me.DataGridView1.ColumnCount = 7, 6, If(Me.DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            ' Under en-US, 1234567.84 shows as "1,234,567.8". The group sizes still
+                            ' follow the culture, as in case 0.
+                            Me.DataGridView1.Columns(If(Me.DataGridView1.ColumnCount = 7, 4, If(Me.DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            Me.DataGridView1.Columns(If(Me.DataGridView1.ColumnCount = 7, 6, If(Me.DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2  ' 2 decimals
-                    ' Only case 2 is guarded. Any exception here is swallowed, and the loop goes
+                    ' As in cases 0 and 1, any exception here is swallowed, and the loop goes
                     ' on to the next column and the next grid. If the first assignment throws, the
                     ' second column of the pair is left with its old format.
                     Try
@@ -127,27 +132,32 @@ Partial Public Class Frm_ClusterAnalysisResult
         Next
 
 
-        ' Same rules as DataGridView1. A throw in case 0 or 1 here leaves DataGridView3 to
-        ' DataGridView10 unchanged, while DataGridView1 keeps what it already received.
+        ' Same rules as DataGridView1.
         For Each DG As DataGridViewColumn In Me.DataGridView2.Columns
             DG.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0  ' No decimals
-                    If ThouSep = False Then
-                        Me.DataGridView2.Columns(2).DefaultCellStyle.Format = "#########"
-                        Me.DataGridView2.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        Me.DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        Me.DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView2.Columns(If(Me.DataGridView2.ColumnCount = 7, 4, If(Me.DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            Me.DataGridView2.Columns(If(Me.DataGridView2.ColumnCount = 7, 6, If(Me.DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            Me.DataGridView2.Columns(If(Me.DataGridView2.ColumnCount = 7, 4, If(Me.DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            Me.DataGridView2.Columns(If(Me.DataGridView2.ColumnCount = 7, 6, If(Me.DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1  ' 1 decimal
-                    If ThouSep = False Then
-                        Me.DataGridView2.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        Me.DataGridView2.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        Me.DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        Me.DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView2.Columns(If(Me.DataGridView2.ColumnCount = 7, 4, If(Me.DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            Me.DataGridView2.Columns(If(Me.DataGridView2.ColumnCount = 7, 6, If(Me.DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            Me.DataGridView2.Columns(If(Me.DataGridView2.ColumnCount = 7, 4, If(Me.DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            Me.DataGridView2.Columns(If(Me.DataGridView2.ColumnCount = 7, 6, If(Me.DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 ' A swallowed error here still lets DataGridView3 onward be processed.
                 Case 2  ' 2 decimals
@@ -187,27 +197,32 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Select
         Next
 
-        ' Same rules as DataGridView1. A throw in case 0 or 1 here leaves DataGridView4 to
-        ' DataGridView10 unchanged.
+        ' Same rules as DataGridView1.
         For Each DG As DataGridViewColumn In Me.DataGridView3.Columns
             DG.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0  ' No decimals
-                    If ThouSep = False Then
-                        Me.DataGridView3.Columns(2).DefaultCellStyle.Format = "#########"
-                        Me.DataGridView3.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        Me.DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        Me.DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView3.Columns(If(Me.DataGridView3.ColumnCount = 7, 4, If(Me.DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            Me.DataGridView3.Columns(If(Me.DataGridView3.ColumnCount = 7, 6, If(Me.DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            Me.DataGridView3.Columns(If(Me.DataGridView3.ColumnCount = 7, 4, If(Me.DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            Me.DataGridView3.Columns(If(Me.DataGridView3.ColumnCount = 7, 6, If(Me.DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1  ' 1 decimal
-                    If ThouSep = False Then
-                        Me.DataGridView3.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        Me.DataGridView3.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        Me.DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        Me.DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView3.Columns(If(Me.DataGridView3.ColumnCount = 7, 4, If(Me.DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            Me.DataGridView3.Columns(If(Me.DataGridView3.ColumnCount = 7, 6, If(Me.DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            Me.DataGridView3.Columns(If(Me.DataGridView3.ColumnCount = 7, 4, If(Me.DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            Me.DataGridView3.Columns(If(Me.DataGridView3.ColumnCount = 7, 6, If(Me.DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2  ' 2 decimals
                     Try
@@ -246,27 +261,32 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Select
         Next
 
-        ' Same rules as DataGridView1. A throw in case 0 or 1 here leaves DataGridView5 to
-        ' DataGridView10 unchanged.
+        ' Same rules as DataGridView1.
         For Each DG As DataGridViewColumn In Me.DataGridView4.Columns
             DG.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0  ' No decimals
-                    If ThouSep = False Then
-                        Me.DataGridView4.Columns(2).DefaultCellStyle.Format = "#########"
-                        Me.DataGridView4.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        Me.DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        Me.DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView4.Columns(If(Me.DataGridView4.ColumnCount = 7, 4, If(Me.DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            Me.DataGridView4.Columns(If(Me.DataGridView4.ColumnCount = 7, 6, If(Me.DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            Me.DataGridView4.Columns(If(Me.DataGridView4.ColumnCount = 7, 4, If(Me.DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            Me.DataGridView4.Columns(If(Me.DataGridView4.ColumnCount = 7, 6, If(Me.DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1  ' 1 decimal
-                    If ThouSep = False Then
-                        Me.DataGridView4.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        Me.DataGridView4.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        Me.DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        Me.DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView4.Columns(If(Me.DataGridView4.ColumnCount = 7, 4, If(Me.DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            Me.DataGridView4.Columns(If(Me.DataGridView4.ColumnCount = 7, 6, If(Me.DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            Me.DataGridView4.Columns(If(Me.DataGridView4.ColumnCount = 7, 4, If(Me.DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            Me.DataGridView4.Columns(If(Me.DataGridView4.ColumnCount = 7, 6, If(Me.DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2  ' 2 decimals
                     Try
@@ -305,27 +325,32 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Select
         Next
 
-        ' Same rules as DataGridView1. A throw in case 0 or 1 here leaves DataGridView6 to
-        ' DataGridView10 unchanged.
+        ' Same rules as DataGridView1.
         For Each DG As DataGridViewColumn In Me.DataGridView5.Columns
             DG.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0  ' No decimals
-                    If ThouSep = False Then
-                        Me.DataGridView5.Columns(2).DefaultCellStyle.Format = "#########"
-                        Me.DataGridView5.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        Me.DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        Me.DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView5.Columns(If(Me.DataGridView5.ColumnCount = 7, 4, If(Me.DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            Me.DataGridView5.Columns(If(Me.DataGridView5.ColumnCount = 7, 6, If(Me.DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            Me.DataGridView5.Columns(If(Me.DataGridView5.ColumnCount = 7, 4, If(Me.DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            Me.DataGridView5.Columns(If(Me.DataGridView5.ColumnCount = 7, 6, If(Me.DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1  ' 1 decimal
-                    If ThouSep = False Then
-                        Me.DataGridView5.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        Me.DataGridView5.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        Me.DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        Me.DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView5.Columns(If(Me.DataGridView5.ColumnCount = 7, 4, If(Me.DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            Me.DataGridView5.Columns(If(Me.DataGridView5.ColumnCount = 7, 6, If(Me.DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            Me.DataGridView5.Columns(If(Me.DataGridView5.ColumnCount = 7, 4, If(Me.DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            Me.DataGridView5.Columns(If(Me.DataGridView5.ColumnCount = 7, 6, If(Me.DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2  ' 2 decimals
                     Try
@@ -364,27 +389,32 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Select
         Next
 
-        ' Same rules as DataGridView1. A throw in case 0 or 1 here leaves DataGridView7 to
-        ' DataGridView10 unchanged.
+        ' Same rules as DataGridView1.
         For Each DG As DataGridViewColumn In Me.DataGridView6.Columns
             DG.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0  ' No decimals
-                    If ThouSep = False Then
-                        Me.DataGridView6.Columns(2).DefaultCellStyle.Format = "#########"
-                        Me.DataGridView6.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        Me.DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        Me.DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView6.Columns(If(Me.DataGridView6.ColumnCount = 7, 4, If(Me.DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            Me.DataGridView6.Columns(If(Me.DataGridView6.ColumnCount = 7, 6, If(Me.DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            Me.DataGridView6.Columns(If(Me.DataGridView6.ColumnCount = 7, 4, If(Me.DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            Me.DataGridView6.Columns(If(Me.DataGridView6.ColumnCount = 7, 6, If(Me.DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1  ' 1 decimal
-                    If ThouSep = False Then
-                        Me.DataGridView6.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        Me.DataGridView6.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        Me.DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        Me.DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView6.Columns(If(Me.DataGridView6.ColumnCount = 7, 4, If(Me.DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            Me.DataGridView6.Columns(If(Me.DataGridView6.ColumnCount = 7, 6, If(Me.DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            Me.DataGridView6.Columns(If(Me.DataGridView6.ColumnCount = 7, 4, If(Me.DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            Me.DataGridView6.Columns(If(Me.DataGridView6.ColumnCount = 7, 6, If(Me.DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2  ' 2 decimals
                     Try
@@ -423,27 +453,32 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Select
         Next
 
-        ' Same rules as DataGridView1. A throw in case 0 or 1 here leaves DataGridView8 to
-        ' DataGridView10 unchanged.
+        ' Same rules as DataGridView1.
         For Each DG As DataGridViewColumn In Me.DataGridView7.Columns
             DG.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0  ' No decimals
-                    If ThouSep = False Then
-                        Me.DataGridView7.Columns(2).DefaultCellStyle.Format = "#########"
-                        Me.DataGridView7.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        Me.DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        Me.DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView7.Columns(If(Me.DataGridView7.ColumnCount = 7, 4, If(Me.DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            Me.DataGridView7.Columns(If(Me.DataGridView7.ColumnCount = 7, 6, If(Me.DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            Me.DataGridView7.Columns(If(Me.DataGridView7.ColumnCount = 7, 4, If(Me.DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            Me.DataGridView7.Columns(If(Me.DataGridView7.ColumnCount = 7, 6, If(Me.DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1  ' 1 decimal
-                    If ThouSep = False Then
-                        Me.DataGridView7.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        Me.DataGridView7.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        Me.DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        Me.DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView7.Columns(If(Me.DataGridView7.ColumnCount = 7, 4, If(Me.DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            Me.DataGridView7.Columns(If(Me.DataGridView7.ColumnCount = 7, 6, If(Me.DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            Me.DataGridView7.Columns(If(Me.DataGridView7.ColumnCount = 7, 4, If(Me.DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            Me.DataGridView7.Columns(If(Me.DataGridView7.ColumnCount = 7, 6, If(Me.DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2  ' 2 decimals
                     Try
@@ -482,27 +517,32 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Select
         Next
 
-        ' Same rules as DataGridView1. A throw in case 0 or 1 here leaves DataGridView9 and
-        ' DataGridView10 unchanged.
+        ' Same rules as DataGridView1.
         For Each DG As DataGridViewColumn In Me.DataGridView8.Columns
             DG.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0  ' No decimals
-                    If ThouSep = False Then
-                        Me.DataGridView8.Columns(2).DefaultCellStyle.Format = "#########"
-                        Me.DataGridView8.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        Me.DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        Me.DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView8.Columns(If(Me.DataGridView8.ColumnCount = 7, 4, If(Me.DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            Me.DataGridView8.Columns(If(Me.DataGridView8.ColumnCount = 7, 6, If(Me.DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            Me.DataGridView8.Columns(If(Me.DataGridView8.ColumnCount = 7, 4, If(Me.DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            Me.DataGridView8.Columns(If(Me.DataGridView8.ColumnCount = 7, 6, If(Me.DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1  ' 1 decimal
-                    If ThouSep = False Then
-                        Me.DataGridView8.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        Me.DataGridView8.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        Me.DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        Me.DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView8.Columns(If(Me.DataGridView8.ColumnCount = 7, 4, If(Me.DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            Me.DataGridView8.Columns(If(Me.DataGridView8.ColumnCount = 7, 6, If(Me.DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            Me.DataGridView8.Columns(If(Me.DataGridView8.ColumnCount = 7, 4, If(Me.DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            Me.DataGridView8.Columns(If(Me.DataGridView8.ColumnCount = 7, 6, If(Me.DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2  ' 2 decimals
                     Try
@@ -541,27 +581,32 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Select
         Next
 
-        ' Same rules as DataGridView1. A throw in case 0 or 1 here leaves only DataGridView10
-        ' unchanged.
+        ' Same rules as DataGridView1.
         For Each DG As DataGridViewColumn In Me.DataGridView9.Columns
             DG.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0  ' No decimals
-                    If ThouSep = False Then
-                        Me.DataGridView9.Columns(2).DefaultCellStyle.Format = "#########"
-                        Me.DataGridView9.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        Me.DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        Me.DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView9.Columns(If(Me.DataGridView9.ColumnCount = 7, 4, If(Me.DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            Me.DataGridView9.Columns(If(Me.DataGridView9.ColumnCount = 7, 6, If(Me.DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            Me.DataGridView9.Columns(If(Me.DataGridView9.ColumnCount = 7, 4, If(Me.DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            Me.DataGridView9.Columns(If(Me.DataGridView9.ColumnCount = 7, 6, If(Me.DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1  ' 1 decimal
-                    If ThouSep = False Then
-                        Me.DataGridView9.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        Me.DataGridView9.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        Me.DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        Me.DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView9.Columns(If(Me.DataGridView9.ColumnCount = 7, 4, If(Me.DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            Me.DataGridView9.Columns(If(Me.DataGridView9.ColumnCount = 7, 6, If(Me.DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            Me.DataGridView9.Columns(If(Me.DataGridView9.ColumnCount = 7, 4, If(Me.DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            Me.DataGridView9.Columns(If(Me.DataGridView9.ColumnCount = 7, 6, If(Me.DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2  ' 2 decimals
                     Try
@@ -600,27 +645,32 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Select
         Next
 
-        ' Last grid. A throw in case 0 or 1 here still leaves the nine earlier grids formatted and
-        ' not sortable. Only the remaining columns of this grid keep their old sort mode.
+        ' Last grid, with the same rules as DataGridView1.
         For Each DG As DataGridViewColumn In Me.DataGridView10.Columns
             DG.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0  ' No decimals
-                    If ThouSep = False Then
-                        Me.DataGridView10.Columns(2).DefaultCellStyle.Format = "#########"
-                        Me.DataGridView10.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        Me.DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        Me.DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView10.Columns(If(Me.DataGridView10.ColumnCount = 7, 4, If(Me.DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            Me.DataGridView10.Columns(If(Me.DataGridView10.ColumnCount = 7, 6, If(Me.DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            Me.DataGridView10.Columns(If(Me.DataGridView10.ColumnCount = 7, 4, If(Me.DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            Me.DataGridView10.Columns(If(Me.DataGridView10.ColumnCount = 7, 6, If(Me.DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1  ' 1 decimal
-                    If ThouSep = False Then
-                        Me.DataGridView10.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        Me.DataGridView10.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        Me.DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        Me.DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            Me.DataGridView10.Columns(If(Me.DataGridView10.ColumnCount = 7, 4, If(Me.DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            Me.DataGridView10.Columns(If(Me.DataGridView10.ColumnCount = 7, 6, If(Me.DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            Me.DataGridView10.Columns(If(Me.DataGridView10.ColumnCount = 7, 4, If(Me.DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            Me.DataGridView10.Columns(If(Me.DataGridView10.ColumnCount = 7, 6, If(Me.DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 2  ' 2 decimals
                     Try

@@ -17,48 +17,53 @@ Partial Class Frm_DateAnalysisResult
             ' NotSortable stops a header click from reordering rows, so rows stay in the order
             ' they were loaded.
             col.SortMode = DataGridViewColumnSortMode.NotSortable
-            ' Cases 0 and 1 always target columns 2 and 4, whatever ColumnCount is, and they are
-            ' not wrapped in a Try. On a six- or seven-column grid they therefore format different
-            ' columns from case 2. On a grid with one to four columns, Columns(4) or Columns(2)
-            ' throws ArgumentOutOfRangeException out of this method. The later grids are then not
-            ' processed, and only the columns already visited in the current grid are NotSortable.
+            ' Cases 0 and 1 pick the amount columns by ColumnCount, as case 2 does, inside a Try.
+            ' On a grid with one to four columns, Columns(4) or Columns(2) throws
+            ' ArgumentOutOfRangeException, which the Catch discards, so the later grids are still
+            ' processed.
             Select Case DecimalPlaces
                 ' Zero decimals rounds values to whole numbers for display, e.g. 1234.6 shows as
                 ' 1235 with either format.
                 Case 0
-                    ' "#" is a digit placeholder, not a zero placeholder, so a value of exactly 0
-                    ' shows as an empty cell. The number of "#" does not cap the width either: an
-                    ' 11-digit amount still prints all its digits.
-                    If ThouSep = False Then
-                        ' Format only affects cells whose values are numeric. If the bound column
-                        ' holds text, the string is shown unchanged.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        ' The positions of the commas in the pattern do not set the grouping. .NET
-                        ' reads a comma between digit placeholders only as "use group separators",
-                        ' and it takes the group sizes and separator character from the current
-                        ' culture. Under en-US, 1234567 shows as 1,234,567; only a culture whose
-                        ' group sizes are 3 then 2 gives 12,34,567.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        ' "#" is a digit placeholder, not a zero placeholder, so a value of exactly 0
+                        ' shows as an empty cell. The number of "#" does not cap the width either: an
+                        ' 11-digit amount still prints all its digits.
+                        If ThouSep = False Then
+                            ' Format only affects cells whose values are numeric. If the bound column
+                            ' holds text, the string is shown unchanged.
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            ' The positions of the commas in the pattern do not set the grouping. .NET
+                            ' reads a comma between digit placeholders only as "use group separators",
+                            ' and it takes the group sizes and separator character from the current
+                            ' culture. Under en-US, 1234567 shows as 1,234,567; only a culture whose
+                            ' group sizes are 3 then 2 gives 12,34,567.
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 ' With one decimal, 1234.56 shows as 1234.6, and 0.4 shows as .4 because the
                 ' pattern has no zero before the point.
                 Case 1
-                    If ThouSep = False Then
-                        ' The decimal point character comes from the current culture, so it may
-                        ' display as a comma.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
-                ' Two decimals is the only case that checks ColumnCount, choosing the amount
+                    Try
+                        If ThouSep = False Then
+                            ' The decimal point character comes from the current culture, so it may
+                            ' display as a comma.
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
+                ' Two decimals checks ColumnCount as cases 0 and 1 do, choosing the amount
                 ' column indexes by the grid's layout.
                 Case 2
-                    ' The Try covers only this case. An index error here is discarded and the loop
+                    ' As in cases 0 and 1, an index error here is discarded and the loop
                     ' moves on, retrying the same assignments for the next column.
                     Try
                         ' Seven columns: the amounts are at indexes 4 and 6.
@@ -99,27 +104,32 @@ Partial Class Frm_DateAnalysisResult
             End Select
         Next
 
-        ' DataGridView2 follows the same rules as DataGridView1. It is reached only if case 0 or 1
-        ' did not throw for the grid above.
+        ' DataGridView2 follows the same rules as DataGridView1.
         For Each col As DataGridViewColumn In DataGridView2.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView2.ColumnCount = 7 Then
@@ -154,27 +164,32 @@ Partial Class Frm_DateAnalysisResult
         Next
 
 
-        ' DataGridView3 follows the same rules and is reached only if no earlier grid threw in
-        ' case 0 or 1.
+        ' DataGridView3 follows the same rules.
         For Each col As DataGridViewColumn In DataGridView3.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView3.ColumnCount = 7 Then
@@ -209,27 +224,32 @@ Partial Class Frm_DateAnalysisResult
         Next
 
 
-        ' DataGridView4 follows the same rules and is reached only if no earlier grid threw in
-        ' case 0 or 1.
+        ' DataGridView4 follows the same rules.
         For Each col As DataGridViewColumn In DataGridView4.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView4.ColumnCount = 7 Then
@@ -264,27 +284,32 @@ Partial Class Frm_DateAnalysisResult
         Next
 
 
-        ' DataGridView5 follows the same rules and is reached only if no earlier grid threw in
-        ' case 0 or 1.
+        ' DataGridView5 follows the same rules.
         For Each col As DataGridViewColumn In DataGridView5.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView5.ColumnCount = 7 Then
@@ -319,27 +344,32 @@ Partial Class Frm_DateAnalysisResult
         Next
 
 
-        ' DataGridView6 follows the same rules and is reached only if no earlier grid threw in
-        ' case 0 or 1.
+        ' DataGridView6 follows the same rules.
         For Each col As DataGridViewColumn In DataGridView6.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView6.ColumnCount = 7 Then
@@ -374,27 +404,32 @@ Partial Class Frm_DateAnalysisResult
         Next
 
 
-        ' DataGridView7 follows the same rules and is reached only if no earlier grid threw in
-        ' case 0 or 1.
+        ' DataGridView7 follows the same rules.
         For Each col As DataGridViewColumn In DataGridView7.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView7.ColumnCount = 7 Then
@@ -429,27 +464,32 @@ Partial Class Frm_DateAnalysisResult
         Next
 
 
-        ' DataGridView8 follows the same rules and is reached only if no earlier grid threw in
-        ' case 0 or 1.
+        ' DataGridView8 follows the same rules.
         For Each col As DataGridViewColumn In DataGridView8.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView8.ColumnCount = 7 Then
@@ -484,27 +524,32 @@ Partial Class Frm_DateAnalysisResult
         Next
 
 
-        ' DataGridView9 follows the same rules and is reached only if no earlier grid threw in
-        ' case 0 or 1.
+        ' DataGridView9 follows the same rules.
         For Each col As DataGridViewColumn In DataGridView9.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView9.ColumnCount = 7 Then
@@ -539,27 +584,32 @@ Partial Class Frm_DateAnalysisResult
         Next
 
 
-        ' DataGridView10 is the last grid, handled by the same rules. An index error in case 0 or
-        ' 1 here still leaves the method after all nine earlier grids are done.
+        ' DataGridView10 is the last grid, handled by the same rules.
         For Each col As DataGridViewColumn In DataGridView10.Columns
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView10.ColumnCount = 7 Then

@@ -23,46 +23,52 @@ Partial Public Class Frm_Monthly_Analysis_Result
             ' still turned off.
             Select Case DecimalPlaces
                 Case 0.0
-                    ' Cases 0 and 1 have no Try, so here the grid must have at least five columns.
-                    ' Otherwise the index raises an error out of this method, and the grids after
-                    ' this one are not formatted.
-                    If ThouSep = False Then
-                        ' With only # placeholders, a zero amount shows as an empty cell. A value
-                        ' with more digits than placeholders still shows in full, and fractions
-                        ' are rounded, so 1234567.6 shows as 1234568.
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        ' The commas only turn grouping on. .NET takes the group sizes from the
-                        ' current culture, not from where the commas sit in the pattern. Under
-                        ' en-US, 12345678 shows as 12,345,678, not 1,23,45,678.
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        ' Cases 0 and 1 pick the amount columns by ColumnCount, as case 2 does. A grid
+                        ' with fewer than five columns raises an index error, which the Catch ignores,
+                        ' so the grids after this one are still formatted.
+                        If ThouSep = False Then
+                            ' With only # placeholders, a zero amount shows as an empty cell. A value
+                            ' with more digits than placeholders still shows in full, and fractions
+                            ' are rounded, so 1234567.6 shows as 1234568.
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            ' The commas only turn grouping on. .NET takes the group sizes from the
+                            ' current culture, not from where the commas sit in the pattern. Under
+                            ' en-US, 12345678 shows as 12,345,678, not 1,23,45,678.
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1.0
-                    If ThouSep = False Then
-                        ' One # after the point rounds to a single decimal and drops a trailing
-                        ' zero. So 12.34 shows as 12.3, 12.0 shows as 12, and 0.5 shows as .5 with
-                        ' no leading zero.
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            ' One # after the point rounds to a single decimal and drops a trailing
+                            ' zero. So 12.34 shows as 12.3, 12.0 shows as 12, and 0.5 shows as .5 with
+                            ' no leading zero.
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2.0
                     ' Any error in this block is caught and ignored. A grid too narrow for the
                     ' chosen indexes keeps its earlier formats, and the loop moves on to the next
                     ' column.
                     Try
-                        ' Only case 2 picks the amount columns by ColumnCount. Seven columns use 4
-                        ' and 6, six columns use 3 and 5, and any other count uses 2 and 4. Cases
-                        ' 0 and 1 always use 2 and 4, whatever the count.
+                        ' As in cases 0 and 1, the amount columns follow ColumnCount. Seven
+                        ' columns use 4 and 6, six columns use 3 and 5, and any other count uses 2
+                        ' and 4.
                         If DataGridView1.ColumnCount = 7 Then
                             If ThouSep = False Then
                                 ' In the seven-column layout the amounts sit one column further
                                 ' right than in the six-column layout, and two further than in
-                                ' cases 0 and 1.
+                                ' the layout of any other width.
                                 DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "#########.##"
                                 DataGridView1.Columns.Item(6).DefaultCellStyle.Format = "#########.##"
                             Else
@@ -98,21 +104,27 @@ Partial Public Class Frm_Monthly_Analysis_Result
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0.0
-                    If ThouSep = False Then
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1.0
-                    If ThouSep = False Then
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2.0
                     Try
                         If DataGridView2.ColumnCount = 7 Then
@@ -149,21 +161,27 @@ Partial Public Class Frm_Monthly_Analysis_Result
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0.0
-                    If ThouSep = False Then
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1.0
-                    If ThouSep = False Then
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2.0
                     Try
                         If DataGridView3.ColumnCount = 7 Then
@@ -200,21 +218,27 @@ Partial Public Class Frm_Monthly_Analysis_Result
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0.0
-                    If ThouSep = False Then
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1.0
-                    If ThouSep = False Then
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2.0
                     Try
                         If DataGridView4.ColumnCount = 7 Then
@@ -251,21 +275,27 @@ Partial Public Class Frm_Monthly_Analysis_Result
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0.0
-                    If ThouSep = False Then
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1.0
-                    If ThouSep = False Then
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2.0
                     Try
                         If DataGridView5.ColumnCount = 7 Then
@@ -302,21 +332,27 @@ Partial Public Class Frm_Monthly_Analysis_Result
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0.0
-                    If ThouSep = False Then
-                        DataGridView6.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView6.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView6.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView6.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1.0
-                    If ThouSep = False Then
-                        DataGridView6.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView6.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView6.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView6.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView6.Columns.Item(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2.0
                     Try
                         If DataGridView6.ColumnCount = 7 Then
@@ -353,21 +389,27 @@ Partial Public Class Frm_Monthly_Analysis_Result
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0.0
-                    If ThouSep = False Then
-                        DataGridView7.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView7.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView7.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView7.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1.0
-                    If ThouSep = False Then
-                        DataGridView7.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView7.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView7.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView7.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView7.Columns.Item(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2.0
                     Try
                         If DataGridView7.ColumnCount = 7 Then
@@ -404,21 +446,27 @@ Partial Public Class Frm_Monthly_Analysis_Result
             col.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0.0
-                    If ThouSep = False Then
-                        DataGridView8.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView8.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView8.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView8.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1.0
-                    If ThouSep = False Then
-                        DataGridView8.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView8.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView8.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView8.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView8.Columns.Item(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2.0
                     Try
                         If DataGridView8.ColumnCount = 7 Then

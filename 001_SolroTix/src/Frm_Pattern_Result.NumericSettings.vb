@@ -21,46 +21,50 @@ Partial Public Class Frm_Pattern_Result
             ' DecimalPlaces is a Single compared for equality, so only exactly 0, 1 or 2 selects a
             ' format.
             Select Case DecimalPlaces
-                ' Formats are only ever set, never cleared. After a two-decimal run on a
-                ' seven-column grid, switching to 0 rewrites columns 2 and 4, but column 6 keeps
-                ' its two-decimal pattern.
+                ' Formats are only ever set, never cleared, so a column that an earlier call
+                ' formatted keeps its pattern when a later call targets other columns.
                 Case 0
+                    Try
 
-                    ' A # shows a digit only when it is significant, so there are no leading zeros
-                    ' and a zero amount shows as a blank cell. The nine # do not cap the width:
-                    ' 12345678901 still shows all 11 digits. Fractions are rounded, so 1234.6
-                    ' shows as 1235.
-                    If Not ThouSep Then
-                        ' Cases 0 and 1 use columns 2 and 4 whatever the column count, and have no
-                        ' Try. A grid with fewer than five columns throws
-                        ' ArgumentOutOfRangeException out of this method, and the grids after it
-                        ' are left untouched.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        ' In .NET custom formats the group size comes from the current culture,
-                        ' not from where the commas sit in the pattern. Under en-US, 1234567 shows
-                        ' as "1,234,567". The separator characters also come from the current
-                        ' culture.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                        ' A # shows a digit only when it is significant, so there are no leading zeros
+                        ' and a zero amount shows as a blank cell. The nine # do not cap the width:
+                        ' 12345678901 still shows all 11 digits. Fractions are rounded, so 1234.6
+                        ' shows as 1235.
+                        If Not ThouSep Then
+                            ' Cases 0 and 1 pick the columns by column count, as case 2 does. A grid
+                            ' with fewer than five columns throws ArgumentOutOfRangeException, which
+                            ' the Catch discards, and the grids after it are still handled.
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            ' In .NET custom formats the group size comes from the current culture,
+                            ' not from where the commas sit in the pattern. Under en-US, 1234567 shows
+                            ' as "1,234,567". The separator characters also come from the current
+                            ' culture.
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 ' Cases 0 and 1 only differ in the decimal part of the pattern; both keep the same
                 ' two columns.
                 Case 1
-                    If Not ThouSep Then
-                        ' One optional decimal, rounded. The point is dropped when no digit
-                        ' follows it, and no leading zero is added: 12.0 shows "12", 12.34 shows
-                        ' "12.3", 0.5 shows ".5".
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        ' With separators under en-US, 1234567.85 shows "1,234,567.9".
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
-                ' Only case 2 chooses the amount columns by column count.
+                    Try
+                        If Not ThouSep Then
+                            ' One optional decimal, rounded. The point is dropped when no digit
+                            ' follows it, and no leading zero is added: 12.0 shows "12", 12.34 shows
+                            ' "12.3", 0.5 shows ".5".
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            ' With separators under en-US, 1234567.85 shows "1,234,567.9".
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
+                ' Like cases 0 and 1, case 2 chooses the amount columns by column count.
                 Case 2
                     ' An index error in here is caught and discarded. The grid keeps its previous
                     ' formats, and the next column and the next grid are still processed.
@@ -120,23 +124,29 @@ Partial Public Class Frm_Pattern_Result
 
             Select Case DecimalPlaces
                 Case 0
+                    Try
 
-                    If Not ThouSep Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                        If Not ThouSep Then
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
-                    If Not ThouSep Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If Not ThouSep Then
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         ' Same column-count choice as DataGridView1: seven columns use 4 and 6,
@@ -189,23 +199,29 @@ Partial Public Class Frm_Pattern_Result
 
             Select Case DecimalPlaces
                 Case 0
+                    Try
 
-                    If Not ThouSep Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                        If Not ThouSep Then
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
-                    If Not ThouSep Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If Not ThouSep Then
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         ' Same column-count choice and Catch as DataGridView1.
@@ -257,23 +273,29 @@ Partial Public Class Frm_Pattern_Result
 
             Select Case DecimalPlaces
                 Case 0
+                    Try
 
-                    If Not ThouSep Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                        If Not ThouSep Then
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
-                    If Not ThouSep Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If Not ThouSep Then
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         ' Same column-count choice and Catch as DataGridView1.
@@ -325,23 +347,29 @@ Partial Public Class Frm_Pattern_Result
 
             Select Case DecimalPlaces
                 Case 0
+                    Try
 
-                    If Not ThouSep Then
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                        If Not ThouSep Then
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
-                    If Not ThouSep Then
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If Not ThouSep Then
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         ' Same column-count choice and Catch as DataGridView1.
@@ -393,23 +421,29 @@ Partial Public Class Frm_Pattern_Result
 
             Select Case DecimalPlaces
                 Case 0
+                    Try
 
-                    If Not ThouSep Then
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                        If Not ThouSep Then
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
-                    If Not ThouSep Then
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If Not ThouSep Then
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         ' Same column-count choice and Catch as DataGridView1.
@@ -461,23 +495,29 @@ Partial Public Class Frm_Pattern_Result
 
             Select Case DecimalPlaces
                 Case 0
+                    Try
 
-                    If Not ThouSep Then
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                        If Not ThouSep Then
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
-                    If Not ThouSep Then
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If Not ThouSep Then
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         ' Same column-count choice and Catch as DataGridView1.
@@ -529,23 +569,29 @@ Partial Public Class Frm_Pattern_Result
 
             Select Case DecimalPlaces
                 Case 0
+                    Try
 
-                    If Not ThouSep Then
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                        If Not ThouSep Then
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
-                    If Not ThouSep Then
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If Not ThouSep Then
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         ' Same column-count choice and Catch as DataGridView1.
@@ -597,23 +643,29 @@ Partial Public Class Frm_Pattern_Result
 
             Select Case DecimalPlaces
                 Case 0
+                    Try
 
-                    If Not ThouSep Then
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                        If Not ThouSep Then
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
-                    If Not ThouSep Then
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If Not ThouSep Then
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         ' Same column-count choice and Catch as DataGridView1.
@@ -660,29 +712,34 @@ Partial Public Class Frm_Pattern_Result
 
         '----------------------------------------------------------
         For Each DCM As DataGridViewColumn In DataGridView10.Columns
-            ' DataGridView10 follows the same rules as DataGridView1. An exception from cases 0 or
-            ' 1 in any earlier grid stops the method before this block runs.
+            ' DataGridView10 follows the same rules as DataGridView1.
             DCM.SortMode = DataGridViewColumnSortMode.NotSortable
 
             Select Case DecimalPlaces
                 Case 0
+                    Try
 
-                    If Not ThouSep Then
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                        If Not ThouSep Then
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
 
                 Case 1
-                    If Not ThouSep Then
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If Not ThouSep Then
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         ' Same column-count choice and Catch as DataGridView1.

@@ -23,46 +23,51 @@ Partial Public Class Frm_PercAnalysisResultData
             ' value, such as 3, -1 or 1.5, matches no case. Sorting is still switched off, but no
             ' Format changes.
             Select Case DecimalPlaces
-                ' Cases 0 and 1 index column 4 with no Try around them, so the grid needs at least
-                ' five columns. With fewer, the access throws out of this method. Any assignment
-                ' before the failing one stays in effect, only the first column of this grid has
-                ' had its SortMode set, and all later grids are left as they were.
+                ' Cases 0 and 1 index column 4 inside a Try with an empty Catch. With fewer than
+                ' five columns the access throws and is swallowed: any assignment before the
+                ' failing one stays in effect, and the later grids are still handled.
                 Case 0
-                    If ThouSep = False Then
-                        ' There is no zero placeholder, so a value of 0 renders as an empty cell,
-                        ' and fractions round to whole numbers: 1234.567 shows as "1235". The nine
-                        ' # signs set no upper limit; 12345678901 still shows all eleven digits.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        ' Any comma between digit placeholders only switches grouping on. The
-                        ' group sizes and separator character come from the current culture, not
-                        ' from where the commas sit. Under en-US, 1234567 shows as "1,234,567"; a
-                        ' culture with group sizes 3 then 2 gives "12,34,567". Zero still renders
-                        ' empty.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            ' There is no zero placeholder, so a value of 0 renders as an empty cell,
+                            ' and fractions round to whole numbers: 1234.567 shows as "1235". The nine
+                            ' # signs set no upper limit; 12345678901 still shows all eleven digits.
+                            DataGridView1.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView1.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            ' Any comma between digit placeholders only switches grouping on. The
+                            ' group sizes and separator character come from the current culture, not
+                            ' from where the commas sit. Under en-US, 1234567 shows as "1,234,567"; a
+                            ' culture with group sizes 3 then 2 gives "12,34,567". Zero still renders
+                            ' empty.
+                            DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 ' Case 1 assigns the same two columns as case 0, so columns 1 and 3 keep any
                 ' two-decimal Format from an earlier call.
                 Case 1
-                    If ThouSep = False Then
-                        ' At most one fraction digit is shown, and it is dropped when it rounds to
-                        ' zero: 1234.56 shows as "1234.6" and 1234.04 as "1234". The decimal point
-                        ' character follows the current culture.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        ' Same grouping rule with one decimal: 1234567.89 shows as "1,234,567.9"
-                        ' under en-US.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            ' At most one fraction digit is shown, and it is dropped when it rounds to
+                            ' zero: 1234.56 shows as "1234.6" and 1234.04 as "1234". The decimal point
+                            ' character follows the current culture.
+                            DataGridView1.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView1.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            ' Same grouping rule with one decimal: 1234567.89 shows as "1,234,567.9"
+                            ' under en-US.
+                            DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
-                    ' Only the two-decimal case is wrapped in a Try, and its Catch is empty. An
-                    ' index outside the grid's columns is swallowed: assignments made before it
-                    ' stay, and the ones after it in the branch are skipped. The loop then moves
-                    ' to the next column and repeats the same partial result.
+                    ' As in cases 0 and 1, the Try has an empty Catch. An index outside the grid's
+                    ' columns is swallowed: assignments made before it stay, and the ones after it
+                    ' in the branch are skipped. The loop then moves to the next column and repeats
+                    ' the same partial result.
                     Try
                         ' With exactly five columns, columns 1 to 4 get two decimals and column 0
                         ' is left alone.
@@ -117,29 +122,34 @@ Partial Public Class Frm_PercAnalysisResultData
             End Select
         Next
 
-        ' Same scheme as the first grid. This loop runs only if the first grid's cases 0 and 1 did
-        ' not throw.
+        ' Same scheme as the first grid.
         For Each Column As DataGridViewColumn In DataGridView2.Columns
             Column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' This grid also needs at least five columns here. With fewer, the method ends and
-                ' DataGridView3 to DataGridView11 are never processed.
+                ' With fewer than five columns here, the failed index is swallowed and
+                ' DataGridView3 to DataGridView11 are still processed.
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView2.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView2.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView2.ColumnCount = 5 Then
@@ -190,28 +200,33 @@ Partial Public Class Frm_PercAnalysisResultData
             End Select
         Next
 
-        ' Reached only if neither earlier grid threw in case 0 or 1. Otherwise this grid's columns
-        ' stay sortable with their old formats.
+        ' Third grid, same scheme.
         For Each Column As DataGridViewColumn In DataGridView3.Columns
             Column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' Same five-column minimum. A shorter grid ends the method before DataGridView4.
+                ' A shorter grid keeps its earlier formats, and DataGridView4 is still handled.
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView3.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView3.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     ' Errors in this grid's two-decimal branch are swallowed and do not stop the
                     ' grids after it.
@@ -260,28 +275,34 @@ Partial Public Class Frm_PercAnalysisResultData
             End Select
         Next
 
-        ' Formatted like the grids above and skipped entirely if any earlier case 0 or 1 threw.
+        ' Formatted like the grids above.
         For Each Column As DataGridViewColumn In DataGridView4.Columns
             Column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' Columns 2 and 4 must both exist. A shorter grid stops the method here, and
-                ' DataGridView5 onward keep their sorting and formats.
+                ' A grid without columns 2 and 4 keeps its earlier formats, and DataGridView5
+                ' onward are still handled.
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView4.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView4.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView4.ColumnCount = 5 Then
@@ -330,29 +351,34 @@ Partial Public Class Frm_PercAnalysisResultData
             End Select
         Next
 
-        ' Fifth grid. It runs only when the four grids before it passed cases 0 and 1 without an
-        ' index error.
+        ' Fifth grid, same scheme.
         For Each Column As DataGridViewColumn In DataGridView5.Columns
             Column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' A grid with one to four columns throws here and ends the method before
-                ' DataGridView6.
+                ' A grid with one to four columns throws here; the Catch swallows it and
+                ' DataGridView6 is still handled.
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView5.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView5.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView5.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView5.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView5.ColumnCount = 5 Then
@@ -404,24 +430,30 @@ Partial Public Class Frm_PercAnalysisResultData
         For Each Column As DataGridViewColumn In DataGridView6.Columns
             Column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' Five-column minimum again. A failure here also leaves DataGridView7 to
-                ' DataGridView11 untouched.
+                ' A failure here is swallowed too, and DataGridView7 to DataGridView11 are still
+                ' handled.
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView6.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView6.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView6.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView6.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView6.ColumnCount = 5 Then
@@ -468,28 +500,34 @@ Partial Public Class Frm_PercAnalysisResultData
             End Select
         Next
 
-        ' Seventh grid. Disabling sorting and formatting happen in the same pass, so a case 0 or 1
-        ' failure leaves this grid sortable except for its first column.
+        ' Seventh grid. Disabling sorting and formatting happen in the same pass, and a failed
+        ' index is swallowed, so every column of this grid is made unsortable.
         For Each Column As DataGridViewColumn In DataGridView7.Columns
             Column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' Requires columns 2 and 4. Otherwise the method stops before DataGridView8.
+                ' Without columns 2 and 4 the Catch takes over, and DataGridView8 is still handled.
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView7.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView7.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView7.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView7.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView7.ColumnCount = 5 Then
@@ -536,29 +574,34 @@ Partial Public Class Frm_PercAnalysisResultData
             End Select
         Next
 
-        ' Eighth grid, formatted like the others. It is reached only if every earlier grid had at
-        ' least five columns for cases 0 and 1, or no columns at all.
+        ' Eighth grid, formatted like the others.
         For Each Column As DataGridViewColumn In DataGridView8.Columns
             Column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' A shorter grid throws here and leaves DataGridView9 to DataGridView11
-                ' unprocessed.
+                ' A shorter grid throws here, and the Catch lets DataGridView9 to DataGridView11
+                ' be processed.
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView8.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView8.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView8.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView8.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView8.ColumnCount = 5 Then
@@ -610,23 +653,29 @@ Partial Public Class Frm_PercAnalysisResultData
         For Each Column As DataGridViewColumn In DataGridView9.Columns
             Column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' Same five-column minimum. A failure stops the method before DataGridView10.
+                ' A failure here is swallowed, and DataGridView10 is still handled.
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView9.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView9.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView9.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView9.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView9.ColumnCount = 5 Then
@@ -677,24 +726,30 @@ Partial Public Class Frm_PercAnalysisResultData
         For Each Column As DataGridViewColumn In DataGridView10.Columns
             Column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' With fewer than five columns the method ends here, and DataGridView11 is never
-                ' processed.
+                ' With fewer than five columns the failure is swallowed here, and DataGridView11
+                ' is still processed.
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView10.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView10.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView10.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView10.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView10.ColumnCount = 5 Then
@@ -741,28 +796,34 @@ Partial Public Class Frm_PercAnalysisResultData
             End Select
         Next
 
-        ' Last grid. A case 0 or 1 failure here affects only this grid, since nothing follows it.
+        ' Last grid, same scheme.
         For Each Column As DataGridViewColumn In DataGridView11.Columns
             Column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
-                ' Needs at least five columns. With fewer, the exception leaves this method after
-                ' column 2, if present, was formatted.
+                ' With fewer than five columns, the exception is swallowed after column 2, if
+                ' present, was formatted.
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView11.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView11.Columns(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView11.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView11.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView11.Columns(2).DefaultCellStyle.Format = "#########"
+                            DataGridView11.Columns(4).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView11.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView11.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView11.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView11.Columns(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView11.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView11.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView11.Columns(2).DefaultCellStyle.Format = "#########.#"
+                            DataGridView11.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView11.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView11.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView11.ColumnCount = 5 Then

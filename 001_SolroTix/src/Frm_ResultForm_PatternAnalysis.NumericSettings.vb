@@ -81,9 +81,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
     ''' <summary>
     ''' Sets NotSortable on every column of the five grids. For DecimalPlaces 0, 1 or 2, it also
-    ''' sets number formats on fixed column positions. Any other value, including a fraction such as
-    ''' 1.5, matches no Case and only changes sorting. A grid with no columns never enters its loop
-    ''' and is left untouched.
+    ''' sets number formats on column positions chosen by grid width. Any other value, including a
+    ''' fraction such as 1.5, matches no Case and only changes sorting. A grid with no columns never
+    ''' enters its loop and is left untouched.
     ''' </summary>
     Private Sub NumericSettings(ByVal DecimalPlaces As Single, ByVal ThouSep As Boolean)
         For Each column As DataGridViewColumn In Me.DataGridView1.Columns
@@ -95,34 +95,41 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             ' every time, so the result equals a single pass.
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        ' Cases 0 and 1 always target columns 2 and 4 and sit outside any Try. A
-                        ' grid with fewer than five columns throws ArgumentOutOfRangeException out
-                        ' of this method, and the later grids are then skipped. "#" placeholders
-                        ' show nothing for a value of zero. A value that rounds to zero, such as
-                        ' 0.4, also shows as blank.
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        ' The comma positions in this pattern do not set the group sizes. Any
-                        ' comma between digit placeholders turns on grouping with the current
-                        ' culture's group sizes, so under en-US 1234567 shows as "1,234,567".
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            ' Cases 0 and 1 target columns 2 and 4, or 3 and 5 with six columns and
+                            ' 4 and 6 with seven, inside a Try. A grid with fewer than five columns
+                            ' throws ArgumentOutOfRangeException, which the Catch discards, and the
+                            ' later grids are still handled. "#" placeholders show nothing for a
+                            ' value of zero. A value that rounds to zero, such as 0.4, also shows as
+                            ' blank.
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            ' The comma positions in this pattern do not set the group sizes. Any
+                            ' comma between digit placeholders turns on grouping with the current
+                            ' culture's group sizes, so under en-US 1234567 shows as "1,234,567".
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        ' One "#" after the point rounds to one decimal, e.g. 1234.56 shows as
-                        ' "1234.6". Placeholders before the point never cut off digits, so values
-                        ' wider than nine digits still show in full.
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView1.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView1.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            ' One "#" after the point rounds to one decimal, e.g. 1234.56 shows as
+                            ' "1234.6". Placeholders before the point never cut off digits, so values
+                            ' wider than nine digits still show in full.
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView1.Columns.Item(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
-                    ' Errors here are swallowed, unlike in Cases 0 and 1. A grid too narrow for
+                    ' Errors here are swallowed, as in Cases 0 and 1. A grid too narrow for
                     ' the indexes below keeps its earlier formats, and the loop goes on.
                     Try
                         ' In Case 2, the amount columns are chosen by grid width. Seven columns
@@ -177,21 +184,27 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView2.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView2.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView2.Columns.Item(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView2.ColumnCount = 7 Then
@@ -236,21 +249,27 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView3.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView3.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView3.Columns.Item(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView3.ColumnCount = 7 Then
@@ -294,21 +313,27 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView4.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView4.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView4.Columns.Item(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView4.ColumnCount = 7 Then
@@ -350,21 +375,27 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             column.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "#########"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "#########"
-                    Else
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
+                        Else
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "#########.#"
-                    Else
-                        DataGridView5.Columns.Item(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView5.Columns.Item(4).DefaultCellStyle.Format = "##,##,##,###.#"
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
+                        Else
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                            DataGridView5.Columns.Item(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView5.ColumnCount = 7 Then

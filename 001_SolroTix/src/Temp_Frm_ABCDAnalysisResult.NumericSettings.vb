@@ -18,39 +18,45 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
             ' turns sorting off.
             Select Case DecimalPlaces
                 Case 0
-                    ' The 0 and 1 cases always use columns 2 and 4 without checking the column
-                    ' count and are not inside a Try. So the grid must have at least five columns
-                    ' when this runs.
-                    If ThouSep = False Then
-                        ' The "#" placeholder prints no digit for zero, so a value of 0 shows as
-                        ' an empty cell in every format this method sets.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########" 'Stock Value 
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########" 'value
-                    Else
-                        ' In a .NET custom format, a comma between digit placeholders switches on
-                        ' the culture's own grouping, so the comma positions written here are not
-                        ' used. For example, 1234567 shows as "1,234,567" under en-US.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###" 'Stock Value 
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###" 'value
-                    End If
+                    Try
+                        ' The 0 and 1 cases pick the columns by the column count, as the two-decimal
+                        ' case does, and an index out of range on a grid with fewer than five
+                        ' columns is discarded.
+                        If ThouSep = False Then
+                            ' The "#" placeholder prints no digit for zero, so a value of 0 shows as
+                            ' an empty cell in every format this method sets.
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########" 'Stock Value 
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########" 'value
+                        Else
+                            ' In a .NET custom format, a comma between digit placeholders switches on
+                            ' the culture's own grouping, so the comma positions written here are not
+                            ' used. For example, 1234567 shows as "1,234,567" under en-US.
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###" 'Stock Value 
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###" 'value
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        ' ".#" rounds to one place and drops a trailing zero. For example, 1234.56
-                        ' shows as "1234.6" and 1234.04 shows as "1234".
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########.#" 'Stock Value 
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########.#" 'value
-                    Else
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#" 'Stock Value 
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#" 'value
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            ' ".#" rounds to one place and drops a trailing zero. For example, 1234.56
+                            ' shows as "1234.6" and 1234.04 shows as "1234".
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#" 'Stock Value 
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#" 'value
+                        Else
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#" 'Stock Value 
+                            DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#" 'value
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     ' Any exception in this branch, such as an index out of range on a grid with
                     ' fewer columns, is discarded. The affected grid keeps its previous format for
                     ' these columns.
                     Try
                         ' The value columns move with the column count: 4 and 6 for seven columns,
-                        ' 3 and 5 for six columns, and 2 and 4 otherwise. Only the two-decimal
-                        ' case checks the count.
+                        ' 3 and 5 for six columns, and 2 and 4 otherwise. The 0 and 1 cases
+                        ' check the count the same way.
                         If DataGridView1.ColumnCount = 7 Then
                             If ThouSep = False Then
                                 ' ".##" rounds to two places and drops trailing zeros. For
@@ -87,26 +93,32 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
 
         Next colm
         ' Same rules as the first grid, including the column shift for seven or six columns and
-        ' the discarded exceptions in the two-decimal case.
+        ' the discarded exceptions in every case.
         For Each colm In DataGridView2.Columns
             colm.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########" 'Stock Value 
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########" 'value
-                    Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###" 'Stock Value 
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###" 'value
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########" 'Stock Value 
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########" 'value
+                        Else
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###" 'Stock Value 
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###" 'value
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########.#" 'Stock Value 
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########.#" 'value
-                    Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#" 'Stock Value 
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#" 'value
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#" 'Stock Value 
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#" 'value
+                        Else
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#" 'Stock Value 
+                            DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#" 'value
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView2.ColumnCount = 7 Then
@@ -148,21 +160,27 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
             colm.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########" 'Stock Value 
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########" 'value
-                    Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###" 'Stock Value 
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###" 'value
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########" 'Stock Value 
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########" 'value
+                        Else
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###" 'Stock Value 
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###" 'value
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########.#" 'Stock Value 
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########.#" 'value
-                    Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#" 'Stock Value 
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#" 'value
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#" 'Stock Value 
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#" 'value
+                        Else
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#" 'Stock Value 
+                            DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#" 'value
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView3.ColumnCount = 7 Then
@@ -204,21 +222,27 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
             colm.SortMode = DataGridViewColumnSortMode.NotSortable
             Select Case DecimalPlaces
                 Case 0
-                    If ThouSep = False Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########" 'Stock Value 
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########" 'value
-                    Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###" 'Stock Value 
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###" 'value
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########" 'Stock Value 
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########" 'value
+                        Else
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###" 'Stock Value 
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###" 'value
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 1
-                    If ThouSep = False Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########.#" 'Stock Value 
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########.#" 'value
-                    Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#" 'Stock Value 
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#" 'value
-                    End If
+                    Try
+                        If ThouSep = False Then
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#" 'Stock Value 
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#" 'value
+                        Else
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#" 'Stock Value 
+                            DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#" 'value
+                        End If
+                    Catch ex As Exception
+                    End Try
                 Case 2
                     Try
                         If DataGridView4.ColumnCount = 7 Then

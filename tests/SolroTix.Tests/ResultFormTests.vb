@@ -224,4 +224,56 @@ Public Class ResultFormTests
         Assert.Empty(a.Messages)
         Assert.Equal(expected, seen)
     End Sub
+
+    ''' <summary>A result form's amounts with no decimal or one: as with two, a six-column grid formats its amount columns 3
+    ''' and 5 and a seven-column grid 4 and 6, leaving the others as they are.</summary>
+    <Theory>
+    <InlineData("Frm_AgingAnalysisResult")>
+    <InlineData("Frm_Analysis_Pattern_Result")>
+    <InlineData("Frm_CharacterAnalysisResult")>
+    <InlineData("Frm_ClusterAnalysisResult")>
+    <InlineData("Frm_DateAnalysisResult")>
+    <InlineData("Frm_Monthly_Analysis_Result")>
+    <InlineData("Frm_Pattern_Result")>
+    <InlineData("Frm_PercAnalysisResult")>
+    <InlineData("Frm_Quarterly_Analysis_Result")>
+    <InlineData("Frm_ResultForm_PatternAnalysis")>
+    <InlineData("Frm_ResultForm_PatternAnalysis_Data")>
+    <InlineData("Temp_Frm_ABCDAnalysisResult")>
+    Public Sub NumericSettings_OneDecimalFormatsTheAmountColumnsOfASixAndASevenColumnGrid(form As String)
+        Using f = CType(Activator.CreateInstance(GetType(SolroTix.ThisAddIn).Assembly.GetType("SolroTix." & form)), Form)
+            Dim six = AddIn.Ctl(Of DataGridView)(f, "DataGridView1"), seven = AddIn.Ctl(Of DataGridView)(f, "DataGridView2")
+            six.ColumnCount = 6 : seven.ColumnCount = 7
+            f.GetType().GetMethod("NumericSettings", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {1.0F, False})
+            Assert.Equal({"", "", "", "#########.#", "", "#########.#"}, six.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.DefaultCellStyle.Format))
+            Assert.Equal({"", "", "", "", "#########.#", "", "#########.#"}, seven.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.DefaultCellStyle.Format))
+        End Using
+    End Sub
+
+    ''' <summary>A result form's amounts with no decimal: a grid of four columns no longer stops the formatting, so the
+    ''' next grid's amount columns 2 and 4 are formatted.</summary>
+    <Theory>
+    <InlineData("Frm_AgingAnalysisResult")>
+    <InlineData("Frm_Analysis_Pattern_Result")>
+    <InlineData("Frm_CharacterAnalysisResult")>
+    <InlineData("Frm_ClusterAnalysisResult")>
+    <InlineData("Frm_DateAnalysisResult")>
+    <InlineData("Frm_Monthly_Analysis_Result")>
+    <InlineData("Frm_NumericAnalysisResult")>
+    <InlineData("Frm_Pattern_Result")>
+    <InlineData("Frm_PercAnalysisResult")>
+    <InlineData("Frm_PercAnalysisResultData")>
+    <InlineData("Frm_Quarterly_Analysis_Result")>
+    <InlineData("Frm_ResultForm_PatternAnalysis")>
+    <InlineData("Frm_ResultForm_PatternAnalysis_Data")>
+    <InlineData("Temp_Frm_ABCDAnalysisResult")>
+    Public Sub NumericSettings_AGridOfFourColumnsLeavesTheNextGridFormatted(form As String)
+        Using f = CType(Activator.CreateInstance(GetType(SolroTix.ThisAddIn).Assembly.GetType("SolroTix." & form)), Form)
+            AddIn.Ctl(Of DataGridView)(f, "DataGridView1").ColumnCount = 4
+            Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView2")
+            g.ColumnCount = 5
+            f.GetType().GetMethod("NumericSettings", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {0.0F, True})
+            Assert.Equal({"", "", "##,##,##,###", "", "##,##,##,###"}, g.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.DefaultCellStyle.Format))
+        End Using
+    End Sub
 End Class
