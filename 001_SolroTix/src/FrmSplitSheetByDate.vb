@@ -503,7 +503,7 @@ Public Class FrmSplitSheetByDate
                         GlobalVariable1.gReFirstFld = "Day(" & CboSplitBy.SelectedItem.ToString() & ")"
                     ElseIf RadioDayOfWeek.Checked = True Then
                         GlobalVariable1.gReintFld = "DayOfWeek"
-                        stext = "select distinct DATENAME(""DW"", DatePart(""DW"",[" & SelColSplit & "])) from [" & Server_Connection.Svr_gReTblNo & "] Group by DATENAME(""DW"",DatePart(""DW"",[" & SelColSplit & "])) order by DATENAME(""DW"",DatePart(""DW"",[" & SelColSplit & "])) "
+                        stext = "select distinct DATENAME(""DW"",[" & SelColSplit & "]) from [" & Server_Connection.Svr_gReTblNo & "] Group by DATENAME(""DW"",[" & SelColSplit & "]) order by DATENAME(""DW"",[" & SelColSplit & "]) "
                         GlobalVariable1.gReFirstFld = "DatePart(""DW""," & CboSplitBy.SelectedItem.ToString() & ")"
                     ElseIf RadioWeek.Checked = True Then
                         GlobalVariable1.gReintFld = "Week"
@@ -527,7 +527,7 @@ Public Class FrmSplitSheetByDate
                         GlobalVariable1.gReFirstFld = "Day(" & CboSplitBy.SelectedItem.ToString() & ")"
                     ElseIf RadioDayOfWeek.Checked = True Then
                         GlobalVariable1.gReintFld = "DayOfWeek"
-                        stext = "select distinct DATENAME(""DW"", DatePart(""DW"",[" & SelColSplit & "])) from [" & Server_Connection.Svr_gReTblNo & "] " & strCondition & " Group by DATENAME(""DW"",DatePart(""DW"",[" & SelColSplit & "])) order by DATENAME(""DW"",DatePart(""DW"",[" & SelColSplit & "])) "
+                        stext = "select distinct DATENAME(""DW"",[" & SelColSplit & "]) from [" & Server_Connection.Svr_gReTblNo & "] " & strCondition & " Group by DATENAME(""DW"",[" & SelColSplit & "]) order by DATENAME(""DW"",[" & SelColSplit & "]) "
                         GlobalVariable1.gReFirstFld = "DatePart(""DW""," & CboSplitBy.SelectedItem.ToString() & ")"
                     ElseIf RadioWeek.Checked = True Then
                         GlobalVariable1.gReintFld = "Week"
@@ -672,9 +672,9 @@ Public Class FrmSplitSheetByDate
                         End If
                     ElseIf RadioDayOfWeek.Checked = True Then
                         If filelist(i) = Nothing Then
-                            stext = "select " & SpltColList & " from [" & Server_Connection.Svr_gReTblNo & "] where  DATENAME(""DW"", DatePart(""DW"",[" & SelColSplit & "]))   is null " & GlobalVariable1.gReActualcond
+                            stext = "select " & SpltColList & " from [" & Server_Connection.Svr_gReTblNo & "] where  DATENAME(""DW"",[" & SelColSplit & "])   is null " & GlobalVariable1.gReActualcond
                         Else
-                            stext = "select " & SpltColList & " from [" & Server_Connection.Svr_gReTblNo & "] where  DATENAME(""DW"", DatePart(""DW"",[" & SelColSplit & "]))  = '" & filelist(i) & "'  " & GlobalVariable1.gReActualcond
+                            stext = "select " & SpltColList & " from [" & Server_Connection.Svr_gReTblNo & "] where  DATENAME(""DW"",[" & SelColSplit & "])  = '" & filelist(i) & "'  " & GlobalVariable1.gReActualcond
                         End If
                     ElseIf RadioWeek.Checked = True Then
                         If filelist(i) = Nothing Then
@@ -849,7 +849,7 @@ Public Class FrmSplitSheetByDate
                     ElseIf RadioDay.Checked = True Then
                         Stext = "select distinct Day([" & SplitColumn & "]) from [" & GlobalVariable1.tabname & "] "
                     ElseIf RadioDayOfWeek.Checked = True Then
-                        Stext = "select distinct WeekDay([" & SplitColumn & "]) from [" & GlobalVariable1.tabname & "] "
+                        Stext = "select distinct WeekDay([" & SplitColumn & "], 2) from [" & GlobalVariable1.tabname & "] "
                     ElseIf RadioWeek.Checked = True Then
                         Stext = "select distinct DatePart(""WW"",[" & SplitColumn & "]) from [" & GlobalVariable1.tabname & "] "
 
@@ -862,7 +862,7 @@ Public Class FrmSplitSheetByDate
                     ElseIf RadioDay.Checked = True Then
                         Stext = "select distinct Day([" & SplitColumn & "]) from [" & GlobalVariable1.tabname & "] where " & txtCondition.Text & " "
                     ElseIf RadioDayOfWeek.Checked = True Then
-                        Stext = "select distinct WeekDay([" & SplitColumn & "]) from [" & GlobalVariable1.tabname & "] where " & txtCondition.Text & " "
+                        Stext = "select distinct WeekDay([" & SplitColumn & "], 2) from [" & GlobalVariable1.tabname & "] where " & txtCondition.Text & " "
                     ElseIf RadioWeek.Checked = True Then
                         Stext = "select distinct DatePart(""WW"",[" & SplitColumn & "]) from [" & GlobalVariable1.tabname & "] where " & txtCondition.Text & " "
                     End If
@@ -952,7 +952,7 @@ Public Class FrmSplitSheetByDate
                         ElseIf RadioDay.Checked = True Then
                             Stext = "Select * from [" & Tbname & "] where Day([" & SplitColumn & "])=" & Checkfile(i) & " " & GlobalVariable1.gReActualcond & ""
                         ElseIf RadioDayOfWeek.Checked = True Then
-                            Stext = "Select * from [" & Tbname & "] where WeekDay([" & SplitColumn & "])=" & Checkfile(i) & " " & GlobalVariable1.gReActualcond & ""
+                            Stext = "Select * from [" & Tbname & "] where WeekDay([" & SplitColumn & "], 2)=" & Checkfile(i) & " " & GlobalVariable1.gReActualcond & ""
 
                         ElseIf RadioWeek.Checked = True Then
                             Stext = "Select * from [" & Tbname & "] where DatePart(""WW"",[" & SplitColumn & "])=" & Checkfile(i) & " " & GlobalVariable1.gReActualcond & ""
@@ -1261,7 +1261,7 @@ Public Class FrmSplitSheetByDate
                         ElseIf RadioDay.Checked = True Then
                             stext = "select distinct Day([" & SelColSplit & "]) from [" & GlobalVariable1.tabname & "] "
                         ElseIf RadioDayOfWeek.Checked = True Then
-                            stext = "select distinct WeekDay([" & SelColSplit & "]) from [" & GlobalVariable1.tabname & "] "
+                            stext = "select distinct WeekDay([" & SelColSplit & "], 2) from [" & GlobalVariable1.tabname & "] "
                         ElseIf RadioWeek.Checked = True Then
                             stext = "select distinct DatePart(""WW"",[" & SelColSplit & "]) from [" & GlobalVariable1.tabname & "] "
 
@@ -1274,7 +1274,7 @@ Public Class FrmSplitSheetByDate
                         ElseIf RadioDay.Checked = True Then
                             stext = "select distinct Day([" & SelColSplit & "]) from [" & GlobalVariable1.tabname & "] where " & txtCondition.Text & " "
                         ElseIf RadioDayOfWeek.Checked = True Then
-                            stext = "select distinct WeekDay([" & SelColSplit & "]) from [" & GlobalVariable1.tabname & "] where " & txtCondition.Text & " "
+                            stext = "select distinct WeekDay([" & SelColSplit & "], 2) from [" & GlobalVariable1.tabname & "] where " & txtCondition.Text & " "
                         ElseIf RadioWeek.Checked = True Then
                             stext = "select distinct DatePart(""WW"",[" & SelColSplit & "]) from [" & GlobalVariable1.tabname & "] where " & txtCondition.Text & " "
                         End If
@@ -1367,7 +1367,7 @@ Public Class FrmSplitSheetByDate
                             ElseIf RadioDay.Checked = True Then
                                 stext = "Select * from [" & Tbname & "] where Day([" & SelColSplit & "])=" & filelist(i) & " " & GlobalVariable1.gReActualcond & ""
                             ElseIf RadioDayOfWeek.Checked = True Then
-                                stext = "Select * from [" & Tbname & "] where WeekDay([" & SelColSplit & "])=" & filelist(i) & " " & GlobalVariable1.gReActualcond & ""
+                                stext = "Select * from [" & Tbname & "] where WeekDay([" & SelColSplit & "], 2)=" & filelist(i) & " " & GlobalVariable1.gReActualcond & ""
 
                             ElseIf RadioWeek.Checked = True Then
                                 stext = "Select * from [" & Tbname & "] where DatePart(""WW"",[" & SelColSplit & "])=" & filelist(i) & " " & GlobalVariable1.gReActualcond & ""

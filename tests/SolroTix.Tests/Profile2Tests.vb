@@ -258,6 +258,32 @@ Public Class Profile2Tests
         Assert.Equal({"Bolt|2024-02-05|50", "Acme|2024-03-05|25"}, DataRows(book.Worksheets("Year_2024")))
     End Sub
 
+    ''' <summary>By day of week, also as eLambda runs it: Sunday's row goes to the WeekDay_Sunday sheet and Monday's to
+    ''' WeekDay_Monday.</summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Mnu_SplitSheetByDate_ByDayOfWeek_NamesEachSheetAfterItsRowsDay(viaELambda As Boolean)
+        MakeTemporaryFilesFolder()
+        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", #2024-03-03#, 100}, {"Bolt", #2024-03-04#, 50})
+        a.Press("Mnu_SplitSheetByDate",
+                Sub(f)
+                    If viaELambda Then
+                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                        SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                        SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                    End If
+                    AddIn.Ctl(Of ComboBox)(f, "CboSplitBy").SelectedItem = "Booked"
+                    AddIn.Ctl(Of RadioButton)(f, "RadioDayOfWeek").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim book = OpenSplitWorkbook(a)
+        Dim names = Enumerable.Range(1, book.Worksheets.Count).Select(Function(k) CStr(book.Worksheets(k).Name)).ToArray()
+        Assert.True(names.Contains("WeekDay_Sunday") AndAlso names.Contains("WeekDay_Monday"), Dump(a))
+        Assert.Equal({"Acme|2024-03-03|100"}, DataRows(book.Worksheets("WeekDay_Sunday")))
+        Assert.Equal({"Bolt|2024-03-04|50"}, DataRows(book.Worksheets("WeekDay_Monday")))
+    End Sub
+
     <Fact>
     Public Sub Mnu_SplitByValues_CopiesRowsOfChosenValueToItsOwnSheet()
         Dim a As New AddIn(Booked())
