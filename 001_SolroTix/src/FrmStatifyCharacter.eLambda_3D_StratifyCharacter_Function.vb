@@ -63,84 +63,6 @@ Partial Public Class FrmStatifyCharacter
 				gReSecFld = Nothing
 			End If
 
-			For Each row As DataGridViewRow In DataGridView1.Rows
-				If Not row.IsNewRow Then
-					Dim fieldname As String = row.Cells(0).Value
-					' The surrounding brackets and a leading quote are stripped only to build the
-					' result column aliases. The raw cell value is still what goes inside the
-					' brackets of the expressions.
-					fieldname = fieldname.TrimStart("[")
-					fieldname = fieldname.TrimEnd("]")
-					fieldname = fieldname.TrimStart("'")
-					Dim sum1, count1 As String
-					sum1 = Nothing : count1 = Nothing
-					Dim objconn As OleDbConnection = Nothing
-					Try
-						Dim vcmd
-						' Grand totals for the percentage denominators are read once here, from
-						' the current tabname and s, and are reused for every sheet in the loop
-						' below. gReActualcond was cleared above, so no row filter is applied.
-						vcmd = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-						If gREeCAATDemo Then
-							objconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
-						Else
-							objconn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-						End If
-
-						objconn.Open()
-						Dim objCmd As New OleDbCommand(vcmd, objconn)
-						objCmd.CommandType = CommandType.Text
-						Dim ObjRead As OleDbDataReader = objCmd.ExecuteReader()
-						While ObjRead.Read
-							sum1 = ObjRead(0)
-							count1 = ObjRead(1)
-						End While
-						ObjRead.Close()
-						Try
-							' A zero total would make the percentage-of-sum expression divide by
-							' zero, so it is replaced by 1. For example, a sum of 0 gives a
-							' divisor of 1, and each group's percentage then equals its sum times
-							' 100.
-							If sum1 = 0 Or sum1 = "0" Then
-								sum1 = "1"
-							End If
-						Catch ex As Exception
-
-						End Try
-					Catch ex As Exception
-						' A failed or null total leaves the divisor as Null, so the percentage column is empty.
-						If sum1 Is Nothing Then sum1 = "Null"
-						If count1 Is Nothing Then count1 = "Null"
-					Finally
-						If objconn IsNot Nothing Then objconn.Dispose()
-					End Try
-					If row.Cells(1).Value = True And row.Cells(3).Value = True Then
-						' isnull returns a boolean, never null, so this Count counts every row in
-						' the group. With count1 = 200 and a group of 50 rows, PercentageOfCount
-						' is 50*100/200 = 25.
-						gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & fieldname & "], ((Count(isnull([" & row.Cells(0).Value & "])))*100)/" & count1 & " As [PercentageOfCount_" & fieldname & "],"
-					ElseIf row.Cells(1).Value = True Then
-						gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & fieldname & "],"
-					End If
-					If row.Cells(2).Value = True And row.Cells(3).Value = True Then
-						gRePeriodType = gRePeriodType & "(Sum([" & row.Cells(0).Value & "])) As [Sum_" & fieldname & "],((Sum([" & row.Cells(0).Value & "]))*100)/" & sum1 & " As [PercentageOf" & fieldname & "],"
-					ElseIf row.Cells(2).Value = True Then
-						gRePeriodType = gRePeriodType & "(Sum([" & row.Cells(0).Value & "])) As [Sum_" & fieldname & "],"
-					End If
-					If row.Cells(4).Value = True Then
-						gRePeriodType = gRePeriodType & "(Avg([" & row.Cells(0).Value & "])) As [Avg_" & fieldname & "],"
-					End If
-					If row.Cells(5).Value = True Then
-						gRePeriodType = gRePeriodType & "(Min([" & row.Cells(0).Value & "])) As [Min_" & fieldname & "],"
-					End If
-					If row.Cells(6).Value = True Then
-						gRePeriodType = gRePeriodType & "(Max([" & row.Cells(0).Value & "])) As [Max_" & fieldname & "],"
-					End If
-				End If
-			Next
-			' Each fragment ends with a comma, so the last one is trimmed to keep the select list
-			' valid.
-			gRePeriodType = gRePeriodType.TrimEnd(",")
 			gReMinVal1 = Cbo_DateFld.Text
 			gReMaxVal1 = "COUNT(*) AS [Count_" & gReFirstFld & "]"
 			gReMinVal = txtResultCharStratMinValue.Text
@@ -186,7 +108,6 @@ Partial Public Class FrmStatifyCharacter
 			End Try
 			ALgReFirstFld = gReFirstFld
 			ALgReSecFld = gReSecFld
-			ALgRePeriodType = gRePeriodType
 			ALgReMinVal = gReMinVal
 			ALgReMaxVal = gReMaxVal
 			ALgReRngFrom = gReRngFrom
@@ -232,6 +153,86 @@ Partial Public Class FrmStatifyCharacter
 						' The ACE Excel provider addresses a worksheet as a table named with a
 						' trailing "$".
 						tabname = csheets & "$"
+						gRePeriodType = Nothing
+						For Each row As DataGridViewRow In DataGridView1.Rows
+							If Not row.IsNewRow Then
+								Dim fieldname As String = row.Cells(0).Value
+								' The surrounding brackets and a leading quote are stripped only to build the
+								' result column aliases. The raw cell value is still what goes inside the
+								' brackets of the expressions.
+								fieldname = fieldname.TrimStart("[")
+								fieldname = fieldname.TrimEnd("]")
+								fieldname = fieldname.TrimStart("'")
+								Dim sum1, count1 As String
+								sum1 = Nothing : count1 = Nothing
+								Dim objconn As OleDbConnection = Nothing
+								Try
+									Dim vcmd
+									' Grand totals for the percentage denominators are read for each sheet,
+									' from its tabname and s. gReActualcond was cleared above, so no row
+									' filter is applied.
+									vcmd = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
+									If gREeCAATDemo Then
+										objconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
+									Else
+										objconn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+									End If
+
+									objconn.Open()
+									Dim objCmd As New OleDbCommand(vcmd, objconn)
+									objCmd.CommandType = CommandType.Text
+									Dim ObjRead As OleDbDataReader = objCmd.ExecuteReader()
+									While ObjRead.Read
+										sum1 = ObjRead(0)
+										count1 = ObjRead(1)
+									End While
+									ObjRead.Close()
+									Try
+										' A zero total would make the percentage-of-sum expression divide by
+										' zero, so it is replaced by 1. For example, a sum of 0 gives a
+										' divisor of 1, and each group's percentage then equals its sum times
+										' 100.
+										If sum1 = 0 Or sum1 = "0" Then
+											sum1 = "1"
+										End If
+									Catch ex As Exception
+
+									End Try
+								Catch ex As Exception
+									' A failed or null total leaves the divisor as Null, so the percentage column is empty.
+									If sum1 Is Nothing Then sum1 = "Null"
+									If count1 Is Nothing Then count1 = "Null"
+								Finally
+									If objconn IsNot Nothing Then objconn.Dispose()
+								End Try
+								If row.Cells(1).Value = True And row.Cells(3).Value = True Then
+									' isnull returns a boolean, never null, so this Count counts every row in
+									' the group. With count1 = 200 and a group of 50 rows, PercentageOfCount
+									' is 50*100/200 = 25.
+									gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & fieldname & "], ((Count(isnull([" & row.Cells(0).Value & "])))*100)/" & count1 & " As [PercentageOfCount_" & fieldname & "],"
+								ElseIf row.Cells(1).Value = True Then
+									gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & fieldname & "],"
+								End If
+								If row.Cells(2).Value = True And row.Cells(3).Value = True Then
+									gRePeriodType = gRePeriodType & "(Sum([" & row.Cells(0).Value & "])) As [Sum_" & fieldname & "],((Sum([" & row.Cells(0).Value & "]))*100)/" & sum1 & " As [PercentageOf" & fieldname & "],"
+								ElseIf row.Cells(2).Value = True Then
+									gRePeriodType = gRePeriodType & "(Sum([" & row.Cells(0).Value & "])) As [Sum_" & fieldname & "],"
+								End If
+								If row.Cells(4).Value = True Then
+									gRePeriodType = gRePeriodType & "(Avg([" & row.Cells(0).Value & "])) As [Avg_" & fieldname & "],"
+								End If
+								If row.Cells(5).Value = True Then
+									gRePeriodType = gRePeriodType & "(Min([" & row.Cells(0).Value & "])) As [Min_" & fieldname & "],"
+								End If
+								If row.Cells(6).Value = True Then
+									gRePeriodType = gRePeriodType & "(Max([" & row.Cells(0).Value & "])) As [Max_" & fieldname & "],"
+								End If
+							End If
+						Next
+						' Each fragment ends with a comma, so the last one is trimmed to keep the select list
+						' valid.
+						gRePeriodType = gRePeriodType.TrimEnd(",")
+						ALgRePeriodType = gRePeriodType
 
 						Dim ofrmnavigate As New FrmNavigate
 						STartProgressBar()

@@ -78,6 +78,35 @@ Public Class Investigate4Tests
                       "Grand Total|2|2|290|1|1|100|2|2|1060|5|"}, {1, 2, 5}.Select(Function(r) Row(ws, r, 12)).ToArray())
     End Sub
 
+    ''' <summary>As eLambda runs it on Sheet2 while Sheet1 is active, with the percentages ticked: the shares are of Sheet2's
+    ''' own 2 rows and 400, not of Sheet1's 5 rows and 1450.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyCharacter_ViaELambda_TakesSharesOfTheListedSheetsTotals()
+        Dim a As New AddIn(Mixed)
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim two = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        two.Name = "Sheet2"
+        two.Range("A1:E3").Value = New Object(,) {{"Party", "Region", "Amount", "Qty", "InvDate"}, {"Acme", "West", 100, 1, New Date(2024, 1, 10)},
+                                                  {"Bolt", "West", 300, 2, New Date(2024, 1, 20)}}
+        wb.Save()
+        wb.Worksheets("Sheet1").Activate()
+        Press(a, "Mnu_StratifyCharacter", Sub(f)
+                                              SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                              SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
+                                              SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet2")
+                                              Pick(AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat"), "Party")
+                                              Pick(AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToTotal"), "Amount")
+                                              Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
+                                              AddIn.Ctl(Of TextBox)(f, "txtResultCharStratIncrementValue").Text = "2"
+                                              AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                              AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows(0).Cells(3).Value = True
+                                              Click(f, "buttonOk")
+                                          End Sub)
+        Dim shares = SolroTix.GlobalVariable1.cDs.Tables(0).Rows.Cast(Of Data.DataRow)().
+            Select(Function(r) CDbl(r("PercentageOfCount_Amount")) & "|" & CDbl(r("PercentageOfAmount")))
+        Assert.Equal({"100|100"}, shares)
+    End Sub
+
     ''' <summary>From Search and Run, whose dispatcher (unlike the ribbon button) does not turn them back on after the
     ''' dialog, OK with no intervals asks for them and leaves Excel's alerts and screen updating on.</summary>
     <Fact>
