@@ -56,88 +56,7 @@ Partial Public Class FrmStatifyNumeric
         End If
 
         Try
-            ' gReActualcond was set to Nothing above, so the totals query below has no condition
-            ' and covers the whole sheet.
             gReFirstFld = "[" & (Cbo_DateFld.SelectedItem) & "]"
-            Dim dr As DataGridViewRow
-            For Each dr In DataGridView1.Rows
-                If Not dr.IsNewRow Then
-                    gReSecFld = gReSecFld & ("[") & dr.Cells(0).Value & "],"
-                    Dim read_field = CStr(dr.Cells(0).Value)
-                    read_field = read_field.TrimStart("[")
-                    read_field = read_field.TrimEnd("]")
-                    read_field = read_field.TrimStart("'")
-                    Dim read_field_value As String = Nothing
-                    Dim field_count As String = Nothing
-                    Try
-                        ' tabname and s are used as they stand at this point. They are only
-                        ' reassigned per workbook and sheet in the loop further down.
-                        Dim readcmd = "select sum([" + dr.Cells(0).Value + "]),count(*) from [" + tabname & "] " & (gReActualcond) & ""
-                        Dim oledbConn As OleDbConnection
-                        If gREeCAATDemo Then
-                            oledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
-                        Else
-                            oledbConn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                        End If
-                        oledbConn.Open()
-                        Dim cmd As New OleDbCommand(readcmd, oledbConn)
-                        cmd.CommandType = CommandType.Text
-                        Dim dbrd As OleDbDataReader
-                        dbrd = cmd.ExecuteReader
-                        ' The aggregate query returns one row, so the last row read holds both
-                        ' totals.
-                        While dbrd.Read 'fetches records in the recordset object
-                            read_field_value = (dbrd(0))
-                            field_count = (dbrd(1))
-                        End While
-                        dbrd.Close()
-                        oledbConn.Close()
-                        Try
-                            ' A zero sum total becomes "1" so the sum percentage never divides by
-                            ' zero. If the total is empty, CDbl throws, the error is swallowed and
-                            ' the value stays as it was.
-                            If CDbl(read_field_value) = 0 Or read_field_value = "0" Then
-                                read_field_value = "1"
-                            End If
-                        Catch ex As Exception
-
-                        End Try
-                    Catch ex As Exception
-                        ' A failed or null total leaves the divisor as Null, so the percentage column is empty.
-                        If read_field_value Is Nothing Then read_field_value = "Null"
-                        If field_count Is Nothing Then field_count = "Null"
-                    End Try
-                    ' The grid columns are 1 count, 2 sum, 3 percentage, 4 average, 5 minimum and
-                    ' 6 maximum. The percentage flag applies to both count and sum.
-                    If dr.Cells(1).Value = True And dr.Cells(3).Value = True Then
-                        ' The percentage is the band's count against the sheet's count, for
-                        ' example 25 of 200 rows gives 12.5.
-                        gRePeriodType = gRePeriodType & ("(Count(isnull([") & dr.Cells(0).Value & "]))) As [Count_" & read_field & "], ((Count(isnull([" & dr.Cells(0).Value & "])))*100)/" & field_count & " As [PercentageOfCount_" & read_field & "],"
-                    ElseIf dr.Cells(1).Value = True Then
-                        gRePeriodType = gRePeriodType & ("(Count(isnull([") & dr.Cells(0).Value & "]))) As [Count_" & read_field & "],"
-                    End If
-                    If dr.Cells(2).Value = True And dr.Cells(3).Value = True Then
-                        ' The percentage is the band's sum against the sheet's total, for example
-                        ' 500 of 2000 gives 25.
-                        gRePeriodType = gRePeriodType & ("(Sum([") & dr.Cells(0).Value & "])) As [Sum_" & read_field & "],((Sum([" & dr.Cells(0).Value & "]))*100)/" & read_field_value & " As [PercentageOf" & read_field & "],"
-                    ElseIf dr.Cells(2).Value = True Then
-                        gRePeriodType = gRePeriodType & ("(Sum([") & dr.Cells(0).Value & "])) As [Sum_" & read_field & "],"
-                    End If
-                    If dr.Cells(4).Value = True Then
-                        gRePeriodType = gRePeriodType & ("(Avg([") & dr.Cells(0).Value & "])) As [Avg_" & read_field & "],"
-                    End If
-                    If dr.Cells(5).Value = True Then
-                        gRePeriodType = gRePeriodType & ("(Min([") & dr.Cells(0).Value & "])) As [Min_" & read_field & "],"
-                    End If
-                    If dr.Cells(6).Value = True Then
-                        gRePeriodType = gRePeriodType & ("(Max([") & dr.Cells(0).Value & "])) As [Max_" & read_field & "],"
-                    End If
-                End If
-            Next
-            ' This drops the trailing comma. If no aggregate is ticked, the string is empty,
-            ' Substring throws and the outer handler ends the run.
-            gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
-            gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)
             For i As Integer = 0 To lstGrpSelFlds.Items.Count - 1
                 If lstGrpSelFlds.GetItemChecked(i) = True Then
                     ' The banding field cannot also be a group-by field.
@@ -161,11 +80,9 @@ Partial Public Class FrmStatifyNumeric
             End If
             ' '----******* Audit Log variables *******-----'
             EmptyAuditLogVariables()
-            ' This copy has to come after AddGroupByFieldsPost and the aggregate build so the
-            ' audit log gets the final values.
+            ' This copy has to come after AddGroupByFieldsPost so the audit log gets the final
+            ' values. The field list and aggregates are copied for each sheet in the loop below.
             ALgReFirstFld = gReFirstFld
-            ALgReSecFld = gReSecFld
-            ALgRePeriodType = gRePeriodType
             ALgReIncrVal = gReIncrVal
             ALgReRngFrom = gReRngFrom
             ALgReRngTo = gReRngTo
@@ -212,6 +129,91 @@ Partial Public Class FrmStatifyNumeric
                         ' The "$" suffix is how the ACE Excel provider names a worksheet as a
                         ' table.
                         tabname = eLambda_WorksheetName & "" & "$"
+                        gReSecFld = ""
+                        gRePeriodType = ""
+                        ' gReActualcond was set to Nothing above, so the totals query below has no
+                        ' condition and covers the whole sheet.
+                        Dim dr As DataGridViewRow
+                        For Each dr In DataGridView1.Rows
+                            If Not dr.IsNewRow Then
+                                gReSecFld = gReSecFld & ("[") & dr.Cells(0).Value & "],"
+                                Dim read_field = CStr(dr.Cells(0).Value)
+                                read_field = read_field.TrimStart("[")
+                                read_field = read_field.TrimEnd("]")
+                                read_field = read_field.TrimStart("'")
+                                Dim read_field_value As String = Nothing
+                                Dim field_count As String = Nothing
+                                Try
+                                    ' tabname and s are those of the workbook and sheet this pass
+                                    ' runs on.
+                                    Dim readcmd = "select sum([" + dr.Cells(0).Value + "]),count(*) from [" + tabname & "] " & (gReActualcond) & ""
+                                    Dim oledbConn As OleDbConnection
+                                    If gREeCAATDemo Then
+                                        oledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
+                                    Else
+                                        oledbConn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                    End If
+                                    oledbConn.Open()
+                                    Dim cmd As New OleDbCommand(readcmd, oledbConn)
+                                    cmd.CommandType = CommandType.Text
+                                    Dim dbrd As OleDbDataReader
+                                    dbrd = cmd.ExecuteReader
+                                    ' The aggregate query returns one row, so the last row read holds both
+                                    ' totals.
+                                    While dbrd.Read 'fetches records in the recordset object
+                                        read_field_value = (dbrd(0))
+                                        field_count = (dbrd(1))
+                                    End While
+                                    dbrd.Close()
+                                    oledbConn.Close()
+                                    Try
+                                        ' A zero sum total becomes "1" so the sum percentage never divides by
+                                        ' zero. If the total is empty, CDbl throws, the error is swallowed and
+                                        ' the value stays as it was.
+                                        If CDbl(read_field_value) = 0 Or read_field_value = "0" Then
+                                            read_field_value = "1"
+                                        End If
+                                    Catch ex As Exception
+
+                                    End Try
+                                Catch ex As Exception
+                                    ' A failed or null total leaves the divisor as Null, so the percentage column is empty.
+                                    If read_field_value Is Nothing Then read_field_value = "Null"
+                                    If field_count Is Nothing Then field_count = "Null"
+                                End Try
+                                ' The grid columns are 1 count, 2 sum, 3 percentage, 4 average, 5 minimum and
+                                ' 6 maximum. The percentage flag applies to both count and sum.
+                                If dr.Cells(1).Value = True And dr.Cells(3).Value = True Then
+                                    ' The percentage is the band's count against the sheet's count, for
+                                    ' example 25 of 200 rows gives 12.5.
+                                    gRePeriodType = gRePeriodType & ("(Count(isnull([") & dr.Cells(0).Value & "]))) As [Count_" & read_field & "], ((Count(isnull([" & dr.Cells(0).Value & "])))*100)/" & field_count & " As [PercentageOfCount_" & read_field & "],"
+                                ElseIf dr.Cells(1).Value = True Then
+                                    gRePeriodType = gRePeriodType & ("(Count(isnull([") & dr.Cells(0).Value & "]))) As [Count_" & read_field & "],"
+                                End If
+                                If dr.Cells(2).Value = True And dr.Cells(3).Value = True Then
+                                    ' The percentage is the band's sum against the sheet's total, for example
+                                    ' 500 of 2000 gives 25.
+                                    gRePeriodType = gRePeriodType & ("(Sum([") & dr.Cells(0).Value & "])) As [Sum_" & read_field & "],((Sum([" & dr.Cells(0).Value & "]))*100)/" & read_field_value & " As [PercentageOf" & read_field & "],"
+                                ElseIf dr.Cells(2).Value = True Then
+                                    gRePeriodType = gRePeriodType & ("(Sum([") & dr.Cells(0).Value & "])) As [Sum_" & read_field & "],"
+                                End If
+                                If dr.Cells(4).Value = True Then
+                                    gRePeriodType = gRePeriodType & ("(Avg([") & dr.Cells(0).Value & "])) As [Avg_" & read_field & "],"
+                                End If
+                                If dr.Cells(5).Value = True Then
+                                    gRePeriodType = gRePeriodType & ("(Min([") & dr.Cells(0).Value & "])) As [Min_" & read_field & "],"
+                                End If
+                                If dr.Cells(6).Value = True Then
+                                    gRePeriodType = gRePeriodType & ("(Max([") & dr.Cells(0).Value & "])) As [Max_" & read_field & "],"
+                                End If
+                            End If
+                        Next
+                        ' This drops the trailing comma. If no aggregate is ticked, the string is empty,
+                        ' Substring throws and the outer handler ends the run.
+                        gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
+                        gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)
+                        ALgReSecFld = gReSecFld
+                        ALgRePeriodType = gRePeriodType
                         ' In template mode the run is only recorded, and no results are computed.
                         If eCTemp = "Yes" Then
                             temp_GFunName = "3D_NumericStratify"

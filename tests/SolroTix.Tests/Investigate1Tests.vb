@@ -612,6 +612,31 @@ Public Class Investigate1Tests
                       "Grand Total|290|100|1060|1450"}, Enumerable.Range(1, 4).Select(Function(r) Row(ws, r, 5)).ToArray())
     End Sub
 
+    ''' <summary>As eLambda runs it on Sheet2 while Sheet1 is active, with the percentages ticked: the shares are of Sheet2's
+    ''' own 2 rows and 400, not of Sheet1's 5 rows and 1450.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyNumeric_ViaELambda_TakesSharesOfTheListedSheetsTotals()
+        Dim a As New AddIn(Mixed)
+        AddSheet(a, "Sheet2", {New Object() {"Party", "Region", "Amount", "Qty", "InvDate"},
+                               New Object() {"Dell", "West", 100, 1, New Date(2024, 1, 10)}, New Object() {"Echo", "West", 300, 2, New Date(2024, 1, 20)}})
+        Press(a, "Mnu_StratifyNumeric", Sub(f)
+                                            SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                            SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                                            SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet2")
+                                            Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify"), "Amount")
+                                            Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
+                                            AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                                            AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "1000"
+                                            AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                                            AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                            AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows(0).Cells(3).Value = True
+                                            Click(f, "buttonOk")
+                                        End Sub)
+        Dim shares = SolroTix.GlobalVariable1.cDs.Tables(0).Rows.Cast(Of Data.DataRow)().
+            Select(Function(r) CDbl(r("PercentageOfCount_Amount")) & "|" & CDbl(r("PercentageOfAmount")))
+        Assert.Equal({"100|100"}, shares)
+    End Sub
+
     <Fact>
     Public Sub Mnu_StratifyNumeric_WithATextStratum_AsksForNumbers()
         Assert.Equal({"Please enter numeric values for stratums"}, StratifyNumeric(True).Messages.ToArray())
