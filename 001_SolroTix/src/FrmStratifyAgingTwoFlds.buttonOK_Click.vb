@@ -26,7 +26,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
         Globals.ThisAddIn.Application.DisplayAlerts = False
         ' The name is read here so the code can return to it after the report moves the selection
         ' to other sheets.
-        Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        Cp = Globals.ThisAddIn.Application.ActiveSheet.Name
 
 
         Try

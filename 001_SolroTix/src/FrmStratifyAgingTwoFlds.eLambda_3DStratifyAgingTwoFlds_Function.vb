@@ -227,7 +227,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
                             End With
                             Try
 
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Cp).Select
+                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(MastSheet).Select()
                                 Dim Excel_Cell_Data As String = Nothing
                                 Globals.ThisAddIn.Application.ActiveSheet.Cells.Select()
                                 Globals.ThisAddIn.Application.ScreenUpdating = False

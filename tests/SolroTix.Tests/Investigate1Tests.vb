@@ -175,6 +175,31 @@ Public Class Investigate1Tests
                       "Strata 3 >=60 To <=89|||65|65", "Grand Total|7|10|135|152"}, Enumerable.Range(1, 5).Select(Function(r) Row(ws, r, 5)).ToArray())
     End Sub
 
+    ''' <summary>Also as eLambda runs it: once the strata are written, the source sheet is left without the column of days
+    ''' between the dates that the job added to it.</summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Mnu_StratifyAgingTwoFlds_DeletesTheDaysColumnFromTheSourceSheet(viaELambda As Boolean)
+        Dim a As New AddIn({"Party", "Amount", "InvDate", "DueDate"}, {"Acme", 100, #1/15/2024#, #1/25/2024#}, {"Beta", 250, #2/10/2024#, #3/26/2024#})
+        Press(a, "Mnu_StratifyAgingTwoFlds", Sub(f)
+                                                    If viaELambda Then
+                                                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                        SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                                                        SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                                                    End If
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Pri_DateFld"), "DueDate")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Sec_DateFld"), "InvDate")
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_TF_MinVal").Text = "0"
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_TF_MaxVal").Text = "90"
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_TF_IncVal").Text = "30"
+                                                    AddIn.Ctl(Of Button)(f, "buttonFill1").PerformClick()
+                                                    Click(f, "buttonOK")
+                                                End Sub)
+        Assert.Empty(a.Messages)
+        Assert.Equal("Party|Amount|InvDate|DueDate|", Row(a.Excel.ActiveWorkbook.Worksheets("Sheet1"), 1, 5))
+    End Sub
+
     ''' <summary>Run from Search and Run, which gives Excel nothing back itself, with the same field as primary and
     ''' secondary date (as the dialog opens): the job refuses it and turns Excel's alerts and screen updating back on.</summary>
     <Fact>
