@@ -189,6 +189,9 @@ Partial Public Class FrmStratifyAgingTwoFlds
                             End If
 
                             Try
+                                ' Add_Column works on the active sheet, so the listed sheet is selected
+                                ' first.
+                                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(MastSheet).Select()
                                 Add_Column()
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                             Catch ex As Exception

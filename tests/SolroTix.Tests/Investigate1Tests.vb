@@ -200,6 +200,33 @@ Public Class Investigate1Tests
         Assert.Equal("Party|Amount|InvDate|DueDate|", Row(a.Excel.ActiveWorkbook.Worksheets("Sheet1"), 1, 5))
     End Sub
 
+    ''' <summary>As eLambda runs it on Sheet2 while Sheet1 is active: the days are added to Sheet2 and its strata written,
+    ''' and neither sheet keeps the days column.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyAgingTwoFlds_ViaELambda_AddsTheDaysToTheListedSheet()
+        Dim a As New AddIn({"Party", "Amount", "InvDate", "DueDate"}, {"Acme", 100, #1/15/2024#, #1/25/2024#}, {"Beta", 250, #2/10/2024#, #3/26/2024#})
+        AddSheet(a, "Sheet2", {New Object() {"Party", "Amount", "InvDate", "DueDate"}, New Object() {"Dell", 100, #1/15/2024#, #1/20/2024#},
+                               New Object() {"Echo", 300, #2/1/2024#, #3/15/2024#}})
+        Press(a, "Mnu_StratifyAgingTwoFlds", Sub(f)
+                                                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                    SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                                                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet2")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Pri_DateFld"), "DueDate")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Sec_DateFld"), "InvDate")
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_TF_MinVal").Text = "0"
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_TF_MaxVal").Text = "90"
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_TF_IncVal").Text = "30"
+                                                    AddIn.Ctl(Of Button)(f, "buttonFill1").PerformClick()
+                                                    Click(f, "buttonOK")
+                                                End Sub)
+        Assert.Empty(a.Messages)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("3D_AgingTwoFldsStratify")
+        Assert.Equal({"Range|Jan 2024|Mar 2024|Grand Total", "Strata 1 >=0 To <=29|5||5", "Strata 2 >=30 To <=59||43|43"},
+                     Enumerable.Range(1, 3).Select(Function(r) Row(ws, r, 4)).ToArray())
+        Assert.Equal({"Party|Amount|InvDate|DueDate|", "Party|Amount|InvDate|DueDate|"},
+                     {"Sheet1", "Sheet2"}.Select(Function(n) Row(a.Excel.ActiveWorkbook.Worksheets(n), 1, 5)).ToArray())
+    End Sub
+
     ''' <summary>Run from Search and Run, which gives Excel nothing back itself, with the same field as primary and
     ''' secondary date (as the dialog opens): the job refuses it and turns Excel's alerts and screen updating back on.</summary>
     <Fact>
