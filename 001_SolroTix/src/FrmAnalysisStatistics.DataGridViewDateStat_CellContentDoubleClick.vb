@@ -485,7 +485,9 @@ Partial Public Class FrmAnalysisStatistics
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
                             Catch ex As Exception
                             End Try
-                            Exit Sub
+                            ' ACE reads the workbook as saved on disk, so it is saved for the query below to
+                            ' find the extract sheet.
+                            Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                         Catch ex As Exception
                         End Try
 
@@ -502,6 +504,7 @@ Partial Public Class FrmAnalysisStatistics
                             cmd.CommandTimeout = 300
                             da = New OleDbDataAdapter(cmd)
                             da.Fill(ds)
+                            cDs = ds
                             cmd.Cancel()
                             conn.Close()
 

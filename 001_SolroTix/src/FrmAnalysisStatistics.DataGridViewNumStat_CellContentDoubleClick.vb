@@ -263,7 +263,9 @@ Partial Public Class FrmAnalysisStatistics
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
                             Catch ex As System.Exception
                             End Try
-                            Exit Sub
+                            ' ACE reads the workbook as saved on disk, so it is saved for the query below to
+                            ' find the extract sheet.
+                            Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                         Catch ex As System.Exception
                         End Try
                         Try
@@ -282,6 +284,7 @@ Partial Public Class FrmAnalysisStatistics
                             objCmd.CommandTimeout = 300
                             objAdapter1 = New OleDb.OleDbDataAdapter(objCmd)
                             objAdapter1.Fill(sourceDataset)
+                            cDs = sourceDataset
                             objCmd.Cancel()
                             objConn.Close()
                             Dim FrmNavigate As New FrmNavigate

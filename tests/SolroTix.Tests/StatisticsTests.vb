@@ -103,6 +103,46 @@ Public Class StatisticsTests
                       "Ending Value ==>>|Dyne"}, text)
     End Sub
 
+    ''' <summary>Double-clicking the count of cells with an inconsistent formula shows the rows whose formula differs from
+    ''' row 2's, then takes away the extract sheet and the filter and turns screen updating and alerts back on.</summary>
+    <Fact>
+    Public Sub Mnu_Statistics_InconsistentFormulaCount_ShowsTheDeviatingRowsAndTidiesUp()
+        Dim a As New AddIn({"Qty", "Total"}, {1, 0}, {1, 0}, {1, 0})
+        a.Sheet.Cells(2, 2).Formula = "=A2*2"
+        a.Sheet.Cells(3, 2).Formula = "=A3*2"
+        a.Sheet.Cells(4, 2).Formula = "=A4+2"
+        Dim until = Date.Now.AddSeconds(3)
+        While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Dim shown As List(Of String) = Nothing
+        a.Press("Mnu_Statistics", Answers(
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields"), "Total")
+                    Check(f, "Chk_InconsistentFormaula")
+                    Click(f, "btn_Ok")
+                End Sub,
+                WhenLoaded(Sub(f)
+                               Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridViewNumStat")
+                               Dim r = g.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(0).Value) = "No. of Cells with Inconsistent Formula ==>>")
+                               g.CurrentCell = r.Cells("Total")
+                               Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+                               g.GetType().GetMethod("OnCellDoubleClick", flags).Invoke(g, {New DataGridViewCellEventArgs(r.Cells("Total").ColumnIndex, r.Index)})
+                           End Sub),
+                Sub(f)
+                    shown = GridRows(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(shown IsNot Nothing, "no drill-down result; messages: " & String.Join(" / ", a.Messages))
+        ' Row 4's formula (=A4+2) is the one that differs from row 2's (=A2*2).
+        Assert.Equal({"Qty|Total", "1|3"}, shown)
+        Dim wb = a.Excel.ActiveWorkbook
+        Assert.Equal({"Sheet1"}, Enumerable.Range(1, CInt(wb.Worksheets.Count)).Select(Function(i) CStr(wb.Worksheets(i).Name)).ToArray())
+        Assert.False(CBool(wb.Worksheets("Sheet1").AutoFilterMode))
+        Assert.True(a.Excel.ScreenUpdating AndAlso a.Excel.DisplayAlerts)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Sampl_Statistics_OffersTheDrillableStatisticsOfTheChosenColumnForSampling()
         Dim a = Book()
