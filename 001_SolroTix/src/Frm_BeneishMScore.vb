@@ -29,21 +29,22 @@ Public Class Frm_BeneishMScore
             ' PPE less current assets, e.g. 1000 − 400 − 500 = 100.
             Dim OtherLongtermAssets_1 As Single = CSng(txt_TotalAssets_1.Text) - CSng(txt_Property_1.Text) - CSng(txt_CurrentAssets_1.Text)
             Dim OtherLongtermAssets_2 As Single = CSng(txt_TotalAssets_2.Text) - CSng(txt_Property_2.Text) - CSng(txt_CurrentAssets_2.Text)
-            ' Each index divides the year 2 ratio by the year 1 ratio. Receivables of 200 on sales
-            ' of 2000 (0.10) over 150 on 1875 (0.08) give 1.25. Single division by zero yields
-            ' Infinity or NaN rather than an exception, so a zero denominator still produces a
-            ' figure.
+            ' Year 2 is the year scored and year 1 the year before. Each index divides the year 2
+            ' ratio by the year 1 ratio, except GMI and DEPI, which divide year 1 by year 2.
+            ' Receivables of 200 on sales of 2000 (0.10) over 150 on 1875 (0.08) give 1.25. Single
+            ' division by zero yields Infinity or NaN rather than an exception, so a zero
+            ' denominator still produces a figure.
             Dim Var_DSRI As Single = (CSng(txt_NetReceivables_2.Text) / CSng(txt_netSales_2.Text)) / (CSng(txt_NetReceivables_1.Text) / CSng(txt_Netsales_1.Text))
-            ' Gross margin of year 2 over year 1: (2000 − 1200)/2000 = 0.40 against (1000 −
-            ' 500)/1000 = 0.50 gives 0.8.
-            Dim Var_GMI As Single = ((CSng(txt_netSales_2.Text) - CSng(txt_CostOfGoods_2.Text)) / CSng(txt_netSales_2.Text)) / ((CSng(txt_Netsales_1.Text) - CSng(txt_CostOfgoods_1.Text)) / CSng(txt_Netsales_1.Text))
+            ' Gross margin of year 1 over year 2: (1000 − 500)/1000 = 0.50 against (2000 −
+            ' 1200)/2000 = 0.40 gives 1.25.
+            Dim Var_GMI As Single = ((CSng(txt_Netsales_1.Text) - CSng(txt_CostOfgoods_1.Text)) / CSng(txt_Netsales_1.Text)) / ((CSng(txt_netSales_2.Text) - CSng(txt_CostOfGoods_2.Text)) / CSng(txt_netSales_2.Text))
             ' Year 1 gives 100/1000 = 0.10 and year 2 gives (1200 − 450 − 570)/1200 = 0.15, so AQI
             ' = 1.5. A zero other-assets figure in year 1 makes the denominator zero.
             Dim Var_AQI As Single = (OtherLongtermAssets_2 / CSng(txt_TotalAssets_2.Text)) / (OtherLongtermAssets_1 / CSng(txt_TotalAssets_1.Text))
             Dim Var_SGI As Single = CSng(txt_netSales_2.Text) / CSng(txt_Netsales_1.Text)
-            ' The rate is depreciation over depreciation plus PPE. 50/(50 + 450) = 0.10 in year 2
-            ' against 40/(40 + 400) ≈ 0.0909 in year 1 gives 1.1.
-            Dim Var_DEPI As Single = (CSng(txt_Depreciation_2.Text) / (CSng(txt_Depreciation_2.Text) + CSng(txt_Property_2.Text))) / (CSng(txt_Depreciation_1.Text) / (CSng(txt_Depreciation_1.Text) + CSng(txt_Property_1.Text)))
+            ' The rate is depreciation over depreciation plus PPE. 40/(40 + 400) ≈ 0.0909 in year 1
+            ' against 50/(50 + 450) = 0.10 in year 2 gives about 0.9091.
+            Dim Var_DEPI As Single = (CSng(txt_Depreciation_1.Text) / (CSng(txt_Depreciation_1.Text) + CSng(txt_Property_1.Text))) / (CSng(txt_Depreciation_2.Text) / (CSng(txt_Depreciation_2.Text) + CSng(txt_Property_2.Text)))
             Dim Var_SGAI As Single = (CSng(txt_SGA_2.Text) / CSng(txt_netSales_2.Text)) / (CSng(txt_SGA_1.Text) / CSng(txt_Netsales_1.Text))
             ' TATA uses year 1 figures only. The year 2 net income and cash flow appear in the
             ' input table but in no ratio. Example: (100 − 60)/1000 = 0.04.

@@ -1953,6 +1953,51 @@ Public Class Investigate2Tests
         Assert.Equal("-2.202 -1.588", scores)
     End Sub
 
+    ''' <summary>Runs Beneish M-Score on 2022 (year 1) and 2023 (year 2), every figure equal in both years but those given
+    ''' (box of year 1, value, box of year 2, value), and reads the index label of that name on the result.</summary>
+    Private Shared Function BeneishIndex(label As String, ParamArray changed As String()()) As String
+        Dim inputs As New Dictionary(Of String, String) From {
+            {"txt_year_1", "2022"}, {"txt_Year_2", "2023"}, {"txt_Netsales_1", "1000"}, {"txt_netSales_2", "1000"},
+            {"txt_CostOfgoods_1", "600"}, {"txt_CostOfGoods_2", "600"}, {"txt_NetReceivables_1", "100"}, {"txt_NetReceivables_2", "100"},
+            {"txt_CurrentAssets_1", "400"}, {"txt_CurrentAssets_2", "400"}, {"txt_Property_1", "300"}, {"txt_Property_2", "300"},
+            {"txt_Depreciation_1", "50"}, {"txt_Depreciation_2", "50"}, {"txt_TotalAssets_1", "1000"}, {"txt_TotalAssets_2", "1000"},
+            {"txt_SGA_1", "100"}, {"txt_SGA_2", "100"}, {"txt_NetIncome_1", "100"}, {"txt_NetIncome_2", "100"},
+            {"txt_CashFlow_1", "100"}, {"txt_CashFlow_2", "100"}, {"txt_CurrentLiabilities_1", "200"}, {"txt_CurrentLiabilities_2", "200"},
+            {"txt_LongTermDebt_1", "300"}, {"txt_LongTermDebt_2", "300"}}
+        For Each row In changed
+            inputs(row(0)) = row(1)
+            inputs(row(2)) = row(3)
+        Next
+        Dim index As String = Nothing
+        Book().Press("Mnu_BeneishMScore",
+                Sub(f)
+                    For Each box In inputs
+                        AddIn.Ctl(Of TextBox)(f, box.Key).Text = box.Value
+                    Next
+                    AddIn.Ctl(Of CheckBox)(f, "chk_Both").Checked = True
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    index = AddIn.Ctl(Of Label)(f, label).Text
+                    f.Close()
+                End Sub)
+        Return index
+    End Function
+
+    ''' <summary>A gross margin falling from 0.50 to 0.40 gives GMI = last year's margin over this year's, 1.25.</summary>
+    <Fact>
+    Public Sub Mnu_BeneishMScore_GrossMarginIndexIsYear1MarginOverYear2Margin()
+        Assert.Equal("1.2500", BeneishIndex("Lbl_GMI", {"txt_Netsales_1", "1000", "txt_netSales_2", "2000"},
+                                            {"txt_CostOfgoods_1", "500", "txt_CostOfGoods_2", "1200"}))
+    End Sub
+
+    ''' <summary>A depreciation rate rising from 40/440 to 50/500 gives DEPI = last year's rate over this year's, 0.9091.</summary>
+    <Fact>
+    Public Sub Mnu_BeneishMScore_DepreciationIndexIsYear1RateOverYear2Rate()
+        Assert.Equal("0.9091", BeneishIndex("Lbl_DEPI", {"txt_Depreciation_1", "40", "txt_Depreciation_2", "50"},
+                                            {"txt_Property_1", "400", "txt_Property_2", "450"}))
+    End Sub
+
     Private Shared Function ExistenceDetails(a As AddIn, secondary As String) As List(Of String)
         Dim found As New List(Of String)
         Dim res = ResultGrid(found)
