@@ -46,9 +46,9 @@ Public Class Frm_BeneishMScore
             ' against 50/(50 + 450) = 0.10 in year 2 gives about 0.9091.
             Dim Var_DEPI As Single = (CSng(txt_Depreciation_1.Text) / (CSng(txt_Depreciation_1.Text) + CSng(txt_Property_1.Text))) / (CSng(txt_Depreciation_2.Text) / (CSng(txt_Depreciation_2.Text) + CSng(txt_Property_2.Text)))
             Dim Var_SGAI As Single = (CSng(txt_SGA_2.Text) / CSng(txt_netSales_2.Text)) / (CSng(txt_SGA_1.Text) / CSng(txt_Netsales_1.Text))
-            ' TATA uses year 1 figures only. The year 2 net income and cash flow appear in the
+            ' TATA uses year 2 figures only. The year 1 net income and cash flow appear in the
             ' input table but in no ratio. Example: (100 − 60)/1000 = 0.04.
-            Dim Var_TATA As Single = (CSng(txt_NetIncome_1.Text) - CSng(txt_CashFlow_1.Text)) / CSng(txt_TotalAssets_1.Text)
+            Dim Var_TATA As Single = (CSng(txt_NetIncome_2.Text) - CSng(txt_CashFlow_2.Text)) / CSng(txt_TotalAssets_2.Text)
             ' Long-term debt plus current liabilities over total assets, year 2 over year 1.
             Dim Var_LVGI As Single = ((CSng(txt_LongTermDebt_2.Text) + CSng(txt_CurrentLiabilities_2.Text)) / CSng(txt_TotalAssets_2.Text)) / ((CSng(txt_LongTermDebt_1.Text) + CSng(txt_CurrentLiabilities_1.Text)) / CSng(txt_TotalAssets_1.Text))
             ' With every index at 1, the five-variable score is −6.065 + 3.146 = −2.919.

@@ -1998,6 +1998,13 @@ Public Class Investigate2Tests
                                             {"txt_Property_1", "400", "txt_Property_2", "450"}))
     End Sub
 
+    ''' <summary>Total accruals to total assets are those of the scored year: (150 - 90) / 1200 = 0.05.</summary>
+    <Fact>
+    Public Sub Mnu_BeneishMScore_AccrualsAreThoseOfYear2()
+        Assert.Equal("0.0500", BeneishIndex("Lbl_TATA", {"txt_NetIncome_1", "100", "txt_NetIncome_2", "150"},
+                                            {"txt_CashFlow_1", "60", "txt_CashFlow_2", "90"}, {"txt_TotalAssets_1", "1000", "txt_TotalAssets_2", "1200"}))
+    End Sub
+
     Private Shared Function ExistenceDetails(a As AddIn, secondary As String) As List(Of String)
         Dim found As New List(Of String)
         Dim res = ResultGrid(found)
