@@ -299,26 +299,29 @@ SetNewwidth:
         Catch ex As Exception
             ' Fallback for day-first text such as dd-MM-yyyy: the hyphens are removed and the
             ' parts rebuilt as MM/dd/yyyy. CDate then reads that with the current culture, so it
-            ' only gives the right day where month comes first. Text shorter than eight characters
-            ' after the hyphens are removed throws inside this Catch, where nothing handles it.
-            MinAge = MinAge.Replace("-", "")
-            MaxAge = MaxAge.Replace("-", "")
-            Dim D As String
-            Dim M As String
-            Dim Y As String
-            Dim FormatDT As String
-            D = MinAge.Substring(0, 2)
-            M = MinAge.Substring(2, 2)
-            Y = MinAge.Substring(4, 4)
-            FormatDT = M & "/" & D & "/" & Y
-            MinAge = FormatDT
-            D = MaxAge.Substring(0, 2)
-            M = MaxAge.Substring(2, 2)
-            Y = MaxAge.Substring(4, 4)
-            FormatDT = M & "/" & D & "/" & Y
-            MaxAge = FormatDT
-            j = DateDiff(DateInterval.Day, CDate(MinAge), CDate(MaxAge))
-            txtResultMaxValue.Text = j
+            ' only gives the right day where month comes first. Text this cannot read, such as the
+            ' empty text of the minimum date before a field is chosen, leaves the span as it was.
+            Try
+                MinAge = MinAge.Replace("-", "")
+                MaxAge = MaxAge.Replace("-", "")
+                Dim D As String
+                Dim M As String
+                Dim Y As String
+                Dim FormatDT As String
+                D = MinAge.Substring(0, 2)
+                M = MinAge.Substring(2, 2)
+                Y = MinAge.Substring(4, 4)
+                FormatDT = M & "/" & D & "/" & Y
+                MinAge = FormatDT
+                D = MaxAge.Substring(0, 2)
+                M = MaxAge.Substring(2, 2)
+                Y = MaxAge.Substring(4, 4)
+                FormatDT = M & "/" & D & "/" & Y
+                MaxAge = FormatDT
+                j = DateDiff(DateInterval.Day, CDate(MinAge), CDate(MaxAge))
+                txtResultMaxValue.Text = j
+            Catch ex1 As Exception
+            End Try
         End Try
 
     End Sub

@@ -1094,6 +1094,16 @@ Public Class Investigate1Tests
         Assert.Equal({"Period result added successfully.", "Period result added successfully."}, a.Messages.ToArray())
     End Sub
 
+    ''' <summary>The ageing date changed before a field has given the minimum date, whose picker shows no text yet: the
+    ''' day span is left empty and nothing is thrown.</summary>
+    <Fact>
+    Public Sub Mnu_By_Period_AgeingDateChangedBeforeAFieldIsChosen_LeavesTheSpanEmpty()
+        Using f As New SolroTix.Frm_ByPeriodAnalysis()
+            AddIn.Ctl(Of DateTimePicker)(f, "AgingDate").Value = New Date(2024, 6, 30)
+            Assert.Equal("", AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Mnu_By_Period_Messages_IncrementAboveMax_And_NoPeriodAdded()
         Assert.Equal({"Please change the increment interval to lesser than max interval", "Please add same period value."},
