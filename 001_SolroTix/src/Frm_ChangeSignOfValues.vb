@@ -188,9 +188,10 @@ Public Class Frm_ChangeSignOfValues
                     Globals.ThisAddIn.Application.Range("A1").Select()
                 Next
             ElseIf Rb_SelectedRange.Checked = True Then
-                ' Txt_StartingRange and Txt_EndingRange are not read in this branch. The cells
-                ' worked on are whatever is selected in Excel when OK is pressed.
+                ' The typed range, e.g. "B2" and "D10" for B2:D10, is selected first, so the cells
+                ' worked on are those of the two text boxes.
                 Try
+                    Globals.ThisAddIn.Application.Range(Trim(Txt_StartingRange.Text), Trim(Txt_EndingRange.Text)).Select()
                     Dim intHgtCounter As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
                     Dim intWidthCounter As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
                     Dim lngColumn As Long = Globals.ThisAddIn.Application.ActiveCell.Column

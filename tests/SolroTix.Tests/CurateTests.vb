@@ -239,6 +239,39 @@ Public Class CurateTests
         Assert.Contains("Field Ref# No was not found in the header row", a.Messages)
     End Sub
 
+    ''' <summary>Runs Change Sign of Values as GlobalFunctions.ChangeSignValues starts it, the form set by the answer, then OK.</summary>
+    Private Shared Sub ChangeSign(answer As Action(Of Form))
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.OfType(Of SolroTix.Frm_ChangeSignOfValues)().Where(Function(z) z.Visible AndAlso z.Tag Is Nothing).ToList()
+                                       f.Tag = "answered"
+                                       f.BeginInvoke(New MethodInvoker(Sub()
+                                                                           answer(f)
+                                                                           AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                                           If Not f.IsDisposed Then f.Close()
+                                                                       End Sub))
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            SolroTix.GlobalFunctions.ChangeSignValues()
+        Finally
+            timer.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>Trailing minus signs fixed in a typed range while A1 is selected: the typed cells are the ones rewritten.</summary>
+    <Fact>
+    Public Sub ChangeSignValues_TrailingMinusInTypedRange_RewritesTheTypedCells()
+        Dim a As New AddIn({"Name", "Qty", "Amount"}, {"a", 1, "10-"}, {"b", 2, "20-"}, {"c", 3, "30-"})
+        ChangeSign(Sub(f)
+                       AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedRange").Checked = True
+                       AddIn.Ctl(Of TextBox)(f, "Txt_StartingRange").Text = "C3"
+                       AddIn.Ctl(Of TextBox)(f, "Txt_EndingRange").Text = "C4"
+                   End Sub)
+        Assert.Equal(New Object() {"Amount", "10-", -20.0, -30.0}, Enumerable.Range(1, 4).Select(Function(r) a.Sheet.Cells(r, 3).Value).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_RoundOff_RoundsToDecimalPlaces()
         Dim a = Book()
