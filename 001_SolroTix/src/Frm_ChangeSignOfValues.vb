@@ -287,11 +287,11 @@ Public Class Frm_ChangeSignOfValues
                     x = Nothing
                     rng.Select()
                     For Each c As Range In Globals.ThisAddIn.Application.Selection
-                        ' Zero and empty cells are not < 0, so they take the Else branch together
-                        ' with positive values.
+                        ' Zero is not < 0, so it takes the ElseIf branch together with positive
+                        ' values. Empty cells are left as they are.
                         If c.Value < 0 Then
 
-                        Else
+                        ElseIf c.Value IsNot Nothing Then
                             c.Select()
                             Dim strVal As String = ""
                             strVal = Globals.ThisAddIn.Application.Selection.Value
@@ -309,7 +309,7 @@ Public Class Frm_ChangeSignOfValues
                 For Each c As Range In Globals.ThisAddIn.Application.Selection
                     If c.Value < 0 Then
 
-                    Else
+                    ElseIf c.Value IsNot Nothing Then
                         c.Select()
                         Dim strVal As String = ""
                         strVal = Globals.ThisAddIn.Application.Selection.Value
@@ -330,15 +330,15 @@ Public Class Frm_ChangeSignOfValues
                     x = Nothing
                     rng.Select()
                     For Each c As Range In Globals.ThisAddIn.Application.Selection
-                        ' Negatives lose their "-" and all other cells get one prefixed, so each
-                        ' cell is visited once and flipped exactly once.
+                        ' Negatives lose their "-" and all other cells but empty ones get one
+                        ' prefixed, so each cell is visited once and flipped exactly once.
                         If c.Value < 0 Then
                             c.Select()
                             Dim strVal As String = ""
                             strVal = Globals.ThisAddIn.Application.Selection.Value
                             strVal = strVal.Replace("-", "")
                             Globals.ThisAddIn.Application.Selection.Value = strVal
-                        Else
+                        ElseIf c.Value IsNot Nothing Then
                             c.Select()
                             Dim strVal As String = ""
                             strVal = Globals.ThisAddIn.Application.Selection.Value
@@ -359,7 +359,7 @@ Public Class Frm_ChangeSignOfValues
                         strVal = Globals.ThisAddIn.Application.Selection.Value
                         strVal = strVal.Replace("-", "")
                         Globals.ThisAddIn.Application.Selection.Value = strVal
-                    Else
+                    ElseIf c.Value IsNot Nothing Then
                         c.Select()
                         Dim strVal As String = ""
                         strVal = Globals.ThisAddIn.Application.Selection.Value

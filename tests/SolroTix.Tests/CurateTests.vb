@@ -272,6 +272,19 @@ Public Class CurateTests
         Assert.Equal(New Object() {"Amount", "10-", -20.0, -30.0}, Enumerable.Range(1, 4).Select(Function(r) a.Sheet.Cells(r, 3).Value).ToArray())
     End Sub
 
+    ''' <summary>Positive to negative and reverse sign on a field with a blank cell: the blank cell stays blank.</summary>
+    <Fact>
+    Public Sub ChangeSignValues_PositiveToNegativeAndReverse_KeepBlankCells()
+        For Each opt In {"Rb_PositiveToNegative", "Rb_ReverseSignofallvalues"}
+            Dim a As New AddIn({"Name", "Amount"}, {"a", 10}, {"b", Nothing}, {"c", 5})
+            ChangeSign(Sub(f)
+                           AddIn.Ctl(Of RadioButton)(f, opt).Checked = True
+                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Amount")
+                       End Sub)
+            Assert.Equal(New Object() {-10.0, Nothing, -5.0}, Enumerable.Range(2, 3).Select(Function(r) a.Sheet.Cells(r, 2).Value).ToArray())
+        Next
+    End Sub
+
     <Fact>
     Public Sub Mnu_RoundOff_RoundsToDecimalPlaces()
         Dim a = Book()
