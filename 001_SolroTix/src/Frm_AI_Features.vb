@@ -56,6 +56,9 @@ Public Class Frm_AI_Features
                                 & "Count(IsNull([" & ClassifyOn & "])) As CountOf" & ClassifyOn & ", " _
                                 & SelectCount & " From [" & ActShtName & "$] Group By [" & ClassifyOn & "] Order By [" & ClassifyOn & "] Asc"
 
+                            GlobalVariable1.GFName = "ClassifyWithAI"
+                            GlobalVariable1.gREQryStr = QueryForClassify
+
                             DataSet2ExcelAIFeatures()
 
                         End If

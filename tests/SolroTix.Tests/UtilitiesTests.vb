@@ -684,6 +684,23 @@ Public Class UtilitiesTests
         Assert.Equal(250.0, CDbl(a.Sheet.Cells(3, 3).Value))
     End Sub
 
+    ''' <summary>The AI features dialog's OK on Classify (the sheet's fields read as One Click reads them) writes the
+    ''' classify result of the text field, with the sums of the numeric field.</summary>
+    <Fact>
+    Public Sub Frm_AI_Features_ClassifyOK_WritesTheClassifyResultOfTheTextField()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 250}, {"Acme", 50})
+        Settle()
+        a.Press("Mnu_OneClick")
+        Application.OpenForms.OfType(Of SolroTix.Frm_OneClickFunctions)().Single().Close()
+        Dim f As New SolroTix.Frm_AI_Features
+        f.Show()
+        AddIn.Ctl(Of ListBox)(f, "Lst_ListOfFunctions").SelectedItem = "Classify"
+        AddIn.WithMessageAnswer("OK", Sub() AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick())
+        Dim ws = a.Excel.ActiveSheet
+        Assert.Equal({"ClassifyOn_Party|CountOfParty|SumOfAmount", "Acme|2|150", "Bolt|1|250"},
+                     Enumerable.Range(1, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
     ''' <summary>A header the cleanup's search of row 1 does not find (one given by a formula) is passed over, and the
     ''' columns after it are still cleaned.</summary>
     <Fact>
