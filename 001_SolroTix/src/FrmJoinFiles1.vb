@@ -406,6 +406,9 @@ Public Class FrmJoinFiles1
                     Me.Close()
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     GFName = "JoinSheets"
+                    ' Each checked option below takes its column list (gReIncrVal) from these two.
+                    PrimaryVal = gReMinVal
+                    SecondaryVal = SecFldToDisplay
                     '*************************************************************************
                     'Match From Both Tables
                     '************************************************************************
@@ -413,10 +416,6 @@ Public Class FrmJoinFiles1
                         Try
                             gReintFld = "Records From Both the Files"
                             ShtName = "Match_From_Both"
-                            ' PrimaryVal and SecondaryVal are assigned only in this branch. The
-                            ' later branches read whatever these fields already hold.
-                            PrimaryVal = gReMinVal
-                            SecondaryVal = SecFldToDisplay
                             ' The column list puts the primary aliases first and then the
                             ' secondary aliases.
                             gReIncrVal = PrimaryVal & "," & SecondaryVal

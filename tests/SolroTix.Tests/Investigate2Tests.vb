@@ -92,6 +92,26 @@ Public Class Investigate2Tests
         Assert.Null(ws.Cells(5, 1).Value)
     End Sub
 
+    ''' <summary>All records in primary, checked alone: every primary row with the secondary sheet's columns (blank where
+    ''' no secondary row matches).</summary>
+    <Fact>
+    Public Sub Mnu_JoinFiles_AllRecordsInPrimaryAloneAddsTheSecondarySheetsColumns()
+        Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
+        a.YesAnswers = 1 ' the second file has unique values
+        a.Press("Mnu_JoinFiles",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecFile"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "lst_PriFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ListBox)(f, "lst_SecFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of Button)(f, "Btn_Eql").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_AllPriFile").Checked = True
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal({"p_Party", "p_Region", "p_Amount", "Rates_Party", "Rates_Rate"}, Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(1, c).Value)).ToArray())
+        Assert.Equal({"Acme|100|1.5", "Beta|200|2", "Acme|50|1.5", "Gamma|75|"}, Enumerable.Range(2, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value & "|" & ws.Cells(r, 5).Value).ToArray())
+    End Sub
+
     ''' <summary>Search and Run's "Join Files" opens the join dialog the ribbon opens (FrmJoinFiles1, whose OK joins).</summary>
     <Fact>
     Public Sub Mnu_SearchAndRun_JoinFilesJoinsTheSheetsLikeTheRibbonButton()
