@@ -876,8 +876,8 @@ Public Class FrmDataIdentifyUniquesNew
                 End If
             End If
 
-            ' Cp is taken once. In every iteration, the classify-sheet deletes go back to the
-            ' workbook that was active when OK was pressed, not the one being processed.
+            ' Cp is the workbook active when OK was pressed. In every iteration, the classify-sheet
+            ' deletes go to the workbook being processed (RelFFN).
             Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Me.Close()
             GFName = "UniqueIdentification"
@@ -919,6 +919,8 @@ Public Class FrmDataIdentifyUniquesNew
                     ' Listed sheets that are missing from the workbook are skipped without a
                     ' message.
                     If ExtWrkSht.Contains(ExtSheetName) Then
+                        ' Back to the listed workbook: the new workbook of the sheet before may be the active one.
+                        Globals.ThisAddIn.Application.Workbooks(RelFFN).Activate()
 
                         PRISAREX_PF.processThread.Show("Loading """ & ExtSheetName & """ Results...Please Wait")
 
@@ -989,7 +991,7 @@ Public Class FrmDataIdentifyUniquesNew
                                             Try
                                                 If ExcelSheetLoc_NewWB = "New_WB" Then
                                                     'Delete Classify Sheet
-                                                    Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                    Globals.ThisAddIn.Application.Workbooks(RelFFN).Activate()
 
                                                     For i = 0 To AryClassifyDel.Count - 1
                                                         Dim Sht As String = Nothing

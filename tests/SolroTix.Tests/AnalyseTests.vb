@@ -224,6 +224,75 @@ Partial Public Class AnalyseTests
         Assert.Equal({one, two, one, two}, {saved("Sheet1_1_RDOut.xlsx"), saved("Sheet2_1_RDOut.xlsx"), disk("Sheet1_1_RDOut.xlsx"), disk("Sheet2_1_RDOut.xlsx")})
     End Sub
 
+    ''' <summary>As eLambda runs it over two listed workbooks (the active one first) to a new workbook: the result sheet
+    ''' copied out is removed from the workbook it was made in, the second listed one too.</summary>
+    <Fact>
+    Public Sub Mnu_DuplicateUnique_ViaELambda_ToANewWorkbook_LeavesNoResultSheetInEitherListedWorkbook()
+        Dim a As New AddIn(Parties)
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim two = a.Excel.Workbooks.Add()
+        two.ActiveSheet.Range("A1:C5").Value = New Object(,) {{"Party", "Region", "Amount"}, {"Delta", "West", 10}, {"Echo", "East", 20}, {"Delta", "West", 30}, {"Fox", "East", 40}}
+        two.SaveAs(IO.Path.Combine(IO.Path.GetTempPath(), "uq_" & Guid.NewGuid().ToString("N") & ".xlsx"))
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "uq_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {two.Name, wb.Name}
+        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+        Try
+            Run(a, "Mnu_DuplicateUnique", Sub(f) f.BeginInvoke(Sub()
+                                                                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Party")
+                                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                                                                    AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                                End Sub),
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = folder
+                    AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = "UQOut"
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.Equal({"Sheet1_1_UQOut.xlsx", "Sheet1_2_UQOut.xlsx"}, IO.Directory.GetFiles(folder).Select(Function(p) IO.Path.GetFileName(p)).OrderBy(Function(n) n))
+        Dim names = Function(b As Object) String.Join("|", CType(b.Worksheets, IEnumerable).Cast(Of Object)().Select(Function(ws) CStr(ws.Name)))
+        Assert.Equal({"Sheet1", "Sheet1"}, {names(two), names(wb)})
+    End Sub
+
+    ''' <summary>As eLambda runs it over two listed sheets to a new workbook: each sheet's result goes to a workbook of
+    ''' its own, and none is left in the listed workbook or in the workbook of the sheet before.</summary>
+    <Fact>
+    Public Sub Mnu_DuplicateUnique_ViaELambda_ToANewWorkbook_SavesEachListedSheetsResultAlone()
+        Dim a As New AddIn(Parties)
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets("Sheet1").Copy(After:=wb.Worksheets(1))
+        wb.Worksheets(2).Name = "Sheet2"
+        wb.Worksheets("Sheet2").Range("A2").Value = "Delta"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "uq_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1", "Sheet2"}
+        Try
+            Run(a, "Mnu_DuplicateUnique", Sub(f) f.BeginInvoke(Sub()
+                                                                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Party")
+                                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                                                                    AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                                End Sub),
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = folder
+                    AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = "UQOut"
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Dim names = Function(b As Object) String.Join("|", CType(b.Worksheets, IEnumerable).Cast(Of Object)().Select(Function(ws) CStr(ws.Name)))
+        Assert.Equal({"Sheet1|Sheet2", "UniqueIdentification", "UniqueIdentification"}, {names(wb), names(a.Excel.Workbooks("Sheet1_1_UQOut.xlsx")), names(a.Excel.Workbooks("Sheet2_1_UQOut.xlsx"))})
+    End Sub
+
     <Fact>
     Public Sub Jobs_NeedingAColumnTypeTheSheetLacks_SayWhichTypeIsMissing()
         Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"})
