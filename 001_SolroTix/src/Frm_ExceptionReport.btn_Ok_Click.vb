@@ -30,7 +30,7 @@ Partial Public Class Frm_ExceptionReport
                     If Not Svr_sCAAT_Active Then
                         If gCFStr.Contains(cmb_column1.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
-                            res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] " & Condition & " '" & tb_Con1.Text & "' and '" & tb_Between1.Text & "'"
+                            res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] " & Condition & " '" & tb_Con1.Text.Replace("'", "''") & "' and '" & tb_Between1.Text.Replace("'", "''") & "'"
                         Else
                             Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
                             res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] " & Condition & " " & tb_Con1.Text & " and " & tb_Between1.Text & ""
@@ -43,7 +43,7 @@ Partial Public Class Frm_ExceptionReport
                     End If
                     Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
                     If Not Svr_sCAAT_Active Then
-                        res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] like '" & tb_Con1.Text & Condition & "'"
+                        res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] like '" & tb_Con1.Text.Replace("'", "''") & Condition & "'"
                     End If
                 ElseIf cmb_Action1.SelectedItem.ToString = "Ends" Then
                     If tb_Con1.Text = Nothing Or Len(tb_Con1.Text.Trim) = 0 Then
@@ -52,7 +52,7 @@ Partial Public Class Frm_ExceptionReport
                     End If
                     Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
                     If Not Svr_sCAAT_Active Then
-                        res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] like '" & Condition & tb_Con1.Text & "'"
+                        res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] like '" & Condition & tb_Con1.Text.Replace("'", "''") & "'"
                     End If
                 ElseIf cmb_Action1.SelectedItem.ToString = "Is blank" Or cmb_Action1.SelectedItem.ToString = "Is not blank" Then
                     Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
@@ -67,7 +67,7 @@ Partial Public Class Frm_ExceptionReport
                     If Not Svr_sCAAT_Active Then
                         If gCFStr.Contains(cmb_column1.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
-                            res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] " & Condition & " '" & tb_Con1.Text & "'"
+                            res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] " & Condition & " '" & tb_Con1.Text.Replace("'", "''") & "'"
                         Else
                             Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
                             res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] " & Condition & " " & tb_Con1.Text & ""
@@ -92,7 +92,7 @@ Partial Public Class Frm_ExceptionReport
                     If Not Svr_sCAAT_Active Then
                         If gCFDate.Contains(cmb_column1.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
-                            res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con1.Text & "') and cdate('" & tb_Between1.Text & "')"
+                            res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con1.Text.Replace("'", "''") & "') and cdate('" & tb_Between1.Text.Replace("'", "''") & "')"
                         End If
                     End If
                 ElseIf cmb_Action1.SelectedItem.ToString = "Is blank" Or cmb_Action1.SelectedItem.ToString = "Is not blank" Then
@@ -109,10 +109,10 @@ Partial Public Class Frm_ExceptionReport
                         DateLst = tb_Con1.Text.Split(",")
                         Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res = res & "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] = (cdate('" & DateLst(0) & "'))"
+                            res = res & "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
                             Dim i As Integer
                             For i = 1 To DateLst.Count - 1
-                                res = res & "or [" & cmb_column1.SelectedItem.ToString & "] = (cdate('" & DateLst(i) & "'))"
+                                res = res & "or [" & cmb_column1.SelectedItem.ToString & "] = (cdate('" & DateLst(i).Replace("'", "''") & "'))"
                             Next
                         End If
                     Else
@@ -122,7 +122,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con1.Text & "')"
+                            res = "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con1.Text.Replace("'", "''") & "')"
                         End If
                     End If
                 End If
@@ -159,7 +159,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         If gCFStr.Contains(cmb_column2.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                            res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " '" & tb_Con2.Text & "' and '" & tb_Between2.Text & "'"
+                            res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " '" & tb_Con2.Text.Replace("'", "''") & "' and '" & tb_Between2.Text.Replace("'", "''") & "'"
                         Else
                             Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                             res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " " & tb_Con2.Text & " and " & tb_Between2.Text & ""
@@ -170,14 +170,14 @@ Partial Public Class Frm_ExceptionReport
                             Exit Sub
                         End If
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "] like '" & tb_Con2.Text & Condition & "'"
+                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "] like '" & tb_Con2.Text.Replace("'", "''") & Condition & "'"
                     ElseIf cmb_Action2.SelectedItem.ToString = "Ends" Then
                         If tb_Con2.Text = Nothing Or Len(tb_Con2.Text.Trim) = 0 Then
                             ErrorProvider1.SetError(tb_Con2, "Please Specify the Value")
                             Exit Sub
                         End If
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "] like '" & Condition & tb_Con2.Text & "'"
+                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "] like '" & Condition & tb_Con2.Text.Replace("'", "''") & "'"
                     ElseIf cmb_Action2.SelectedItem.ToString = "Is blank" Or cmb_Action2.SelectedItem.ToString = "Is not blank" Then
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                         res1 = " and [" & cmb_column2.SelectedItem.ToString & "] " & Condition & ""
@@ -188,7 +188,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         If gCFStr.Contains(cmb_column2.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                            res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " '" & tb_Con2.Text & "'"
+                            res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " '" & tb_Con2.Text.Replace("'", "''") & "'"
                         Else
                             Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                             res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " " & tb_Con2.Text & ""
@@ -228,7 +228,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res1 = " and [" & cmb_column2.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con2.Text & "') and cdate('" & tb_Between2.Text & "')"
+                            res1 = " and [" & cmb_column2.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con2.Text.Replace("'", "''") & "') and cdate('" & tb_Between2.Text.Replace("'", "''") & "')"
                         End If
                     End If
                 ElseIf cmb_Action2.SelectedItem.ToString = "Is blank" Or cmb_Action2.SelectedItem.ToString = "Is not blank" Then
@@ -242,10 +242,10 @@ Partial Public Class Frm_ExceptionReport
                     DateLst = tb_Con2.Text.Split(",")
                     Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                     If Not Svr_sCAAT_Active Then
-                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(0) & "'))"
+                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
                         Dim i As Integer
                         For i = 1 To DateLst.Count - 1
-                            res1 = res1 & " or [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(i) & "'))"
+                            res1 = res1 & " or [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(i).Replace("'", "''") & "'))"
                         Next
                     End If
                 Else
@@ -255,7 +255,7 @@ Partial Public Class Frm_ExceptionReport
                     End If
                     Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                     If Not Svr_sCAAT_Active Then
-                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con2.Text & "')"
+                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con2.Text.Replace("'", "''") & "')"
                     End If
                 End If
             End If
@@ -277,7 +277,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         If gCFStr.Contains(cmb_column2.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                            res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " '" & tb_Con2.Text & "' and '" & tb_Between2.Text & "'"
+                            res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " '" & tb_Con2.Text.Replace("'", "''") & "' and '" & tb_Between2.Text.Replace("'", "''") & "'"
                         Else
                             Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                             res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " " & tb_Con2.Text & " and " & tb_Between2.Text & ""
@@ -288,14 +288,14 @@ Partial Public Class Frm_ExceptionReport
                             Exit Sub
                         End If
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "] like '" & tb_Con2.Text & Condition & "'"
+                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "] like '" & tb_Con2.Text.Replace("'", "''") & Condition & "'"
                     ElseIf cmb_Action2.SelectedItem.ToString = "Ends" Then
                         If tb_Con2.Text = Nothing Or Len(tb_Con2.Text.Trim) = 0 Then
                             ErrorProvider1.SetError(tb_Con2, "Please Specify the Value")
                             Exit Sub
                         End If
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "] like '" & Condition & tb_Con2.Text & "'"
+                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "] like '" & Condition & tb_Con2.Text.Replace("'", "''") & "'"
                     ElseIf cmb_Action2.SelectedItem.ToString = "Is blank" Or cmb_Action2.SelectedItem.ToString = "Is not blank" Then
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                         res1 = " or [" & cmb_column2.SelectedItem.ToString & "] " & Condition & ""
@@ -306,7 +306,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         If gCFStr.Contains(cmb_column2.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                            res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " '" & tb_Con2.Text & "'"
+                            res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " '" & tb_Con2.Text.Replace("'", "''") & "'"
                         Else
                             Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                             res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " " & tb_Con2.Text & ""
@@ -346,7 +346,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res1 = " or [" & cmb_column2.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con2.Text & "') and cdate('" & tb_Between2.Text & "')"
+                            res1 = " or [" & cmb_column2.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con2.Text.Replace("'", "''") & "') and cdate('" & tb_Between2.Text.Replace("'", "''") & "')"
                         End If
                     End If
                 ElseIf cmb_Action2.SelectedItem.ToString = "Is blank" Or cmb_Action2.SelectedItem.ToString = "Is not blank" Then
@@ -360,10 +360,10 @@ Partial Public Class Frm_ExceptionReport
                     DateLst = tb_Con2.Text.Split(",")
                     Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                     If Not Svr_sCAAT_Active Then
-                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(0) & "'))"
+                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
                         Dim i As Integer
                         For i = 1 To DateLst.Count - 1
-                            res1 = res1 & "or [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(i) & "'))"
+                            res1 = res1 & "or [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(i).Replace("'", "''") & "'))"
                         Next
                     End If
                 Else
@@ -373,7 +373,7 @@ Partial Public Class Frm_ExceptionReport
                     End If
                     Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                     If Not Svr_sCAAT_Active Then
-                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con2.Text & "')"
+                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con2.Text.Replace("'", "''") & "')"
                     End If
                 End If
             End If
@@ -396,7 +396,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         If gCFStr.Contains(cmb_column3.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                            res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " '" & tb_Con3.Text & "' and '" & tb_Between3.Text & "'"
+                            res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " '" & tb_Con3.Text.Replace("'", "''") & "' and '" & tb_Between3.Text.Replace("'", "''") & "'"
                         Else
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                             res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " " & tb_Con3.Text & " and " & tb_Between3.Text & ""
@@ -407,14 +407,14 @@ Partial Public Class Frm_ExceptionReport
                             Exit Sub
                         End If
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                        res2 = " and [" & cmb_column3.SelectedItem.ToString & "] like '" & tb_Con3.Text & Condition & "'"
+                        res2 = " and [" & cmb_column3.SelectedItem.ToString & "] like '" & tb_Con3.Text.Replace("'", "''") & Condition & "'"
                     ElseIf cmb_Action3.SelectedItem.ToString = "Ends" Then
                         If tb_Con3.Text = Nothing Or Len(tb_Con3.Text.Trim) = 0 Then
                             ErrorProvider1.SetError(tb_Con3, "Please Specify the Value")
                             Exit Sub
                         End If
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                        res2 = " and [" & cmb_column3.SelectedItem.ToString & "] like '" & Condition & tb_Con3.Text & "'"
+                        res2 = " and [" & cmb_column3.SelectedItem.ToString & "] like '" & Condition & tb_Con3.Text.Replace("'", "''") & "'"
                     ElseIf cmb_Action3.SelectedItem.ToString = "Is blank" Or cmb_Action3.SelectedItem.ToString = "Is not blank" Then
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                         res2 = " and [" & cmb_column3.SelectedItem.ToString & "] " & Condition & ""
@@ -425,7 +425,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         If gCFStr.Contains(cmb_column3.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                            res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " '" & tb_Con3.Text & "'"
+                            res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " '" & tb_Con3.Text.Replace("'", "''") & "'"
                         Else
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                             res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " " & tb_Con3.Text & ""
@@ -452,7 +452,7 @@ Partial Public Class Frm_ExceptionReport
                         If gCFDate.Contains(cmb_column3.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                             If Not Svr_sCAAT_Active Then
-                                res2 = " and [" & cmb_column3.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con3.Text & "') and cdate('" & tb_Between3.Text & "')"
+                                res2 = " and [" & cmb_column3.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con3.Text.Replace("'", "''") & "') and cdate('" & tb_Between3.Text.Replace("'", "''") & "')"
                             End If
                         End If
                     ElseIf cmb_Action3.SelectedItem.ToString = "Is blank" Or cmb_Action3.SelectedItem.ToString = "Is not blank" Then
@@ -466,10 +466,10 @@ Partial Public Class Frm_ExceptionReport
                         DateLst = tb_Con3.Text.Split(",")
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res2 = " and [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(0) & "'))"
+                            res2 = " and [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
                             Dim i As Integer
                             For i = 1 To DateLst.Count - 1
-                                res2 = res2 & " or [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(i) & "'))"
+                                res2 = res2 & " or [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(i).Replace("'", "''") & "'))"
                             Next
                         End If
                     Else
@@ -479,7 +479,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res2 = " and [" & cmb_column3.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con3.Text & "')"
+                            res2 = " and [" & cmb_column3.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con3.Text.Replace("'", "''") & "')"
                         End If
                     End If
                 End If
@@ -502,7 +502,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         If gCFStr.Contains(cmb_column3.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                            res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " '" & tb_Con3.Text & "' and '" & tb_Between3.Text & "'"
+                            res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " '" & tb_Con3.Text.Replace("'", "''") & "' and '" & tb_Between3.Text.Replace("'", "''") & "'"
                         Else
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                             res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " " & tb_Con3.Text & " and " & tb_Between3.Text & ""
@@ -513,14 +513,14 @@ Partial Public Class Frm_ExceptionReport
                             Exit Sub
                         End If
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                        res2 = " or [" & cmb_column3.SelectedItem.ToString & "] like '" & tb_Con3.Text & Condition & "'"
+                        res2 = " or [" & cmb_column3.SelectedItem.ToString & "] like '" & tb_Con3.Text.Replace("'", "''") & Condition & "'"
                     ElseIf cmb_Action3.SelectedItem.ToString = "Ends" Then
                         If tb_Con3.Text = Nothing Or Len(tb_Con3.Text.Trim) = 0 Then
                             ErrorProvider1.SetError(tb_Con3, "Please Specify the Value")
                             Exit Sub
                         End If
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                        res2 = " or [" & cmb_column3.SelectedItem.ToString & "] like '" & Condition & tb_Con3.Text & "'"
+                        res2 = " or [" & cmb_column3.SelectedItem.ToString & "] like '" & Condition & tb_Con3.Text.Replace("'", "''") & "'"
                     ElseIf cmb_Action3.SelectedItem.ToString = "Is blank" Or cmb_Action3.SelectedItem.ToString = "Is not blank" Then
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                         res2 = " or [" & cmb_column3.SelectedItem.ToString & "] " & Condition & ""
@@ -531,7 +531,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         If gCFStr.Contains(cmb_column3.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                            res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " '" & tb_Con3.Text & "'"
+                            res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " '" & tb_Con3.Text.Replace("'", "''") & "'"
                         Else
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                             res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " " & tb_Con3.Text & ""
@@ -558,7 +558,7 @@ Partial Public Class Frm_ExceptionReport
                         If gCFDate.Contains(cmb_column3.SelectedItem.ToString) Then
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                             If Not Svr_sCAAT_Active Then
-                                res2 = " or [" & cmb_column3.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con3.Text & "') and cdate('" & tb_Between3.Text & "')"
+                                res2 = " or [" & cmb_column3.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con3.Text.Replace("'", "''") & "') and cdate('" & tb_Between3.Text.Replace("'", "''") & "')"
                             End If
                         End If
                     ElseIf cmb_Action3.SelectedItem.ToString = "Is blank" Or cmb_Action3.SelectedItem.ToString = "Is not blank" Then
@@ -572,10 +572,10 @@ Partial Public Class Frm_ExceptionReport
                         DateLst = tb_Con3.Text.Split(",")
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res2 = " or [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(0) & "'))"
+                            res2 = " or [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
                             Dim i As Integer
                             For i = 1 To DateLst.Count - 1
-                                res2 = res2 & "or [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(i) & "'))"
+                                res2 = res2 & "or [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(i).Replace("'", "''") & "'))"
                             Next
                         End If
                     Else
@@ -585,7 +585,7 @@ Partial Public Class Frm_ExceptionReport
                         End If
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res2 = " or [" & cmb_column3.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con3.Text & "')"
+                            res2 = " or [" & cmb_column3.SelectedItem.ToString & "] " & Condition & " cdate('" & tb_Con3.Text.Replace("'", "''") & "')"
                         End If
                     End If
                 End If

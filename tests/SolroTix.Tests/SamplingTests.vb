@@ -383,6 +383,22 @@ Public Class SamplingTests
         Assert.Equal({"Party|Region|Amount|Posted", "P1|North|100|01 Jan 2024", "P2|North|200|02 Jan 2024", "P3|North|300|03 Jan 2024", "P4|North|400|04 Jan 2024"}, SheetRows(a, "Exceptions_Sampling"))
     End Sub
 
+    ''' <summary>A typed value holding an apostrophe is compared as typed.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Exceptions_IsLike_MatchesAValueHoldingAnApostrophe()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"O'Neil", 100}, {"Acme", 200}, {"O'Neil", 300}))
+        a.Press("Mnu_Sampl_Exceptions", OnlyTo("Frm_ExceptionReport",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_column1").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Value1").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_Action1").SelectedItem = "Is like"
+                    AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "O'Neil"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond1").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub))
+        Assert.Equal({"Party|Amount", "O'Neil|100", "O'Neil|300"}, SheetRows(a, "Exceptions_Sampling"))
+    End Sub
+
     ''' <summary>Two fields leave no third column to pick; choosing the other field for condition 1 still works.</summary>
     <Fact>
     Public Sub Mnu_Sampl_Exceptions_OnASheetOfTwoFields_TakesTheSecondFieldForCondition1()
