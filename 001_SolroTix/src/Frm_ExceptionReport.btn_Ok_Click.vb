@@ -109,11 +109,12 @@ Partial Public Class Frm_ExceptionReport
                         DateLst = tb_Con1.Text.Split(",")
                         Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res = res & "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
+                            res = res & "Select * from [" & tabname & "] where ([" & cmb_column1.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
                             Dim i As Integer
                             For i = 1 To DateLst.Count - 1
                                 res = res & "or [" & cmb_column1.SelectedItem.ToString & "] = (cdate('" & DateLst(i).Replace("'", "''") & "'))"
                             Next
+                            res = res & ")"
                         End If
                     Else
                         If tb_Con1.Text = Nothing Or Len(tb_Con1.Text.Trim) = 0 Then
@@ -242,11 +243,12 @@ Partial Public Class Frm_ExceptionReport
                     DateLst = tb_Con2.Text.Split(",")
                     Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                     If Not Svr_sCAAT_Active Then
-                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
+                        res1 = " and ([" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
                         Dim i As Integer
                         For i = 1 To DateLst.Count - 1
                             res1 = res1 & " or [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(i).Replace("'", "''") & "'))"
                         Next
+                        res1 = res1 & ")"
                     End If
                 Else
                     If tb_Con2.Text = Nothing Or Len(tb_Con2.Text.Trim) = 0 Then
@@ -360,11 +362,12 @@ Partial Public Class Frm_ExceptionReport
                     DateLst = tb_Con2.Text.Split(",")
                     Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                     If Not Svr_sCAAT_Active Then
-                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
+                        res1 = " or ([" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
                         Dim i As Integer
                         For i = 1 To DateLst.Count - 1
                             res1 = res1 & "or [" & cmb_column2.SelectedItem.ToString & "] = (cdate('" & DateLst(i).Replace("'", "''") & "'))"
                         Next
+                        res1 = res1 & ")"
                     End If
                 Else
                     If tb_Con2.Text = Nothing Or Len(tb_Con2.Text.Trim) = 0 Then
@@ -466,11 +469,12 @@ Partial Public Class Frm_ExceptionReport
                         DateLst = tb_Con3.Text.Split(",")
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res2 = " and [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
+                            res2 = " and ([" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
                             Dim i As Integer
                             For i = 1 To DateLst.Count - 1
                                 res2 = res2 & " or [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(i).Replace("'", "''") & "'))"
                             Next
+                            res2 = res2 & ")"
                         End If
                     Else
                         If tb_Con3.Text = Nothing Or Len(tb_Con3.Text.Trim) = 0 Then
@@ -572,11 +576,12 @@ Partial Public Class Frm_ExceptionReport
                         DateLst = tb_Con3.Text.Split(",")
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res2 = " or [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
+                            res2 = " or ([" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(0).Replace("'", "''") & "'))"
                             Dim i As Integer
                             For i = 1 To DateLst.Count - 1
                                 res2 = res2 & "or [" & cmb_column3.SelectedItem.ToString & "] = (cdate('" & DateLst(i).Replace("'", "''") & "'))"
                             Next
+                            res2 = res2 & ")"
                         End If
                     Else
                         If tb_Con3.Text = Nothing Or Len(tb_Con3.Text.Trim) = 0 Then

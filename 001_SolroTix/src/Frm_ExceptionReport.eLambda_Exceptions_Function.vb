@@ -153,13 +153,14 @@ CheckDateTab:
                         Condition = ConvertConditionVal(cmb_Action1.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
                             ' res is appended to here instead of being assigned. For "x,y" on
-                            ' column D the text ends "where [D] = (cdate('x'))or [D] =
-                            ' (cdate('y'))".
-                            res = res + "Select * from [" & tabname & "] where [" & cmb_column1.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(0).Replace("'", "''") + "'" + "))"
+                            ' column D the text ends "where ([D] = (cdate('x'))or [D] =
+                            ' (cdate('y')))", the list in brackets of its own.
+                            res = res + "Select * from [" & tabname & "] where ([" & cmb_column1.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(0).Replace("'", "''") + "'" + "))"
                             For _n = 1 To DateLst.Count - 1
                                 res = res + "or [" & cmb_column1.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(_n).Replace("'", "''") + "'" + "))"
 
                             Next
+                            res = res + ")"
                         End If
 
                     End If
@@ -312,16 +313,17 @@ CheckAndTab:
                         Exit Sub
                     Else
                         Dim _n As Integer
-                        ' In a comma list, the first part opens res1 with " and" and each
-                        ' later part adds " or [column] = ...".
+                        ' In a comma list, the first part opens res1 with " and (", each
+                        ' later part adds " or [column] = ..." and ")" closes the list.
                         DateLst = tb_Con2.Text.Split(",")
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(0).Replace("'", "''") + "'" + "))"
+                            res1 = " and ([" & cmb_column2.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(0).Replace("'", "''") + "'" + "))"
                             For _n = 1 To DateLst.Count - 1
                                 res1 = res1 + " or [" & cmb_column2.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(_n).Replace("'", "''") + "'" + "))"
 
                             Next
+                            res1 = res1 + ")"
                         End If
 
                     End If
@@ -455,11 +457,12 @@ CheckOrTab:
                         DateLst = tb_Con2.Text.Split(",")
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
                         If Not Svr_sCAAT_Active Then
-                            res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(0).Replace("'", "''") + "'" + "))"
+                            res1 = " or ([" & cmb_column2.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(0).Replace("'", "''") + "'" + "))"
                             For _n = 1 To DateLst.Count - 1
                                 res1 = res1 + "or [" & cmb_column2.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(_n).Replace("'", "''") + "'" + "))"
 
                             Next
+                            res1 = res1 + ")"
                         End If
 
                     End If
@@ -581,11 +584,12 @@ CheckAndTabBetween:
                             DateLst = tb_Con3.Text.Split(",")
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                             If Not Svr_sCAAT_Active Then
-                                res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(0).Replace("'", "''") + "'" + "))"
+                                res2 = " and ([" & cmb_column3.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(0).Replace("'", "''") + "'" + "))"
                                 For _n = 1 To DateLst.Count - 1
                                     res2 = res2 + " or [" & cmb_column3.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(_n).Replace("'", "''") + "'" + "))"
 
                                 Next
+                                res2 = res2 + ")"
                             End If
 
                         End If
@@ -697,11 +701,12 @@ CheckOrTabBetween:
                             DateLst = tb_Con3.Text.Split(",")
                             Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
                             If Not Svr_sCAAT_Active Then
-                                res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(0).Replace("'", "''") + "'" + "))"
+                                res2 = " or ([" & cmb_column3.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(0).Replace("'", "''") + "'" + "))"
                                 For _n = 1 To DateLst.Count - 1
                                     res2 = res2 + "or [" & cmb_column3.SelectedItem.ToString & "]" & " " & "=" & " " & "(cdate(" + "'" + DateLst(_n).Replace("'", "''") + "'" + "))"
 
                                 Next
+                                res2 = res2 + ")"
                             End If
 
                         End If

@@ -399,6 +399,28 @@ Public Class SamplingTests
         Assert.Equal({"Party|Amount", "O'Neil|100", "O'Neil|300"}, SheetRows(a, "Exceptions_Sampling"))
     End Sub
 
+    ''' <summary>A list of dates in condition 1 and a second condition joined by And: only the listed dates' rows that
+    ''' meet the second condition.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Exceptions_ADateListAndAValueCondition_WritesTheListedRowsMeetingBoth()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_Exceptions", OnlyTo("Frm_ExceptionReport",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_column1").SelectedItem = "Posted"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Dates1").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_Action1").SelectedItem = "Is equal"
+                    AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "2024-01-01,2024-01-03"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_and1").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_column2").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Value2").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_Action2").SelectedItem = "Is greater than"
+                    AddIn.Ctl(Of TextBox)(f, "tb_Con2").Text = "200"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond2").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub))
+        Assert.Equal({"Party|Region|Amount|Posted", "P3|North|300|03 Jan 2024"}, SheetRows(a, "Exceptions_Sampling"))
+    End Sub
+
     ''' <summary>Two fields leave no third column to pick; choosing the other field for condition 1 still works.</summary>
     <Fact>
     Public Sub Mnu_Sampl_Exceptions_OnASheetOfTwoFields_TakesTheSecondFieldForCondition1()
