@@ -758,7 +758,8 @@ CheckOrTabBetween:
         Me.Close()
         GFName = "ExceptionReport"
         ' The finished query is kept in gREQryStr. QryString is not rebuilt later in this
-        ' method, even though tabname changes per sheet.
+        ' method; each sheet's pass puts its own table in place of QryTab, the one it was built on.
+        Dim QryTab As String = tabname
         gREQryStr = QryString
         ' The audit-log fields are cleared first and then filled from the current gRe values.
         ' Reversing the order would wipe the copies.
@@ -818,6 +819,7 @@ CheckOrTabBetween:
                     ' The OLE DB Excel providers address a worksheet as [Name$], so "$" is
                     ' appended to the sheet name.
                     tabname = ws.ToString + "$"
+                    gREQryStr = QryString.Replace("[" & QryTab & "]", "[" & tabname & "]")
                     Dim frm As New FrmNavigate
                     STartProgressBar()
                     With frm

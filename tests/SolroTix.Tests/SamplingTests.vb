@@ -421,6 +421,36 @@ Public Class SamplingTests
         Assert.Equal({"Party|Region|Amount|Posted", "P3|North|300|03 Jan 2024"}, SheetRows(a, "Exceptions_Sampling"))
     End Sub
 
+    ''' <summary>As eLambda runs it on a listed sheet that is not the active one: the rows come from that sheet.</summary>
+    <Fact>
+    Public Sub Mnu_ExceptionalReport_ViaELambda_WritesTheListedSheetsRows()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim later = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        later.Name = "Later"
+        later.Range("A1:D3").Value = New Object(,) {{"Party", "Region", "Amount", "Posted"}, {"Q1", "East", 700, New Date(2024, 2, 1)}, {"Q2", "West", 900, New Date(2024, 2, 2)}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Try
+            a.Press("Mnu_ExceptionalReport", OnlyTo("Frm_ExceptionReport",
+                    Sub(f)
+                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+                        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Later"}
+                        AddIn.Ctl(Of ComboBox)(f, "cmb_column1").SelectedItem = "Amount"
+                        AddIn.Ctl(Of RadioButton)(f, "rbtn_Value1").Checked = True
+                        AddIn.Ctl(Of ComboBox)(f, "cmb_Action1").SelectedItem = "Is greater than"
+                        AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "800"
+                        AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond1").Checked = True
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                        Click(f, "btn_Ok")
+                    End Sub))
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.Equal({"Party|Region|Amount|Posted", "Q2|West|900|02 Feb 2024"}, SheetRows(a, "Exceptions_Sampling"))
+    End Sub
+
     ''' <summary>Two fields leave no third column to pick; choosing the other field for condition 1 still works.</summary>
     <Fact>
     Public Sub Mnu_Sampl_Exceptions_OnASheetOfTwoFields_TakesTheSecondFieldForCondition1()
