@@ -100,9 +100,9 @@ Partial Public Class Frm_CharacterAnalysisResult
             .AllowUserToAddRows = False
             .MultiSelect = False
         End With
-        ' Setting Selected on a column needs the grid's SelectionMode to be ColumnHeaderSelect.
-        ' FullColumnSelect rejects the Automatic sort mode set above, and the row-based modes
-        ' reject column selection, so both lines throw.
+        ' Setting Selected on a column takes effect only when the grid's SelectionMode is
+        ' ColumnHeaderSelect or FullColumnSelect, which reject the Automatic sort mode set above.
+        ' These grids keep the default RowHeaderSelect, so the line is ignored and throws nothing.
         DataGridView1.Columns(e.ColumnIndex).Selected = True
         ' The form-level Tag and ColumnIndex are shared by all ten grids, so after any click they
         ' describe the last header clicked in whichever grid.
