@@ -57,6 +57,7 @@ Partial Public Class Frm_CombineWorkbooks
                 ' The active sheet name is kept because the loop below selects every sheet in
                 ' turn.
                 ShName = Globals.ThisAddIn.Application.ActiveSheet.Name
+                Dim IgnoredRow As Object = Nothing
                 ' An error on one sheet stops tidying the remaining sheets, but consolidation
                 ' still goes ahead.
                 Try
@@ -78,6 +79,7 @@ Partial Public Class Frm_CombineWorkbooks
                     Dim Row As Integer = CInt(Txt_IgnoreNoOfRows.Text)
                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(ShName).Select()
                     Globals.ThisAddIn.Application.ActiveSheet.Rows(CStr(Row) & ":" & CStr(Row) & "").Select()
+                    IgnoredRow = Globals.ThisAddIn.Application.Selection.Value
                     Globals.ThisAddIn.Application.Selection.Delete(Shift:=Excel.XlDirection.xlUp)
                     Globals.ThisAddIn.Application.ActiveSheet.Range("A2").Select()
                 End If
@@ -89,14 +91,15 @@ Partial Public Class Frm_CombineWorkbooks
                 FrmCombine.Dispose()
                 Try
                     ' The same row number is reinserted so the rows below return to their
-                    ' positions. The new row is blank and only takes formatting from the row
-                    ' above.
+                    ' positions. The new row takes formatting from the row above and gets back
+                    ' the values the deleted row held.
                     If Chk_IgnoreNoOfRows.Checked = True Then
                         Dim Row As Integer = CInt(Txt_IgnoreNoOfRows.Text)
                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(ShName).Select()
                         Globals.ThisAddIn.Application.ActiveSheet.Rows(CStr(Row) & ":" & CStr(Row) & "").Select()
                         Globals.ThisAddIn.Application.Selection.Insert(Shift:=Excel.XlDirection.xlDown, CopyOrigin:=
                                     Excel.XlInsertFormatOrigin.xlFormatFromLeftOrAbove)
+                        Globals.ThisAddIn.Application.ActiveSheet.Rows(Row).Value = IgnoredRow
                         Globals.ThisAddIn.Application.ActiveSheet.Range("A1").Select()
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                     End If

@@ -1046,4 +1046,34 @@ Public Class UtilitiesTests
         Dim col = Enumerable.Range(1, 5).Select(Function(r) CStr(ws.Cells(r, 2).Value)).ToArray()
         Assert.Equal({"Amount", "100", "250", "75", Nothing}, col)
     End Sub
+
+    ''' <summary>Combine Multiple Workbooks: ticking Consolidate with a row to ignore leaves out that row while its field
+    ''' lists are picked, and gives it back to the sheet, data and all, once that dialog is closed.</summary>
+    <Fact>
+    Public Sub Mnu_CombineMultipleWorkbooks_ConsolidateWithARowIgnoredKeepsThatRowsData()
+        Dim a = Book()
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.Tag Is Nothing).ToList()
+                                       f.Tag = True
+                                       If TypeOf f IsNot SolroTix.Frm_CombineWorkbooks Then f.Close() : Continue For
+                                       f.BeginInvoke(New MethodInvoker(Sub()
+                                                                           AddIn.Ctl(Of CheckBox)(f, "Chk_AppendFiles").Checked = True
+                                                                           AddIn.Ctl(Of CheckBox)(f, "Chk_IgnoreNoOfRows").Checked = True
+                                                                           AddIn.Ctl(Of TextBox)(f, "Txt_IgnoreNoOfRows").Text = "2"
+                                                                           AddIn.Ctl(Of CheckBox)(f, "Chk_Consolidate").Checked = True
+                                                                           f.Close()
+                                                                       End Sub))
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            SolroTix.GlobalFunctions.Mnu_CombineMultipleWorkbooks()
+        Finally
+            timer.Stop()
+        End Try
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1")
+        Assert.Equal({"Party|Region|Amount", "Acme|North|100", "Bolt|South|250", "Cask|North|75"},
+                     Enumerable.Range(1, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+    End Sub
 End Class
