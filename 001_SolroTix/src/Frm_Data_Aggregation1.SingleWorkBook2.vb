@@ -19,10 +19,9 @@ Partial Public Class Frm_Data_Aggregation1
         If Rb_SingleColumn.Checked = True Then
             Try
                 Dim ActvRng1 As String = Nothing
-                ' The block address is worked out once here, from the sheet active when this runs.
-                ' It is then reused unchanged on every checked sheet, so those sheets need the
-                ' header in the same place. The search matches the whole cell, case-insensitively, so
-                ' "Amount" does not match "Net Amount".
+                ' The block address is worked out here from the sheet active when this runs, and
+                ' again on every checked sheet from the header found there. The search matches the
+                ' whole cell, case-insensitively, so "Amount" does not match "Net Amount".
                 Globals.ThisAddIn.Application.Cells.Find(What:=Cbo_ColName.SelectedItem.ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                 Addr = Globals.ThisAddIn.Application.Selection.Address
                 Try
@@ -127,12 +126,15 @@ Partial Public Class Frm_Data_Aggregation1
                                 Dim FoundCol As String = Nothing
                                 ' Find returns Nothing when the text is absent, and calling Select
                                 ' on Nothing throws. That exception is the only not-found check.
-                                FoundCol = Globals.ThisAddIn.Application.Cells.Find(What:=Cbo_ColName.SelectedItem.ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                                FoundCol = Globals.ThisAddIn.Application.Cells.Find(What:=Cbo_ColName.SelectedItem.ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                             Catch ex As Exception
                                 EndProgressBar()
                                 MessageBox.Show(" " & SheetName & " : Column name mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 GoTo LL1
                             End Try
+                            ' The block runs from below this sheet's header to its last used row.
+                            RangeFrom = Globals.ThisAddIn.Application.ActiveCell.Offset(1, 0).Address(False, False)
+                            RangeTo = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell).Row, Globals.ThisAddIn.Application.ActiveCell.Column).Address(False, False)
 
                             Globals.ThisAddIn.Application.Range(RangeFrom & " : " & RangeTo & "").Copy()
                             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
@@ -170,14 +172,14 @@ LL1:
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                             Try
                                 Dim FoundCol As String = Nothing
-                                ' Rows here are located by SelectedCol, while the heading written
-                                ' below and the copied block come from the single-column setup.
-                                FoundCol = Globals.ThisAddIn.Application.Cells.Find(What:=SelectedCol, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                                FoundCol = Globals.ThisAddIn.Application.Cells.Find(What:=Cbo_ColName.SelectedItem.ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                             Catch ex As Exception
                                 EndProgressBar()
                                 MessageBox.Show(" " & SheetName & " : Column name mismatched", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 GoTo LL2
                             End Try
+                            RangeFrom = Globals.ThisAddIn.Application.ActiveCell.Offset(1, 0).Address(False, False)
+                            RangeTo = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.SpecialCells(XlCellType.xlCellTypeLastCell).Row, Globals.ThisAddIn.Application.ActiveCell.Column).Address(False, False)
 
                             Globals.ThisAddIn.Application.Range(RangeFrom & " : " & RangeTo & "").Copy()
                             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()

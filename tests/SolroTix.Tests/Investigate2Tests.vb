@@ -1189,6 +1189,37 @@ Public Class Investigate2Tests
                       "|||North||", "|||||"}, SheetLines(ws, 6, 1, 2, 3, 4, 5, 6))
     End Sub
 
+    ''' <summary>One column by name from a sheet that holds it in another column and has more rows: its own column is
+    ''' collated, all of it.</summary>
+    <Fact>
+    Public Sub Mnu_DataAggregation_ByColumnName_TakesTheColumnWhereEachSheetHasIt()
+        Dim a = TwoSheets({"Region", "Party"}, {"East", "Delta"}, {"West", "Acme"}, {"East", "Bolt"}, {"West", "Cask"}, {"Central", "Dune"})
+        Dim ws = Collate(a, Sub(f)
+                                AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = AddIn.Ctl(Of TabPage)(f, "ConditionRange")
+                                AddIn.Ctl(Of RadioButton)(f, "Rb_SingleColumn").Checked = True
+                                AddIn.Ctl(Of RadioButton)(f, "Rb_Colwise").Checked = True
+                                Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_ColName"), "Region")
+                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet2"), "Sheet1", "Rates")
+                            End Sub)
+        Assert.Equal({"Worksheet Name|Region|Worksheet Name|Region", "Rates|East|Sheet1|North", "|West||South", "|East||South",
+                      "|West||North", "|Central||", "|||"}, SheetLines(ws, 7, 1, 2, 3, 4))
+    End Sub
+
+    ''' <summary>The same, row-wise: each sheet's own column goes below the one before.</summary>
+    <Fact>
+    Public Sub Mnu_DataAggregation_ByColumnNameRowwise_TakesTheColumnWhereEachSheetHasIt()
+        Dim a = TwoSheets({"Region", "Party"}, {"East", "Delta"}, {"West", "Acme"}, {"East", "Bolt"}, {"West", "Cask"}, {"Central", "Dune"})
+        Dim ws = Collate(a, Sub(f)
+                                AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = AddIn.Ctl(Of TabPage)(f, "ConditionRange")
+                                AddIn.Ctl(Of RadioButton)(f, "Rb_SingleColumn").Checked = True
+                                AddIn.Ctl(Of RadioButton)(f, "Rb_Rowwise").Checked = True
+                                Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_ColName"), "Region")
+                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet2"), "Sheet1", "Rates")
+                            End Sub)
+        Assert.Equal({"Worksheet Name|Region", "Rates|East", "|West", "|East", "|West", "|Central", "Sheet1|North", "|South", "|South", "|North", "|"},
+                     SheetLines(ws, 11, 1, 2))
+    End Sub
+
     <Fact>
     Public Sub Mnu_DataAggregation_CollatesRowsTwoToTen()
         Dim a As New AddIn({New Object() {"Party"}}.Concat(Enumerable.Range(1, 10).Select(Function(i) New Object() {"P" & i})).ToArray())
