@@ -78,12 +78,15 @@ Partial Public Class Frm_MergeWorksheets
 
                 NewFolderName = Globals.ThisAddIn.Application.ActiveWorkbook.Path
                 If NewFolderName = "" Then NewFolderName = Globals.ThisAddIn.Application.DefaultFilePath
+                If Rb_NewWorkbook.Checked AndAlso Trim(Txt_ExistingLocation.Text) <> "" Then NewFolderName = Trim(Txt_ExistingLocation.Text)
                 NewFolderName = NewFolderName & "\"
 
                 ' Parts are not zero-padded, so day 5, month 3, hour 9, minute 7 and second 3 give
                 ' "eCAAT_MergeSh_5_3_<year>_9_7_3.xlsx".
                 NewFilename = "eCAAT_MergeSh_" & Now.Day & "_" & Now.Month & "_" & Now.Year & "_" &
                                Now.Hour & "_" & Now.Minute & "_" & Now.Second & ".xlsx"
+                ' A user specified location is saved under the folder and name entered.
+                If Rb_NewWorkbook.Checked AndAlso Trim(Txt_TempName.Text) <> "" Then NewFilename = Trim(Txt_TempName.Text) & ".xlsx"
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.Workbooks.Add()

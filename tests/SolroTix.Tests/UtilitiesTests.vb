@@ -1076,4 +1076,34 @@ Public Class UtilitiesTests
         Assert.Equal({"Party|Region|Amount", "Acme|North|100", "Bolt|South|250", "Cask|North|75"},
                      Enumerable.Range(1, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
     End Sub
+
+    ''' <summary>Merge Sheets (GlobalFunctions.Mnu_MergeSheets_Click_New; no ribbon button opens it) to a user specified
+    ''' location: the merged workbook is saved in the folder and under the name entered.</summary>
+    <Fact>
+    Public Sub Mnu_MergeSheets_UserLocation_SavesUnderTheEnteredFolderAndName()
+        Dim a = Book()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "mrg_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.OfType(Of SolroTix.Frm_MergeWorksheets)().Where(Function(x) x.Visible AndAlso x.Tag Is Nothing).ToList()
+                                       f.Tag = True
+                                       f.BeginInvoke(New MethodInvoker(Sub()
+                                                                           AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                                                                           AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = folder
+                                                                           AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = "Merged"
+                                                                           AddIn.WithMessageAnswer("OK", Sub() AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick())
+                                                                       End Sub))
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            SolroTix.GlobalFunctions.Mnu_MergeSheets_Click_New()
+        Finally
+            timer.Stop()
+        End Try
+        Assert.True(IO.File.Exists(IO.Path.Combine(folder, "Merged.xlsx")))
+        Dim merged = a.Excel.Workbooks("Merged.xlsx").Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name) & "|" & CStr(w.Cells(2, 1).Value))
+        Assert.Equal({"Sheet1_OpSh|Acme"}, merged.ToArray())
+    End Sub
 End Class
