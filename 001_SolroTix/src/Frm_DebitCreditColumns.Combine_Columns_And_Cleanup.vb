@@ -146,8 +146,8 @@ Partial Public Class Frm_DebitCreditColumns
                 Try
                     If Rb_minusdebit1.Checked = True Then
                         If doubl <> 0 And cr <> 0 Then ' debit & credit both values are there
-                            ' With debit 100 and credit 40, this writes 60.
-                            DR_CR = doubl - cr
+                            ' With debit 100 and credit 40, this writes -60.
+                            DR_CR = cr - doubl
                             Globals.ThisAddIn.Application.Cells(i_n, totalCol1).value = DR_CR
                         ElseIf doubl = 0 Then ' debit- balnk & credit value
                             Globals.ThisAddIn.Application.Cells(i_n, totalCol1).value = cr
@@ -161,7 +161,7 @@ Partial Public Class Frm_DebitCreditColumns
                         End If
                     ElseIf Rb_minuscredit1.Checked = True Then
                         If cr <> 0 And doubl <> 0 Then ' debit--value & credit--value
-                            DR_CR = cr - doubl
+                            DR_CR = doubl - cr
                             Globals.ThisAddIn.Application.Cells(i_n, totalCol1).value = DR_CR
                         ElseIf cr = 0 Then '       debit--value & credit--Blank
                             Globals.ThisAddIn.Application.Cells(i_n, totalCol1).value = doubl

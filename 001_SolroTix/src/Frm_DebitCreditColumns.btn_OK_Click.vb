@@ -383,13 +383,13 @@ lbl_End:
                                     Dim dtcredit As Double = CDbl(Globals.ThisAddIn.Application.Cells(i, c_n).value)
                                     If Rb_minusdebit.Checked Then
                                         ' Minus-debit rule. With debit 100 and credit 40 the
-                                        ' result is 60. With debit 0 and credit 40 it is 40. With
+                                        ' result is -60. With debit 0 and credit 40 it is 40. With
                                         ' debit 100 and credit 0 it is "-100", written as text
                                         ' formatted by CStr in the current culture. A negative
                                         ' debit is kept as a number.
                                         If dtdebit <> 0 And dtcredit <> 0 Then
                                             Dim c As Double
-                                            c = dtdebit - dtcredit
+                                            c = dtcredit - dtdebit
                                             Globals.ThisAddIn.Application.Cells(i, DrCrColNo).value = c
                                         ElseIf dtdebit = 0 Then
                                             Globals.ThisAddIn.Application.Cells(i, DrCrColNo).value = dtcredit
@@ -402,11 +402,11 @@ lbl_End:
                                         End If
                                     ElseIf Rb_minuscredit.Checked Then
                                         ' This mirrors the minus-debit rule with the columns
-                                        ' swapped. With credit 100 and debit 40 the result is 60.
+                                        ' swapped. With credit 100 and debit 40 the result is -60.
                                         ' With credit 100 and debit 0 it is "-100".
                                         If dtcredit <> 0 And dtdebit <> 0 Then
                                             Dim c As Double
-                                            c = dtcredit - dtdebit
+                                            c = dtdebit - dtcredit
                                             Globals.ThisAddIn.Application.Cells(i, DrCrColNo).value = c
                                         ElseIf dtcredit = 0 Then
                                             Globals.ThisAddIn.Application.Cells(i, DrCrColNo).value = dtdebit

@@ -1895,6 +1895,37 @@ Public Class Investigate2Tests
         Assert.Equal({"", "40"}, {CStr(rs.Cells(2, 4).Value), CStr(rs.Cells(3, 4).Value)})
     End Sub
 
+    ''' <summary>Minus as debit, one pair: a row with both a debit and a credit gives credit less debit, as a lone debit counts negative.</summary>
+    <Fact>
+    Public Sub Mnu_DebitCredit_CombineMinusDebit_RowWithBothGivesCreditLessDebit()
+        Dim a As New AddIn({"Party", "Debit", "Credit"}, {"A", 100, 40}, {"B", 0, 30}, {"C", 20, 0})
+        a.Press("Mnu_DebitCredit",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rad_OptionCombine").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_DebitColumn"), "Debit")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_CreditColumn"), "Credit")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_minusdebit").Checked = True
+                    Click(f, "btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal({"-60", "30", "-20"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 4).Value)).ToArray())
+    End Sub
+
+    ''' <summary>The same with several pairs (the range B1:C4 as its prompt fills it): the combined column, left where the pairs were, has the same signs.</summary>
+    <Fact>
+    Public Sub Mnu_DebitCredit_CombineMultipleMinusDebit_RowWithBothGivesCreditLessDebit()
+        Dim a As New AddIn({"Party", "Debit", "Credit"}, {"A", 100, 40}, {"B", 0, 30}, {"C", 20, 0})
+        a.Press("Mnu_DebitCredit",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Chk_CombineMultipleDrCr").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "txt_selectRange").Text = "B1:C4"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_minusdebit1").Checked = True
+                    Click(f, "btn_OK")
+                End Sub)
+        Dim ws = SheetNamed(a, "Ext_")
+        Assert.Equal({"-60", "30", "-20"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 2).Value)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_AgeCalculator_WritesYearsMonthsAndDaysToTheChosenDate()
         Dim a As New AddIn({"Name", "Born"}, {"A", #1/15/2000#}, {"B", #10/10/2015#}, {"C", #3/20/2010#}, {"D", #9/20/2019#})
