@@ -133,17 +133,17 @@ Partial Public Class Frm_DebitCreditColumns
                     Exit For
                 End If
             Next
-            ' These are Integer, so a fractional amount is rounded on assignment. A blank cell
-            ' reads as 0, and this is what the blank tests below rely on.
-            Dim doubl As Integer, cr As Integer, DR_CR As Integer
+            ' These are Double, so fractions are kept. A blank cell reads as 0, and this is what
+            ' the blank tests below rely on.
+            Dim doubl As Double, cr As Double, DR_CR As Double
             ' The loop starts at 2 to skip the header row.
             For i_n As Long = 2 To row1
 
-                doubl = Globals.ThisAddIn.Application.Cells(i_n, d_n1).value 'value of debit column data
-                cr = Globals.ThisAddIn.Application.Cells(i_n, c_n1).value 'value of credit colimn data
                 ' A cell that cannot convert, such as text, fails only its own row, and that row's
                 ' result cell is left empty.
                 Try
+                    doubl = Globals.ThisAddIn.Application.Cells(i_n, d_n1).value 'value of debit column data
+                    cr = Globals.ThisAddIn.Application.Cells(i_n, c_n1).value 'value of credit colimn data
                     If Rb_minusdebit1.Checked = True Then
                         If doubl <> 0 And cr <> 0 Then ' debit & credit both values are there
                             ' With debit 100 and credit 40, this writes -60.

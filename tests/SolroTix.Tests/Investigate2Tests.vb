@@ -1926,6 +1926,21 @@ Public Class Investigate2Tests
         Assert.Equal({"-60", "30", "-20"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 2).Value)).ToArray())
     End Sub
 
+    ''' <summary>Several pairs: the cents of an amount are kept, and a row whose debit is text is left empty while the rows after it are still combined.</summary>
+    <Fact>
+    Public Sub Mnu_DebitCredit_CombineMultiple_KeepsTheCentsAndGoesOnPastATextAmount()
+        Dim a As New AddIn({"Party", "Debit", "Credit"}, {"A", 100.5, 40.25}, {"B", "n/a", 30}, {"C", 20, 0})
+        a.Press("Mnu_DebitCredit",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Chk_CombineMultipleDrCr").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "txt_selectRange").Text = "B1:C4"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_minusdebit1").Checked = True
+                    Click(f, "btn_OK")
+                End Sub)
+        Dim ws = SheetNamed(a, "Ext_")
+        Assert.Equal({"-60.25", Nothing, "-20"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 2).Value)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_AgeCalculator_WritesYearsMonthsAndDaysToTheChosenDate()
         Dim a As New AddIn({"Name", "Born"}, {"A", #1/15/2000#}, {"B", #10/10/2015#}, {"C", #3/20/2010#}, {"D", #9/20/2019#})
