@@ -120,9 +120,8 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
         ColumnLtr = Globals.ThisAddIn.Application.ActiveCell.NumberFormat
 
         addr = Globals.ThisAddIn.Application.ActiveCell.Address
-        ' Takes the one character after the leading "$", so it gives the column letter only for
-        ' columns A to Z.
-        addr = addr.Substring(1, 1)
+        ' "$AB$2" split on "$" gives "", "AB", "2"; index 1 is the column letter, of any length.
+        addr = Split(addr, "$")(1)
 
 
         lastcol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
@@ -163,7 +162,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
 
         Globals.ThisAddIn.Application.ActiveSheet.Cells(mg_r + 1, lastcol + 1).select()
         colval1 = Globals.ThisAddIn.Application.ActiveCell.Address
-        colval1 = colval1.Substring(1, 1)
+        colval1 = Split(colval1, "$")(1)
 
 
         Globals.ThisAddIn.Application.Range(colval1 & mg_r + 1, colval1 & end_r).FillDown()

@@ -89,9 +89,9 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
         NewColNumFormat = CStr(Globals.ThisAddIn.Application.ActiveCell.NumberFormat)
 
         Dim Description_ColLetter As String = Globals.ThisAddIn.Application.ActiveCell.Address
-        ' The address is absolute, like "$C$6", so character 1 is the column letter only for
-        ' columns A to Z.
-        Description_ColLetter = Description_ColLetter.Substring(1, 1)
+        ' The address is absolute, like "$C$6", so index 1 of its split on "$" is the column letter
+        ' at any width.
+        Description_ColLetter = Split(Description_ColLetter, "$")(1)
 
         Dim First_Col_Posoition_num As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
@@ -124,7 +124,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
         Globals.ThisAddIn.Application.ActiveSheet.Cells(Descr_Position_Col_Num + 1, First_Col_Posoition_num + 1).select
 
         NewColLetter = Globals.ThisAddIn.Application.ActiveCell.Address
-        NewColLetter = NewColLetter.Substring(1, 1)
+        NewColLetter = Split(NewColLetter, "$")(1)
 
         Globals.ThisAddIn.Application.Range(NewColLetter & Descr_Position_Col_Num + 1, NewColLetter & Descr_Col_End).FillDown()
 

@@ -1104,6 +1104,46 @@ Public Class Investigate1Tests
         End Using
     End Sub
 
+    ''' <summary>Import text with formatting, merge cells, on a sheet of 26 columns (the dialog's merge step, which no menu opens
+    ''' here): the line under Alpha, with no date, is joined to it in the copy through the helper column AA, and the other
+    ''' columns are left as they were.</summary>
+    <Fact>
+    Public Sub ImportTextWithFormatting_MergeCells_OnASheetOf26Columns_JoinsTheDescriptionLines()
+        Dim line = Function(d As Object, text As String) New Object() {d, text}.Concat(Enumerable.Range(3, 24).Select(Function(c) CObj("F" & c))).ToArray()
+        Dim a As New AddIn(line("Date", "Desc"), line(1, "Alpha"), line(Nothing, "beta"), line(2, "Gamma"), line(3, "Delta"))
+        Using f As New SolroTix.Frm_ImportTextFilesWithFormatting()
+            AddIn.Ctl(Of TextBox)(f, "txt_CellAddress").Text = "A1"
+            AddIn.Ctl(Of TextBox)(f, "txt_EndRow").Text = "A5"
+            AddIn.Ctl(Of ComboBox)(f, "cb_Mergecolumn").Items.Add("Desc")
+            AddIn.Ctl(Of ComboBox)(f, "cb_Mergecolumn").SelectedIndex = 0
+            AddIn.Ctl(Of ComboBox)(f, "cb_BaseColumn").Items.Add("Date")
+            AddIn.Ctl(Of ComboBox)(f, "cb_BaseColumn").SelectedIndex = 0
+            f.GetType().GetMethod("MergeMultipleCells", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+        End Using
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1_Copy")
+        Assert.Equal({"Alpha beta", "Gamma"}, {CStr(ws.Cells(2, 2).Value), CStr(ws.Cells(4, 2).Value)})
+        Assert.Equal({"1", "2", "F26", Nothing}, {CStr(ws.Cells(2, 1).Value), CStr(ws.Cells(4, 1).Value), CStr(ws.Cells(2, 26).Value), CStr(ws.Cells(1, 27).Value)})
+    End Sub
+
+    ''' <summary>The same in the bank statement mode, whose description and date columns are picked on their own.</summary>
+    <Fact>
+    Public Sub ImportTextWithFormatting_BankStatementMergeCells_OnASheetOf26Columns_JoinsTheDescriptionLines()
+        Dim line = Function(d As Object, text As String) New Object() {d, text}.Concat(Enumerable.Range(3, 24).Select(Function(c) CObj("F" & c))).ToArray()
+        Dim a As New AddIn(line("Date", "Desc"), line(1, "Alpha"), line(Nothing, "beta"), line(2, "Gamma"), line(3, "Delta"))
+        Using f As New SolroTix.Frm_ImportTextFilesWithFormatting()
+            AddIn.Ctl(Of TextBox)(f, "txt_CellAddress").Text = "A1"
+            AddIn.Ctl(Of TextBox)(f, "txt_EndRow").Text = "A5"
+            AddIn.Ctl(Of ComboBox)(f, "cb_Description").Items.Add("Desc")
+            AddIn.Ctl(Of ComboBox)(f, "cb_Description").SelectedIndex = 0
+            AddIn.Ctl(Of ComboBox)(f, "cb_SelectDate").Items.Add("Date")
+            AddIn.Ctl(Of ComboBox)(f, "cb_SelectDate").SelectedIndex = 0
+            f.GetType().GetMethod("MergeMultipleCellsBS", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+        End Using
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1_Copy")
+        Assert.Equal({"Alpha beta", "Gamma"}, {CStr(ws.Cells(2, 2).Value), CStr(ws.Cells(4, 2).Value)})
+        Assert.Equal({"1", "2", "F26", Nothing}, {CStr(ws.Cells(2, 1).Value), CStr(ws.Cells(4, 1).Value), CStr(ws.Cells(2, 26).Value), CStr(ws.Cells(1, 27).Value)})
+    End Sub
+
     <Fact>
     Public Sub Mnu_By_Period_Messages_IncrementAboveMax_And_NoPeriodAdded()
         Assert.Equal({"Please change the increment interval to lesser than max interval", "Please add same period value."},
