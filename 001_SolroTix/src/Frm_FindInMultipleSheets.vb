@@ -95,9 +95,6 @@ Public Class Frm_FindInMultipleSheets
 
             Dim SheetName As String = ""
             SheetName = Me.Chlb_SelectSheets.CheckedItems(k).ToString()
-            ' Later reads and writes all go through ActiveSheet, so the sheet must be selected
-            ' before the scan, and each pass moves the user's view to that sheet.
-            Globals.ThisAddIn.Application.Sheets(SheetName).Select()
 
             Dim CellVal As Object
             Dim ReplaceVal As Object
@@ -105,6 +102,10 @@ Public Class Frm_FindInMultipleSheets
             ReplaceVal = Me.Txt_ReplaceValue.Text
 
             Try
+                ' Later reads and writes all go through ActiveSheet, so the sheet must be selected
+                ' before the scan, and each pass moves the user's view to that sheet. A hidden sheet
+                ' cannot be selected, so it is skipped.
+                Globals.ThisAddIn.Application.Sheets(SheetName).Select()
 
                 ' The UsedRange sizes are read once per sheet and used as the loop bounds.
                 Dim c = CLng(Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count)

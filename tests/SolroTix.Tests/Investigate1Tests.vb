@@ -1144,6 +1144,26 @@ Public Class Investigate1Tests
         Assert.Equal({"1", "2", "F26", Nothing}, {CStr(ws.Cells(2, 1).Value), CStr(ws.Cells(4, 1).Value), CStr(ws.Cells(2, 26).Value), CStr(ws.Cells(1, 27).Value)})
     End Sub
 
+    ''' <summary>Find and navigate over multiple sheets (a dialog no menu opens here): each checked sheet's cell that holds the
+    ''' value is listed with its sheet, heading and address.</summary>
+    <Fact>
+    Public Sub FindInMultipleSheets_Find_ListsTheMatchOfEachCheckedSheet()
+        Dim a As New AddIn(TextOnly)
+        Dim rates = a.Excel.ActiveWorkbook.Worksheets.Add(After:=a.Excel.ActiveWorkbook.Worksheets(1))
+        rates.Name = "Rates"
+        rates.Cells(1, 1).Value = "Party" : rates.Cells(2, 1).Value = "Bolt" : rates.Cells(3, 1).Value = "Acme"
+        a.Excel.ActiveWorkbook.Worksheets("Sheet1").Activate()
+        Using f As New SolroTix.Frm_FindInMultipleSheets()
+            f.Show()
+            AddIn.Ctl(Of RadioButton)(f, "Rb_MultipleSheets").Checked = True
+            AddIn.Ctl(Of CheckBox)(f, "Chk_SelectAll").Checked = True
+            AddIn.Ctl(Of TextBox)(f, "Txt_FindValue").Text = "acme"
+            AddIn.Ctl(Of Button)(f, "Btn_Find").PerformClick()
+            Assert.Equal({"Sheet1|Party|$A$2|Acme", "Rates|Party|$A$3|Acme"},
+                         AddIn.Ctl(Of DataGridView)(f, "dgv_Find").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).ToArray())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Mnu_By_Period_Messages_IncrementAboveMax_And_NoPeriodAdded()
         Assert.Equal({"Please change the increment interval to lesser than max interval", "Please add same period value."},
