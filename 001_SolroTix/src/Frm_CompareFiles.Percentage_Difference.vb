@@ -20,7 +20,7 @@ Partial Public Class Frm_CompareFiles
             LastColA = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
             LastRowA = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
 
-            Globals.ThisAddIn.Application.ActiveSheet.Cells(1, LastColA + 1) = "PercOfDiff_Primary"
+            Globals.ThisAddIn.Application.ActiveSheet.Cells(1, LastColA + 1) = If(Perc_Status = "PercDiffSec", "PercOfDiff_Secondary", "PercOfDiff_Primary")
 
             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, LastColA + 1).Select()
             Dim LenCol As Object

@@ -74,6 +74,39 @@ Partial Public Class Investigate3Tests
         Assert.Equal({"Qty=True", "%_Qty=True", "Rate=True", "%_Rate=True", "[Qty*Rate]=True"}, listed)
     End Sub
 
+    ''' <summary>Compare Files of Sheet1 with Old by Party, totalling Amount with its difference, with only the percentage
+    ''' of the difference based on the secondary ticked: the added column is named for the secondary, as it holds the
+    ''' difference as a percentage of the secondary total.</summary>
+    <Fact>
+    Public Sub Mnu_CompareFile_PercentOfDifferenceOnSecondaryOnly_IsNamedAndTakenOnTheSecondary()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 250}, {"Acme", 40})
+        Dim old = a.Excel.ActiveWorkbook.Worksheets.Add(After:=a.Excel.ActiveWorkbook.Worksheets(1))
+        old.Name = "Old"
+        old.Range("A1").Value = "Party" : old.Range("B1").Value = "Amount"
+        old.Range("A2").Value = "Acme" : old.Range("B2").Value = 200
+        old.Range("A3").Value = "Bolt" : old.Range("B3").Value = 200
+        a.Excel.ActiveWorkbook.Save()
+        a.Excel.ActiveWorkbook.Worksheets("Sheet1").Activate()
+        Run(a, "Mnu_CompareFile",
+            Sub(f)
+                Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Old")
+                Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                For Each l In {"CheckedListBox1", "CheckedListBox2"} ' ticked and selected, as a click does
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, l), "Amount")
+                    AddIn.Ctl(Of CheckedListBox)(f, l).SelectedIndex = AddIn.Ctl(Of CheckedListBox)(f, l).Items.IndexOf("Amount")
+                Next
+                AddIn.Ctl(Of ListBox)(f, "ListBox1").SelectedItem = "Amount"
+                AddIn.Ctl(Of ListBox)(f, "ListBox2").SelectedItem = "Amount"
+                Shown(Of Button)(f, "Btn_Difference").PerformClick()
+                AddIn.Ctl(Of CheckBox)(f, "Chk_PercDiff_Secondary").Checked = True
+                Click(f, "Btn_OK")
+            End Sub)
+        Dim ws = SheetNamed(a, "CompareFiles")
+        ' Acme: 140 against 200, -60 is -30% of 200; Bolt: 250 against 200, 50 is 25% of 200.
+        Assert.Equal({"Diff_Pri_Sec_Amount|PercOfDiff_Secondary", "-60|-30", "50|25"},
+                     Enumerable.Range(1, 3).Select(Function(r) CStr(ws.Cells(r, 7).Value) & "|" & CStr(ws.Cells(r, 8).Value)).ToArray())
+    End Sub
+
     ''' <summary>OK with no field ticked under Select Fields is refused, the dialog stays open and Excel updates its screen
     ''' and shows its alerts again.</summary>
     <Fact>
