@@ -287,7 +287,7 @@ Partial Public Class Frm_CompareFiles
                         FinalQryStr = "Select " + ViewStr + " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" + tabname + "] A " + gReActualcond +
                                        " group by A.[" + StrGroupBy + "] " + NewPriFieldsView
 
-                        Final_Qry_Str = "Select " + View_Str + " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_2] from [" + cboSecondarySheet.SelectedItem.ToString + "$] A " + gReActualcond +
+                        Final_Qry_Str = "Select " + View_Str + " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_2] from [" + Mul_cboSecondarySheet.SelectedItem.ToString + "$] A " + gReActualcond +
                                         " group by A.[" + StrGroupBy + "] " + NewSecFieldsView
 
                     Else
@@ -295,7 +295,7 @@ Partial Public Class Frm_CompareFiles
                         FinalQryStr = "Select " + ViewStr + ",[A].[" + gReGroupBy + "] as [" + gReGroupBy + "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" + tabname + "] A " + gReActualcond +
                                        " group by A.[" + StrGroupBy + "],[A].[" + gReGroupBy + "] " + NewPriFieldsView
 
-                        Final_Qry_Str = "Select " + View_Str + ",[A].[" + gReGroupBy + "] as [" + gReGroupBy + "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_2] from [" + cboSecondarySheet.SelectedItem.ToString + "$] A " + gReActualcond +
+                        Final_Qry_Str = "Select " + View_Str + ",[A].[" + gReGroupBy + "] as [" + gReGroupBy + "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_2] from [" + Mul_cboSecondarySheet.SelectedItem.ToString + "$] A " + gReActualcond +
                                         " group by A.[" + StrGroupBy + "],[A].[" + gReGroupBy + "] " + NewSecFieldsView
 
                     End If
