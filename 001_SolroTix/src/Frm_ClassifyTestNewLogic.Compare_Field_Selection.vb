@@ -189,8 +189,12 @@ Partial Public Class Frm_ClassifyTestNewLogic
         If lstAuthSecNumFlds.SelectedItem.ToString().Contains("SumOf") Then
 
         Else
-            ' For a field Amount this appends "Sum(Amount) As Amount,". The trailing comma lets
-            ' later fields follow.
+            ' For a field Amount this appends "Sum(Amount) As Amount,", after any term left by an
+            ' earlier selection from this list is taken out. The trailing comma lets later fields
+            ' follow.
+            For Each PrevItem As Object In lstAuthSecNumFlds.Items
+                DisplayFlds = Replace(DisplayFlds, "Sum(" & PrevItem.ToString() & ") As " & PrevItem.ToString() + ",", "")
+            Next
             DisplayFlds = DisplayFlds + "Sum(" & lstAuthSecNumFlds.SelectedItem.ToString() & ") As " & lstAuthSecNumFlds.SelectedItem.ToString() + ","
             DisplayGrpFlds = strFaccbo
         End If
