@@ -177,6 +177,10 @@ Partial Public Class Frm_Compute_Compare
         End If
         If lstAuthSecNumFlds.SelectedItem.ToString.Contains("SumOf") Then
         Else
+            ' A term left by an earlier selection from this list is taken out first.
+            For Each PrevItem As Object In lstAuthSecNumFlds.Items
+                DisplayFlds = Replace(DisplayFlds, "Sum(" & PrevItem.ToString & ") As " & PrevItem.ToString & ",", "")
+            Next
             DisplayFlds = DisplayFlds & "Sum(" & lstAuthSecNumFlds.SelectedItem.ToString & ") As " & lstAuthSecNumFlds.SelectedItem.ToString & ","
             DisplayGrpFlds = FldSelList
 
