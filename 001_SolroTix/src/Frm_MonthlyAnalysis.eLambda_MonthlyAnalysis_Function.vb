@@ -343,7 +343,7 @@ Partial Public Class Frm_MonthlyAnalysis
                         ' "$".
                         tabname = wscnt & "$"
 
-                        Dim frmResult As New Frm_Quarterly_Analysis_Result()
+                        Dim frmResult As New Frm_Monthly_Analysis_Result()
 
                         If Result_Form = "ResultForm" Then
                             frmResult.ShowDialog()

@@ -708,6 +708,52 @@ Partial Public Class AnalyseTests
         Assert.Equal("0.6 * t + 0.5", model)
     End Sub
 
+    ''' <summary>A workbook whose Sheet1 holds five invoices and whose Sheet2 holds two, Sheet1 active.</summary>
+    Private Shared Function TwoSheets() As AddIn
+        Dim a As New AddIn({"Party", "Amount", "InvDate"}, {"Acme", 100, New Date(2024, 1, 10)}, {"Bolt", 200, New Date(2024, 1, 20)},
+                           {"Core", 300, New Date(2024, 2, 5)}, {"Dune", 400, New Date(2024, 2, 15)}, {"Echo", 450, New Date(2024, 3, 1)})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim two = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        two.Name = "Sheet2"
+        two.Range("A1:C3").Value = New Object(,) {{"Party", "Amount", "InvDate"}, {"Acme", 100, New Date(2024, 1, 10)}, {"Bolt", 300, New Date(2024, 2, 20)}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Return a
+    End Function
+
+    ''' <summary>Runs the job from Search and Run as eLambda does, on Sheet2 while Sheet1 is active, Amount ticked, to the result
+    ''' window, and returns that window's grid of that name (Nothing when the window has no such grid).</summary>
+    Private Shared Function ViaELambdaOnSheet2(a As AddIn, job As String, dialog As String, gridName As String) As List(Of String)
+        Dim g As List(Of String) = Nothing
+        Try
+            a.Messages.AddRange(a.RunFromSearch(job, Sub(f)
+                                                         If f.Name = dialog Then
+                                                             SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                             SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+                                                             SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet2"}
+                                                             AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds"), "Amount")
+                                                             AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds").SelectedIndex = -1
+                                                             AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                         Else
+                                                             If f.Controls.Find(gridName, True).Any() Then g = Grid(f, gridName)
+                                                             f.Close()
+                                                         End If
+                                                     End Sub, menu:="Analysis"))
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Return g
+    End Function
+
+    ''' <summary>Monthly as eLambda runs it: the result window is the monthly one, with a row for each month of the listed
+    ''' sheet (not the quarterly window).</summary>
+    <Fact>
+    Public Sub MonthlyFromSearch_ViaELambda_ShowsTheListedSheetByMonth()
+        Dim g = ViaELambdaOnSheet2(TwoSheets(), "Monthly", "Frm_MonthlyAnalysis", "MyDataGridView1")
+        Assert.NotNull(g)
+        Assert.Equal({"Jan|2024", "Feb|2024"}, g.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_TimeSeries_SplitsTheSalesIntoSeasonAndTrendAndForecastsASeason()
         Dim a As New AddIn({"Quarter", "Sales"}, {"Q1", 10}, {"Q2", 20}, {"Q3", 30}, {"Q4", 40}, {"Q1", 14}, {"Q2", 24}, {"Q3", 34}, {"Q4", 44})
