@@ -100,95 +100,6 @@ Partial Public Class Frm_MonthlyAnalysis
                 Exit Sub
             End If
             gReFirstFld = "[" & cboMISDate.SelectedItem & "]"
-            For Each row As DataGridViewRow In DataGridView1.Rows
-                If row.IsNewRow Then
-
-                Else
-                    gReSecFld = gReSecFld & "[" & row.Cells(0).Value & "],"
-
-                    Dim FldName As String = CStr(row.Cells(0).Value)
-                    ' Strips the brackets and a leading quote, so aliases such as Count_Amount are
-                    ' not wrapped twice.
-                    FldName = FldName.TrimStart("[")
-                    FldName = FldName.TrimEnd("]")
-                    FldName = FldName.TrimStart("'")
-
-                    Dim Countofsc_No As String = Nothing
-                    Dim TotalRecords As String = Nothing
-                    If Svr_sCAAT_Active = False Then
-                        Dim oconn25 As OleDbConnection = Nothing
-                        Try
-                            ' gReActualcond holds the condition and range built above, so the
-                            ' sum and row count cover the filtered rows. Both values
-                            ' feed the percentage columns below. tabname and s are only assigned
-                            ' later in the loop, so this query uses whatever values they held on
-                            ' entry.
-                            Dim cmd25 As String = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname + "] " & gReActualcond & ""
-
-                            If gREeCAATDemo = True Then
-                                ' In demo mode the totals come from a fixed Access file. Otherwise
-                                ' they come from workbook s, with HDR=YES taking the first row as
-                                ' column names.
-                                oconn25 = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
-                            Else
-                                oconn25 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                            End If
-                            oconn25.Open()
-                            Dim ocmd25 As New OleDb.OleDbCommand(cmd25, oconn25)
-                            ocmd25.CommandType = CommandType.Text
-                            Using odr22 As OleDbDataReader = ocmd25.ExecuteReader
-                                While odr22.Read()
-                                    TotalRecords = odr22(1)
-                                    Countofsc_No = odr22(0)
-
-                                End While
-                            End Using
-                        Catch ex As Exception
-                            Countofsc_No = If(Countofsc_No, "Null")
-                            TotalRecords = If(TotalRecords, "Null")
-                        Finally
-                            If oconn25 IsNot Nothing Then oconn25.Dispose()
-                        End Try
-                    End If
-
-                    If Svr_sCAAT_Active = False Then
-
-                        If row.Cells(1).Value = True Then
-                            ' Count(isnull(x)) counts every row in the group, because IsNull
-                            ' yields True or False and never Null. The share is that count over
-                            ' the sheet's total rows: 25 rows in a month out of 200 gives 12.5.
-                            gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & FldName & "], ((Count(isnull([" & row.Cells(0).Value & "])))/" & TotalRecords & ")*100 As [PercentageOfCount_" & FldName & "],"
-
-                        End If
-
-                        If row.Cells(2).Value = True Then
-                            ' The share is the group's sum over the whole-sheet sum held in
-                            ' Countofsc_No. A month summing 500 out of 2000 gives 25.
-                            gRePeriodType = gRePeriodType & "(Sum([" & row.Cells(0).Value & "])) As [Sum_" & FldName & "],((Sum([" & row.Cells(0).Value & "]))/" & Countofsc_No & ")*100 As [PercentageOf" & FldName & "],"
-                        End If
-
-                        If row.Cells(3).Value = True Then
-                            gRePeriodType = gRePeriodType & "(Avg([" & row.Cells(0).Value & "])) As [Avg_" & FldName & "],"
-                        End If
-
-                        If row.Cells(4).Value = True Then
-                            gRePeriodType = gRePeriodType & "(Max([" & row.Cells(0).Value & "])) As [Max_" & FldName & "],"
-                        End If
-
-                        If row.Cells(5).Value = True Then
-                            gRePeriodType = gRePeriodType & "(Min([" & row.Cells(0).Value & "])) As [Min_" & FldName & "],"
-                        End If
-
-                    End If
-                End If
-
-            Next
-            ' Drops the trailing comma. If no grid row added text, the string is empty and
-            ' Substring(0, -1) throws, which the outer Catch reports as an error.
-            gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)
-            ' Stays empty when Svr_sCAAT_Active is True or no statistic box is ticked. In that
-            ' case there is no trailing comma to drop and it is left empty.
-            If gRePeriodType.Length > 0 Then gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
             gReRngFrom = txtFrom.Text
             gReRngTo = txtTo.Text
             gReCondtoDisp = Trim(txtCondition.Text)
@@ -276,8 +187,6 @@ Partial Public Class Frm_MonthlyAnalysis
                 ' Copies of the query settings kept for the audit log. EmptyAuditLogVariables runs
                 ' first so that no values from an earlier run remain.
                 ALgReFirstFld = gReFirstFld
-                ALgReSecFld = gReSecFld
-                ALgRePeriodType = gRePeriodType
                 ALgReIncrVal = gReIncrVal
                 ALgReRngFrom = gReRngFrom
                 ALgReRngTo = gReRngTo
@@ -342,6 +251,98 @@ Partial Public Class Frm_MonthlyAnalysis
                         ' The ACE provider addresses a worksheet as a table named with a trailing
                         ' "$".
                         tabname = wscnt & "$"
+                        gReSecFld = ""
+                        gRePeriodType = ""
+                        For Each row As DataGridViewRow In DataGridView1.Rows
+                            If row.IsNewRow Then
+
+                            Else
+                                gReSecFld = gReSecFld & "[" & row.Cells(0).Value & "],"
+
+                                Dim FldName As String = CStr(row.Cells(0).Value)
+                                ' Strips the brackets and a leading quote, so aliases such as Count_Amount are
+                                ' not wrapped twice.
+                                FldName = FldName.TrimStart("[")
+                                FldName = FldName.TrimEnd("]")
+                                FldName = FldName.TrimStart("'")
+
+                                Dim Countofsc_No As String = Nothing
+                                Dim TotalRecords As String = Nothing
+                                If Svr_sCAAT_Active = False Then
+                                    Dim oconn25 As OleDbConnection = Nothing
+                                    Try
+                                        ' gReActualcond holds the condition and range built above, so the
+                                        ' sum and row count cover the filtered rows. Both values
+                                        ' feed the percentage columns below. tabname and s are those of the
+                                        ' sheet and workbook of this pass.
+                                        Dim cmd25 As String = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname + "] " & gReActualcond & ""
+
+                                        If gREeCAATDemo = True Then
+                                            ' In demo mode the totals come from a fixed Access file. Otherwise
+                                            ' they come from workbook s, with HDR=YES taking the first row as
+                                            ' column names.
+                                            oconn25 = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
+                                        Else
+                                            oconn25 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                        End If
+                                        oconn25.Open()
+                                        Dim ocmd25 As New OleDb.OleDbCommand(cmd25, oconn25)
+                                        ocmd25.CommandType = CommandType.Text
+                                        Using odr22 As OleDbDataReader = ocmd25.ExecuteReader
+                                            While odr22.Read()
+                                                TotalRecords = odr22(1)
+                                                Countofsc_No = odr22(0)
+
+                                            End While
+                                        End Using
+                                    Catch ex As Exception
+                                        Countofsc_No = If(Countofsc_No, "Null")
+                                        TotalRecords = If(TotalRecords, "Null")
+                                    Finally
+                                        If oconn25 IsNot Nothing Then oconn25.Dispose()
+                                    End Try
+                                End If
+
+                                If Svr_sCAAT_Active = False Then
+
+                                    If row.Cells(1).Value = True Then
+                                        ' Count(isnull(x)) counts every row in the group, because IsNull
+                                        ' yields True or False and never Null. The share is that count over
+                                        ' the sheet's total rows: 25 rows in a month out of 200 gives 12.5.
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & FldName & "], ((Count(isnull([" & row.Cells(0).Value & "])))/" & TotalRecords & ")*100 As [PercentageOfCount_" & FldName & "],"
+
+                                    End If
+
+                                    If row.Cells(2).Value = True Then
+                                        ' The share is the group's sum over the whole-sheet sum held in
+                                        ' Countofsc_No. A month summing 500 out of 2000 gives 25.
+                                        gRePeriodType = gRePeriodType & "(Sum([" & row.Cells(0).Value & "])) As [Sum_" & FldName & "],((Sum([" & row.Cells(0).Value & "]))/" & Countofsc_No & ")*100 As [PercentageOf" & FldName & "],"
+                                    End If
+
+                                    If row.Cells(3).Value = True Then
+                                        gRePeriodType = gRePeriodType & "(Avg([" & row.Cells(0).Value & "])) As [Avg_" & FldName & "],"
+                                    End If
+
+                                    If row.Cells(4).Value = True Then
+                                        gRePeriodType = gRePeriodType & "(Max([" & row.Cells(0).Value & "])) As [Max_" & FldName & "],"
+                                    End If
+
+                                    If row.Cells(5).Value = True Then
+                                        gRePeriodType = gRePeriodType & "(Min([" & row.Cells(0).Value & "])) As [Min_" & FldName & "],"
+                                    End If
+
+                                End If
+                            End If
+
+                        Next
+                        ' Drops the trailing comma. If no grid row added text, the string is empty and
+                        ' Substring(0, -1) throws, which the outer Catch reports as an error.
+                        gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)
+                        ' Stays empty when Svr_sCAAT_Active is True or no statistic box is ticked. In that
+                        ' case there is no trailing comma to drop and it is left empty.
+                        If gRePeriodType.Length > 0 Then gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
+                        ALgReSecFld = gReSecFld
+                        ALgRePeriodType = gRePeriodType
 
                         Dim frmResult As New Frm_Monthly_Analysis_Result()
 

@@ -754,6 +754,14 @@ Partial Public Class AnalyseTests
         Assert.Equal({"Jan|2024", "Feb|2024"}, g.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))).ToArray())
     End Sub
 
+    ''' <summary>Monthly as eLambda runs it on Sheet2 while Sheet1 is active: each month's shares are of Sheet2's own 2 rows and
+    ''' 400, not of Sheet1's 5 rows and 1450.</summary>
+    <Fact>
+    Public Sub MonthlyFromSearch_ViaELambda_TakesSharesOfTheListedSheetsTotals()
+        Dim g = ViaELambdaOnSheet2(TwoSheets(), "Monthly", "Frm_MonthlyAnalysis", "MyDataGridView1")
+        Assert.Equal({"Month|Year|Count_Amount|PercentageOfCount_Amount|Sum_Amount|PercentageOfAmount", "Jan|2024|1|50|100|25", "Feb|2024|1|50|300|75"}, g)
+    End Sub
+
     <Fact>
     Public Sub Mnu_TimeSeries_SplitsTheSalesIntoSeasonAndTrendAndForecastsASeason()
         Dim a As New AddIn({"Quarter", "Sales"}, {"Q1", 10}, {"Q2", 20}, {"Q3", 30}, {"Q4", 40}, {"Q1", 14}, {"Q2", 24}, {"Q3", 34}, {"Q4", 44})
