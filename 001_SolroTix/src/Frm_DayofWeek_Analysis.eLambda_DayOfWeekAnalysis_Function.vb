@@ -98,76 +98,6 @@ Partial Public Class Frm_DayofWeek_Analysis
 
             gReFirstFld = "[" & cboMISDate.SelectedItem & "]"
 
-            For Each row As DataGridViewRow In DataGridView1.Rows
-
-                If Not row.IsNewRow Then
-
-                    gReSecFld = gReSecFld & "[" & row.Cells(0).Value & "],"
-
-                    Dim _sreplace As String = row.Cells(0).Value
-                    _sreplace = _sreplace.TrimStart("[")
-                    _sreplace = _sreplace.TrimEnd("]")
-                    _sreplace = _sreplace.TrimStart("'")
-
-                    Dim AmountMIS As String = Nothing
-                    Dim countMIS As String = Nothing
-
-                    If Server_Connection.Svr_sCAAT_Active = False Then
-
-                        Try
-
-                            Dim strsec As String = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                            Dim oledbConnection As OleDb.OleDbConnection
-                            If gREeCAATDemo = True Then
-                                oledbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
-                            Else
-                                oledbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                            End If
-                            Using oledbConnection
-                                oledbConnection.Open()
-                                Dim oledbcommand As OleDbCommand = New OleDbCommand(strsec, oledbConnection)
-                                oledbcommand.CommandType = CommandType.Text
-                                Using oreader As OleDbDataReader = oledbcommand.ExecuteReader()
-
-                                    While oreader.Read()
-                                        countMIS = oreader(1)
-                                        AmountMIS = oreader(0)
-                                    End While
-
-                                    oreader.Close()
-                                End Using
-                            End Using
-
-                        Catch ex As Exception
-                            AmountMIS = If(AmountMIS, "Null")
-                            countMIS = If(countMIS, "Null")
-                        End Try
-
-                    End If
-
-
-                    If row.Cells(1).Value = True Then
-                        gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & _sreplace & "], ((Count(isnull([" & row.Cells(0).Value & "])))/" & countMIS & ")*100 As [PercentageOfCount_" & _sreplace & "],"
-                    End If
-                    If row.Cells(2).Value = True Then
-                        gRePeriodType = gRePeriodType & "(Sum([" & row.Cells(0).Value & "])) As [Sum_" & _sreplace & "],((Sum([" & row.Cells(0).Value & "]))/" & AmountMIS & ")*100 As [PercentageOf" & _sreplace & "],"
-                    End If
-                    If row.Cells(3).Value = True Then
-                        gRePeriodType = gRePeriodType & "(Avg([" & row.Cells(0).Value & "])) As [Avg_" & _sreplace & "],"
-                    End If
-                    If row.Cells(4).Value = True Then
-                        gRePeriodType = gRePeriodType & "(Max([" & row.Cells(0).Value & "])) As [Max_" & _sreplace & "],"
-                    End If
-                    If row.Cells(5).Value = True Then
-                        gRePeriodType = gRePeriodType & "(Min([" & row.Cells(0).Value & "])) As [Min_" & _sreplace & "],"
-                    End If
-
-
-                End If
-            Next
-
-            gReSecFld = gReSecFld.Substring(0, gReSecFld.Length() - 1)
-            If gRePeriodType.Length() > 0 Then gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length() - 1)
 
             gReRngFrom = txtFrom.Text
             gReRngTo = txtTo.Text
@@ -250,8 +180,6 @@ Partial Public Class Frm_DayofWeek_Analysis
                 EmptyAuditLogVariables()
 
                 ALgReFirstFld = gReFirstFld
-                ALgReSecFld = gReSecFld
-                ALgRePeriodType = gRePeriodType
                 ALgReIncrVal = gReIncrVal
                 ALgReRngFrom = gReRngFrom
                 ALgReRngTo = gReRngTo
@@ -311,6 +239,80 @@ Partial Public Class Frm_DayofWeek_Analysis
                         WINCER_PF.processThread.Show("Loading """ & exWorksheetName & """ Results...Please Wait")
 
                         tabname = exWorksheetName + "$"
+                        gReSecFld = ""
+                        gRePeriodType = ""
+                        For Each row As DataGridViewRow In DataGridView1.Rows
+
+                            If Not row.IsNewRow Then
+
+                                gReSecFld = gReSecFld & "[" & row.Cells(0).Value & "],"
+
+                                Dim _sreplace As String = row.Cells(0).Value
+                                _sreplace = _sreplace.TrimStart("[")
+                                _sreplace = _sreplace.TrimEnd("]")
+                                _sreplace = _sreplace.TrimStart("'")
+
+                                Dim AmountMIS As String = Nothing
+                                Dim countMIS As String = Nothing
+
+                                If Server_Connection.Svr_sCAAT_Active = False Then
+
+                                    Try
+
+                                        Dim strsec As String = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
+                                        Dim oledbConnection As OleDb.OleDbConnection
+                                        If gREeCAATDemo = True Then
+                                            oledbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
+                                        Else
+                                            oledbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                        End If
+                                        Using oledbConnection
+                                            oledbConnection.Open()
+                                            Dim oledbcommand As OleDbCommand = New OleDbCommand(strsec, oledbConnection)
+                                            oledbcommand.CommandType = CommandType.Text
+                                            Using oreader As OleDbDataReader = oledbcommand.ExecuteReader()
+
+                                                While oreader.Read()
+                                                    countMIS = oreader(1)
+                                                    AmountMIS = oreader(0)
+                                                End While
+
+                                                oreader.Close()
+                                            End Using
+                                        End Using
+
+                                    Catch ex As Exception
+                                        AmountMIS = If(AmountMIS, "Null")
+                                        countMIS = If(countMIS, "Null")
+                                    End Try
+
+                                End If
+
+
+                                If row.Cells(1).Value = True Then
+                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & _sreplace & "], ((Count(isnull([" & row.Cells(0).Value & "])))/" & countMIS & ")*100 As [PercentageOfCount_" & _sreplace & "],"
+                                End If
+                                If row.Cells(2).Value = True Then
+                                    gRePeriodType = gRePeriodType & "(Sum([" & row.Cells(0).Value & "])) As [Sum_" & _sreplace & "],((Sum([" & row.Cells(0).Value & "]))/" & AmountMIS & ")*100 As [PercentageOf" & _sreplace & "],"
+                                End If
+                                If row.Cells(3).Value = True Then
+                                    gRePeriodType = gRePeriodType & "(Avg([" & row.Cells(0).Value & "])) As [Avg_" & _sreplace & "],"
+                                End If
+                                If row.Cells(4).Value = True Then
+                                    gRePeriodType = gRePeriodType & "(Max([" & row.Cells(0).Value & "])) As [Max_" & _sreplace & "],"
+                                End If
+                                If row.Cells(5).Value = True Then
+                                    gRePeriodType = gRePeriodType & "(Min([" & row.Cells(0).Value & "])) As [Min_" & _sreplace & "],"
+                                End If
+
+
+                            End If
+                        Next
+
+                        gReSecFld = gReSecFld.Substring(0, gReSecFld.Length() - 1)
+                        If gRePeriodType.Length() > 0 Then gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length() - 1)
+                        ALgReSecFld = gReSecFld
+                        ALgRePeriodType = gRePeriodType
                         Dim DayofWeek_Analysis_Result As New Frm_DayofWeek_Analysis_Result
 
                         If Result_Form = "ResultForm" Then

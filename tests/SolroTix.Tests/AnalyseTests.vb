@@ -721,35 +721,48 @@ Partial Public Class AnalyseTests
         Return a
     End Function
 
-    ''' <summary>Runs the job from Search and Run as eLambda does, on Sheet2 while Sheet1 is active, Amount ticked, to the result
-    ''' window, and returns that window's grid of that name (Nothing when the window has no such grid).</summary>
-    Private Shared Function ViaELambdaOnSheet2(a As AddIn, job As String, dialog As String, gridName As String) As List(Of String)
+    ''' <summary>Runs the job as eLambda does, on Sheet2 while Sheet1 is active, Amount ticked, to the result window, and returns
+    ''' that window's grid of that name (Nothing when the window has no such grid); message boxes are closed.</summary>
+    Private Shared Function ViaELambdaOnSheet2(a As AddIn, job As Action, dialog As String, gridName As String) As List(Of String)
         Dim g As List(Of String) = Nothing
+        Dim answered As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso answered.Add(x)).ToList()
+                                       If f.Name = dialog Then
+                                           f.BeginInvoke(New MethodInvoker(Sub()
+                                                                               SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                                               SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+                                                                               SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet2"}
+                                                                               AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds"), "Amount")
+                                                                               AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds").SelectedIndex = -1
+                                                                               AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                                           End Sub))
+                                       ElseIf f.Name <> "" Then
+                                           f.BeginInvoke(New MethodInvoker(Sub()
+                                                                               If f.Controls.Find(gridName, True).Any() Then g = Grid(f, gridName)
+                                                                               f.Close()
+                                                                           End Sub))
+                                       ElseIf f.GetType().Name = "MessageBoxForm" Then
+                                           f.Close()
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
         Try
-            a.Messages.AddRange(a.RunFromSearch(job, Sub(f)
-                                                         If f.Name = dialog Then
-                                                             SolroTix.GlobalVariable1.eLambda_Status = "True"
-                                                             SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
-                                                             SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet2"}
-                                                             AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds"), "Amount")
-                                                             AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds").SelectedIndex = -1
-                                                             AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
-                                                         Else
-                                                             If f.Controls.Find(gridName, True).Any() Then g = Grid(f, gridName)
-                                                             f.Close()
-                                                         End If
-                                                     End Sub, menu:="Analysis"))
+            job()
         Finally
+            timer.Stop()
             SolroTix.GlobalVariable1.eLambda_Status = "False"
         End Try
         Return g
     End Function
 
-    ''' <summary>Monthly as eLambda runs it: the result window is the monthly one, with a row for each month of the listed
+    ''' <summary>Monthly as eLambda runs it (Search and Run's job): the result window is the monthly one, with a row for each month of the listed
     ''' sheet (not the quarterly window).</summary>
     <Fact>
-    Public Sub MonthlyFromSearch_ViaELambda_ShowsTheListedSheetByMonth()
-        Dim g = ViaELambdaOnSheet2(TwoSheets(), "Monthly", "Frm_MonthlyAnalysis", "MyDataGridView1")
+    Public Sub Mnu_MonthlyAnalysis_ViaELambda_ShowsTheListedSheetByMonth()
+        Dim g = ViaELambdaOnSheet2(TwoSheets(), AddressOf SolroTix.GlobalFunctions.Mnu_MonthlyAnalysis_Click_New, "Frm_MonthlyAnalysis", "MyDataGridView1")
         Assert.NotNull(g)
         Assert.Equal({"Jan|2024", "Feb|2024"}, g.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))).ToArray())
     End Sub
@@ -757,9 +770,17 @@ Partial Public Class AnalyseTests
     ''' <summary>Monthly as eLambda runs it on Sheet2 while Sheet1 is active: each month's shares are of Sheet2's own 2 rows and
     ''' 400, not of Sheet1's 5 rows and 1450.</summary>
     <Fact>
-    Public Sub MonthlyFromSearch_ViaELambda_TakesSharesOfTheListedSheetsTotals()
-        Dim g = ViaELambdaOnSheet2(TwoSheets(), "Monthly", "Frm_MonthlyAnalysis", "MyDataGridView1")
+    Public Sub Mnu_MonthlyAnalysis_ViaELambda_TakesSharesOfTheListedSheetsTotals()
+        Dim g = ViaELambdaOnSheet2(TwoSheets(), AddressOf SolroTix.GlobalFunctions.Mnu_MonthlyAnalysis_Click_New, "Frm_MonthlyAnalysis", "MyDataGridView1")
         Assert.Equal({"Month|Year|Count_Amount|PercentageOfCount_Amount|Sum_Amount|PercentageOfAmount", "Jan|2024|1|50|100|25", "Feb|2024|1|50|300|75"}, g)
+    End Sub
+
+    ''' <summary>Day of week as eLambda runs it on Sheet2 while Sheet1 is active: each day's shares are of Sheet2's own 2 rows
+    ''' and 400, not of Sheet1's 5 rows and 1450.</summary>
+    <Fact>
+    Public Sub Mnu_DayOfWeekAnalysis_ViaELambda_TakesSharesOfTheListedSheetsTotals()
+        Dim g = ViaELambdaOnSheet2(TwoSheets(), AddressOf SolroTix.GlobalFunctions.Mnu_DayOfWeekAnalysis_Click_New, "Frm_DayofWeek_Analysis", "DataGridView8")
+        Assert.Equal({"3|Tuesday|1|50|300|75", "4|Wednesday|1|50|100|25"}, g.Skip(1))
     End Sub
 
     <Fact>
