@@ -638,6 +638,8 @@ Partial Public Class Frm_ListToDelete
             End If
             ' With Svr_sCAAT_Active set, only the Character Details branch assigns SqlCmd. In
             ' every other case it stays Nothing.
+            ' Each sheet's pass puts its own table in place of QryTab, the one the query was built on.
+            Dim QryTab As String = tabname
             gREQryStr = SqlCmd
             GFName = "ListToDelete"
 
@@ -703,6 +705,7 @@ Partial Public Class Frm_ListToDelete
                         ' The ACE Excel driver addresses a worksheet as a table named after the
                         ' sheet with a "$" suffix.
                         tabname = tmpWorksheetName & "$"
+                        gREQryStr = Replace(SqlCmd, "[" & QryTab & "]", "[" & tabname & "]")
                         processThread.Show("Extracting data...Please wait...")
                         Dim StrdispFrmNavigate As New FrmNavigate
                         STartProgressBar()

@@ -623,6 +623,8 @@ Partial Public Class Frm_ListToDelete
                 End If
 
             End If
+            ' Each sheet's pass puts its own table in place of QryTab, the one the query was built on.
+            Dim QryTab As String = tabname
             gREQryStr = sql
             GFName = "ListToDelete"
             ' Close does not end this method. Logging and export below still run after the form is
@@ -693,6 +695,7 @@ Partial Public Class Frm_ListToDelete
                     PRISAREX_PF.processThread.Show("Loading """ & eWorksheetName & """ Results...Please Wait")
                     ' The ACE Excel provider names a worksheet as [Name$].
                     tabname = eWorksheetName & "$"
+                    gREQryStr = Replace(sql, "[" & QryTab & "]", "[" & tabname & "]")
                     PRISAREX_PF.processThread.Show("Extracting data...Please wait...")
                     Dim Results As New FrmNavigate
                     STartProgressBar()

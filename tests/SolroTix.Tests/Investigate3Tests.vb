@@ -709,6 +709,32 @@ Public Class Investigate3Tests
         Assert.Equal({"Party", "Core", "Axis", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(kept.Cells(r, 1).Value) & "").ToArray())
     End Sub
 
+    ''' <summary>As eLambda runs it on Sheet2 while Sheet1 is active: the records left are those of Sheet2, not of Sheet1.</summary>
+    <Fact>
+    Public Sub Mnu_List_To_Delete_ViaELambda_LeavesOutTheListedSheetsRecords()
+        Dim a As New AddIn(Amounts)
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim two = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        two.Name = "Sheet2"
+        two.Range("A1:C4").Value = New Object(,) {{"Party", "Region", "Amount"}, {"Acme", "East", 5}, {"Dune", "West", 6}, {"Echo", "West", 7}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_List_To_Delete",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet2")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                    Pick(Field(Of ComboBox)(f, "Cbo_CharacterField"), "Party")
+                    Field(Of ListBox)(f, "ListBox2").Items.Add("Acme")
+                    Field(Of RadioButton)(f, "Rb_EntireMatch").Checked = True
+                    Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim kept = SheetNamed(a, "List_After_Deletion")
+        Assert.Equal({"Party", "Dune", "Echo", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(kept.Cells(r, 1).Value) & "").ToArray())
+    End Sub
+
     ' 2nd MVF leaves out the records holding the sheet's highest amount (Bolt 250): Acme 100/40, Bolt 60 alone, Core 10.
     <Fact>
     Public Sub Mnu_MVF_SecondMVFLeavesOutTheHighestAmount()
