@@ -237,17 +237,17 @@ Partial Public Class Frm_ListToDelete
                 FieldName = FieldName.Replace(" (N)", "")
                 ' A "]" in the field or sheet name would close the bracketed identifier in the
                 ' query below, so loading stops and the list stays empty.
-                If InStr(FieldName, "]") > 0 Or InStr(setabname, "]") > 0 Then Exit Sub
+                If InStr(FieldName, "]") > 0 Or InStr(cbo_WS_NameCharacter.Tag, "]") > 0 Then Exit Sub
                 If Svr_sCAAT_Active = False Then
                     Dim MyConnection As New OleDbConnection
                     Dim MyCommand As New OleDbCommand
                     MyConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & SelWBFilePath & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                     MyConnection.Open()
                     Try
-                        ' setabname arrives already quoted with its "$" suffix from the sheet
-                        ' combo handler. HDR=YES makes the first row the column names. "is not
+                        ' The sheet combo's Tag holds its sheet already quoted with its "$" suffix
+                        ' by the sheet combo handler. HDR=YES makes the first row the column names. "is not
                         ' null" leaves empty cells out of the distinct list.
-                        MyCommand = New OleDbCommand("Select distinct([" & FieldName & "]) from [" & setabname & "] where [" & FieldName & "] is not null", MyConnection)
+                        MyCommand = New OleDbCommand("Select distinct([" & FieldName & "]) from [" & cbo_WS_NameCharacter.Tag & "] where [" & FieldName & "] is not null", MyConnection)
                         Dim objReader As OleDbDataReader = MyCommand.ExecuteReader
                         While objReader.Read
                             ListBox2.Items.Add(objReader(0))
@@ -360,7 +360,7 @@ Partial Public Class Frm_ListToDelete
             setabname = cbo_WS_NameCharacter.SelectedItem
             ' ACE sheet names need the form 'name$' when they hold a space, start with a digit, or
             ' contain the listed punctuation; otherwise plain name$. For example, "Sales 2020"
-            ' becomes "'Sales 2020$'" and "Data" becomes "Data$". The result is kept in setabname
+            ' becomes "'Sales 2020$'" and "Data" becomes "Data$". The result is kept in setabname and the combo's Tag
             ' for the value load.
             If setabname.Contains(" ") Then
                 setabname = "'" & setabname & "$'"
@@ -373,6 +373,7 @@ Partial Public Class Frm_ListToDelete
             Else
                 setabname = setabname & "$"
             End If
+            cbo_WS_NameCharacter.Tag = setabname
             FLDdt = connexcel.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
             ' The type test below reads the schema row of the sheet these columns belong to.
             For i = 0 To WSdt.Rows.Count - 1

@@ -38,7 +38,7 @@ Partial Public Class Frm_ListToDelete
                     objConnection.Open()
                     Try
                         'Query to restrict null or blank values
-                        objCommand = New OleDbCommand("Select distinct([" & FieldName & "]) from [" & setabname & "] where [" & FieldName & "] is not null", objConnection)
+                        objCommand = New OleDbCommand("Select distinct([" & FieldName & "]) from [" & CboWS_Name_Date.Tag & "] where [" & FieldName & "] is not null", objConnection)
                         Dim oledbdrPatterns As OleDbDataReader = objCommand.ExecuteReader()
                         While oledbdrPatterns.Read()
                             ListBox1.Items.Add(oledbdrPatterns(0))
@@ -209,6 +209,7 @@ Partial Public Class Frm_ListToDelete
                 'DATE PROPERTY EDITED
             Else : setabname = setabname + "$"
             End If
+            CboWS_Name_Date.Tag = setabname
             ' GET SELECT SHEET'S COLUMNS DETAILS
             dtColumns = objSheetConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
             ' The type test below reads the schema row of the sheet these columns belong to.
@@ -409,7 +410,7 @@ Partial Public Class Frm_ListToDelete
                     objConnection.Open()
                     Try
                         'Query to restrict null or blank values
-                        objCommand = New OleDbCommand("Select distinct([" & FieldName & "]) from [" & setabname & "] where [" & FieldName & "] is not null", objConnection)
+                        objCommand = New OleDbCommand("Select distinct([" & FieldName & "]) from [" & cbo_WS_NameNumeric.Tag & "] where [" & FieldName & "] is not null", objConnection)
                         Dim oledbdrPatterns As OleDbDataReader = objCommand.ExecuteReader()
                         While oledbdrPatterns.Read()
                             ListBox3.Items.Add(oledbdrPatterns(0))

@@ -50,6 +50,7 @@ Partial Public Class Frm_ListToDelete
             Else
                 setabname = (setabname + "$")
             End If
+            cbo_WS_NameNumeric.Tag = setabname
             ' The restriction order is catalog, schema, table, column, so only the chosen sheet's
             ' columns come back.
             objDataTableColumn = objOleDbConnectionSelect.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})

@@ -735,6 +735,35 @@ Public Class Investigate3Tests
         Assert.Equal({"Party", "Dune", "Echo", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(kept.Cells(r, 1).Value) & "").ToArray())
     End Sub
 
+    ''' <summary>Numeric values to list loaded from Sheet2 after the date panel picked Sheet1: the values listed are Sheet2's.</summary>
+    <Fact>
+    Public Sub Mnu_List_To_Delete_NumericValuesLoadFromTheNumericPanelsSheet()
+        Dim a As New AddIn(Amounts)
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim two = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        two.Name = "Sheet2"
+        two.Range("A1:C3").Value = New Object(,) {{"Party", "Region", "Amount"}, {"Dune", "West", 6}, {"Echo", "West", 7}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim values As New List(Of String)
+        a.Press("Mnu_List_To_Delete",
+                Sub(f)
+                    Dim handle = Sub(m As String) f.GetType().GetMethod(m, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {Nothing, EventArgs.Empty})
+                    Field(Of RadioButton)(f, "Radio_NumericFromWorkbooks").Checked = True
+                    handle("Radio_NumericUserInput_Click")
+                    Pick(Field(Of ComboBox)(f, "cbo_WB_NameNumeric"), wb.Name)
+                    Pick(Field(Of ComboBox)(f, "cbo_WS_NameNumeric"), "Sheet2")
+                    Pick(Field(Of ComboBox)(f, "cbo_Fld_NameNumeric"), "Amount (N)")
+                    Field(Of RadioButton)(f, "RadioExcel_Date").Checked = True
+                    handle("Radio_UserInput_Date_Click")
+                    Pick(Field(Of ComboBox)(f, "CBoWB_Name_Date"), wb.Name)
+                    handle("Btn_NumericLoadValues_Click")
+                    values.AddRange(Field(Of ListBox)(f, "ListBox3").Items.Cast(Of Object)().Select(Function(v) CStr(v)))
+                    f.Close()
+                End Sub)
+        Assert.Equal({"6", "7"}, values)
+    End Sub
+
     ' 2nd MVF leaves out the records holding the sheet's highest amount (Bolt 250): Acme 100/40, Bolt 60 alone, Core 10.
     <Fact>
     Public Sub Mnu_MVF_SecondMVFLeavesOutTheHighestAmount()
