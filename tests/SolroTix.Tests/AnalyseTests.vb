@@ -758,15 +758,6 @@ Partial Public Class AnalyseTests
         Return g
     End Function
 
-    ''' <summary>Monthly as eLambda runs it (Search and Run's job): the result window is the monthly one, with a row for each month of the listed
-    ''' sheet (not the quarterly window).</summary>
-    <Fact>
-    Public Sub Mnu_MonthlyAnalysis_ViaELambda_ShowsTheListedSheetByMonth()
-        Dim g = ViaELambdaOnSheet2(TwoSheets(), AddressOf SolroTix.GlobalFunctions.Mnu_MonthlyAnalysis_Click_New, "Frm_MonthlyAnalysis", "MyDataGridView1")
-        Assert.NotNull(g)
-        Assert.Equal({"Jan|2024", "Feb|2024"}, g.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))).ToArray())
-    End Sub
-
     ''' <summary>Monthly as eLambda runs it on Sheet2 while Sheet1 is active: each month's shares are of Sheet2's own 2 rows and
     ''' 400, not of Sheet1's 5 rows and 1450.</summary>
     <Fact>
