@@ -470,6 +470,27 @@ Public Class UtilitiesTests
         Assert.Equal(1, redraws)
     End Sub
 
+    ''' <summary>The quadrant result form (Frm_ResultForm_PatternAnalysis1), summary of all quadrants: the four quadrants'
+    ''' values in one list, each quadrant's in order, instead of the form's load failing.</summary>
+    <Fact>
+    Public Sub FrmResultFormPatternAnalysis1_SummaryOfAllQuadrantsListsEachQuadrantInOrder()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 30, 4}, {"A", 10, 1}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9})
+        SolroTix.GlobalVariable1.s = a.Excel.ActiveWorkbook.FullName
+        SolroTix.GlobalVariable1.tabname = "Sheet1$"
+        SolroTix.GlobalVariable1.gReFirstFld = "Amount"
+        SolroTix.GlobalVariable1.gReSecFld = "Qty"
+        SolroTix.GlobalVariable1.gReMaxVal = "50" ' Amount split at 50
+        SolroTix.GlobalVariable1.gReMinVal = "5" ' Qty split at 5
+        SolroTix.GlobalVariable1.gCFPatternOptions = "Summary"
+        SolroTix.GlobalVariable1.Pub_Quadrant1 = "True" : SolroTix.GlobalVariable1.Pub_Quadrant2 = "True"
+        SolroTix.GlobalVariable1.Pub_Quadrant3 = "True" : SolroTix.GlobalVariable1.Pub_Quadrant4 = "True"
+        SolroTix.GlobalVariable1.Pub_Quadrant5 = "True"
+        Using f As New SolroTix.Frm_ResultForm_PatternAnalysis1()
+            f.Show()
+            Assert.Equal("Q1|10|1 Q1|30|1 Q2|80|1 Q3|20|1 Q4|90|1", GridText(f, "DataGridView5"))
+        End Using
+    End Sub
+
     ''' <summary>Search and Run's "Classifier: Percentile" (Frm_PercAnalysis, in sampling mode: summary) groups the rows
     ''' by the character and the analysis field, orders the groups by their sum of the summary field and puts each in
     ''' the tenth of its rank (group number * 100 / number of groups).</summary>
