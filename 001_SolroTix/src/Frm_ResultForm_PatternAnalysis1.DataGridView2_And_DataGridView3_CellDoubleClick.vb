@@ -80,11 +80,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
 
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     End If
 
                 End If
@@ -171,11 +171,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
 
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     End If
 
                 End If

@@ -71,14 +71,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
                     ' This branch does not append Cond_Quadrant4. The leading space of " and "
                     ' separates the filter from the value.
-                    QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
+                    QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(2).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(2).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(2).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     Else
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]='" & Replace(CelValue1.ToString, "'", "''") & "' and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]='" & Replace(CelValue1.ToString, "'", "''") & "' and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(2).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     End If
                 End If
 

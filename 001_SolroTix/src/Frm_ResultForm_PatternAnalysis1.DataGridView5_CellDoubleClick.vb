@@ -95,15 +95,15 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     If gCFNum.Contains(gReFirstFld) Then
                         QryStr = "Select " & FldStr & " " _
                             & "from [" & tabname & "] " _
-                            & "WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            & "WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
                         QryStr = "Select " & FldStr & " " _
                         & "from [" & tabname & "] " _
-                        & "WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextLiteral(CelValue1) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        & "WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextLiteral(CelValue1) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         QryStr = "Select " & FldStr & " " _
                              & "from [" & tabname & "] " _
-                             & "WHERE [" & gReFirstFld & "]='" & SqlTextLiteral(CelValue1) & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                             & "WHERE [" & gReFirstFld & "]='" & SqlTextLiteral(CelValue1) & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else

@@ -181,11 +181,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null and [" + gReSecFld + "] is Null " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                 Else
                     If gCFNum.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" + gReSecFld + "]=" & NumericLiteral(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" + gReSecFld + "]=" & NumericLiteral(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') and [" + gReSecFld + "]=" & NumericLiteral(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') and [" + gReSecFld + "]=" & NumericLiteral(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]='" & QuoteLiteral(CelValue1) & "' and [" + gReSecFld + "]=" & NumericLiteral(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]='" & QuoteLiteral(CelValue1) & "' and [" + gReSecFld + "]=" & NumericLiteral(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(2).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     End If
                 End If
             Else
