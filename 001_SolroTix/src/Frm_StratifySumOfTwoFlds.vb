@@ -125,12 +125,12 @@ Public Class Frm_StratifySumOfTwoFlds
 
             Globals.ThisAddIn.Application.ActiveSheet.Range(CalFldCol & "2").Select()
             ' Relative R1C1 references let AutoFill copy this formula down unchanged. Offsets -4
-            ' and -2 give "=RC[-4]*RC[-2]".
-            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=RC[" & iFrstSelField & "]*RC[" & iSecSelField & "]"
+            ' and -2 give "=RC[-4]+RC[-2]".
+            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=RC[" & iFrstSelField & "]+RC[" & iSecSelField & "]"
             Globals.ThisAddIn.Application.ActiveSheet.Range(CalFldCol & "2").Select()
             Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range(CalFldCol & "2:" & CalFldCol & LastRow))
             Globals.ThisAddIn.Application.Columns(CalFldCol & ":" & CalFldCol).Select()
-            ' Pasting the column's values over itself turns the products into fixed numbers. The
+            ' Pasting the column's values over itself turns the sums into fixed numbers. The
             ' header in row 1 is kept as text.
             Globals.ThisAddIn.Application.Selection.Copy()
             Globals.ThisAddIn.Application.Range(CalFldCol & "1").Select()

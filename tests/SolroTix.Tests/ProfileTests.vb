@@ -1595,7 +1595,7 @@ Public Class ProfileTests
     End Sub
 
     ''' <summary>The sum of two fields takes the first listed field (the default) as the field to total too: Amount
-    ''' times Amount lands in the column after the sheet's own.</summary>
+    ''' plus Amount lands in the column after the sheet's own.</summary>
     <Fact>
     Public Sub Mnu_SatKeyfield_SumOfTwoFields_TakesTheFirstFieldAsTheFieldToTotal()
         Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 2}, {"Bolt", 50, 3})
@@ -1606,6 +1606,22 @@ Public Class ProfileTests
                 End Sub,
                 Sub(f) Click(f, "buttonOk"))
         Assert.DoesNotContain("Please select Field to Total", a.Messages)
-        Assert.Equal({100.0, 2500.0}, {CDbl(a.Sheet.Cells(2, 4).Value), CDbl(a.Sheet.Cells(3, 4).Value)})
+        Assert.Equal({20.0, 100.0}, {CDbl(a.Sheet.Cells(2, 4).Value), CDbl(a.Sheet.Cells(3, 4).Value)})
+    End Sub
+
+    ''' <summary>The sum of two fields adds the two chosen fields: Amount plus Qty, row by row.</summary>
+    <Fact>
+    Public Sub Mnu_SatKeyfield_SumOfTwoFields_AddsTheTwoFields()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 2}, {"Bolt", 50, 3})
+        a.Press("Mnu_SatKeyfield",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_StratifySumOfTwoFlds").Checked = True
+                    f.Close()
+                End Sub,
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboFieldToTotal").SelectedItem = "Qty"
+                    Click(f, "buttonOk")
+                End Sub)
+        Assert.Equal({12.0, 53.0}, {CDbl(a.Sheet.Cells(2, 4).Value), CDbl(a.Sheet.Cells(3, 4).Value)})
     End Sub
 End Class
