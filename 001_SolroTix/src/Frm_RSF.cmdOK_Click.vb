@@ -438,7 +438,7 @@ SkipDelete:
                     If Chk_Count_Occurrence.Checked = True Then
                         ' The text box value goes unquoted into the filter expression, so it must
                         ' be numeric text for the comparison.
-                        dv_min = cDt.Select("[Relative Size Factor]  > " & txt_TrConditionVal.Text).CopyToDataTable()
+                        dv_min = cDt.Select("[CountOf_" & GlobalVariable1.gReFirstFld & "]  > " & txt_TrConditionVal.Text).CopyToDataTable()
                     Else
                         ' With Chk_Count_Occurrence unchecked, all rows go forward to the
                         ' trendline.

@@ -1006,4 +1006,26 @@ Public Class Investigate3Tests
         Assert.Equal({"-70.25", "40", "-20"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 4).Value)).ToArray())
     End Sub
 
+    ''' <summary>Relative size factor for a trendline (the mode its trendline menu sets) with the count (occurrence) box ticked:
+    ''' only the parties counted more often than the value given (Acme, 3 records, against 2) go on to the trendline.</summary>
+    <Fact>
+    Public Sub Mnu_RSF_TrendlineWithCountOccurrence_KeepsThePartiesCountedMoreOften()
+        SolroTix.GlobalVariable1.TrendLineStatus = True
+        Try
+            Dim a = Run({New Object() {"Party", "Amount"}, New Object() {"Acme", 100}, New Object() {"Acme", 40}, New Object() {"Acme", 30},
+                         New Object() {"Bolt", 250}, New Object() {"Bolt", 60}, New Object() {"Core", 10}}, "Mnu_RSF",
+                        Sub(f)
+                            Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField"), "Party")
+                            Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                            Field(Of CheckBox)(f, "Chk_Count_Occurrence").Checked = True
+                            Field(Of TextBox)(f, "txt_TrConditionVal").Text = "2"
+                            Click(f, "cmdOK")
+                        End Sub)
+            Dim ws = SheetNamed(a, "TrendLines_RSF")
+            Assert.Equal({"Party", "Acme", ""}, Enumerable.Range(1, 3).Select(Function(r) Convert.ToString(ws.Cells(r, 1).Value)).ToArray())
+        Finally
+            SolroTix.GlobalVariable1.TrendLineStatus = False
+        End Try
+    End Sub
+
 End Class
