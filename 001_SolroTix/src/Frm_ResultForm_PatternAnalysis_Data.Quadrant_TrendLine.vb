@@ -52,14 +52,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Pri_Q1_Value = gReMinVal + Q_Div2
             Pri_Q2_Value = Pri_Q1_Value + Q_Div2
             Pri_Q3_Value = Pri_Q2_Value + Q_Div2
-            Pri_Q4_Value = Pri_Q3_Value + Q_Div2
+            Pri_Q4_Value = gReMaxVal
 
             Q_Div3 = 0
             Q_Div3 = (gReMaxVal1 - gReMinVal1) / 4
             Sec_Q1_Value = gReMinVal1 + Q_Div3
             Sec_Q2_Value = Sec_Q1_Value + Q_Div3
             Sec_Q3_Value = Sec_Q2_Value + Q_Div3
-            Sec_Q4_Value = Sec_Q3_Value + Q_Div3
+            Sec_Q4_Value = gReMaxVal1
         Catch ex As Exception
 
         End Try

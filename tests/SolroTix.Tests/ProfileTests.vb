@@ -812,6 +812,30 @@ Public Class ProfileTests
         Assert.Equal({"1|1|1|1|1|1|Quadrants-1", "2|2|1|1|2|2|Quadrants-2", "", "3|3|1|1|3|3|Quadrants-4"}, q)
     End Sub
 
+    ''' <summary>The Quadrants dialog in trendline mode (the flag the trendline menus set), by values, on decimal amounts:
+    ''' Amount 0.1..0.9 in parts of 0.2, so Quadrant 4 (0.7..0.9) holds the row at the maximum, 0.9, beside 0.8.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_TrendLineByValuesKeepsTheMaximumOfDecimalAmounts()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 0.1, 1}, {"Bolt", 0.5, 2}, {"Cyan", 0.8, 3}, {"Dyne", 0.9, 4})
+        SolroTix.GlobalVariable1.TrendLineStatus = True
+        Try
+            a.Press("Mnu_Data_Quadrants", Answers(
+                    "Frm_Data_PatternAnalysis1",
+                    Sub(f)
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Values").Checked = True
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Cbo_AnalysisFld"), "Party")
+                        AddIn.Ctl(Of ComboBox)(f, "cbo_TrendLineValue").SelectedItem = "Quadrants-4"
+                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    End Sub))
+        Finally
+            SolroTix.GlobalVariable1.TrendLineStatus = False
+        End Try
+        Dim q4 = SolroTix.GlobalVariable1.Q4_cDs.Tables(0).Rows.Cast(Of Data.DataRow)().Select(Function(r) String.Join("|", r.ItemArray)).ToList()
+        Assert.Equal({"Cyan|0.8|1|0.8|Q 4.3", "Dyne|0.9|1|0.9|Q 4.4"}, q4)
+    End Sub
+
     ''' <summary>Quadrants to a new workbook in a folder that does not exist: nothing can be saved, the user is told so
     ''' once, and Excel's alerts are back on at the end.</summary>
     <Fact>
