@@ -45,6 +45,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Sec_Q2_Value = Sec_Q1_Value + Interval1
             Sec_Q3_Value = Sec_Q2_Value + Interval1
             Sec_Q4_Value = Sec_Q3_Value + Interval1
+            If Sec_Q4_Value <= gReMaxVal1 Then Sec_Q4_Value = gReMaxVal1 + 1
         Catch ex As Exception
         End Try
         If ALgLowerBound.Contains("Pub_QuadrantT1") Then

@@ -42,6 +42,7 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
             Sec_Q2_Value = Sec_Q1_Value + S1_Q1
             Sec_Q3_Value = Sec_Q2_Value + S1_Q1
             Sec_Q4_Value = Sec_Q3_Value + S1_Q1
+            If Sec_Q4_Value <= gReMaxVal1 Then Sec_Q4_Value = gReMaxVal1 + 1
         Catch ex As Exception
 
         End Try
