@@ -17,7 +17,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
         ' Each branch counts only the rows of table 0 in its own DataSet, so that DataSet must
         ' hold at least one table.
         If Cbo_LoadTab.SelectedItem.ToString = "All" Then
-            ' All takes its row count from MonthA_cDs and its columns from DataGridView8.
+            ' All takes its row count from MonthA_cDs and its columns from DataGridView13.
             Dim vF2 As Integer = GlobalVariable1.MonthA_cDs.Tables(0).Rows.Count
             ' Clearing first keeps repeated calls from stacking duplicate entries, and it resets
             ' the selection to none until index 0 is set below.
@@ -78,7 +78,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             CboYAxis.Items.Clear()
             ' Columns are visited in collection order, so item order in both boxes follows the
             ' grid's column indexes, and index 0 of CboXAxis is the first column.
-            For Each col As DataGridViewColumn In DataGridView8.Columns
+            For Each col As DataGridViewColumn In DataGridView13.Columns
                 ' String columns are offered only on X. Every other value type is offered on both
                 ' axes. Under Option Compare Text this type-name match ignores case.
                 If col.ValueType.ToString = "System.String" Then
@@ -575,7 +575,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             lstChartType.SelectedIndex = 0
             CboXAxis.Items.Clear()
             CboYAxis.Items.Clear()
-            For Each col As DataGridViewColumn In DataGridView7.Columns
+            For Each col As DataGridViewColumn In DataGridView8.Columns
                 If col.ValueType.ToString = "System.String" Then
                     CboXAxis.Items.Add(col.Name)
                 Else
@@ -636,7 +636,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             lstChartType.SelectedIndex = 0
             CboXAxis.Items.Clear()
             CboYAxis.Items.Clear()
-            For Each col As DataGridViewColumn In DataGridView7.Columns
+            For Each col As DataGridViewColumn In DataGridView9.Columns
                 If col.ValueType.ToString = "System.String" Then
                     CboXAxis.Items.Add(col.Name)
                 Else
@@ -697,7 +697,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             lstChartType.SelectedIndex = 0
             CboXAxis.Items.Clear()
             CboYAxis.Items.Clear()
-            For Each col As DataGridViewColumn In DataGridView7.Columns
+            For Each col As DataGridViewColumn In DataGridView10.Columns
                 If col.ValueType.ToString = "System.String" Then
                     CboXAxis.Items.Add(col.Name)
                 Else
@@ -758,7 +758,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             lstChartType.SelectedIndex = 0
             CboXAxis.Items.Clear()
             CboYAxis.Items.Clear()
-            For Each col As DataGridViewColumn In DataGridView7.Columns
+            For Each col As DataGridViewColumn In DataGridView11.Columns
                 If col.ValueType.ToString = "System.String" Then
                     CboXAxis.Items.Add(col.Name)
                 Else
@@ -820,7 +820,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             CboXAxis.Items.Clear()
             CboYAxis.Items.Clear()
 
-            For Each col As DataGridViewColumn In DataGridView7.Columns
+            For Each col As DataGridViewColumn In DataGridView12.Columns
                 If col.ValueType.ToString = "System.String" Then
                     CboXAxis.Items.Add(col.Name)
                 Else

@@ -722,8 +722,10 @@ Partial Public Class AnalyseTests
     End Function
 
     ''' <summary>Runs the job as eLambda does, on Sheet2 while Sheet1 is active, Amount ticked, to the result window, and returns
-    ''' that window's grid of that name (Nothing when the window has no such grid); message boxes are closed.</summary>
-    Private Shared Function ViaELambdaOnSheet2(a As AddIn, job As Action, dialog As String, gridName As String) As List(Of String)
+    ''' that window's grid of that name (Nothing when the window has no such grid), or what look reads from the window;
+    ''' grouped by groupBy when it is given; message boxes are closed.</summary>
+    Private Shared Function ViaELambdaOnSheet2(a As AddIn, job As Action, dialog As String, gridName As String,
+                                               Optional look As Func(Of Form, List(Of String)) = Nothing, Optional groupBy As String = Nothing) As List(Of String)
         Dim g As List(Of String) = Nothing
         Dim answered As New HashSet(Of Form)
         Dim timer As New Timer With {.Interval = 200}
@@ -735,12 +737,17 @@ Partial Public Class AnalyseTests
                                                                                SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
                                                                                SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet2"}
                                                                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds"), "Amount")
+                                                                               If groupBy IsNot Nothing Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), groupBy)
                                                                                AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds").SelectedIndex = -1
                                                                                AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
                                                                            End Sub))
                                        ElseIf f.Name <> "" Then
                                            f.BeginInvoke(New MethodInvoker(Sub()
-                                                                               If f.Controls.Find(gridName, True).Any() Then g = Grid(f, gridName)
+                                                                               If look IsNot Nothing Then
+                                                                                   g = look(f)
+                                                                               ElseIf f.Controls.Find(gridName, True).Any() Then
+                                                                                   g = Grid(f, gridName)
+                                                                               End If
                                                                                f.Close()
                                                                            End Sub))
                                        ElseIf f.GetType().Name = "MessageBoxForm" Then
@@ -764,6 +771,24 @@ Partial Public Class AnalyseTests
     Public Sub Mnu_MonthlyAnalysis_ViaELambda_TakesSharesOfTheListedSheetsTotals()
         Dim g = ViaELambdaOnSheet2(TwoSheets(), AddressOf SolroTix.GlobalFunctions.Mnu_MonthlyAnalysis_Click_New, "Frm_MonthlyAnalysis", "MyDataGridView1")
         Assert.Equal({"Month|Year|Count_Amount|PercentageOfCount_Amount|Sum_Amount|PercentageOfAmount", "Jan|2024|1|50|100|25", "Feb|2024|1|50|300|75"}, g)
+    End Sub
+
+    ''' <summary>Monthly grouped by Party in its result window, with Sheet2's rows all in one month: the chart of that
+    ''' month's tab, or of the All tab, offers the fields of that tab's grid on its axes (the count and sum on both).</summary>
+    <Theory>
+    <InlineData(8, "Aug")>
+    <InlineData(1, "All")>
+    Public Sub Mnu_MonthlyAnalysis_ViaELambda_ChartOfATab_OffersThatTabsFieldsOnTheAxes(month As Integer, pick As String)
+        Dim a = TwoSheets()
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets("Sheet2").Range("C2:C3").Value = New Object(,) {{New Date(2024, month, 10)}, {New Date(2024, month, 20)}}
+        wb.Save()
+        Dim axes = ViaELambdaOnSheet2(a, AddressOf SolroTix.GlobalFunctions.Mnu_MonthlyAnalysis_Click_New, "Frm_MonthlyAnalysis", Nothing,
+                                      Function(f)
+                                          AddIn.Ctl(Of ComboBox)(f, "Cbo_LoadTab").SelectedItem = pick
+                                          Return {"CboXAxis", "CboYAxis"}.Select(Function(n) String.Join("|", AddIn.Ctl(Of ComboBox)(f, n).Items.Cast(Of Object)())).ToList()
+                                      End Function, "Party")
+        Assert.Equal({"Party|InvDate|Count_Amount|Sum_Amount", "InvDate|Count_Amount|Sum_Amount"}, axes)
     End Sub
 
     ''' <summary>Day of week as eLambda runs it on Sheet2 while Sheet1 is active: each day's shares are of Sheet2's own 2 rows
