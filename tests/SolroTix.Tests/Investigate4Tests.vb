@@ -146,13 +146,16 @@ Public Class Investigate4Tests
 
     ''' <summary>Runs Quarterly as the program can only start it (Search and Run: eLambda on Sheet1, then Analysis -
     ''' Quarterly, its result written to sheets of the workbook unless the dialog's answer picks the result form):
-    ''' quarter answers the Quarterly dialog, result the result form, drill a drill-down the result form opens.</summary>
-    Private Shared Sub Quarterly(a As AddIn, quarter As Action(Of Form), Optional result As Action(Of Form) = Nothing, Optional drill As Action(Of Form) = Nothing)
+    ''' quarter answers the Quarterly dialog, result the result form, drill a drill-down the result form opens; newWorkbook,
+    ''' when given (folder and name), is the location dialog's new workbook, and alsoSheet a second sheet to list.</summary>
+    Private Shared Sub Quarterly(a As AddIn, quarter As Action(Of Form), Optional result As Action(Of Form) = Nothing, Optional drill As Action(Of Form) = Nothing,
+                                 Optional newWorkbook As String() = Nothing, Optional alsoSheet As String = Nothing)
         a.Messages.AddRange(a.RunFromSearch("eLambda",
             Sub(f)
                 Select Case f.Name
                     Case "Frm_SampleFunction"
                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), "Sheet1")
+                        If alsoSheet IsNot Nothing Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), alsoSheet)
                         Click(f, "Btn_OK")
                     Case "Frm_eLambda_FunctionsList"
                         Dim g = AddIn.Ctl(Of DataGridView)(f, "DGVResults1")
@@ -160,6 +163,11 @@ Public Class Investigate4Tests
                         g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Menu").Value) = "Analysis" AndAlso CStr(r.Cells("Function").Value) = "Quarterly").Selected = True
                         Click(f, "Btn_Run")
                     Case "Frm_ExcelSheet_Location"
+                        If newWorkbook IsNot Nothing Then
+                            AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                            AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = newWorkbook(0)
+                            AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = newWorkbook(1)
+                        End If
                         Click(f, "cmdOK")
                     Case "Frm_QuarterlyAnalysis" ' shown while its Load waits for the location dialog: answered once the lists are filled
                         Dim t As New Timer With {.Interval = 200}
@@ -391,6 +399,33 @@ Public Class Investigate4Tests
                      End Sub)
         Assert.Empty(a.Messages)
         Assert.Equal({"Point=Default", "Cylinder=Cylinder", "Bar=Default", "Cylinder=Cylinder", "Column=Default", "SplineArea=0.6", "SplineRange=0.5", "Pie=1"}, seen)
+    End Sub
+
+    ''' <summary>Quarterly as eLambda writes it to a new workbook for two listed sheets: each sheet's result sheets are
+    ''' saved in a workbook of their own, named after that sheet, and the source keeps only its own two sheets.</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_Quarterly_ToANewWorkbook_SavesEachListedSheetsResultInItsOwnWorkbook()
+        Dim a = Quarters()
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim two = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        two.Name = "Sheet2"
+        two.Range("A1:C3").Value = New Object(,) {{"Party", "Amount", "InvDate"}, {"Dune", 70, New Date(2024, 4, 2)}, {"Echo", 80, New Date(2024, 4, 9)}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "quarterly_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Quarterly(a, Sub(f)
+                         Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                         AddIn.Tick(l, "Amount")
+                         l.SelectedIndex = -1
+                         Click(f, "buttonOK")
+                     End Sub, newWorkbook:={folder, "QOut"}, alsoSheet:="Sheet2")
+        Dim names = Function(b As Object) String.Join("|", CType(b.Worksheets, IEnumerable).Cast(Of Object)().Select(Function(w) CStr(w.Name)))
+        Assert.Empty(a.Messages)
+        Assert.Equal({"Sheet1|Sheet2", "Quarter1|Quarter2|Quarter3|Quarter4|All", "Quarter2|All"},
+                     {names(wb), names(a.Excel.Workbooks("Sheet1_1_QOut.xlsx")), names(a.Excel.Workbooks("Sheet2_1_QOut.xlsx"))})
+        Assert.Equal({"Dune|70", "Echo|80"}, {2, 3}.Select(Function(r) Row(a.Excel.Workbooks("Sheet2_1_QOut.xlsx").Worksheets("All"), r, 2)).ToArray())
+        Assert.True(IO.File.Exists(IO.Path.Combine(folder, "Sheet2_1_QOut.xlsx")))
     End Sub
 
     ''' <summary>eLambda's dialog in multiple-workbook mode with a folder's workbooks Cash and Bank listed (one sheet each,
