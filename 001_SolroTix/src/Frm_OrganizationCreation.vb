@@ -36,7 +36,7 @@ Public Class Frm_OrganizationCreation
                 If tb_Fax.Text = Nothing Then tb_Fax.Text = 0
                 ' OLE DB binds the ? markers by position, not by name, so the AddWithValue calls
                 ' must stay in the same order as this column list.
-                SqlCompDetails = "insert into [Organization_Details] ([company_name],[address],[city],[state],[pincode],[email_address],[phone_no],[contact_person]) values (?,?,?,?,?,?,?,?)"
+                SqlCompDetails = "insert into [Organization_Details] ([company_name],[address],[city],[state],[pincode],[email_address],[phone_no],[fax],[contact_person]) values (?,?,?,?,?,?,?,?,?)"
                 OledbCmd = New OleDbCommand(SqlCompDetails, OledbConn)
                 OledbCmd.Parameters.AddWithValue("@company_name", tb_CompanyName.Text)
                 OledbCmd.Parameters.AddWithValue("@address", tb_CompanyAddress.Text)
@@ -45,6 +45,7 @@ Public Class Frm_OrganizationCreation
                 OledbCmd.Parameters.AddWithValue("@pincode", tb_Pincode.Text)
                 OledbCmd.Parameters.AddWithValue("@email_address", tb_EMailAddress.Text)
                 OledbCmd.Parameters.AddWithValue("@phone_no", tb_PhNo.Text)
+                OledbCmd.Parameters.AddWithValue("@fax", tb_Fax.Text)
                 OledbCmd.Parameters.AddWithValue("@contact_person", tb_ContactPerson.Text)
                 OledbCmd.ExecuteNonQuery()
                 MessageBox.Show("Organization Created Successfully", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)

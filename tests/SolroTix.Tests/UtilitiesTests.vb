@@ -1127,4 +1127,41 @@ Public Class UtilitiesTests
         Dim merged = a.Excel.Workbooks("Merged.xlsx").Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name) & "|" & CStr(w.Cells(2, 1).Value))
         Assert.Equal({"Sheet1_OpSh|Acme"}, merged.ToArray())
     End Sub
+
+    ''' <summary>Enterprise Info with no organization yet (GlobalFunctions.Mnu_OrganizationView_Click; no ribbon button
+    ''' opens it): the organization created with a fax number is listed with that fax number.</summary>
+    <Fact>
+    Public Sub Mnu_OrganizationView_CreatingAnOrganizationStoresItsFaxNumber()
+        Dim a = Book()
+        Settle()
+        Dim fax As String = Nothing
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.Tag Is Nothing).ToList()
+                                       If TypeOf f Is SolroTix.Frm_OrganizationCreation Then
+                                           f.Tag = True
+                                           f.BeginInvoke(New MethodInvoker(Sub()
+                                                                               AddIn.Ctl(Of TextBox)(f, "tb_CompanyName").Text = "Acme Ltd"
+                                                                               AddIn.Ctl(Of TextBox)(f, "tb_PhNo").Text = "2223334"
+                                                                               AddIn.Ctl(Of TextBox)(f, "tb_Fax").Text = "5556667"
+                                                                               AddIn.Ctl(Of Button)(f, "btn_OK").PerformClick()
+                                                                           End Sub))
+                                       ElseIf TypeOf f Is SolroTix.Frm_OrganizationDetails Then
+                                           f.Tag = True
+                                           f.BeginInvoke(New MethodInvoker(Sub()
+                                                                               Dim g = AddIn.Ctl(Of DataGridView)(f, "dgv_OrganizationDetails")
+                                                                               fax = g.Rows(0).Cells("Fax").Value.ToString()
+                                                                               f.Close()
+                                                                           End Sub))
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            AddIn.WithMessageAnswer("OK", Sub() SolroTix.GlobalFunctions.Mnu_OrganizationView_Click())
+        Finally
+            timer.Stop()
+        End Try
+        Assert.Equal("5556667", fax)
+    End Sub
 End Class
