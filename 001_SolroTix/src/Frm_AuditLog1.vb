@@ -575,6 +575,7 @@ Public Class Frm_AuditLog1
             DialogResult = System.Windows.Forms.DialogResult.None
          End Try
       End If
+      TaskconFuncWise.Close()
    End Sub
 
    Private Sub btn_View_Click(sender As Object, e As EventArgs) Handles btn_View.Click
