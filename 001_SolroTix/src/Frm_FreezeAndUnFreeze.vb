@@ -260,6 +260,8 @@ Public Class Frm_FreezeAndUnFreeze
                 Globals.ThisAddIn.Application.Range("A1").Select()
 
             Catch ex As Exception
+                Call EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             Me.Close()
             Call EndProgressBar()
