@@ -48,7 +48,7 @@ Partial Public Class Temp_Frm_Classify
         End If
     End Sub
 
-    Private Sub lstGrpSelFlds_SelectedIndexChanged(sender As Object, e As ItemCheckEventArgs) Handles lstGrpSelFlds.SelectedIndexChanged, lstGrpSelFlds.ItemCheck
+    Private Sub lstGrpSelFlds_SelectedIndexChanged(sender As Object, e As ItemCheckEventArgs) Handles lstGrpSelFlds.ItemCheck
         If GlobalVariable1.TrendLineStatus = True Then
             If e.NewValue = CheckState.Checked Then
                 ' Each SetItemChecked call raises ItemCheck again with NewValue Unchecked, so the

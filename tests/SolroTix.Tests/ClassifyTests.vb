@@ -115,6 +115,35 @@ Public Class ClassifyTests
         Assert.True(updating.Value)
         Assert.True(alerts.Value)
     End Sub
+
+    ''' <summary>A field of the group-by list selected (as a click on it selects it): OK shows the result, as with none
+    ''' selected.</summary>
+    <Fact>
+    Public Sub Mnu_Classify_AGroupByFieldSelected_ShowsTheResult()
+        Dim a As New AddIn(New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100}, New Object() {"Bolt", "South", 50})
+        Dim grid As List(Of String) = Nothing, failure As String = Nothing
+        a.Press("Mnu_Classify",
+                Sub(f)
+                    f.BeginInvoke(New Action(Sub()
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                                                 Try
+                                                     AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds").SelectedItem = "Region"
+                                                     AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                 Catch ex As Exception
+                                                     failure = ex.GetType().Name & ": " & ex.Message
+                                                 End Try
+                                                 If f.Visible Then f.Close()
+                                             End Sub))
+                End Sub,
+                Sub(f)
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+                    grid = g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) Convert.ToString(r.Cells(0).Value)).ToList()
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form: " & failure & "; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Acme", "Bolt"}, grid)
+    End Sub
     ''' <summary>Classify & Classify (the detailed result) as eLambda runs it over Sheet1 and Sheet2: Sheet2 is classified on
     ''' its own fields, as Sheet1 is, not on the names of Sheet1's result sheet.</summary>
     <Fact>
