@@ -161,9 +161,9 @@ Partial Public Class FrmASKeyField
             If lstAuthSecNumFlds.SelectedItem.ToString.Contains("Total_") Then
 
             Else
-                ' Appends, for example, "Sum(Paid) As Paid," with a trailing comma. Total_ fields
-                ' get no expression.
-                DisplayFlds += "Sum(" & lstAuthSecNumFlds.SelectedItem.ToString & ") As " & lstAuthSecNumFlds.SelectedItem.ToString & ","
+                ' Sets, for example, "Sum(Paid) As Paid," with a trailing comma, in place of the
+                ' field picked before. Total_ fields get no expression.
+                DisplayFlds = "Sum(" & lstAuthSecNumFlds.SelectedItem.ToString & ") As " & lstAuthSecNumFlds.SelectedItem.ToString & ","
                 DisplayGrpFlds = GrpFlds
             End If
 

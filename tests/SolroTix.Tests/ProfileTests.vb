@@ -371,6 +371,27 @@ Public Class ProfileTests
                      Enumerable.Range(1, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
     End Sub
 
+    ''' <summary>Comparing from results, the secondary field picked last is the one summed: Count_Amount, then Count_Qty,
+    ''' Total_Qty and Count_Qty again leave one Sum, of Count_Qty, in the field list the run is given.</summary>
+    <Fact>
+    Public Sub Mnu_KeyFiledSummarise_FromResults_SumsOnlyTheSecondaryFieldPickedLast()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 100, 1}, {"Bolt", 50, 2}, {"Acme", 25, 3})
+        a.Press("Mnu_KeyFiledSummarise",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstKeySelFlds"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstAccuSelFlds"), "Amount")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstAccuSelFlds"), "Qty")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Comp_FromResults").Checked = True
+                    AddIn.Ctl(Of ListBox)(f, "lstAuthNumPriFlds").SelectedItem = "Total_Amount"
+                    For Each pick In {"Count_Amount", "Count_Qty", "Total_Qty", "Count_Qty"}
+                        AddIn.Ctl(Of ListBox)(f, "lstAuthSecNumFlds").SelectedItem = pick
+                    Next
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f) f.Close())
+        Assert.Equal("Sum(Count_Qty) As Count_Qty", SolroTix.GlobalVariable1.DisplayFlds)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Count_CountsAndSumsSelectedFields()
         Dim a As New AddIn(Rows())
