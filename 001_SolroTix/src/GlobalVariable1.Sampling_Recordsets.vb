@@ -388,11 +388,12 @@ Partial Public Class GlobalVariable1
 
             ElseIf Rnd_Top_Status = "Random" Then
                 ' Passing a field value into Rnd makes Jet evaluate it once per row rather than
-                ' once per query, which gives each row its own random sort key.
+                ' once per query, which gives each row its own random sort key. With no numeric
+                ' field, the length of the chosen field gReMinVal is passed.
                 If TopLastDistinct = "Distinct" Then
-                    SQLstr = "Select Top " + gReFirstFld + " " + gReMaxVal + " From [" + (tabname) + "] " + gReActualcond + " Group By [" + (tabname) + "].[" + gReMinVal + "] " + " Order By Rnd(iif([" & gCFNum(0) & "] is null,1,[" & gCFNum(0) & "]))"
+                    SQLstr = "Select Top " + gReFirstFld + " " + gReMaxVal + " From [" + (tabname) + "] " + gReActualcond + " Group By [" + (tabname) + "].[" + gReMinVal + "] " + " Order By Rnd(iif([" & gReMinVal & "] is null,1,Len([" & gReMinVal & "])))"
                 Else
-                    SQLstr = "Select Top " + gReFirstFld + " " + gReMaxVal + " From [" + (tabname) + "] " + gReActualcond + " Order By Rnd(iif([" & gCFNum(0) & "] is null,1,[" & gCFNum(0) & "]))"
+                    SQLstr = "Select Top " + gReFirstFld + " " + gReMaxVal + " From [" + (tabname) + "] " + gReActualcond + " Order By Rnd(iif([" & gReMinVal & "] is null,1,Len([" & gReMinVal & "])))"
                 End If
 
             End If

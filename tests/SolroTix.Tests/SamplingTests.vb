@@ -226,6 +226,25 @@ Public Class SamplingTests
         Assert.Equal(4, got.Select(Function(r) r(0)).Distinct().Count())
     End Sub
 
+    ''' <summary>A sheet of text fields only: the random order needs no numeric field.</summary>
+    <Fact>
+    Public Sub Mnu_Random_OnASheetWithNoNumericField_PicksTheGivenNumberOfRows()
+        Dim a = Settled(New AddIn({"Party", "Region"}, {"P1", "North"}, {"P2", "North"}, {"P3", "South"}, {"P4", "South"}, {"P5", "East"}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Random", Then_("FrmRandomSampling",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Random").Checked = True
+                    AddIn.Ctl(Of Control)(f, "txtResultTotalInterval").Text = "2"
+                    AddIn.Ctl(Of NumericUpDown)(f, "txtResultStartingRecordNumber").Value = 1
+                    AddIn.Ctl(Of NumericUpDown)(f, "txtResultEndingRecordNumber").Value = 5
+                    Click(f, "buttonOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal(2, got.Select(Function(r) r(0)).Distinct().Count())
+        Assert.All(got, Sub(r) Assert.Matches("^P[1-5]$", r(0)))
+    End Sub
+
     <Fact>
     Public Sub Mnu_TopLastX_ListsEachCharacterValueWithItsCount()
         Dim a = Book()
