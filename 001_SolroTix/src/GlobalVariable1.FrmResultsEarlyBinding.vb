@@ -705,6 +705,12 @@ Partial Public Class GlobalVariable1
                 Newdtable.Rows(kk)(1) = strNum & Space2 & cDs.Tables(0).Rows(kk)(1).ToString()
                 Newdtable.Rows(kk)(2) = cDs.Tables(0).Rows(kk)(2)
             Next
+            ' The padded table replaces the raw gaps. Grouped gaps hold the group in column 0,
+            ' which the rebuild above does not read, so they are left as queried.
+            If gReGroupBy = Nothing Then
+                cDs = New DataSet
+                cDs.Tables.Add(Newdtable)
+            End If
             If cDs.Tables(0).Rows.Count >= 1 Then
             Else
                 EndProgressBar()

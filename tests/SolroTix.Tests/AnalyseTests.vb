@@ -471,11 +471,17 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_GapsCharacterB_ListsTheMissingNumbersBehindTheLetters()
         Dim a As New AddIn({"Invoice", "Amount"}, {"INV01", 1}, {"INV02", 2}, {"INV05", 3}, {"INV06", 4}, {"INV09", 5})
-        ' The mask comes from the first value (CCCNN); the gaps are in the two digits.
-        Assert.Equal({"From|To|Range", "3|4|2", "7|8|2"}, ResultGrid(a, "Mnu_GapsCharacterB", Sub(f) Return))
+        ' The mask comes from the first value (CCCNN); the gaps are in the two digits, shown as full values.
+        Assert.Equal({"Gaps_From|Gaps_To|Range", "INV03|INV04|2", "INV07|INV08|2"}, ResultGrid(a, "Mnu_GapsCharacterB", Sub(f) Return))
         Dim b As New AddIn({"Amount"}, {1}, {2})
         b.Press("Mnu_GapsCharacterB")
         Assert.Equal({"No Character Field Available."}, b.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_GapsCharacterB_ShowsEachGapBoundWithTheLettersAndLeadingZeros()
+        Dim a As New AddIn({"Invoice"}, {"AB0001"}, {"AB0002"}, {"AB0007"})
+        Assert.Equal({"Gaps_From|Gaps_To|Range", "AB0003|AB0006|4"}, ResultGrid(a, "Mnu_GapsCharacterB", Sub(f) Return))
     End Sub
 
     ''' <summary>A condition on a field whose name starts with another field's name (QtyBack, Qty): every row meets it,
@@ -483,7 +489,7 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_GapsCharacterB_UnderAConditionOnALongerFieldName_ListsTheGaps()
         Dim a As New AddIn({"Invoice", "Qty", "QtyBack"}, {"INV01", 1, 1}, {"INV02", 2, 1}, {"INV05", 3, 1}, {"INV06", 4, 1}, {"INV09", 5, 1})
-        Assert.Equal({"From|To|Range", "3|4|2", "7|8|2"},
+        Assert.Equal({"Gaps_From|Gaps_To|Range", "INV03|INV04|2", "INV07|INV08|2"},
                      ResultGrid(a, "Mnu_GapsCharacterB", Sub(f) AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[QtyBack] > 0"))
     End Sub
 
