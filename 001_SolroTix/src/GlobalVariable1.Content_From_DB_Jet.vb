@@ -140,7 +140,7 @@ Partial Public Class GlobalVariable1
     ''' Reads StrFld from every row of tabname and returns Excel's PERCENTILE at k, which must lie
     ''' in 0..1. Example: values 1,2,3,4 with k 0.5 give 2.5.
     ''' </summary>
-    Public Shared Function GetContentFromDB_QueryByFormula(ByVal strFileName As String, ByVal strSQLStatement As String, ByVal StrFld As String, ByVal k As Double) As ADODB.Recordset
+    Public Shared Function GetContentFromDB_QueryByFormula(ByVal strFileName As String, ByVal strSQLStatement As String, ByVal StrFld As String, ByVal k As Double) As Double
         Dim objConnection As ADODB.Connection = New ADODB.Connection
         Dim strConnection, strSQL As String
 
