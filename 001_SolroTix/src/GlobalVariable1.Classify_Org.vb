@@ -360,7 +360,7 @@ Partial Public Class GlobalVariable1
                 End If
             End If
         Catch ex As Exception
-
+            Throw
         Finally
             connection.Close()
         End Try
