@@ -384,9 +384,9 @@ Partial Public Class Frm_Validate_Existence
                 gblFuncPara.resultform = True
                 Try
                     Dim fld1 As String = Nothing
-                    fld1 = cb_SecShtCols.SelectedItem.ToString()
+                    fld1 = cb_PriShtCols.SelectedItem.ToString()
                     Dim fld2 As String = Nothing
-                    fld2 = cb_PriShtCols.SelectedItem.ToString()
+                    fld2 = cb_SecShtCols.SelectedItem.ToString()
                     gblFuncPara.gReFirstFld = FirstFld & "" + "$"
                     gblFuncPara.GFName = "ValidateExistence"
                     gblFuncPara.gReSecFld = cboSecondarySheet.SelectedItem.ToString() & "" + "$"

@@ -474,13 +474,13 @@ Nextlab2:
                 resultform = True 'Open result form or not
                 Try
                     Dim PrimaryCol As String = Nothing
-                    ' Column roles swap here. PrimaryCol holds the secondary-sheet column choice
-                    ' and SecondaryCol the primary one, while gReFirstFld and gReSecFld still name
-                    ' the primary and secondary sheets.
-                    PrimaryCol = cb_SecShtCols.SelectedItem.ToString
+                    ' As in the Exists branch, PrimaryCol is the primary-sheet column and
+                    ' SecondaryCol the secondary-sheet one, matching the sheets named by
+                    ' gReFirstFld and gReSecFld.
+                    PrimaryCol = cb_PriShtCols.SelectedItem.ToString
 
                     Dim SecondaryCol As String = Nothing
-                    SecondaryCol = cb_PriShtCols.SelectedItem.ToString
+                    SecondaryCol = cb_SecShtCols.SelectedItem.ToString
 
                     gReFirstFld = primarysheet_0 & "$"
                     GFName = "ValidateExistence"

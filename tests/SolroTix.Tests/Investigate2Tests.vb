@@ -2136,6 +2136,37 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme|Acme|25", "Acme|Beta|100"}, ExistenceDetails(a, "Old").OrderBy(Function(x) x).ToArray())
     End Sub
 
+    ''' <summary>Not Exists over two sheets whose columns have names of their own, Details: the Sheet1 rows whose Buyer is
+    ''' not among the Sellers of sheet Old; also as eLambda runs it (to a sheet after Sheet1).</summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Mnu_Existance_NotExistsInASecondSheet_ListsThePrimaryRowsMissingThere(viaELambda As Boolean)
+        Dim a = WithSheet(New AddIn({"Buyer", "Amount", "Dated"}, {"Acme", 100, #1/5/2024#}, {"Beta", 200, #2/6/2024#}, {"Gamma", 50, #3/7/2024#}),
+                          "Old", {"Seller"}, {"Beta"})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 2)
+        Try
+            a.Press("Mnu_Existance",
+                    Answer(Sub(f)
+                               SolroTix.GlobalVariable1.eLambda_Status = viaELambda.ToString()
+                               SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+                               SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+                               AddIn.Ctl(Of RadioButton)(f, "rb_multipleSheet").Checked = True
+                               Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Old")
+                               Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                               Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                               AddIn.Ctl(Of RadioButton)(f, "Rb_Secondary").Checked = True
+                               Click(f, "Btn_OK")
+                           End Sub), res, res, res)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        If viaELambda Then found.AddRange({2, 3, 4}.Select(Function(r) CStr(ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value)).Where(Function(x) x <> "|"))
+        Assert.Equal({"Acme|100", "Gamma|50"}, found)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Existance_ListsThePrimaryValuesFoundInTheSecondaryColumn()
         Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, New DateTime(2024, 1, 5)},
