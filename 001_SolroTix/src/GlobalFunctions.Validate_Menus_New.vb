@@ -215,12 +215,10 @@ Partial Public Class GlobalFunctions
                     MessageBox.Show("No Fields Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-            End If
 
-            ' Unlike the other commands, this dialog opens whatever CheckVal holds; only an empty
-            ' field list stops it.
-            Dim frmValidateMobileNos As New Frm_ValidateMobileNos()
-            frmValidateMobileNos.ShowDialog()
+                Dim frmValidateMobileNos As New Frm_ValidateMobileNos()
+                frmValidateMobileNos.ShowDialog()
+            End If
 
             Call eCAAT_UpdateMostUsedFunctions("Validate Mobile No.")
         Catch ex As Exception

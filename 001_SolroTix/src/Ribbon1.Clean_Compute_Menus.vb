@@ -294,7 +294,6 @@ close:
             WINCER_PF.processThread.Show("Validating Column Name And Identifying Column Data Type...Please Wait")
             LoadGlobalVariables()
 
-            ' Unlike the other tools, CheckVal = 1 does not stop this form from opening.
             If CheckVal = 1 Then
                 EndProgressBar()
 
@@ -306,11 +305,11 @@ close:
                     ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
+
+
+                Dim Frm_VM As New Frm_ValidateMobileNos
+                Frm_VM.ShowDialog()
             End If
-
-
-            Dim Frm_VM As New Frm_ValidateMobileNos
-            Frm_VM.ShowDialog()
             eCAAT_UpdateMostUsedFunctions("Validate Mobile No.")
         Catch
 

@@ -1713,6 +1713,23 @@ Public Class Investigate2Tests
         Assert.Null(a.Excel.ActiveWorkbook.Worksheets(1).Cells(1, 3).Value)
     End Sub
 
+    ''' <summary>A sheet of more than 225 columns, which no job takes: told so, and neither the ribbon's button nor Search and
+    ''' Run opens the dialog, so no status column is added.</summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Mnu_ValidateMobileNumber_MoreThan225Columns_OpensNoDialog(fromSearch As Boolean)
+        Dim header = {"Name", "Mobile"}.Concat(Enumerable.Range(3, 224).Select(Function(c) "C" & c)).ToArray()
+        Dim a As New AddIn(header.Cast(Of Object).ToArray(), header.Select(Function(h) CObj(If(h = "Mobile", 9876543210.0, "x"))).ToArray())
+        Dim onDialog = Answer(Sub(f)
+                                Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_GSTINField"), "Mobile")
+                                Click(f, "Btn_OK")
+                            End Sub)
+        If fromSearch Then a.Messages.AddRange(a.RunFromSearch("Validate Mobile Nos.", onDialog)) Else a.Press("Mnu_ValidateMobileNumber", onDialog, onDialog) ' the wait window may take the first
+        Assert.Contains("No of fields is exceeds more than 225.", a.Messages)
+        Assert.Null(a.Excel.ActiveWorkbook.Worksheets(1).Cells(1, 227).Value)
+    End Sub
+
     ''' <summary>A sheet with no column of the type the job needs: the handler's own message, no dialog.</summary>
     <Theory>
     <InlineData("Mnu_VerifyNumbers", "No Numeric Fields Available")>
