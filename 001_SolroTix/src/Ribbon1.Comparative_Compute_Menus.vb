@@ -240,6 +240,7 @@ Partial Public Class Ribbon1
             RemovingSpecialCharctersFromColumnName()
 
             If CloseForm = "True" Then
+                ExcelDisplayAndScreenupdationTrueStatus()
                 Exit Sub
             End If
 
@@ -250,6 +251,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFAllFields.Count = 0 Then
                     MessageBox.Show("No Fields Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    ExcelDisplayAndScreenupdationTrueStatus()
                     Exit Sub
                 End If
                 Dim CBAddAutoNo As New Frm_AddAutoNo

@@ -617,6 +617,18 @@ Public Class ProfileTests
                       "Bolt|South|50|AutoNo - 1", "Acme|South|25|AutoNo - 2"}, grid)
     End Sub
 
+    ''' <summary>No at the prompt to take the special characters out of the sheet's name ends the job: Excel gets its alerts
+    ''' and screen updating back.</summary>
+    <Fact>
+    Public Sub Mnu_AddAuto_No_NoAtTheSheetNamePrompt_GivesExcelBackItsScreen()
+        Dim a As New AddIn(Rows())
+        a.Sheet.Name = "Sales-1"
+        a.Excel.ActiveWorkbook.Save()
+        AddIn.WithMessageAnswer("No", Sub() a.Press("Mnu_AddAuto_No"))
+        Assert.Equal("Sales-1", CStr(a.Sheet.Name))
+        Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating)
+    End Sub
+
     <Fact>
     Public Sub Mnu_SplitColumn_SplitsLeftCharactersIntoNewColumn()
         Dim a As New AddIn(Rows())
