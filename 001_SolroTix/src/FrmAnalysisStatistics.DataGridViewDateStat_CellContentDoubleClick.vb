@@ -17,7 +17,7 @@ Partial Public Class FrmAnalysisStatistics
     ''' name is the field the statistics were run on. The label picks the drill-down and the column
     ''' picks the field.
     ''' </summary>
-    Private Sub DataGridViewDateStat_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewDateStat.CellContentDoubleClick, DataGridViewDateStat.CellDoubleClick
+    Private Sub DataGridViewDateStat_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewDateStat.CellDoubleClick
         Dim i, j As Integer
         Dim CurrentValue As String
         Dim DateColName As String

@@ -22,7 +22,7 @@ Partial Public Class FrmAnalysisStatistics
         System.Windows.Forms.Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "FieldStatistics.html")
     End Sub
 
-    Private Sub DataGridViewNumStat_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewNumStat.CellContentDoubleClick, DataGridViewNumStat.CellDoubleClick
+    Private Sub DataGridViewNumStat_CellContentDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridViewNumStat.CellDoubleClick
         Dim selectedRow As Integer = DataGridViewNumStat.CurrentCell.RowIndex
         Dim selectedcol As Integer = DataGridViewNumStat.CurrentCell.ColumnIndex
         Dim ColValue As String = DataGridViewNumStat.Rows(selectedRow).Cells(selectedcol).Value.ToString()

@@ -3,8 +3,7 @@ Option Compare Text
 Partial Public Class FrmAnalysisStatistics
     Inherits System.Windows.Forms.Form
 
-    Private Sub DataGridViewCharStat_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewCharStat.CellContentDoubleClick,
-                                                                                       DataGridViewCharStat.CellDoubleClick
+    Private Sub DataGridViewCharStat_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewCharStat.CellDoubleClick
         Dim rCurRow, cCurCol As Integer
         rCurRow = DataGridViewCharStat.CurrentCell.RowIndex
         cCurCol = DataGridViewCharStat.CurrentCell.ColumnIndex

@@ -143,6 +143,36 @@ Public Class StatisticsTests
         Assert.True(a.Excel.ScreenUpdating AndAlso a.Excel.DisplayAlerts)
     End Sub
 
+    ''' <summary>A double-click on the text of a statistic (which raises both the cell's content double-click and its
+    ''' double-click, as Windows does) opens its drill-down once, in the number, date and text grids.</summary>
+    <Fact>
+    Public Sub Mnu_Statistics_DoubleClickOnTheTextOfAStatistic_OpensItsDrillDownOnce()
+        Dim a = Book()
+        Dim opened As New List(Of String)
+        Dim drill As Action(Of Form) = Sub(f)
+                                           opened.Add(f.GetType().Name)
+                                           f.Close()
+                                       End Sub
+        a.Press("Mnu_Statistics", Answers(
+                Sub(f)
+                    Check(f, "cb_NNumberPositive", "Chk_DateFld", "Chk_CharacterFld")
+                    Click(f, "btn_Ok")
+                End Sub,
+                WhenLoaded(Sub(f)
+                               For Each pick In {"DataGridViewNumStat|No. of Positive Records ==>>", "DataGridViewDateStat|Earliest Date ==>>", "DataGridViewCharStat|Starting Value ==>>"}
+                                   Dim g = AddIn.Ctl(Of DataGridView)(f, pick.Split("|"c)(0))
+                                   Dim r = g.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells(0).Value) = pick.Split("|"c)(1))
+                                   g.CurrentCell = r.Cells(1)
+                                   opened.Add(g.Name)
+                                   For Each raise In {"OnCellContentDoubleClick", "OnCellDoubleClick"}
+                                       g.GetType().GetMethod(raise, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(1, r.Index)})
+                                   Next
+                               Next
+                           End Sub),
+                drill, drill, drill, drill, drill, drill))
+        Assert.Equal({"DataGridViewNumStat", "FrmDrillDownResult", "DataGridViewDateStat", "FrmDrillDownResult", "DataGridViewCharStat", "FrmDrillDownResult"}, opened)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Sampl_Statistics_OffersTheDrillableStatisticsOfTheChosenColumnForSampling()
         Dim a = Book()
