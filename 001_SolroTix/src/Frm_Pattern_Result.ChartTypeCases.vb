@@ -8,7 +8,7 @@ Partial Public Class Frm_Pattern_Result
     ''' <summary>
     ''' Rebuilds the chart for the type named in lstChartType. Each chart-type label sets that
     ''' type's options and then jumps to LBL_EndCase, where settings shared by every type are
-    ''' applied. Any exception is caught and dropped, and the remaining steps of the current pass
+    ''' applied. Any exception is caught and shown, and the remaining steps of the current pass
     ''' are skipped.
     ''' </summary>
     Private Sub ChartTypeCases()
@@ -103,9 +103,9 @@ LBL_Bar:
             Chart1.Series("Series2").ChartType = SeriesChartType.Bar
             Chart1.Series("Series1")("DrawingStyle") = "Default"
 
-            Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem.ToString
+            Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem
             Chart1.Series("Series1").IsXValueIndexed = True
-            Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem.ToString
+            Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
 
             title1.Text = "3D Bar chart."
 
@@ -591,10 +591,10 @@ LBL_EndCase:
 
 
         Catch Excp As Exception
-
+            MessageBox.Show(Excp.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        ' These two steps run on every path, because the empty Catch never rethrows.
+        ' These two steps run on every path, because the Catch never rethrows.
         EndProgressBar()
 
         Me.Cursor = Cursors.Default

@@ -1407,6 +1407,33 @@ Public Class ProfileTests
         Assert.Equal({"Pattern-1", "Pattern-2", "Pattern-3"}, tabs)
     End Sub
 
+    ''' <summary>The Summary result's chart tab, first opened: the Bar chart it starts with is set up in full (its title,
+    ''' the scroll bars), though the axis lists are filled only after it, and no error is shown.</summary>
+    <Fact>
+    Public Sub Mnu_Pattern_SummaryChartFirstOpened_SetsUpTheBarChartInFull()
+        Dim a = Book10()
+        Dim seen As String = Nothing
+        a.Press("Mnu_Pattern", Answers(
+                "Frm_Pattern",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "3"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of ListBox)(f, "Lst_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_Pattern_Result",
+                Sub(f)
+                    AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = AddIn.Ctl(Of TabPage)(f, "Chart")
+                    Dim chart = CType(f.GetType().GetField("Chart1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), DataVisualization.Charting.Chart)
+                    seen = chart.Titles(0).Text & "|" & chart.ChartAreas("Default").AxisX.ScrollBar.Size
+                    f.Close()
+                End Sub))
+        Assert.Empty(a.Messages)
+        Assert.Equal("3D Bar chart.|15", seen)
+    End Sub
+
     ''' <summary>To an Excel sheet with pattern statistics off here and in Analysis Pattern (whose run left its flag
     ''' off): one sheet per pattern that holds rows.</summary>
     <Fact>
