@@ -22,10 +22,10 @@ Partial Public Class FrmNavigate
         Dim iradius As Short
         Dim LabelStyle As Integer
 
-        ' Every exception is caught and dropped. A blank selection (SelectedItem is Nothing) or
-        ' non-numeric text stops the remaining settings at that line, including the shared ones
-        ' after End Select, and shows no message. The progress bar and cursor are reset after End
-        ' Try, so they are restored either way.
+        ' Every exception is caught and its message shown. A blank selection (SelectedItem is
+        ' Nothing) or non-numeric text stops the remaining settings at that line, including the
+        ' shared ones after End Select. The progress bar and cursor are reset after End Try, so
+        ' they are restored either way.
         Try
             Me.Cursor = Cursors.WaitCursor
             STartProgressBar()
@@ -39,11 +39,11 @@ Partial Public Class FrmNavigate
                     ' Series2 only receives the chart type. No data members are bound to it
                     ' anywhere in this method.
                     Chart1.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
-                    Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem.ToString
+                    Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem
                     ' Every type gets this again after End Select, so the setting here changes
                     ' nothing on its own.
                     Chart1.Series("Series1").IsXValueIndexed = True
-                    Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem.ToString
+                    Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                     Chart1.Series("Series1")("DrawingStyle") = "Default"
                     title1.Text = "3D Bar chart."
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
@@ -70,7 +70,7 @@ Partial Public Class FrmNavigate
                     Chart1.Series("Series1").IsValueShownAsLabel = True
                     Chart1.Series("Series1")("LabelStyle") = "Center"
                     ' The list text is converted to a whole number here. Non-numeric text throws
-                    ' and is swallowed by the Catch, and a value above 32767 overflows Short.
+                    ' and is shown by the Catch, and a value above 32767 overflows Short.
                     iradius = CInt(LstDoughNutRadius.SelectedItem.ToString)
                     Chart1.Series("Series1").MarkerSize = iradius
                     ' The numbers are the MarkerStyle enum values for the names in the list text:
@@ -333,7 +333,7 @@ Partial Public Class FrmNavigate
             Chart1.ChartAreas.Item("Default").AxisY.ScrollBar.ButtonStyle = ScrollBarButtonStyles.SmallScroll
             Chart1.ChartAreas("Default").AxisY.ScrollBar.BackColor = Color.LightGray
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This runs after the Catch, so it also follows a failed setting. An exception thrown by
         ' EndProgressBar itself is not caught.

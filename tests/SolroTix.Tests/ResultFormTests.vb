@@ -85,6 +85,34 @@ Public Class ResultFormTests
         End Using
     End Sub
 
+    ''' <summary>A result's chart tab, first clicked: the Bar chart it starts with is set up in full (its title, the scroll
+    ''' bars), though the axis lists are filled only after it, and no error is shown.</summary>
+    <Fact>
+    Public Sub FrmNavigate_ChartTabFirstClicked_SetsUpTheBarChartInFull()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50}, {"Acme", 30})
+        Dim seen As String = Nothing
+        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        a.Press("Mnu_Classify",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                    f.BeginInvoke(New Action(Sub()
+                                                 AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                 If f.Visible Then f.Close()
+                                             End Sub))
+                End Sub,
+                Sub(f)
+                    Dim tabs = AddIn.Ctl(Of TabControl)(f, "TabControl1")
+                    tabs.SelectedIndex = 1
+                    tabs.GetType().GetMethod("OnMouseClick", flags).Invoke(tabs, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+                    Dim chart = CType(f.GetType().GetField("Chart1", flags).GetValue(f), DataVisualization.Charting.Chart)
+                    seen = chart.Titles(0).Text & "|" & chart.ChartAreas("Default").AxisX.ScrollBar.Size
+                    f.Close()
+                End Sub)
+        Assert.Empty(a.Messages)
+        Assert.Equal("3D Bar chart.|15", seen)
+    End Sub
+
     ''' <summary>Numeric Analysis result: a click on a column's header states its statistics over the numbers only; a
     ''' blank amount (here the first row) is left out, so the minimum is the smallest amount, not 0 (which prints blank).</summary>
     <Fact>
